@@ -1,0 +1,54 @@
+Partial Class CMBALL
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents CmdUnDirectExpStm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdStk As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPkg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdStat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdSysSet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperA1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperB17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStmA0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStmA1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStmA2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStmA3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOperA0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdOPerA2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaStmA4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdMaPuA11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CmdPrStmA10 As System.Windows.Forms.ToolStripMenuItem
+End Class

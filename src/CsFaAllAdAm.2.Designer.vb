@@ -1,0 +1,1892 @@
+Partial Class CsFaAllAdAm
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart2()
+         '
+        'OptItem1
+        '
+        Me.OptItem1.UseVisualStyleBackColor = True
+        Me.OptItem1.Visible = False
+        '
+        'OptDpt8
+        '
+        Me.OptDpt8.AutoSize = True
+        Me.OptDpt8.Location = New System.Drawing.Point(19, 40)
+        Me.OptDpt8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt8.Name = "OptDpt8"
+        Me.OptDpt8.Size = New System.Drawing.Size(63, 16)
+        Me.OptDpt8.TabIndex = 8
+        Me.OptDpt8.TabStop = True
+        Me.OptDpt8.Text = "OptDpt8"
+        Me.OptDpt8.UseVisualStyleBackColor = True
+        Me.OptDpt8.Visible = False
+        '
+        'OptDpt1
+        '
+        Me.OptDpt1.AutoSize = True
+        Me.OptDpt1.Location = New System.Drawing.Point(8, 35)
+        Me.OptDpt1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt1.Name = "OptDpt1"
+        Me.OptDpt1.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt1.TabIndex = 1
+        Me.OptDpt1.TabStop = True
+        Me.OptDpt1.Text = "RadioButton1"
+        Me.OptDpt1.UseVisualStyleBackColor = True
+        Me.OptDpt1.Visible = False
+        '
+        'OptDpt0
+        '
+        Me.OptDpt0.AutoSize = True
+        Me.OptDpt0.Location = New System.Drawing.Point(41, 10)
+        Me.OptDpt0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt0.Name = "OptDpt0"
+        Me.OptDpt0.Size = New System.Drawing.Size(63, 16)
+        Me.OptDpt0.TabIndex = 0
+        Me.OptDpt0.TabStop = True
+        Me.OptDpt0.Text = "OptDpt0"
+        Me.OptDpt0.UseVisualStyleBackColor = True
+        Me.OptDpt0.Visible = False
+        '
+        'OptItem7
+        '
+        Me.OptItem7.AutoSize = True
+        Me.OptItem7.Location = New System.Drawing.Point(8, 33)
+        Me.OptItem7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem7.Name = "OptItem7"
+        Me.OptItem7.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem7.TabIndex = 7
+        Me.OptItem7.TabStop = True
+        Me.OptItem7.Text = "RadioButton1"
+        Me.OptItem7.UseVisualStyleBackColor = True
+        Me.OptItem7.Visible = False
+        '
+        'OptItem6
+        '
+        Me.OptItem6.AutoSize = True
+        Me.OptItem6.Location = New System.Drawing.Point(7, 34)
+        Me.OptItem6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem6.Name = "OptItem6"
+        Me.OptItem6.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem6.TabIndex = 6
+        Me.OptItem6.TabStop = True
+        Me.OptItem6.Text = "RadioButton1"
+        Me.OptItem6.UseVisualStyleBackColor = True
+        Me.OptItem6.Visible = False
+        '
+        'OptDpt10
+        '
+        Me.OptDpt10.AutoSize = True
+        Me.OptDpt10.Location = New System.Drawing.Point(14, 35)
+        Me.OptDpt10.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt10.Name = "OptDpt10"
+        Me.OptDpt10.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt10.TabIndex = 10
+        Me.OptDpt10.TabStop = True
+        Me.OptDpt10.Text = "RadioButton1"
+        Me.OptDpt10.UseVisualStyleBackColor = True
+        Me.OptDpt10.Visible = False
+        '
+        'OptNbr21
+        '
+        Me.OptNbr21.AutoSize = True
+        Me.OptNbr21.Location = New System.Drawing.Point(51, 57)
+        Me.OptNbr21.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr21.Name = "OptNbr21"
+        Me.OptNbr21.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr21.TabIndex = 21
+        Me.OptNbr21.TabStop = True
+        Me.OptNbr21.Text = "RadioButton1"
+        Me.OptNbr21.UseVisualStyleBackColor = True
+        Me.OptNbr21.Visible = False
+        '
+        'OptNbr18
+        '
+        Me.OptNbr18.AutoSize = True
+        Me.OptNbr18.Location = New System.Drawing.Point(43, 49)
+        Me.OptNbr18.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr18.Name = "OptNbr18"
+        Me.OptNbr18.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr18.TabIndex = 20
+        Me.OptNbr18.TabStop = True
+        Me.OptNbr18.Text = "RadioButton1"
+        Me.OptNbr18.UseVisualStyleBackColor = True
+        Me.OptNbr18.Visible = False
+        '
+        'OptNbr20
+        '
+        Me.OptNbr20.AutoSize = True
+        Me.OptNbr20.Location = New System.Drawing.Point(20, 39)
+        Me.OptNbr20.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr20.Name = "OptNbr20"
+        Me.OptNbr20.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr20.TabIndex = 19
+        Me.OptNbr20.TabStop = True
+        Me.OptNbr20.Text = "RadioButton1"
+        Me.OptNbr20.UseVisualStyleBackColor = True
+        Me.OptNbr20.Visible = False
+        '
+        'OptNbr19
+        '
+        Me.OptNbr19.AutoSize = True
+        Me.OptNbr19.Location = New System.Drawing.Point(21, 44)
+        Me.OptNbr19.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr19.Name = "OptNbr19"
+        Me.OptNbr19.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr19.TabIndex = 18
+        Me.OptNbr19.TabStop = True
+        Me.OptNbr19.Text = "RadioButton1"
+        Me.OptNbr19.UseVisualStyleBackColor = True
+        Me.OptNbr19.Visible = False
+        '
+        'OptNbr17
+        '
+        Me.OptNbr17.AutoSize = True
+        Me.OptNbr17.Location = New System.Drawing.Point(35, 44)
+        Me.OptNbr17.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr17.Name = "OptNbr17"
+        Me.OptNbr17.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr17.TabIndex = 17
+        Me.OptNbr17.TabStop = True
+        Me.OptNbr17.Text = "RadioButton1"
+        Me.OptNbr17.UseVisualStyleBackColor = True
+        Me.OptNbr17.Visible = False
+        '
+        'OptNbr16
+        '
+        Me.OptNbr16.AutoSize = True
+        Me.OptNbr16.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr16.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr16.Name = "OptNbr16"
+        Me.OptNbr16.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr16.TabIndex = 16
+        Me.OptNbr16.TabStop = True
+        Me.OptNbr16.Text = "RadioButton1"
+        Me.OptNbr16.UseVisualStyleBackColor = True
+        Me.OptNbr16.Visible = False
+        '
+        'OptNbr15
+        '
+        Me.OptNbr15.AutoSize = True
+        Me.OptNbr15.Location = New System.Drawing.Point(24, 44)
+        Me.OptNbr15.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr15.Name = "OptNbr15"
+        Me.OptNbr15.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr15.TabIndex = 15
+        Me.OptNbr15.TabStop = True
+        Me.OptNbr15.Text = "RadioButton1"
+        Me.OptNbr15.UseVisualStyleBackColor = True
+        Me.OptNbr15.Visible = False
+        '
+        'OptStdPk
+        '
+        Me.OptStdPk.AutoSize = True
+        Me.OptStdPk.Location = New System.Drawing.Point(17, 11)
+        Me.OptStdPk.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptStdPk.Name = "OptStdPk"
+        Me.OptStdPk.Size = New System.Drawing.Size(67, 16)
+        Me.OptStdPk.TabIndex = 0
+        Me.OptStdPk.TabStop = True
+        Me.OptStdPk.Text = "OptStdPk"
+        Me.OptStdPk.UseVisualStyleBackColor = True
+        Me.OptStdPk.Visible = False
+        '
+        'OptDpt5
+        '
+        Me.OptDpt5.AutoSize = True
+        Me.OptDpt5.Location = New System.Drawing.Point(22, 41)
+        Me.OptDpt5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt5.Name = "OptDpt5"
+        Me.OptDpt5.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt5.TabIndex = 5
+        Me.OptDpt5.TabStop = True
+        Me.OptDpt5.Text = "RadioButton1"
+        Me.OptDpt5.UseVisualStyleBackColor = True
+        Me.OptDpt5.Visible = False
+        '
+        'OptDpt4
+        '
+        Me.OptDpt4.AutoSize = True
+        Me.OptDpt4.Location = New System.Drawing.Point(14, 33)
+        Me.OptDpt4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt4.Name = "OptDpt4"
+        Me.OptDpt4.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt4.TabIndex = 4
+        Me.OptDpt4.TabStop = True
+        Me.OptDpt4.Text = "RadioButton1"
+        Me.OptDpt4.UseVisualStyleBackColor = True
+        Me.OptDpt4.Visible = False
+        '
+        'OptDpt3
+        '
+        Me.OptDpt3.AutoSize = True
+        Me.OptDpt3.Location = New System.Drawing.Point(6, 25)
+        Me.OptDpt3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt3.Name = "OptDpt3"
+        Me.OptDpt3.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt3.TabIndex = 3
+        Me.OptDpt3.TabStop = True
+        Me.OptDpt3.Text = "RadioButton1"
+        Me.OptDpt3.UseVisualStyleBackColor = True
+        Me.OptDpt3.Visible = False
+        '
+        'OptDpt2
+        '
+        Me.OptDpt2.AutoSize = True
+        Me.OptDpt2.Location = New System.Drawing.Point(8, 37)
+        Me.OptDpt2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt2.Name = "OptDpt2"
+        Me.OptDpt2.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt2.TabIndex = 2
+        Me.OptDpt2.TabStop = True
+        Me.OptDpt2.Text = "RadioButton1"
+        Me.OptDpt2.UseVisualStyleBackColor = True
+        Me.OptDpt2.Visible = False
+        '
+        'OptNbr14
+        '
+        Me.OptNbr14.AutoSize = True
+        Me.OptNbr14.Location = New System.Drawing.Point(27, 46)
+        Me.OptNbr14.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr14.Name = "OptNbr14"
+        Me.OptNbr14.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr14.TabIndex = 14
+        Me.OptNbr14.TabStop = True
+        Me.OptNbr14.Text = "RadioButton1"
+        Me.OptNbr14.UseVisualStyleBackColor = True
+        Me.OptNbr14.Visible = False
+        '
+        'OptNbr13
+        '
+        Me.OptNbr13.AutoSize = True
+        Me.OptNbr13.Location = New System.Drawing.Point(40, 52)
+        Me.OptNbr13.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr13.Name = "OptNbr13"
+        Me.OptNbr13.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr13.TabIndex = 13
+        Me.OptNbr13.TabStop = True
+        Me.OptNbr13.Text = "RadioButton1"
+        Me.OptNbr13.UseVisualStyleBackColor = True
+        Me.OptNbr13.Visible = False
+        '
+        'OptNbr12
+        '
+        Me.OptNbr12.AutoSize = True
+        Me.OptNbr12.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr12.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr12.Name = "OptNbr12"
+        Me.OptNbr12.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr12.TabIndex = 12
+        Me.OptNbr12.TabStop = True
+        Me.OptNbr12.Text = "RadioButton1"
+        Me.OptNbr12.UseVisualStyleBackColor = True
+        Me.OptNbr12.Visible = False
+        '
+        'OptNbr11
+        '
+        Me.OptNbr11.AutoSize = True
+        Me.OptNbr11.Location = New System.Drawing.Point(26, 44)
+        Me.OptNbr11.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr11.Name = "OptNbr11"
+        Me.OptNbr11.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr11.TabIndex = 11
+        Me.OptNbr11.TabStop = True
+        Me.OptNbr11.Text = "RadioButton1"
+        Me.OptNbr11.UseVisualStyleBackColor = True
+        Me.OptNbr11.Visible = False
+        '
+        'OptNbr10
+        '
+        Me.OptNbr10.AutoSize = True
+        Me.OptNbr10.Location = New System.Drawing.Point(35, 46)
+        Me.OptNbr10.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr10.Name = "OptNbr10"
+        Me.OptNbr10.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr10.TabIndex = 10
+        Me.OptNbr10.TabStop = True
+        Me.OptNbr10.Text = "RadioButton1"
+        Me.OptNbr10.UseVisualStyleBackColor = True
+        Me.OptNbr10.Visible = False
+        '
+        'OptNbr9
+        '
+        Me.OptNbr9.AutoSize = True
+        Me.OptNbr9.Location = New System.Drawing.Point(47, 47)
+        Me.OptNbr9.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr9.Name = "OptNbr9"
+        Me.OptNbr9.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr9.TabIndex = 9
+        Me.OptNbr9.TabStop = True
+        Me.OptNbr9.Text = "RadioButton1"
+        Me.OptNbr9.UseVisualStyleBackColor = True
+        Me.OptNbr9.Visible = False
+        '
+        'OptNbr8
+        '
+        Me.OptNbr8.AutoSize = True
+        Me.OptNbr8.Location = New System.Drawing.Point(43, 46)
+        Me.OptNbr8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr8.Name = "OptNbr8"
+        Me.OptNbr8.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr8.TabIndex = 8
+        Me.OptNbr8.TabStop = True
+        Me.OptNbr8.Text = "RadioButton1"
+        Me.OptNbr8.UseVisualStyleBackColor = True
+        Me.OptNbr8.Visible = False
+        '
+        'OptDpt7
+        '
+        Me.OptDpt7.AutoSize = True
+        Me.OptDpt7.Location = New System.Drawing.Point(11, 35)
+        Me.OptDpt7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt7.Name = "OptDpt7"
+        Me.OptDpt7.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt7.TabIndex = 7
+        Me.OptDpt7.TabStop = True
+        Me.OptDpt7.Text = "RadioButton1"
+        Me.OptDpt7.UseVisualStyleBackColor = True
+        Me.OptDpt7.Visible = False
+        '
+        'OptDpt6
+        '
+        Me.OptDpt6.AutoSize = True
+        Me.OptDpt6.Location = New System.Drawing.Point(12, 37)
+        Me.OptDpt6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDpt6.Name = "OptDpt6"
+        Me.OptDpt6.Size = New System.Drawing.Size(89, 16)
+        Me.OptDpt6.TabIndex = 6
+        Me.OptDpt6.TabStop = True
+        Me.OptDpt6.Text = "RadioButton1"
+        Me.OptDpt6.UseVisualStyleBackColor = True
+        Me.OptDpt6.Visible = False
+        '
+        'OptNbr7
+        '
+        Me.OptNbr7.AutoSize = True
+        Me.OptNbr7.Location = New System.Drawing.Point(91, 92)
+        Me.OptNbr7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr7.Name = "OptNbr7"
+        Me.OptNbr7.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr7.TabIndex = 7
+        Me.OptNbr7.TabStop = True
+        Me.OptNbr7.Text = "RadioButton1"
+        Me.OptNbr7.UseVisualStyleBackColor = True
+        Me.OptNbr7.Visible = False
+        '
+        'OptNbr6
+        '
+        Me.OptNbr6.AutoSize = True
+        Me.OptNbr6.Location = New System.Drawing.Point(83, 84)
+        Me.OptNbr6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr6.Name = "OptNbr6"
+        Me.OptNbr6.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr6.TabIndex = 6
+        Me.OptNbr6.TabStop = True
+        Me.OptNbr6.Text = "RadioButton1"
+        Me.OptNbr6.UseVisualStyleBackColor = True
+        Me.OptNbr6.Visible = False
+        '
+        'OptNbr5
+        '
+        Me.OptNbr5.AutoSize = True
+        Me.OptNbr5.Location = New System.Drawing.Point(75, 76)
+        Me.OptNbr5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr5.Name = "OptNbr5"
+        Me.OptNbr5.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr5.TabIndex = 5
+        Me.OptNbr5.TabStop = True
+        Me.OptNbr5.Text = "RadioButton1"
+        Me.OptNbr5.UseVisualStyleBackColor = True
+        Me.OptNbr5.Visible = False
+        '
+        'OptNbr3
+        '
+        Me.OptNbr3.AutoSize = True
+        Me.OptNbr3.Location = New System.Drawing.Point(59, 60)
+        Me.OptNbr3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr3.Name = "OptNbr3"
+        Me.OptNbr3.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr3.TabIndex = 3
+        Me.OptNbr3.TabStop = True
+        Me.OptNbr3.Text = "RadioButton1"
+        Me.OptNbr3.UseVisualStyleBackColor = True
+        Me.OptNbr3.Visible = False
+        '
+        'OptItem8
+        '
+        Me.OptItem8.AutoSize = True
+        Me.OptItem8.Location = New System.Drawing.Point(6, 31)
+        Me.OptItem8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem8.Name = "OptItem8"
+        Me.OptItem8.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem8.TabIndex = 8
+        Me.OptItem8.TabStop = True
+        Me.OptItem8.Text = "RadioButton1"
+        Me.OptItem8.UseVisualStyleBackColor = True
+        Me.OptItem8.Visible = False
+        '
+        'OptItem5
+        '
+        Me.OptItem5.AutoSize = True
+        Me.OptItem5.Location = New System.Drawing.Point(8, 34)
+        Me.OptItem5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem5.Name = "OptItem5"
+        Me.OptItem5.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem5.TabIndex = 5
+        Me.OptItem5.TabStop = True
+        Me.OptItem5.Text = "RadioButton1"
+        Me.OptItem5.UseVisualStyleBackColor = True
+        Me.OptItem5.Visible = False
+        '
+        'OptItem3
+        '
+        Me.OptItem3.AutoSize = True
+        Me.OptItem3.Location = New System.Drawing.Point(6, 36)
+        Me.OptItem3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem3.Name = "OptItem3"
+        Me.OptItem3.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem3.TabIndex = 3
+        Me.OptItem3.TabStop = True
+        Me.OptItem3.Text = "RadioButton1"
+        Me.OptItem3.UseVisualStyleBackColor = True
+        Me.OptItem3.Visible = False
+        '
+        'OptItem2
+        '
+        Me.OptItem2.AutoSize = True
+        Me.OptItem2.Location = New System.Drawing.Point(5, 31)
+        Me.OptItem2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem2.Name = "OptItem2"
+        Me.OptItem2.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem2.TabIndex = 2
+        Me.OptItem2.TabStop = True
+        Me.OptItem2.Text = "RadioButton1"
+        Me.OptItem2.UseVisualStyleBackColor = True
+        Me.OptItem2.Visible = False
+        '
+        'OptItem0
+        '
+        Me.OptItem0.AutoSize = True
+        Me.OptItem0.Location = New System.Drawing.Point(10, 12)
+        Me.OptItem0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem0.Name = "OptItem0"
+        Me.OptItem0.Size = New System.Drawing.Size(67, 16)
+        Me.OptItem0.TabIndex = 0
+        Me.OptItem0.TabStop = True
+        Me.OptItem0.Text = "OptItem0"
+        Me.OptItem0.UseVisualStyleBackColor = True
+        Me.OptItem0.Visible = False
+        '
+        'OptNbr4
+        '
+        Me.OptNbr4.AutoSize = True
+        Me.OptNbr4.Location = New System.Drawing.Point(67, 68)
+        Me.OptNbr4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr4.Name = "OptNbr4"
+        Me.OptNbr4.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr4.TabIndex = 4
+        Me.OptNbr4.TabStop = True
+        Me.OptNbr4.Text = "RadioButton1"
+        Me.OptNbr4.UseVisualStyleBackColor = True
+        Me.OptNbr4.Visible = False
+        '
+        'OptItem4
+        '
+        Me.OptItem4.AutoSize = True
+        Me.OptItem4.Location = New System.Drawing.Point(7, 31)
+        Me.OptItem4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem4.Name = "OptItem4"
+        Me.OptItem4.Size = New System.Drawing.Size(89, 16)
+        Me.OptItem4.TabIndex = 4
+        Me.OptItem4.TabStop = True
+        Me.OptItem4.Text = "RadioButton1"
+        Me.OptItem4.UseVisualStyleBackColor = True
+        Me.OptItem4.Visible = False
+        '
+        'OptNbr2
+        '
+        Me.OptNbr2.AutoSize = True
+        Me.OptNbr2.Location = New System.Drawing.Point(51, 52)
+        Me.OptNbr2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr2.Name = "OptNbr2"
+        Me.OptNbr2.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr2.TabIndex = 2
+        Me.OptNbr2.TabStop = True
+        Me.OptNbr2.Text = "RadioButton1"
+        Me.OptNbr2.UseVisualStyleBackColor = True
+        Me.OptNbr2.Visible = False
+        '
+        'OptNoStd
+        '
+        Me.OptNoStd.AutoSize = True
+        Me.OptNoStd.Location = New System.Drawing.Point(6, 27)
+        Me.OptNoStd.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNoStd.Name = "OptNoStd"
+        Me.OptNoStd.Size = New System.Drawing.Size(69, 16)
+        Me.OptNoStd.TabIndex = 1
+        Me.OptNoStd.TabStop = True
+        Me.OptNoStd.Text = "OptNoStd"
+        Me.OptNoStd.UseVisualStyleBackColor = True
+        Me.OptNoStd.Visible = False
+        '
+        'OptWhouse
+        '
+        Me.OptWhouse.AutoSize = True
+        Me.OptWhouse.Location = New System.Drawing.Point(13, 26)
+        Me.OptWhouse.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWhouse.Name = "OptWhouse"
+        Me.OptWhouse.Size = New System.Drawing.Size(78, 16)
+        Me.OptWhouse.TabIndex = 1
+        Me.OptWhouse.TabStop = True
+        Me.OptWhouse.Text = "OptWhouse"
+        Me.OptWhouse.UseVisualStyleBackColor = True
+        Me.OptWhouse.Visible = False
+        '
+        'OptFcty
+        '
+        Me.OptFcty.AutoSize = True
+        Me.OptFcty.Location = New System.Drawing.Point(18, 13)
+        Me.OptFcty.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptFcty.Name = "OptFcty"
+        Me.OptFcty.Size = New System.Drawing.Size(60, 16)
+        Me.OptFcty.TabIndex = 0
+        Me.OptFcty.TabStop = True
+        Me.OptFcty.Text = "OptFcty"
+        Me.OptFcty.UseVisualStyleBackColor = True
+        Me.OptFcty.Visible = False
+        '
+        'OptIndex4
+        '
+        Me.OptIndex4.AutoSize = True
+        Me.OptIndex4.Location = New System.Drawing.Point(-3, 31)
+        Me.OptIndex4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex4.Name = "OptIndex4"
+        Me.OptIndex4.Size = New System.Drawing.Size(89, 16)
+        Me.OptIndex4.TabIndex = 4
+        Me.OptIndex4.TabStop = True
+        Me.OptIndex4.Text = "RadioButton1"
+        Me.OptIndex4.UseVisualStyleBackColor = True
+        Me.OptIndex4.Visible = False
+        '
+        'OptIndex3
+        '
+        Me.OptIndex3.AutoSize = True
+        Me.OptIndex3.Location = New System.Drawing.Point(0, 29)
+        Me.OptIndex3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex3.Name = "OptIndex3"
+        Me.OptIndex3.Size = New System.Drawing.Size(89, 16)
+        Me.OptIndex3.TabIndex = 3
+        Me.OptIndex3.TabStop = True
+        Me.OptIndex3.Text = "RadioButton1"
+        Me.OptIndex3.UseVisualStyleBackColor = True
+        Me.OptIndex3.Visible = False
+        '
+        'OptIndex2
+        '
+        Me.OptIndex2.AutoSize = True
+        Me.OptIndex2.Location = New System.Drawing.Point(-1, 29)
+        Me.OptIndex2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex2.Name = "OptIndex2"
+        Me.OptIndex2.Size = New System.Drawing.Size(89, 16)
+        Me.OptIndex2.TabIndex = 2
+        Me.OptIndex2.TabStop = True
+        Me.OptIndex2.Text = "RadioButton1"
+        Me.OptIndex2.UseVisualStyleBackColor = True
+        Me.OptIndex2.Visible = False
+        '
+        'OptIndex1
+        '
+        Me.OptIndex1.AutoSize = True
+        Me.OptIndex1.Location = New System.Drawing.Point(0, 30)
+        Me.OptIndex1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex1.Name = "OptIndex1"
+        Me.OptIndex1.Size = New System.Drawing.Size(89, 16)
+        Me.OptIndex1.TabIndex = 1
+        Me.OptIndex1.TabStop = True
+        Me.OptIndex1.Text = "RadioButton1"
+        Me.OptIndex1.UseVisualStyleBackColor = True
+        Me.OptIndex1.Visible = False
+        '
+        'OptIndex0
+        '
+        Me.OptIndex0.AutoSize = True
+        Me.OptIndex0.Location = New System.Drawing.Point(13, 13)
+        Me.OptIndex0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex0.Name = "OptIndex0"
+        Me.OptIndex0.Size = New System.Drawing.Size(73, 16)
+        Me.OptIndex0.TabIndex = 0
+        Me.OptIndex0.TabStop = True
+        Me.OptIndex0.Text = "OptIndex0"
+        Me.OptIndex0.UseVisualStyleBackColor = True
+        Me.OptIndex0.Visible = False
+        '
+        'OptDci5
+        '
+        Me.OptDci5.AutoSize = True
+        Me.OptDci5.Location = New System.Drawing.Point(2, 18)
+        Me.OptDci5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci5.Name = "OptDci5"
+        Me.OptDci5.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci5.TabIndex = 6947
+        Me.OptDci5.TabStop = True
+        Me.OptDci5.Text = "RadioButton1"
+        Me.OptDci5.UseVisualStyleBackColor = True
+        Me.OptDci5.Visible = False
+        '
+        'OptDci4
+        '
+        Me.OptDci4.AutoSize = True
+        Me.OptDci4.Location = New System.Drawing.Point(0, 27)
+        Me.OptDci4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci4.Name = "OptDci4"
+        Me.OptDci4.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci4.TabIndex = 4
+        Me.OptDci4.TabStop = True
+        Me.OptDci4.Text = "RadioButton1"
+        Me.OptDci4.UseVisualStyleBackColor = True
+        Me.OptDci4.Visible = False
+        '
+        'OptDci3
+        '
+        Me.OptDci3.AutoSize = True
+        Me.OptDci3.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci3.Name = "OptDci3"
+        Me.OptDci3.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci3.TabIndex = 3
+        Me.OptDci3.TabStop = True
+        Me.OptDci3.Text = "RadioButton1"
+        Me.OptDci3.UseVisualStyleBackColor = True
+        Me.OptDci3.Visible = False
+        '
+        'OptDci2
+        '
+        Me.OptDci2.AutoSize = True
+        Me.OptDci2.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci2.Name = "OptDci2"
+        Me.OptDci2.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci2.TabIndex = 2
+        Me.OptDci2.TabStop = True
+        Me.OptDci2.Text = "RadioButton1"
+        Me.OptDci2.UseVisualStyleBackColor = True
+        Me.OptDci2.Visible = False
+        '
+        'OptDci1
+        '
+        Me.OptDci1.AutoSize = True
+        Me.OptDci1.Location = New System.Drawing.Point(-2, 27)
+        Me.OptDci1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci1.Name = "OptDci1"
+        Me.OptDci1.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci1.TabIndex = 1
+        Me.OptDci1.TabStop = True
+        Me.OptDci1.Text = "RadioButton1"
+        Me.OptDci1.UseVisualStyleBackColor = True
+        Me.OptDci1.Visible = False
+        '
+        'OptDci0
+        '
+        Me.OptDci0.AutoSize = True
+        Me.OptDci0.Location = New System.Drawing.Point(21, 9)
+        Me.OptDci0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci0.Name = "OptDci0"
+        Me.OptDci0.Size = New System.Drawing.Size(62, 16)
+        Me.OptDci0.TabIndex = 0
+        Me.OptDci0.TabStop = True
+        Me.OptDci0.Text = "OptDci0"
+        Me.OptDci0.UseVisualStyleBackColor = True
+        Me.OptDci0.Visible = False
+        '
+        'OptPage2
+        '
+        Me.OptPage2.AutoSize = True
+        Me.OptPage2.Location = New System.Drawing.Point(-1, 30)
+        Me.OptPage2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPage2.Name = "OptPage2"
+        Me.OptPage2.Size = New System.Drawing.Size(89, 16)
+        Me.OptPage2.TabIndex = 2
+        Me.OptPage2.TabStop = True
+        Me.OptPage2.Text = "RadioButton1"
+        Me.OptPage2.UseVisualStyleBackColor = True
+        Me.OptPage2.Visible = False
+        '
+        'OptNbr1
+        '
+        Me.OptNbr1.AutoSize = True
+        Me.OptNbr1.Location = New System.Drawing.Point(43, 44)
+        Me.OptNbr1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr1.Name = "OptNbr1"
+        Me.OptNbr1.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr1.TabIndex = 1
+        Me.OptNbr1.TabStop = True
+        Me.OptNbr1.Text = "RadioButton1"
+        Me.OptNbr1.UseVisualStyleBackColor = True
+        Me.OptNbr1.Visible = False
+        '
+        'OptNbr0
+        '
+        Me.OptNbr0.AutoSize = True
+        Me.OptNbr0.Location = New System.Drawing.Point(82, 15)
+        Me.OptNbr0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr0.Name = "OptNbr0"
+        Me.OptNbr0.Size = New System.Drawing.Size(64, 16)
+        Me.OptNbr0.TabIndex = 0
+        Me.OptNbr0.TabStop = True
+        Me.OptNbr0.Text = "OptNbr0"
+        Me.OptNbr0.UseVisualStyleBackColor = True
+        Me.OptNbr0.Visible = False
+        '
+        'Optkind4
+        '
+        Me.Optkind4.AutoSize = True
+        Me.Optkind4.Location = New System.Drawing.Point(-6, 31)
+        Me.Optkind4.Margin = New System.Windows.Forms.Padding(0)
+        Me.Optkind4.Name = "Optkind4"
+        Me.Optkind4.Size = New System.Drawing.Size(89, 16)
+        Me.Optkind4.TabIndex = 4
+        Me.Optkind4.TabStop = True
+        Me.Optkind4.Text = "RadioButton1"
+        Me.Optkind4.UseVisualStyleBackColor = True
+        Me.Optkind4.Visible = False
+        '
+        'OptKind3
+        '
+        Me.OptKind3.AutoSize = True
+        Me.OptKind3.Location = New System.Drawing.Point(-6, 30)
+        Me.OptKind3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind3.Name = "OptKind3"
+        Me.OptKind3.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind3.TabIndex = 3
+        Me.OptKind3.TabStop = True
+        Me.OptKind3.Text = "RadioButton1"
+        Me.OptKind3.UseVisualStyleBackColor = True
+        Me.OptKind3.Visible = False
+        '
+        'OptKind2
+        '
+        Me.OptKind2.AutoSize = True
+        Me.OptKind2.Location = New System.Drawing.Point(-6, 31)
+        Me.OptKind2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind2.Name = "OptKind2"
+        Me.OptKind2.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind2.TabIndex = 2
+        Me.OptKind2.TabStop = True
+        Me.OptKind2.Text = "RadioButton1"
+        Me.OptKind2.UseVisualStyleBackColor = True
+        Me.OptKind2.Visible = False
+        '
+        'OptKind1
+        '
+        Me.OptKind1.AutoSize = True
+        Me.OptKind1.Location = New System.Drawing.Point(-6, 34)
+        Me.OptKind1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind1.Name = "OptKind1"
+        Me.OptKind1.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind1.TabIndex = 1
+        Me.OptKind1.TabStop = True
+        Me.OptKind1.Text = "RadioButton1"
+        Me.OptKind1.UseVisualStyleBackColor = True
+        Me.OptKind1.Visible = False
+        '
+        'OptKind0
+        '
+        Me.OptKind0.AutoSize = True
+        Me.OptKind0.Location = New System.Drawing.Point(15, 9)
+        Me.OptKind0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind0.Name = "OptKind0"
+        Me.OptKind0.Size = New System.Drawing.Size(69, 16)
+        Me.OptKind0.TabIndex = 0
+        Me.OptKind0.TabStop = True
+        Me.OptKind0.Text = "OptKind0"
+        Me.OptKind0.UseVisualStyleBackColor = True
+        Me.OptKind0.Visible = False
+        '
+        'OptPage1
+        '
+        Me.OptPage1.AutoSize = True
+        Me.OptPage1.Location = New System.Drawing.Point(0, 27)
+        Me.OptPage1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPage1.Name = "OptPage1"
+        Me.OptPage1.Size = New System.Drawing.Size(89, 16)
+        Me.OptPage1.TabIndex = 1
+        Me.OptPage1.TabStop = True
+        Me.OptPage1.Text = "RadioButton1"
+        Me.OptPage1.UseVisualStyleBackColor = True
+        Me.OptPage1.Visible = False
+        '
+        'OptRmk1
+        '
+        Me.OptRmk1.AutoSize = True
+        Me.OptRmk1.Location = New System.Drawing.Point(-4, 33)
+        Me.OptRmk1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptRmk1.Name = "OptRmk1"
+        Me.OptRmk1.Size = New System.Drawing.Size(89, 16)
+        Me.OptRmk1.TabIndex = 1
+        Me.OptRmk1.TabStop = True
+        Me.OptRmk1.Text = "RadioButton1"
+        Me.OptRmk1.UseVisualStyleBackColor = True
+        Me.OptRmk1.Visible = False
+        '
+        'OptDes3
+        '
+        Me.OptDes3.AutoSize = True
+        Me.OptDes3.Location = New System.Drawing.Point(-3, 27)
+        Me.OptDes3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes3.Name = "OptDes3"
+        Me.OptDes3.Size = New System.Drawing.Size(89, 16)
+        Me.OptDes3.TabIndex = 3
+        Me.OptDes3.TabStop = True
+        Me.OptDes3.Text = "RadioButton1"
+        Me.OptDes3.UseVisualStyleBackColor = True
+        Me.OptDes3.Visible = False
+        '
+        'OptDes2
+        '
+        Me.OptDes2.AutoSize = True
+        Me.OptDes2.Location = New System.Drawing.Point(-1, 28)
+        Me.OptDes2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes2.Name = "OptDes2"
+        Me.OptDes2.Size = New System.Drawing.Size(89, 16)
+        Me.OptDes2.TabIndex = 2
+        Me.OptDes2.TabStop = True
+        Me.OptDes2.Text = "RadioButton1"
+        Me.OptDes2.UseVisualStyleBackColor = True
+        Me.OptDes2.Visible = False
+        '
+        'OptDes1
+        '
+        Me.OptDes1.AutoSize = True
+        Me.OptDes1.Location = New System.Drawing.Point(-1, 28)
+        Me.OptDes1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes1.Name = "OptDes1"
+        Me.OptDes1.Size = New System.Drawing.Size(89, 16)
+        Me.OptDes1.TabIndex = 1
+        Me.OptDes1.TabStop = True
+        Me.OptDes1.Text = "RadioButton1"
+        Me.OptDes1.UseVisualStyleBackColor = True
+        Me.OptDes1.Visible = False
+        '
+        'OptDes0
+        '
+        Me.OptDes0.AutoSize = True
+        Me.OptDes0.Location = New System.Drawing.Point(21, 12)
+        Me.OptDes0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes0.Name = "OptDes0"
+        Me.OptDes0.Size = New System.Drawing.Size(63, 16)
+        Me.OptDes0.TabIndex = 0
+        Me.OptDes0.TabStop = True
+        Me.OptDes0.Text = "OptDes0"
+        Me.OptDes0.UseVisualStyleBackColor = True
+        Me.OptDes0.Visible = False
+        '
+        'OptPSRec2
+        '
+        Me.OptPSRec2.AutoSize = True
+        Me.OptPSRec2.Location = New System.Drawing.Point(-1, 26)
+        Me.OptPSRec2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec2.Name = "OptPSRec2"
+        Me.OptPSRec2.Size = New System.Drawing.Size(89, 16)
+        Me.OptPSRec2.TabIndex = 2
+        Me.OptPSRec2.TabStop = True
+        Me.OptPSRec2.Text = "RadioButton1"
+        Me.OptPSRec2.UseVisualStyleBackColor = True
+        '
+        'OptPSRec1
+        '
+        Me.OptPSRec1.AutoSize = True
+        Me.OptPSRec1.Location = New System.Drawing.Point(1, 28)
+        Me.OptPSRec1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec1.Name = "OptPSRec1"
+        Me.OptPSRec1.Size = New System.Drawing.Size(89, 16)
+        Me.OptPSRec1.TabIndex = 1
+        Me.OptPSRec1.TabStop = True
+        Me.OptPSRec1.Text = "RadioButton1"
+        Me.OptPSRec1.UseVisualStyleBackColor = True
+        '
+        'OptPSRec0
+        '
+        Me.OptPSRec0.AutoSize = True
+        Me.OptPSRec0.Location = New System.Drawing.Point(8, 10)
+        Me.OptPSRec0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec0.Name = "OptPSRec0"
+        Me.OptPSRec0.Size = New System.Drawing.Size(76, 16)
+        Me.OptPSRec0.TabIndex = 0
+        Me.OptPSRec0.TabStop = True
+        Me.OptPSRec0.Text = "OptPSRec0"
+        Me.OptPSRec0.UseVisualStyleBackColor = True
+        '
+        'OptRmk0
+        '
+        Me.OptRmk0.AutoSize = True
+        Me.OptRmk0.Location = New System.Drawing.Point(14, 15)
+        Me.OptRmk0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptRmk0.Name = "OptRmk0"
+        Me.OptRmk0.Size = New System.Drawing.Size(69, 16)
+        Me.OptRmk0.TabIndex = 0
+        Me.OptRmk0.TabStop = True
+        Me.OptRmk0.Text = "OptRmk0"
+        Me.OptRmk0.UseVisualStyleBackColor = True
+        Me.OptRmk0.Visible = False
+        '
+        'OptDocKind20
+        '
+        Me.OptDocKind20.AutoSize = True
+        Me.OptDocKind20.Location = New System.Drawing.Point(16, 51)
+        Me.OptDocKind20.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind20.Name = "OptDocKind20"
+        Me.OptDocKind20.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind20.TabIndex = 8348
+        Me.OptDocKind20.TabStop = True
+        Me.OptDocKind20.Text = "RadioButton1"
+        Me.OptDocKind20.UseVisualStyleBackColor = True
+        Me.OptDocKind20.Visible = False
+        '
+        'OptDocKind19
+        '
+        Me.OptDocKind19.AutoSize = True
+        Me.OptDocKind19.Location = New System.Drawing.Point(7, 55)
+        Me.OptDocKind19.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind19.Name = "OptDocKind19"
+        Me.OptDocKind19.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind19.TabIndex = 8347
+        Me.OptDocKind19.TabStop = True
+        Me.OptDocKind19.Text = "RadioButton1"
+        Me.OptDocKind19.UseVisualStyleBackColor = True
+        Me.OptDocKind19.Visible = False
+        '
+        'OptDocKind18
+        '
+        Me.OptDocKind18.AutoSize = True
+        Me.OptDocKind18.Location = New System.Drawing.Point(9, 52)
+        Me.OptDocKind18.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind18.Name = "OptDocKind18"
+        Me.OptDocKind18.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind18.TabIndex = 8346
+        Me.OptDocKind18.TabStop = True
+        Me.OptDocKind18.Text = "RadioButton1"
+        Me.OptDocKind18.UseVisualStyleBackColor = True
+        Me.OptDocKind18.Visible = False
+        '
+        'OptDocKind17
+        '
+        Me.OptDocKind17.AutoSize = True
+        Me.OptDocKind17.Location = New System.Drawing.Point(6, 59)
+        Me.OptDocKind17.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind17.Name = "OptDocKind17"
+        Me.OptDocKind17.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind17.TabIndex = 8345
+        Me.OptDocKind17.TabStop = True
+        Me.OptDocKind17.Text = "RadioButton1"
+        Me.OptDocKind17.UseVisualStyleBackColor = True
+        Me.OptDocKind17.Visible = False
+        '
+        'OptDocKind16
+        '
+        Me.OptDocKind16.AutoSize = True
+        Me.OptDocKind16.Location = New System.Drawing.Point(72, 72)
+        Me.OptDocKind16.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind16.Name = "OptDocKind16"
+        Me.OptDocKind16.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind16.TabIndex = 8344
+        Me.OptDocKind16.TabStop = True
+        Me.OptDocKind16.Text = "RadioButton1"
+        Me.OptDocKind16.UseVisualStyleBackColor = True
+        Me.OptDocKind16.Visible = False
+        '
+        'OptDocKind15
+        '
+        Me.OptDocKind15.AutoSize = True
+        Me.OptDocKind15.Location = New System.Drawing.Point(64, 64)
+        Me.OptDocKind15.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind15.Name = "OptDocKind15"
+        Me.OptDocKind15.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind15.TabIndex = 8343
+        Me.OptDocKind15.TabStop = True
+        Me.OptDocKind15.Text = "RadioButton1"
+        Me.OptDocKind15.UseVisualStyleBackColor = True
+        Me.OptDocKind15.Visible = False
+        '
+        'TextFlash
+        '
+        Me.TextFlash.Location = New System.Drawing.Point(199, 146)
+        Me.TextFlash.Name = "TextFlash"
+        Me.TextFlash.Size = New System.Drawing.Size(65, 22)
+        Me.TextFlash.TabIndex = 16898
+        Me.TextFlash.Text = "TextFlash"
+        Me.TextFlash.Visible = False
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(435, -145)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(37, 12)
+        Me.Label3.TabIndex = 16897
+        Me.Label3.Text = "Label3"
+        Me.Label3.Visible = False
+        '
+        'LblHelp
+        '
+        Me.LblHelp.AutoSize = True
+        Me.LblHelp.Location = New System.Drawing.Point(20, 432)
+        Me.LblHelp.Name = "LblHelp"
+        Me.LblHelp.Size = New System.Drawing.Size(43, 12)
+        Me.LblHelp.TabIndex = 16896
+        Me.LblHelp.Text = "LblHelp"
+        Me.LblHelp.Visible = False
+        '
+        'CmdHelp
+        '
+        Me.CmdHelp.BackColor = System.Drawing.Color.Yellow
+        Me.CmdHelp.ForeColor = System.Drawing.Color.Red
+        Me.CmdHelp.Location = New System.Drawing.Point(22, 407)
+        Me.CmdHelp.Name = "CmdHelp"
+        Me.CmdHelp.Size = New System.Drawing.Size(59, 23)
+        Me.CmdHelp.TabIndex = 16895
+        Me.CmdHelp.Text = "CmdHelp"
+        Me.CmdHelp.UseVisualStyleBackColor = False
+        Me.CmdHelp.Visible = False
+        '
+        'LblcsA01
+        '
+        Me.LblcsA01.AutoSize = True
+        Me.LblcsA01.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.LblcsA01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.LblcsA01.Location = New System.Drawing.Point(23, 389)
+        Me.LblcsA01.Name = "LblcsA01"
+        Me.LblcsA01.Size = New System.Drawing.Size(52, 14)
+        Me.LblcsA01.TabIndex = 16894
+        Me.LblcsA01.Text = "LblcsA01"
+        Me.LblcsA01.Visible = False
+        '
+        'LblcsfaA01
+        '
+        Me.LblcsfaA01.AutoSize = True
+        Me.LblcsfaA01.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.LblcsfaA01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.LblcsfaA01.Location = New System.Drawing.Point(24, 373)
+        Me.LblcsfaA01.Name = "LblcsfaA01"
+        Me.LblcsfaA01.Size = New System.Drawing.Size(61, 14)
+        Me.LblcsfaA01.TabIndex = 16893
+        Me.LblcsfaA01.Text = "LblcsfaA01"
+        Me.LblcsfaA01.Visible = False
+        '
+        'OptDocKind14
+        '
+        Me.OptDocKind14.AutoSize = True
+        Me.OptDocKind14.Location = New System.Drawing.Point(56, 56)
+        Me.OptDocKind14.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind14.Name = "OptDocKind14"
+        Me.OptDocKind14.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind14.TabIndex = 8342
+        Me.OptDocKind14.TabStop = True
+        Me.OptDocKind14.Text = "RadioButton1"
+        Me.OptDocKind14.UseVisualStyleBackColor = True
+        Me.OptDocKind14.Visible = False
+        '
+        'OptDocKind13
+        '
+        Me.OptDocKind13.AutoSize = True
+        Me.OptDocKind13.Location = New System.Drawing.Point(48, 48)
+        Me.OptDocKind13.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind13.Name = "OptDocKind13"
+        Me.OptDocKind13.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind13.TabIndex = 8341
+        Me.OptDocKind13.TabStop = True
+        Me.OptDocKind13.Text = "RadioButton1"
+        Me.OptDocKind13.UseVisualStyleBackColor = True
+        Me.OptDocKind13.Visible = False
+        '
+        'OptDocKind12
+        '
+        Me.OptDocKind12.AutoSize = True
+        Me.OptDocKind12.Location = New System.Drawing.Point(40, 40)
+        Me.OptDocKind12.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind12.Name = "OptDocKind12"
+        Me.OptDocKind12.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind12.TabIndex = 8340
+        Me.OptDocKind12.TabStop = True
+        Me.OptDocKind12.Text = "RadioButton1"
+        Me.OptDocKind12.UseVisualStyleBackColor = True
+        Me.OptDocKind12.Visible = False
+        '
+        'OptDocKind11
+        '
+        Me.OptDocKind11.AutoSize = True
+        Me.OptDocKind11.Location = New System.Drawing.Point(32, 32)
+        Me.OptDocKind11.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind11.Name = "OptDocKind11"
+        Me.OptDocKind11.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind11.TabIndex = 8339
+        Me.OptDocKind11.TabStop = True
+        Me.OptDocKind11.Text = "RadioButton1"
+        Me.OptDocKind11.UseVisualStyleBackColor = True
+        Me.OptDocKind11.Visible = False
+        '
+        'OptDocKind10
+        '
+        Me.OptDocKind10.AutoSize = True
+        Me.OptDocKind10.Location = New System.Drawing.Point(24, 24)
+        Me.OptDocKind10.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind10.Name = "OptDocKind10"
+        Me.OptDocKind10.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind10.TabIndex = 8338
+        Me.OptDocKind10.TabStop = True
+        Me.OptDocKind10.Text = "RadioButton1"
+        Me.OptDocKind10.UseVisualStyleBackColor = True
+        Me.OptDocKind10.Visible = False
+        '
+        'OptDocKind9
+        '
+        Me.OptDocKind9.AutoSize = True
+        Me.OptDocKind9.Location = New System.Drawing.Point(24, 60)
+        Me.OptDocKind9.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind9.Name = "OptDocKind9"
+        Me.OptDocKind9.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind9.TabIndex = 8337
+        Me.OptDocKind9.TabStop = True
+        Me.OptDocKind9.Text = "RadioButton1"
+        Me.OptDocKind9.UseVisualStyleBackColor = True
+        Me.OptDocKind9.Visible = False
+        '
+        'OptDocKind8
+        '
+        Me.OptDocKind8.AutoSize = True
+        Me.OptDocKind8.Location = New System.Drawing.Point(11, 55)
+        Me.OptDocKind8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind8.Name = "OptDocKind8"
+        Me.OptDocKind8.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind8.TabIndex = 8336
+        Me.OptDocKind8.TabStop = True
+        Me.OptDocKind8.Text = "RadioButton1"
+        Me.OptDocKind8.UseVisualStyleBackColor = True
+        Me.OptDocKind8.Visible = False
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(23, -145)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(37, 12)
+        Me.Label1.TabIndex = 16892
+        Me.Label1.Text = "Label1"
+        Me.Label1.Visible = False
+        '
+        'Lblcsfa01
+        '
+        Me.Lblcsfa01.AutoSize = True
+        Me.Lblcsfa01.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Lblcsfa01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Lblcsfa01.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Lblcsfa01.Location = New System.Drawing.Point(23, 357)
+        Me.Lblcsfa01.Name = "Lblcsfa01"
+        Me.Lblcsfa01.Size = New System.Drawing.Size(53, 14)
+        Me.Lblcsfa01.TabIndex = 16891
+        Me.Lblcsfa01.Text = "Lblcsfa01"
+        '
+        'OptDocKind7
+        '
+        Me.OptDocKind7.AutoSize = True
+        Me.OptDocKind7.Location = New System.Drawing.Point(6, 55)
+        Me.OptDocKind7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind7.Name = "OptDocKind7"
+        Me.OptDocKind7.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind7.TabIndex = 8335
+        Me.OptDocKind7.TabStop = True
+        Me.OptDocKind7.Text = "RadioButton1"
+        Me.OptDocKind7.UseVisualStyleBackColor = True
+        Me.OptDocKind7.Visible = False
+        '
+        'OptDocKind6
+        '
+        Me.OptDocKind6.AutoSize = True
+        Me.OptDocKind6.Location = New System.Drawing.Point(66, 73)
+        Me.OptDocKind6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind6.Name = "OptDocKind6"
+        Me.OptDocKind6.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind6.TabIndex = 8334
+        Me.OptDocKind6.TabStop = True
+        Me.OptDocKind6.Text = "RadioButton1"
+        Me.OptDocKind6.UseVisualStyleBackColor = True
+        Me.OptDocKind6.Visible = False
+        '
+        'OptDocKind4
+        '
+        Me.OptDocKind4.AutoSize = True
+        Me.OptDocKind4.Location = New System.Drawing.Point(50, 57)
+        Me.OptDocKind4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind4.Name = "OptDocKind4"
+        Me.OptDocKind4.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind4.TabIndex = 8332
+        Me.OptDocKind4.TabStop = True
+        Me.OptDocKind4.Text = "RadioButton1"
+        Me.OptDocKind4.UseVisualStyleBackColor = True
+        Me.OptDocKind4.Visible = False
+        '
+        'OptDocKind3
+        '
+        Me.OptDocKind3.AutoSize = True
+        Me.OptDocKind3.Location = New System.Drawing.Point(42, 49)
+        Me.OptDocKind3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind3.Name = "OptDocKind3"
+        Me.OptDocKind3.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind3.TabIndex = 8331
+        Me.OptDocKind3.TabStop = True
+        Me.OptDocKind3.Text = "RadioButton1"
+        Me.OptDocKind3.UseVisualStyleBackColor = True
+        Me.OptDocKind3.Visible = False
+        '
+        'OptVer1
+        '
+        Me.OptVer1.AutoSize = True
+        Me.OptVer1.Location = New System.Drawing.Point(1, 22)
+        Me.OptVer1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptVer1.Name = "OptVer1"
+        Me.OptVer1.Size = New System.Drawing.Size(89, 16)
+        Me.OptVer1.TabIndex = 1
+        Me.OptVer1.TabStop = True
+        Me.OptVer1.Text = "RadioButton1"
+        Me.OptVer1.UseVisualStyleBackColor = True
+        Me.OptVer1.Visible = False
+        '
+        'LabelMfaCode
+        '
+        Me.LabelMfaCode.AutoSize = True
+        Me.LabelMfaCode.Location = New System.Drawing.Point(172, 191)
+        Me.LabelMfaCode.Name = "LabelMfaCode"
+        Me.LabelMfaCode.Size = New System.Drawing.Size(75, 12)
+        Me.LabelMfaCode.TabIndex = 16890
+        Me.LabelMfaCode.Text = "LabelMfaCode"
+        Me.LabelMfaCode.Visible = False
+        '
+        'TextMfaCode
+        '
+        Me.TextMfaCode.Location = New System.Drawing.Point(246, 210)
+        Me.TextMfaCode.Name = "TextMfaCode"
+        Me.TextMfaCode.Size = New System.Drawing.Size(56, 22)
+        Me.TextMfaCode.TabIndex = 16889
+        Me.TextMfaCode.Text = "TextMfaCode"
+        Me.TextMfaCode.Visible = False
+        '
+        'PDialog1
+        '
+        Me.PDialog1.UseEXDialog = True
+        '
+        'OptDocKind5
+        '
+        Me.OptDocKind5.AutoSize = True
+        Me.OptDocKind5.Location = New System.Drawing.Point(58, 65)
+        Me.OptDocKind5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind5.Name = "OptDocKind5"
+        Me.OptDocKind5.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind5.TabIndex = 8333
+        Me.OptDocKind5.TabStop = True
+        Me.OptDocKind5.Text = "RadioButton1"
+        Me.OptDocKind5.UseVisualStyleBackColor = True
+        Me.OptDocKind5.Visible = False
+        '
+        'OptVer0
+        '
+        Me.OptVer0.AutoSize = True
+        Me.OptVer0.Location = New System.Drawing.Point(34, 11)
+        Me.OptVer0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptVer0.Name = "OptVer0"
+        Me.OptVer0.Size = New System.Drawing.Size(63, 16)
+        Me.OptVer0.TabIndex = 0
+        Me.OptVer0.TabStop = True
+        Me.OptVer0.Text = "OptVer0"
+        Me.OptVer0.UseVisualStyleBackColor = True
+        Me.OptVer0.Visible = False
+        '
+        'OptDocKind2
+        '
+        Me.OptDocKind2.AutoSize = True
+        Me.OptDocKind2.Location = New System.Drawing.Point(34, 41)
+        Me.OptDocKind2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind2.Name = "OptDocKind2"
+        Me.OptDocKind2.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind2.TabIndex = 8330
+        Me.OptDocKind2.TabStop = True
+        Me.OptDocKind2.Text = "RadioButton1"
+        Me.OptDocKind2.UseVisualStyleBackColor = True
+        Me.OptDocKind2.Visible = False
+        '
+        'OptOmk2
+        '
+        Me.OptOmk2.AutoSize = True
+        Me.OptOmk2.Location = New System.Drawing.Point(-6, 25)
+        Me.OptOmk2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptOmk2.Name = "OptOmk2"
+        Me.OptOmk2.Size = New System.Drawing.Size(89, 16)
+        Me.OptOmk2.TabIndex = 1
+        Me.OptOmk2.TabStop = True
+        Me.OptOmk2.Text = "RadioButton1"
+        Me.OptOmk2.UseVisualStyleBackColor = True
+        Me.OptOmk2.Visible = False
+        '
+        'OptOmk1
+        '
+        Me.OptOmk1.AutoSize = True
+        Me.OptOmk1.Location = New System.Drawing.Point(20, 15)
+        Me.OptOmk1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptOmk1.Name = "OptOmk1"
+        Me.OptOmk1.Size = New System.Drawing.Size(69, 16)
+        Me.OptOmk1.TabIndex = 0
+        Me.OptOmk1.TabStop = True
+        Me.OptOmk1.Text = "OptOmk1"
+        Me.OptOmk1.UseVisualStyleBackColor = True
+        Me.OptOmk1.Visible = False
+        '
+        'OptSign1
+        '
+        Me.OptSign1.AutoSize = True
+        Me.OptSign1.Location = New System.Drawing.Point(-1, 26)
+        Me.OptSign1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptSign1.Name = "OptSign1"
+        Me.OptSign1.Size = New System.Drawing.Size(89, 16)
+        Me.OptSign1.TabIndex = 1
+        Me.OptSign1.TabStop = True
+        Me.OptSign1.Text = "RadioButton1"
+        Me.OptSign1.UseVisualStyleBackColor = True
+        Me.OptSign1.Visible = False
+        '
+        'OptSign0
+        '
+        Me.OptSign0.AutoSize = True
+        Me.OptSign0.Location = New System.Drawing.Point(15, 15)
+        Me.OptSign0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptSign0.Name = "OptSign0"
+        Me.OptSign0.Size = New System.Drawing.Size(67, 16)
+        Me.OptSign0.TabIndex = 0
+        Me.OptSign0.TabStop = True
+        Me.OptSign0.Text = "OptSign0"
+        Me.OptSign0.UseVisualStyleBackColor = True
+        Me.OptSign0.Visible = False
+        '
+        'OptPrtKind2
+        '
+        Me.OptPrtKind2.AutoSize = True
+        Me.OptPrtKind2.Location = New System.Drawing.Point(-2, 30)
+        Me.OptPrtKind2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPrtKind2.Name = "OptPrtKind2"
+        Me.OptPrtKind2.Size = New System.Drawing.Size(89, 16)
+        Me.OptPrtKind2.TabIndex = 2
+        Me.OptPrtKind2.TabStop = True
+        Me.OptPrtKind2.Text = "RadioButton1"
+        Me.OptPrtKind2.UseVisualStyleBackColor = True
+        Me.OptPrtKind2.Visible = False
+        '
+        'OptPrtKind1
+        '
+        Me.OptPrtKind1.AutoSize = True
+        Me.OptPrtKind1.Location = New System.Drawing.Point(0, 27)
+        Me.OptPrtKind1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPrtKind1.Name = "OptPrtKind1"
+        Me.OptPrtKind1.Size = New System.Drawing.Size(89, 16)
+        Me.OptPrtKind1.TabIndex = 1
+        Me.OptPrtKind1.TabStop = True
+        Me.OptPrtKind1.Text = "RadioButton1"
+        Me.OptPrtKind1.UseVisualStyleBackColor = True
+        Me.OptPrtKind1.Visible = False
+        '
+        'OptPrtKind0
+        '
+        Me.OptPrtKind0.AutoSize = True
+        Me.OptPrtKind0.Location = New System.Drawing.Point(-1, 14)
+        Me.OptPrtKind0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPrtKind0.Name = "OptPrtKind0"
+        Me.OptPrtKind0.Size = New System.Drawing.Size(82, 16)
+        Me.OptPrtKind0.TabIndex = 0
+        Me.OptPrtKind0.TabStop = True
+        Me.OptPrtKind0.Text = "OptPrtKind0"
+        Me.OptPrtKind0.UseVisualStyleBackColor = True
+        Me.OptPrtKind0.Visible = False
+        '
+        'OptWord5
+        '
+        Me.OptWord5.AutoSize = True
+        Me.OptWord5.Location = New System.Drawing.Point(5, 33)
+        Me.OptWord5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord5.Name = "OptWord5"
+        Me.OptWord5.Size = New System.Drawing.Size(89, 16)
+        Me.OptWord5.TabIndex = 5
+        Me.OptWord5.TabStop = True
+        Me.OptWord5.Text = "RadioButton1"
+        Me.OptWord5.UseVisualStyleBackColor = True
+        Me.OptWord5.Visible = False
+        '
+        'OptWord4
+        '
+        Me.OptWord4.AutoSize = True
+        Me.OptWord4.Location = New System.Drawing.Point(3, 27)
+        Me.OptWord4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord4.Name = "OptWord4"
+        Me.OptWord4.Size = New System.Drawing.Size(89, 16)
+        Me.OptWord4.TabIndex = 4
+        Me.OptWord4.TabStop = True
+        Me.OptWord4.Text = "RadioButton1"
+        Me.OptWord4.UseVisualStyleBackColor = True
+        Me.OptWord4.Visible = False
+        '
+        'OptWord3
+        '
+        Me.OptWord3.AutoSize = True
+        Me.OptWord3.Location = New System.Drawing.Point(4, 27)
+        Me.OptWord3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord3.Name = "OptWord3"
+        Me.OptWord3.Size = New System.Drawing.Size(89, 16)
+        Me.OptWord3.TabIndex = 3
+        Me.OptWord3.TabStop = True
+        Me.OptWord3.Text = "RadioButton1"
+        Me.OptWord3.UseVisualStyleBackColor = True
+        Me.OptWord3.Visible = False
+        '
+        'OptWord2
+        '
+        Me.OptWord2.AutoSize = True
+        Me.OptWord2.Location = New System.Drawing.Point(3, 31)
+        Me.OptWord2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord2.Name = "OptWord2"
+        Me.OptWord2.Size = New System.Drawing.Size(89, 16)
+        Me.OptWord2.TabIndex = 2
+        Me.OptWord2.TabStop = True
+        Me.OptWord2.Text = "RadioButton1"
+        Me.OptWord2.UseVisualStyleBackColor = True
+        Me.OptWord2.Visible = False
+        '
+        'OptWord1
+        '
+        Me.OptWord1.AutoSize = True
+        Me.OptWord1.Location = New System.Drawing.Point(2, 29)
+        Me.OptWord1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord1.Name = "OptWord1"
+        Me.OptWord1.Size = New System.Drawing.Size(89, 16)
+        Me.OptWord1.TabIndex = 1
+        Me.OptWord1.TabStop = True
+        Me.OptWord1.Text = "RadioButton1"
+        Me.OptWord1.UseVisualStyleBackColor = True
+        Me.OptWord1.Visible = False
+        '
+        'OptWord0
+        '
+        Me.OptWord0.AutoSize = True
+        Me.OptWord0.Location = New System.Drawing.Point(30, 13)
+        Me.OptWord0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWord0.Name = "OptWord0"
+        Me.OptWord0.Size = New System.Drawing.Size(73, 16)
+        Me.OptWord0.TabIndex = 0
+        Me.OptWord0.TabStop = True
+        Me.OptWord0.Text = "OptWord0"
+        Me.OptWord0.UseVisualStyleBackColor = True
+        Me.OptWord0.Visible = False
+        '
+        'OptPaper1
+        '
+        Me.OptPaper1.AutoSize = True
+        Me.OptPaper1.Location = New System.Drawing.Point(2, 22)
+        Me.OptPaper1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPaper1.Name = "OptPaper1"
+        Me.OptPaper1.Size = New System.Drawing.Size(89, 16)
+        Me.OptPaper1.TabIndex = 8329
+        Me.OptPaper1.TabStop = True
+        Me.OptPaper1.Text = "RadioButton1"
+        Me.OptPaper1.UseVisualStyleBackColor = True
+        Me.OptPaper1.Visible = False
+        '
+        'OptPaper0
+        '
+        Me.OptPaper0.AutoSize = True
+        Me.OptPaper0.Location = New System.Drawing.Point(17, 9)
+        Me.OptPaper0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPaper0.Name = "OptPaper0"
+        Me.OptPaper0.Size = New System.Drawing.Size(72, 16)
+        Me.OptPaper0.TabIndex = 0
+        Me.OptPaper0.TabStop = True
+        Me.OptPaper0.Text = "OptPaper0"
+        Me.OptPaper0.UseVisualStyleBackColor = True
+        Me.OptPaper0.Visible = False
+        '
+        'OptPage0
+        '
+        Me.OptPage0.AutoSize = True
+        Me.OptPage0.Location = New System.Drawing.Point(24, 15)
+        Me.OptPage0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPage0.Name = "OptPage0"
+        Me.OptPage0.Size = New System.Drawing.Size(68, 16)
+        Me.OptPage0.TabIndex = 0
+        Me.OptPage0.TabStop = True
+        Me.OptPage0.Text = "OptPage0"
+        Me.OptPage0.UseVisualStyleBackColor = True
+        Me.OptPage0.Visible = False
+        '
+        'OptDocKind1
+        '
+        Me.OptDocKind1.AutoSize = True
+        Me.OptDocKind1.Location = New System.Drawing.Point(26, 33)
+        Me.OptDocKind1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind1.Name = "OptDocKind1"
+        Me.OptDocKind1.Size = New System.Drawing.Size(89, 16)
+        Me.OptDocKind1.TabIndex = 8329
+        Me.OptDocKind1.TabStop = True
+        Me.OptDocKind1.Text = "RadioButton1"
+        Me.OptDocKind1.UseVisualStyleBackColor = True
+        Me.OptDocKind1.Visible = False
+        '
+        'OptDocKind0
+        '
+        Me.OptDocKind0.AutoSize = True
+        Me.OptDocKind0.Location = New System.Drawing.Point(63, 12)
+        Me.OptDocKind0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDocKind0.Name = "OptDocKind0"
+        Me.OptDocKind0.Size = New System.Drawing.Size(88, 16)
+        Me.OptDocKind0.TabIndex = 8328
+        Me.OptDocKind0.TabStop = True
+        Me.OptDocKind0.Text = "OptDocKind0"
+        Me.OptDocKind0.UseVisualStyleBackColor = True
+        Me.OptDocKind0.Visible = False
+        '
+        'OptStk2
+        '
+        Me.OptStk2.AutoSize = True
+        Me.OptStk2.Location = New System.Drawing.Point(0, 23)
+        Me.OptStk2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptStk2.Name = "OptStk2"
+        Me.OptStk2.Size = New System.Drawing.Size(89, 16)
+        Me.OptStk2.TabIndex = 1
+        Me.OptStk2.TabStop = True
+        Me.OptStk2.Text = "RadioButton1"
+        Me.OptStk2.UseVisualStyleBackColor = True
+        Me.OptStk2.Visible = False
+        '
+        'OptStk1
+        '
+        Me.OptStk1.AutoSize = True
+        Me.OptStk1.Location = New System.Drawing.Point(16, 10)
+        Me.OptStk1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptStk1.Name = "OptStk1"
+        Me.OptStk1.Size = New System.Drawing.Size(61, 16)
+        Me.OptStk1.TabIndex = 0
+        Me.OptStk1.TabStop = True
+        Me.OptStk1.Text = "OptStk1"
+        Me.OptStk1.UseVisualStyleBackColor = True
+        Me.OptStk1.Visible = False
+        '
+        'OptAcnt2
+        '
+        Me.OptAcnt2.AutoSize = True
+        Me.OptAcnt2.Location = New System.Drawing.Point(-1, 28)
+        Me.OptAcnt2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptAcnt2.Name = "OptAcnt2"
+        Me.OptAcnt2.Size = New System.Drawing.Size(89, 16)
+        Me.OptAcnt2.TabIndex = 1
+        Me.OptAcnt2.TabStop = True
+        Me.OptAcnt2.Text = "RadioButton1"
+        Me.OptAcnt2.UseVisualStyleBackColor = True
+        Me.OptAcnt2.Visible = False
+        '
+        'OptAcnt1
+        '
+        Me.OptAcnt1.AutoSize = True
+        Me.OptAcnt1.Location = New System.Drawing.Point(27, 15)
+        Me.OptAcnt1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptAcnt1.Name = "OptAcnt1"
+        Me.OptAcnt1.Size = New System.Drawing.Size(68, 16)
+        Me.OptAcnt1.TabIndex = 0
+        Me.OptAcnt1.TabStop = True
+        Me.OptAcnt1.Text = "OptAcnt1"
+        Me.OptAcnt1.UseVisualStyleBackColor = True
+        Me.OptAcnt1.Visible = False
+        '
+        'OptBnd2
+        '
+        Me.OptBnd2.AutoSize = True
+        Me.OptBnd2.Location = New System.Drawing.Point(5, 39)
+        Me.OptBnd2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptBnd2.Name = "OptBnd2"
+        Me.OptBnd2.Size = New System.Drawing.Size(89, 16)
+        Me.OptBnd2.TabIndex = 1
+        Me.OptBnd2.TabStop = True
+        Me.OptBnd2.Text = "RadioButton1"
+        Me.OptBnd2.UseVisualStyleBackColor = True
+        Me.OptBnd2.Visible = False
+        '
+        'OptBnd1
+        '
+        Me.OptBnd1.AutoSize = True
+        Me.OptBnd1.Location = New System.Drawing.Point(27, 18)
+        Me.OptBnd1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptBnd1.Name = "OptBnd1"
+        Me.OptBnd1.Size = New System.Drawing.Size(66, 16)
+        Me.OptBnd1.TabIndex = 0
+        Me.OptBnd1.TabStop = True
+        Me.OptBnd1.Text = "OptBnd1"
+        Me.OptBnd1.UseVisualStyleBackColor = True
+        Me.OptBnd1.Visible = False
+        '
+        'Text740
+        '
+        Me.Text740.Location = New System.Drawing.Point(443, 282)
+        Me.Text740.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text740.Name = "Text740"
+        Me.Text740.Size = New System.Drawing.Size(58, 22)
+        Me.Text740.TabIndex = 16888
+        Me.Text740.Text = "TextBox1"
+        Me.Text740.Visible = False
+        '
+        'Text739
+        '
+        Me.Text739.Location = New System.Drawing.Point(435, 274)
+        Me.Text739.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text739.Name = "Text739"
+        Me.Text739.Size = New System.Drawing.Size(58, 22)
+        Me.Text739.TabIndex = 16887
+        Me.Text739.Text = "TextBox1"
+        Me.Text739.Visible = False
+        '
+        'Text738
+        '
+        Me.Text738.Location = New System.Drawing.Point(427, 266)
+        Me.Text738.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text738.Name = "Text738"
+        Me.Text738.Size = New System.Drawing.Size(58, 22)
+        Me.Text738.TabIndex = 16886
+        Me.Text738.Text = "TextBox1"
+        Me.Text738.Visible = False
+        '
+        'Text737
+        '
+        Me.Text737.Location = New System.Drawing.Point(419, 258)
+        Me.Text737.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text737.Name = "Text737"
+        Me.Text737.Size = New System.Drawing.Size(58, 22)
+        Me.Text737.TabIndex = 16885
+        Me.Text737.Text = "TextBox1"
+        Me.Text737.Visible = False
+        '
+        'Text736
+        '
+        Me.Text736.Location = New System.Drawing.Point(411, 250)
+        Me.Text736.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text736.Name = "Text736"
+        Me.Text736.Size = New System.Drawing.Size(58, 22)
+        Me.Text736.TabIndex = 16884
+        Me.Text736.Text = "TextBox1"
+        Me.Text736.Visible = False
+        '
+        'Text735
+        '
+        Me.Text735.Location = New System.Drawing.Point(403, 242)
+        Me.Text735.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text735.Name = "Text735"
+        Me.Text735.Size = New System.Drawing.Size(58, 22)
+        Me.Text735.TabIndex = 16883
+        Me.Text735.Text = "TextBox1"
+        Me.Text735.Visible = False
+        '
+        'Text734
+        '
+        Me.Text734.Location = New System.Drawing.Point(395, 234)
+        Me.Text734.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text734.Name = "Text734"
+        Me.Text734.Size = New System.Drawing.Size(58, 22)
+        Me.Text734.TabIndex = 16882
+        Me.Text734.Text = "TextBox1"
+        Me.Text734.Visible = False
+        '
+        'Text733
+        '
+        Me.Text733.Location = New System.Drawing.Point(387, 226)
+        Me.Text733.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text733.Name = "Text733"
+        Me.Text733.Size = New System.Drawing.Size(58, 22)
+        Me.Text733.TabIndex = 16881
+        Me.Text733.Text = "TextBox1"
+        Me.Text733.Visible = False
+        '
+        'Text732
+        '
+        Me.Text732.Location = New System.Drawing.Point(379, 218)
+        Me.Text732.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text732.Name = "Text732"
+        Me.Text732.Size = New System.Drawing.Size(58, 22)
+        Me.Text732.TabIndex = 16880
+        Me.Text732.Text = "TextBox1"
+        Me.Text732.Visible = False
+        '
+        'Text731
+        '
+        Me.Text731.Location = New System.Drawing.Point(371, 210)
+        Me.Text731.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text731.Name = "Text731"
+        Me.Text731.Size = New System.Drawing.Size(58, 22)
+        Me.Text731.TabIndex = 16879
+        Me.Text731.Text = "TextBox1"
+        Me.Text731.Visible = False
+        '
+        'Cmd210
+        '
+        Me.Cmd210.Location = New System.Drawing.Point(407, 243)
+        Me.Cmd210.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd210.Name = "Cmd210"
+        Me.Cmd210.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd210.TabIndex = 16878
+        Me.Cmd210.Text = "Button1"
+        Me.Cmd210.UseVisualStyleBackColor = True
+        Me.Cmd210.Visible = False
+        '
+        'Cmd29
+        '
+        Me.Cmd29.Location = New System.Drawing.Point(399, 235)
+        Me.Cmd29.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd29.Name = "Cmd29"
+        Me.Cmd29.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd29.TabIndex = 16877
+        Me.Cmd29.Text = "Button1"
+        Me.Cmd29.UseVisualStyleBackColor = True
+        Me.Cmd29.Visible = False
+        '
+        'Cmd28
+        '
+        Me.Cmd28.Location = New System.Drawing.Point(391, 227)
+        Me.Cmd28.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd28.Name = "Cmd28"
+        Me.Cmd28.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd28.TabIndex = 16876
+        Me.Cmd28.Text = "Button1"
+        Me.Cmd28.UseVisualStyleBackColor = True
+        Me.Cmd28.Visible = False
+        '
+        'Cmd27
+        '
+        Me.Cmd27.Location = New System.Drawing.Point(383, 219)
+        Me.Cmd27.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd27.Name = "Cmd27"
+        Me.Cmd27.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd27.TabIndex = 16875
+        Me.Cmd27.Text = "Button1"
+        Me.Cmd27.UseVisualStyleBackColor = True
+        Me.Cmd27.Visible = False
+        '
+        'Cmd26
+        '
+        Me.Cmd26.Location = New System.Drawing.Point(375, 211)
+        Me.Cmd26.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd26.Name = "Cmd26"
+        Me.Cmd26.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd26.TabIndex = 16874
+        Me.Cmd26.Text = "Button1"
+        Me.Cmd26.UseVisualStyleBackColor = True
+        Me.Cmd26.Visible = False
+        '
+        'TxtPiSeek
+        '
+        Me.TxtPiSeek.Location = New System.Drawing.Point(480, 206)
+        Me.TxtPiSeek.Margin = New System.Windows.Forms.Padding(0)
+        Me.TxtPiSeek.Name = "TxtPiSeek"
+        Me.TxtPiSeek.Size = New System.Drawing.Size(67, 22)
+        Me.TxtPiSeek.TabIndex = 16873
+        Me.TxtPiSeek.Text = "TxtPiSeek"
+        Me.TxtPiSeek.Visible = False
+        '
+        'Cmd410
+        '
+        Me.Cmd410.Location = New System.Drawing.Point(448, 284)
+        Me.Cmd410.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd410.Name = "Cmd410"
+        Me.Cmd410.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd410.TabIndex = 16872
+        Me.Cmd410.Text = "Button1"
+        Me.Cmd410.UseVisualStyleBackColor = True
+        Me.Cmd410.Visible = False
+        '
+        'Cmd49
+        '
+        Me.Cmd49.Location = New System.Drawing.Point(440, 276)
+        Me.Cmd49.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd49.Name = "Cmd49"
+        Me.Cmd49.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd49.TabIndex = 16871
+        Me.Cmd49.Text = "Button1"
+        Me.Cmd49.UseVisualStyleBackColor = True
+        Me.Cmd49.Visible = False
+        '
+        'Cmd48
+        '
+        Me.Cmd48.Location = New System.Drawing.Point(432, 268)
+        Me.Cmd48.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd48.Name = "Cmd48"
+        Me.Cmd48.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd48.TabIndex = 16870
+        Me.Cmd48.Text = "Button1"
+        Me.Cmd48.UseVisualStyleBackColor = True
+        Me.Cmd48.Visible = False
+        '
+        'Cmd47
+        '
+        Me.Cmd47.Location = New System.Drawing.Point(424, 260)
+        Me.Cmd47.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd47.Name = "Cmd47"
+        Me.Cmd47.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd47.TabIndex = 16869
+        Me.Cmd47.Text = "Button1"
+        Me.Cmd47.UseVisualStyleBackColor = True
+        Me.Cmd47.Visible = False
+        '
+        'Cmd46
+        '
+        Me.Cmd46.Location = New System.Drawing.Point(416, 252)
+        Me.Cmd46.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd46.Name = "Cmd46"
+        Me.Cmd46.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd46.TabIndex = 16868
+        Me.Cmd46.Text = "Button1"
+        Me.Cmd46.UseVisualStyleBackColor = True
+        Me.Cmd46.Visible = False
+        '
+        'Cmd45
+        '
+        Me.Cmd45.Location = New System.Drawing.Point(408, 244)
+        Me.Cmd45.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd45.Name = "Cmd45"
+        Me.Cmd45.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd45.TabIndex = 16867
+        Me.Cmd45.Text = "Button1"
+        Me.Cmd45.UseVisualStyleBackColor = True
+        Me.Cmd45.Visible = False
+        '
+        'Cmd44
+        '
+        Me.Cmd44.Location = New System.Drawing.Point(400, 236)
+        Me.Cmd44.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd44.Name = "Cmd44"
+        Me.Cmd44.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd44.TabIndex = 16866
+        Me.Cmd44.Text = "Button1"
+        Me.Cmd44.UseVisualStyleBackColor = True
+        Me.Cmd44.Visible = False
+        '
+        'Cmd43
+        '
+        Me.Cmd43.Location = New System.Drawing.Point(392, 228)
+        Me.Cmd43.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd43.Name = "Cmd43"
+        Me.Cmd43.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd43.TabIndex = 16865
+        Me.Cmd43.Text = "Button1"
+        Me.Cmd43.UseVisualStyleBackColor = True
+        Me.Cmd43.Visible = False
+        '
+        'Cmd42
+        '
+        Me.Cmd42.Location = New System.Drawing.Point(384, 220)
+        Me.Cmd42.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd42.Name = "Cmd42"
+        Me.Cmd42.Size = New System.Drawing.Size(49, 18)
+        Me.Cmd42.TabIndex = 16864
+        Me.Cmd42.Text = "Button1"
+
+    End Sub
+
+
+End Class

@@ -1,0 +1,62 @@
+Partial Class ExpAP
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Paneltext3 As System.Windows.Forms.Panel
+    Friend WithEvents DGd3 As System.Windows.Forms.DataGridView
+    Friend WithEvents Paneltext4 As System.Windows.Forms.Panel
+    Friend WithEvents Dgd1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Paneltext5 As System.Windows.Forms.Panel
+    Friend WithEvents List2 As System.Windows.Forms.ListBox
+    Friend WithEvents List1 As System.Windows.Forms.ListBox
+    Friend WithEvents Paneltext6 As System.Windows.Forms.Panel
+    Friend WithEvents Pic1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Paneltext7 As System.Windows.Forms.Panel
+    Friend WithEvents CmdAR12 As System.Windows.Forms.Button
+    Friend WithEvents CmdAR11 As System.Windows.Forms.Button
+    Friend WithEvents Dgd7 As System.Windows.Forms.DataGridView
+    Friend WithEvents Cmd81 As System.Windows.Forms.Button
+    Friend WithEvents Dgd8 As System.Windows.Forms.DataGridView
+    Friend WithEvents Cmd83 As System.Windows.Forms.Button
+    Friend WithEvents Cmd82 As System.Windows.Forms.Button
+    Friend WithEvents CmdAR13 As System.Windows.Forms.Button
+    Friend WithEvents CmdAR14 As System.Windows.Forms.Button
+    Friend WithEvents Paneltext9 As System.Windows.Forms.Panel
+    Friend WithEvents Paneltext10 As System.Windows.Forms.Panel
+    Friend WithEvents Cmd91 As System.Windows.Forms.Button
+    Friend WithEvents Dgd9 As System.Windows.Forms.DataGridView
+    Friend WithEvents Cmd92 As System.Windows.Forms.Button
+    Friend WithEvents Cmd93 As System.Windows.Forms.Button
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Cmd95 As System.Windows.Forms.Button
+    Friend WithEvents Cmd94 As System.Windows.Forms.Button
+    Friend WithEvents TextBox1007 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1006 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1005 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1004 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1003 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1002 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1001 As System.Windows.Forms.TextBox
+    Friend WithEvents Cmd1003 As System.Windows.Forms.Button
+    Friend WithEvents Cmd1002 As System.Windows.Forms.Button
+    Friend WithEvents Cmd1001 As System.Windows.Forms.Button
+    Friend WithEvents Dgd10 As System.Windows.Forms.DataGridView
+    Friend WithEvents Cmd1004 As System.Windows.Forms.Button
+    Friend WithEvents Paneltext11 As System.Windows.Forms.Panel
+    Friend WithEvents Cmd1104 As System.Windows.Forms.Button
+    Friend WithEvents TextBox1101 As System.Windows.Forms.TextBox
+    Friend WithEvents Cmd1103 As System.Windows.Forms.Button
+    Friend WithEvents Cmd1102 As System.Windows.Forms.Button
+    Friend WithEvents Cmd1101 As System.Windows.Forms.Button
+    Friend WithEvents Dgd11 As System.Windows.Forms.DataGridView
+    Friend WithEvents Dgd12 As System.Windows.Forms.DataGridView
+    Friend WithEvents Cmd906 As System.Windows.Forms.Button
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox801 As System.Windows.Forms.TextBox
+    Friend WithEvents CmdAR15 As System.Windows.Forms.Button
+    Friend WithEvents Cmd907 As System.Windows.Forms.Button
+    Friend WithEvents Cmd1005 As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class ExpCsFaListNew
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text425 As System.Windows.Forms.TextBox
+    Friend WithEvents Text424 As System.Windows.Forms.TextBox
+    Friend WithEvents Text423 As System.Windows.Forms.TextBox
+    Friend WithEvents Text422 As System.Windows.Forms.TextBox
+    Friend WithEvents Text421 As System.Windows.Forms.TextBox
+    Friend WithEvents Text420 As System.Windows.Forms.TextBox
+    Friend WithEvents Text419 As System.Windows.Forms.TextBox
+    Friend WithEvents Text418 As System.Windows.Forms.TextBox
+    Friend WithEvents Text417 As System.Windows.Forms.TextBox
+    Friend WithEvents Text416 As System.Windows.Forms.TextBox
+    Friend WithEvents Text415 As System.Windows.Forms.TextBox
+    Friend WithEvents Text414 As System.Windows.Forms.TextBox
+    Friend WithEvents Text413 As System.Windows.Forms.TextBox
+    Friend WithEvents Text412 As System.Windows.Forms.TextBox
+    Friend WithEvents Text411 As System.Windows.Forms.TextBox
+    Friend WithEvents Text410 As System.Windows.Forms.TextBox
+    Friend WithEvents Text49 As System.Windows.Forms.TextBox
+    Friend WithEvents Text48 As System.Windows.Forms.TextBox
+    Friend WithEvents Text47 As System.Windows.Forms.TextBox
+    Friend WithEvents Text46 As System.Windows.Forms.TextBox
+    Friend WithEvents Text45 As System.Windows.Forms.TextBox
+    Friend WithEvents Text44 As System.Windows.Forms.TextBox
+    Friend WithEvents Text43 As System.Windows.Forms.TextBox
+    Friend WithEvents Text42 As System.Windows.Forms.TextBox
+    Friend WithEvents Text41 As System.Windows.Forms.TextBox
+    Friend WithEvents Text40 As System.Windows.Forms.TextBox
+    Friend WithEvents Text340 As System.Windows.Forms.TextBox
+    Friend WithEvents Text339 As System.Windows.Forms.TextBox
+    Friend WithEvents Text338 As System.Windows.Forms.TextBox
+    Friend WithEvents Text337 As System.Windows.Forms.TextBox
+    Friend WithEvents Text336 As System.Windows.Forms.TextBox
+    Friend WithEvents Text335 As System.Windows.Forms.TextBox
+    Friend WithEvents Text334 As System.Windows.Forms.TextBox
+    Friend WithEvents Text333 As System.Windows.Forms.TextBox
+    Friend WithEvents Text332 As System.Windows.Forms.TextBox
+    Friend WithEvents Text331 As System.Windows.Forms.TextBox
+    Friend WithEvents Text330 As System.Windows.Forms.TextBox
+    Friend WithEvents Text329 As System.Windows.Forms.TextBox
+    Friend WithEvents Text328 As System.Windows.Forms.TextBox
+    Friend WithEvents Text327 As System.Windows.Forms.TextBox
+    Friend WithEvents Text326 As System.Windows.Forms.TextBox
+    Friend WithEvents Text325 As System.Windows.Forms.TextBox
+    Friend WithEvents Text324 As System.Windows.Forms.TextBox
+    Friend WithEvents Text323 As System.Windows.Forms.TextBox
+    Friend WithEvents Text322 As System.Windows.Forms.TextBox
+    Friend WithEvents Text321 As System.Windows.Forms.TextBox
+    Friend WithEvents Text320 As System.Windows.Forms.TextBox
+    Friend WithEvents Text319 As System.Windows.Forms.TextBox
+    Friend WithEvents Text318 As System.Windows.Forms.TextBox
+    Friend WithEvents Text317 As System.Windows.Forms.TextBox
+    Friend WithEvents Text316 As System.Windows.Forms.TextBox
+    Friend WithEvents Text315 As System.Windows.Forms.TextBox
+    Friend WithEvents Text314 As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,57 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.VisualBasic.FileIO.FileSystem
+Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
+Imports ADODB
+Partial Public Class ExpPiQtPrt
+    Inherits System.Windows.Forms.Form
+    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim TtlLin, OldCY As Object
+    Dim LINH As Single
+    Dim TopLine, LeftSpace, TopSpace, PicRateW, PicrateH, LinhTwip, CacalWidth As Object
+
+    Sub CaculatePictureSize()
+        Dim Rat0, NewLinH
+        Dim OldW, OldH
+        Dim OldPicRate
+        LINH = 300
+        Dim TmpPic As Bitmap
+        TmpPic = New System.Drawing.Bitmap(PicFileName)
+        OldH = LINH * 8
+        OldW = CacalWidth / 2
+        Rat0 = OldH / OldW
+        ' Pixels times 15 gives twips at 96 dpi, the unit of the 2400-twip (8 x 300) block.
+        OldH = TmpPic.Height * 15
+        OldW = TmpPic.Width * 15
+        OldPicRate = OldH / OldW
+
+        ' Equals 1 when picture and block share an aspect ratio: block 4800x2400 and a 200x100 px
+        ' picture give 0.5/0.5.
+        NewLinH = Rat0 / OldPicRate
+
+        LINH = 300
+        LinhTwip = LINH
+        TtlLin = 8
+        If TtlLin > 8 Then
+            TopLine = ((TtlLin - 8) * LinhTwip) / 2
+        Else
+            TopLine = 0
+        End If
+        PicHeight = TmpPic.Height * 15
+        PicWidth = TmpPic.Width * 15
+        PicrateH = (PicHeight / (LinhTwip * 8)) * NewLinH
+        ' In that example both scales are 0.625, drawing 1875 x 937.5 twips.
+        PicRateW = (PicWidth / (CacalWidth / 2)) * NewLinH
+        TopSpace = TopLine + ((LinhTwip * 8 - PicHeight * PicrateH) / 2)
+        If TopSpace < 5 Then TopSpace = 0
+        ' Centres within half of CacalWidth after a fixed offset: 5386.5 + (4800 - 1875)/2 = 6849.
+        ' Offsets under 5 twips become 0.
+        LeftSpace = 5386.5 + ((CacalWidth / 2 - PicWidth * PicRateW) / 2)
+        If LeftSpace < 5 Then LeftSpace = 0
+        Printer.CurrentX = LeftSpace
+        Printer.CurrentY = OldCY
+        Printer.PaintPicture(TmpPic, Printer.CurrentX, Printer.CurrentY, TmpPic.Width * 15 * PicRateW, TmpPic.Height * 15 * PicrateH)
+
+    End Sub
+End Class

@@ -1,0 +1,1981 @@
+Partial Class ExpPiQtPrt
+    Inherits System.Windows.Forms.Form
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart3()
+        Me.Text140.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text140.Name = "Text140"
+        Me.Text140.Size = New System.Drawing.Size(56, 22)
+        Me.Text140.TabIndex = 14859
+        Me.Text140.Text = "TextBox1"
+        Me.Text140.Visible = false
+        '
+        'Text139
+        '
+        Me.Text139.Location = New System.Drawing.Point(647, 650)
+        Me.Text139.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text139.Name = "Text139"
+        Me.Text139.Size = New System.Drawing.Size(56, 22)
+        Me.Text139.TabIndex = 14858
+        Me.Text139.Text = "TextBox1"
+        Me.Text139.Visible = false
+        '
+        'Text138
+        '
+        Me.Text138.Location = New System.Drawing.Point(639, 642)
+        Me.Text138.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text138.Name = "Text138"
+        Me.Text138.Size = New System.Drawing.Size(56, 22)
+        Me.Text138.TabIndex = 14857
+        Me.Text138.Text = "TextBox1"
+        Me.Text138.Visible = false
+        '
+        'Text137
+        '
+        Me.Text137.Location = New System.Drawing.Point(631, 634)
+        Me.Text137.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text137.Name = "Text137"
+        Me.Text137.Size = New System.Drawing.Size(56, 22)
+        Me.Text137.TabIndex = 14856
+        Me.Text137.Text = "TextBox1"
+        Me.Text137.Visible = false
+        '
+        'Text136
+        '
+        Me.Text136.Location = New System.Drawing.Point(623, 626)
+        Me.Text136.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text136.Name = "Text136"
+        Me.Text136.Size = New System.Drawing.Size(56, 22)
+        Me.Text136.TabIndex = 14855
+        Me.Text136.Text = "TextBox1"
+        Me.Text136.Visible = false
+        '
+        'Text135
+        '
+        Me.Text135.Location = New System.Drawing.Point(615, 618)
+        Me.Text135.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text135.Name = "Text135"
+        Me.Text135.Size = New System.Drawing.Size(56, 22)
+        Me.Text135.TabIndex = 14854
+        Me.Text135.Text = "TextBox1"
+        Me.Text135.Visible = false
+        '
+        'Text134
+        '
+        Me.Text134.Location = New System.Drawing.Point(607, 610)
+        Me.Text134.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text134.Name = "Text134"
+        Me.Text134.Size = New System.Drawing.Size(56, 22)
+        Me.Text134.TabIndex = 14853
+        Me.Text134.Text = "TextBox1"
+        Me.Text134.Visible = false
+        '
+        'Text133
+        '
+        Me.Text133.Location = New System.Drawing.Point(599, 602)
+        Me.Text133.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text133.Name = "Text133"
+        Me.Text133.Size = New System.Drawing.Size(56, 22)
+        Me.Text133.TabIndex = 14852
+        Me.Text133.Text = "TextBox1"
+        Me.Text133.Visible = false
+        '
+        'Text132
+        '
+        Me.Text132.Location = New System.Drawing.Point(591, 594)
+        Me.Text132.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text132.Name = "Text132"
+        Me.Text132.Size = New System.Drawing.Size(56, 22)
+        Me.Text132.TabIndex = 14851
+        Me.Text132.Text = "TextBox1"
+        Me.Text132.Visible = false
+        '
+        'Text131
+        '
+        Me.Text131.Location = New System.Drawing.Point(583, 586)
+        Me.Text131.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text131.Name = "Text131"
+        Me.Text131.Size = New System.Drawing.Size(56, 22)
+        Me.Text131.TabIndex = 14850
+        Me.Text131.Text = "TextBox1"
+        Me.Text131.Visible = false
+        '
+        'Text130
+        '
+        Me.Text130.Location = New System.Drawing.Point(575, 578)
+        Me.Text130.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text130.Name = "Text130"
+        Me.Text130.Size = New System.Drawing.Size(56, 22)
+        Me.Text130.TabIndex = 14849
+        Me.Text130.Text = "TextBox1"
+        Me.Text130.Visible = false
+        '
+        'Text129
+        '
+        Me.Text129.Location = New System.Drawing.Point(567, 570)
+        Me.Text129.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text129.Name = "Text129"
+        Me.Text129.Size = New System.Drawing.Size(56, 22)
+        Me.Text129.TabIndex = 14848
+        Me.Text129.Text = "TextBox1"
+        Me.Text129.Visible = false
+        '
+        'Text128
+        '
+        Me.Text128.Location = New System.Drawing.Point(559, 562)
+        Me.Text128.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text128.Name = "Text128"
+        Me.Text128.Size = New System.Drawing.Size(56, 22)
+        Me.Text128.TabIndex = 14847
+        Me.Text128.Text = "TextBox1"
+        Me.Text128.Visible = false
+        '
+        'Text127
+        '
+        Me.Text127.Location = New System.Drawing.Point(551, 554)
+        Me.Text127.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text127.Name = "Text127"
+        Me.Text127.Size = New System.Drawing.Size(56, 22)
+        Me.Text127.TabIndex = 14846
+        Me.Text127.Text = "TextBox1"
+        Me.Text127.Visible = false
+        '
+        'Text126
+        '
+        Me.Text126.Location = New System.Drawing.Point(543, 546)
+        Me.Text126.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text126.Name = "Text126"
+        Me.Text126.Size = New System.Drawing.Size(56, 22)
+        Me.Text126.TabIndex = 14845
+        Me.Text126.Text = "TextBox1"
+        Me.Text126.Visible = false
+        '
+        'Text125
+        '
+        Me.Text125.Location = New System.Drawing.Point(535, 538)
+        Me.Text125.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text125.Name = "Text125"
+        Me.Text125.Size = New System.Drawing.Size(56, 22)
+        Me.Text125.TabIndex = 14844
+        Me.Text125.Text = "TextBox1"
+        Me.Text125.Visible = false
+        '
+        'Text124
+        '
+        Me.Text124.Location = New System.Drawing.Point(527, 530)
+        Me.Text124.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text124.Name = "Text124"
+        Me.Text124.Size = New System.Drawing.Size(56, 22)
+        Me.Text124.TabIndex = 14843
+        Me.Text124.Text = "TextBox1"
+        Me.Text124.Visible = false
+        '
+        'Text123
+        '
+        Me.Text123.Location = New System.Drawing.Point(519, 522)
+        Me.Text123.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text123.Name = "Text123"
+        Me.Text123.Size = New System.Drawing.Size(56, 22)
+        Me.Text123.TabIndex = 14842
+        Me.Text123.Text = "TextBox1"
+        Me.Text123.Visible = false
+        '
+        'Text122
+        '
+        Me.Text122.Location = New System.Drawing.Point(511, 514)
+        Me.Text122.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text122.Name = "Text122"
+        Me.Text122.Size = New System.Drawing.Size(56, 22)
+        Me.Text122.TabIndex = 14841
+        Me.Text122.Text = "TextBox1"
+        Me.Text122.Visible = false
+        '
+        'Text121
+        '
+        Me.Text121.Location = New System.Drawing.Point(503, 506)
+        Me.Text121.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text121.Name = "Text121"
+        Me.Text121.Size = New System.Drawing.Size(56, 22)
+        Me.Text121.TabIndex = 14840
+        Me.Text121.Text = "TextBox1"
+        Me.Text121.Visible = false
+        '
+        'Text120
+        '
+        Me.Text120.Location = New System.Drawing.Point(495, 498)
+        Me.Text120.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text120.Name = "Text120"
+        Me.Text120.Size = New System.Drawing.Size(56, 22)
+        Me.Text120.TabIndex = 14839
+        Me.Text120.Text = "TextBox1"
+        Me.Text120.Visible = false
+        '
+        'Text119
+        '
+        Me.Text119.Location = New System.Drawing.Point(487, 490)
+        Me.Text119.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text119.Name = "Text119"
+        Me.Text119.Size = New System.Drawing.Size(56, 22)
+        Me.Text119.TabIndex = 14838
+        Me.Text119.Text = "TextBox1"
+        Me.Text119.Visible = false
+        '
+        'Text118
+        '
+        Me.Text118.Location = New System.Drawing.Point(479, 482)
+        Me.Text118.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text118.Name = "Text118"
+        Me.Text118.Size = New System.Drawing.Size(56, 22)
+        Me.Text118.TabIndex = 14837
+        Me.Text118.Text = "TextBox1"
+        Me.Text118.Visible = false
+        '
+        'Text117
+        '
+        Me.Text117.Location = New System.Drawing.Point(471, 474)
+        Me.Text117.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text117.Name = "Text117"
+        Me.Text117.Size = New System.Drawing.Size(56, 22)
+        Me.Text117.TabIndex = 14836
+        Me.Text117.Text = "TextBox1"
+        Me.Text117.Visible = false
+        '
+        'Text116
+        '
+        Me.Text116.Location = New System.Drawing.Point(463, 466)
+        Me.Text116.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text116.Name = "Text116"
+        Me.Text116.Size = New System.Drawing.Size(56, 22)
+        Me.Text116.TabIndex = 14835
+        Me.Text116.Text = "TextBox1"
+        Me.Text116.Visible = false
+        '
+        'Text115
+        '
+        Me.Text115.Location = New System.Drawing.Point(455, 458)
+        Me.Text115.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text115.Name = "Text115"
+        Me.Text115.Size = New System.Drawing.Size(56, 22)
+        Me.Text115.TabIndex = 14834
+        Me.Text115.Text = "TextBox1"
+        Me.Text115.Visible = false
+        '
+        'Text114
+        '
+        Me.Text114.Location = New System.Drawing.Point(447, 450)
+        Me.Text114.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text114.Name = "Text114"
+        Me.Text114.Size = New System.Drawing.Size(56, 22)
+        Me.Text114.TabIndex = 14833
+        Me.Text114.Text = "TextBox1"
+        Me.Text114.Visible = false
+        '
+        'Text113
+        '
+        Me.Text113.Location = New System.Drawing.Point(439, 442)
+        Me.Text113.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text113.Name = "Text113"
+        Me.Text113.Size = New System.Drawing.Size(56, 22)
+        Me.Text113.TabIndex = 14832
+        Me.Text113.Text = "TextBox1"
+        Me.Text113.Visible = false
+        '
+        'Text112
+        '
+        Me.Text112.Location = New System.Drawing.Point(431, 434)
+        Me.Text112.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text112.Name = "Text112"
+        Me.Text112.Size = New System.Drawing.Size(56, 22)
+        Me.Text112.TabIndex = 14831
+        Me.Text112.Text = "TextBox1"
+        Me.Text112.Visible = false
+        '
+        'Text111
+        '
+        Me.Text111.Location = New System.Drawing.Point(423, 426)
+        Me.Text111.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text111.Name = "Text111"
+        Me.Text111.Size = New System.Drawing.Size(56, 22)
+        Me.Text111.TabIndex = 14830
+        Me.Text111.Text = "TextBox1"
+        Me.Text111.Visible = false
+        '
+        'Text110
+        '
+        Me.Text110.Location = New System.Drawing.Point(415, 418)
+        Me.Text110.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text110.Name = "Text110"
+        Me.Text110.Size = New System.Drawing.Size(56, 22)
+        Me.Text110.TabIndex = 14829
+        Me.Text110.Text = "TextBox1"
+        Me.Text110.Visible = false
+        '
+        'Text19
+        '
+        Me.Text19.Location = New System.Drawing.Point(407, 410)
+        Me.Text19.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text19.Name = "Text19"
+        Me.Text19.Size = New System.Drawing.Size(56, 22)
+        Me.Text19.TabIndex = 14828
+        Me.Text19.Text = "TextBox1"
+        Me.Text19.Visible = false
+        '
+        'Text18
+        '
+        Me.Text18.Location = New System.Drawing.Point(399, 402)
+        Me.Text18.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text18.Name = "Text18"
+        Me.Text18.Size = New System.Drawing.Size(56, 22)
+        Me.Text18.TabIndex = 14827
+        Me.Text18.Text = "TextBox1"
+        Me.Text18.Visible = false
+        '
+        'Text17
+        '
+        Me.Text17.Location = New System.Drawing.Point(391, 394)
+        Me.Text17.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text17.Name = "Text17"
+        Me.Text17.Size = New System.Drawing.Size(56, 22)
+        Me.Text17.TabIndex = 14826
+        Me.Text17.Text = "TextBox1"
+        Me.Text17.Visible = false
+        '
+        'Text16
+        '
+        Me.Text16.Location = New System.Drawing.Point(383, 386)
+        Me.Text16.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text16.Name = "Text16"
+        Me.Text16.Size = New System.Drawing.Size(56, 22)
+        Me.Text16.TabIndex = 14825
+        Me.Text16.Text = "TextBox1"
+        Me.Text16.Visible = false
+        '
+        'Text15
+        '
+        Me.Text15.Location = New System.Drawing.Point(375, 378)
+        Me.Text15.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text15.Name = "Text15"
+        Me.Text15.Size = New System.Drawing.Size(56, 22)
+        Me.Text15.TabIndex = 14824
+        Me.Text15.Text = "TextBox1"
+        Me.Text15.Visible = false
+        '
+        'Text14
+        '
+        Me.Text14.Location = New System.Drawing.Point(367, 370)
+        Me.Text14.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text14.Name = "Text14"
+        Me.Text14.Size = New System.Drawing.Size(56, 22)
+        Me.Text14.TabIndex = 14823
+        Me.Text14.Text = "TextBox1"
+        Me.Text14.Visible = false
+        '
+        'Text13
+        '
+        Me.Text13.Location = New System.Drawing.Point(359, 362)
+        Me.Text13.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text13.Name = "Text13"
+        Me.Text13.Size = New System.Drawing.Size(56, 22)
+        Me.Text13.TabIndex = 14822
+        Me.Text13.Text = "TextBox1"
+        Me.Text13.Visible = false
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = true
+        Me.Label18.Location = New System.Drawing.Point(407, 407)
+        Me.Label18.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(37, 12)
+        Me.Label18.TabIndex = 15269
+        Me.Label18.Text = "Label1"
+        Me.Label18.Visible = false
+        '
+        'Label113
+        '
+        Me.Label113.AutoSize = true
+        Me.Label113.Location = New System.Drawing.Point(447, 447)
+        Me.Label113.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label113.Name = "Label113"
+        Me.Label113.Size = New System.Drawing.Size(37, 12)
+        Me.Label113.TabIndex = 15274
+        Me.Label113.Text = "Label1"
+        Me.Label113.Visible = false
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = true
+        Me.Label17.Location = New System.Drawing.Point(399, 399)
+        Me.Label17.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(37, 12)
+        Me.Label17.TabIndex = 15268
+        Me.Label17.Text = "Label1"
+        Me.Label17.Visible = false
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = true
+        Me.Label16.Location = New System.Drawing.Point(391, 391)
+        Me.Label16.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(37, 12)
+        Me.Label16.TabIndex = 15267
+        Me.Label16.Text = "Label1"
+        Me.Label16.Visible = false
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = true
+        Me.Label15.Location = New System.Drawing.Point(383, 383)
+        Me.Label15.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(37, 12)
+        Me.Label15.TabIndex = 15266
+        Me.Label15.Text = "Label1"
+        Me.Label15.Visible = false
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = true
+        Me.Label13.Location = New System.Drawing.Point(367, 367)
+        Me.Label13.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(37, 12)
+        Me.Label13.TabIndex = 15264
+        Me.Label13.Text = "Label1"
+        Me.Label13.Visible = false
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = true
+        Me.Label12.Location = New System.Drawing.Point(359, 359)
+        Me.Label12.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(37, 12)
+        Me.Label12.TabIndex = 15263
+        Me.Label12.Text = "Label1"
+        Me.Label12.Visible = false
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = true
+        Me.Label11.Location = New System.Drawing.Point(351, 351)
+        Me.Label11.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(37, 12)
+        Me.Label11.TabIndex = 15262
+        Me.Label11.Text = "Label1"
+        Me.Label11.Visible = false
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = true
+        Me.Label10.Location = New System.Drawing.Point(448, -3)
+        Me.Label10.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(43, 12)
+        Me.Label10.TabIndex = 15261
+        Me.Label10.Text = "Label10"
+        Me.Label10.Visible = false
+        '
+        'Cmd08
+        '
+        Me.Cmd08.Location = New System.Drawing.Point(574, 580)
+        Me.Cmd08.Name = "Cmd08"
+        Me.Cmd08.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd08.TabIndex = 15260
+        Me.Cmd08.Text = "Button1"
+        Me.Cmd08.UseVisualStyleBackColor = true
+        Me.Cmd08.Visible = false
+        '
+        'CmdOdQtSt3
+        '
+        Me.CmdOdQtSt3.Location = New System.Drawing.Point(354, 365)
+        Me.CmdOdQtSt3.Name = "CmdOdQtSt3"
+        Me.CmdOdQtSt3.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt3.TabIndex = 15259
+        Me.CmdOdQtSt3.Text = "Button1"
+        Me.CmdOdQtSt3.UseVisualStyleBackColor = true
+        Me.CmdOdQtSt3.Visible = false
+        '
+        'CmdOdQtSt2
+        '
+        Me.CmdOdQtSt2.Location = New System.Drawing.Point(346, 357)
+        Me.CmdOdQtSt2.Name = "CmdOdQtSt2"
+        Me.CmdOdQtSt2.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt2.TabIndex = 15258
+        Me.CmdOdQtSt2.Text = "Button1"
+        Me.CmdOdQtSt2.UseVisualStyleBackColor = true
+        Me.CmdOdQtSt2.Visible = false
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = true
+        Me.Label14.Location = New System.Drawing.Point(375, 375)
+        Me.Label14.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(37, 12)
+        Me.Label14.TabIndex = 15265
+        Me.Label14.Text = "Label1"
+        Me.Label14.Visible = false
+        '
+        'CmdOdQtSt1
+        '
+        Me.CmdOdQtSt1.Location = New System.Drawing.Point(338, 349)
+        Me.CmdOdQtSt1.Name = "CmdOdQtSt1"
+        Me.CmdOdQtSt1.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt1.TabIndex = 15257
+        Me.CmdOdQtSt1.Text = "CmdOdQtSta1"
+        Me.CmdOdQtSt1.UseVisualStyleBackColor = true
+        Me.CmdOdQtSt1.Visible = false
+        '
+        'FramDci
+        '
+        Me.FramDci.Controls.Add(Me.OptDci5)
+        Me.FramDci.Controls.Add(Me.OptDci4)
+        Me.FramDci.Controls.Add(Me.OptDci3)
+        Me.FramDci.Controls.Add(Me.OptDci2)
+        Me.FramDci.Controls.Add(Me.OptDci1)
+        Me.FramDci.Controls.Add(Me.OptDci0)
+        Me.FramDci.Location = New System.Drawing.Point(510, 46)
+        Me.FramDci.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramDci.Name = "FramDci"
+        Me.FramDci.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramDci.Size = New System.Drawing.Size(92, 53)
+        Me.FramDci.TabIndex = 15254
+        Me.FramDci.TabStop = false
+        Me.FramDci.Text = "FramDci"
+        Me.FramDci.Visible = false
+        '
+        'OptDci5
+        '
+        Me.OptDci5.AutoSize = true
+        Me.OptDci5.Location = New System.Drawing.Point(2, 18)
+        Me.OptDci5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci5.Name = "OptDci5"
+        Me.OptDci5.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci5.TabIndex = 6947
+        Me.OptDci5.TabStop = true
+        Me.OptDci5.Text = "RadioButton1"
+        Me.OptDci5.UseVisualStyleBackColor = true
+        Me.OptDci5.Visible = false
+        '
+        'OptDci4
+        '
+        Me.OptDci4.AutoSize = true
+        Me.OptDci4.Location = New System.Drawing.Point(0, 27)
+        Me.OptDci4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci4.Name = "OptDci4"
+        Me.OptDci4.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci4.TabIndex = 4
+        Me.OptDci4.TabStop = true
+        Me.OptDci4.Text = "RadioButton1"
+        Me.OptDci4.UseVisualStyleBackColor = true
+        Me.OptDci4.Visible = false
+        '
+        'OptDci3
+        '
+        Me.OptDci3.AutoSize = true
+        Me.OptDci3.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci3.Name = "OptDci3"
+        Me.OptDci3.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci3.TabIndex = 3
+        Me.OptDci3.TabStop = true
+        Me.OptDci3.Text = "RadioButton1"
+        Me.OptDci3.UseVisualStyleBackColor = true
+        Me.OptDci3.Visible = false
+        '
+        'OptDci2
+        '
+        Me.OptDci2.AutoSize = true
+        Me.OptDci2.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci2.Name = "OptDci2"
+        Me.OptDci2.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci2.TabIndex = 2
+        Me.OptDci2.TabStop = true
+        Me.OptDci2.Text = "RadioButton1"
+        Me.OptDci2.UseVisualStyleBackColor = true
+        Me.OptDci2.Visible = false
+        '
+        'OptDci1
+        '
+        Me.OptDci1.AutoSize = true
+        Me.OptDci1.Location = New System.Drawing.Point(-2, 27)
+        Me.OptDci1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci1.Name = "OptDci1"
+        Me.OptDci1.Size = New System.Drawing.Size(89, 16)
+        Me.OptDci1.TabIndex = 1
+        Me.OptDci1.TabStop = true
+        Me.OptDci1.Text = "RadioButton1"
+        Me.OptDci1.UseVisualStyleBackColor = true
+        Me.OptDci1.Visible = false
+        '
+        'OptDci0
+        '
+        Me.OptDci0.AutoSize = true
+        Me.OptDci0.Location = New System.Drawing.Point(21, 9)
+        Me.OptDci0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci0.Name = "OptDci0"
+        Me.OptDci0.Size = New System.Drawing.Size(62, 16)
+        Me.OptDci0.TabIndex = 0
+        Me.OptDci0.TabStop = true
+        Me.OptDci0.Text = "OptDci0"
+        Me.OptDci0.UseVisualStyleBackColor = true
+        Me.OptDci0.Visible = false
+        '
+        'FramNbr
+        '
+        Me.FramNbr.Controls.Add(Me.OptNbr21)
+        Me.FramNbr.Controls.Add(Me.OptNbr18)
+        Me.FramNbr.Controls.Add(Me.OptNbr20)
+        Me.FramNbr.Controls.Add(Me.OptNbr19)
+        Me.FramNbr.Controls.Add(Me.OptNbr17)
+        Me.FramNbr.Controls.Add(Me.OptNbr16)
+        Me.FramNbr.Controls.Add(Me.OptNbr15)
+        Me.FramNbr.Controls.Add(Me.OptNbr14)
+        Me.FramNbr.Controls.Add(Me.OptNbr13)
+        Me.FramNbr.Controls.Add(Me.OptNbr12)
+        Me.FramNbr.Controls.Add(Me.OptNbr11)
+        Me.FramNbr.Controls.Add(Me.OptNbr10)
+        Me.FramNbr.Controls.Add(Me.OptNbr9)
+        Me.FramNbr.Controls.Add(Me.OptNbr8)
+        Me.FramNbr.Controls.Add(Me.OptNbr7)
+        Me.FramNbr.Controls.Add(Me.OptNbr6)
+        Me.FramNbr.Controls.Add(Me.OptNbr5)
+        Me.FramNbr.Controls.Add(Me.OptNbr4)
+        Me.FramNbr.Controls.Add(Me.OptNbr3)
+        Me.FramNbr.Controls.Add(Me.OptNbr2)
+        Me.FramNbr.Controls.Add(Me.OptNbr1)
+        Me.FramNbr.Controls.Add(Me.OptNbr0)
+        Me.FramNbr.Location = New System.Drawing.Point(512, 105)
+        Me.FramNbr.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramNbr.Name = "FramNbr"
+        Me.FramNbr.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramNbr.Size = New System.Drawing.Size(180, 115)
+        Me.FramNbr.TabIndex = 15256
+        Me.FramNbr.TabStop = false
+        Me.FramNbr.Text = "FramNbr"
+        '
+        'OptNbr21
+        '
+        Me.OptNbr21.AutoSize = true
+        Me.OptNbr21.Location = New System.Drawing.Point(51, 57)
+        Me.OptNbr21.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr21.Name = "OptNbr21"
+        Me.OptNbr21.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr21.TabIndex = 21
+        Me.OptNbr21.TabStop = true
+        Me.OptNbr21.Text = "RadioButton1"
+        Me.OptNbr21.UseVisualStyleBackColor = true
+        Me.OptNbr21.Visible = false
+        '
+        'OptNbr18
+        '
+        Me.OptNbr18.AutoSize = true
+        Me.OptNbr18.Location = New System.Drawing.Point(43, 49)
+        Me.OptNbr18.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr18.Name = "OptNbr18"
+        Me.OptNbr18.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr18.TabIndex = 20
+        Me.OptNbr18.TabStop = true
+        Me.OptNbr18.Text = "RadioButton1"
+        Me.OptNbr18.UseVisualStyleBackColor = true
+        Me.OptNbr18.Visible = false
+        '
+        'OptNbr20
+        '
+        Me.OptNbr20.AutoSize = true
+        Me.OptNbr20.Location = New System.Drawing.Point(20, 39)
+        Me.OptNbr20.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr20.Name = "OptNbr20"
+        Me.OptNbr20.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr20.TabIndex = 19
+        Me.OptNbr20.TabStop = true
+        Me.OptNbr20.Text = "RadioButton1"
+        Me.OptNbr20.UseVisualStyleBackColor = true
+        Me.OptNbr20.Visible = false
+        '
+        'OptNbr19
+        '
+        Me.OptNbr19.AutoSize = true
+        Me.OptNbr19.Location = New System.Drawing.Point(21, 44)
+        Me.OptNbr19.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr19.Name = "OptNbr19"
+        Me.OptNbr19.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr19.TabIndex = 18
+        Me.OptNbr19.TabStop = true
+        Me.OptNbr19.Text = "RadioButton1"
+        Me.OptNbr19.UseVisualStyleBackColor = true
+        Me.OptNbr19.Visible = false
+        '
+        'OptNbr17
+        '
+        Me.OptNbr17.AutoSize = true
+        Me.OptNbr17.Location = New System.Drawing.Point(35, 44)
+        Me.OptNbr17.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr17.Name = "OptNbr17"
+        Me.OptNbr17.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr17.TabIndex = 17
+        Me.OptNbr17.TabStop = true
+        Me.OptNbr17.Text = "RadioButton1"
+        Me.OptNbr17.UseVisualStyleBackColor = true
+        Me.OptNbr17.Visible = false
+        '
+        'OptNbr16
+        '
+        Me.OptNbr16.AutoSize = true
+        Me.OptNbr16.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr16.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr16.Name = "OptNbr16"
+        Me.OptNbr16.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr16.TabIndex = 16
+        Me.OptNbr16.TabStop = true
+        Me.OptNbr16.Text = "RadioButton1"
+        Me.OptNbr16.UseVisualStyleBackColor = true
+        Me.OptNbr16.Visible = false
+        '
+        'OptNbr15
+        '
+        Me.OptNbr15.AutoSize = true
+        Me.OptNbr15.Location = New System.Drawing.Point(24, 44)
+        Me.OptNbr15.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr15.Name = "OptNbr15"
+        Me.OptNbr15.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr15.TabIndex = 15
+        Me.OptNbr15.TabStop = true
+        Me.OptNbr15.Text = "RadioButton1"
+        Me.OptNbr15.UseVisualStyleBackColor = true
+        Me.OptNbr15.Visible = false
+        '
+        'OptNbr14
+        '
+        Me.OptNbr14.AutoSize = true
+        Me.OptNbr14.Location = New System.Drawing.Point(27, 46)
+        Me.OptNbr14.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr14.Name = "OptNbr14"
+        Me.OptNbr14.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr14.TabIndex = 14
+        Me.OptNbr14.TabStop = true
+        Me.OptNbr14.Text = "RadioButton1"
+        Me.OptNbr14.UseVisualStyleBackColor = true
+        Me.OptNbr14.Visible = false
+        '
+        'OptNbr13
+        '
+        Me.OptNbr13.AutoSize = true
+        Me.OptNbr13.Location = New System.Drawing.Point(40, 52)
+        Me.OptNbr13.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr13.Name = "OptNbr13"
+        Me.OptNbr13.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr13.TabIndex = 13
+        Me.OptNbr13.TabStop = true
+        Me.OptNbr13.Text = "RadioButton1"
+        Me.OptNbr13.UseVisualStyleBackColor = true
+        Me.OptNbr13.Visible = false
+        '
+        'OptNbr12
+        '
+        Me.OptNbr12.AutoSize = true
+        Me.OptNbr12.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr12.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr12.Name = "OptNbr12"
+        Me.OptNbr12.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr12.TabIndex = 12
+        Me.OptNbr12.TabStop = true
+        Me.OptNbr12.Text = "RadioButton1"
+        Me.OptNbr12.UseVisualStyleBackColor = true
+        Me.OptNbr12.Visible = false
+        '
+        'OptNbr11
+        '
+        Me.OptNbr11.AutoSize = true
+        Me.OptNbr11.Location = New System.Drawing.Point(26, 44)
+        Me.OptNbr11.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr11.Name = "OptNbr11"
+        Me.OptNbr11.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr11.TabIndex = 11
+        Me.OptNbr11.TabStop = true
+        Me.OptNbr11.Text = "RadioButton1"
+        Me.OptNbr11.UseVisualStyleBackColor = true
+        Me.OptNbr11.Visible = false
+        '
+        'OptNbr10
+        '
+        Me.OptNbr10.AutoSize = true
+        Me.OptNbr10.Location = New System.Drawing.Point(35, 46)
+        Me.OptNbr10.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr10.Name = "OptNbr10"
+        Me.OptNbr10.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr10.TabIndex = 10
+        Me.OptNbr10.TabStop = true
+        Me.OptNbr10.Text = "RadioButton1"
+        Me.OptNbr10.UseVisualStyleBackColor = true
+        Me.OptNbr10.Visible = false
+        '
+        'OptNbr9
+        '
+        Me.OptNbr9.AutoSize = true
+        Me.OptNbr9.Location = New System.Drawing.Point(47, 47)
+        Me.OptNbr9.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr9.Name = "OptNbr9"
+        Me.OptNbr9.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr9.TabIndex = 9
+        Me.OptNbr9.TabStop = true
+        Me.OptNbr9.Text = "RadioButton1"
+        Me.OptNbr9.UseVisualStyleBackColor = true
+        Me.OptNbr9.Visible = false
+        '
+        'OptNbr8
+        '
+        Me.OptNbr8.AutoSize = true
+        Me.OptNbr8.Location = New System.Drawing.Point(43, 46)
+        Me.OptNbr8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr8.Name = "OptNbr8"
+        Me.OptNbr8.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr8.TabIndex = 8
+        Me.OptNbr8.TabStop = true
+        Me.OptNbr8.Text = "RadioButton1"
+        Me.OptNbr8.UseVisualStyleBackColor = true
+        Me.OptNbr8.Visible = false
+        '
+        'OptNbr7
+        '
+        Me.OptNbr7.AutoSize = true
+        Me.OptNbr7.Location = New System.Drawing.Point(91, 92)
+        Me.OptNbr7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr7.Name = "OptNbr7"
+        Me.OptNbr7.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr7.TabIndex = 7
+        Me.OptNbr7.TabStop = true
+        Me.OptNbr7.Text = "RadioButton1"
+        Me.OptNbr7.UseVisualStyleBackColor = true
+        Me.OptNbr7.Visible = false
+        '
+        'OptNbr6
+        '
+        Me.OptNbr6.AutoSize = true
+        Me.OptNbr6.Location = New System.Drawing.Point(83, 84)
+        Me.OptNbr6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr6.Name = "OptNbr6"
+        Me.OptNbr6.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr6.TabIndex = 6
+        Me.OptNbr6.TabStop = true
+        Me.OptNbr6.Text = "RadioButton1"
+        Me.OptNbr6.UseVisualStyleBackColor = true
+        Me.OptNbr6.Visible = false
+        '
+        'OptNbr5
+        '
+        Me.OptNbr5.AutoSize = true
+        Me.OptNbr5.Location = New System.Drawing.Point(75, 76)
+        Me.OptNbr5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr5.Name = "OptNbr5"
+        Me.OptNbr5.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr5.TabIndex = 5
+        Me.OptNbr5.TabStop = true
+        Me.OptNbr5.Text = "RadioButton1"
+        Me.OptNbr5.UseVisualStyleBackColor = true
+        Me.OptNbr5.Visible = false
+        '
+        'OptNbr4
+        '
+        Me.OptNbr4.AutoSize = true
+        Me.OptNbr4.Location = New System.Drawing.Point(67, 68)
+        Me.OptNbr4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr4.Name = "OptNbr4"
+        Me.OptNbr4.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr4.TabIndex = 4
+        Me.OptNbr4.TabStop = true
+        Me.OptNbr4.Text = "RadioButton1"
+        Me.OptNbr4.UseVisualStyleBackColor = true
+        Me.OptNbr4.Visible = false
+        '
+        'OptNbr3
+        '
+        Me.OptNbr3.AutoSize = true
+        Me.OptNbr3.Location = New System.Drawing.Point(59, 60)
+        Me.OptNbr3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr3.Name = "OptNbr3"
+        Me.OptNbr3.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr3.TabIndex = 3
+        Me.OptNbr3.TabStop = true
+        Me.OptNbr3.Text = "RadioButton1"
+        Me.OptNbr3.UseVisualStyleBackColor = true
+        Me.OptNbr3.Visible = false
+        '
+        'OptNbr2
+        '
+        Me.OptNbr2.AutoSize = true
+        Me.OptNbr2.Location = New System.Drawing.Point(51, 52)
+        Me.OptNbr2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr2.Name = "OptNbr2"
+        Me.OptNbr2.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr2.TabIndex = 2
+        Me.OptNbr2.TabStop = true
+        Me.OptNbr2.Text = "RadioButton1"
+        Me.OptNbr2.UseVisualStyleBackColor = true
+        Me.OptNbr2.Visible = false
+        '
+        'OptNbr1
+        '
+        Me.OptNbr1.AutoSize = true
+        Me.OptNbr1.Location = New System.Drawing.Point(43, 44)
+        Me.OptNbr1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr1.Name = "OptNbr1"
+        Me.OptNbr1.Size = New System.Drawing.Size(89, 16)
+        Me.OptNbr1.TabIndex = 1
+        Me.OptNbr1.TabStop = true
+        Me.OptNbr1.Text = "RadioButton1"
+        Me.OptNbr1.UseVisualStyleBackColor = true
+        Me.OptNbr1.Visible = false
+        '
+        'OptNbr0
+        '
+        Me.OptNbr0.AutoSize = true
+        Me.OptNbr0.Location = New System.Drawing.Point(82, 15)
+        Me.OptNbr0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr0.Name = "OptNbr0"
+        Me.OptNbr0.Size = New System.Drawing.Size(64, 16)
+        Me.OptNbr0.TabIndex = 0
+        Me.OptNbr0.TabStop = true
+        Me.OptNbr0.Text = "OptNbr0"
+        Me.OptNbr0.UseVisualStyleBackColor = true
+        Me.OptNbr0.Visible = false
+        '
+        'CmdAray3
+        '
+        Me.CmdAray3.Location = New System.Drawing.Point(365, 367)
+        Me.CmdAray3.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdAray3.Name = "CmdAray3"
+        Me.CmdAray3.Size = New System.Drawing.Size(61, 24)
+        Me.CmdAray3.TabIndex = 15784
+        Me.CmdAray3.TabStop = false
+        Me.CmdAray3.Text = "Button1"
+        Me.CmdAray3.UseVisualStyleBackColor = true
+        Me.CmdAray3.Visible = false
+        '
+        'CmdMore
+        '
+        Me.CmdMore.Location = New System.Drawing.Point(325, 251)
+        Me.CmdMore.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdMore.Name = "CmdMore"
+        Me.CmdMore.Size = New System.Drawing.Size(49, 24)
+        Me.CmdMore.TabIndex = 15687
+        Me.CmdMore.Text = "CmdMore"
+        Me.CmdMore.UseVisualStyleBackColor = true
+        Me.CmdMore.Visible = false
+        '
+        'Text730
+        '
+        Me.Text730.Location = New System.Drawing.Point(638, 640)
+        Me.Text730.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text730.Name = "Text730"
+        Me.Text730.Size = New System.Drawing.Size(58, 22)
+        Me.Text730.TabIndex = 15686
+        Me.Text730.Text = "TextBox1"
+        Me.Text730.Visible = false
+        '
+        'Text729
+        '
+        Me.Text729.Location = New System.Drawing.Point(630, 632)
+        Me.Text729.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text729.Name = "Text729"
+        Me.Text729.Size = New System.Drawing.Size(58, 22)
+        Me.Text729.TabIndex = 15685
+        Me.Text729.Text = "TextBox1"
+        Me.Text729.Visible = false
+        '
+        'Text728
+        '
+        Me.Text728.Location = New System.Drawing.Point(622, 624)
+        Me.Text728.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text728.Name = "Text728"
+        Me.Text728.Size = New System.Drawing.Size(58, 22)
+        Me.Text728.TabIndex = 15684
+        Me.Text728.Text = "TextBox1"
+        Me.Text728.Visible = false
+        '
+        'Text727
+        '
+        Me.Text727.Location = New System.Drawing.Point(614, 616)
+        Me.Text727.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text727.Name = "Text727"
+        Me.Text727.Size = New System.Drawing.Size(58, 22)
+        Me.Text727.TabIndex = 15683
+        Me.Text727.Text = "TextBox1"
+        Me.Text727.Visible = false
+        '
+        'Text726
+        '
+        Me.Text726.Location = New System.Drawing.Point(606, 608)
+        Me.Text726.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text726.Name = "Text726"
+        Me.Text726.Size = New System.Drawing.Size(58, 22)
+        Me.Text726.TabIndex = 15682
+        Me.Text726.Text = "TextBox1"
+        Me.Text726.Visible = false
+        '
+        'Text725
+        '
+        Me.Text725.Location = New System.Drawing.Point(598, 600)
+        Me.Text725.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text725.Name = "Text725"
+        Me.Text725.Size = New System.Drawing.Size(58, 22)
+        Me.Text725.TabIndex = 15681
+        Me.Text725.Text = "TextBox1"
+        Me.Text725.Visible = false
+        '
+        'Text724
+        '
+        Me.Text724.Location = New System.Drawing.Point(590, 592)
+        Me.Text724.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text724.Name = "Text724"
+        Me.Text724.Size = New System.Drawing.Size(58, 22)
+        Me.Text724.TabIndex = 15680
+        Me.Text724.Text = "TextBox1"
+        Me.Text724.Visible = false
+        '
+        'Text723
+        '
+        Me.Text723.Location = New System.Drawing.Point(582, 584)
+        Me.Text723.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text723.Name = "Text723"
+        Me.Text723.Size = New System.Drawing.Size(58, 22)
+        Me.Text723.TabIndex = 15679
+        Me.Text723.Text = "TextBox1"
+        Me.Text723.Visible = false
+        '
+        'Text722
+        '
+        Me.Text722.Location = New System.Drawing.Point(574, 576)
+        Me.Text722.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text722.Name = "Text722"
+        Me.Text722.Size = New System.Drawing.Size(58, 22)
+        Me.Text722.TabIndex = 15678
+        Me.Text722.Text = "TextBox1"
+        Me.Text722.Visible = false
+        '
+        'Text721
+        '
+        Me.Text721.Location = New System.Drawing.Point(566, 568)
+        Me.Text721.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text721.Name = "Text721"
+        Me.Text721.Size = New System.Drawing.Size(58, 22)
+        Me.Text721.TabIndex = 15677
+        Me.Text721.Text = "TextBox1"
+        Me.Text721.Visible = false
+        '
+        'DGd3
+        '
+        Me.DGd3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGd3.Location = New System.Drawing.Point(103, 442)
+        Me.DGd3.Name = "DGd3"
+        Me.DGd3.RowTemplate.Height = 24
+        Me.DGd3.Size = New System.Drawing.Size(45, 47)
+        Me.DGd3.TabIndex = 15676
+        '
+        'Text821
+        '
+        Me.Text821.Location = New System.Drawing.Point(558, 560)
+        Me.Text821.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text821.Name = "Text821"
+        Me.Text821.Size = New System.Drawing.Size(58, 22)
+        Me.Text821.TabIndex = 15675
+        Me.Text821.Text = "TextBox1"
+        Me.Text821.Visible = false
+        '
+        'Text820
+        '
+        Me.Text820.Location = New System.Drawing.Point(550, 552)
+        Me.Text820.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text820.Name = "Text820"
+        Me.Text820.Size = New System.Drawing.Size(58, 22)
+        Me.Text820.TabIndex = 15674
+        Me.Text820.Text = "TextBox1"
+        Me.Text820.Visible = false
+        '
+        'Text819
+        '
+        Me.Text819.Location = New System.Drawing.Point(542, 544)
+        Me.Text819.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text819.Name = "Text819"
+        Me.Text819.Size = New System.Drawing.Size(58, 22)
+        Me.Text819.TabIndex = 15673
+        Me.Text819.Text = "TextBox1"
+        Me.Text819.Visible = false
+        '
+        'Text818
+        '
+        Me.Text818.Location = New System.Drawing.Point(534, 536)
+        Me.Text818.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text818.Name = "Text818"
+        Me.Text818.Size = New System.Drawing.Size(58, 22)
+        Me.Text818.TabIndex = 15672
+        Me.Text818.Text = "TextBox1"
+        Me.Text818.Visible = false
+        '
+        'Text817
+        '
+        Me.Text817.Location = New System.Drawing.Point(526, 528)
+        Me.Text817.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text817.Name = "Text817"
+        Me.Text817.Size = New System.Drawing.Size(58, 22)
+        Me.Text817.TabIndex = 15671
+        Me.Text817.Text = "TextBox1"
+        Me.Text817.Visible = false
+        '
+        'Text816
+        '
+        Me.Text816.Location = New System.Drawing.Point(518, 520)
+        Me.Text816.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text816.Name = "Text816"
+        Me.Text816.Size = New System.Drawing.Size(58, 22)
+        Me.Text816.TabIndex = 15670
+        Me.Text816.Text = "TextBox1"
+        Me.Text816.Visible = false
+        '
+        'Text815
+        '
+        Me.Text815.Location = New System.Drawing.Point(510, 512)
+        Me.Text815.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text815.Name = "Text815"
+        Me.Text815.Size = New System.Drawing.Size(58, 22)
+        Me.Text815.TabIndex = 15669
+        Me.Text815.Text = "TextBox1"
+        Me.Text815.Visible = false
+        '
+        'Text814
+        '
+        Me.Text814.Location = New System.Drawing.Point(502, 504)
+        Me.Text814.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text814.Name = "Text814"
+        Me.Text814.Size = New System.Drawing.Size(58, 22)
+        Me.Text814.TabIndex = 15668
+        Me.Text814.Text = "TextBox1"
+        Me.Text814.Visible = false
+        '
+        'Text813
+        '
+        Me.Text813.Location = New System.Drawing.Point(494, 496)
+        Me.Text813.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text813.Name = "Text813"
+        Me.Text813.Size = New System.Drawing.Size(58, 22)
+        Me.Text813.TabIndex = 15667
+        Me.Text813.Text = "TextBox1"
+        Me.Text813.Visible = false
+        '
+        'Text611
+        '
+        Me.Text611.Location = New System.Drawing.Point(486, 488)
+        Me.Text611.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text611.Name = "Text611"
+        Me.Text611.Size = New System.Drawing.Size(58, 22)
+        Me.Text611.TabIndex = 15666
+        Me.Text611.Text = "TextBox1"
+        Me.Text611.Visible = false
+        '
+        'Text812
+        '
+        Me.Text812.Location = New System.Drawing.Point(478, 480)
+        Me.Text812.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text812.Name = "Text812"
+        Me.Text812.Size = New System.Drawing.Size(58, 22)
+        Me.Text812.TabIndex = 15665
+        Me.Text812.Text = "TextBox1"
+        Me.Text812.Visible = false
+        '
+        'Text811
+        '
+        Me.Text811.Location = New System.Drawing.Point(470, 472)
+        Me.Text811.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text811.Name = "Text811"
+        Me.Text811.Size = New System.Drawing.Size(58, 22)
+        Me.Text811.TabIndex = 15664
+        Me.Text811.Text = "TextBox1"
+        Me.Text811.Visible = false
+        '
+        'Text810
+        '
+        Me.Text810.Location = New System.Drawing.Point(462, 464)
+        Me.Text810.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text810.Name = "Text810"
+        Me.Text810.Size = New System.Drawing.Size(58, 22)
+        Me.Text810.TabIndex = 15663
+        Me.Text810.Text = "TextBox1"
+        Me.Text810.Visible = false
+        '
+        'Text89
+        '
+        Me.Text89.Location = New System.Drawing.Point(454, 456)
+        Me.Text89.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text89.Name = "Text89"
+        Me.Text89.Size = New System.Drawing.Size(58, 22)
+        Me.Text89.TabIndex = 15662
+        Me.Text89.Text = "TextBox1"
+        Me.Text89.Visible = false
+        '
+        'Text88
+        '
+        Me.Text88.Location = New System.Drawing.Point(446, 448)
+        Me.Text88.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text88.Name = "Text88"
+        Me.Text88.Size = New System.Drawing.Size(58, 22)
+        Me.Text88.TabIndex = 15661
+        Me.Text88.Text = "TextBox1"
+        Me.Text88.Visible = false
+        '
+        'Text87
+        '
+        Me.Text87.Location = New System.Drawing.Point(438, 440)
+        Me.Text87.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text87.Name = "Text87"
+        Me.Text87.Size = New System.Drawing.Size(58, 22)
+        Me.Text87.TabIndex = 15660
+        Me.Text87.Text = "TextBox1"
+        Me.Text87.Visible = false
+        '
+        'Text86
+        '
+        Me.Text86.Location = New System.Drawing.Point(430, 432)
+        Me.Text86.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text86.Name = "Text86"
+        Me.Text86.Size = New System.Drawing.Size(58, 22)
+        Me.Text86.TabIndex = 15659
+        Me.Text86.Text = "TextBox1"
+        Me.Text86.Visible = false
+        '
+        'Pic1
+        '
+        Me.Pic1.Location = New System.Drawing.Point(238, 96)
+        Me.Pic1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Pic1.Name = "Pic1"
+        Me.Pic1.Size = New System.Drawing.Size(47, 43)
+        Me.Pic1.TabIndex = 15658
+        Me.Pic1.TabStop = false
+        Me.Pic1.Visible = false
+        '
+        'CmdChoose2
+        '
+        Me.CmdChoose2.Location = New System.Drawing.Point(353, 360)
+        Me.CmdChoose2.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdChoose2.Name = "CmdChoose2"
+        Me.CmdChoose2.Size = New System.Drawing.Size(68, 22)
+        Me.CmdChoose2.TabIndex = 15657
+        Me.CmdChoose2.Text = "Button1"
+        Me.CmdChoose2.UseVisualStyleBackColor = true
+        Me.CmdChoose2.Visible = false
+        '
+        'CmdChoose1
+        '
+        Me.CmdChoose1.Location = New System.Drawing.Point(345, 352)
+        Me.CmdChoose1.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdChoose1.Name = "CmdChoose1"
+        Me.CmdChoose1.Size = New System.Drawing.Size(68, 22)
+        Me.CmdChoose1.TabIndex = 15656
+        Me.CmdChoose1.Text = "Button1"
+        Me.CmdChoose1.UseVisualStyleBackColor = true
+        Me.CmdChoose1.Visible = false
+        '
+        'CmdChoose0
+        '
+        Me.CmdChoose0.Location = New System.Drawing.Point(303, 225)
+        Me.CmdChoose0.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdChoose0.Name = "CmdChoose0"
+        Me.CmdChoose0.Size = New System.Drawing.Size(68, 22)
+        Me.CmdChoose0.TabIndex = 15655
+        Me.CmdChoose0.Text = "CmdChoose0"
+        Me.CmdChoose0.UseVisualStyleBackColor = true
+        Me.CmdChoose0.Visible = false
+        '
+        'Text620
+        '
+        Me.Text620.Location = New System.Drawing.Point(422, 424)
+        Me.Text620.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text620.Name = "Text620"
+        Me.Text620.Size = New System.Drawing.Size(58, 22)
+        Me.Text620.TabIndex = 15654
+        Me.Text620.Text = "TextBox1"
+        Me.Text620.Visible = false
+        '
+        'Text619
+        '
+        Me.Text619.Location = New System.Drawing.Point(414, 416)
+        Me.Text619.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text619.Name = "Text619"
+        Me.Text619.Size = New System.Drawing.Size(58, 22)
+        Me.Text619.TabIndex = 15653
+        Me.Text619.Text = "TextBox1"
+        Me.Text619.Visible = false
+        '
+        'Text618
+        '
+        Me.Text618.Location = New System.Drawing.Point(406, 408)
+        Me.Text618.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text618.Name = "Text618"
+        Me.Text618.Size = New System.Drawing.Size(58, 22)
+        Me.Text618.TabIndex = 15652
+        Me.Text618.Text = "TextBox1"
+        Me.Text618.Visible = false
+        '
+        'Text617
+        '
+        Me.Text617.Location = New System.Drawing.Point(398, 400)
+        Me.Text617.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text617.Name = "Text617"
+        Me.Text617.Size = New System.Drawing.Size(58, 22)
+        Me.Text617.TabIndex = 15651
+        Me.Text617.Text = "TextBox1"
+        Me.Text617.Visible = false
+        '
+        'Text616
+        '
+        Me.Text616.Location = New System.Drawing.Point(390, 392)
+        Me.Text616.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text616.Name = "Text616"
+        Me.Text616.Size = New System.Drawing.Size(58, 22)
+        Me.Text616.TabIndex = 15650
+        Me.Text616.Text = "TextBox1"
+        Me.Text616.Visible = false
+        '
+        'Text615
+        '
+        Me.Text615.Location = New System.Drawing.Point(382, 384)
+        Me.Text615.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text615.Name = "Text615"
+        Me.Text615.Size = New System.Drawing.Size(58, 22)
+        Me.Text615.TabIndex = 15649
+        Me.Text615.Text = "TextBox1"
+        Me.Text615.Visible = false
+        '
+        'Text614
+        '
+        Me.Text614.Location = New System.Drawing.Point(374, 376)
+        Me.Text614.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text614.Name = "Text614"
+        Me.Text614.Size = New System.Drawing.Size(58, 22)
+        Me.Text614.TabIndex = 15648
+        Me.Text614.Text = "TextBox1"
+        Me.Text614.Visible = false
+        '
+        'Text613
+        '
+        Me.Text613.Location = New System.Drawing.Point(366, 368)
+        Me.Text613.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text613.Name = "Text613"
+        Me.Text613.Size = New System.Drawing.Size(58, 22)
+        Me.Text613.TabIndex = 15647
+        Me.Text613.Text = "TextBox1"
+        Me.Text613.Visible = false
+        '
+        'Text612
+        '
+        Me.Text612.Location = New System.Drawing.Point(358, 360)
+        Me.Text612.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text612.Name = "Text612"
+        Me.Text612.Size = New System.Drawing.Size(58, 22)
+        Me.Text612.TabIndex = 15646
+        Me.Text612.Text = "TextBox1"
+        Me.Text612.Visible = false
+        '
+        'TextB611
+        '
+        Me.TextB611.Location = New System.Drawing.Point(350, 352)
+        Me.TextB611.Margin = New System.Windows.Forms.Padding(0)
+        Me.TextB611.Name = "TextB611"
+        Me.TextB611.Size = New System.Drawing.Size(58, 22)
+        Me.TextB611.TabIndex = 15645
+        Me.TextB611.Text = "TextBox1"
+        Me.TextB611.Visible = false
+        '
+        'FramKind
+        '
+        Me.FramKind.Controls.Add(Me.Optkind4)
+        Me.FramKind.Controls.Add(Me.OptKind3)
+        Me.FramKind.Controls.Add(Me.OptKind2)
+        Me.FramKind.Controls.Add(Me.OptKind1)
+        Me.FramKind.Controls.Add(Me.OptKind0)
+        Me.FramKind.Location = New System.Drawing.Point(511, -7)
+        Me.FramKind.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramKind.Name = "FramKind"
+        Me.FramKind.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramKind.Size = New System.Drawing.Size(89, 58)
+        Me.FramKind.TabIndex = 15253
+        Me.FramKind.TabStop = false
+        Me.FramKind.Text = "FramKind"
+        Me.FramKind.Visible = false
+        '
+        'Optkind4
+        '
+        Me.Optkind4.AutoSize = true
+        Me.Optkind4.Location = New System.Drawing.Point(-6, 31)
+        Me.Optkind4.Margin = New System.Windows.Forms.Padding(0)
+        Me.Optkind4.Name = "Optkind4"
+        Me.Optkind4.Size = New System.Drawing.Size(89, 16)
+        Me.Optkind4.TabIndex = 4
+        Me.Optkind4.TabStop = true
+        Me.Optkind4.Text = "RadioButton1"
+        Me.Optkind4.UseVisualStyleBackColor = true
+        Me.Optkind4.Visible = false
+        '
+        'OptKind3
+        '
+        Me.OptKind3.AutoSize = true
+        Me.OptKind3.Location = New System.Drawing.Point(-6, 30)
+        Me.OptKind3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind3.Name = "OptKind3"
+        Me.OptKind3.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind3.TabIndex = 3
+        Me.OptKind3.TabStop = true
+        Me.OptKind3.Text = "RadioButton1"
+        Me.OptKind3.UseVisualStyleBackColor = true
+        Me.OptKind3.Visible = false
+        '
+        'OptKind2
+        '
+        Me.OptKind2.AutoSize = true
+        Me.OptKind2.Location = New System.Drawing.Point(-6, 31)
+        Me.OptKind2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind2.Name = "OptKind2"
+        Me.OptKind2.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind2.TabIndex = 2
+        Me.OptKind2.TabStop = true
+        Me.OptKind2.Text = "RadioButton1"
+        Me.OptKind2.UseVisualStyleBackColor = true
+        Me.OptKind2.Visible = false
+        '
+        'OptKind1
+        '
+        Me.OptKind1.AutoSize = true
+        Me.OptKind1.Location = New System.Drawing.Point(-6, 34)
+        Me.OptKind1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind1.Name = "OptKind1"
+        Me.OptKind1.Size = New System.Drawing.Size(89, 16)
+        Me.OptKind1.TabIndex = 1
+        Me.OptKind1.TabStop = true
+        Me.OptKind1.Text = "RadioButton1"
+        Me.OptKind1.UseVisualStyleBackColor = true
+        Me.OptKind1.Visible = false
+        '
+        'OptKind0
+        '
+        Me.OptKind0.AutoSize = true
+        Me.OptKind0.Location = New System.Drawing.Point(15, 9)
+        Me.OptKind0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptKind0.Name = "OptKind0"
+        Me.OptKind0.Size = New System.Drawing.Size(69, 16)
+        Me.OptKind0.TabIndex = 0
+        Me.OptKind0.TabStop = true
+        Me.OptKind0.Text = "OptKind0"
+        Me.OptKind0.UseVisualStyleBackColor = true
+        Me.OptKind0.Visible = false
+        '
+        'TxtNbr5
+        '
+        Me.TxtNbr5.Location = New System.Drawing.Point(45, 47)
+        Me.TxtNbr5.Name = "TxtNbr5"
+        Me.TxtNbr5.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr5.TabIndex = 15252
+        Me.TxtNbr5.Text = "TextBox1"
+        Me.TxtNbr5.Visible = false
+        '
+        'TxtNbr4
+        '
+        Me.TxtNbr4.Location = New System.Drawing.Point(37, 39)
+        Me.TxtNbr4.Name = "TxtNbr4"
+        Me.TxtNbr4.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr4.TabIndex = 15251
+        Me.TxtNbr4.Text = "TextBox1"
+        Me.TxtNbr4.Visible = false
+        '
+        'TxtNbr3
+        '
+        Me.TxtNbr3.Location = New System.Drawing.Point(29, 31)
+        Me.TxtNbr3.Name = "TxtNbr3"
+        Me.TxtNbr3.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr3.TabIndex = 15250
+        Me.TxtNbr3.Text = "TextBox1"
+        Me.TxtNbr3.Visible = false
+        '
+        'TxtNbr2
+        '
+        Me.TxtNbr2.Location = New System.Drawing.Point(21, 23)
+        Me.TxtNbr2.Name = "TxtNbr2"
+        Me.TxtNbr2.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr2.TabIndex = 15249
+        Me.TxtNbr2.Text = "TextBox1"
+        Me.TxtNbr2.Visible = false
+        '
+        'TxtNbr1
+        '
+        Me.TxtNbr1.Location = New System.Drawing.Point(13, 15)
+        Me.TxtNbr1.Name = "TxtNbr1"
+        Me.TxtNbr1.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr1.TabIndex = 15248
+        Me.TxtNbr1.Text = "TextBox1"
+        Me.TxtNbr1.Visible = false
+        '
+        'Cmd120
+        '
+        Me.Cmd120.Location = New System.Drawing.Point(566, 572)
+        Me.Cmd120.Name = "Cmd120"
+        Me.Cmd120.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd120.TabIndex = 15247
+        Me.Cmd120.Text = "Button1"
+        Me.Cmd120.UseVisualStyleBackColor = true
+        Me.Cmd120.Visible = false
+        '
+        'Cmd119
+        '
+        Me.Cmd119.Location = New System.Drawing.Point(558, 564)
+        Me.Cmd119.Name = "Cmd119"
+        Me.Cmd119.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd119.TabIndex = 15246
+        Me.Cmd119.Text = "Button1"
+        Me.Cmd119.UseVisualStyleBackColor = true
+        Me.Cmd119.Visible = false
+        '
+        'Cmd118
+        '
+        Me.Cmd118.Location = New System.Drawing.Point(550, 556)
+        Me.Cmd118.Name = "Cmd118"
+        Me.Cmd118.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd118.TabIndex = 15245
+        Me.Cmd118.Text = "Button1"
+        Me.Cmd118.UseVisualStyleBackColor = true
+        Me.Cmd118.Visible = false
+        '
+        'Cmd117
+        '
+        Me.Cmd117.Location = New System.Drawing.Point(542, 548)
+        Me.Cmd117.Name = "Cmd117"
+        Me.Cmd117.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd117.TabIndex = 15244
+        Me.Cmd117.Text = "Button1"
+        Me.Cmd117.UseVisualStyleBackColor = true
+        Me.Cmd117.Visible = false
+        '
+        'Cmd116
+        '
+        Me.Cmd116.Location = New System.Drawing.Point(534, 540)
+        Me.Cmd116.Name = "Cmd116"
+        Me.Cmd116.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd116.TabIndex = 15243
+        Me.Cmd116.Text = "Button1"
+        Me.Cmd116.UseVisualStyleBackColor = true
+        Me.Cmd116.Visible = false
+        '
+        'Cmd115
+        '
+        Me.Cmd115.Location = New System.Drawing.Point(526, 532)
+        Me.Cmd115.Name = "Cmd115"
+        Me.Cmd115.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd115.TabIndex = 15242
+        Me.Cmd115.Text = "Button1"
+        Me.Cmd115.UseVisualStyleBackColor = true
+        Me.Cmd115.Visible = false
+        '
+        'Cmd114
+        '
+        Me.Cmd114.Location = New System.Drawing.Point(518, 524)
+        Me.Cmd114.Name = "Cmd114"
+        Me.Cmd114.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd114.TabIndex = 15241
+        Me.Cmd114.Text = "Button1"
+        Me.Cmd114.UseVisualStyleBackColor = true
+        Me.Cmd114.Visible = false
+        '
+        'Cmd113
+        '
+        Me.Cmd113.Location = New System.Drawing.Point(510, 516)
+        Me.Cmd113.Name = "Cmd113"
+        Me.Cmd113.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd113.TabIndex = 15240
+        Me.Cmd113.Text = "Button1"
+        Me.Cmd113.UseVisualStyleBackColor = true
+        Me.Cmd113.Visible = false
+        '
+        'Cmd112
+        '
+        Me.Cmd112.Location = New System.Drawing.Point(502, 508)
+        Me.Cmd112.Name = "Cmd112"
+        Me.Cmd112.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd112.TabIndex = 15239
+        Me.Cmd112.Text = "Button1"
+        Me.Cmd112.UseVisualStyleBackColor = true
+        Me.Cmd112.Visible = false
+        '
+        'Cmd111
+        '
+        Me.Cmd111.Location = New System.Drawing.Point(494, 500)
+        Me.Cmd111.Name = "Cmd111"
+        Me.Cmd111.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd111.TabIndex = 15238
+        Me.Cmd111.Text = "Button1"
+        Me.Cmd111.UseVisualStyleBackColor = true
+        Me.Cmd111.Visible = false
+        '
+        'Cmd110
+        '
+        Me.Cmd110.Location = New System.Drawing.Point(486, 492)
+        Me.Cmd110.Name = "Cmd110"
+        Me.Cmd110.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd110.TabIndex = 15237
+        Me.Cmd110.Text = "Button1"
+        Me.Cmd110.UseVisualStyleBackColor = true
+        Me.Cmd110.Visible = false
+        '
+        'Cmd19
+        '
+        Me.Cmd19.Location = New System.Drawing.Point(478, 484)
+        Me.Cmd19.Name = "Cmd19"
+        Me.Cmd19.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd19.TabIndex = 15236
+        Me.Cmd19.Text = "Button1"
+        Me.Cmd19.UseVisualStyleBackColor = true
+        Me.Cmd19.Visible = false
+        '
+        'Cmd18
+        '
+        Me.Cmd18.Location = New System.Drawing.Point(470, 476)
+        Me.Cmd18.Name = "Cmd18"
+        Me.Cmd18.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd18.TabIndex = 15235
+        Me.Cmd18.Text = "Button1"
+        Me.Cmd18.UseVisualStyleBackColor = true
+        Me.Cmd18.Visible = false
+        '
+        'Cmd17
+        '
+        Me.Cmd17.Location = New System.Drawing.Point(462, 468)
+        Me.Cmd17.Name = "Cmd17"
+        Me.Cmd17.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd17.TabIndex = 15234
+        Me.Cmd17.Text = "Button1"
+        Me.Cmd17.UseVisualStyleBackColor = true
+        Me.Cmd17.Visible = false
+        '
+        'Cmd16
+        '
+        Me.Cmd16.Location = New System.Drawing.Point(454, 460)
+        Me.Cmd16.Name = "Cmd16"
+        Me.Cmd16.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd16.TabIndex = 15233
+        Me.Cmd16.Text = "Button1"
+        Me.Cmd16.UseVisualStyleBackColor = true
+        Me.Cmd16.Visible = false
+        '
+        'Cmd15
+        '
+        Me.Cmd15.Location = New System.Drawing.Point(446, 452)
+        Me.Cmd15.Name = "Cmd15"
+        Me.Cmd15.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd15.TabIndex = 15232
+        Me.Cmd15.Text = "Button1"
+        Me.Cmd15.UseVisualStyleBackColor = true
+        Me.Cmd15.Visible = false
+        '
+        'Cmd14
+        '
+        Me.Cmd14.Location = New System.Drawing.Point(438, 444)
+        Me.Cmd14.Name = "Cmd14"
+        Me.Cmd14.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd14.TabIndex = 15231
+        Me.Cmd14.Text = "Button1"
+        Me.Cmd14.UseVisualStyleBackColor = true
+        Me.Cmd14.Visible = false
+        '
+        'Cmd13
+        '
+        Me.Cmd13.Location = New System.Drawing.Point(430, 436)
+        Me.Cmd13.Name = "Cmd13"
+        Me.Cmd13.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd13.TabIndex = 15230
+        Me.Cmd13.Text = "Button1"
+        Me.Cmd13.UseVisualStyleBackColor = true
+        Me.Cmd13.Visible = false
+        '
+        'Cmd12
+        '
+        Me.Cmd12.Location = New System.Drawing.Point(422, 428)
+        Me.Cmd12.Name = "Cmd12"
+        Me.Cmd12.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd12.TabIndex = 15229
+        Me.Cmd12.Text = "Button1"
+        Me.Cmd12.UseVisualStyleBackColor = true
+        Me.Cmd12.Visible = false
+        '
+        'Cmd11
+        '
+        Me.Cmd11.Location = New System.Drawing.Point(414, 420)
+        Me.Cmd11.Name = "Cmd11"
+        Me.Cmd11.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd11.TabIndex = 15228
+        Me.Cmd11.Text = "Button1"
+        Me.Cmd11.UseVisualStyleBackColor = true
+        Me.Cmd11.Visible = false
+        '
+        'Cmd010
+        '
+        Me.Cmd010.Location = New System.Drawing.Point(406, 412)
+        Me.Cmd010.Name = "Cmd010"
+        Me.Cmd010.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd010.TabIndex = 15227
+        Me.Cmd010.Text = "Button1"
+        Me.Cmd010.UseVisualStyleBackColor = true
+        Me.Cmd010.Visible = false
+        '
+        'Cmd09
+        '
+        Me.Cmd09.Location = New System.Drawing.Point(398, 404)
+        Me.Cmd09.Name = "Cmd09"
+        Me.Cmd09.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd09.TabIndex = 15226
+        Me.Cmd09.Text = "Button1"
+        Me.Cmd09.UseVisualStyleBackColor = true
+        Me.Cmd09.Visible = false
+        '
+        'Cmd07
+        '
+        Me.Cmd07.Location = New System.Drawing.Point(390, 396)
+        Me.Cmd07.Name = "Cmd07"
+        Me.Cmd07.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd07.TabIndex = 15225
+        Me.Cmd07.Text = "Button1"
+        Me.Cmd07.UseVisualStyleBackColor = true
+        Me.Cmd07.Visible = false
+        '
+        'Cmd06
+        '
+        Me.Cmd06.Location = New System.Drawing.Point(382, 388)
+        Me.Cmd06.Name = "Cmd06"
+        Me.Cmd06.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd06.TabIndex = 15224
+        Me.Cmd06.Text = "Button1"
+        Me.Cmd06.UseVisualStyleBackColor = true
+        Me.Cmd06.Visible = false
+        '
+        'Cmd05
+        '
+        Me.Cmd05.Location = New System.Drawing.Point(374, 380)
+        Me.Cmd05.Name = "Cmd05"
+        Me.Cmd05.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd05.TabIndex = 15223
+        Me.Cmd05.Text = "Button1"
+        Me.Cmd05.UseVisualStyleBackColor = true
+        Me.Cmd05.Visible = false
+        '
+        'Cmd04
+        '
+        Me.Cmd04.Location = New System.Drawing.Point(366, 372)
+        Me.Cmd04.Name = "Cmd04"
+        Me.Cmd04.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd04.TabIndex = 15222
+        Me.Cmd04.Text = "Button1"
+        Me.Cmd04.UseVisualStyleBackColor = true
+        Me.Cmd04.Visible = false
+        '
+        'Cmd03
+        '
+        Me.Cmd03.Location = New System.Drawing.Point(358, 364)
+        Me.Cmd03.Name = "Cmd03"
+        Me.Cmd03.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd03.TabIndex = 15221
+        Me.Cmd03.Text = "Button1"
+        Me.Cmd03.UseVisualStyleBackColor = true
+        Me.Cmd03.Visible = false
+        '
+        'Cmd02
+        '
+        Me.Cmd02.Location = New System.Drawing.Point(350, 356)
+        Me.Cmd02.Name = "Cmd02"
+        Me.Cmd02.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd02.TabIndex = 15220
+        Me.Cmd02.Text = "Button1"
+        Me.Cmd02.UseVisualStyleBackColor = true
+        Me.Cmd02.Visible = false
+        '
+        'Cmd01
+        '
+        Me.Cmd01.Location = New System.Drawing.Point(342, 348)
+        Me.Cmd01.Name = "Cmd01"
+        Me.Cmd01.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd01.TabIndex = 15219
+        Me.Cmd01.Text = "Button1"
+        Me.Cmd01.UseVisualStyleBackColor = true
+        Me.Cmd01.Visible = false
+        '
+        'CmdReturn5
+        '
+        Me.CmdReturn5.Location = New System.Drawing.Point(367, 380)
+        Me.CmdReturn5.Name = "CmdReturn5"
+        Me.CmdReturn5.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn5.TabIndex = 15218
+        Me.CmdReturn5.Text = "Button1"
+        Me.CmdReturn5.UseVisualStyleBackColor = true
+        Me.CmdReturn5.Visible = false
+        '
+        'CmdReturn4
+        '
+        Me.CmdReturn4.Location = New System.Drawing.Point(359, 372)
+        Me.CmdReturn4.Name = "CmdReturn4"
+        Me.CmdReturn4.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn4.TabIndex = 15217
+        Me.CmdReturn4.Text = "Button1"
+        Me.CmdReturn4.UseVisualStyleBackColor = true
+        Me.CmdReturn4.Visible = false
+        '
+        'CmdReturn3
+        '
+        Me.CmdReturn3.Location = New System.Drawing.Point(351, 364)
+        Me.CmdReturn3.Name = "CmdReturn3"
+        Me.CmdReturn3.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn3.TabIndex = 15216
+        Me.CmdReturn3.Text = "Button1"
+        Me.CmdReturn3.UseVisualStyleBackColor = true
+        Me.CmdReturn3.Visible = false
+        '
+        'CmdReturn2
+        '
+        Me.CmdReturn2.Location = New System.Drawing.Point(343, 356)
+        Me.CmdReturn2.Name = "CmdReturn2"
+        Me.CmdReturn2.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn2.TabIndex = 15215
+        Me.CmdReturn2.Text = "Button1"
+        Me.CmdReturn2.UseVisualStyleBackColor = true
+        Me.CmdReturn2.Visible = false
+        '
+        'CmdReturn1
+        '
+        Me.CmdReturn1.Location = New System.Drawing.Point(335, 348)
+        Me.CmdReturn1.Name = "CmdReturn1"
+        Me.CmdReturn1.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn1.TabIndex = 15214
+        Me.CmdReturn1.Text = "Button1"
+        Me.CmdReturn1.UseVisualStyleBackColor = true
+        Me.CmdReturn1.Visible = false
+        '
+        'Cmd10
+        '
+        Me.Cmd10.Location = New System.Drawing.Point(371, 79)
+        Me.Cmd10.Name = "Cmd10"
+        Me.Cmd10.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd10.TabIndex = 15213
+        Me.Cmd10.Text = "Cmd10"
+        Me.Cmd10.UseVisualStyleBackColor = true
+        Me.Cmd10.Visible = false
+        '
+        'Cmd00
+        '
+        Me.Cmd00.Location = New System.Drawing.Point(375, 55)
+        Me.Cmd00.Name = "Cmd00"
+        Me.Cmd00.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd00.TabIndex = 15212
+        Me.Cmd00.Text = "Cmd00"
+        Me.Cmd00.UseVisualStyleBackColor = true
+        Me.Cmd00.Visible = false
+        '
+        'PicItem
+        '
+        Me.PicItem.Location = New System.Drawing.Point(212, 45)
+        Me.PicItem.Name = "PicItem"
+        Me.PicItem.Size = New System.Drawing.Size(72, 43)
+        Me.PicItem.TabIndex = 15211
+        Me.PicItem.TabStop = false
+        Me.PicItem.Visible = false
+        '
+        'TxtNbr0
+        '
+        Me.TxtNbr0.Location = New System.Drawing.Point(225, 3)
+        Me.TxtNbr0.Name = "TxtNbr0"
+        Me.TxtNbr0.Size = New System.Drawing.Size(60, 22)
+        Me.TxtNbr0.TabIndex = 15210
+        Me.TxtNbr0.Text = "TxtNbr0"
+        Me.TxtNbr0.Visible = false
+        '
+        'CmdPiOdr
+        '
+        Me.CmdPiOdr.Location = New System.Drawing.Point(300, 194)
+        Me.CmdPiOdr.Name = "CmdPiOdr"
+        Me.CmdPiOdr.Size = New System.Drawing.Size(71, 23)
+        Me.CmdPiOdr.TabIndex = 15209
+        Me.CmdPiOdr.Text = "CmdPiOdr"
+        Me.CmdPiOdr.UseVisualStyleBackColor = true
+        Me.CmdPiOdr.Visible = false
+        '
+        'TextF2
+        '
+        Me.TextF2.Location = New System.Drawing.Point(297, 163)
+        Me.TextF2.Name = "TextF2"
+        Me.TextF2.Size = New System.Drawing.Size(69, 22)
+        Me.TextF2.TabIndex = 15208
+        Me.TextF2.Text = "TextF2"
+        Me.TextF2.Visible = false
+        '
+        'TextQtNo
+        '
+        Me.TextQtNo.Location = New System.Drawing.Point(298, 133)
+        Me.TextQtNo.Name = "TextQtNo"
+        Me.TextQtNo.Size = New System.Drawing.Size(64, 22)
+        Me.TextQtNo.TabIndex = 15207
+        Me.TextQtNo.Text = "TextQtNo"
+        Me.TextQtNo.Visible = false
+        '
+        'TextPcnt
+        '
+        Me.TextPcnt.Location = New System.Drawing.Point(297, 104)
+        Me.TextPcnt.Name = "TextPcnt"
+        Me.TextPcnt.Size = New System.Drawing.Size(68, 22)
+        Me.TextPcnt.TabIndex = 15206
+        Me.TextPcnt.Text = "TxtPcnt"
+        Me.TextPcnt.Visible = false
+        '
+        'TxtCstm
+        '
+        Me.TxtCstm.Location = New System.Drawing.Point(295, 75)
+        Me.TxtCstm.Name = "TxtCstm"
+        Me.TxtCstm.Size = New System.Drawing.Size(64, 22)
+        Me.TxtCstm.TabIndex = 15205
+        Me.TxtCstm.Text = "TxtCstm"
+        Me.TxtCstm.Visible = false
+        '
+        'TxtCnty
+        '
+        Me.TxtCnty.Location = New System.Drawing.Point(295, 51)
+        Me.TxtCnty.Name = "TxtCnty"
+        Me.TxtCnty.Size = New System.Drawing.Size(65, 22)
+        Me.TxtCnty.TabIndex = 15204
+        Me.TxtCnty.Text = "TxtCnty"
+        Me.TxtCnty.Visible = false
+        '
+        'CmdSave
+        '
+        Me.CmdSave.Location = New System.Drawing.Point(293, 26)
+        Me.CmdSave.Name = "CmdSave"
+        Me.CmdSave.Size = New System.Drawing.Size(66, 22)
+        Me.CmdSave.TabIndex = 15203
+        Me.CmdSave.Text = "CmdSave"
+        Me.CmdSave.UseVisualStyleBackColor = true
+        Me.CmdSave.Visible = false
+        '
+        'CmdReturn0
+        '
+        Me.CmdReturn0.Location = New System.Drawing.Point(291, 3)
+        Me.CmdReturn0.Name = "CmdReturn0"
+        Me.CmdReturn0.Size = New System.Drawing.Size(73, 18)
+        Me.CmdReturn0.TabIndex = 15202
+        Me.CmdReturn0.Text = "CmdReturn0"
+        Me.CmdReturn0.UseVisualStyleBackColor = true
+        Me.CmdReturn0.Visible = false
+        '
+        'CmdJalrinex
+        '
+        Me.CmdJalrinex.Location = New System.Drawing.Point(372, 104)
+        Me.CmdJalrinex.Name = "CmdJalrinex"
+End Sub
+End Class

@@ -1,0 +1,565 @@
+Partial Class ExpPiQtPrt
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Gives every entry box listed below a flat single-line border in place of the TextBox default
+    ''' Fixed3D sunken border, so all sections look the same. Only BorderStyle is set; text, size
+    ''' and position are left as they are. Each assignment is independent of the others, so their
+    ''' order does not matter, and running the method again gives the same result. Every field named
+    ''' here must hold a control when this runs. A field that is Nothing throws
+    ''' NullReferenceException on its own line, and the boxes before it are already changed while
+    ''' the boxes after it keep their previous border.
+    ''' </summary>
+    Sub CHANGETEXTBOXSTYLE()
+        'FORME3
+        TxtNbr0.BorderStyle = BorderStyle.FixedSingle
+        ' TxtNbr0 to TxtNbr5 are the six boxes of this section, and the only ones in the method
+        ' without the Text prefix.
+        TxtNbr1.BorderStyle = BorderStyle.FixedSingle
+        TxtNbr2.BorderStyle = BorderStyle.FixedSingle
+        TxtNbr3.BorderStyle = BorderStyle.FixedSingle
+        TxtNbr4.BorderStyle = BorderStyle.FixedSingle
+        TxtNbr5.BorderStyle = BorderStyle.FixedSingle
+        'FORME2
+        Text10.BorderStyle = BorderStyle.FixedSingle
+        ' Names in this group are Text1 followed by an index with no leading zeros, running from 0
+        ' to 110, so the group holds 111 boxes. Text11 is index 1 of this group.
+        Text11.BorderStyle = BorderStyle.FixedSingle
+        Text12.BorderStyle = BorderStyle.FixedSingle
+        Text13.BorderStyle = BorderStyle.FixedSingle
+        Text14.BorderStyle = BorderStyle.FixedSingle
+        Text15.BorderStyle = BorderStyle.FixedSingle
+        Text16.BorderStyle = BorderStyle.FixedSingle
+        Text17.BorderStyle = BorderStyle.FixedSingle
+        Text18.BorderStyle = BorderStyle.FixedSingle
+        Text19.BorderStyle = BorderStyle.FixedSingle
+        ' Text110 is index 10 of the Text1 group and comes after Text19. Sorting these names as
+        ' strings would put it between Text11 and Text12, so follow the numeric index when
+        ' checking the list for gaps.
+        Text110.BorderStyle = BorderStyle.FixedSingle
+        Text111.BorderStyle = BorderStyle.FixedSingle
+        Text112.BorderStyle = BorderStyle.FixedSingle
+        Text113.BorderStyle = BorderStyle.FixedSingle
+        Text114.BorderStyle = BorderStyle.FixedSingle
+        Text115.BorderStyle = BorderStyle.FixedSingle
+        Text116.BorderStyle = BorderStyle.FixedSingle
+        Text117.BorderStyle = BorderStyle.FixedSingle
+        Text118.BorderStyle = BorderStyle.FixedSingle
+        Text119.BorderStyle = BorderStyle.FixedSingle
+        Text120.BorderStyle = BorderStyle.FixedSingle
+        Text121.BorderStyle = BorderStyle.FixedSingle
+        Text122.BorderStyle = BorderStyle.FixedSingle
+        Text123.BorderStyle = BorderStyle.FixedSingle
+        Text124.BorderStyle = BorderStyle.FixedSingle
+        Text125.BorderStyle = BorderStyle.FixedSingle
+        Text126.BorderStyle = BorderStyle.FixedSingle
+        Text127.BorderStyle = BorderStyle.FixedSingle
+        Text128.BorderStyle = BorderStyle.FixedSingle
+        Text129.BorderStyle = BorderStyle.FixedSingle
+        Text130.BorderStyle = BorderStyle.FixedSingle
+        Text131.BorderStyle = BorderStyle.FixedSingle
+        Text132.BorderStyle = BorderStyle.FixedSingle
+        Text133.BorderStyle = BorderStyle.FixedSingle
+        Text134.BorderStyle = BorderStyle.FixedSingle
+        Text135.BorderStyle = BorderStyle.FixedSingle
+        Text136.BorderStyle = BorderStyle.FixedSingle
+        Text137.BorderStyle = BorderStyle.FixedSingle
+        Text138.BorderStyle = BorderStyle.FixedSingle
+        Text139.BorderStyle = BorderStyle.FixedSingle
+        Text140.BorderStyle = BorderStyle.FixedSingle
+        Text141.BorderStyle = BorderStyle.FixedSingle
+        Text142.BorderStyle = BorderStyle.FixedSingle
+        Text143.BorderStyle = BorderStyle.FixedSingle
+        Text144.BorderStyle = BorderStyle.FixedSingle
+        Text145.BorderStyle = BorderStyle.FixedSingle
+        Text146.BorderStyle = BorderStyle.FixedSingle
+        Text147.BorderStyle = BorderStyle.FixedSingle
+        Text148.BorderStyle = BorderStyle.FixedSingle
+        Text149.BorderStyle = BorderStyle.FixedSingle
+        Text150.BorderStyle = BorderStyle.FixedSingle
+        Text151.BorderStyle = BorderStyle.FixedSingle
+        Text152.BorderStyle = BorderStyle.FixedSingle
+        Text153.BorderStyle = BorderStyle.FixedSingle
+        Text154.BorderStyle = BorderStyle.FixedSingle
+        Text155.BorderStyle = BorderStyle.FixedSingle
+        Text156.BorderStyle = BorderStyle.FixedSingle
+        Text157.BorderStyle = BorderStyle.FixedSingle
+        Text158.BorderStyle = BorderStyle.FixedSingle
+        Text159.BorderStyle = BorderStyle.FixedSingle
+        Text160.BorderStyle = BorderStyle.FixedSingle
+        Text161.BorderStyle = BorderStyle.FixedSingle
+        Text162.BorderStyle = BorderStyle.FixedSingle
+        Text163.BorderStyle = BorderStyle.FixedSingle
+        Text164.BorderStyle = BorderStyle.FixedSingle
+        Text165.BorderStyle = BorderStyle.FixedSingle
+        Text166.BorderStyle = BorderStyle.FixedSingle
+        Text167.BorderStyle = BorderStyle.FixedSingle
+        Text168.BorderStyle = BorderStyle.FixedSingle
+        Text169.BorderStyle = BorderStyle.FixedSingle
+        Text170.BorderStyle = BorderStyle.FixedSingle
+        Text171.BorderStyle = BorderStyle.FixedSingle
+        Text172.BorderStyle = BorderStyle.FixedSingle
+        Text173.BorderStyle = BorderStyle.FixedSingle
+        Text174.BorderStyle = BorderStyle.FixedSingle
+        Text175.BorderStyle = BorderStyle.FixedSingle
+        Text176.BorderStyle = BorderStyle.FixedSingle
+        Text177.BorderStyle = BorderStyle.FixedSingle
+        Text178.BorderStyle = BorderStyle.FixedSingle
+        Text179.BorderStyle = BorderStyle.FixedSingle
+        Text180.BorderStyle = BorderStyle.FixedSingle
+        Text181.BorderStyle = BorderStyle.FixedSingle
+        Text182.BorderStyle = BorderStyle.FixedSingle
+        Text183.BorderStyle = BorderStyle.FixedSingle
+        Text184.BorderStyle = BorderStyle.FixedSingle
+        Text185.BorderStyle = BorderStyle.FixedSingle
+        Text186.BorderStyle = BorderStyle.FixedSingle
+        Text187.BorderStyle = BorderStyle.FixedSingle
+        Text188.BorderStyle = BorderStyle.FixedSingle
+        Text189.BorderStyle = BorderStyle.FixedSingle
+        Text190.BorderStyle = BorderStyle.FixedSingle
+        Text191.BorderStyle = BorderStyle.FixedSingle
+        Text192.BorderStyle = BorderStyle.FixedSingle
+        Text193.BorderStyle = BorderStyle.FixedSingle
+        Text194.BorderStyle = BorderStyle.FixedSingle
+        Text195.BorderStyle = BorderStyle.FixedSingle
+        Text196.BorderStyle = BorderStyle.FixedSingle
+        Text197.BorderStyle = BorderStyle.FixedSingle
+        Text198.BorderStyle = BorderStyle.FixedSingle
+        Text199.BorderStyle = BorderStyle.FixedSingle
+        ' From here the index has three digits: Text1100 is index 100, and the group ends at
+        ' Text1110, index 110.
+        Text1100.BorderStyle = BorderStyle.FixedSingle
+        Text1101.BorderStyle = BorderStyle.FixedSingle
+        Text1102.BorderStyle = BorderStyle.FixedSingle
+        Text1103.BorderStyle = BorderStyle.FixedSingle
+        Text1104.BorderStyle = BorderStyle.FixedSingle
+        Text1105.BorderStyle = BorderStyle.FixedSingle
+        Text1106.BorderStyle = BorderStyle.FixedSingle
+        Text1107.BorderStyle = BorderStyle.FixedSingle
+        Text1108.BorderStyle = BorderStyle.FixedSingle
+        Text1109.BorderStyle = BorderStyle.FixedSingle
+        ' The name has no separator between the section prefix and the index. A new prefix such as
+        ' 11 would therefore produce names like Text110 that already belong to this group, and any
+        ' new prefix beginning with 1 to 8 can collide the same way.
+        Text1110.BorderStyle = BorderStyle.FixedSingle
+        'FORME4
+        Text40.BorderStyle = BorderStyle.FixedSingle
+        ' The section label does not give the prefix digit. FORME4 uses Text4, while FORME2 uses
+        ' Text1, FORME5 Text2, FORME6 Text3, FORME7 Text5, FORME8 Text6, FORME9 Text7 and FORME10
+        ' Text8. Find a box's section by its prefix, not by the label number.
+        Text41.BorderStyle = BorderStyle.FixedSingle
+        Text42.BorderStyle = BorderStyle.FixedSingle
+        Text43.BorderStyle = BorderStyle.FixedSingle
+        Text44.BorderStyle = BorderStyle.FixedSingle
+        Text45.BorderStyle = BorderStyle.FixedSingle
+        Text46.BorderStyle = BorderStyle.FixedSingle
+        Text47.BorderStyle = BorderStyle.FixedSingle
+        Text48.BorderStyle = BorderStyle.FixedSingle
+        Text49.BorderStyle = BorderStyle.FixedSingle
+        ' Text410 is index 10. This group runs from 0 to 110, which is 111 boxes, the same count
+        ' as the Text1 and Text8 groups.
+        Text410.BorderStyle = BorderStyle.FixedSingle
+        Text411.BorderStyle = BorderStyle.FixedSingle
+        Text412.BorderStyle = BorderStyle.FixedSingle
+        Text413.BorderStyle = BorderStyle.FixedSingle
+        Text414.BorderStyle = BorderStyle.FixedSingle
+        Text415.BorderStyle = BorderStyle.FixedSingle
+        Text416.BorderStyle = BorderStyle.FixedSingle
+        Text417.BorderStyle = BorderStyle.FixedSingle
+        Text418.BorderStyle = BorderStyle.FixedSingle
+        Text419.BorderStyle = BorderStyle.FixedSingle
+        Text420.BorderStyle = BorderStyle.FixedSingle
+        Text421.BorderStyle = BorderStyle.FixedSingle
+        Text422.BorderStyle = BorderStyle.FixedSingle
+        Text423.BorderStyle = BorderStyle.FixedSingle
+        Text424.BorderStyle = BorderStyle.FixedSingle
+        Text425.BorderStyle = BorderStyle.FixedSingle
+        Text426.BorderStyle = BorderStyle.FixedSingle
+        Text427.BorderStyle = BorderStyle.FixedSingle
+        Text428.BorderStyle = BorderStyle.FixedSingle
+        Text429.BorderStyle = BorderStyle.FixedSingle
+        Text430.BorderStyle = BorderStyle.FixedSingle
+        Text431.BorderStyle = BorderStyle.FixedSingle
+        Text432.BorderStyle = BorderStyle.FixedSingle
+        Text433.BorderStyle = BorderStyle.FixedSingle
+        Text434.BorderStyle = BorderStyle.FixedSingle
+        Text435.BorderStyle = BorderStyle.FixedSingle
+        Text436.BorderStyle = BorderStyle.FixedSingle
+        Text437.BorderStyle = BorderStyle.FixedSingle
+        Text438.BorderStyle = BorderStyle.FixedSingle
+        Text439.BorderStyle = BorderStyle.FixedSingle
+        Text440.BorderStyle = BorderStyle.FixedSingle
+        Text441.BorderStyle = BorderStyle.FixedSingle
+        Text442.BorderStyle = BorderStyle.FixedSingle
+        Text443.BorderStyle = BorderStyle.FixedSingle
+        Text444.BorderStyle = BorderStyle.FixedSingle
+        Text445.BorderStyle = BorderStyle.FixedSingle
+        Text446.BorderStyle = BorderStyle.FixedSingle
+        Text447.BorderStyle = BorderStyle.FixedSingle
+        Text448.BorderStyle = BorderStyle.FixedSingle
+        Text449.BorderStyle = BorderStyle.FixedSingle
+        Text450.BorderStyle = BorderStyle.FixedSingle
+        Text451.BorderStyle = BorderStyle.FixedSingle
+        Text452.BorderStyle = BorderStyle.FixedSingle
+        Text453.BorderStyle = BorderStyle.FixedSingle
+        Text454.BorderStyle = BorderStyle.FixedSingle
+        Text455.BorderStyle = BorderStyle.FixedSingle
+        Text456.BorderStyle = BorderStyle.FixedSingle
+        Text457.BorderStyle = BorderStyle.FixedSingle
+        Text458.BorderStyle = BorderStyle.FixedSingle
+        Text459.BorderStyle = BorderStyle.FixedSingle
+        Text460.BorderStyle = BorderStyle.FixedSingle
+        Text461.BorderStyle = BorderStyle.FixedSingle
+        Text462.BorderStyle = BorderStyle.FixedSingle
+        Text463.BorderStyle = BorderStyle.FixedSingle
+        Text464.BorderStyle = BorderStyle.FixedSingle
+        Text465.BorderStyle = BorderStyle.FixedSingle
+        Text466.BorderStyle = BorderStyle.FixedSingle
+        Text467.BorderStyle = BorderStyle.FixedSingle
+        Text468.BorderStyle = BorderStyle.FixedSingle
+        Text469.BorderStyle = BorderStyle.FixedSingle
+        Text470.BorderStyle = BorderStyle.FixedSingle
+        Text471.BorderStyle = BorderStyle.FixedSingle
+        Text472.BorderStyle = BorderStyle.FixedSingle
+        Text473.BorderStyle = BorderStyle.FixedSingle
+        Text474.BorderStyle = BorderStyle.FixedSingle
+        Text475.BorderStyle = BorderStyle.FixedSingle
+        Text476.BorderStyle = BorderStyle.FixedSingle
+        Text477.BorderStyle = BorderStyle.FixedSingle
+        Text478.BorderStyle = BorderStyle.FixedSingle
+        Text479.BorderStyle = BorderStyle.FixedSingle
+        Text480.BorderStyle = BorderStyle.FixedSingle
+        Text481.BorderStyle = BorderStyle.FixedSingle
+        Text482.BorderStyle = BorderStyle.FixedSingle
+        Text483.BorderStyle = BorderStyle.FixedSingle
+        Text484.BorderStyle = BorderStyle.FixedSingle
+        Text485.BorderStyle = BorderStyle.FixedSingle
+        Text486.BorderStyle = BorderStyle.FixedSingle
+        Text487.BorderStyle = BorderStyle.FixedSingle
+        Text488.BorderStyle = BorderStyle.FixedSingle
+        Text489.BorderStyle = BorderStyle.FixedSingle
+        Text490.BorderStyle = BorderStyle.FixedSingle
+        Text491.BorderStyle = BorderStyle.FixedSingle
+        Text492.BorderStyle = BorderStyle.FixedSingle
+        Text493.BorderStyle = BorderStyle.FixedSingle
+        Text494.BorderStyle = BorderStyle.FixedSingle
+        Text495.BorderStyle = BorderStyle.FixedSingle
+        Text496.BorderStyle = BorderStyle.FixedSingle
+        Text497.BorderStyle = BorderStyle.FixedSingle
+        Text498.BorderStyle = BorderStyle.FixedSingle
+        Text499.BorderStyle = BorderStyle.FixedSingle
+        ' The three-digit indices Text4100 to Text4110 close this group.
+        Text4100.BorderStyle = BorderStyle.FixedSingle
+        Text4101.BorderStyle = BorderStyle.FixedSingle
+        Text4102.BorderStyle = BorderStyle.FixedSingle
+        Text4103.BorderStyle = BorderStyle.FixedSingle
+        Text4104.BorderStyle = BorderStyle.FixedSingle
+        Text4105.BorderStyle = BorderStyle.FixedSingle
+        Text4106.BorderStyle = BorderStyle.FixedSingle
+        Text4107.BorderStyle = BorderStyle.FixedSingle
+        Text4108.BorderStyle = BorderStyle.FixedSingle
+        Text4109.BorderStyle = BorderStyle.FixedSingle
+        Text4110.BorderStyle = BorderStyle.FixedSingle
+        'FORME5
+        Text20.BorderStyle = BorderStyle.FixedSingle
+        ' FORME5 uses prefix 2 with indices 0 to 50, which is 51 boxes.
+        Text21.BorderStyle = BorderStyle.FixedSingle
+        Text22.BorderStyle = BorderStyle.FixedSingle
+        Text23.BorderStyle = BorderStyle.FixedSingle
+        Text24.BorderStyle = BorderStyle.FixedSingle
+        Text25.BorderStyle = BorderStyle.FixedSingle
+        Text26.BorderStyle = BorderStyle.FixedSingle
+        Text27.BorderStyle = BorderStyle.FixedSingle
+        Text28.BorderStyle = BorderStyle.FixedSingle
+        Text29.BorderStyle = BorderStyle.FixedSingle
+        Text210.BorderStyle = BorderStyle.FixedSingle
+        Text211.BorderStyle = BorderStyle.FixedSingle
+        Text212.BorderStyle = BorderStyle.FixedSingle
+        Text213.BorderStyle = BorderStyle.FixedSingle
+        Text214.BorderStyle = BorderStyle.FixedSingle
+        Text215.BorderStyle = BorderStyle.FixedSingle
+        Text216.BorderStyle = BorderStyle.FixedSingle
+        Text217.BorderStyle = BorderStyle.FixedSingle
+        Text218.BorderStyle = BorderStyle.FixedSingle
+        Text219.BorderStyle = BorderStyle.FixedSingle
+        Text220.BorderStyle = BorderStyle.FixedSingle
+        Text221.BorderStyle = BorderStyle.FixedSingle
+        Text222.BorderStyle = BorderStyle.FixedSingle
+        Text223.BorderStyle = BorderStyle.FixedSingle
+        Text224.BorderStyle = BorderStyle.FixedSingle
+        Text225.BorderStyle = BorderStyle.FixedSingle
+        Text226.BorderStyle = BorderStyle.FixedSingle
+        Text227.BorderStyle = BorderStyle.FixedSingle
+        Text228.BorderStyle = BorderStyle.FixedSingle
+        Text229.BorderStyle = BorderStyle.FixedSingle
+        Text230.BorderStyle = BorderStyle.FixedSingle
+        Text231.BorderStyle = BorderStyle.FixedSingle
+        Text232.BorderStyle = BorderStyle.FixedSingle
+        Text233.BorderStyle = BorderStyle.FixedSingle
+        Text234.BorderStyle = BorderStyle.FixedSingle
+        Text235.BorderStyle = BorderStyle.FixedSingle
+        Text236.BorderStyle = BorderStyle.FixedSingle
+        Text237.BorderStyle = BorderStyle.FixedSingle
+        Text238.BorderStyle = BorderStyle.FixedSingle
+        Text239.BorderStyle = BorderStyle.FixedSingle
+        Text240.BorderStyle = BorderStyle.FixedSingle
+        Text241.BorderStyle = BorderStyle.FixedSingle
+        Text242.BorderStyle = BorderStyle.FixedSingle
+        Text243.BorderStyle = BorderStyle.FixedSingle
+        Text244.BorderStyle = BorderStyle.FixedSingle
+        Text245.BorderStyle = BorderStyle.FixedSingle
+        Text246.BorderStyle = BorderStyle.FixedSingle
+        Text247.BorderStyle = BorderStyle.FixedSingle
+        Text248.BorderStyle = BorderStyle.FixedSingle
+        Text249.BorderStyle = BorderStyle.FixedSingle
+        ' Text250 is the last box of this group. A box added to this section on the form keeps its
+        ' default border unless a line for it is added here.
+        Text250.BorderStyle = BorderStyle.FixedSingle
+        'FORME6
+        Text30.BorderStyle = BorderStyle.FixedSingle
+        ' FORME6 uses prefix 3 with indices 0 to 40, which is 41 boxes.
+        Text31.BorderStyle = BorderStyle.FixedSingle
+        Text32.BorderStyle = BorderStyle.FixedSingle
+        Text33.BorderStyle = BorderStyle.FixedSingle
+        Text34.BorderStyle = BorderStyle.FixedSingle
+        Text35.BorderStyle = BorderStyle.FixedSingle
+        Text36.BorderStyle = BorderStyle.FixedSingle
+        Text37.BorderStyle = BorderStyle.FixedSingle
+        Text38.BorderStyle = BorderStyle.FixedSingle
+        Text39.BorderStyle = BorderStyle.FixedSingle
+        Text310.BorderStyle = BorderStyle.FixedSingle
+        Text311.BorderStyle = BorderStyle.FixedSingle
+        Text312.BorderStyle = BorderStyle.FixedSingle
+        Text313.BorderStyle = BorderStyle.FixedSingle
+        Text314.BorderStyle = BorderStyle.FixedSingle
+        Text315.BorderStyle = BorderStyle.FixedSingle
+        Text316.BorderStyle = BorderStyle.FixedSingle
+        Text317.BorderStyle = BorderStyle.FixedSingle
+        Text318.BorderStyle = BorderStyle.FixedSingle
+        Text319.BorderStyle = BorderStyle.FixedSingle
+        Text320.BorderStyle = BorderStyle.FixedSingle
+        Text321.BorderStyle = BorderStyle.FixedSingle
+        Text322.BorderStyle = BorderStyle.FixedSingle
+        Text323.BorderStyle = BorderStyle.FixedSingle
+        Text324.BorderStyle = BorderStyle.FixedSingle
+        Text325.BorderStyle = BorderStyle.FixedSingle
+        Text326.BorderStyle = BorderStyle.FixedSingle
+        Text327.BorderStyle = BorderStyle.FixedSingle
+        Text328.BorderStyle = BorderStyle.FixedSingle
+        Text329.BorderStyle = BorderStyle.FixedSingle
+        Text330.BorderStyle = BorderStyle.FixedSingle
+        Text331.BorderStyle = BorderStyle.FixedSingle
+        Text332.BorderStyle = BorderStyle.FixedSingle
+        Text333.BorderStyle = BorderStyle.FixedSingle
+        Text334.BorderStyle = BorderStyle.FixedSingle
+        Text335.BorderStyle = BorderStyle.FixedSingle
+        Text336.BorderStyle = BorderStyle.FixedSingle
+        Text337.BorderStyle = BorderStyle.FixedSingle
+        Text338.BorderStyle = BorderStyle.FixedSingle
+        Text339.BorderStyle = BorderStyle.FixedSingle
+        Text340.BorderStyle = BorderStyle.FixedSingle
+        'FORME7
+        Text50.BorderStyle = BorderStyle.FixedSingle
+        ' FORME7 uses prefix 5 with indices 0 to 20, which is 21 boxes.
+        Text51.BorderStyle = BorderStyle.FixedSingle
+        Text52.BorderStyle = BorderStyle.FixedSingle
+        Text53.BorderStyle = BorderStyle.FixedSingle
+        Text54.BorderStyle = BorderStyle.FixedSingle
+        Text55.BorderStyle = BorderStyle.FixedSingle
+        Text56.BorderStyle = BorderStyle.FixedSingle
+        Text57.BorderStyle = BorderStyle.FixedSingle
+        Text58.BorderStyle = BorderStyle.FixedSingle
+        Text59.BorderStyle = BorderStyle.FixedSingle
+        Text510.BorderStyle = BorderStyle.FixedSingle
+        Text511.BorderStyle = BorderStyle.FixedSingle
+        Text512.BorderStyle = BorderStyle.FixedSingle
+        Text513.BorderStyle = BorderStyle.FixedSingle
+        Text514.BorderStyle = BorderStyle.FixedSingle
+        Text515.BorderStyle = BorderStyle.FixedSingle
+        Text516.BorderStyle = BorderStyle.FixedSingle
+        Text517.BorderStyle = BorderStyle.FixedSingle
+        Text518.BorderStyle = BorderStyle.FixedSingle
+        Text519.BorderStyle = BorderStyle.FixedSingle
+        Text520.BorderStyle = BorderStyle.FixedSingle
+        'FORME8
+        Text60.BorderStyle = BorderStyle.FixedSingle
+        ' FORME8 uses prefix 6 with indices 0 to 25, which is 26 boxes. Unlike the other Text
+        ' groups, its last index is not a multiple of ten.
+        Text61.BorderStyle = BorderStyle.FixedSingle
+        Text62.BorderStyle = BorderStyle.FixedSingle
+        Text63.BorderStyle = BorderStyle.FixedSingle
+        Text64.BorderStyle = BorderStyle.FixedSingle
+        Text65.BorderStyle = BorderStyle.FixedSingle
+        Text66.BorderStyle = BorderStyle.FixedSingle
+        Text67.BorderStyle = BorderStyle.FixedSingle
+        Text68.BorderStyle = BorderStyle.FixedSingle
+        Text69.BorderStyle = BorderStyle.FixedSingle
+        Text610.BorderStyle = BorderStyle.FixedSingle
+        Text611.BorderStyle = BorderStyle.FixedSingle
+        Text612.BorderStyle = BorderStyle.FixedSingle
+        Text613.BorderStyle = BorderStyle.FixedSingle
+        Text614.BorderStyle = BorderStyle.FixedSingle
+        Text615.BorderStyle = BorderStyle.FixedSingle
+        Text616.BorderStyle = BorderStyle.FixedSingle
+        Text617.BorderStyle = BorderStyle.FixedSingle
+        Text618.BorderStyle = BorderStyle.FixedSingle
+        Text619.BorderStyle = BorderStyle.FixedSingle
+        Text620.BorderStyle = BorderStyle.FixedSingle
+        Text621.BorderStyle = BorderStyle.FixedSingle
+        Text622.BorderStyle = BorderStyle.FixedSingle
+        Text623.BorderStyle = BorderStyle.FixedSingle
+        Text624.BorderStyle = BorderStyle.FixedSingle
+        Text625.BorderStyle = BorderStyle.FixedSingle
+        'FORME9
+        Text70.BorderStyle = BorderStyle.FixedSingle
+        ' FORME9 uses prefix 7 with indices 0 to 30, which is 31 boxes.
+        Text71.BorderStyle = BorderStyle.FixedSingle
+        Text72.BorderStyle = BorderStyle.FixedSingle
+        Text73.BorderStyle = BorderStyle.FixedSingle
+        Text74.BorderStyle = BorderStyle.FixedSingle
+        Text75.BorderStyle = BorderStyle.FixedSingle
+        Text76.BorderStyle = BorderStyle.FixedSingle
+        Text77.BorderStyle = BorderStyle.FixedSingle
+        Text78.BorderStyle = BorderStyle.FixedSingle
+        Text79.BorderStyle = BorderStyle.FixedSingle
+        Text710.BorderStyle = BorderStyle.FixedSingle
+        Text711.BorderStyle = BorderStyle.FixedSingle
+        Text712.BorderStyle = BorderStyle.FixedSingle
+        Text713.BorderStyle = BorderStyle.FixedSingle
+        Text714.BorderStyle = BorderStyle.FixedSingle
+        Text715.BorderStyle = BorderStyle.FixedSingle
+        Text716.BorderStyle = BorderStyle.FixedSingle
+        Text717.BorderStyle = BorderStyle.FixedSingle
+        Text718.BorderStyle = BorderStyle.FixedSingle
+        Text719.BorderStyle = BorderStyle.FixedSingle
+        Text720.BorderStyle = BorderStyle.FixedSingle
+        Text721.BorderStyle = BorderStyle.FixedSingle
+        Text722.BorderStyle = BorderStyle.FixedSingle
+        Text723.BorderStyle = BorderStyle.FixedSingle
+        Text724.BorderStyle = BorderStyle.FixedSingle
+        Text725.BorderStyle = BorderStyle.FixedSingle
+        Text726.BorderStyle = BorderStyle.FixedSingle
+        Text727.BorderStyle = BorderStyle.FixedSingle
+        Text728.BorderStyle = BorderStyle.FixedSingle
+        Text729.BorderStyle = BorderStyle.FixedSingle
+        Text730.BorderStyle = BorderStyle.FixedSingle
+        'FORME10
+        Text80.BorderStyle = BorderStyle.FixedSingle
+        ' FORME10 uses prefix 8 with indices 0 to 110, which is 111 boxes, tied with the prefix 1
+        ' and prefix 4 groups as the largest.
+        Text81.BorderStyle = BorderStyle.FixedSingle
+        Text82.BorderStyle = BorderStyle.FixedSingle
+        Text83.BorderStyle = BorderStyle.FixedSingle
+        Text84.BorderStyle = BorderStyle.FixedSingle
+        Text85.BorderStyle = BorderStyle.FixedSingle
+        Text86.BorderStyle = BorderStyle.FixedSingle
+        Text87.BorderStyle = BorderStyle.FixedSingle
+        Text88.BorderStyle = BorderStyle.FixedSingle
+        Text89.BorderStyle = BorderStyle.FixedSingle
+        ' Text810 is index 10 of the prefix 8 group, following Text89.
+        Text810.BorderStyle = BorderStyle.FixedSingle
+        Text811.BorderStyle = BorderStyle.FixedSingle
+        Text812.BorderStyle = BorderStyle.FixedSingle
+        Text813.BorderStyle = BorderStyle.FixedSingle
+        Text814.BorderStyle = BorderStyle.FixedSingle
+        Text815.BorderStyle = BorderStyle.FixedSingle
+        Text816.BorderStyle = BorderStyle.FixedSingle
+        Text817.BorderStyle = BorderStyle.FixedSingle
+        Text818.BorderStyle = BorderStyle.FixedSingle
+        Text819.BorderStyle = BorderStyle.FixedSingle
+        Text820.BorderStyle = BorderStyle.FixedSingle
+        Text821.BorderStyle = BorderStyle.FixedSingle
+        Text822.BorderStyle = BorderStyle.FixedSingle
+        Text823.BorderStyle = BorderStyle.FixedSingle
+        Text824.BorderStyle = BorderStyle.FixedSingle
+        Text825.BorderStyle = BorderStyle.FixedSingle
+        Text826.BorderStyle = BorderStyle.FixedSingle
+        Text827.BorderStyle = BorderStyle.FixedSingle
+        Text828.BorderStyle = BorderStyle.FixedSingle
+        Text829.BorderStyle = BorderStyle.FixedSingle
+        Text830.BorderStyle = BorderStyle.FixedSingle
+        Text831.BorderStyle = BorderStyle.FixedSingle
+        Text832.BorderStyle = BorderStyle.FixedSingle
+        Text833.BorderStyle = BorderStyle.FixedSingle
+        Text834.BorderStyle = BorderStyle.FixedSingle
+        Text835.BorderStyle = BorderStyle.FixedSingle
+        Text836.BorderStyle = BorderStyle.FixedSingle
+        Text837.BorderStyle = BorderStyle.FixedSingle
+        Text838.BorderStyle = BorderStyle.FixedSingle
+        Text839.BorderStyle = BorderStyle.FixedSingle
+        Text840.BorderStyle = BorderStyle.FixedSingle
+        Text841.BorderStyle = BorderStyle.FixedSingle
+        Text842.BorderStyle = BorderStyle.FixedSingle
+        Text843.BorderStyle = BorderStyle.FixedSingle
+        Text844.BorderStyle = BorderStyle.FixedSingle
+        Text845.BorderStyle = BorderStyle.FixedSingle
+        Text846.BorderStyle = BorderStyle.FixedSingle
+        Text847.BorderStyle = BorderStyle.FixedSingle
+        Text848.BorderStyle = BorderStyle.FixedSingle
+        Text849.BorderStyle = BorderStyle.FixedSingle
+        Text850.BorderStyle = BorderStyle.FixedSingle
+        Text851.BorderStyle = BorderStyle.FixedSingle
+        Text852.BorderStyle = BorderStyle.FixedSingle
+        Text853.BorderStyle = BorderStyle.FixedSingle
+        Text854.BorderStyle = BorderStyle.FixedSingle
+        Text855.BorderStyle = BorderStyle.FixedSingle
+        Text856.BorderStyle = BorderStyle.FixedSingle
+        Text857.BorderStyle = BorderStyle.FixedSingle
+        Text858.BorderStyle = BorderStyle.FixedSingle
+        Text859.BorderStyle = BorderStyle.FixedSingle
+        Text860.BorderStyle = BorderStyle.FixedSingle
+        Text861.BorderStyle = BorderStyle.FixedSingle
+        Text862.BorderStyle = BorderStyle.FixedSingle
+        Text863.BorderStyle = BorderStyle.FixedSingle
+        Text864.BorderStyle = BorderStyle.FixedSingle
+        Text865.BorderStyle = BorderStyle.FixedSingle
+        Text866.BorderStyle = BorderStyle.FixedSingle
+        Text867.BorderStyle = BorderStyle.FixedSingle
+        Text868.BorderStyle = BorderStyle.FixedSingle
+        Text869.BorderStyle = BorderStyle.FixedSingle
+        Text870.BorderStyle = BorderStyle.FixedSingle
+        Text871.BorderStyle = BorderStyle.FixedSingle
+        Text872.BorderStyle = BorderStyle.FixedSingle
+        Text873.BorderStyle = BorderStyle.FixedSingle
+        Text874.BorderStyle = BorderStyle.FixedSingle
+        Text875.BorderStyle = BorderStyle.FixedSingle
+        Text876.BorderStyle = BorderStyle.FixedSingle
+        Text877.BorderStyle = BorderStyle.FixedSingle
+        Text878.BorderStyle = BorderStyle.FixedSingle
+        Text879.BorderStyle = BorderStyle.FixedSingle
+        Text880.BorderStyle = BorderStyle.FixedSingle
+        Text881.BorderStyle = BorderStyle.FixedSingle
+        Text882.BorderStyle = BorderStyle.FixedSingle
+        Text883.BorderStyle = BorderStyle.FixedSingle
+        Text884.BorderStyle = BorderStyle.FixedSingle
+        Text885.BorderStyle = BorderStyle.FixedSingle
+        Text886.BorderStyle = BorderStyle.FixedSingle
+        Text887.BorderStyle = BorderStyle.FixedSingle
+        Text888.BorderStyle = BorderStyle.FixedSingle
+        Text889.BorderStyle = BorderStyle.FixedSingle
+        Text890.BorderStyle = BorderStyle.FixedSingle
+        Text891.BorderStyle = BorderStyle.FixedSingle
+        Text892.BorderStyle = BorderStyle.FixedSingle
+        Text893.BorderStyle = BorderStyle.FixedSingle
+        Text894.BorderStyle = BorderStyle.FixedSingle
+        Text895.BorderStyle = BorderStyle.FixedSingle
+        Text896.BorderStyle = BorderStyle.FixedSingle
+        Text897.BorderStyle = BorderStyle.FixedSingle
+        Text898.BorderStyle = BorderStyle.FixedSingle
+        Text899.BorderStyle = BorderStyle.FixedSingle
+        ' Text8100 starts the three-digit indices of this group, which run up to 110.
+        Text8100.BorderStyle = BorderStyle.FixedSingle
+        Text8101.BorderStyle = BorderStyle.FixedSingle
+        Text8102.BorderStyle = BorderStyle.FixedSingle
+        Text8103.BorderStyle = BorderStyle.FixedSingle
+        Text8104.BorderStyle = BorderStyle.FixedSingle
+        Text8105.BorderStyle = BorderStyle.FixedSingle
+        Text8106.BorderStyle = BorderStyle.FixedSingle
+        Text8107.BorderStyle = BorderStyle.FixedSingle
+        Text8108.BorderStyle = BorderStyle.FixedSingle
+        Text8109.BorderStyle = BorderStyle.FixedSingle
+        ' Text8110 is the last assignment. Across all sections, 509 boxes get the border: 6 + 111
+        ' + 111 + 51 + 41 + 21 + 26 + 31 + 111.
+        Text8110.BorderStyle = BorderStyle.FixedSingle
+    End Sub
+End Class

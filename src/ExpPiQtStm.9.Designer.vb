@@ -1,0 +1,56 @@
+Partial Class ExpPiQtStm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text8106 As System.Windows.Forms.TextBox
+    Friend WithEvents Text625 As System.Windows.Forms.TextBox
+    Friend WithEvents Text624 As System.Windows.Forms.TextBox
+    Friend WithEvents Text623 As System.Windows.Forms.TextBox
+    Friend WithEvents Text622 As System.Windows.Forms.TextBox
+    Friend WithEvents Text621 As System.Windows.Forms.TextBox
+    Friend WithEvents Text8105 As System.Windows.Forms.TextBox
+    Friend WithEvents Text340 As System.Windows.Forms.TextBox
+    Friend WithEvents Text339 As System.Windows.Forms.TextBox
+    Friend WithEvents Text338 As System.Windows.Forms.TextBox
+    Friend WithEvents Text337 As System.Windows.Forms.TextBox
+    Friend WithEvents Text336 As System.Windows.Forms.TextBox
+    Friend WithEvents Text335 As System.Windows.Forms.TextBox
+    Friend WithEvents Text334 As System.Windows.Forms.TextBox
+    Friend WithEvents Text333 As System.Windows.Forms.TextBox
+    Friend WithEvents Text332 As System.Windows.Forms.TextBox
+    Friend WithEvents Text331 As System.Windows.Forms.TextBox
+    Friend WithEvents Text330 As System.Windows.Forms.TextBox
+    Friend WithEvents Text329 As System.Windows.Forms.TextBox
+    Friend WithEvents Text328 As System.Windows.Forms.TextBox
+    Friend WithEvents Text327 As System.Windows.Forms.TextBox
+    Friend WithEvents Text326 As System.Windows.Forms.TextBox
+    Friend WithEvents Text325 As System.Windows.Forms.TextBox
+    Friend WithEvents Text324 As System.Windows.Forms.TextBox
+    Friend WithEvents Text323 As System.Windows.Forms.TextBox
+    Friend WithEvents Text322 As System.Windows.Forms.TextBox
+    Friend WithEvents Text321 As System.Windows.Forms.TextBox
+    Friend WithEvents Text320 As System.Windows.Forms.TextBox
+    Friend WithEvents Text319 As System.Windows.Forms.TextBox
+    Friend WithEvents Text318 As System.Windows.Forms.TextBox
+    Friend WithEvents Text317 As System.Windows.Forms.TextBox
+    Friend WithEvents Text316 As System.Windows.Forms.TextBox
+    Friend WithEvents Text315 As System.Windows.Forms.TextBox
+    Friend WithEvents Text314 As System.Windows.Forms.TextBox
+    Friend WithEvents Text313 As System.Windows.Forms.TextBox
+    Friend WithEvents Text312 As System.Windows.Forms.TextBox
+    Friend WithEvents Text311 As System.Windows.Forms.TextBox
+    Friend WithEvents Text310 As System.Windows.Forms.TextBox
+    Friend WithEvents Text39 As System.Windows.Forms.TextBox
+    Friend WithEvents Text38 As System.Windows.Forms.TextBox
+    Friend WithEvents Text37 As System.Windows.Forms.TextBox
+    Friend WithEvents Text36 As System.Windows.Forms.TextBox
+    Friend WithEvents Text35 As System.Windows.Forms.TextBox
+    Friend WithEvents Text34 As System.Windows.Forms.TextBox
+    Friend WithEvents Text33 As System.Windows.Forms.TextBox
+    Friend WithEvents Text32 As System.Windows.Forms.TextBox
+    Friend WithEvents Text31 As System.Windows.Forms.TextBox
+    Friend WithEvents Text30 As System.Windows.Forms.TextBox
+    Friend WithEvents Text250 As System.Windows.Forms.TextBox
+    Friend WithEvents Text249 As System.Windows.Forms.TextBox
+    Friend WithEvents Text248 As System.Windows.Forms.TextBox
+    Friend WithEvents Text247 As System.Windows.Forms.TextBox
+End Class

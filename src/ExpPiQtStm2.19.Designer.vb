@@ -1,0 +1,57 @@
+Partial Class ExpPiQtStm2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CmdReturn3 As System.Windows.Forms.Button
+    Friend WithEvents CmdReturn2 As System.Windows.Forms.Button
+    Friend WithEvents CmdReturn1 As System.Windows.Forms.Button
+    Friend WithEvents Cmd10 As System.Windows.Forms.Button
+    Friend WithEvents Cmd00 As System.Windows.Forms.Button
+    Friend WithEvents PicItem As System.Windows.Forms.PictureBox
+    Friend WithEvents TxtNbr0 As System.Windows.Forms.TextBox
+    Friend WithEvents CmdPiOdr As System.Windows.Forms.Button
+    Friend WithEvents TextF2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextQtNo As System.Windows.Forms.TextBox
+    Friend WithEvents TextPcnt As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCstm As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCnty As System.Windows.Forms.TextBox
+    Friend WithEvents CmdSave As System.Windows.Forms.Button
+    Friend WithEvents CmdReturn0 As System.Windows.Forms.Button
+    Friend WithEvents CmdJalrinex As System.Windows.Forms.Button
+    Friend WithEvents CmdPrtA As System.Windows.Forms.Button
+    Friend WithEvents CmdPrt As System.Windows.Forms.Button
+    Friend WithEvents CmdPict As System.Windows.Forms.Button
+    Friend WithEvents CmdOdQtSt0 As System.Windows.Forms.Button
+    Friend WithEvents CmdItmCsRec As System.Windows.Forms.Button
+    Friend WithEvents CmdHiLowRtn As System.Windows.Forms.Button
+    Friend WithEvents CmdEnd As System.Windows.Forms.Button
+    Friend WithEvents ChkToDes As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkToDbs As System.Windows.Forms.CheckBox
+    Friend WithEvents Text85 As System.Windows.Forms.TextBox
+    Friend WithEvents Text84 As System.Windows.Forms.TextBox
+    Friend WithEvents Text83 As System.Windows.Forms.TextBox
+    Friend WithEvents Text82 As System.Windows.Forms.TextBox
+    Friend WithEvents Text81 As System.Windows.Forms.TextBox
+    Friend WithEvents Text80 As System.Windows.Forms.TextBox
+    Friend WithEvents Text720 As System.Windows.Forms.TextBox
+    Friend WithEvents Text719 As System.Windows.Forms.TextBox
+    Friend WithEvents Text718 As System.Windows.Forms.TextBox
+    Friend WithEvents Text717 As System.Windows.Forms.TextBox
+    Friend WithEvents Text716 As System.Windows.Forms.TextBox
+    Friend WithEvents Text715 As System.Windows.Forms.TextBox
+    Friend WithEvents Text714 As System.Windows.Forms.TextBox
+    Friend WithEvents Text713 As System.Windows.Forms.TextBox
+    Friend WithEvents Text712 As System.Windows.Forms.TextBox
+    Friend WithEvents Text711 As System.Windows.Forms.TextBox
+    Friend WithEvents Text710 As System.Windows.Forms.TextBox
+    Friend WithEvents Text79 As System.Windows.Forms.TextBox
+    Friend WithEvents Text78 As System.Windows.Forms.TextBox
+    Friend WithEvents Text77 As System.Windows.Forms.TextBox
+    Friend WithEvents Text76 As System.Windows.Forms.TextBox
+    Friend WithEvents Text75 As System.Windows.Forms.TextBox
+    Friend WithEvents Text74 As System.Windows.Forms.TextBox
+    Friend WithEvents Text73 As System.Windows.Forms.TextBox
+    Friend WithEvents Text72 As System.Windows.Forms.TextBox
+    Friend WithEvents Text71 As System.Windows.Forms.TextBox
+    Friend WithEvents Text70 As System.Windows.Forms.TextBox
+    Friend WithEvents Text610 As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class ExpPiQtStmNew
+    Inherits System.Windows.Forms.Form
+
+End Class

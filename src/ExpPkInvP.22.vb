@@ -1,0 +1,123 @@
+Imports ADODB
+Partial Public Class ExpPkInvP
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Text8101_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8101.Click
+        T1 = 101
+    End Sub
+
+    Private Sub Text8102_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8102.Click
+        T1 = 102
+    End Sub
+
+    Private Sub Text8103_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8103.Click
+        T1 = 103
+    End Sub
+
+    Private Sub Text8104_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8104.Click
+        T1 = 104
+    End Sub
+
+    Private Sub Text8105_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8105.Click
+        T1 = 105
+    End Sub
+
+    Private Sub Text8106_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8106.Click
+        T1 = 106
+    End Sub
+
+    Private Sub Text8107_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8107.Click
+        T1 = 107
+    End Sub
+
+    Private Sub Text8108_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8108.Click
+        T1 = 108
+    End Sub
+
+    Private Sub Text8109_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8109.Click
+        T1 = 109
+    End Sub
+
+    Private Sub Text8110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8110.Click
+        T1 = 110
+    End Sub
+
+
+    Public Sub OpenRs29()
+        '客戶主檔
+        Call ExpTableStru.AdoCstmList()
+        ' The trailing semicolon ends the Data Source value, so the password key added on the next
+        ' line is read as a separate connection setting.
+        Mdb29 = OCstmDir & "CSTMLIST" & ".MDB;"
+        Conn29 = New ADODB.Connection
+        Rs29 = New ADODB.Recordset
+        Conn29.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb29 & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Rs29.CursorLocation = ADODB.CursorLocationEnum.adUseServer
+        ' The Index property only takes effect with a server-side cursor and a table opened
+        ' directly, which is why the cursor location is set first and Open uses 512.
+        Rs29.Index = "SNME"
+
+        SqlString29 = "CSTMLIST"
+        ' 1 opens a keyset cursor, 3 uses optimistic locking and 512 opens the CSTMLIST table
+        ' directly rather than running a query.
+        Rs29.Open(SqlString29, Conn29, 1, 3, 512)
+        ' This flag is set only after Open returns, so a failed connection or open leaves it
+        ' unchanged.
+        RsOp29 = "Y"
+    End Sub
+    Public Sub Text8Length()
+        '抬頭(借用MDB欄位)
+        Text80.MaxLength = 30
+        Text81.MaxLength = 30
+        Text82.MaxLength = 30
+        Text83.MaxLength = 30
+        Text84.MaxLength = 30
+        Text85.MaxLength = 30
+        Text86.MaxLength = 30
+        Text87.MaxLength = 30
+        Text88.MaxLength = 30
+        Text89.MaxLength = 30
+        Text810.MaxLength = 20
+        Text811.MaxLength = 20
+        Text812.MaxLength = 20
+        Text813.MaxLength = 20
+        Text814.MaxLength = 20
+        Text815.MaxLength = 20
+        Text816.MaxLength = 20
+        Text817.MaxLength = 20
+        Text818.MaxLength = 20
+        Text819.MaxLength = 20
+        Text820.MaxLength = 80
+        Text821.MaxLength = 80
+        Text822.MaxLength = 30
+
+        ' The formats listed here get field-by-field limits, and every other format gets the wider
+        ' 80 or 60 limits.
+        If PRTFORM = "PKPRNT" Or PRTFORM = "PKMAIL" Or PRTFORM = "PKEXCEL" Or PRTFORM = "NCMINV" Or PRTFORM = "INPRNT" Or PRTFORM = "INMAIL" Or PRTFORM = "INEXCEL" Or PRTFORM = "WTPRNT" Or PRTFORM = "WTEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "RTMEXICO" Or PRTFORM = "MEXICOPK" Then
+            Text823.MaxLength = 14
+            Text824.MaxLength = 50
+            Text825.MaxLength = 30
+            Text826.MaxLength = 50
+            Text827.MaxLength = 60
+            Text828.MaxLength = 60
+            Text829.MaxLength = 60
+            Text830.MaxLength = 55
+            Text831.MaxLength = 51
+            Text832.MaxLength = 51
+            Text8101.MaxLength = 60
+        Else
+            ' Text832 is not set in this branch, so it keeps whatever limit it had before.
+            Text823.MaxLength = 80
+            Text824.MaxLength = 80
+            Text825.MaxLength = 80
+            Text826.MaxLength = 80
+            Text827.MaxLength = 80
+            Text828.MaxLength = 80
+            Text829.MaxLength = 60
+            Text830.MaxLength = 60
+            Text831.MaxLength = 60
+            Text8101.MaxLength = 60
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class ExpPkInvPSpecial
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text847 As System.Windows.Forms.TextBox
+    Friend WithEvents Text846 As System.Windows.Forms.TextBox
+    Friend WithEvents Text845 As System.Windows.Forms.TextBox
+    Friend WithEvents Text844 As System.Windows.Forms.TextBox
+    Friend WithEvents Text843 As System.Windows.Forms.TextBox
+    Friend WithEvents Text842 As System.Windows.Forms.TextBox
+    Friend WithEvents Text841 As System.Windows.Forms.TextBox
+    Friend WithEvents Text840 As System.Windows.Forms.TextBox
+    Friend WithEvents Text839 As System.Windows.Forms.TextBox
+    Friend WithEvents Text838 As System.Windows.Forms.TextBox
+    Friend WithEvents Text837 As System.Windows.Forms.TextBox
+    Friend WithEvents Text833 As System.Windows.Forms.TextBox
+    Friend WithEvents Text836 As System.Windows.Forms.TextBox
+    Friend WithEvents Text835 As System.Windows.Forms.TextBox
+    Friend WithEvents Text834 As System.Windows.Forms.TextBox
+    Friend WithEvents Text832 As System.Windows.Forms.TextBox
+    Friend WithEvents Text831 As System.Windows.Forms.TextBox
+    Friend WithEvents Text830 As System.Windows.Forms.TextBox
+    Friend WithEvents Text829 As System.Windows.Forms.TextBox
+    Friend WithEvents Text828 As System.Windows.Forms.TextBox
+    Friend WithEvents Text827 As System.Windows.Forms.TextBox
+    Friend WithEvents Text826 As System.Windows.Forms.TextBox
+    Friend WithEvents Text825 As System.Windows.Forms.TextBox
+    Friend WithEvents Text824 As System.Windows.Forms.TextBox
+    Friend WithEvents Text823 As System.Windows.Forms.TextBox
+    Friend WithEvents Text822 As System.Windows.Forms.TextBox
+    Friend WithEvents CmdSameNo1 As System.Windows.Forms.Button
+    Friend WithEvents CmdSameNo0 As System.Windows.Forms.Button
+    Friend WithEvents FramDes As System.Windows.Forms.GroupBox
+    Friend WithEvents Cmd23 As System.Windows.Forms.Button
+    Friend WithEvents Cmd22 As System.Windows.Forms.Button
+    Friend WithEvents Cmd21 As System.Windows.Forms.Button
+    Friend WithEvents Cmd20 As System.Windows.Forms.Button
+    Friend WithEvents CmdToWord As System.Windows.Forms.Button
+    Friend WithEvents FramPiCsRec As System.Windows.Forms.GroupBox
+    Friend WithEvents FramVer As System.Windows.Forms.GroupBox
+    Friend WithEvents Label477 As System.Windows.Forms.Label
+    Friend WithEvents Label475 As System.Windows.Forms.Label
+    Friend WithEvents Label474 As System.Windows.Forms.Label
+    Friend WithEvents Label473 As System.Windows.Forms.Label
+    Friend WithEvents Label472 As System.Windows.Forms.Label
+    Friend WithEvents Label471 As System.Windows.Forms.Label
+    Friend WithEvents Label470 As System.Windows.Forms.Label
+    Friend WithEvents Label469 As System.Windows.Forms.Label
+    Friend WithEvents Label476 As System.Windows.Forms.Label
+    Friend WithEvents Label468 As System.Windows.Forms.Label
+    Friend WithEvents Label467 As System.Windows.Forms.Label
+    Friend WithEvents Label466 As System.Windows.Forms.Label
+    Friend WithEvents Label465 As System.Windows.Forms.Label
+    Friend WithEvents Label464 As System.Windows.Forms.Label
+    Friend WithEvents Label463 As System.Windows.Forms.Label
+End Class

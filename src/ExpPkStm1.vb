@@ -1,0 +1,428 @@
+Imports System.Math
+Partial Public Class ExpPkStm1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Hides and resets every control a screen may show, so the rebuild starts with none visible.
+    ''' Each control gets 細明體 at 9 points times FontRate (for example, FontRate 1.25 gives 11.25
+    ''' points) and tab index zero. Texts are cleared only when FormBgn is "Y".
+    ''' </summary>
+    Sub ControlHide()
+        Dim I As Integer
+        ' The loop runs to 110, the length of the longest series. Each If below caps its own
+        ' series, so a series of n+1 controls is numbered 0 to n.
+        For I = 0 To 110
+            If I <= 9 Then
+                ' Names join the prefix and the index with no separator, so "Cmd0" & 7 is "Cmd07".
+                ' Every name in a series' range must exist directly on the form. The indexer
+                ' returns Nothing for a missing name, the property access then throws, and the
+                ' reset stops part way.
+                Me.Controls("Cmd0" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Cmd0" & I).Visible = False
+                ' All controls share tab index zero until the rebuild numbers them. Among equal
+                ' indexes, Windows Forms orders tabbing by z-order.
+                Me.Controls("Cmd0" & I).TabIndex = 0
+                ' FormBgn "Y" marks the first start. On later calls texts are kept, and only
+                ' visibility, font and tab index are reset.
+                If FormBgn = "Y" Then Me.Controls("Cmd0" & I).Text = ""
+            End If
+            If I <= 20 Then
+                ' The index is appended as digits, so "Cmd1" & 0 is "Cmd10" and "Cmd1" & 12 is
+                ' "Cmd112". This series runs from Cmd10 to Cmd120.
+                Me.Controls("Cmd1" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Cmd1" & I).Visible = False
+                Me.Controls("Cmd1" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Cmd1" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Me.Controls("Cmd2" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Cmd2" & I).Visible = False
+                Me.Controls("Cmd2" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Cmd2" & I).Text = ""
+                Me.Controls("LblNbr" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("LblNbr" & I).Visible = False
+                Me.Controls("LblNbr" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("LblNbr" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Me.Controls("TxtNbr" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("TxtNbr" & I).Visible = False
+                Me.Controls("TxtNbr" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("TxtNbr" & I).Text = ""
+            End If
+            If I <= 20 Then
+                Me.Controls("LblExp" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("LblExp" & I).Visible = False
+                Me.Controls("LblExp" & I).TabIndex = 0
+                ' LblExp labels are set back to blue on every call, so a color set on one screen
+                ' does not carry over to the next.
+                Me.Controls("LblExp" & I).ForeColor = System.Drawing.Color.Blue
+                If FormBgn = "Y" Then Me.Controls("LblExp" & I).Text = ""
+            End If
+            If I <= 3 Then
+                Me.Controls("CmdOdQtSt" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("CmdOdQtSt" & I).Visible = False
+                Me.Controls("CmdOdQtSt" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("CmdOdQtSt" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Me.Controls("CmdReturn" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("CmdReturn" & I).Visible = False
+                Me.Controls("CmdReturn" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("CmdReturn" & I).Text = ""
+            End If
+            If I <= 110 Then
+                ' Label1, Text1, Text4, Label4 and Text8 each run 0 to 110, which is what sets the
+                ' loop's upper bound.
+                Me.Controls("Label1" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Label1" & I).Visible = False
+                Me.Controls("Label1" & I).TabIndex = 0
+                ' Label1 controls also lose their tab stop. The rebuild must set TabStop again
+                ' wherever Tab should reach one.
+                Me.Controls("Label1" & I).TabStop = False
+                ' Label1 and Label2 labels go back to the system text color on every call, for the
+                ' same reason as LblExp.
+                Me.Controls("Label1" & I).ForeColor = System.Drawing.SystemColors.ControlText
+                If FormBgn = "Y" Then Me.Controls("Label1" & I).Text = ""
+            End If
+            If I <= 40 Then
+                Me.Controls("Label3" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Label3" & I).Visible = False
+                Me.Controls("Label3" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Label3" & I).Text = ""
+            End If
+            If I <= 110 Then
+                Me.Controls("Text1" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text1" & I).Visible = False
+                Me.Controls("Text1" & I).TabIndex = 0
+                ' Text1 boxes lose their tab stop, but Text4 boxes keep theirs, so only Text1
+                ' needs TabStop restored when shown.
+                Me.Controls("Text1" & I).TabStop = False
+
+                Me.Controls("Text4" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text4" & I).Visible = False
+                Me.Controls("Text4" & I).TabIndex = 0
+                If FormBgn = "Y" Then
+                    Me.Controls("Text1" & I).Text = ""
+                    Me.Controls("Text4" & I).Text = ""
+                End If
+            End If
+            If I <= 110 Then
+                Me.Controls("Label4" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Label4" & I).Visible = False
+                Me.Controls("Label4" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Label4" & I).Text = ""
+            End If
+            If I <= 10 Then
+                Me.Controls("Label5" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Label5" & I).Visible = False
+                Me.Controls("Label5" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Label5" & I).Text = ""
+            End If
+            ' Label2 and Text2 share the range 0 to 50.
+            If I <= 50 Then
+                Me.Controls("Label2" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Label2" & I).Visible = False
+                Me.Controls("Label2" & I).TabIndex = 0
+                Me.Controls("Label2" & I).ForeColor = System.Drawing.SystemColors.ControlText
+                If FormBgn = "Y" Then Me.Controls("Label2" & I).Text = ""
+
+                Me.Controls("Text2" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text2" & I).Visible = False
+                Me.Controls("Text2" & I).TabIndex = 0
+                If FormBgn = "Y" Then
+                    Me.Controls("Text2" & I).Text = ""
+                End If
+            End If
+            If I <= 40 Then
+                Me.Controls("Text3" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text3" & I).Visible = False
+                Me.Controls("Text3" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Text3" & I).Text = ""
+            End If
+            If I <= 20 Then
+                Me.Controls("Text5" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text5" & I).Visible = False
+                Me.Controls("Text5" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Text5" & I).Text = ""
+            End If
+            If I <= 25 Then
+                Me.Controls("Text6" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text6" & I).Visible = False
+                Me.Controls("Text6" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Text6" & I).Text = ""
+            End If
+            If I <= 30 Then
+                Me.Controls("Text7" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text7" & I).Visible = False
+                Me.Controls("Text7" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Text7" & I).Text = ""
+            End If
+            If I <= 110 Then
+                Me.Controls("Text8" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("Text8" & I).Visible = False
+                Me.Controls("Text8" & I).TabIndex = 0
+                If FormBgn = "Y" Then Me.Controls("Text8" & I).Text = ""
+            End If
+            If I <= 5 Then
+                ' Option buttons sit inside their frames, so they are looked up through the
+                ' frame's Controls. The form's Controls holds only its direct children, and a
+                ' lookup there would return Nothing.
+                FramWord.Controls("OptWord" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                ' Each option is hidden as well as its frame. When the frame is shown again later,
+                ' its options stay hidden until each is made visible.
+                FramWord.Controls("OptWord" & I).Visible = False
+            End If
+            If I <= 4 Then
+                ' OptDocKind, OptDci and OptIndex run 0 to 4 in this block.
+                FramDocKind.Controls("OptDocKind" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramDocKind.Controls("OptDocKind" & I).Visible = False
+                FramDocKind.Controls("OptDocKind" & I).TabIndex = 0
+                FramDci.Controls("OptDci" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramDci.Controls("OptDci" & I).Visible = False
+                FramDci.Controls("OptDci" & I).TabIndex = 0
+                '- 2005/04/04
+                FramIndex.Controls("OptIndex" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramIndex.Controls("OptIndex" & I).Visible = False
+                FramIndex.Controls("OptIndex" & I).TabIndex = 0
+            End If
+            If I <= 3 Then
+                FramDes.Controls("OptDes" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramDes.Controls("OptDes" & I).Visible = False
+                FramDes.Controls("OptDes" & I).TabIndex = 0
+            End If
+            If I <= 2 Then
+                FramPage.Controls("OptPage" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramPage.Controls("OptPage" & I).Visible = False
+                FramPage.Controls("OptPage" & I).TabIndex = 0
+                FramPrtKind.Controls("OptPrtKind" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramPrtKind.Controls("OptPrtKind" & I).Visible = False
+                FramPrtKind.Controls("OptPrtKind" & I).TabIndex = 0
+                FramPiCsRec.Controls("OptPSRec" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramPiCsRec.Controls("OptPSRec" & I).Visible = False
+                FramPiCsRec.Controls("OptPSRec" & I).TabIndex = 0
+            End If
+            ' OptBnd, OptOmk, OptAcnt and OptStk are numbered from 1, so index 0 is skipped for
+            ' them.
+            If I > 0 And I <= 2 Then
+                FramBnd.Controls("OptBnd" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramBnd.Controls("OptBnd" & I).Visible = False
+                FramBnd.Controls("OptBnd" & I).TabIndex = 0
+                FramOmk.Controls("OptOmk" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramOmk.Controls("OptOmk" & I).Visible = False
+                FramOmk.Controls("OptOmk" & I).TabIndex = 0
+                FrameAcnt.Controls("OptAcnt" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FrameAcnt.Controls("OptAcnt" & I).Visible = False
+                FrameAcnt.Controls("OptAcnt" & I).TabIndex = 0
+                FrameStk.Controls("OptStk" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FrameStk.Controls("OptStk" & I).Visible = False
+                FrameStk.Controls("OptStk" & I).TabIndex = 0
+            End If
+            ' OptPaper, OptSign, OptVer and CmdMea have indexes 0 and 1 only.
+            If I <= 1 Then
+                FramPaper.Controls("OptPaper" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramPaper.Controls("OptPaper" & I).Visible = False
+                FramPaper.Controls("OptPaper" & I).TabIndex = 0
+                FramSign.Controls("OptSign" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramSign.Controls("OptSign" & I).Visible = False
+                FramSign.Controls("OptSign" & I).TabIndex = 0
+                FramVer.Controls("OptVer" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramVer.Controls("OptVer" & I).Visible = False
+                FramVer.Controls("OptVer" & I).TabIndex = 0
+                Me.Controls("CmdMea" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                Me.Controls("CmdMea" & I).Visible = False
+                Me.Controls("CmdMea" & I).TabIndex = 0
+            End If
+            ' OptDpt runs 0 to 10, and OptItem within it runs 0 to 8.
+            If I <= 10 Then
+                FramDept.Controls("OptDpt" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramDept.Controls("OptDpt" & I).Visible = False
+                FramDept.Controls("OptDpt" & I).TabIndex = 0
+                If I <= 8 Then
+                    FrameItemType.Controls("OptItem" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                    FrameItemType.Controls("OptItem" & I).Visible = False
+                    FrameItemType.Controls("OptItem" & I).TabIndex = 0
+                End If
+            End If
+            ' OptNbr and OptDocKind run 0 to 20 here.
+            If I <= 20 Then
+                FramNbr.Controls("OptNbr" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramNbr.Controls("OptNbr" & I).Visible = False
+                FramNbr.Controls("OptNbr" & I).TabIndex = 0
+                FramDocKind.Controls("OptDocKind" & I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
+                FramDocKind.Controls("OptDocKind" & I).Visible = False
+                FramDocKind.Controls("OptDocKind" & I).TabIndex = 0
+            End If
+        Next
+        '- 2005/04/04
+        CmdPrt.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPrt.Visible = False
+        CmdPrt.TabIndex = 0
+        CmdPrtA.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPrtA.Visible = False
+        CmdPrtA.TabIndex = 0
+        CmdDocKind.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdDocKind.Visible = False
+        CmdDocKind.TabIndex = 0
+        CmdSave.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdSave.Visible = False
+        CmdSave.TabIndex = 0
+        CmdDo.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdDo.Visible = False
+        CmdDo.TabIndex = 0
+        CmdEnd.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdEnd.Visible = False
+        CmdEnd.TabIndex = 0
+        CmdEsc.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdEsc.Visible = False
+        CmdEsc.TabIndex = 0
+        CmdHiLowRtn.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdHiLowRtn.Visible = False
+        CmdHiLowRtn.TabIndex = 0
+        CmdJalrinex.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdJalrinex.Visible = False
+        CmdJalrinex.TabIndex = 0
+        CmdPiOdr.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPiOdr.Visible = False
+        CmdPiOdr.TabIndex = 0
+        CmdToWord.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdToWord.Visible = False
+        CmdToWord.TabIndex = 0
+        ChkToDbs.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        ChkToDbs.Visible = False
+        ChkToDbs.TabIndex = 0
+        ChkToDes.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        ChkToDes.Visible = False
+        ChkToDes.TabIndex = 0
+        CmdPict.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPict.Visible = False
+        CmdPict.TabIndex = 0
+        CmdItmCsRec.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdItmCsRec.Visible = False
+        CmdItmCsRec.TabIndex = 0
+        CmdPrtSend.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPrtSend.Visible = False
+        CmdPrtSend.TabIndex = 0
+        CmdPrtMore.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdPrtMore.Visible = False
+        CmdPrtMore.TabIndex = 0
+        ' CmdReturn without an index is separate from the numbered CmdReturn0 to CmdReturn5 reset
+        ' in the loop.
+        CmdReturn.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdReturn.Visible = False
+        CmdReturn.TabIndex = 0
+        CmdSameNo0.Visible = False
+        CmdSameNo0.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdSameNo0.Visible = False
+        CmdSameNo0.TabIndex = 0
+        CmdSameNo1.Visible = False
+        CmdSameNo1.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdSameNo1.Visible = False
+        CmdSameNo1.TabIndex = 0
+        CmdAray0.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdAray0.Visible = False
+        CmdAray0.TabIndex = 0
+        CmdAray1.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdAray1.Visible = False
+        CmdAray1.TabIndex = 0
+        CmdAray2.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdAray2.Visible = False
+        CmdAray2.TabIndex = 0
+        ' Frames are hidden after their option buttons. A hidden frame also hides every control
+        ' inside it, whatever the children's own Visible setting.
+        FramBnd.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramBnd.Visible = False
+        FramBnd.TabIndex = 0
+        FramDci.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramDci.Visible = False
+        FramDci.TabIndex = 0
+        FramDes.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramDes.Visible = False
+        FramDes.TabIndex = 0
+        FramKind.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramKind.Visible = False
+        FramKind.TabIndex = 0
+        FramNbr.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramNbr.Visible = False
+        FramNbr.TabIndex = 0
+        FramIndex.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramIndex.Visible = False
+        FramIndex.TabIndex = 0
+        FramOmk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramOmk.Visible = False
+        FramOmk.TabIndex = 0
+        FramPage.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramPage.Visible = False
+        FramPage.TabIndex = 0
+        FramPaper.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramPaper.Visible = False
+        FramPaper.TabIndex = 0
+        FramDocKind.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramDocKind.Visible = False
+        FramDocKind.TabIndex = 0
+        FramSign.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramSign.Visible = False
+        FramSign.TabIndex = 0
+        FrameAcnt.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FrameAcnt.Visible = False
+        FrameAcnt.TabIndex = 0
+        FrameStk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FrameStk.Visible = False
+        FrameStk.TabIndex = 0
+        FramVer.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramVer.Visible = False
+        FramVer.TabIndex = 0
+        FramWord.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramWord.Visible = False
+        FramWord.TabIndex = 0
+        FramPrtKind.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramPrtKind.Visible = False
+        FramPrtKind.TabIndex = 0
+        FramPiCsRec.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramPiCsRec.Visible = False
+        FramPiCsRec.TabIndex = 0
+        FramDept.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FramDept.Visible = False
+        FramDept.TabIndex = 0
+        '- 2005/04/04
+        FrameStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FrameStdPk.Visible = False
+        FrameStk.TabIndex = 0
+        ' OptStdPk and OptNoStd are reset by name rather than through a frame's Controls.
+        OptStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        OptStdPk.Visible = False
+        OptStdPk.TabIndex = 0
+        OptNoStd.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        OptNoStd.Visible = False
+        OptNoStd.TabIndex = 0
+        FrameDelivery.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FrameDelivery.Visible = False
+        FrameDelivery.TabIndex = 0
+        ' OptFcty and OptWhouse are reset by name, like the standard-pack options.
+        OptFcty.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        OptFcty.Visible = False
+        OptFcty.TabIndex = 0
+        OptWhouse.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        OptWhouse.Visible = False
+        OptWhouse.TabIndex = 0
+        FrameItemType.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        FrameItemType.Visible = False
+        FrameItemType.TabIndex = 0
+        CmdItmCsRec.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdItmCsRec.Visible = False
+        CmdItmCsRec.TabIndex = 0
+        CmdItemType.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        CmdItemType.Visible = False
+        CmdItemType.TabIndex = 0
+        ' The grids are hidden and refonted like the other controls. Their contents are not
+        ' cleared here, even on first start.
+        DGd1.Visible = False
+        DGd1.TabIndex = 0
+        DGd1.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+        DGd9.Visible = False
+        DGd9.TabIndex = 0
+        DGd3.Visible = False
+        DGd3.Font = New System.Drawing.Font("細明體", 9 * FontRate)
+    End Sub
+
+End Class

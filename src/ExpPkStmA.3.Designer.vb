@@ -1,0 +1,1933 @@
+Partial Class ExpPkStmA
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponentPart3()
+        Me.Text193.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text193.Name = "Text193"
+        Me.Text193.Size = New System.Drawing.Size(56, 22)
+        Me.Text193.TabIndex = 15967
+        Me.Text193.Text = "TextBox1"
+        Me.Text193.Visible = False
+        '
+        'Text192
+        '
+        Me.Text192.Location = New System.Drawing.Point(336, 347)
+        Me.Text192.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text192.Name = "Text192"
+        Me.Text192.Size = New System.Drawing.Size(56, 22)
+        Me.Text192.TabIndex = 15966
+        Me.Text192.Text = "TextBox1"
+        Me.Text192.Visible = False
+        '
+        'Text191
+        '
+        Me.Text191.Location = New System.Drawing.Point(328, 339)
+        Me.Text191.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text191.Name = "Text191"
+        Me.Text191.Size = New System.Drawing.Size(56, 22)
+        Me.Text191.TabIndex = 15965
+        Me.Text191.Text = "TextBox1"
+        Me.Text191.Visible = False
+        '
+        'Text190
+        '
+        Me.Text190.Location = New System.Drawing.Point(320, 331)
+        Me.Text190.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text190.Name = "Text190"
+        Me.Text190.Size = New System.Drawing.Size(56, 22)
+        Me.Text190.TabIndex = 15964
+        Me.Text190.Text = "TextBox1"
+        Me.Text190.Visible = False
+        '
+        'Text189
+        '
+        Me.Text189.Location = New System.Drawing.Point(312, 323)
+        Me.Text189.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text189.Name = "Text189"
+        Me.Text189.Size = New System.Drawing.Size(56, 22)
+        Me.Text189.TabIndex = 15963
+        Me.Text189.Text = "TextBox1"
+        Me.Text189.Visible = False
+        '
+        'Text188
+        '
+        Me.Text188.Location = New System.Drawing.Point(304, 315)
+        Me.Text188.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text188.Name = "Text188"
+        Me.Text188.Size = New System.Drawing.Size(56, 22)
+        Me.Text188.TabIndex = 15962
+        Me.Text188.Text = "TextBox1"
+        Me.Text188.Visible = False
+        '
+        'Text187
+        '
+        Me.Text187.Location = New System.Drawing.Point(296, 307)
+        Me.Text187.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text187.Name = "Text187"
+        Me.Text187.Size = New System.Drawing.Size(56, 22)
+        Me.Text187.TabIndex = 15961
+        Me.Text187.Text = "TextBox1"
+        Me.Text187.Visible = False
+        '
+        'Text186
+        '
+        Me.Text186.Location = New System.Drawing.Point(288, 299)
+        Me.Text186.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text186.Name = "Text186"
+        Me.Text186.Size = New System.Drawing.Size(56, 22)
+        Me.Text186.TabIndex = 15960
+        Me.Text186.Text = "TextBox1"
+        Me.Text186.Visible = False
+        '
+        'Text185
+        '
+        Me.Text185.Location = New System.Drawing.Point(280, 291)
+        Me.Text185.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text185.Name = "Text185"
+        Me.Text185.Size = New System.Drawing.Size(56, 22)
+        Me.Text185.TabIndex = 15959
+        Me.Text185.Text = "TextBox1"
+        Me.Text185.Visible = False
+        '
+        'Text184
+        '
+        Me.Text184.Location = New System.Drawing.Point(272, 283)
+        Me.Text184.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text184.Name = "Text184"
+        Me.Text184.Size = New System.Drawing.Size(56, 22)
+        Me.Text184.TabIndex = 15958
+        Me.Text184.Text = "TextBox1"
+        Me.Text184.Visible = False
+        '
+        'Text183
+        '
+        Me.Text183.Location = New System.Drawing.Point(264, 275)
+        Me.Text183.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text183.Name = "Text183"
+        Me.Text183.Size = New System.Drawing.Size(56, 22)
+        Me.Text183.TabIndex = 15957
+        Me.Text183.Text = "TextBox1"
+        Me.Text183.Visible = False
+        '
+        'Text182
+        '
+        Me.Text182.Location = New System.Drawing.Point(256, 267)
+        Me.Text182.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text182.Name = "Text182"
+        Me.Text182.Size = New System.Drawing.Size(56, 22)
+        Me.Text182.TabIndex = 15956
+        Me.Text182.Text = "TextBox1"
+        Me.Text182.Visible = False
+        '
+        'Text181
+        '
+        Me.Text181.Location = New System.Drawing.Point(248, 259)
+        Me.Text181.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text181.Name = "Text181"
+        Me.Text181.Size = New System.Drawing.Size(56, 22)
+        Me.Text181.TabIndex = 15955
+        Me.Text181.Text = "TextBox1"
+        Me.Text181.Visible = False
+        '
+        'Text180
+        '
+        Me.Text180.Location = New System.Drawing.Point(240, 251)
+        Me.Text180.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text180.Name = "Text180"
+        Me.Text180.Size = New System.Drawing.Size(56, 22)
+        Me.Text180.TabIndex = 15954
+        Me.Text180.Text = "TextBox1"
+        Me.Text180.Visible = False
+        '
+        'Text179
+        '
+        Me.Text179.Location = New System.Drawing.Point(232, 243)
+        Me.Text179.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text179.Name = "Text179"
+        Me.Text179.Size = New System.Drawing.Size(56, 22)
+        Me.Text179.TabIndex = 15953
+        Me.Text179.Text = "TextBox1"
+        Me.Text179.Visible = False
+        '
+        'Text178
+        '
+        Me.Text178.Location = New System.Drawing.Point(224, 235)
+        Me.Text178.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text178.Name = "Text178"
+        Me.Text178.Size = New System.Drawing.Size(56, 22)
+        Me.Text178.TabIndex = 15952
+        Me.Text178.Text = "TextBox1"
+        Me.Text178.Visible = False
+        '
+        'Text177
+        '
+        Me.Text177.Location = New System.Drawing.Point(216, 227)
+        Me.Text177.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text177.Name = "Text177"
+        Me.Text177.Size = New System.Drawing.Size(56, 22)
+        Me.Text177.TabIndex = 15951
+        Me.Text177.Text = "TextBox1"
+        Me.Text177.Visible = False
+        '
+        'Text176
+        '
+        Me.Text176.Location = New System.Drawing.Point(208, 219)
+        Me.Text176.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text176.Name = "Text176"
+        Me.Text176.Size = New System.Drawing.Size(56, 22)
+        Me.Text176.TabIndex = 15950
+        Me.Text176.Text = "TextBox1"
+        Me.Text176.Visible = False
+        '
+        'Text175
+        '
+        Me.Text175.Location = New System.Drawing.Point(200, 211)
+        Me.Text175.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text175.Name = "Text175"
+        Me.Text175.Size = New System.Drawing.Size(56, 22)
+        Me.Text175.TabIndex = 15949
+        Me.Text175.Text = "TextBox1"
+        Me.Text175.Visible = False
+        '
+        'Text174
+        '
+        Me.Text174.Location = New System.Drawing.Point(192, 203)
+        Me.Text174.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text174.Name = "Text174"
+        Me.Text174.Size = New System.Drawing.Size(56, 22)
+        Me.Text174.TabIndex = 15948
+        Me.Text174.Text = "TextBox1"
+        Me.Text174.Visible = False
+        '
+        'Text173
+        '
+        Me.Text173.Location = New System.Drawing.Point(184, 195)
+        Me.Text173.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text173.Name = "Text173"
+        Me.Text173.Size = New System.Drawing.Size(56, 22)
+        Me.Text173.TabIndex = 15947
+        Me.Text173.Text = "TextBox1"
+        Me.Text173.Visible = False
+        '
+        'Text172
+        '
+        Me.Text172.Location = New System.Drawing.Point(176, 187)
+        Me.Text172.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text172.Name = "Text172"
+        Me.Text172.Size = New System.Drawing.Size(56, 22)
+        Me.Text172.TabIndex = 15946
+        Me.Text172.Text = "TextBox1"
+        Me.Text172.Visible = False
+        '
+        'Text171
+        '
+        Me.Text171.Location = New System.Drawing.Point(168, 179)
+        Me.Text171.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text171.Name = "Text171"
+        Me.Text171.Size = New System.Drawing.Size(56, 22)
+        Me.Text171.TabIndex = 15945
+        Me.Text171.Text = "TextBox1"
+        Me.Text171.Visible = False
+        '
+        'Text170
+        '
+        Me.Text170.Location = New System.Drawing.Point(160, 171)
+        Me.Text170.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text170.Name = "Text170"
+        Me.Text170.Size = New System.Drawing.Size(56, 22)
+        Me.Text170.TabIndex = 15944
+        Me.Text170.Text = "TextBox1"
+        Me.Text170.Visible = False
+        '
+        'Text169
+        '
+        Me.Text169.Location = New System.Drawing.Point(152, 163)
+        Me.Text169.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text169.Name = "Text169"
+        Me.Text169.Size = New System.Drawing.Size(56, 22)
+        Me.Text169.TabIndex = 15943
+        Me.Text169.Text = "TextBox1"
+        Me.Text169.Visible = False
+        '
+        'Text168
+        '
+        Me.Text168.Location = New System.Drawing.Point(144, 155)
+        Me.Text168.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text168.Name = "Text168"
+        Me.Text168.Size = New System.Drawing.Size(56, 22)
+        Me.Text168.TabIndex = 15942
+        Me.Text168.Text = "TextBox1"
+        Me.Text168.Visible = False
+        '
+        'Text167
+        '
+        Me.Text167.Location = New System.Drawing.Point(136, 147)
+        Me.Text167.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text167.Name = "Text167"
+        Me.Text167.Size = New System.Drawing.Size(56, 22)
+        Me.Text167.TabIndex = 15941
+        Me.Text167.Text = "TextBox1"
+        Me.Text167.Visible = False
+        '
+        'Text166
+        '
+        Me.Text166.Location = New System.Drawing.Point(128, 139)
+        Me.Text166.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text166.Name = "Text166"
+        Me.Text166.Size = New System.Drawing.Size(56, 22)
+        Me.Text166.TabIndex = 15940
+        Me.Text166.Text = "TextBox1"
+        Me.Text166.Visible = False
+        '
+        'Text165
+        '
+        Me.Text165.Location = New System.Drawing.Point(120, 131)
+        Me.Text165.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text165.Name = "Text165"
+        Me.Text165.Size = New System.Drawing.Size(56, 22)
+        Me.Text165.TabIndex = 15939
+        Me.Text165.Text = "TextBox1"
+        Me.Text165.Visible = False
+        '
+        'Text164
+        '
+        Me.Text164.Location = New System.Drawing.Point(112, 123)
+        Me.Text164.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text164.Name = "Text164"
+        Me.Text164.Size = New System.Drawing.Size(56, 22)
+        Me.Text164.TabIndex = 15938
+        Me.Text164.Text = "TextBox1"
+        Me.Text164.Visible = False
+        '
+        'Text163
+        '
+        Me.Text163.Location = New System.Drawing.Point(104, 115)
+        Me.Text163.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text163.Name = "Text163"
+        Me.Text163.Size = New System.Drawing.Size(56, 22)
+        Me.Text163.TabIndex = 15937
+        Me.Text163.Text = "TextBox1"
+        Me.Text163.Visible = False
+        '
+        'Text162
+        '
+        Me.Text162.Location = New System.Drawing.Point(96, 107)
+        Me.Text162.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text162.Name = "Text162"
+        Me.Text162.Size = New System.Drawing.Size(56, 22)
+        Me.Text162.TabIndex = 15936
+        Me.Text162.Text = "TextBox1"
+        Me.Text162.Visible = False
+        '
+        'Text161
+        '
+        Me.Text161.Location = New System.Drawing.Point(88, 99)
+        Me.Text161.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text161.Name = "Text161"
+        Me.Text161.Size = New System.Drawing.Size(56, 22)
+        Me.Text161.TabIndex = 15935
+        Me.Text161.Text = "TextBox1"
+        Me.Text161.Visible = False
+        '
+        'Text160
+        '
+        Me.Text160.Location = New System.Drawing.Point(80, 91)
+        Me.Text160.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text160.Name = "Text160"
+        Me.Text160.Size = New System.Drawing.Size(56, 22)
+        Me.Text160.TabIndex = 15934
+        Me.Text160.Text = "TextBox1"
+        Me.Text160.Visible = False
+        '
+        'Text159
+        '
+        Me.Text159.Location = New System.Drawing.Point(72, 83)
+        Me.Text159.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text159.Name = "Text159"
+        Me.Text159.Size = New System.Drawing.Size(56, 22)
+        Me.Text159.TabIndex = 15933
+        Me.Text159.Text = "TextBox1"
+        Me.Text159.Visible = False
+        '
+        'Text158
+        '
+        Me.Text158.Location = New System.Drawing.Point(64, 75)
+        Me.Text158.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text158.Name = "Text158"
+        Me.Text158.Size = New System.Drawing.Size(56, 22)
+        Me.Text158.TabIndex = 15932
+        Me.Text158.Text = "TextBox1"
+        Me.Text158.Visible = False
+        '
+        'Text157
+        '
+        Me.Text157.Location = New System.Drawing.Point(56, 67)
+        Me.Text157.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text157.Name = "Text157"
+        Me.Text157.Size = New System.Drawing.Size(56, 22)
+        Me.Text157.TabIndex = 15931
+        Me.Text157.Text = "TextBox1"
+        Me.Text157.Visible = False
+        '
+        'Text156
+        '
+        Me.Text156.Location = New System.Drawing.Point(48, 59)
+        Me.Text156.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text156.Name = "Text156"
+        Me.Text156.Size = New System.Drawing.Size(56, 22)
+        Me.Text156.TabIndex = 15930
+        Me.Text156.Text = "TextBox1"
+        Me.Text156.Visible = False
+        '
+        'Text155
+        '
+        Me.Text155.Location = New System.Drawing.Point(40, 51)
+        Me.Text155.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text155.Name = "Text155"
+        Me.Text155.Size = New System.Drawing.Size(56, 22)
+        Me.Text155.TabIndex = 15929
+        Me.Text155.Text = "TextBox1"
+        Me.Text155.Visible = False
+        '
+        'Text154
+        '
+        Me.Text154.Location = New System.Drawing.Point(32, 43)
+        Me.Text154.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text154.Name = "Text154"
+        Me.Text154.Size = New System.Drawing.Size(56, 22)
+        Me.Text154.TabIndex = 15928
+        Me.Text154.Text = "TextBox1"
+        Me.Text154.Visible = False
+        '
+        'Text153
+        '
+        Me.Text153.Location = New System.Drawing.Point(24, 35)
+        Me.Text153.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text153.Name = "Text153"
+        Me.Text153.Size = New System.Drawing.Size(56, 22)
+        Me.Text153.TabIndex = 15927
+        Me.Text153.Text = "TextBox1"
+        Me.Text153.Visible = False
+        '
+        'Text152
+        '
+        Me.Text152.Location = New System.Drawing.Point(16, 27)
+        Me.Text152.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text152.Name = "Text152"
+        Me.Text152.Size = New System.Drawing.Size(56, 22)
+        Me.Text152.TabIndex = 15926
+        Me.Text152.Text = "TextBox1"
+        Me.Text152.Visible = False
+        '
+        'Text151
+        '
+        Me.Text151.Location = New System.Drawing.Point(8, 19)
+        Me.Text151.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text151.Name = "Text151"
+        Me.Text151.Size = New System.Drawing.Size(56, 22)
+        Me.Text151.TabIndex = 15925
+        Me.Text151.Text = "TextBox1"
+        Me.Text151.Visible = False
+        '
+        'Text150
+        '
+        Me.Text150.Location = New System.Drawing.Point(0, 11)
+        Me.Text150.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text150.Name = "Text150"
+        Me.Text150.Size = New System.Drawing.Size(56, 22)
+        Me.Text150.TabIndex = 15924
+        Me.Text150.Text = "TextBox1"
+        Me.Text150.Visible = False
+        '
+        'Text149
+        '
+        Me.Text149.Location = New System.Drawing.Point(-8, 3)
+        Me.Text149.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text149.Name = "Text149"
+        Me.Text149.Size = New System.Drawing.Size(56, 22)
+        Me.Text149.TabIndex = 15923
+        Me.Text149.Text = "TextBox1"
+        Me.Text149.Visible = False
+        '
+        'Text148
+        '
+        Me.Text148.Location = New System.Drawing.Point(-16, -5)
+        Me.Text148.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text148.Name = "Text148"
+        Me.Text148.Size = New System.Drawing.Size(56, 22)
+        Me.Text148.TabIndex = 15922
+        Me.Text148.Text = "TextBox1"
+        Me.Text148.Visible = False
+        '
+        'Text147
+        '
+        Me.Text147.Location = New System.Drawing.Point(706, 718)
+        Me.Text147.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text147.Name = "Text147"
+        Me.Text147.Size = New System.Drawing.Size(56, 22)
+        Me.Text147.TabIndex = 15921
+        Me.Text147.Text = "TextBox1"
+        Me.Text147.Visible = False
+        '
+        'Text146
+        '
+        Me.Text146.Location = New System.Drawing.Point(698, 710)
+        Me.Text146.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text146.Name = "Text146"
+        Me.Text146.Size = New System.Drawing.Size(56, 22)
+        Me.Text146.TabIndex = 15920
+        Me.Text146.Text = "TextBox1"
+        Me.Text146.Visible = False
+        '
+        'Text144
+        '
+        Me.Text144.Location = New System.Drawing.Point(682, 694)
+        Me.Text144.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text144.Name = "Text144"
+        Me.Text144.Size = New System.Drawing.Size(56, 22)
+        Me.Text144.TabIndex = 15918
+        Me.Text144.Text = "TextBox1"
+        Me.Text144.Visible = False
+        '
+        'Text143
+        '
+        Me.Text143.Location = New System.Drawing.Point(674, 686)
+        Me.Text143.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text143.Name = "Text143"
+        Me.Text143.Size = New System.Drawing.Size(56, 22)
+        Me.Text143.TabIndex = 15917
+        Me.Text143.Text = "TextBox1"
+        Me.Text143.Visible = False
+        '
+        'Text142
+        '
+        Me.Text142.Location = New System.Drawing.Point(666, 678)
+        Me.Text142.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text142.Name = "Text142"
+        Me.Text142.Size = New System.Drawing.Size(56, 22)
+        Me.Text142.TabIndex = 15916
+        Me.Text142.Text = "TextBox1"
+        Me.Text142.Visible = False
+        '
+        'OptItem6
+        '
+        Me.OptItem6.AutoSize = True
+        Me.OptItem6.Location = New System.Drawing.Point(7, 34)
+        Me.OptItem6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem6.Name = "OptItem6"
+        Me.OptItem6.Size = New System.Drawing.Size(95, 16)
+        Me.OptItem6.TabIndex = 6
+        Me.OptItem6.TabStop = True
+        Me.OptItem6.Text = "RadioButton1"
+        Me.OptItem6.UseVisualStyleBackColor = True
+        Me.OptItem6.Visible = False
+        '
+        'OptNoStd
+        '
+        Me.OptNoStd.AutoSize = True
+        Me.OptNoStd.Location = New System.Drawing.Point(6, 27)
+        Me.OptNoStd.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNoStd.Name = "OptNoStd"
+        Me.OptNoStd.Size = New System.Drawing.Size(71, 16)
+        Me.OptNoStd.TabIndex = 1
+        Me.OptNoStd.TabStop = True
+        Me.OptNoStd.Text = "OptNoStd"
+        Me.OptNoStd.UseVisualStyleBackColor = True
+        Me.OptNoStd.Visible = False
+        '
+        'OptStdPk
+        '
+        Me.OptStdPk.AutoSize = True
+        Me.OptStdPk.Location = New System.Drawing.Point(17, 11)
+        Me.OptStdPk.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptStdPk.Name = "OptStdPk"
+        Me.OptStdPk.Size = New System.Drawing.Size(71, 16)
+        Me.OptStdPk.TabIndex = 0
+        Me.OptStdPk.TabStop = True
+        Me.OptStdPk.Text = "OptStdPk"
+        Me.OptStdPk.UseVisualStyleBackColor = True
+        Me.OptStdPk.Visible = False
+        '
+        'OptWhouse
+        '
+        Me.OptWhouse.AutoSize = True
+        Me.OptWhouse.Location = New System.Drawing.Point(13, 26)
+        Me.OptWhouse.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptWhouse.Name = "OptWhouse"
+        Me.OptWhouse.Size = New System.Drawing.Size(77, 16)
+        Me.OptWhouse.TabIndex = 1
+        Me.OptWhouse.TabStop = True
+        Me.OptWhouse.Text = "OptWhouse"
+        Me.OptWhouse.UseVisualStyleBackColor = True
+        Me.OptWhouse.Visible = False
+        '
+        'OptFcty
+        '
+        Me.OptFcty.AutoSize = True
+        Me.OptFcty.Location = New System.Drawing.Point(18, 13)
+        Me.OptFcty.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptFcty.Name = "OptFcty"
+        Me.OptFcty.Size = New System.Drawing.Size(65, 16)
+        Me.OptFcty.TabIndex = 0
+        Me.OptFcty.TabStop = True
+        Me.OptFcty.Text = "OptFcty"
+        Me.OptFcty.UseVisualStyleBackColor = True
+        Me.OptFcty.Visible = False
+        '
+        'OptItem8
+        '
+        Me.OptItem8.AutoSize = True
+        Me.OptItem8.Location = New System.Drawing.Point(6, 31)
+        Me.OptItem8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem8.Name = "OptItem8"
+        Me.OptItem8.Size = New System.Drawing.Size(95, 16)
+        Me.OptItem8.TabIndex = 8
+        Me.OptItem8.TabStop = True
+        Me.OptItem8.Text = "RadioButton1"
+        Me.OptItem8.UseVisualStyleBackColor = True
+        Me.OptItem8.Visible = False
+        '
+        'Text145
+        '
+        Me.Text145.Location = New System.Drawing.Point(690, 702)
+        Me.Text145.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text145.Name = "Text145"
+        Me.Text145.Size = New System.Drawing.Size(56, 22)
+        Me.Text145.TabIndex = 15919
+        Me.Text145.Text = "TextBox1"
+        Me.Text145.Visible = False
+        '
+        'OptItem7
+        '
+        Me.OptItem7.AutoSize = True
+        Me.OptItem7.Location = New System.Drawing.Point(8, 33)
+        Me.OptItem7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptItem7.Name = "OptItem7"
+        Me.OptItem7.Size = New System.Drawing.Size(95, 16)
+        Me.OptItem7.TabIndex = 7
+        Me.OptItem7.TabStop = True
+        Me.OptItem7.Text = "RadioButton1"
+        Me.OptItem7.UseVisualStyleBackColor = True
+        Me.OptItem7.Visible = False
+        '
+        'Text141
+        '
+        Me.Text141.Location = New System.Drawing.Point(658, 670)
+        Me.Text141.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text141.Name = "Text141"
+        Me.Text141.Size = New System.Drawing.Size(56, 22)
+        Me.Text141.TabIndex = 15915
+        Me.Text141.Text = "TextBox1"
+        Me.Text141.Visible = False
+        '
+        'Text140
+        '
+        Me.Text140.Location = New System.Drawing.Point(650, 662)
+        Me.Text140.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text140.Name = "Text140"
+        Me.Text140.Size = New System.Drawing.Size(56, 22)
+        Me.Text140.TabIndex = 15914
+        Me.Text140.Text = "TextBox1"
+        Me.Text140.Visible = False
+        '
+        'Text139
+        '
+        Me.Text139.Location = New System.Drawing.Point(642, 654)
+        Me.Text139.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text139.Name = "Text139"
+        Me.Text139.Size = New System.Drawing.Size(56, 22)
+        Me.Text139.TabIndex = 15913
+        Me.Text139.Text = "TextBox1"
+        Me.Text139.Visible = False
+        '
+        'Text138
+        '
+        Me.Text138.Location = New System.Drawing.Point(634, 646)
+        Me.Text138.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text138.Name = "Text138"
+        Me.Text138.Size = New System.Drawing.Size(56, 22)
+        Me.Text138.TabIndex = 15912
+        Me.Text138.Text = "TextBox1"
+        Me.Text138.Visible = False
+        '
+        'Text137
+        '
+        Me.Text137.Location = New System.Drawing.Point(626, 638)
+        Me.Text137.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text137.Name = "Text137"
+        Me.Text137.Size = New System.Drawing.Size(56, 22)
+        Me.Text137.TabIndex = 15911
+        Me.Text137.Text = "TextBox1"
+        Me.Text137.Visible = False
+        '
+        'Text136
+        '
+        Me.Text136.Location = New System.Drawing.Point(618, 630)
+        Me.Text136.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text136.Name = "Text136"
+        Me.Text136.Size = New System.Drawing.Size(56, 22)
+        Me.Text136.TabIndex = 15910
+        Me.Text136.Text = "TextBox1"
+        Me.Text136.Visible = False
+        '
+        'Text135
+        '
+        Me.Text135.Location = New System.Drawing.Point(610, 622)
+        Me.Text135.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text135.Name = "Text135"
+        Me.Text135.Size = New System.Drawing.Size(56, 22)
+        Me.Text135.TabIndex = 15909
+        Me.Text135.Text = "TextBox1"
+        Me.Text135.Visible = False
+        '
+        'Text134
+        '
+        Me.Text134.Location = New System.Drawing.Point(602, 614)
+        Me.Text134.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text134.Name = "Text134"
+        Me.Text134.Size = New System.Drawing.Size(56, 22)
+        Me.Text134.TabIndex = 15908
+        Me.Text134.Text = "TextBox1"
+        Me.Text134.Visible = False
+        '
+        'Text133
+        '
+        Me.Text133.Location = New System.Drawing.Point(594, 606)
+        Me.Text133.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text133.Name = "Text133"
+        Me.Text133.Size = New System.Drawing.Size(56, 22)
+        Me.Text133.TabIndex = 15907
+        Me.Text133.Text = "TextBox1"
+        Me.Text133.Visible = False
+        '
+        'Text132
+        '
+        Me.Text132.Location = New System.Drawing.Point(586, 598)
+        Me.Text132.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text132.Name = "Text132"
+        Me.Text132.Size = New System.Drawing.Size(56, 22)
+        Me.Text132.TabIndex = 15906
+        Me.Text132.Text = "TextBox1"
+        Me.Text132.Visible = False
+        '
+        'Text131
+        '
+        Me.Text131.Location = New System.Drawing.Point(578, 590)
+        Me.Text131.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text131.Name = "Text131"
+        Me.Text131.Size = New System.Drawing.Size(56, 22)
+        Me.Text131.TabIndex = 15905
+        Me.Text131.Text = "TextBox1"
+        Me.Text131.Visible = False
+        '
+        'Text130
+        '
+        Me.Text130.Location = New System.Drawing.Point(570, 582)
+        Me.Text130.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text130.Name = "Text130"
+        Me.Text130.Size = New System.Drawing.Size(56, 22)
+        Me.Text130.TabIndex = 15904
+        Me.Text130.Text = "TextBox1"
+        Me.Text130.Visible = False
+        '
+        'Text129
+        '
+        Me.Text129.Location = New System.Drawing.Point(562, 574)
+        Me.Text129.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text129.Name = "Text129"
+        Me.Text129.Size = New System.Drawing.Size(56, 22)
+        Me.Text129.TabIndex = 15903
+        Me.Text129.Text = "TextBox1"
+        Me.Text129.Visible = False
+        '
+        'Text128
+        '
+        Me.Text128.Location = New System.Drawing.Point(554, 566)
+        Me.Text128.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text128.Name = "Text128"
+        Me.Text128.Size = New System.Drawing.Size(56, 22)
+        Me.Text128.TabIndex = 15902
+        Me.Text128.Text = "TextBox1"
+        Me.Text128.Visible = False
+        '
+        'Text127
+        '
+        Me.Text127.Location = New System.Drawing.Point(546, 558)
+        Me.Text127.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text127.Name = "Text127"
+        Me.Text127.Size = New System.Drawing.Size(56, 22)
+        Me.Text127.TabIndex = 15901
+        Me.Text127.Text = "TextBox1"
+        Me.Text127.Visible = False
+        '
+        'Text126
+        '
+        Me.Text126.Location = New System.Drawing.Point(538, 550)
+        Me.Text126.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text126.Name = "Text126"
+        Me.Text126.Size = New System.Drawing.Size(56, 22)
+        Me.Text126.TabIndex = 15900
+        Me.Text126.Text = "TextBox1"
+        Me.Text126.Visible = False
+        '
+        'Text125
+        '
+        Me.Text125.Location = New System.Drawing.Point(530, 542)
+        Me.Text125.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text125.Name = "Text125"
+        Me.Text125.Size = New System.Drawing.Size(56, 22)
+        Me.Text125.TabIndex = 15899
+        Me.Text125.Text = "TextBox1"
+        Me.Text125.Visible = False
+        '
+        'Text124
+        '
+        Me.Text124.Location = New System.Drawing.Point(522, 534)
+        Me.Text124.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text124.Name = "Text124"
+        Me.Text124.Size = New System.Drawing.Size(56, 22)
+        Me.Text124.TabIndex = 15898
+        Me.Text124.Text = "TextBox1"
+        Me.Text124.Visible = False
+        '
+        'Text123
+        '
+        Me.Text123.Location = New System.Drawing.Point(514, 526)
+        Me.Text123.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text123.Name = "Text123"
+        Me.Text123.Size = New System.Drawing.Size(56, 22)
+        Me.Text123.TabIndex = 15897
+        Me.Text123.Text = "TextBox1"
+        Me.Text123.Visible = False
+        '
+        'Text122
+        '
+        Me.Text122.Location = New System.Drawing.Point(506, 518)
+        Me.Text122.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text122.Name = "Text122"
+        Me.Text122.Size = New System.Drawing.Size(56, 22)
+        Me.Text122.TabIndex = 15896
+        Me.Text122.Text = "TextBox1"
+        Me.Text122.Visible = False
+        '
+        'Text121
+        '
+        Me.Text121.Location = New System.Drawing.Point(498, 510)
+        Me.Text121.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text121.Name = "Text121"
+        Me.Text121.Size = New System.Drawing.Size(56, 22)
+        Me.Text121.TabIndex = 15895
+        Me.Text121.Text = "TextBox1"
+        Me.Text121.Visible = False
+        '
+        'Text120
+        '
+        Me.Text120.Location = New System.Drawing.Point(490, 502)
+        Me.Text120.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text120.Name = "Text120"
+        Me.Text120.Size = New System.Drawing.Size(56, 22)
+        Me.Text120.TabIndex = 15894
+        Me.Text120.Text = "TextBox1"
+        Me.Text120.Visible = False
+        '
+        'Text119
+        '
+        Me.Text119.Location = New System.Drawing.Point(482, 494)
+        Me.Text119.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text119.Name = "Text119"
+        Me.Text119.Size = New System.Drawing.Size(56, 22)
+        Me.Text119.TabIndex = 15893
+        Me.Text119.Text = "TextBox1"
+        Me.Text119.Visible = False
+        '
+        'Text118
+        '
+        Me.Text118.Location = New System.Drawing.Point(474, 486)
+        Me.Text118.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text118.Name = "Text118"
+        Me.Text118.Size = New System.Drawing.Size(56, 22)
+        Me.Text118.TabIndex = 15892
+        Me.Text118.Text = "TextBox1"
+        Me.Text118.Visible = False
+        '
+        'Text117
+        '
+        Me.Text117.Location = New System.Drawing.Point(466, 478)
+        Me.Text117.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text117.Name = "Text117"
+        Me.Text117.Size = New System.Drawing.Size(56, 22)
+        Me.Text117.TabIndex = 15891
+        Me.Text117.Text = "TextBox1"
+        Me.Text117.Visible = False
+        '
+        'Text116
+        '
+        Me.Text116.Location = New System.Drawing.Point(458, 470)
+        Me.Text116.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text116.Name = "Text116"
+        Me.Text116.Size = New System.Drawing.Size(56, 22)
+        Me.Text116.TabIndex = 15890
+        Me.Text116.Text = "TextBox1"
+        Me.Text116.Visible = False
+        '
+        'Text115
+        '
+        Me.Text115.Location = New System.Drawing.Point(450, 462)
+        Me.Text115.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text115.Name = "Text115"
+        Me.Text115.Size = New System.Drawing.Size(56, 22)
+        Me.Text115.TabIndex = 15889
+        Me.Text115.Text = "TextBox1"
+        Me.Text115.Visible = False
+        '
+        'Text114
+        '
+        Me.Text114.Location = New System.Drawing.Point(442, 454)
+        Me.Text114.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text114.Name = "Text114"
+        Me.Text114.Size = New System.Drawing.Size(56, 22)
+        Me.Text114.TabIndex = 15888
+        Me.Text114.Text = "TextBox1"
+        Me.Text114.Visible = False
+        '
+        'Text113
+        '
+        Me.Text113.Location = New System.Drawing.Point(434, 446)
+        Me.Text113.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text113.Name = "Text113"
+        Me.Text113.Size = New System.Drawing.Size(56, 22)
+        Me.Text113.TabIndex = 15887
+        Me.Text113.Text = "TextBox1"
+        Me.Text113.Visible = False
+        '
+        'Text112
+        '
+        Me.Text112.Location = New System.Drawing.Point(426, 438)
+        Me.Text112.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text112.Name = "Text112"
+        Me.Text112.Size = New System.Drawing.Size(56, 22)
+        Me.Text112.TabIndex = 15886
+        Me.Text112.Text = "TextBox1"
+        Me.Text112.Visible = False
+        '
+        'Text111
+        '
+        Me.Text111.Location = New System.Drawing.Point(418, 430)
+        Me.Text111.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text111.Name = "Text111"
+        Me.Text111.Size = New System.Drawing.Size(56, 22)
+        Me.Text111.TabIndex = 15885
+        Me.Text111.Text = "TextBox1"
+        Me.Text111.Visible = False
+        '
+        'Text110
+        '
+        Me.Text110.Location = New System.Drawing.Point(410, 422)
+        Me.Text110.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text110.Name = "Text110"
+        Me.Text110.Size = New System.Drawing.Size(56, 22)
+        Me.Text110.TabIndex = 15884
+        Me.Text110.Text = "TextBox1"
+        Me.Text110.Visible = False
+        '
+        'Text19
+        '
+        Me.Text19.Location = New System.Drawing.Point(402, 414)
+        Me.Text19.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text19.Name = "Text19"
+        Me.Text19.Size = New System.Drawing.Size(56, 22)
+        Me.Text19.TabIndex = 15883
+        Me.Text19.Text = "TextBox1"
+        Me.Text19.Visible = False
+        '
+        'Text18
+        '
+        Me.Text18.Location = New System.Drawing.Point(394, 406)
+        Me.Text18.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text18.Name = "Text18"
+        Me.Text18.Size = New System.Drawing.Size(56, 22)
+        Me.Text18.TabIndex = 15882
+        Me.Text18.Text = "TextBox1"
+        Me.Text18.Visible = False
+        '
+        'Text17
+        '
+        Me.Text17.Location = New System.Drawing.Point(386, 398)
+        Me.Text17.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text17.Name = "Text17"
+        Me.Text17.Size = New System.Drawing.Size(56, 22)
+        Me.Text17.TabIndex = 15881
+        Me.Text17.Text = "TextBox1"
+        Me.Text17.Visible = False
+        '
+        'Text16
+        '
+        Me.Text16.Location = New System.Drawing.Point(378, 390)
+        Me.Text16.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text16.Name = "Text16"
+        Me.Text16.Size = New System.Drawing.Size(56, 22)
+        Me.Text16.TabIndex = 15880
+        Me.Text16.Text = "TextBox1"
+        Me.Text16.Visible = False
+        '
+        'Text15
+        '
+        Me.Text15.Location = New System.Drawing.Point(370, 382)
+        Me.Text15.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text15.Name = "Text15"
+        Me.Text15.Size = New System.Drawing.Size(56, 22)
+        Me.Text15.TabIndex = 15879
+        Me.Text15.Text = "TextBox1"
+        Me.Text15.Visible = False
+        '
+        'Text14
+        '
+        Me.Text14.Location = New System.Drawing.Point(362, 374)
+        Me.Text14.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text14.Name = "Text14"
+        Me.Text14.Size = New System.Drawing.Size(56, 22)
+        Me.Text14.TabIndex = 15878
+        Me.Text14.Text = "TextBox1"
+        Me.Text14.Visible = False
+        '
+        'Text13
+        '
+        Me.Text13.Location = New System.Drawing.Point(354, 366)
+        Me.Text13.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text13.Name = "Text13"
+        Me.Text13.Size = New System.Drawing.Size(56, 22)
+        Me.Text13.TabIndex = 15877
+        Me.Text13.Text = "TextBox1"
+        Me.Text13.Visible = False
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(402, 411)
+        Me.Label18.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(41, 12)
+        Me.Label18.TabIndex = 16324
+        Me.Label18.Text = "Label1"
+        Me.Label18.Visible = False
+        '
+        'Label113
+        '
+        Me.Label113.AutoSize = True
+        Me.Label113.Location = New System.Drawing.Point(442, 451)
+        Me.Label113.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label113.Name = "Label113"
+        Me.Label113.Size = New System.Drawing.Size(41, 12)
+        Me.Label113.TabIndex = 16329
+        Me.Label113.Text = "Label1"
+        Me.Label113.Visible = False
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(394, 403)
+        Me.Label17.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(41, 12)
+        Me.Label17.TabIndex = 16323
+        Me.Label17.Text = "Label1"
+        Me.Label17.Visible = False
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = True
+        Me.Label16.Location = New System.Drawing.Point(386, 395)
+        Me.Label16.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(41, 12)
+        Me.Label16.TabIndex = 16322
+        Me.Label16.Text = "Label1"
+        Me.Label16.Visible = False
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = True
+        Me.Label15.Location = New System.Drawing.Point(378, 387)
+        Me.Label15.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(41, 12)
+        Me.Label15.TabIndex = 16321
+        Me.Label15.Text = "Label1"
+        Me.Label15.Visible = False
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Location = New System.Drawing.Point(362, 371)
+        Me.Label13.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(41, 12)
+        Me.Label13.TabIndex = 16319
+        Me.Label13.Text = "Label1"
+        Me.Label13.Visible = False
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(354, 363)
+        Me.Label12.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(41, 12)
+        Me.Label12.TabIndex = 16318
+        Me.Label12.Text = "Label1"
+        Me.Label12.Visible = False
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(346, 355)
+        Me.Label11.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(41, 12)
+        Me.Label11.TabIndex = 16317
+        Me.Label11.Text = "Label1"
+        Me.Label11.Visible = False
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(443, 1)
+        Me.Label10.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(47, 12)
+        Me.Label10.TabIndex = 16316
+        Me.Label10.Text = "Label10"
+        Me.Label10.Visible = False
+        '
+        'Cmd08
+        '
+        Me.Cmd08.Location = New System.Drawing.Point(569, 584)
+        Me.Cmd08.Name = "Cmd08"
+        Me.Cmd08.Size = New System.Drawing.Size(59, 18)
+        Me.Cmd08.TabIndex = 16315
+        Me.Cmd08.Text = "Button1"
+        Me.Cmd08.UseVisualStyleBackColor = True
+        Me.Cmd08.Visible = False
+        '
+        'CmdOdQtSt3
+        '
+        Me.CmdOdQtSt3.Location = New System.Drawing.Point(349, 369)
+        Me.CmdOdQtSt3.Name = "CmdOdQtSt3"
+        Me.CmdOdQtSt3.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt3.TabIndex = 16314
+        Me.CmdOdQtSt3.Text = "Button1"
+        Me.CmdOdQtSt3.UseVisualStyleBackColor = True
+        Me.CmdOdQtSt3.Visible = False
+        '
+        'CmdOdQtSt2
+        '
+        Me.CmdOdQtSt2.Location = New System.Drawing.Point(341, 361)
+        Me.CmdOdQtSt2.Name = "CmdOdQtSt2"
+        Me.CmdOdQtSt2.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt2.TabIndex = 16313
+        Me.CmdOdQtSt2.Text = "Button1"
+        Me.CmdOdQtSt2.UseVisualStyleBackColor = True
+        Me.CmdOdQtSt2.Visible = False
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Location = New System.Drawing.Point(370, 379)
+        Me.Label14.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(41, 12)
+        Me.Label14.TabIndex = 16320
+        Me.Label14.Text = "Label1"
+        Me.Label14.Visible = False
+        '
+        'CmdOdQtSt1
+        '
+        Me.CmdOdQtSt1.Location = New System.Drawing.Point(333, 353)
+        Me.CmdOdQtSt1.Name = "CmdOdQtSt1"
+        Me.CmdOdQtSt1.Size = New System.Drawing.Size(66, 16)
+        Me.CmdOdQtSt1.TabIndex = 16312
+        Me.CmdOdQtSt1.Text = "CmdOdQtSta1"
+        Me.CmdOdQtSt1.UseVisualStyleBackColor = True
+        Me.CmdOdQtSt1.Visible = False
+        '
+        'FramIndex
+        '
+        Me.FramIndex.Controls.Add(Me.OptIndex4)
+        Me.FramIndex.Controls.Add(Me.OptIndex3)
+        Me.FramIndex.Controls.Add(Me.OptIndex2)
+        Me.FramIndex.Controls.Add(Me.OptIndex1)
+        Me.FramIndex.Controls.Add(Me.OptIndex0)
+        Me.FramIndex.Location = New System.Drawing.Point(600, 58)
+        Me.FramIndex.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramIndex.Name = "FramIndex"
+        Me.FramIndex.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramIndex.Size = New System.Drawing.Size(95, 54)
+        Me.FramIndex.TabIndex = 16310
+        Me.FramIndex.TabStop = False
+        Me.FramIndex.Text = "FramIndex"
+        Me.FramIndex.Visible = False
+        '
+        'OptIndex4
+        '
+        Me.OptIndex4.AutoSize = True
+        Me.OptIndex4.Location = New System.Drawing.Point(-3, 31)
+        Me.OptIndex4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex4.Name = "OptIndex4"
+        Me.OptIndex4.Size = New System.Drawing.Size(95, 16)
+        Me.OptIndex4.TabIndex = 4
+        Me.OptIndex4.TabStop = True
+        Me.OptIndex4.Text = "RadioButton1"
+        Me.OptIndex4.UseVisualStyleBackColor = True
+        Me.OptIndex4.Visible = False
+        '
+        'OptIndex3
+        '
+        Me.OptIndex3.AutoSize = True
+        Me.OptIndex3.Location = New System.Drawing.Point(0, 29)
+        Me.OptIndex3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex3.Name = "OptIndex3"
+        Me.OptIndex3.Size = New System.Drawing.Size(95, 16)
+        Me.OptIndex3.TabIndex = 3
+        Me.OptIndex3.TabStop = True
+        Me.OptIndex3.Text = "RadioButton1"
+        Me.OptIndex3.UseVisualStyleBackColor = True
+        Me.OptIndex3.Visible = False
+        '
+        'OptIndex2
+        '
+        Me.OptIndex2.AutoSize = True
+        Me.OptIndex2.Location = New System.Drawing.Point(-1, 29)
+        Me.OptIndex2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex2.Name = "OptIndex2"
+        Me.OptIndex2.Size = New System.Drawing.Size(95, 16)
+        Me.OptIndex2.TabIndex = 2
+        Me.OptIndex2.TabStop = True
+        Me.OptIndex2.Text = "RadioButton1"
+        Me.OptIndex2.UseVisualStyleBackColor = True
+        Me.OptIndex2.Visible = False
+        '
+        'OptIndex1
+        '
+        Me.OptIndex1.AutoSize = True
+        Me.OptIndex1.Location = New System.Drawing.Point(0, 30)
+        Me.OptIndex1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex1.Name = "OptIndex1"
+        Me.OptIndex1.Size = New System.Drawing.Size(95, 16)
+        Me.OptIndex1.TabIndex = 1
+        Me.OptIndex1.TabStop = True
+        Me.OptIndex1.Text = "RadioButton1"
+        Me.OptIndex1.UseVisualStyleBackColor = True
+        Me.OptIndex1.Visible = False
+        '
+        'OptIndex0
+        '
+        Me.OptIndex0.AutoSize = True
+        Me.OptIndex0.Location = New System.Drawing.Point(13, 13)
+        Me.OptIndex0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptIndex0.Name = "OptIndex0"
+        Me.OptIndex0.Size = New System.Drawing.Size(77, 16)
+        Me.OptIndex0.TabIndex = 0
+        Me.OptIndex0.TabStop = True
+        Me.OptIndex0.Text = "OptIndex0"
+        Me.OptIndex0.UseVisualStyleBackColor = True
+        Me.OptIndex0.Visible = False
+        '
+        'FramDci
+        '
+        Me.FramDci.Controls.Add(Me.OptDci5)
+        Me.FramDci.Controls.Add(Me.OptDci4)
+        Me.FramDci.Controls.Add(Me.OptDci3)
+        Me.FramDci.Controls.Add(Me.OptDci2)
+        Me.FramDci.Controls.Add(Me.OptDci1)
+        Me.FramDci.Controls.Add(Me.OptDci0)
+        Me.FramDci.Location = New System.Drawing.Point(505, 50)
+        Me.FramDci.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramDci.Name = "FramDci"
+        Me.FramDci.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramDci.Size = New System.Drawing.Size(92, 53)
+        Me.FramDci.TabIndex = 16309
+        Me.FramDci.TabStop = False
+        Me.FramDci.Text = "FramDci"
+        Me.FramDci.Visible = False
+        '
+        'OptDci5
+        '
+        Me.OptDci5.AutoSize = True
+        Me.OptDci5.Location = New System.Drawing.Point(2, 18)
+        Me.OptDci5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci5.Name = "OptDci5"
+        Me.OptDci5.Size = New System.Drawing.Size(95, 16)
+        Me.OptDci5.TabIndex = 6947
+        Me.OptDci5.TabStop = True
+        Me.OptDci5.Text = "RadioButton1"
+        Me.OptDci5.UseVisualStyleBackColor = True
+        Me.OptDci5.Visible = False
+        '
+        'OptDci4
+        '
+        Me.OptDci4.AutoSize = True
+        Me.OptDci4.Location = New System.Drawing.Point(0, 27)
+        Me.OptDci4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci4.Name = "OptDci4"
+        Me.OptDci4.Size = New System.Drawing.Size(95, 16)
+        Me.OptDci4.TabIndex = 4
+        Me.OptDci4.TabStop = True
+        Me.OptDci4.Text = "RadioButton1"
+        Me.OptDci4.UseVisualStyleBackColor = True
+        Me.OptDci4.Visible = False
+        '
+        'OptDci3
+        '
+        Me.OptDci3.AutoSize = True
+        Me.OptDci3.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci3.Name = "OptDci3"
+        Me.OptDci3.Size = New System.Drawing.Size(95, 16)
+        Me.OptDci3.TabIndex = 3
+        Me.OptDci3.TabStop = True
+        Me.OptDci3.Text = "RadioButton1"
+        Me.OptDci3.UseVisualStyleBackColor = True
+        Me.OptDci3.Visible = False
+        '
+        'OptDci2
+        '
+        Me.OptDci2.AutoSize = True
+        Me.OptDci2.Location = New System.Drawing.Point(0, 30)
+        Me.OptDci2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci2.Name = "OptDci2"
+        Me.OptDci2.Size = New System.Drawing.Size(95, 16)
+        Me.OptDci2.TabIndex = 2
+        Me.OptDci2.TabStop = True
+        Me.OptDci2.Text = "RadioButton1"
+        Me.OptDci2.UseVisualStyleBackColor = True
+        Me.OptDci2.Visible = False
+        '
+        'OptDci1
+        '
+        Me.OptDci1.AutoSize = True
+        Me.OptDci1.Location = New System.Drawing.Point(-2, 27)
+        Me.OptDci1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci1.Name = "OptDci1"
+        Me.OptDci1.Size = New System.Drawing.Size(95, 16)
+        Me.OptDci1.TabIndex = 1
+        Me.OptDci1.TabStop = True
+        Me.OptDci1.Text = "RadioButton1"
+        Me.OptDci1.UseVisualStyleBackColor = True
+        Me.OptDci1.Visible = False
+        '
+        'OptDci0
+        '
+        Me.OptDci0.AutoSize = True
+        Me.OptDci0.Location = New System.Drawing.Point(21, 9)
+        Me.OptDci0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDci0.Name = "OptDci0"
+        Me.OptDci0.Size = New System.Drawing.Size(65, 16)
+        Me.OptDci0.TabIndex = 0
+        Me.OptDci0.TabStop = True
+        Me.OptDci0.Text = "OptDci0"
+        Me.OptDci0.UseVisualStyleBackColor = True
+        Me.OptDci0.Visible = False
+        '
+        'FramNbr
+        '
+        Me.FramNbr.Controls.Add(Me.OptNbr21)
+        Me.FramNbr.Controls.Add(Me.OptNbr18)
+        Me.FramNbr.Controls.Add(Me.OptNbr20)
+        Me.FramNbr.Controls.Add(Me.OptNbr19)
+        Me.FramNbr.Controls.Add(Me.OptNbr17)
+        Me.FramNbr.Controls.Add(Me.OptNbr16)
+        Me.FramNbr.Controls.Add(Me.OptNbr15)
+        Me.FramNbr.Controls.Add(Me.OptNbr14)
+        Me.FramNbr.Controls.Add(Me.OptNbr13)
+        Me.FramNbr.Controls.Add(Me.OptNbr12)
+        Me.FramNbr.Controls.Add(Me.OptNbr11)
+        Me.FramNbr.Controls.Add(Me.OptNbr10)
+        Me.FramNbr.Controls.Add(Me.OptNbr9)
+        Me.FramNbr.Controls.Add(Me.OptNbr8)
+        Me.FramNbr.Controls.Add(Me.OptNbr7)
+        Me.FramNbr.Controls.Add(Me.OptNbr6)
+        Me.FramNbr.Controls.Add(Me.OptNbr5)
+        Me.FramNbr.Controls.Add(Me.OptNbr4)
+        Me.FramNbr.Controls.Add(Me.OptNbr3)
+        Me.FramNbr.Controls.Add(Me.OptNbr2)
+        Me.FramNbr.Controls.Add(Me.OptNbr1)
+        Me.FramNbr.Controls.Add(Me.OptNbr0)
+        Me.FramNbr.Location = New System.Drawing.Point(507, 109)
+        Me.FramNbr.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramNbr.Name = "FramNbr"
+        Me.FramNbr.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramNbr.Size = New System.Drawing.Size(180, 115)
+        Me.FramNbr.TabIndex = 16311
+        Me.FramNbr.TabStop = False
+        Me.FramNbr.Text = "FramNbr"
+        '
+        'OptNbr21
+        '
+        Me.OptNbr21.AutoSize = True
+        Me.OptNbr21.Location = New System.Drawing.Point(51, 57)
+        Me.OptNbr21.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr21.Name = "OptNbr21"
+        Me.OptNbr21.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr21.TabIndex = 21
+        Me.OptNbr21.TabStop = True
+        Me.OptNbr21.Text = "RadioButton1"
+        Me.OptNbr21.UseVisualStyleBackColor = True
+        Me.OptNbr21.Visible = False
+        '
+        'OptNbr18
+        '
+        Me.OptNbr18.AutoSize = True
+        Me.OptNbr18.Location = New System.Drawing.Point(43, 49)
+        Me.OptNbr18.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr18.Name = "OptNbr18"
+        Me.OptNbr18.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr18.TabIndex = 20
+        Me.OptNbr18.TabStop = True
+        Me.OptNbr18.Text = "RadioButton1"
+        Me.OptNbr18.UseVisualStyleBackColor = True
+        Me.OptNbr18.Visible = False
+        '
+        'OptNbr20
+        '
+        Me.OptNbr20.AutoSize = True
+        Me.OptNbr20.Location = New System.Drawing.Point(20, 39)
+        Me.OptNbr20.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr20.Name = "OptNbr20"
+        Me.OptNbr20.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr20.TabIndex = 19
+        Me.OptNbr20.TabStop = True
+        Me.OptNbr20.Text = "RadioButton1"
+        Me.OptNbr20.UseVisualStyleBackColor = True
+        Me.OptNbr20.Visible = False
+        '
+        'OptNbr19
+        '
+        Me.OptNbr19.AutoSize = True
+        Me.OptNbr19.Location = New System.Drawing.Point(21, 44)
+        Me.OptNbr19.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr19.Name = "OptNbr19"
+        Me.OptNbr19.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr19.TabIndex = 18
+        Me.OptNbr19.TabStop = True
+        Me.OptNbr19.Text = "RadioButton1"
+        Me.OptNbr19.UseVisualStyleBackColor = True
+        Me.OptNbr19.Visible = False
+        '
+        'OptNbr17
+        '
+        Me.OptNbr17.AutoSize = True
+        Me.OptNbr17.Location = New System.Drawing.Point(35, 44)
+        Me.OptNbr17.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr17.Name = "OptNbr17"
+        Me.OptNbr17.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr17.TabIndex = 17
+        Me.OptNbr17.TabStop = True
+        Me.OptNbr17.Text = "RadioButton1"
+        Me.OptNbr17.UseVisualStyleBackColor = True
+        Me.OptNbr17.Visible = False
+        '
+        'OptNbr16
+        '
+        Me.OptNbr16.AutoSize = True
+        Me.OptNbr16.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr16.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr16.Name = "OptNbr16"
+        Me.OptNbr16.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr16.TabIndex = 16
+        Me.OptNbr16.TabStop = True
+        Me.OptNbr16.Text = "RadioButton1"
+        Me.OptNbr16.UseVisualStyleBackColor = True
+        Me.OptNbr16.Visible = False
+        '
+        'OptNbr15
+        '
+        Me.OptNbr15.AutoSize = True
+        Me.OptNbr15.Location = New System.Drawing.Point(24, 44)
+        Me.OptNbr15.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr15.Name = "OptNbr15"
+        Me.OptNbr15.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr15.TabIndex = 15
+        Me.OptNbr15.TabStop = True
+        Me.OptNbr15.Text = "RadioButton1"
+        Me.OptNbr15.UseVisualStyleBackColor = True
+        Me.OptNbr15.Visible = False
+        '
+        'OptNbr14
+        '
+        Me.OptNbr14.AutoSize = True
+        Me.OptNbr14.Location = New System.Drawing.Point(27, 46)
+        Me.OptNbr14.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr14.Name = "OptNbr14"
+        Me.OptNbr14.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr14.TabIndex = 14
+        Me.OptNbr14.TabStop = True
+        Me.OptNbr14.Text = "RadioButton1"
+        Me.OptNbr14.UseVisualStyleBackColor = True
+        Me.OptNbr14.Visible = False
+        '
+        'OptNbr13
+        '
+        Me.OptNbr13.AutoSize = True
+        Me.OptNbr13.Location = New System.Drawing.Point(40, 52)
+        Me.OptNbr13.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr13.Name = "OptNbr13"
+        Me.OptNbr13.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr13.TabIndex = 13
+        Me.OptNbr13.TabStop = True
+        Me.OptNbr13.Text = "RadioButton1"
+        Me.OptNbr13.UseVisualStyleBackColor = True
+        Me.OptNbr13.Visible = False
+        '
+        'OptNbr12
+        '
+        Me.OptNbr12.AutoSize = True
+        Me.OptNbr12.Location = New System.Drawing.Point(31, 46)
+        Me.OptNbr12.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr12.Name = "OptNbr12"
+        Me.OptNbr12.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr12.TabIndex = 12
+        Me.OptNbr12.TabStop = True
+        Me.OptNbr12.Text = "RadioButton1"
+        Me.OptNbr12.UseVisualStyleBackColor = True
+        Me.OptNbr12.Visible = False
+        '
+        'OptNbr11
+        '
+        Me.OptNbr11.AutoSize = True
+        Me.OptNbr11.Location = New System.Drawing.Point(26, 44)
+        Me.OptNbr11.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr11.Name = "OptNbr11"
+        Me.OptNbr11.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr11.TabIndex = 11
+        Me.OptNbr11.TabStop = True
+        Me.OptNbr11.Text = "RadioButton1"
+        Me.OptNbr11.UseVisualStyleBackColor = True
+        Me.OptNbr11.Visible = False
+        '
+        'OptNbr10
+        '
+        Me.OptNbr10.AutoSize = True
+        Me.OptNbr10.Location = New System.Drawing.Point(35, 46)
+        Me.OptNbr10.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr10.Name = "OptNbr10"
+        Me.OptNbr10.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr10.TabIndex = 10
+        Me.OptNbr10.TabStop = True
+        Me.OptNbr10.Text = "RadioButton1"
+        Me.OptNbr10.UseVisualStyleBackColor = True
+        Me.OptNbr10.Visible = False
+        '
+        'OptNbr9
+        '
+        Me.OptNbr9.AutoSize = True
+        Me.OptNbr9.Location = New System.Drawing.Point(47, 47)
+        Me.OptNbr9.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr9.Name = "OptNbr9"
+        Me.OptNbr9.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr9.TabIndex = 9
+        Me.OptNbr9.TabStop = True
+        Me.OptNbr9.Text = "RadioButton1"
+        Me.OptNbr9.UseVisualStyleBackColor = True
+        Me.OptNbr9.Visible = False
+        '
+        'OptNbr8
+        '
+        Me.OptNbr8.AutoSize = True
+        Me.OptNbr8.Location = New System.Drawing.Point(43, 46)
+        Me.OptNbr8.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr8.Name = "OptNbr8"
+        Me.OptNbr8.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr8.TabIndex = 8
+        Me.OptNbr8.TabStop = True
+        Me.OptNbr8.Text = "RadioButton1"
+        Me.OptNbr8.UseVisualStyleBackColor = True
+        Me.OptNbr8.Visible = False
+        '
+        'OptNbr7
+        '
+        Me.OptNbr7.AutoSize = True
+        Me.OptNbr7.Location = New System.Drawing.Point(91, 92)
+        Me.OptNbr7.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr7.Name = "OptNbr7"
+        Me.OptNbr7.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr7.TabIndex = 7
+        Me.OptNbr7.TabStop = True
+        Me.OptNbr7.Text = "RadioButton1"
+        Me.OptNbr7.UseVisualStyleBackColor = True
+        Me.OptNbr7.Visible = False
+        '
+        'OptNbr6
+        '
+        Me.OptNbr6.AutoSize = True
+        Me.OptNbr6.Location = New System.Drawing.Point(83, 84)
+        Me.OptNbr6.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr6.Name = "OptNbr6"
+        Me.OptNbr6.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr6.TabIndex = 6
+        Me.OptNbr6.TabStop = True
+        Me.OptNbr6.Text = "RadioButton1"
+        Me.OptNbr6.UseVisualStyleBackColor = True
+        Me.OptNbr6.Visible = False
+        '
+        'OptNbr5
+        '
+        Me.OptNbr5.AutoSize = True
+        Me.OptNbr5.Location = New System.Drawing.Point(75, 76)
+        Me.OptNbr5.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr5.Name = "OptNbr5"
+        Me.OptNbr5.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr5.TabIndex = 5
+        Me.OptNbr5.TabStop = True
+        Me.OptNbr5.Text = "RadioButton1"
+        Me.OptNbr5.UseVisualStyleBackColor = True
+        Me.OptNbr5.Visible = False
+        '
+        'OptNbr4
+        '
+        Me.OptNbr4.AutoSize = True
+        Me.OptNbr4.Location = New System.Drawing.Point(67, 68)
+        Me.OptNbr4.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr4.Name = "OptNbr4"
+        Me.OptNbr4.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr4.TabIndex = 4
+        Me.OptNbr4.TabStop = True
+        Me.OptNbr4.Text = "RadioButton1"
+        Me.OptNbr4.UseVisualStyleBackColor = True
+        Me.OptNbr4.Visible = False
+        '
+        'OptNbr3
+        '
+        Me.OptNbr3.AutoSize = True
+        Me.OptNbr3.Location = New System.Drawing.Point(59, 60)
+        Me.OptNbr3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr3.Name = "OptNbr3"
+        Me.OptNbr3.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr3.TabIndex = 3
+        Me.OptNbr3.TabStop = True
+        Me.OptNbr3.Text = "RadioButton1"
+        Me.OptNbr3.UseVisualStyleBackColor = True
+        Me.OptNbr3.Visible = False
+        '
+        'OptNbr2
+        '
+        Me.OptNbr2.AutoSize = True
+        Me.OptNbr2.Location = New System.Drawing.Point(51, 52)
+        Me.OptNbr2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr2.Name = "OptNbr2"
+        Me.OptNbr2.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr2.TabIndex = 2
+        Me.OptNbr2.TabStop = True
+        Me.OptNbr2.Text = "RadioButton1"
+        Me.OptNbr2.UseVisualStyleBackColor = True
+        Me.OptNbr2.Visible = False
+        '
+        'OptNbr1
+        '
+        Me.OptNbr1.AutoSize = True
+        Me.OptNbr1.Location = New System.Drawing.Point(43, 44)
+        Me.OptNbr1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr1.Name = "OptNbr1"
+        Me.OptNbr1.Size = New System.Drawing.Size(95, 16)
+        Me.OptNbr1.TabIndex = 1
+        Me.OptNbr1.TabStop = True
+        Me.OptNbr1.Text = "RadioButton1"
+        Me.OptNbr1.UseVisualStyleBackColor = True
+        Me.OptNbr1.Visible = False
+        '
+        'OptNbr0
+        '
+        Me.OptNbr0.AutoSize = True
+        Me.OptNbr0.Location = New System.Drawing.Point(82, 15)
+        Me.OptNbr0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptNbr0.Name = "OptNbr0"
+        Me.OptNbr0.Size = New System.Drawing.Size(65, 16)
+        Me.OptNbr0.TabIndex = 0
+        Me.OptNbr0.TabStop = True
+        Me.OptNbr0.Text = "OptNbr0"
+        Me.OptNbr0.UseVisualStyleBackColor = True
+        Me.OptNbr0.Visible = False
+        '
+        'CmdAray3
+        '
+        Me.CmdAray3.Location = New System.Drawing.Point(360, 371)
+        Me.CmdAray3.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdAray3.Name = "CmdAray3"
+        Me.CmdAray3.Size = New System.Drawing.Size(61, 24)
+        Me.CmdAray3.TabIndex = 16839
+        Me.CmdAray3.TabStop = False
+        Me.CmdAray3.Text = "Button1"
+        Me.CmdAray3.UseVisualStyleBackColor = True
+        Me.CmdAray3.Visible = False
+        '
+        'CmdMore
+        '
+        Me.CmdMore.Location = New System.Drawing.Point(320, 255)
+        Me.CmdMore.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdMore.Name = "CmdMore"
+        Me.CmdMore.Size = New System.Drawing.Size(49, 24)
+        Me.CmdMore.TabIndex = 16742
+        Me.CmdMore.Text = "CmdMore"
+        Me.CmdMore.UseVisualStyleBackColor = True
+        Me.CmdMore.Visible = False
+        '
+        'Text730
+        '
+        Me.Text730.Location = New System.Drawing.Point(633, 644)
+        Me.Text730.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text730.Name = "Text730"
+        Me.Text730.Size = New System.Drawing.Size(58, 22)
+        Me.Text730.TabIndex = 16741
+        Me.Text730.Text = "TextBox1"
+        Me.Text730.Visible = False
+        '
+        'Text729
+        '
+        Me.Text729.Location = New System.Drawing.Point(625, 636)
+        Me.Text729.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text729.Name = "Text729"
+        Me.Text729.Size = New System.Drawing.Size(58, 22)
+        Me.Text729.TabIndex = 16740
+        Me.Text729.Text = "TextBox1"
+        Me.Text729.Visible = False
+        '
+        'Text728
+        '
+        Me.Text728.Location = New System.Drawing.Point(617, 628)
+        Me.Text728.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text728.Name = "Text728"
+        Me.Text728.Size = New System.Drawing.Size(58, 22)
+        Me.Text728.TabIndex = 16739
+        Me.Text728.Text = "TextBox1"
+        Me.Text728.Visible = False
+        '
+        'Text727
+        '
+        Me.Text727.Location = New System.Drawing.Point(609, 620)
+        Me.Text727.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text727.Name = "Text727"
+        Me.Text727.Size = New System.Drawing.Size(58, 22)
+        Me.Text727.TabIndex = 16738
+        Me.Text727.Text = "TextBox1"
+        Me.Text727.Visible = False
+        '
+        'Text726
+        '
+        Me.Text726.Location = New System.Drawing.Point(601, 612)
+        Me.Text726.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text726.Name = "Text726"
+        Me.Text726.Size = New System.Drawing.Size(58, 22)
+        Me.Text726.TabIndex = 16737
+        Me.Text726.Text = "TextBox1"
+        Me.Text726.Visible = False
+        '
+        'Text725
+        '
+        Me.Text725.Location = New System.Drawing.Point(593, 604)
+        Me.Text725.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text725.Name = "Text725"
+        Me.Text725.Size = New System.Drawing.Size(58, 22)
+        Me.Text725.TabIndex = 16736
+        Me.Text725.Text = "TextBox1"
+        Me.Text725.Visible = False
+        '
+        'Text724
+        '
+        Me.Text724.Location = New System.Drawing.Point(585, 596)
+        Me.Text724.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text724.Name = "Text724"
+        Me.Text724.Size = New System.Drawing.Size(58, 22)
+        Me.Text724.TabIndex = 16735
+        Me.Text724.Text = "TextBox1"
+        Me.Text724.Visible = False
+        '
+        'Text723
+        '
+        Me.Text723.Location = New System.Drawing.Point(577, 588)
+        Me.Text723.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text723.Name = "Text723"
+        Me.Text723.Size = New System.Drawing.Size(58, 22)
+        Me.Text723.TabIndex = 16734
+        Me.Text723.Text = "TextBox1"
+        Me.Text723.Visible = False
+        '
+        'Text722
+        '
+        Me.Text722.Location = New System.Drawing.Point(569, 580)
+        Me.Text722.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text722.Name = "Text722"
+        Me.Text722.Size = New System.Drawing.Size(58, 22)
+        Me.Text722.TabIndex = 16733
+        Me.Text722.Text = "TextBox1"
+        Me.Text722.Visible = False
+        '
+        'Text721
+        '
+        Me.Text721.Location = New System.Drawing.Point(561, 572)
+        Me.Text721.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text721.Name = "Text721"
+        Me.Text721.Size = New System.Drawing.Size(58, 22)
+        Me.Text721.TabIndex = 16732
+        Me.Text721.Text = "TextBox1"
+        Me.Text721.Visible = False
+        '
+        'DGd3
+        '
+        Me.DGd3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGd3.Location = New System.Drawing.Point(98, 446)
+        Me.DGd3.Name = "DGd3"
+        Me.DGd3.RowTemplate.Height = 24
+        Me.DGd3.Size = New System.Drawing.Size(45, 47)
+        Me.DGd3.TabIndex = 16731
+        '
+        'Text821
+        '
+        Me.Text821.Location = New System.Drawing.Point(553, 564)
+        Me.Text821.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text821.Name = "Text821"
+        Me.Text821.Size = New System.Drawing.Size(58, 22)
+        Me.Text821.TabIndex = 16730
+        Me.Text821.Text = "TextBox1"
+        Me.Text821.Visible = False
+        '
+        'Text820
+        '
+        Me.Text820.Location = New System.Drawing.Point(545, 556)
+        Me.Text820.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text820.Name = "Text820"
+        Me.Text820.Size = New System.Drawing.Size(58, 22)
+        Me.Text820.TabIndex = 16729
+        Me.Text820.Text = "TextBox1"
+        Me.Text820.Visible = False
+        '
+        'Text819
+        '
+        Me.Text819.Location = New System.Drawing.Point(537, 548)
+        Me.Text819.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text819.Name = "Text819"
+        Me.Text819.Size = New System.Drawing.Size(58, 22)
+        Me.Text819.TabIndex = 16728
+        Me.Text819.Text = "TextBox1"
+        Me.Text819.Visible = False
+        '
+        'Text818
+        '
+        Me.Text818.Location = New System.Drawing.Point(529, 540)
+        Me.Text818.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text818.Name = "Text818"
+        Me.Text818.Size = New System.Drawing.Size(58, 22)
+        Me.Text818.TabIndex = 16727
+        Me.Text818.Text = "TextBox1"
+        Me.Text818.Visible = False
+        '
+        'Text817
+        '
+        Me.Text817.Location = New System.Drawing.Point(521, 532)
+        Me.Text817.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text817.Name = "Text817"
+        Me.Text817.Size = New System.Drawing.Size(58, 22)
+        Me.Text817.TabIndex = 16726
+        Me.Text817.Text = "TextBox1"
+        Me.Text817.Visible = False
+        '
+        'Text816
+        '
+        Me.Text816.Location = New System.Drawing.Point(513, 524)
+        Me.Text816.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text816.Name = "Text816"
+        Me.Text816.Size = New System.Drawing.Size(58, 22)
+        Me.Text816.TabIndex = 16725
+        Me.Text816.Text = "TextBox1"
+        Me.Text816.Visible = False
+        '
+        'Text815
+        '
+        Me.Text815.Location = New System.Drawing.Point(505, 516)
+        Me.Text815.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text815.Name = "Text815"
+        Me.Text815.Size = New System.Drawing.Size(58, 22)
+        Me.Text815.TabIndex = 16724
+        Me.Text815.Text = "TextBox1"
+        Me.Text815.Visible = False
+        '
+        'Text814
+        '
+        Me.Text814.Location = New System.Drawing.Point(497, 508)
+        Me.Text814.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text814.Name = "Text814"
+        Me.Text814.Size = New System.Drawing.Size(58, 22)
+        Me.Text814.TabIndex = 16723
+        Me.Text814.Text = "TextBox1"
+        Me.Text814.Visible = False
+        '
+        'Text813
+        '
+        Me.Text813.Location = New System.Drawing.Point(489, 500)
+        Me.Text813.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text813.Name = "Text813"
+        Me.Text813.Size = New System.Drawing.Size(58, 22)
+        Me.Text813.TabIndex = 16722
+        Me.Text813.Text = "TextBox1"
+        Me.Text813.Visible = False
+        '
+        'Text611
+        '
+        Me.Text611.Location = New System.Drawing.Point(481, 492)
+        Me.Text611.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text611.Name = "Text611"
+        Me.Text611.Size = New System.Drawing.Size(58, 22)
+        Me.Text611.TabIndex = 16721
+        Me.Text611.Text = "TextBox1"
+        Me.Text611.Visible = False
+        '
+        'Text812
+        '
+        Me.Text812.Location = New System.Drawing.Point(473, 484)
+        Me.Text812.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text812.Name = "Text812"
+        Me.Text812.Size = New System.Drawing.Size(58, 22)
+        Me.Text812.TabIndex = 16720
+        Me.Text812.Text = "TextBox1"
+        Me.Text812.Visible = False
+        '
+        'Text811
+        '
+        Me.Text811.Location = New System.Drawing.Point(465, 476)
+        Me.Text811.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text811.Name = "Text811"
+        Me.Text811.Size = New System.Drawing.Size(58, 22)
+        Me.Text811.TabIndex = 16719
+        Me.Text811.Text = "TextBox1"
+        Me.Text811.Visible = False
+        '
+        'Text810
+        '
+        Me.Text810.Location = New System.Drawing.Point(457, 468)
+        Me.Text810.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text810.Name = "Text810"
+        Me.Text810.Size = New System.Drawing.Size(58, 22)
+        Me.Text810.TabIndex = 16718
+        Me.Text810.Text = "TextBox1"
+        Me.Text810.Visible = False
+        '
+        'Text89
+        '
+        Me.Text89.Location = New System.Drawing.Point(449, 460)
+        Me.Text89.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text89.Name = "Text89"
+        Me.Text89.Size = New System.Drawing.Size(58, 22)
+        Me.Text89.TabIndex = 16717
+        Me.Text89.Text = "TextBox1"
+        Me.Text89.Visible = False
+        '
+        'Text88
+        '
+        Me.Text88.Location = New System.Drawing.Point(441, 452)
+        Me.Text88.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text88.Name = "Text88"
+        Me.Text88.Size = New System.Drawing.Size(58, 22)
+        Me.Text88.TabIndex = 16716
+        Me.Text88.Text = "TextBox1"
+    End Sub
+
+End Class

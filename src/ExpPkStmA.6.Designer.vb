@@ -1,0 +1,1963 @@
+Partial Class ExpPkStmA
+    Inherits System.Windows.Forms.Form
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponentPart6()
+        Me.LblExp0.TabIndex = 16621
+        Me.LblExp0.Text = "LblExp0"
+        Me.LblExp0.Visible = False
+        '
+        'Label510
+        '
+        Me.Label510.AutoSize = True
+        Me.Label510.Location = New System.Drawing.Point(-16, -5)
+        Me.Label510.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label510.Name = "Label510"
+        Me.Label510.Size = New System.Drawing.Size(41, 12)
+        Me.Label510.TabIndex = 16620
+        Me.Label510.Text = "Label1"
+        Me.Label510.Visible = False
+        '
+        'Label59
+        '
+        Me.Label59.AutoSize = True
+        Me.Label59.Location = New System.Drawing.Point(-16, -5)
+        Me.Label59.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label59.Name = "Label59"
+        Me.Label59.Size = New System.Drawing.Size(41, 12)
+        Me.Label59.TabIndex = 16619
+        Me.Label59.Text = "Label1"
+        Me.Label59.Visible = False
+        '
+        'Label58
+        '
+        Me.Label58.AutoSize = True
+        Me.Label58.Location = New System.Drawing.Point(-16, -5)
+        Me.Label58.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label58.Name = "Label58"
+        Me.Label58.Size = New System.Drawing.Size(41, 12)
+        Me.Label58.TabIndex = 16618
+        Me.Label58.Text = "Label1"
+        Me.Label58.Visible = False
+        '
+        'Label57
+        '
+        Me.Label57.AutoSize = True
+        Me.Label57.Location = New System.Drawing.Point(-16, -5)
+        Me.Label57.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label57.Name = "Label57"
+        Me.Label57.Size = New System.Drawing.Size(41, 12)
+        Me.Label57.TabIndex = 16617
+        Me.Label57.Text = "Label1"
+        Me.Label57.Visible = False
+        '
+        'Label56
+        '
+        Me.Label56.AutoSize = True
+        Me.Label56.Location = New System.Drawing.Point(-16, -5)
+        Me.Label56.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label56.Name = "Label56"
+        Me.Label56.Size = New System.Drawing.Size(41, 12)
+        Me.Label56.TabIndex = 16616
+        Me.Label56.Text = "Label1"
+        Me.Label56.Visible = False
+        '
+        'Label55
+        '
+        Me.Label55.AutoSize = True
+        Me.Label55.Location = New System.Drawing.Point(-16, -5)
+        Me.Label55.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label55.Name = "Label55"
+        Me.Label55.Size = New System.Drawing.Size(41, 12)
+        Me.Label55.TabIndex = 16615
+        Me.Label55.Text = "Label1"
+        Me.Label55.Visible = False
+        '
+        'Label54
+        '
+        Me.Label54.AutoSize = True
+        Me.Label54.Location = New System.Drawing.Point(-16, -5)
+        Me.Label54.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label54.Name = "Label54"
+        Me.Label54.Size = New System.Drawing.Size(41, 12)
+        Me.Label54.TabIndex = 16614
+        Me.Label54.Text = "Label1"
+        Me.Label54.Visible = False
+        '
+        'Label53
+        '
+        Me.Label53.AutoSize = True
+        Me.Label53.Location = New System.Drawing.Point(-16, -5)
+        Me.Label53.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label53.Name = "Label53"
+        Me.Label53.Size = New System.Drawing.Size(41, 12)
+        Me.Label53.TabIndex = 16613
+        Me.Label53.Text = "Label1"
+        Me.Label53.Visible = False
+        '
+        'Label52
+        '
+        Me.Label52.AutoSize = True
+        Me.Label52.Location = New System.Drawing.Point(-16, -5)
+        Me.Label52.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label52.Name = "Label52"
+        Me.Label52.Size = New System.Drawing.Size(41, 12)
+        Me.Label52.TabIndex = 16612
+        Me.Label52.Text = "Label1"
+        Me.Label52.Visible = False
+        '
+        'Label51
+        '
+        Me.Label51.AutoSize = True
+        Me.Label51.Location = New System.Drawing.Point(-16, -5)
+        Me.Label51.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label51.Name = "Label51"
+        Me.Label51.Size = New System.Drawing.Size(41, 12)
+        Me.Label51.TabIndex = 16611
+        Me.Label51.Text = "Label1"
+        Me.Label51.Visible = False
+        '
+        'Label50
+        '
+        Me.Label50.AutoSize = True
+        Me.Label50.Location = New System.Drawing.Point(448, 77)
+        Me.Label50.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label50.Name = "Label50"
+        Me.Label50.Size = New System.Drawing.Size(47, 12)
+        Me.Label50.TabIndex = 16610
+        Me.Label50.Text = "Label50"
+        Me.Label50.Visible = False
+        '
+        'Label4110
+        '
+        Me.Label4110.AutoSize = True
+        Me.Label4110.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4110.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4110.Name = "Label4110"
+        Me.Label4110.Size = New System.Drawing.Size(41, 12)
+        Me.Label4110.TabIndex = 16609
+        Me.Label4110.Text = "Label1"
+        Me.Label4110.Visible = False
+        '
+        'Label4109
+        '
+        Me.Label4109.AutoSize = True
+        Me.Label4109.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4109.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4109.Name = "Label4109"
+        Me.Label4109.Size = New System.Drawing.Size(41, 12)
+        Me.Label4109.TabIndex = 16608
+        Me.Label4109.Text = "Label1"
+        Me.Label4109.Visible = False
+        '
+        'Label4108
+        '
+        Me.Label4108.AutoSize = True
+        Me.Label4108.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4108.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4108.Name = "Label4108"
+        Me.Label4108.Size = New System.Drawing.Size(41, 12)
+        Me.Label4108.TabIndex = 16607
+        Me.Label4108.Text = "Label1"
+        Me.Label4108.Visible = False
+        '
+        'Label4107
+        '
+        Me.Label4107.AutoSize = True
+        Me.Label4107.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4107.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4107.Name = "Label4107"
+        Me.Label4107.Size = New System.Drawing.Size(41, 12)
+        Me.Label4107.TabIndex = 16606
+        Me.Label4107.Text = "Label1"
+        Me.Label4107.Visible = False
+        '
+        'Label4106
+        '
+        Me.Label4106.AutoSize = True
+        Me.Label4106.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4106.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4106.Name = "Label4106"
+        Me.Label4106.Size = New System.Drawing.Size(41, 12)
+        Me.Label4106.TabIndex = 16605
+        Me.Label4106.Text = "Label1"
+        Me.Label4106.Visible = False
+        '
+        'Label4105
+        '
+        Me.Label4105.AutoSize = True
+        Me.Label4105.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4105.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4105.Name = "Label4105"
+        Me.Label4105.Size = New System.Drawing.Size(41, 12)
+        Me.Label4105.TabIndex = 16604
+        Me.Label4105.Text = "Label1"
+        Me.Label4105.Visible = False
+        '
+        'Label4104
+        '
+        Me.Label4104.AutoSize = True
+        Me.Label4104.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4104.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4104.Name = "Label4104"
+        Me.Label4104.Size = New System.Drawing.Size(41, 12)
+        Me.Label4104.TabIndex = 16603
+        Me.Label4104.Text = "Label1"
+        Me.Label4104.Visible = False
+        '
+        'Label4103
+        '
+        Me.Label4103.AutoSize = True
+        Me.Label4103.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4103.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4103.Name = "Label4103"
+        Me.Label4103.Size = New System.Drawing.Size(41, 12)
+        Me.Label4103.TabIndex = 16602
+        Me.Label4103.Text = "Label1"
+        Me.Label4103.Visible = False
+        '
+        'Label4102
+        '
+        Me.Label4102.AutoSize = True
+        Me.Label4102.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4102.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4102.Name = "Label4102"
+        Me.Label4102.Size = New System.Drawing.Size(41, 12)
+        Me.Label4102.TabIndex = 16601
+        Me.Label4102.Text = "Label1"
+        Me.Label4102.Visible = False
+        '
+        'Label4101
+        '
+        Me.Label4101.AutoSize = True
+        Me.Label4101.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4101.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4101.Name = "Label4101"
+        Me.Label4101.Size = New System.Drawing.Size(41, 12)
+        Me.Label4101.TabIndex = 16600
+        Me.Label4101.Text = "Label1"
+        Me.Label4101.Visible = False
+        '
+        'Label4100
+        '
+        Me.Label4100.AutoSize = True
+        Me.Label4100.Location = New System.Drawing.Point(-16, -5)
+        Me.Label4100.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label4100.Name = "Label4100"
+        Me.Label4100.Size = New System.Drawing.Size(41, 12)
+        Me.Label4100.TabIndex = 16599
+        Me.Label4100.Text = "Label1"
+        Me.Label4100.Visible = False
+        '
+        'Label499
+        '
+        Me.Label499.AutoSize = True
+        Me.Label499.Location = New System.Drawing.Point(-16, -5)
+        Me.Label499.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label499.Name = "Label499"
+        Me.Label499.Size = New System.Drawing.Size(41, 12)
+        Me.Label499.TabIndex = 16598
+        Me.Label499.Text = "Label1"
+        Me.Label499.Visible = False
+        '
+        'Label498
+        '
+        Me.Label498.AutoSize = True
+        Me.Label498.Location = New System.Drawing.Point(-16, -5)
+        Me.Label498.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label498.Name = "Label498"
+        Me.Label498.Size = New System.Drawing.Size(41, 12)
+        Me.Label498.TabIndex = 16597
+        Me.Label498.Text = "Label1"
+        Me.Label498.Visible = False
+        '
+        'Label497
+        '
+        Me.Label497.AutoSize = True
+        Me.Label497.Location = New System.Drawing.Point(-16, -5)
+        Me.Label497.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label497.Name = "Label497"
+        Me.Label497.Size = New System.Drawing.Size(41, 12)
+        Me.Label497.TabIndex = 16596
+        Me.Label497.Text = "Label1"
+        Me.Label497.Visible = False
+        '
+        'Label496
+        '
+        Me.Label496.AutoSize = True
+        Me.Label496.Location = New System.Drawing.Point(-16, -5)
+        Me.Label496.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label496.Name = "Label496"
+        Me.Label496.Size = New System.Drawing.Size(41, 12)
+        Me.Label496.TabIndex = 16595
+        Me.Label496.Text = "Label1"
+        Me.Label496.Visible = False
+        '
+        'Label495
+        '
+        Me.Label495.AutoSize = True
+        Me.Label495.Location = New System.Drawing.Point(-16, -5)
+        Me.Label495.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label495.Name = "Label495"
+        Me.Label495.Size = New System.Drawing.Size(41, 12)
+        Me.Label495.TabIndex = 16594
+        Me.Label495.Text = "Label1"
+        Me.Label495.Visible = False
+        '
+        'Label494
+        '
+        Me.Label494.AutoSize = True
+        Me.Label494.Location = New System.Drawing.Point(-16, -5)
+        Me.Label494.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label494.Name = "Label494"
+        Me.Label494.Size = New System.Drawing.Size(41, 12)
+        Me.Label494.TabIndex = 16593
+        Me.Label494.Text = "Label1"
+        Me.Label494.Visible = False
+        '
+        'Label493
+        '
+        Me.Label493.AutoSize = True
+        Me.Label493.Location = New System.Drawing.Point(-16, -5)
+        Me.Label493.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label493.Name = "Label493"
+        Me.Label493.Size = New System.Drawing.Size(41, 12)
+        Me.Label493.TabIndex = 16592
+        Me.Label493.Text = "Label1"
+        Me.Label493.Visible = False
+        '
+        'Label492
+        '
+        Me.Label492.AutoSize = True
+        Me.Label492.Location = New System.Drawing.Point(-16, -5)
+        Me.Label492.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label492.Name = "Label492"
+        Me.Label492.Size = New System.Drawing.Size(41, 12)
+        Me.Label492.TabIndex = 16591
+        Me.Label492.Text = "Label1"
+        Me.Label492.Visible = False
+        '
+        'Label491
+        '
+        Me.Label491.AutoSize = True
+        Me.Label491.Location = New System.Drawing.Point(-16, -5)
+        Me.Label491.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label491.Name = "Label491"
+        Me.Label491.Size = New System.Drawing.Size(41, 12)
+        Me.Label491.TabIndex = 16590
+        Me.Label491.Text = "Label1"
+        Me.Label491.Visible = False
+        '
+        'Label490
+        '
+        Me.Label490.AutoSize = True
+        Me.Label490.Location = New System.Drawing.Point(-16, -5)
+        Me.Label490.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label490.Name = "Label490"
+        Me.Label490.Size = New System.Drawing.Size(41, 12)
+        Me.Label490.TabIndex = 16589
+        Me.Label490.Text = "Label1"
+        Me.Label490.Visible = False
+        '
+        'Label489
+        '
+        Me.Label489.AutoSize = True
+        Me.Label489.Location = New System.Drawing.Point(-16, -5)
+        Me.Label489.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label489.Name = "Label489"
+        Me.Label489.Size = New System.Drawing.Size(41, 12)
+        Me.Label489.TabIndex = 16588
+        Me.Label489.Text = "Label1"
+        Me.Label489.Visible = False
+        '
+        'Label488
+        '
+        Me.Label488.AutoSize = True
+        Me.Label488.Location = New System.Drawing.Point(-16, -5)
+        Me.Label488.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label488.Name = "Label488"
+        Me.Label488.Size = New System.Drawing.Size(41, 12)
+        Me.Label488.TabIndex = 16587
+        Me.Label488.Text = "Label1"
+        Me.Label488.Visible = False
+        '
+        'Label487
+        '
+        Me.Label487.AutoSize = True
+        Me.Label487.Location = New System.Drawing.Point(-16, -5)
+        Me.Label487.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label487.Name = "Label487"
+        Me.Label487.Size = New System.Drawing.Size(41, 12)
+        Me.Label487.TabIndex = 16586
+        Me.Label487.Text = "Label1"
+        Me.Label487.Visible = False
+        '
+        'Label486
+        '
+        Me.Label486.AutoSize = True
+        Me.Label486.Location = New System.Drawing.Point(-16, -5)
+        Me.Label486.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label486.Name = "Label486"
+        Me.Label486.Size = New System.Drawing.Size(41, 12)
+        Me.Label486.TabIndex = 16585
+        Me.Label486.Text = "Label1"
+        Me.Label486.Visible = False
+        '
+        'Label485
+        '
+        Me.Label485.AutoSize = True
+        Me.Label485.Location = New System.Drawing.Point(-16, -5)
+        Me.Label485.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label485.Name = "Label485"
+        Me.Label485.Size = New System.Drawing.Size(41, 12)
+        Me.Label485.TabIndex = 16584
+        Me.Label485.Text = "Label1"
+        Me.Label485.Visible = False
+        '
+        'Label484
+        '
+        Me.Label484.AutoSize = True
+        Me.Label484.Location = New System.Drawing.Point(-16, -5)
+        Me.Label484.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label484.Name = "Label484"
+        Me.Label484.Size = New System.Drawing.Size(41, 12)
+        Me.Label484.TabIndex = 16583
+        Me.Label484.Text = "Label1"
+        Me.Label484.Visible = False
+        '
+        'Label483
+        '
+        Me.Label483.AutoSize = True
+        Me.Label483.Location = New System.Drawing.Point(-16, -5)
+        Me.Label483.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label483.Name = "Label483"
+        Me.Label483.Size = New System.Drawing.Size(41, 12)
+        Me.Label483.TabIndex = 16582
+        Me.Label483.Text = "Label1"
+        Me.Label483.Visible = False
+        '
+        'Label482
+        '
+        Me.Label482.AutoSize = True
+        Me.Label482.Location = New System.Drawing.Point(-16, -5)
+        Me.Label482.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label482.Name = "Label482"
+        Me.Label482.Size = New System.Drawing.Size(41, 12)
+        Me.Label482.TabIndex = 16581
+        Me.Label482.Text = "Label1"
+        Me.Label482.Visible = False
+        '
+        'Label481
+        '
+        Me.Label481.AutoSize = True
+        Me.Label481.Location = New System.Drawing.Point(-16, -5)
+        Me.Label481.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label481.Name = "Label481"
+        Me.Label481.Size = New System.Drawing.Size(41, 12)
+        Me.Label481.TabIndex = 16580
+        Me.Label481.Text = "Label1"
+        Me.Label481.Visible = False
+        '
+        'Label480
+        '
+        Me.Label480.AutoSize = True
+        Me.Label480.Location = New System.Drawing.Point(-16, -5)
+        Me.Label480.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label480.Name = "Label480"
+        Me.Label480.Size = New System.Drawing.Size(41, 12)
+        Me.Label480.TabIndex = 16579
+        Me.Label480.Text = "Label1"
+        Me.Label480.Visible = False
+        '
+        'Label479
+        '
+        Me.Label479.AutoSize = True
+        Me.Label479.Location = New System.Drawing.Point(-16, -5)
+        Me.Label479.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label479.Name = "Label479"
+        Me.Label479.Size = New System.Drawing.Size(41, 12)
+        Me.Label479.TabIndex = 16578
+        Me.Label479.Text = "Label1"
+        Me.Label479.Visible = False
+        '
+        'Label478
+        '
+        Me.Label478.AutoSize = True
+        Me.Label478.Location = New System.Drawing.Point(-16, -5)
+        Me.Label478.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label478.Name = "Label478"
+        Me.Label478.Size = New System.Drawing.Size(41, 12)
+        Me.Label478.TabIndex = 16577
+        Me.Label478.Text = "Label1"
+        Me.Label478.Visible = False
+        '
+        'CmdAray2
+        '
+        Me.CmdAray2.Location = New System.Drawing.Point(352, 363)
+        Me.CmdAray2.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdAray2.Name = "CmdAray2"
+        Me.CmdAray2.Size = New System.Drawing.Size(61, 24)
+        Me.CmdAray2.TabIndex = 16838
+        Me.CmdAray2.TabStop = False
+        Me.CmdAray2.Text = "Button1"
+        Me.CmdAray2.UseVisualStyleBackColor = True
+        Me.CmdAray2.Visible = False
+        '
+        'CmdAray1
+        '
+        Me.CmdAray1.Location = New System.Drawing.Point(344, 355)
+        Me.CmdAray1.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdAray1.Name = "CmdAray1"
+        Me.CmdAray1.Size = New System.Drawing.Size(61, 24)
+        Me.CmdAray1.TabIndex = 16837
+        Me.CmdAray1.TabStop = False
+        Me.CmdAray1.Text = "Button1"
+        Me.CmdAray1.UseVisualStyleBackColor = True
+        Me.CmdAray1.Visible = False
+        '
+        'CmdAray0
+        '
+        Me.CmdAray0.Location = New System.Drawing.Point(211, 380)
+        Me.CmdAray0.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdAray0.Name = "CmdAray0"
+        Me.CmdAray0.Size = New System.Drawing.Size(61, 24)
+        Me.CmdAray0.TabIndex = 16836
+        Me.CmdAray0.TabStop = False
+        Me.CmdAray0.Text = "CmdAray0"
+        Me.CmdAray0.UseVisualStyleBackColor = True
+        Me.CmdAray0.Visible = False
+        '
+        'CmdEsc
+        '
+        Me.CmdEsc.Location = New System.Drawing.Point(393, 322)
+        Me.CmdEsc.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdEsc.Name = "CmdEsc"
+        Me.CmdEsc.Size = New System.Drawing.Size(54, 25)
+        Me.CmdEsc.TabIndex = 16835
+        Me.CmdEsc.Text = "CmdEsc"
+        Me.CmdEsc.UseVisualStyleBackColor = True
+        Me.CmdEsc.Visible = False
+        '
+        'FrameRmk
+        '
+        Me.FrameRmk.Controls.Add(Me.OptRmk1)
+        Me.FrameRmk.Controls.Add(Me.OptRmk0)
+        Me.FrameRmk.Location = New System.Drawing.Point(336, 624)
+        Me.FrameRmk.Margin = New System.Windows.Forms.Padding(0)
+        Me.FrameRmk.Name = "FrameRmk"
+        Me.FrameRmk.Padding = New System.Windows.Forms.Padding(0)
+        Me.FrameRmk.Size = New System.Drawing.Size(90, 54)
+        Me.FrameRmk.TabIndex = 16834
+        Me.FrameRmk.TabStop = False
+        Me.FrameRmk.Text = "FrameRmk"
+        Me.FrameRmk.Visible = False
+        '
+        'OptRmk1
+        '
+        Me.OptRmk1.AutoSize = True
+        Me.OptRmk1.Location = New System.Drawing.Point(-4, 33)
+        Me.OptRmk1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptRmk1.Name = "OptRmk1"
+        Me.OptRmk1.Size = New System.Drawing.Size(95, 16)
+        Me.OptRmk1.TabIndex = 1
+        Me.OptRmk1.TabStop = True
+        Me.OptRmk1.Text = "RadioButton1"
+        Me.OptRmk1.UseVisualStyleBackColor = True
+        Me.OptRmk1.Visible = False
+        '
+        'OptRmk0
+        '
+        Me.OptRmk0.AutoSize = True
+        Me.OptRmk0.Location = New System.Drawing.Point(14, 15)
+        Me.OptRmk0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptRmk0.Name = "OptRmk0"
+        Me.OptRmk0.Size = New System.Drawing.Size(65, 16)
+        Me.OptRmk0.TabIndex = 0
+        Me.OptRmk0.TabStop = True
+        Me.OptRmk0.Text = "OptRmk0"
+        Me.OptRmk0.UseVisualStyleBackColor = True
+        Me.OptRmk0.Visible = False
+        '
+        'Text8110
+        '
+        Me.Text8110.Location = New System.Drawing.Point(616, 625)
+        Me.Text8110.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8110.Name = "Text8110"
+        Me.Text8110.Size = New System.Drawing.Size(58, 22)
+        Me.Text8110.TabIndex = 16833
+        Me.Text8110.Text = "TextBox1"
+        Me.Text8110.Visible = False
+        '
+        'Text8109
+        '
+        Me.Text8109.Location = New System.Drawing.Point(608, 617)
+        Me.Text8109.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8109.Name = "Text8109"
+        Me.Text8109.Size = New System.Drawing.Size(58, 22)
+        Me.Text8109.TabIndex = 16832
+        Me.Text8109.Text = "TextBox1"
+        Me.Text8109.Visible = False
+        '
+        'Text8108
+        '
+        Me.Text8108.Location = New System.Drawing.Point(600, 609)
+        Me.Text8108.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8108.Name = "Text8108"
+        Me.Text8108.Size = New System.Drawing.Size(58, 22)
+        Me.Text8108.TabIndex = 16831
+        Me.Text8108.Text = "TextBox1"
+        Me.Text8108.Visible = False
+        '
+        'Text8107
+        '
+        Me.Text8107.Location = New System.Drawing.Point(592, 601)
+        Me.Text8107.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8107.Name = "Text8107"
+        Me.Text8107.Size = New System.Drawing.Size(58, 22)
+        Me.Text8107.TabIndex = 16830
+        Me.Text8107.Text = "TextBox1"
+        Me.Text8107.Visible = False
+        '
+        'Text106
+        '
+        Me.Text106.Location = New System.Drawing.Point(584, 593)
+        Me.Text106.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text106.Name = "Text106"
+        Me.Text106.Size = New System.Drawing.Size(58, 22)
+        Me.Text106.TabIndex = 16829
+        Me.Text106.Text = "TextBox1"
+        Me.Text106.Visible = False
+        '
+        'Text105
+        '
+        Me.Text105.Location = New System.Drawing.Point(576, 585)
+        Me.Text105.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text105.Name = "Text105"
+        Me.Text105.Size = New System.Drawing.Size(58, 22)
+        Me.Text105.TabIndex = 16828
+        Me.Text105.Text = "TextBox1"
+        Me.Text105.Visible = False
+        '
+        'Text8104
+        '
+        Me.Text8104.Location = New System.Drawing.Point(568, 577)
+        Me.Text8104.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8104.Name = "Text8104"
+        Me.Text8104.Size = New System.Drawing.Size(58, 22)
+        Me.Text8104.TabIndex = 16827
+        Me.Text8104.Text = "TextBox1"
+        Me.Text8104.Visible = False
+        '
+        'Text8103
+        '
+        Me.Text8103.Location = New System.Drawing.Point(560, 569)
+        Me.Text8103.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8103.Name = "Text8103"
+        Me.Text8103.Size = New System.Drawing.Size(58, 22)
+        Me.Text8103.TabIndex = 16826
+        Me.Text8103.Text = "TextBox1"
+        Me.Text8103.Visible = False
+        '
+        'Text8102
+        '
+        Me.Text8102.Location = New System.Drawing.Point(552, 561)
+        Me.Text8102.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8102.Name = "Text8102"
+        Me.Text8102.Size = New System.Drawing.Size(58, 22)
+        Me.Text8102.TabIndex = 16825
+        Me.Text8102.Text = "TextBox1"
+        Me.Text8102.Visible = False
+        '
+        'Text8100
+        '
+        Me.Text8100.Location = New System.Drawing.Point(536, 545)
+        Me.Text8100.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8100.Name = "Text8100"
+        Me.Text8100.Size = New System.Drawing.Size(58, 22)
+        Me.Text8100.TabIndex = 16823
+        Me.Text8100.Text = "TextBox1"
+        Me.Text8100.Visible = False
+        '
+        'Text899
+        '
+        Me.Text899.Location = New System.Drawing.Point(528, 537)
+        Me.Text899.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text899.Name = "Text899"
+        Me.Text899.Size = New System.Drawing.Size(58, 22)
+        Me.Text899.TabIndex = 16822
+        Me.Text899.Text = "TextBox1"
+        Me.Text899.Visible = False
+        '
+        'Text897
+        '
+        Me.Text897.Location = New System.Drawing.Point(512, 521)
+        Me.Text897.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text897.Name = "Text897"
+        Me.Text897.Size = New System.Drawing.Size(58, 22)
+        Me.Text897.TabIndex = 16820
+        Me.Text897.Text = "TextBox1"
+        Me.Text897.Visible = False
+        '
+        'Text896
+        '
+        Me.Text896.Location = New System.Drawing.Point(504, 513)
+        Me.Text896.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text896.Name = "Text896"
+        Me.Text896.Size = New System.Drawing.Size(58, 22)
+        Me.Text896.TabIndex = 16819
+        Me.Text896.Text = "TextBox1"
+        Me.Text896.Visible = False
+        '
+        'Text8101
+        '
+        Me.Text8101.Location = New System.Drawing.Point(544, 553)
+        Me.Text8101.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text8101.Name = "Text8101"
+        Me.Text8101.Size = New System.Drawing.Size(58, 22)
+        Me.Text8101.TabIndex = 16824
+        Me.Text8101.Text = "TextBox1"
+        Me.Text8101.Visible = False
+        '
+        'Text898
+        '
+        Me.Text898.Location = New System.Drawing.Point(520, 529)
+        Me.Text898.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text898.Name = "Text898"
+        Me.Text898.Size = New System.Drawing.Size(58, 22)
+        Me.Text898.TabIndex = 16821
+        Me.Text898.Text = "TextBox1"
+        Me.Text898.Visible = False
+        '
+        'Text895
+        '
+        Me.Text895.Location = New System.Drawing.Point(496, 505)
+        Me.Text895.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text895.Name = "Text895"
+        Me.Text895.Size = New System.Drawing.Size(58, 22)
+        Me.Text895.TabIndex = 16818
+        Me.Text895.Text = "TextBox1"
+        Me.Text895.Visible = False
+        '
+        'Text894
+        '
+        Me.Text894.Location = New System.Drawing.Point(488, 497)
+        Me.Text894.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text894.Name = "Text894"
+        Me.Text894.Size = New System.Drawing.Size(58, 22)
+        Me.Text894.TabIndex = 16817
+        Me.Text894.Text = "TextBox1"
+        Me.Text894.Visible = False
+        '
+        'Text893
+        '
+        Me.Text893.Location = New System.Drawing.Point(480, 489)
+        Me.Text893.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text893.Name = "Text893"
+        Me.Text893.Size = New System.Drawing.Size(58, 22)
+        Me.Text893.TabIndex = 16816
+        Me.Text893.Text = "TextBox1"
+        Me.Text893.Visible = False
+        '
+        'Text892
+        '
+        Me.Text892.Location = New System.Drawing.Point(472, 481)
+        Me.Text892.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text892.Name = "Text892"
+        Me.Text892.Size = New System.Drawing.Size(58, 22)
+        Me.Text892.TabIndex = 16815
+        Me.Text892.Text = "TextBox1"
+        Me.Text892.Visible = False
+        '
+        'Text891
+        '
+        Me.Text891.Location = New System.Drawing.Point(464, 473)
+        Me.Text891.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text891.Name = "Text891"
+        Me.Text891.Size = New System.Drawing.Size(58, 22)
+        Me.Text891.TabIndex = 16814
+        Me.Text891.Text = "TextBox1"
+        Me.Text891.Visible = False
+        '
+        'Text890
+        '
+        Me.Text890.Location = New System.Drawing.Point(456, 465)
+        Me.Text890.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text890.Name = "Text890"
+        Me.Text890.Size = New System.Drawing.Size(58, 22)
+        Me.Text890.TabIndex = 16813
+        Me.Text890.Text = "TextBox1"
+        Me.Text890.Visible = False
+        '
+        'Text889
+        '
+        Me.Text889.Location = New System.Drawing.Point(448, 457)
+        Me.Text889.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text889.Name = "Text889"
+        Me.Text889.Size = New System.Drawing.Size(58, 22)
+        Me.Text889.TabIndex = 16812
+        Me.Text889.Text = "TextBox1"
+        Me.Text889.Visible = False
+        '
+        'Text887
+        '
+        Me.Text887.Location = New System.Drawing.Point(432, 441)
+        Me.Text887.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text887.Name = "Text887"
+        Me.Text887.Size = New System.Drawing.Size(58, 22)
+        Me.Text887.TabIndex = 16810
+        Me.Text887.Text = "TextBox1"
+        Me.Text887.Visible = False
+        '
+        'Text886
+        '
+        Me.Text886.Location = New System.Drawing.Point(424, 433)
+        Me.Text886.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text886.Name = "Text886"
+        Me.Text886.Size = New System.Drawing.Size(58, 22)
+        Me.Text886.TabIndex = 16809
+        Me.Text886.Text = "TextBox1"
+        Me.Text886.Visible = False
+        '
+        'Text884
+        '
+        Me.Text884.Location = New System.Drawing.Point(416, 425)
+        Me.Text884.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text884.Name = "Text884"
+        Me.Text884.Size = New System.Drawing.Size(58, 22)
+        Me.Text884.TabIndex = 16808
+        Me.Text884.Text = "TextBox1"
+        Me.Text884.Visible = False
+        '
+        'Text885
+        '
+        Me.Text885.Location = New System.Drawing.Point(408, 417)
+        Me.Text885.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text885.Name = "Text885"
+        Me.Text885.Size = New System.Drawing.Size(58, 22)
+        Me.Text885.TabIndex = 16807
+        Me.Text885.Text = "TextBox1"
+        Me.Text885.Visible = False
+        '
+        'Text883
+        '
+        Me.Text883.Location = New System.Drawing.Point(400, 409)
+        Me.Text883.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text883.Name = "Text883"
+        Me.Text883.Size = New System.Drawing.Size(58, 22)
+        Me.Text883.TabIndex = 16806
+        Me.Text883.Text = "TextBox1"
+        Me.Text883.Visible = False
+        '
+        'Text888
+        '
+        Me.Text888.Location = New System.Drawing.Point(440, 449)
+        Me.Text888.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text888.Name = "Text888"
+        Me.Text888.Size = New System.Drawing.Size(58, 22)
+        Me.Text888.TabIndex = 16811
+        Me.Text888.Text = "TextBox1"
+        Me.Text888.Visible = False
+        '
+        'Text882
+        '
+        Me.Text882.Location = New System.Drawing.Point(392, 401)
+        Me.Text882.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text882.Name = "Text882"
+        Me.Text882.Size = New System.Drawing.Size(58, 22)
+        Me.Text882.TabIndex = 16805
+        Me.Text882.Text = "TextBox1"
+        Me.Text882.Visible = False
+        '
+        'Text881
+        '
+        Me.Text881.Location = New System.Drawing.Point(384, 393)
+        Me.Text881.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text881.Name = "Text881"
+        Me.Text881.Size = New System.Drawing.Size(58, 22)
+        Me.Text881.TabIndex = 16804
+        Me.Text881.Text = "TextBox1"
+        Me.Text881.Visible = False
+        '
+        'Text880
+        '
+        Me.Text880.Location = New System.Drawing.Point(376, 385)
+        Me.Text880.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text880.Name = "Text880"
+        Me.Text880.Size = New System.Drawing.Size(58, 22)
+        Me.Text880.TabIndex = 16803
+        Me.Text880.Text = "TextBox1"
+        Me.Text880.Visible = False
+        '
+        'Text879
+        '
+        Me.Text879.Location = New System.Drawing.Point(368, 377)
+        Me.Text879.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text879.Name = "Text879"
+        Me.Text879.Size = New System.Drawing.Size(58, 22)
+        Me.Text879.TabIndex = 16802
+        Me.Text879.Text = "TextBox1"
+        Me.Text879.Visible = False
+        '
+        'Text878
+        '
+        Me.Text878.Location = New System.Drawing.Point(360, 369)
+        Me.Text878.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text878.Name = "Text878"
+        Me.Text878.Size = New System.Drawing.Size(58, 22)
+        Me.Text878.TabIndex = 16801
+        Me.Text878.Text = "TextBox1"
+        Me.Text878.Visible = False
+        '
+        'Text877
+        '
+        Me.Text877.Location = New System.Drawing.Point(352, 361)
+        Me.Text877.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text877.Name = "Text877"
+        Me.Text877.Size = New System.Drawing.Size(58, 22)
+        Me.Text877.TabIndex = 16800
+        Me.Text877.Text = "TextBox1"
+        Me.Text877.Visible = False
+        '
+        'Text876
+        '
+        Me.Text876.Location = New System.Drawing.Point(344, 353)
+        Me.Text876.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text876.Name = "Text876"
+        Me.Text876.Size = New System.Drawing.Size(58, 22)
+        Me.Text876.TabIndex = 16799
+        Me.Text876.Text = "TextBox1"
+        Me.Text876.Visible = False
+        '
+        'Text875
+        '
+        Me.Text875.Location = New System.Drawing.Point(336, 345)
+        Me.Text875.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text875.Name = "Text875"
+        Me.Text875.Size = New System.Drawing.Size(58, 22)
+        Me.Text875.TabIndex = 16798
+        Me.Text875.Text = "TextBox1"
+        Me.Text875.Visible = False
+        '
+        'Text874
+        '
+        Me.Text874.Location = New System.Drawing.Point(328, 337)
+        Me.Text874.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text874.Name = "Text874"
+        Me.Text874.Size = New System.Drawing.Size(58, 22)
+        Me.Text874.TabIndex = 16797
+        Me.Text874.Text = "TextBox1"
+        Me.Text874.Visible = False
+        '
+        'Text873
+        '
+        Me.Text873.Location = New System.Drawing.Point(320, 329)
+        Me.Text873.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text873.Name = "Text873"
+        Me.Text873.Size = New System.Drawing.Size(58, 22)
+        Me.Text873.TabIndex = 16796
+        Me.Text873.Text = "TextBox1"
+        Me.Text873.Visible = False
+        '
+        'Text872
+        '
+        Me.Text872.Location = New System.Drawing.Point(312, 321)
+        Me.Text872.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text872.Name = "Text872"
+        Me.Text872.Size = New System.Drawing.Size(58, 22)
+        Me.Text872.TabIndex = 16795
+        Me.Text872.Text = "TextBox1"
+        Me.Text872.Visible = False
+        '
+        'Text871
+        '
+        Me.Text871.Location = New System.Drawing.Point(304, 313)
+        Me.Text871.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text871.Name = "Text871"
+        Me.Text871.Size = New System.Drawing.Size(58, 22)
+        Me.Text871.TabIndex = 16794
+        Me.Text871.Text = "TextBox1"
+        Me.Text871.Visible = False
+        '
+        'Text870
+        '
+        Me.Text870.Location = New System.Drawing.Point(296, 305)
+        Me.Text870.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text870.Name = "Text870"
+        Me.Text870.Size = New System.Drawing.Size(58, 22)
+        Me.Text870.TabIndex = 16793
+        Me.Text870.Text = "TextBox1"
+        Me.Text870.Visible = False
+        '
+        'Text869
+        '
+        Me.Text869.Location = New System.Drawing.Point(288, 297)
+        Me.Text869.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text869.Name = "Text869"
+        Me.Text869.Size = New System.Drawing.Size(58, 22)
+        Me.Text869.TabIndex = 16792
+        Me.Text869.Text = "TextBox1"
+        Me.Text869.Visible = False
+        '
+        'Text868
+        '
+        Me.Text868.Location = New System.Drawing.Point(280, 289)
+        Me.Text868.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text868.Name = "Text868"
+        Me.Text868.Size = New System.Drawing.Size(58, 22)
+        Me.Text868.TabIndex = 16791
+        Me.Text868.Text = "TextBox1"
+        Me.Text868.Visible = False
+        '
+        'Text867
+        '
+        Me.Text867.Location = New System.Drawing.Point(272, 281)
+        Me.Text867.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text867.Name = "Text867"
+        Me.Text867.Size = New System.Drawing.Size(58, 22)
+        Me.Text867.TabIndex = 16790
+        Me.Text867.Text = "TextBox1"
+        Me.Text867.Visible = False
+        '
+        'Text866
+        '
+        Me.Text866.Location = New System.Drawing.Point(264, 273)
+        Me.Text866.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text866.Name = "Text866"
+        Me.Text866.Size = New System.Drawing.Size(58, 22)
+        Me.Text866.TabIndex = 16789
+        Me.Text866.Text = "TextBox1"
+        Me.Text866.Visible = False
+        '
+        'Text865
+        '
+        Me.Text865.Location = New System.Drawing.Point(256, 265)
+        Me.Text865.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text865.Name = "Text865"
+        Me.Text865.Size = New System.Drawing.Size(58, 22)
+        Me.Text865.TabIndex = 16788
+        Me.Text865.Text = "TextBox1"
+        Me.Text865.Visible = False
+        '
+        'Text864
+        '
+        Me.Text864.Location = New System.Drawing.Point(248, 257)
+        Me.Text864.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text864.Name = "Text864"
+        Me.Text864.Size = New System.Drawing.Size(58, 22)
+        Me.Text864.TabIndex = 16787
+        Me.Text864.Text = "TextBox1"
+        Me.Text864.Visible = False
+        '
+        'Text863
+        '
+        Me.Text863.Location = New System.Drawing.Point(240, 249)
+        Me.Text863.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text863.Name = "Text863"
+        Me.Text863.Size = New System.Drawing.Size(58, 22)
+        Me.Text863.TabIndex = 16786
+        Me.Text863.Text = "TextBox1"
+        Me.Text863.Visible = False
+        '
+        'Text862
+        '
+        Me.Text862.Location = New System.Drawing.Point(232, 241)
+        Me.Text862.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text862.Name = "Text862"
+        Me.Text862.Size = New System.Drawing.Size(58, 22)
+        Me.Text862.TabIndex = 16785
+        Me.Text862.Text = "TextBox1"
+        Me.Text862.Visible = False
+        '
+        'Text861
+        '
+        Me.Text861.Location = New System.Drawing.Point(224, 233)
+        Me.Text861.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text861.Name = "Text861"
+        Me.Text861.Size = New System.Drawing.Size(58, 22)
+        Me.Text861.TabIndex = 16784
+        Me.Text861.Text = "TextBox1"
+        Me.Text861.Visible = False
+        '
+        'Text859
+        '
+        Me.Text859.Location = New System.Drawing.Point(208, 217)
+        Me.Text859.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text859.Name = "Text859"
+        Me.Text859.Size = New System.Drawing.Size(58, 22)
+        Me.Text859.TabIndex = 16782
+        Me.Text859.Text = "TextBox1"
+        Me.Text859.Visible = False
+        '
+        'Text860
+        '
+        Me.Text860.Location = New System.Drawing.Point(216, 225)
+        Me.Text860.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text860.Name = "Text860"
+        Me.Text860.Size = New System.Drawing.Size(58, 22)
+        Me.Text860.TabIndex = 16783
+        Me.Text860.Text = "TextBox1"
+        Me.Text860.Visible = False
+        '
+        'Text858
+        '
+        Me.Text858.Location = New System.Drawing.Point(200, 209)
+        Me.Text858.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text858.Name = "Text858"
+        Me.Text858.Size = New System.Drawing.Size(58, 22)
+        Me.Text858.TabIndex = 16781
+        Me.Text858.Text = "TextBox1"
+        Me.Text858.Visible = False
+        '
+        'Text857
+        '
+        Me.Text857.Location = New System.Drawing.Point(192, 201)
+        Me.Text857.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text857.Name = "Text857"
+        Me.Text857.Size = New System.Drawing.Size(58, 22)
+        Me.Text857.TabIndex = 16780
+        Me.Text857.Text = "TextBox1"
+        Me.Text857.Visible = False
+        '
+        'Text856
+        '
+        Me.Text856.Location = New System.Drawing.Point(184, 193)
+        Me.Text856.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text856.Name = "Text856"
+        Me.Text856.Size = New System.Drawing.Size(58, 22)
+        Me.Text856.TabIndex = 16779
+        Me.Text856.Text = "TextBox1"
+        Me.Text856.Visible = False
+        '
+        'Text855
+        '
+        Me.Text855.Location = New System.Drawing.Point(176, 185)
+        Me.Text855.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text855.Name = "Text855"
+        Me.Text855.Size = New System.Drawing.Size(58, 22)
+        Me.Text855.TabIndex = 16778
+        Me.Text855.Text = "TextBox1"
+        Me.Text855.Visible = False
+        '
+        'Text854
+        '
+        Me.Text854.Location = New System.Drawing.Point(168, 177)
+        Me.Text854.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text854.Name = "Text854"
+        Me.Text854.Size = New System.Drawing.Size(58, 22)
+        Me.Text854.TabIndex = 16777
+        Me.Text854.Text = "TextBox1"
+        Me.Text854.Visible = False
+        '
+        'Text853
+        '
+        Me.Text853.Location = New System.Drawing.Point(160, 169)
+        Me.Text853.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text853.Name = "Text853"
+        Me.Text853.Size = New System.Drawing.Size(58, 22)
+        Me.Text853.TabIndex = 16776
+        Me.Text853.Text = "TextBox1"
+        Me.Text853.Visible = False
+        '
+        'Text852
+        '
+        Me.Text852.Location = New System.Drawing.Point(152, 161)
+        Me.Text852.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text852.Name = "Text852"
+        Me.Text852.Size = New System.Drawing.Size(58, 22)
+        Me.Text852.TabIndex = 16775
+        Me.Text852.Text = "TextBox1"
+        Me.Text852.Visible = False
+        '
+        'Text851
+        '
+        Me.Text851.Location = New System.Drawing.Point(144, 153)
+        Me.Text851.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text851.Name = "Text851"
+        Me.Text851.Size = New System.Drawing.Size(58, 22)
+        Me.Text851.TabIndex = 16774
+        Me.Text851.Text = "TextBox1"
+        Me.Text851.Visible = False
+        '
+        'Text850
+        '
+        Me.Text850.Location = New System.Drawing.Point(136, 145)
+        Me.Text850.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text850.Name = "Text850"
+        Me.Text850.Size = New System.Drawing.Size(58, 22)
+        Me.Text850.TabIndex = 16773
+        Me.Text850.Text = "TextBox1"
+        Me.Text850.Visible = False
+        '
+        'Text849
+        '
+        Me.Text849.Location = New System.Drawing.Point(128, 137)
+        Me.Text849.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text849.Name = "Text849"
+        Me.Text849.Size = New System.Drawing.Size(58, 22)
+        Me.Text849.TabIndex = 16772
+        Me.Text849.Text = "TextBox1"
+        Me.Text849.Visible = False
+        '
+        'Text848
+        '
+        Me.Text848.Location = New System.Drawing.Point(120, 129)
+        Me.Text848.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text848.Name = "Text848"
+        Me.Text848.Size = New System.Drawing.Size(58, 22)
+        Me.Text848.TabIndex = 16771
+        Me.Text848.Text = "TextBox1"
+        Me.Text848.Visible = False
+        '
+        'Text847
+        '
+        Me.Text847.Location = New System.Drawing.Point(112, 121)
+        Me.Text847.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text847.Name = "Text847"
+        Me.Text847.Size = New System.Drawing.Size(58, 22)
+        Me.Text847.TabIndex = 16770
+        Me.Text847.Text = "TextBox1"
+        Me.Text847.Visible = False
+        '
+        'Text846
+        '
+        Me.Text846.Location = New System.Drawing.Point(104, 113)
+        Me.Text846.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text846.Name = "Text846"
+        Me.Text846.Size = New System.Drawing.Size(58, 22)
+        Me.Text846.TabIndex = 16769
+        Me.Text846.Text = "TextBox1"
+        Me.Text846.Visible = False
+        '
+        'Text845
+        '
+        Me.Text845.Location = New System.Drawing.Point(96, 105)
+        Me.Text845.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text845.Name = "Text845"
+        Me.Text845.Size = New System.Drawing.Size(58, 22)
+        Me.Text845.TabIndex = 16768
+        Me.Text845.Text = "TextBox1"
+        Me.Text845.Visible = False
+        '
+        'Text844
+        '
+        Me.Text844.Location = New System.Drawing.Point(88, 97)
+        Me.Text844.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text844.Name = "Text844"
+        Me.Text844.Size = New System.Drawing.Size(58, 22)
+        Me.Text844.TabIndex = 16767
+        Me.Text844.Text = "TextBox1"
+        Me.Text844.Visible = False
+        '
+        'Text843
+        '
+        Me.Text843.Location = New System.Drawing.Point(80, 89)
+        Me.Text843.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text843.Name = "Text843"
+        Me.Text843.Size = New System.Drawing.Size(58, 22)
+        Me.Text843.TabIndex = 16766
+        Me.Text843.Text = "TextBox1"
+        Me.Text843.Visible = False
+        '
+        'Text842
+        '
+        Me.Text842.Location = New System.Drawing.Point(72, 81)
+        Me.Text842.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text842.Name = "Text842"
+        Me.Text842.Size = New System.Drawing.Size(58, 22)
+        Me.Text842.TabIndex = 16765
+        Me.Text842.Text = "TextBox1"
+        Me.Text842.Visible = False
+        '
+        'Text841
+        '
+        Me.Text841.Location = New System.Drawing.Point(64, 73)
+        Me.Text841.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text841.Name = "Text841"
+        Me.Text841.Size = New System.Drawing.Size(58, 22)
+        Me.Text841.TabIndex = 16764
+        Me.Text841.Text = "TextBox1"
+        Me.Text841.Visible = False
+        '
+        'Text840
+        '
+        Me.Text840.Location = New System.Drawing.Point(56, 65)
+        Me.Text840.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text840.Name = "Text840"
+        Me.Text840.Size = New System.Drawing.Size(58, 22)
+        Me.Text840.TabIndex = 16763
+        Me.Text840.Text = "TextBox1"
+        Me.Text840.Visible = False
+        '
+        'Text839
+        '
+        Me.Text839.Location = New System.Drawing.Point(48, 57)
+        Me.Text839.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text839.Name = "Text839"
+        Me.Text839.Size = New System.Drawing.Size(58, 22)
+        Me.Text839.TabIndex = 16762
+        Me.Text839.Text = "TextBox1"
+        Me.Text839.Visible = False
+        '
+        'Text838
+        '
+        Me.Text838.Location = New System.Drawing.Point(40, 49)
+        Me.Text838.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text838.Name = "Text838"
+        Me.Text838.Size = New System.Drawing.Size(58, 22)
+        Me.Text838.TabIndex = 16761
+        Me.Text838.Text = "TextBox1"
+        Me.Text838.Visible = False
+        '
+        'Text837
+        '
+        Me.Text837.Location = New System.Drawing.Point(32, 41)
+        Me.Text837.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text837.Name = "Text837"
+        Me.Text837.Size = New System.Drawing.Size(58, 22)
+        Me.Text837.TabIndex = 16760
+        Me.Text837.Text = "TextBox1"
+        Me.Text837.Visible = False
+        '
+        'Text833
+        '
+        Me.Text833.Location = New System.Drawing.Point(0, 9)
+        Me.Text833.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text833.Name = "Text833"
+        Me.Text833.Size = New System.Drawing.Size(58, 22)
+        Me.Text833.TabIndex = 16756
+        Me.Text833.Text = "TextBox1"
+        Me.Text833.Visible = False
+        '
+        'Text836
+        '
+        Me.Text836.Location = New System.Drawing.Point(24, 33)
+        Me.Text836.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text836.Name = "Text836"
+        Me.Text836.Size = New System.Drawing.Size(58, 22)
+        Me.Text836.TabIndex = 16759
+        Me.Text836.Text = "TextBox1"
+        Me.Text836.Visible = False
+        '
+        'Text835
+        '
+        Me.Text835.Location = New System.Drawing.Point(16, 25)
+        Me.Text835.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text835.Name = "Text835"
+        Me.Text835.Size = New System.Drawing.Size(58, 22)
+        Me.Text835.TabIndex = 16758
+        Me.Text835.Text = "TextBox1"
+        Me.Text835.Visible = False
+        '
+        'Text834
+        '
+        Me.Text834.Location = New System.Drawing.Point(8, 17)
+        Me.Text834.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text834.Name = "Text834"
+        Me.Text834.Size = New System.Drawing.Size(58, 22)
+        Me.Text834.TabIndex = 16757
+        Me.Text834.Text = "TextBox1"
+        Me.Text834.Visible = False
+        '
+        'Text832
+        '
+        Me.Text832.Location = New System.Drawing.Point(-8, 1)
+        Me.Text832.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text832.Name = "Text832"
+        Me.Text832.Size = New System.Drawing.Size(58, 22)
+        Me.Text832.TabIndex = 16755
+        Me.Text832.Text = "TextBox1"
+        Me.Text832.Visible = False
+        '
+        'Text831
+        '
+        Me.Text831.Location = New System.Drawing.Point(713, 724)
+        Me.Text831.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text831.Name = "Text831"
+        Me.Text831.Size = New System.Drawing.Size(58, 22)
+        Me.Text831.TabIndex = 16754
+        Me.Text831.Text = "TextBox1"
+        Me.Text831.Visible = False
+        '
+        'Text830
+        '
+        Me.Text830.Location = New System.Drawing.Point(705, 716)
+        Me.Text830.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text830.Name = "Text830"
+        Me.Text830.Size = New System.Drawing.Size(58, 22)
+        Me.Text830.TabIndex = 16753
+        Me.Text830.Text = "TextBox1"
+        Me.Text830.Visible = False
+        '
+        'Text829
+        '
+        Me.Text829.Location = New System.Drawing.Point(697, 708)
+        Me.Text829.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text829.Name = "Text829"
+        Me.Text829.Size = New System.Drawing.Size(58, 22)
+        Me.Text829.TabIndex = 16752
+        Me.Text829.Text = "TextBox1"
+        Me.Text829.Visible = False
+        '
+        'Text828
+        '
+        Me.Text828.Location = New System.Drawing.Point(689, 700)
+        Me.Text828.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text828.Name = "Text828"
+        Me.Text828.Size = New System.Drawing.Size(58, 22)
+        Me.Text828.TabIndex = 16751
+        Me.Text828.Text = "TextBox1"
+        Me.Text828.Visible = False
+        '
+        'Text827
+        '
+        Me.Text827.Location = New System.Drawing.Point(681, 692)
+        Me.Text827.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text827.Name = "Text827"
+        Me.Text827.Size = New System.Drawing.Size(58, 22)
+        Me.Text827.TabIndex = 16750
+        Me.Text827.Text = "TextBox1"
+        Me.Text827.Visible = False
+        '
+        'Text826
+        '
+        Me.Text826.Location = New System.Drawing.Point(673, 684)
+        Me.Text826.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text826.Name = "Text826"
+        Me.Text826.Size = New System.Drawing.Size(58, 22)
+        Me.Text826.TabIndex = 16749
+        Me.Text826.Text = "TextBox1"
+        Me.Text826.Visible = False
+        '
+        'Text825
+        '
+        Me.Text825.Location = New System.Drawing.Point(665, 676)
+        Me.Text825.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text825.Name = "Text825"
+        Me.Text825.Size = New System.Drawing.Size(58, 22)
+        Me.Text825.TabIndex = 16748
+        Me.Text825.Text = "TextBox1"
+        Me.Text825.Visible = False
+        '
+        'Text824
+        '
+        Me.Text824.Location = New System.Drawing.Point(657, 668)
+        Me.Text824.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text824.Name = "Text824"
+        Me.Text824.Size = New System.Drawing.Size(58, 22)
+        Me.Text824.TabIndex = 16747
+        Me.Text824.Text = "TextBox1"
+        Me.Text824.Visible = False
+        '
+        'Text823
+        '
+        Me.Text823.Location = New System.Drawing.Point(649, 660)
+        Me.Text823.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text823.Name = "Text823"
+        Me.Text823.Size = New System.Drawing.Size(58, 22)
+        Me.Text823.TabIndex = 16746
+        Me.Text823.Text = "TextBox1"
+        Me.Text823.Visible = False
+        '
+        'Text822
+        '
+        Me.Text822.Location = New System.Drawing.Point(641, 652)
+        Me.Text822.Margin = New System.Windows.Forms.Padding(0)
+        Me.Text822.Name = "Text822"
+        Me.Text822.Size = New System.Drawing.Size(58, 22)
+        Me.Text822.TabIndex = 16745
+        Me.Text822.Text = "TextBox1"
+        Me.Text822.Visible = False
+        '
+        'CmdSameNo1
+        '
+        Me.CmdSameNo1.Location = New System.Drawing.Point(344, 356)
+        Me.CmdSameNo1.Name = "CmdSameNo1"
+        Me.CmdSameNo1.Size = New System.Drawing.Size(61, 23)
+        Me.CmdSameNo1.TabIndex = 16744
+        Me.CmdSameNo1.Text = "Button1"
+        Me.CmdSameNo1.UseVisualStyleBackColor = True
+        Me.CmdSameNo1.Visible = False
+        '
+        'CmdSameNo0
+        '
+        Me.CmdSameNo0.Location = New System.Drawing.Point(381, 299)
+        Me.CmdSameNo0.Name = "CmdSameNo0"
+        Me.CmdSameNo0.Size = New System.Drawing.Size(61, 23)
+        Me.CmdSameNo0.TabIndex = 16743
+        Me.CmdSameNo0.Text = "CmdSameNo0"
+        Me.CmdSameNo0.UseVisualStyleBackColor = True
+        Me.CmdSameNo0.Visible = False
+        '
+        'FramDes
+        '
+        Me.FramDes.Controls.Add(Me.OptDes3)
+        Me.FramDes.Controls.Add(Me.OptDes2)
+        Me.FramDes.Controls.Add(Me.OptDes1)
+        Me.FramDes.Controls.Add(Me.OptDes0)
+        Me.FramDes.Location = New System.Drawing.Point(3, 195)
+        Me.FramDes.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramDes.Name = "FramDes"
+        Me.FramDes.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramDes.Size = New System.Drawing.Size(91, 50)
+        Me.FramDes.TabIndex = 15871
+        Me.FramDes.TabStop = False
+        Me.FramDes.Text = "FramDes"
+        Me.FramDes.Visible = False
+        '
+        'OptDes3
+        '
+        Me.OptDes3.AutoSize = True
+        Me.OptDes3.Location = New System.Drawing.Point(-3, 27)
+        Me.OptDes3.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes3.Name = "OptDes3"
+        Me.OptDes3.Size = New System.Drawing.Size(95, 16)
+        Me.OptDes3.TabIndex = 3
+        Me.OptDes3.TabStop = True
+        Me.OptDes3.Text = "RadioButton1"
+        Me.OptDes3.UseVisualStyleBackColor = True
+        Me.OptDes3.Visible = False
+        '
+        'OptDes2
+        '
+        Me.OptDes2.AutoSize = True
+        Me.OptDes2.Location = New System.Drawing.Point(-1, 28)
+        Me.OptDes2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes2.Name = "OptDes2"
+        Me.OptDes2.Size = New System.Drawing.Size(95, 16)
+        Me.OptDes2.TabIndex = 2
+        Me.OptDes2.TabStop = True
+        Me.OptDes2.Text = "RadioButton1"
+        Me.OptDes2.UseVisualStyleBackColor = True
+        Me.OptDes2.Visible = False
+        '
+        'OptDes1
+        '
+        Me.OptDes1.AutoSize = True
+        Me.OptDes1.Location = New System.Drawing.Point(-1, 28)
+        Me.OptDes1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes1.Name = "OptDes1"
+        Me.OptDes1.Size = New System.Drawing.Size(95, 16)
+        Me.OptDes1.TabIndex = 1
+        Me.OptDes1.TabStop = True
+        Me.OptDes1.Text = "RadioButton1"
+        Me.OptDes1.UseVisualStyleBackColor = True
+        Me.OptDes1.Visible = False
+        '
+        'OptDes0
+        '
+        Me.OptDes0.AutoSize = True
+        Me.OptDes0.Location = New System.Drawing.Point(21, 12)
+        Me.OptDes0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptDes0.Name = "OptDes0"
+        Me.OptDes0.Size = New System.Drawing.Size(65, 16)
+        Me.OptDes0.TabIndex = 0
+        Me.OptDes0.TabStop = True
+        Me.OptDes0.Text = "OptDes0"
+        Me.OptDes0.UseVisualStyleBackColor = True
+        Me.OptDes0.Visible = False
+        '
+        'Cmd23
+        '
+        Me.Cmd23.Location = New System.Drawing.Point(357, 367)
+        Me.Cmd23.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd23.Name = "Cmd23"
+        Me.Cmd23.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd23.TabIndex = 16690
+        Me.Cmd23.Text = "Button1"
+        Me.Cmd23.UseVisualStyleBackColor = True
+        Me.Cmd23.Visible = False
+        '
+        'Cmd22
+        '
+        Me.Cmd22.Location = New System.Drawing.Point(349, 359)
+        Me.Cmd22.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd22.Name = "Cmd22"
+        Me.Cmd22.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd22.TabIndex = 16689
+        Me.Cmd22.Text = "Button1"
+        Me.Cmd22.UseVisualStyleBackColor = True
+        Me.Cmd22.Visible = False
+        '
+        'Cmd21
+        '
+        Me.Cmd21.Location = New System.Drawing.Point(341, 351)
+        Me.Cmd21.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd21.Name = "Cmd21"
+        Me.Cmd21.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd21.TabIndex = 16688
+        Me.Cmd21.Text = "Button1"
+        Me.Cmd21.UseVisualStyleBackColor = True
+        Me.Cmd21.Visible = False
+        '
+        'Cmd20
+        '
+        Me.Cmd20.Location = New System.Drawing.Point(447, 122)
+        Me.Cmd20.Margin = New System.Windows.Forms.Padding(0)
+        Me.Cmd20.Name = "Cmd20"
+        Me.Cmd20.Size = New System.Drawing.Size(51, 20)
+        Me.Cmd20.TabIndex = 16687
+        Me.Cmd20.Text = "Cmd20"
+        Me.Cmd20.UseVisualStyleBackColor = True
+        Me.Cmd20.Visible = False
+        '
+        'CmdToWord
+        '
+        Me.CmdToWord.Location = New System.Drawing.Point(149, 358)
+        Me.CmdToWord.Margin = New System.Windows.Forms.Padding(0)
+        Me.CmdToWord.Name = "CmdToWord"
+        Me.CmdToWord.Size = New System.Drawing.Size(68, 20)
+        Me.CmdToWord.TabIndex = 16686
+        Me.CmdToWord.Text = "CmdToWord"
+        Me.CmdToWord.UseVisualStyleBackColor = True
+        Me.CmdToWord.Visible = False
+        '
+        'FramPiCsRec
+        '
+        Me.FramPiCsRec.Controls.Add(Me.OptPSRec2)
+        Me.FramPiCsRec.Controls.Add(Me.OptPSRec1)
+        Me.FramPiCsRec.Controls.Add(Me.OptPSRec0)
+        Me.FramPiCsRec.Location = New System.Drawing.Point(634, 423)
+        Me.FramPiCsRec.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramPiCsRec.Name = "FramPiCsRec"
+        Me.FramPiCsRec.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramPiCsRec.Size = New System.Drawing.Size(93, 46)
+        Me.FramPiCsRec.TabIndex = 16685
+        Me.FramPiCsRec.TabStop = False
+        Me.FramPiCsRec.Text = "FramPiCsRec"
+        Me.FramPiCsRec.Visible = False
+        '
+        'OptPSRec2
+        '
+        Me.OptPSRec2.AutoSize = True
+        Me.OptPSRec2.Location = New System.Drawing.Point(-1, 26)
+        Me.OptPSRec2.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec2.Name = "OptPSRec2"
+        Me.OptPSRec2.Size = New System.Drawing.Size(95, 16)
+        Me.OptPSRec2.TabIndex = 2
+        Me.OptPSRec2.TabStop = True
+        Me.OptPSRec2.Text = "RadioButton1"
+        Me.OptPSRec2.UseVisualStyleBackColor = True
+        '
+        'OptPSRec1
+        '
+        Me.OptPSRec1.AutoSize = True
+        Me.OptPSRec1.Location = New System.Drawing.Point(1, 28)
+        Me.OptPSRec1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec1.Name = "OptPSRec1"
+        Me.OptPSRec1.Size = New System.Drawing.Size(95, 16)
+        Me.OptPSRec1.TabIndex = 1
+        Me.OptPSRec1.TabStop = True
+        Me.OptPSRec1.Text = "RadioButton1"
+        Me.OptPSRec1.UseVisualStyleBackColor = True
+        '
+        'OptPSRec0
+        '
+        Me.OptPSRec0.AutoSize = True
+        Me.OptPSRec0.Location = New System.Drawing.Point(8, 10)
+        Me.OptPSRec0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptPSRec0.Name = "OptPSRec0"
+        Me.OptPSRec0.Size = New System.Drawing.Size(77, 16)
+        Me.OptPSRec0.TabIndex = 0
+        Me.OptPSRec0.TabStop = True
+        Me.OptPSRec0.Text = "OptPSRec0"
+        Me.OptPSRec0.UseVisualStyleBackColor = True
+        '
+        'FramVer
+        '
+        Me.FramVer.Controls.Add(Me.OptVer1)
+        Me.FramVer.Controls.Add(Me.OptVer0)
+        Me.FramVer.Location = New System.Drawing.Point(527, 425)
+        Me.FramVer.Margin = New System.Windows.Forms.Padding(0)
+        Me.FramVer.Name = "FramVer"
+        Me.FramVer.Padding = New System.Windows.Forms.Padding(0)
+        Me.FramVer.Size = New System.Drawing.Size(100, 39)
+        Me.FramVer.TabIndex = 16684
+        Me.FramVer.TabStop = False
+        Me.FramVer.Text = "FramVer"
+        Me.FramVer.Visible = False
+        '
+        'OptVer1
+        '
+        Me.OptVer1.AutoSize = True
+        Me.OptVer1.Location = New System.Drawing.Point(1, 22)
+        Me.OptVer1.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptVer1.Name = "OptVer1"
+        Me.OptVer1.Size = New System.Drawing.Size(95, 16)
+        Me.OptVer1.TabIndex = 1
+        Me.OptVer1.TabStop = True
+        Me.OptVer1.Text = "RadioButton1"
+        Me.OptVer1.UseVisualStyleBackColor = True
+        Me.OptVer1.Visible = False
+        '
+        'OptVer0
+        '
+        Me.OptVer0.AutoSize = True
+        Me.OptVer0.Location = New System.Drawing.Point(34, 11)
+        Me.OptVer0.Margin = New System.Windows.Forms.Padding(0)
+        Me.OptVer0.Name = "OptVer0"
+        Me.OptVer0.Size = New System.Drawing.Size(65, 16)
+        Me.OptVer0.TabIndex = 0
+        Me.OptVer0.TabStop = True
+        Me.OptVer0.Text = "OptVer0"
+        Me.OptVer0.UseVisualStyleBackColor = True
+        Me.OptVer0.Visible = False
+        '
+        'Label477
+        '
+        Me.Label477.AutoSize = True
+        Me.Label477.Location = New System.Drawing.Point(-16, -5)
+        Me.Label477.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label477.Name = "Label477"
+        Me.Label477.Size = New System.Drawing.Size(41, 12)
+        Me.Label477.TabIndex = 16576
+        Me.Label477.Text = "Label1"
+        Me.Label477.Visible = False
+        '
+        'Label475
+        '
+        Me.Label475.AutoSize = True
+        Me.Label475.Location = New System.Drawing.Point(-16, -5)
+        Me.Label475.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label475.Name = "Label475"
+        Me.Label475.Size = New System.Drawing.Size(41, 12)
+        Me.Label475.TabIndex = 16574
+        Me.Label475.Text = "Label1"
+        Me.Label475.Visible = False
+        '
+        'Label474
+        '
+        Me.Label474.AutoSize = True
+        Me.Label474.Location = New System.Drawing.Point(-16, -5)
+        Me.Label474.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label474.Name = "Label474"
+        Me.Label474.Size = New System.Drawing.Size(41, 12)
+        Me.Label474.TabIndex = 16573
+        Me.Label474.Text = "Label1"
+        Me.Label474.Visible = False
+        '
+        'Label473
+        '
+        Me.Label473.AutoSize = True
+        Me.Label473.Location = New System.Drawing.Point(-16, -5)
+        Me.Label473.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label473.Name = "Label473"
+        Me.Label473.Size = New System.Drawing.Size(41, 12)
+        Me.Label473.TabIndex = 16572
+        Me.Label473.Text = "Label1"
+        Me.Label473.Visible = False
+        '
+        'Label472
+        '
+        Me.Label472.AutoSize = True
+        Me.Label472.Location = New System.Drawing.Point(-16, -5)
+        Me.Label472.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label472.Name = "Label472"
+        Me.Label472.Size = New System.Drawing.Size(41, 12)
+        Me.Label472.TabIndex = 16571
+        Me.Label472.Text = "Label1"
+        Me.Label472.Visible = False
+        '
+        'Label471
+        '
+        Me.Label471.AutoSize = True
+        Me.Label471.Location = New System.Drawing.Point(-16, -5)
+        Me.Label471.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label471.Name = "Label471"
+        Me.Label471.Size = New System.Drawing.Size(41, 12)
+        Me.Label471.TabIndex = 16570
+        Me.Label471.Text = "Label1"
+        Me.Label471.Visible = False
+        '
+        'Label470
+        '
+        Me.Label470.AutoSize = True
+        Me.Label470.Location = New System.Drawing.Point(-16, -5)
+        Me.Label470.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label470.Name = "Label470"
+        Me.Label470.Size = New System.Drawing.Size(41, 12)
+        Me.Label470.TabIndex = 16569
+        Me.Label470.Text = "Label1"
+        Me.Label470.Visible = False
+        '
+        'Label469
+        '
+        Me.Label469.AutoSize = True
+        Me.Label469.Location = New System.Drawing.Point(-16, -5)
+        Me.Label469.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label469.Name = "Label469"
+        Me.Label469.Size = New System.Drawing.Size(41, 12)
+        Me.Label469.TabIndex = 16568
+        Me.Label469.Text = "Label1"
+        Me.Label469.Visible = False
+        '
+        'Label476
+        '
+        Me.Label476.AutoSize = True
+        Me.Label476.Location = New System.Drawing.Point(-16, -5)
+        Me.Label476.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label476.Name = "Label476"
+        Me.Label476.Size = New System.Drawing.Size(41, 12)
+        Me.Label476.TabIndex = 16575
+        Me.Label476.Text = "Label1"
+        Me.Label476.Visible = False
+        '
+        'Label468
+        '
+        Me.Label468.AutoSize = True
+        Me.Label468.Location = New System.Drawing.Point(-16, -5)
+        Me.Label468.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label468.Name = "Label468"
+        Me.Label468.Size = New System.Drawing.Size(41, 12)
+        Me.Label468.TabIndex = 16567
+        Me.Label468.Text = "Label1"
+        Me.Label468.Visible = False
+        '
+        'Label467
+        '
+        Me.Label467.AutoSize = True
+        Me.Label467.Location = New System.Drawing.Point(-16, -5)
+        Me.Label467.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label467.Name = "Label467"
+        Me.Label467.Size = New System.Drawing.Size(41, 12)
+        Me.Label467.TabIndex = 16566
+        Me.Label467.Text = "Label1"
+        Me.Label467.Visible = False
+        '
+        'Label466
+        '
+        Me.Label466.AutoSize = True
+        Me.Label466.Location = New System.Drawing.Point(-16, -5)
+        Me.Label466.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label466.Name = "Label466"
+        Me.Label466.Size = New System.Drawing.Size(41, 12)
+        Me.Label466.TabIndex = 16565
+        Me.Label466.Text = "Label1"
+        Me.Label466.Visible = False
+        '
+        'Label465
+        '
+        Me.Label465.AutoSize = True
+        Me.Label465.Location = New System.Drawing.Point(-16, -5)
+        Me.Label465.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label465.Name = "Label465"
+        Me.Label465.Size = New System.Drawing.Size(41, 12)
+        Me.Label465.TabIndex = 16564
+        Me.Label465.Text = "Label1"
+        Me.Label465.Visible = False
+        '
+        'Label464
+        '
+        Me.Label464.AutoSize = True
+        Me.Label464.Location = New System.Drawing.Point(-16, -5)
+        Me.Label464.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label464.Name = "Label464"
+        Me.Label464.Size = New System.Drawing.Size(41, 12)
+        Me.Label464.TabIndex = 16563
+        Me.Label464.Text = "Label1"
+        Me.Label464.Visible = False
+        '
+        'Label463
+        '
+        Me.Label463.AutoSize = True
+        Me.Label463.Location = New System.Drawing.Point(-16, -5)
+        Me.Label463.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label463.Name = "Label463"
+        Me.Label463.Size = New System.Drawing.Size(41, 12)
+        Me.Label463.TabIndex = 16562
+        Me.Label463.Text = "Label1"
+        Me.Label463.Visible = False
+        '
+        'Label462
+        '
+        Me.Label462.AutoSize = True
+        Me.Label462.Location = New System.Drawing.Point(-16, -5)
+        Me.Label462.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label462.Name = "Label462"
+        Me.Label462.Size = New System.Drawing.Size(41, 12)
+        Me.Label462.TabIndex = 16561
+        Me.Label462.Text = "Label1"
+        Me.Label462.Visible = False
+        '
+        'Label461
+        '
+        Me.Label461.AutoSize = True
+        Me.Label461.Location = New System.Drawing.Point(-16, -5)
+        Me.Label461.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label461.Name = "Label461"
+        Me.Label461.Size = New System.Drawing.Size(41, 12)
+        Me.Label461.TabIndex = 16560
+        Me.Label461.Text = "Label1"
+        Me.Label461.Visible = False
+        '
+        'Label460
+        '
+        Me.Label460.AutoSize = True
+        Me.Label460.Location = New System.Drawing.Point(-16, -5)
+        Me.Label460.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label460.Name = "Label460"
+        Me.Label460.Size = New System.Drawing.Size(41, 12)
+        Me.Label460.TabIndex = 16559
+        Me.Label460.Text = "Label1"
+        Me.Label460.Visible = False
+        '
+        'Label458
+        '
+        Me.Label458.AutoSize = True
+        Me.Label458.Location = New System.Drawing.Point(-16, -5)
+        Me.Label458.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label458.Name = "Label458"
+        Me.Label458.Size = New System.Drawing.Size(41, 12)
+        Me.Label458.TabIndex = 16557
+        Me.Label458.Text = "Label1"
+        Me.Label458.Visible = False
+        '
+        'Label457
+        '
+        Me.Label457.AutoSize = True
+        Me.Label457.Location = New System.Drawing.Point(-16, -5)
+        Me.Label457.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label457.Name = "Label457"
+        Me.Label457.Size = New System.Drawing.Size(41, 12)
+        Me.Label457.TabIndex = 16556
+        Me.Label457.Text = "Label1"
+        Me.Label457.Visible = False
+        '
+        'Label456
+        '
+        Me.Label456.AutoSize = True
+        Me.Label456.Location = New System.Drawing.Point(-16, -5)
+        Me.Label456.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label456.Name = "Label456"
+        Me.Label456.Size = New System.Drawing.Size(41, 12)
+        Me.Label456.TabIndex = 16555
+        Me.Label456.Text = "Label1"
+        Me.Label456.Visible = False
+        '
+        'Label455
+        '
+        Me.Label455.AutoSize = True
+        Me.Label455.Location = New System.Drawing.Point(-16, -5)
+        Me.Label455.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label455.Name = "Label455"
+        Me.Label455.Size = New System.Drawing.Size(41, 12)
+        Me.Label455.TabIndex = 16554
+        Me.Label455.Text = "Label1"
+        Me.Label455.Visible = False
+        '
+        'Label454
+        '
+        Me.Label454.AutoSize = True
+        Me.Label454.Location = New System.Drawing.Point(-16, -5)
+        Me.Label454.Margin = New System.Windows.Forms.Padding(0)
+        Me.Label454.Name = "Label454"
+        Me.Label454.Size = New System.Drawing.Size(41, 12)
+        Me.Label454.TabIndex = 16553
+        Me.Label454.Text = "Label1"
+        Me.Label454.Visible = False
+        '
+    End Sub
+
+End Class

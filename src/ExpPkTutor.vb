@@ -1,0 +1,322 @@
+Partial Public Class ExpPkTutor
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Hides every button, label, text field, option, frame and grid on the form, and resets font
+    ''' size and tab index. Each step then starts from a blank layout and shows only what it needs.
+    ''' Text is cleared only on first open, and option buttons and fixed-name controls never have
+    ''' their text cleared here.
+    ''' </summary>
+    Public Sub ControlHide()
+        Dim I As Integer
+        ' The bound 110 is the largest group limit below, so a limit raised above 110 would still
+        ' stop at 110. Every name in a group's range must exist as a direct child of its
+        ' collection. Controls(name) returns Nothing for a missing key, and the property set after
+        ' it then throws.
+        For I = 0 To 110
+            If I <= 9 Then
+                ' Every font is 9 points scaled by FontRate, so FontRate 1.25 gives 11.25.
+                ' FontRate must be positive, because Font rejects a size of zero or less. The
+                ' prefix carries the zero, so I = 7 names Cmd07.
+                Controls("Cmd0" & I).Font = New Font("細明體", FontRate * 9)
+                ' Every control gets TabIndex 0 here, so the tab order has to be set again for
+                ' whatever a step shows.
+                Controls("Cmd0" & I).Visible = False : Controls("Cmd0" & I).TabIndex = 0
+                ' Only a FormBgn of "Y" wipes the text. On other calls, values entered in earlier
+                ' steps stay in the hidden fields.
+                If FormBgn = "Y" Then Controls("Cmd0" & I).Text = ""
+            End If
+            If I <= 20 Then
+                Controls("Cmd1" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Cmd1" & I).Visible = False : Controls("Cmd1" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Cmd1" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Controls("Cmd2" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Cmd2" & I).Visible = False : Controls("Cmd2" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Cmd2" & I).Text = ""
+                Controls("LblNbr" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("LblNbr" & I).Visible = False : Controls("LblNbr" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("LblNbr" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Controls("TxtNbr" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("TxtNbr" & I).Visible = False : Controls("TxtNbr" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("TxtNbr" & I).Text = ""
+            End If
+            If I <= 20 Then
+                Controls("LblExp" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("LblExp" & I).Visible = False : Controls("LblExp" & I).TabIndex = 0
+                ' These labels are always forced back to blue, while Label1 and Label2 below
+                ' return to the system text color. Any color a step sets is lost on the next call.
+                Controls("LblExp" & I).ForeColor = Color.Blue
+                If FormBgn = "Y" Then Controls("LblExp" & I).Text = ""
+            End If
+            If I <= 3 Then
+                Controls("CmdOdQtSt" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("CmdOdQtSt" & I).Visible = False : Controls("CmdOdQtSt" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("CmdOdQtSt" & I).Text = ""
+            End If
+            If I <= 5 Then
+                Controls("CmdReturn" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("CmdReturn" & I).Visible = False : Controls("CmdReturn" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("CmdReturn" & I).Text = ""
+            End If
+
+            ' Names run from Label10 (I = 0) to Label1110 (I = 110). This group, and likewise
+            ' Text1, Text4, Label4 and Text8, needs 111 controls.
+            If I <= 110 Then
+                Controls("Label1" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Label1" & I).Visible = False : Controls("Label1" & I).TabIndex = 0
+                ' Label1 and Text1 also lose TabStop, so the Tab key skips them even after they
+                ' are shown again until TabStop is turned back on.
+                Controls("Label1" & I).TabStop = False
+                Controls("Label1" & I).ForeColor = System.Drawing.SystemColors.ControlText
+                If FormBgn = "Y" Then Controls("Label1" & I).Text = ""
+            End If
+            If I <= 40 Then
+                Controls("Label3" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Label3" & I).Visible = False : Controls("Label3" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Label3" & I).Text = ""
+            End If
+            If I <= 110 Then
+                Controls("Text1" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text1" & I).Visible = False : Controls("Text1" & I).TabIndex = 0
+                Controls("Text1" & I).TabStop = False
+                Controls("Text4" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text4" & I).Visible = False : Controls("Text4" & I).TabIndex = 0
+                If FormBgn = "Y" Then
+                    Controls("Text1" & I).Text = ""
+                    Controls("Text4" & I).Text = ""
+                End If
+            End If
+            If I <= 110 Then
+                Controls("Label4" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Label4" & I).Visible = False : Controls("Label4" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Label4" & I).Text = ""
+            End If
+            If I <= 10 Then
+                Controls("Label5" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Label5" & I).Visible = False : Controls("Label5" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Label5" & I).Text = ""
+            End If
+            If I <= 50 Then
+                Controls("Label2" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Label2" & I).Visible = False : Controls("Label2" & I).TabIndex = 0
+                Controls("Label2" & I).ForeColor = System.Drawing.SystemColors.ControlText
+                If FormBgn = "Y" Then Controls("Label2" & I).Text = ""
+                Controls("Text2" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text2" & I).Visible = False : Controls("Text2" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text2" & I).Text = ""
+            End If
+            If I <= 40 Then
+                Controls("Text3" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text3" & I).Visible = False : Controls("Text3" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text3" & I).Text = ""
+            End If
+            If I <= 20 Then
+                Controls("Text5" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text5" & I).Visible = False : Controls("Text5" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text5" & I).Text = ""
+            End If
+            If I <= 25 Then
+                Controls("Text6" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text6" & I).Visible = False : Controls("Text6" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text6" & I).Text = ""
+            End If
+            If I <= 30 Then
+                Controls("Text7" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text7" & I).Visible = False : Controls("Text7" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text7" & I).Text = ""
+            End If
+            If I <= 110 Then
+                Controls("Text8" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("Text8" & I).Visible = False : Controls("Text8" & I).TabIndex = 0
+                If FormBgn = "Y" Then Controls("Text8" & I).Text = ""
+            End If
+            If I <= 5 Then
+                ' Option buttons sit inside their frames, so they are looked up in the frame's own
+                ' Controls, because the form's collection does not search nested containers.
+                ' OptWord keeps its TabIndex.
+                FramWord.Controls("OptWord" & I).Font = New Font("細明體", FontRate * 9)
+                FramWord.Controls("OptWord" & I).Visible = False
+            End If
+            If I <= 4 Then
+                FramDocKind.Controls("OptDocKind" & I).Font = New Font("細明體", FontRate * 9)
+                FramDocKind.Controls("OptDocKind" & I).Visible = False : FramDocKind.Controls("OptDocKind" & I).TabIndex = 0
+                FramDci.Controls("OptDci" & I).Font = New Font("細明體", FontRate * 9)
+                FramDci.Controls("OptDci" & I).Visible = False : FramDci.Controls("OptDci" & I).TabIndex = 0
+                FramIndex.Controls("OptIndex" & I).Font = New Font("細明體", FontRate * 9)
+                FramIndex.Controls("OptIndex" & I).Visible = False : FramIndex.Controls("OptIndex" & I).TabIndex = 0
+            End If
+            If I <= 3 Then
+                FramDes.Controls("OptDes" & I).Font = New Font("細明體", FontRate * 9)
+                FramDes.Controls("OptDes" & I).Visible = False : FramDes.Controls("OptDes" & I).TabIndex = 0
+            End If
+            If I <= 2 Then
+                FramPage.Controls("OptPage" & I).Font = New Font("細明體", FontRate * 9)
+                FramPage.Controls("OptPage" & I).Visible = False : FramPage.Controls("OptPage" & I).TabIndex = 0
+                FramPrtKind.Controls("OptPrtKind" & I).Font = New Font("細明體", FontRate * 9)
+                FramPrtKind.Controls("OptPrtKind" & I).Visible = False : FramPrtKind.Controls("OptPrtKind" & I).TabIndex = 0
+                FramPiCsRec.Controls("OptPSRec" & I).Font = New Font("細明體", FontRate * 9)
+                FramPiCsRec.Controls("OptPSRec" & I).Visible = False : FramPiCsRec.Controls("OptPSRec" & I).TabIndex = 0
+            End If
+            ' These four groups use indices 1 and 2 only, and index 0 is never read.
+            If I > 0 And I <= 2 Then
+                FramBnd.Controls("OptBnd" & I).Font = New Font("細明體", FontRate * 9)
+                FramBnd.Controls("OptBnd" & I).Visible = False : FramBnd.Controls("OptBnd" & I).TabIndex = 0
+                FramOmk.Controls("OptOmk" & I).Font = New Font("細明體", FontRate * 9)
+                FramOmk.Controls("OptOmk" & I).Visible = False : FramOmk.Controls("OptOmk" & I).TabIndex = 0
+                FrameAcnt.Controls("OptAcnt" & I).Font = New Font("細明體", FontRate * 9)
+                FrameAcnt.Controls("OptAcnt" & I).Visible = False : FrameAcnt.Controls("OptAcnt" & I).TabIndex = 0
+                FrameStk.Controls("OptStk" & I).Font = New Font("細明體", FontRate * 9)
+                FrameStk.Controls("OptStk" & I).Visible = False : FrameStk.Controls("OptStk" & I).TabIndex = 0
+            End If
+            If I <= 1 Then
+                FramPaper.Controls("OptPaper" & I).Font = New Font("細明體", FontRate * 9)
+                FramPaper.Controls("OptPaper" & I).Visible = False : FramPaper.Controls("OptPaper" & I).TabIndex = 0
+                FramSign.Controls("OptSign" & I).Font = New Font("細明體", FontRate * 9)
+                FramSign.Controls("OptSign" & I).Visible = False : FramSign.Controls("OptSign" & I).TabIndex = 0
+                FramVer.Controls("OptVer" & I).Font = New Font("細明體", FontRate * 9)
+                FramVer.Controls("OptVer" & I).Visible = False : FramVer.Controls("OptVer" & I).TabIndex = 0
+                Controls("CmdMea" & I).Font = New Font("細明體", FontRate * 9)
+                Controls("CmdMea" & I).Visible = False : Controls("CmdMea" & I).TabIndex = 0
+            End If
+            If I <= 10 Then
+                FramDept.Controls("OptDpt" & I).Font = New Font("細明體", FontRate * 9)
+                FramDept.Controls("OptDpt" & I).Visible = False : FramDept.Controls("OptDpt" & I).TabIndex = 0
+                ' OptItem stops at 8 while OptDpt runs to 10, so FrameItemType needs only OptItem0
+                ' to OptItem8.
+                If I <= 8 Then
+                    FrameItemType.Controls("OptItem" & I).Font = New Font("細明體", FontRate * 9)
+                    FrameItemType.Controls("OptItem" & I).Visible = False : FrameItemType.Controls("OptItem" & I).TabIndex = 0
+                End If
+            End If
+            If I <= 20 Then
+                FramNbr.Controls("OptNbr" & I).Font = New Font("細明體", FontRate * 9)
+                FramNbr.Controls("OptNbr" & I).Visible = False : FramNbr.Controls("OptNbr" & I).TabIndex = 0
+                FramDocKind.Controls("OptDocKind" & I).Font = New Font("細明體", FontRate * 9)
+                FramDocKind.Controls("OptDocKind" & I).Visible = False : FramDocKind.Controls("OptDocKind" & I).TabIndex = 0
+            End If
+        Next
+        ' These are single controls with fixed names, so they are set one by one outside the loop.
+        CmdPrt.Font = New Font("細明體", FontRate * 9)
+        CmdPrt.Visible = False : CmdPrt.TabIndex = 0
+        CmdPrtA.Font = New Font("細明體", FontRate * 9)
+        CmdPrtA.Visible = False : CmdPrtA.TabIndex = 0
+        CmdDocKind.Font = New Font("細明體", FontRate * 9)
+        CmdDocKind.Visible = False : CmdDocKind.TabIndex = 0
+        CmdSave.Font = New Font("細明體", FontRate * 9)
+        CmdSave.Visible = False : CmdSave.TabIndex = 0
+        CmdDo.Font = New Font("細明體", FontRate * 9)
+        CmdDo.Visible = False : CmdDo.TabIndex = 0
+        CmdEnd.Font = New Font("細明體", FontRate * 9)
+        CmdEnd.Visible = False : CmdEnd.TabIndex = 0
+        CmdEsc.Font = New Font("細明體", FontRate * 9)
+        CmdEsc.Visible = False : CmdEsc.TabIndex = 0
+        CmdHiLowRtn.Font = New Font("細明體", FontRate * 9)
+        CmdHiLowRtn.Visible = False : CmdHiLowRtn.TabIndex = 0
+        CmdJalrinex.Font = New Font("細明體", FontRate * 9)
+        CmdJalrinex.Visible = False : CmdJalrinex.TabIndex = 0
+        CmdPiOdr.Font = New Font("細明體", FontRate * 9)
+        CmdPiOdr.Visible = False : CmdPiOdr.TabIndex = 0
+        CmdToWord.Font = New Font("細明體", FontRate * 9)
+        CmdToWord.Visible = False : CmdToWord.TabIndex = 0
+        ChkToDbs.Font = New Font("細明體", FontRate * 9)
+        ChkToDbs.Visible = False : ChkToDbs.TabIndex = 0
+        ChkToDes.Font = New Font("細明體", FontRate * 9)
+        ChkToDes.Visible = False : ChkToDes.TabIndex = 0
+        CmdPict.Font = New Font("細明體", FontRate * 9)
+        CmdPict.Visible = False : CmdPict.TabIndex = 0
+        CmdItmCsRec.Font = New Font("細明體", FontRate * 9)
+        CmdItmCsRec.Visible = False : CmdItmCsRec.TabIndex = 0
+        CmdPrtSend.Font = New Font("細明體", FontRate * 9)
+        CmdPrtSend.Visible = False : CmdPrtSend.TabIndex = 0
+        CmdPrtMore.Font = New Font("細明體", FontRate * 9)
+        CmdPrtMore.Visible = False : CmdPrtMore.TabIndex = 0
+        CmdReturn.Font = New Font("細明體", FontRate * 9)
+        CmdReturn.Visible = False : CmdReturn.TabIndex = 0
+        CmdSameNo0.Visible = False
+        CmdSameNo0.Font = New Font("細明體", FontRate * 9)
+        CmdSameNo0.Visible = False : CmdSameNo0.TabIndex = 0
+        CmdSameNo1.Visible = False
+        CmdSameNo1.Font = New Font("細明體", FontRate * 9)
+        CmdSameNo1.Visible = False : CmdSameNo1.TabIndex = 0
+        CmdAray0.Font = New Font("細明體", FontRate * 9)
+        CmdAray0.Visible = False : CmdAray0.TabIndex = 0
+        CmdAray1.Font = New Font("細明體", FontRate * 9)
+        CmdAray1.Visible = False : CmdAray1.TabIndex = 0
+        CmdAray2.Font = New Font("細明體", FontRate * 9)
+        CmdAray2.Visible = False : CmdAray2.TabIndex = 0
+
+        ' Frames are hidden after their option buttons. A child hidden here stays hidden when its
+        ' frame is shown again, so a step must show both the frame and each option it uses.
+        FramBnd.Font = New Font("細明體", FontRate * 9)
+        FramBnd.Visible = False : FramBnd.TabIndex = 0
+        FramDci.Font = New Font("細明體", FontRate * 9)
+        FramDci.Visible = False : FramDci.TabIndex = 0
+        FramDes.Font = New Font("細明體", FontRate * 9)
+        FramDes.Visible = False : FramDes.TabIndex = 0
+        FramKind.Font = New Font("細明體", FontRate * 9)
+        FramKind.Visible = False : FramKind.TabIndex = 0
+        FramNbr.Font = New Font("細明體", FontRate * 9)
+        FramNbr.Visible = False : FramNbr.TabIndex = 0
+        FramIndex.Font = New Font("細明體", FontRate * 9)
+        FramIndex.Visible = False : FramIndex.TabIndex = 0
+        FramOmk.Font = New Font("細明體", FontRate * 9)
+        FramOmk.Visible = False : FramOmk.TabIndex = 0
+        FramPage.Font = New Font("細明體", FontRate * 9)
+        FramPage.Visible = False : FramPage.TabIndex = 0
+        FramPaper.Font = New Font("細明體", FontRate * 9)
+        FramPaper.Visible = False : FramPaper.TabIndex = 0
+        FramDocKind.Font = New Font("細明體", FontRate * 9)
+        FramDocKind.Visible = False : FramDocKind.TabIndex = 0
+        FramSign.Font = New Font("細明體", FontRate * 9)
+        FramSign.Visible = False : FramSign.TabIndex = 0
+        FrameAcnt.Font = New Font("細明體", FontRate * 9)
+        FrameAcnt.Visible = False : FrameAcnt.TabIndex = 0
+        FrameStk.Font = New Font("細明體", FontRate * 9)
+        FrameStk.Visible = False : FrameStk.TabIndex = 0
+        FramVer.Font = New Font("細明體", FontRate * 9)
+        FramVer.Visible = False : FramVer.TabIndex = 0
+        FramWord.Font = New Font("細明體", FontRate * 9)
+        FramWord.Visible = False : FramWord.TabIndex = 0
+        FramPrtKind.Font = New Font("細明體", FontRate * 9)
+        FramPrtKind.Visible = False : FramPrtKind.TabIndex = 0
+        FramPiCsRec.Font = New Font("細明體", FontRate * 9)
+        FramPiCsRec.Visible = False : FramPiCsRec.TabIndex = 0
+        FramDept.Font = New Font("細明體", FontRate * 9)
+        FramDept.Visible = False : FramDept.TabIndex = 0
+
+        FrameStdPk.Font = New Font("細明體", FontRate * 9)
+        FrameStdPk.Visible = False : FrameStdPk.TabIndex = 0
+        OptStdPk.Font = New Font("細明體", FontRate * 9)
+        OptStdPk.Visible = False : OptStdPk.TabIndex = 0
+        OptNoStd.Font = New Font("細明體", FontRate * 9)
+        OptNoStd.Visible = False : OptNoStd.TabIndex = 0
+        FrameDelivery.Font = New Font("細明體", FontRate * 9)
+        FrameDelivery.Visible = False : FrameDelivery.TabIndex = 0
+        OptFcty.Font = New Font("細明體", FontRate * 9)
+        OptFcty.Visible = False : OptFcty.TabIndex = 0
+        OptWhouse.Font = New Font("細明體", FontRate * 9)
+        OptWhouse.Visible = False : OptWhouse.TabIndex = 0
+
+
+        FrameItemType.Font = New Font("細明體", FontRate * 9)
+        FrameItemType.Visible = False : FrameItemType.TabIndex = 0
+
+        CmdItmCsRec.Font = New Font("細明體", FontRate * 9)
+        CmdItmCsRec.Visible = False : CmdItmCsRec.TabIndex = 0
+        CmdItemType.Font = New Font("細明體", FontRate * 9)
+        CmdItemType.Visible = False : CmdItemType.TabIndex = 0
+
+        ' The grids are hidden, and this method does not touch their rows.
+        DGd1.Visible = False : DGd1.TabIndex = 0
+        DGd1.Font = New Font("細明體", FontRate * 9)
+
+        DGd9.Visible = False : DGd9.TabIndex = 0
+        DGd3.Visible = False
+        DGd3.Font = New Font("細明體", FontRate * 9)
+    End Sub
+
+End Class

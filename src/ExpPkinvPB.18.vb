@@ -1,0 +1,110 @@
+Partial Public Class ExpPkinvPB
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Sums PSHQTY per unit group into Text40 to Text417 and puts each group's label in Text430 to
+    ''' Text447. Units on no list are not counted. Only the piece, set and roll groups also write
+    ''' their standard spelling back to the record.
+    ''' </summary>
+    Sub MexicoQty()
+        Dim j As Integer
+        ' The sums below start from CDbl of these boxes, so each needs a number before the loop
+        ' runs.
+        For j = 0 To 17    '總預設數量均設為0
+            Me.Controls("Text4" & j).Text = "0"
+        Next j
+
+        '**********重整  墨西哥*********
+        Rs4.MoveFirst()
+        Do Until Rs4.EOF
+            Text = " ***********************************  重整墨西哥數量  ************"
+            ' Matches are exact, so a unit with trailing spaces is not counted. Only the BOT and
+            ' DRUM groups trim first.
+            If Rs4.Fields("UNIT").Value = "PC" Or Rs4.Fields("UNIT").Value = "PCS" Or Rs4.Fields("UNIT").Value = "PCE" Or Rs4.Fields("UNIT").Value = "PIEZA" Or Rs4.Fields("UNIT").Value = "PZA" Or Rs4.Fields("UNIT").Value = "PZAS" Then
+                ' PSHQTY must be numeric and not null. Example: "0" plus 12 gives "12", and a
+                ' later line of 5 gives "17".
+                Text40.Text = CDbl(Text40.Text) + Rs4.Fields("PSHQTY").Value
+                Text430.Text = "PZAS"
+                ' Later checks see the new spelling. PZAS, JGOS and ROLLO are on no later list, so
+                ' a line is counted once. A second run still counts PZAS here.
+                Rs4.Fields("UNIT").Value = "PZAS"
+                ' Saves the new spelling for this record before the cursor moves on.
+                Rs4.Update()
+            End If
+            If Rs4.Fields("UNIT").Value = "SETS" Or Rs4.Fields("UNIT").Value = "SET" Or Rs4.Fields("UNIT").Value = "JGO" Or Rs4.Fields("UNIT").Value = "JUEGO" Or Rs4.Fields("UNIT").Value = "JGO." Or Rs4.Fields("UNIT").Value = "JGOS" Or Rs4.Fields("UNIT").Value = "JGOS." Or Rs4.Fields("UNIT").Value = "KIT" Or Rs4.Fields("UNIT").Value = "KITS" Then
+                Text41.Text = CDbl(Text41.Text) + Rs4.Fields("PSHQTY").Value
+                Text431.Text = "JGOS"
+                Rs4.Fields("UNIT").Value = "JGOS"
+                Rs4.Update()
+            End If
+            ' Units, meters and the groups after them are only counted. The record keeps the
+            ' spelling it came with.
+            If Rs4.Fields("UNIT").Value = "UNITS" Or Rs4.Fields("UNIT").Value = "UNIT" Or Rs4.Fields("UNIT").Value = "UNT" Or Rs4.Fields("UNIT").Value = "UNTS" Or Rs4.Fields("UNIT").Value = "UNTS" Or Rs4.Fields("UNIT").Value = "UNID" Or Rs4.Fields("UNIT").Value = "UNIDS" Or Rs4.Fields("UNIT").Value = "UNDS" Or Rs4.Fields("UNIT").Value = "UND" Or Rs4.Fields("UNIT").Value = "UNI" Or Rs4.Fields("UNIT").Value = "UND" Or Rs4.Fields("UNIT").Value = "UNIS" Or Rs4.Fields("UNIT").Value = "UDS" Then
+                Text43.Text = CDbl(Text43.Text) + Rs4.Fields("PSHQTY").Value
+                Text433.Text = "UNITS"
+            End If
+            If Rs4.Fields("UNIT").Value = "ROLL" Or Rs4.Fields("UNIT").Value = "ROLLS" Or Rs4.Fields("UNIT").Value = "ROL" Or Rs4.Fields("UNIT").Value = "ROLS" Or Rs4.Fields("UNIT").Value = "ROLS." Or Rs4.Fields("UNIT").Value = "ROLLO" Then
+                Text44.Text = CDbl(Text44.Text) + Rs4.Fields("PSHQTY").Value
+                Text434.Text = "ROLLO"
+                Rs4.Fields("UNIT").Value = "ROLLO"
+                Rs4.Update()
+            End If
+            If Rs4.Fields("UNIT").Value = "METER" Or Rs4.Fields("UNIT").Value = "METRS" Or Rs4.Fields("UNIT").Value = "METR" Or Rs4.Fields("UNIT").Value = "MTRS" Or Rs4.Fields("UNIT").Value = "MTR" Or Rs4.Fields("UNIT").Value = "MTR." Or Rs4.Fields("UNIT").Value = "MTRS." Then
+                Text45.Text = CDbl(Text45.Text) + Rs4.Fields("PSHQTY").Value
+                Text435.Text = "METER"
+            End If
+            If Rs4.Fields("UNIT").Value = "KGS" Or Rs4.Fields("UNIT").Value = "KG" Or Rs4.Fields("UNIT").Value = "KGM" Then
+                Text46.Text = CDbl(Text46.Text) + Rs4.Fields("PSHQTY").Value
+                Text436.Text = "KGS"
+            End If
+            If Rs4.Fields("UNIT").Value = "GROSS" Or Rs4.Fields("UNIT").Value = "GR" Or Rs4.Fields("UNIT").Value = "GRS" Or Rs4.Fields("UNIT").Value = "GRO" Or Rs4.Fields("UNIT").Value = "GROS" Or Rs4.Fields("UNIT").Value = "GRO." Or Rs4.Fields("UNIT").Value = "GROS." Then
+                Text47.Text = CDbl(Text47.Text) + Rs4.Fields("PSHQTY").Value
+                Text437.Text = "GROSS"
+            End If
+            If Rs4.Fields("UNIT").Value = "DOZEN" Or Rs4.Fields("UNIT").Value = "DOZ" Or Rs4.Fields("UNIT").Value = "DZN" Or Rs4.Fields("UNIT").Value = "DZNS" Or Rs4.Fields("UNIT").Value = "DOZS" Or Rs4.Fields("UNIT").Value = "DOZN" Or Rs4.Fields("UNIT").Value = "DOZNS" Then
+                Text48.Text = CDbl(Text48.Text) + Rs4.Fields("PSHQTY").Value
+                Text438.Text = "DOZEN"
+            End If
+            If Rs4.Fields("UNIT").Value = "BOX" Or Rs4.Fields("UNIT").Value = "BOXS" Or Rs4.Fields("UNIT").Value = "BOXES" Then
+                Text49.Text = CDbl(Text49.Text) + Rs4.Fields("PSHQTY").Value
+                Text439.Text = "BOXES"
+            End If
+            If Rs4.Fields("UNIT").Value = "BAG" Or Rs4.Fields("UNIT").Value = "BAGS" Then
+                Text410.Text = CDbl(Text410.Text) + Rs4.Fields("PSHQTY").Value
+                Text440.Text = "BAGS"
+            End If
+            If Rs4.Fields("UNIT").Value = "PAIR" Or Rs4.Fields("UNIT").Value = "PAIRS" Or Rs4.Fields("UNIT").Value = "PR" Or Rs4.Fields("UNIT").Value = "PRS" Or Rs4.Fields("UNIT").Value = "PAR" Or Rs4.Fields("UNIT").Value = "PARS" Or Rs4.Fields("UNIT").Value = "NPRS" Or Rs4.Fields("UNIT").Value = "NPR" Then
+                Text411.Text = CDbl(Text411.Text) + Rs4.Fields("PSHQTY").Value
+                Text441.Text = "PAIRS"
+            End If
+            If Rs4.Fields("UNIT").Value = "CARD" Or Rs4.Fields("UNIT").Value = "CARDS" Or Rs4.Fields("UNIT").Value = "CAD" Or Rs4.Fields("UNIT").Value = "CADS" Or Rs4.Fields("UNIT").Value = "CRD" Or Rs4.Fields("UNIT").Value = "CRDS" Or Rs4.Fields("UNIT").Value = "CRD." Then
+                Text412.Text = CDbl(Text412.Text) + Rs4.Fields("PSHQTY").Value
+                Text442.Text = "CARDS"
+            End If
+            If Rs4.Fields("UNIT").Value = "FEET" Or Rs4.Fields("UNIT").Value = "FOOT" Or Rs4.Fields("UNIT").Value = "FET" Or Rs4.Fields("UNIT").Value = "FETS" Or Rs4.Fields("UNIT").Value = "FT" Or Rs4.Fields("UNIT").Value = "FTS" Or Rs4.Fields("UNIT").Value = "FT." Or Rs4.Fields("UNIT").Value = "FTS." Or Rs4.Fields("UNIT").Value = "FOT" Or Rs4.Fields("UNIT").Value = "FOTS" Then
+                Text413.Text = CDbl(Text413.Text) + Rs4.Fields("PSHQTY").Value
+                Text443.Text = "FEET"
+            End If
+            If Rs4.Fields("UNIT").Value = "POUND" Or Rs4.Fields("UNIT").Value = "PNDS" Or Rs4.Fields("UNIT").Value = "LBR" Or Rs4.Fields("UNIT").Value = "LBRS" Or Rs4.Fields("UNIT").Value = "LBS" Then
+                Text414.Text = CDbl(Text414.Text) + Rs4.Fields("PSHQTY").Value
+                Text444.Text = "POUND"
+            End If
+            If Trim(Rs4.Fields("UNIT").Value) = "BOT" Or Trim(Rs4.Fields("UNIT").Value) = "BOT." Then
+                Text415.Text = CDbl(Text415.Text) + Rs4.Fields("PSHQTY").Value
+                Text445.Text = "BOT"
+            End If
+            If Rs4.Fields("UNIT").Value = "NOS" Or Rs4.Fields("UNIT").Value = "NOS." Then
+                Text416.Text = CDbl(Text416.Text) + Rs4.Fields("PSHQTY").Value
+                Text446.Text = "NOS"
+            End If
+            If Trim(Rs4.Fields("UNIT").Value) = "DRUM" Or Trim(Rs4.Fields("UNIT").Value) = "DRU" Or Trim(Rs4.Fields("UNIT").Value) = "DRUS" Or Trim(Rs4.Fields("UNIT").Value) = "DRUMS" Then
+                Text417.Text = CDbl(Text417.Text) + Rs4.Fields("PSHQTY").Value
+                Text447.Text = "DRU"
+            End If
+            ' Advances only after every group has been checked, so the loop ends with Rs4 at EOF.
+            Rs4.MoveNext()
+        Loop
+    End Sub
+
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class ExpPkinvPB
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class ExpPkinvPB
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OptWord0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptWord5 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptWord4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptWord3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptWord2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptWord1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptKind3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Optkind4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptKind2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptKind1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptKind0 As System.Windows.Forms.RadioButton
+    Friend WithEvents FDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents LabelBar As System.Windows.Forms.Label
+    Friend WithEvents OptItem8 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem7 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem5 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem6 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPaper1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPaper0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptBnd1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptRmk1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptRmk0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDes3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDes2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDes1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDes0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPSRec2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPSRec1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPSRec0 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptVer1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptVer0 As System.Windows.Forms.RadioButton
+    Friend WithEvents SDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents CDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents PDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PanelBar As System.Windows.Forms.Panel
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Text8106 As System.Windows.Forms.TextBox
+    Friend WithEvents Text8105 As System.Windows.Forms.TextBox
+    Friend WithEvents OptBnd2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptAcnt2 As System.Windows.Forms.RadioButton
+End Class

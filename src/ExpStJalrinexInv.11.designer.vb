@@ -1,0 +1,54 @@
+Partial Class ExpStJalrinexInv
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text27 As System.Windows.Forms.TextBox
+    Friend WithEvents Text26 As System.Windows.Forms.TextBox
+    Friend WithEvents Text25 As System.Windows.Forms.TextBox
+    Friend WithEvents Text24 As System.Windows.Forms.TextBox
+    Friend WithEvents Text23 As System.Windows.Forms.TextBox
+    Friend WithEvents Text22 As System.Windows.Forms.TextBox
+    Friend WithEvents Text21 As System.Windows.Forms.TextBox
+    Friend WithEvents Text20 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1110 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1109 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1108 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1107 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1106 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1105 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1104 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1103 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1102 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1101 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1100 As System.Windows.Forms.TextBox
+    Friend WithEvents Text199 As System.Windows.Forms.TextBox
+    Friend WithEvents Text198 As System.Windows.Forms.TextBox
+    Friend WithEvents Text197 As System.Windows.Forms.TextBox
+    Friend WithEvents Text196 As System.Windows.Forms.TextBox
+    Friend WithEvents Text195 As System.Windows.Forms.TextBox
+    Friend WithEvents Text194 As System.Windows.Forms.TextBox
+    Friend WithEvents Text193 As System.Windows.Forms.TextBox
+    Friend WithEvents Text192 As System.Windows.Forms.TextBox
+    Friend WithEvents Text191 As System.Windows.Forms.TextBox
+    Friend WithEvents Text190 As System.Windows.Forms.TextBox
+    Friend WithEvents Text189 As System.Windows.Forms.TextBox
+    Friend WithEvents Text188 As System.Windows.Forms.TextBox
+    Friend WithEvents Text187 As System.Windows.Forms.TextBox
+    Friend WithEvents Text186 As System.Windows.Forms.TextBox
+    Friend WithEvents Text185 As System.Windows.Forms.TextBox
+    Friend WithEvents Text184 As System.Windows.Forms.TextBox
+    Friend WithEvents Text183 As System.Windows.Forms.TextBox
+    Friend WithEvents Text182 As System.Windows.Forms.TextBox
+    Friend WithEvents Text181 As System.Windows.Forms.TextBox
+    Friend WithEvents Text180 As System.Windows.Forms.TextBox
+    Friend WithEvents Text179 As System.Windows.Forms.TextBox
+    Friend WithEvents Text178 As System.Windows.Forms.TextBox
+    Friend WithEvents Text177 As System.Windows.Forms.TextBox
+    Friend WithEvents Text176 As System.Windows.Forms.TextBox
+    Friend WithEvents Text175 As System.Windows.Forms.TextBox
+    Friend WithEvents Text174 As System.Windows.Forms.TextBox
+    Friend WithEvents Text173 As System.Windows.Forms.TextBox
+    Friend WithEvents Text172 As System.Windows.Forms.TextBox
+    Friend WithEvents Text171 As System.Windows.Forms.TextBox
+    Friend WithEvents Text170 As System.Windows.Forms.TextBox
+    Friend WithEvents Text169 As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class ExpStJalrinexInv
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text127 As System.Windows.Forms.TextBox
+    Friend WithEvents Text126 As System.Windows.Forms.TextBox
+    Friend WithEvents Text125 As System.Windows.Forms.TextBox
+    Friend WithEvents Text124 As System.Windows.Forms.TextBox
+    Friend WithEvents Text123 As System.Windows.Forms.TextBox
+    Friend WithEvents Text122 As System.Windows.Forms.TextBox
+    Friend WithEvents Text121 As System.Windows.Forms.TextBox
+    Friend WithEvents Text120 As System.Windows.Forms.TextBox
+    Friend WithEvents Text119 As System.Windows.Forms.TextBox
+    Friend WithEvents Text118 As System.Windows.Forms.TextBox
+    Friend WithEvents Text117 As System.Windows.Forms.TextBox
+    Friend WithEvents Text116 As System.Windows.Forms.TextBox
+    Friend WithEvents Text115 As System.Windows.Forms.TextBox
+    Friend WithEvents Text114 As System.Windows.Forms.TextBox
+    Friend WithEvents Text113 As System.Windows.Forms.TextBox
+    Friend WithEvents Text112 As System.Windows.Forms.TextBox
+    Friend WithEvents Text111 As System.Windows.Forms.TextBox
+    Friend WithEvents Text110 As System.Windows.Forms.TextBox
+    Friend WithEvents Text19 As System.Windows.Forms.TextBox
+    Friend WithEvents Text18 As System.Windows.Forms.TextBox
+    Friend WithEvents Text17 As System.Windows.Forms.TextBox
+    Friend WithEvents Text16 As System.Windows.Forms.TextBox
+    Friend WithEvents Text15 As System.Windows.Forms.TextBox
+    Friend WithEvents Text14 As System.Windows.Forms.TextBox
+    Friend WithEvents Text13 As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Cmd08 As System.Windows.Forms.Button
+    Friend WithEvents CmdOdQtSt3 As System.Windows.Forms.Button
+    Friend WithEvents CmdOdQtSt2 As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents CmdOdQtSt1 As System.Windows.Forms.Button
+    Friend WithEvents FramIndex As System.Windows.Forms.GroupBox
+    Friend WithEvents OptIndex4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptIndex3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptIndex2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptIndex1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptIndex0 As System.Windows.Forms.RadioButton
+    Friend WithEvents FramDci As System.Windows.Forms.GroupBox
+    Friend WithEvents OptDci5 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDci4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDci3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDci2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDci1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptDci0 As System.Windows.Forms.RadioButton
+    Friend WithEvents FramNbr As System.Windows.Forms.GroupBox
+End Class

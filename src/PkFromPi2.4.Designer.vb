@@ -1,0 +1,56 @@
+Partial Class PkFromPi2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text113 As System.Windows.Forms.TextBox
+    Friend WithEvents Text112 As System.Windows.Forms.TextBox
+    Friend WithEvents Text111 As System.Windows.Forms.TextBox
+    Friend WithEvents Text110 As System.Windows.Forms.TextBox
+    Friend WithEvents Text19 As System.Windows.Forms.TextBox
+    Friend WithEvents Text18 As System.Windows.Forms.TextBox
+    Friend WithEvents Text17 As System.Windows.Forms.TextBox
+    Friend WithEvents Text16 As System.Windows.Forms.TextBox
+    Friend WithEvents PanelRs1Pk As System.Windows.Forms.Panel
+    Friend WithEvents Text15 As System.Windows.Forms.TextBox
+    Friend WithEvents Text14 As System.Windows.Forms.TextBox
+    Friend WithEvents Text13 As System.Windows.Forms.TextBox
+    Friend WithEvents Text12 As System.Windows.Forms.TextBox
+    Friend WithEvents Text11 As System.Windows.Forms.TextBox
+    Friend WithEvents Text10 As System.Windows.Forms.TextBox
+    Friend WithEvents FrameItemType As System.Windows.Forms.GroupBox
+    Friend WithEvents OptItem8 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem7 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem6 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem5 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem3 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptItem0 As System.Windows.Forms.RadioButton
+    Friend WithEvents BtnChRs1Size As System.Windows.Forms.Button
+    Friend WithEvents LabelNwGw As System.Windows.Forms.Label
+    Friend WithEvents BtnExcel As System.Windows.Forms.Button
+    Friend WithEvents BtnPrt As System.Windows.Forms.Button
+    Friend WithEvents BtnInsert As System.Windows.Forms.Button
+    Friend WithEvents BtnPkDel As System.Windows.Forms.Button
+    Friend WithEvents BtnPkAdd As System.Windows.Forms.Button
+    Friend WithEvents TextRs1Seek As System.Windows.Forms.TextBox
+    Friend WithEvents LabelRs1Seek As System.Windows.Forms.Label
+    Friend WithEvents DGd1 As System.Windows.Forms.DataGridView
+    Friend WithEvents BtnRs1Down As System.Windows.Forms.Button
+    Friend WithEvents BtnRs1Up As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents SDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents CDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents FDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents PDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents BtnMerge As System.Windows.Forms.Button
+    Friend WithEvents Rs5Label11 As System.Windows.Forms.Label
+    Friend WithEvents Rs5Label10 As System.Windows.Forms.Label
+    Friend WithEvents Rs5Text16 As System.Windows.Forms.TextBox
+    Friend WithEvents Rs5Text15 As System.Windows.Forms.TextBox
+    Friend WithEvents Rs5Text14 As System.Windows.Forms.TextBox
+    Friend WithEvents Rs5Text13 As System.Windows.Forms.TextBox
+    Friend WithEvents Rs5Text12 As System.Windows.Forms.TextBox
+End Class

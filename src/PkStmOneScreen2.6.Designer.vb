@@ -1,0 +1,4 @@
+Partial Class PkStmOneScreen2
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class ReportTutor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text226 As System.Windows.Forms.TextBox
+    Friend WithEvents Text225 As System.Windows.Forms.TextBox
+    Friend WithEvents Text224 As System.Windows.Forms.TextBox
+    Friend WithEvents Text223 As System.Windows.Forms.TextBox
+    Friend WithEvents Text222 As System.Windows.Forms.TextBox
+    Friend WithEvents Text221 As System.Windows.Forms.TextBox
+    Friend WithEvents Text220 As System.Windows.Forms.TextBox
+    Friend WithEvents Text219 As System.Windows.Forms.TextBox
+    Friend WithEvents Text218 As System.Windows.Forms.TextBox
+    Friend WithEvents Text217 As System.Windows.Forms.TextBox
+    Friend WithEvents Text216 As System.Windows.Forms.TextBox
+    Friend WithEvents Text212 As System.Windows.Forms.TextBox
+    Friend WithEvents Text211 As System.Windows.Forms.TextBox
+    Friend WithEvents Text210 As System.Windows.Forms.TextBox
+    Friend WithEvents Text29 As System.Windows.Forms.TextBox
+    Friend WithEvents Text28 As System.Windows.Forms.TextBox
+    Friend WithEvents Text215 As System.Windows.Forms.TextBox
+    Friend WithEvents Text214 As System.Windows.Forms.TextBox
+    Friend WithEvents Text213 As System.Windows.Forms.TextBox
+    Friend WithEvents Text27 As System.Windows.Forms.TextBox
+    Friend WithEvents Text26 As System.Windows.Forms.TextBox
+    Friend WithEvents Text25 As System.Windows.Forms.TextBox
+    Friend WithEvents Text24 As System.Windows.Forms.TextBox
+    Friend WithEvents Text23 As System.Windows.Forms.TextBox
+    Friend WithEvents Text22 As System.Windows.Forms.TextBox
+    Friend WithEvents Text21 As System.Windows.Forms.TextBox
+    Friend WithEvents Text20 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1110 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1109 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1108 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1107 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1106 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1105 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1104 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1103 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1102 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1101 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1100 As System.Windows.Forms.TextBox
+    Friend WithEvents Text199 As System.Windows.Forms.TextBox
+    Friend WithEvents Text198 As System.Windows.Forms.TextBox
+    Friend WithEvents Text197 As System.Windows.Forms.TextBox
+    Friend WithEvents Text196 As System.Windows.Forms.TextBox
+    Friend WithEvents Text195 As System.Windows.Forms.TextBox
+    Friend WithEvents Text194 As System.Windows.Forms.TextBox
+    Friend WithEvents Text193 As System.Windows.Forms.TextBox
+    Friend WithEvents Text192 As System.Windows.Forms.TextBox
+    Friend WithEvents Text191 As System.Windows.Forms.TextBox
+    Friend WithEvents Text190 As System.Windows.Forms.TextBox
+    Friend WithEvents Text189 As System.Windows.Forms.TextBox
+    Friend WithEvents Text188 As System.Windows.Forms.TextBox
+    Friend WithEvents Text187 As System.Windows.Forms.TextBox
+    Friend WithEvents Text186 As System.Windows.Forms.TextBox
+End Class

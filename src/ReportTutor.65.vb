@@ -1,0 +1,16 @@
+Partial Public Class ReportTutor
+    Inherits System.Windows.Forms.Form
+
+
+    Private Sub ReportTutor_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs)
+
+        ' Release the open recordset and connection before the form is disposed.
+        CloseRsConn()
+        Me.Dispose()
+        Me.Visible = False
+        Me.Close()
+        EXPALL.Show()
+
+
+    End Sub
+End Class
