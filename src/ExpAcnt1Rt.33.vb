@@ -4,7 +4,6 @@ Imports System.Object
 Imports System.Windows.Forms
 Imports adodb
 Imports Microsoft.Office.Interop
-Imports Interop
 
 Partial Public Class ExpAcnt1Rt
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,5 @@
 Imports ADODB
+Imports DataTypeEnum = ADODB.DataTypeEnum
 Imports ADOX
 Imports JRO
 Imports System.Math

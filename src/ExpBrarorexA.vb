@@ -17,7 +17,6 @@ Module ExpBrarorexA
 	Public Const MOUSEEVENTF_LEFTDOWN = &H2 ' 模拟鼠标左键按下
 	Public Const MOUSEEVENTF_LEFTUP = &H4 ' 模拟鼠标左键抬起
 	Public Const MOUSEEVENTF_RIGHTDOWN = &H8 ' 模拟鼠标右键按下
-	Public Const MOUSEEVENTF_RIGHTUP = &H10 ' 模拟鼠标右键抬起
 	Public Const MOUSEEVENTF_MIDDLEDOWN = &H20 ' 模拟鼠标中键按下
 	Public Const MOUSEEVENTF_MIDDLEUP = &H40 ' 模拟鼠标中键抬起
 	''' <summary>

@@ -5,8 +5,6 @@ Partial Public Class ExpMix
     Inherits System.Windows.Forms.Form
 
     ''10/08/05
-    Dim Txt0, Txt1, Txt2, Txt3, Txt4, Txt5, Txt6, Txt7, Txt8, Txt9, Txt10, _
-        Txt11, Txt12, Txt13, Txt14, Txt15, Txt16 As TextBox
 
     ''' <summary>
     ''' Rebuilds the whole screen and fills 15 rows in USERNAME order starting at PageBeginItem.

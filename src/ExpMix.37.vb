@@ -1,4 +1,5 @@
 Imports ADODB
+Imports DataTypeEnum = ADODB.DataTypeEnum
 Imports System.Data.OleDb
 Imports ADOX
 Imports JRO

@@ -4,7 +4,6 @@ Imports System.Data.SqlClient
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Office.Interop
 Imports System.Data.OleDb
-Imports Interop.JRO
 
 Partial Module ExpOdrToHistory
 

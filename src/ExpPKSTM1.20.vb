@@ -11,10 +11,6 @@ Partial Public Class ExpPkStm1
     Friend WithEvents Label211 As System.Windows.Forms.Label
 
     '-----------------------------------
-    Dim TTGW#
-    Dim TTMEA#
-    Dim TTPKG#
-    Dim LASTPKG
     Dim BgnPinbrChs As String
 
     ''' <summary>

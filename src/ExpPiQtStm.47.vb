@@ -1,9 +1,7 @@
 Partial Public Class ExpPiQtStm
     Inherits System.Windows.Forms.Form
 
-    Dim Txt0 As TextBox, Txt1 As TextBox, Txt2 As TextBox, Txt3 As TextBox, Txt4 As TextBox, Txt5 As TextBox, Txt6 As TextBox, Txt7 As TextBox, Txt8 As TextBox, Txt9 As TextBox, Txt10 As TextBox, Txt11 As TextBox _
-    , Txt12 As TextBox, Txt13 As TextBox, Txt14 As TextBox, Txt15 As TextBox, Txt16 As TextBox, BeginShow As String, TxtR1Show As String, StatuPageBeginItem As String, StatuPageEndItem As String, StatuBeginRecNo As Double, StatuEndRecNo As Double _
-    , YBY
+    Dim Txt0 As TextBox, BeginShow As String, TxtR1Show As String
     ''' <summary>
     ''' Fills the grid with one page of fifteen records from RsOdst in the current index order. It
     ''' starts at the saved page-start key and ITMREC and saves the page-end markers for the next

@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class ExpPiQtStm
     Inherits System.Windows.Forms.Form
 
-    Dim BeginShow, CHK, TxtR1Show As String
+    Dim CHK As String
     Dim ShowColum As Double
     Dim ItmOrCsRec As String
 

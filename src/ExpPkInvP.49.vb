@@ -2,8 +2,7 @@ Option Strict Off
 Option Explicit On
 Partial Public Class ExpPkInvP
 	Inherits System.Windows.Forms.Form
-	Dim TMEA, SubCtn, FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7, FLD8, FLD9, FLD10, FLD11,
-		FLD12, FLD13, FLD14, FLD15, FLD16, FLD17, FLD18, FLD19, FLD20, FLD21, MTIT
+	Dim TMEA, FLD20, FLD21
 	Public Sub ExcelPkMixHks()
 		If MTIT = "M1" Then
 			FLD1 = "" : FLD2 = "" : FLD3 = "" : FLD4 = "" : FLD5 = "" : FLD6 = "" : FLD7 = "" : FLD8 = "" : FLD9 = "" : FLD10 = ""

@@ -1,7 +1,6 @@
 Partial Public Class ExpPkStm1
     Inherits System.Windows.Forms.Form
 
-    Dim MORE As String
     Dim InsertType As String
     Dim MainItemMea As String
 

@@ -5,7 +5,6 @@ Partial Public Class ExpPkStm1
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
 
     Dim BeginShow, DEPTFST, DEPTDIR, DEPTCODE, TxtR1Show As String
-    Dim Opt8True As String
     Dim ItmOrCsRec As String
     Dim CMPI, OCMPI, CMFA, OCMFA As String
     Dim CMPIAMT, CMPIMEA As Double

@@ -1,7 +1,6 @@
 Partial Public Class ExpPkStm1
     Inherits System.Windows.Forms.Form
 
-    Dim PkTailChr As String
     Dim BoxQty
 
     Friend WithEvents Label215 As System.Windows.Forms.Label

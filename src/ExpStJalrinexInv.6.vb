@@ -5,17 +5,6 @@ Partial Public Class ExpStJalrinexInv
     ''' Txt0 to Txt16 are read as the seventeen cells of one grid row right after each FieldValueAdd
     ''' call, in grid column order.
     ''' </summary>
-    Dim Txt1 As TextBox
-    Dim Txt2 As TextBox
-    Dim Txt3 As TextBox
-    Dim Txt4 As TextBox
-    Dim Txt5 As TextBox
-    Dim Txt6 As TextBox
-    Dim Txt7 As TextBox
-    Dim Txt8 As TextBox
-    Dim Txt9 As TextBox
-    Dim Txt10 As TextBox
-    Dim Txt11, Txt12, Txt13, Txt14, Txt15, Txt16 As TextBox
     ''' <summary>
     ''' PageBeginItem is the PINUMBER key of the top row of the shown page. BeginShow "Y" makes the
     ''' next PiQtRcdShow start at the first record by that index, and is then reset to "N".

@@ -7,12 +7,6 @@ Imports ADODB
 Imports ADOX
 Imports JRO
 Module ExpTableStru
-    Public DbsName As String
-    Public TblName As String
-    Public indx1 As ADOX.Index
-    Public indx2 As ADOX.Index
-    Public indx3 As ADOX.Index
-    Public indx4 As ADOX.Index
 
     Public Sub AdoOdrRecord()
         Dim fldx, mxdx As Double

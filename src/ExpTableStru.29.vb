@@ -9,12 +9,6 @@ Imports System.IO
 ''' right after the call that set them.
 ''' </summary>
 Module ExpTableStru
-    Public PKNO As String
-    Public DbsName As String
-    Public TblName As String
-    Public indx0 As ADOX.Index, indx1 As ADOX.Index,
-                indx2 As ADOX.Index, indx3 As ADOX.Index,
-                indx4 As ADOX.Index
     '载入相关资料表,相关子程序
     Public Sub AdoOdrFlow()
         DbsName = AcntDir + "ODRFLOW.MDB"

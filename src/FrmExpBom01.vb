@@ -128,16 +128,11 @@ Partial Public Class FrmExpBom01
 
     Dim PageNowItem As String
     Dim PageEndItem As String
-    Dim BeginShow As String
-    Dim A000Begin As String
-    Dim BomBegin As String
-    Dim MGrade As String
     Dim ScreenTurns As String
 
     Dim Lti As Double
 
     'Menu-EXCEL 報表公用變數
-    Dim MSGREPLY As Object
     ''' <summary>
     ''' The same rule applies to each list below: every name in it is Object.
     ''' </summary>
@@ -175,8 +170,6 @@ Partial Public Class FrmExpBom01
     Dim oBook As Excel.Workbook
     Dim oSheet As Excel.Worksheet
 
-    Dim IntoMrp As String
-    Dim AlreadyToMrp As String
     Dim BomPartName As String
     Dim BomCopyMethod As String
     Dim GMakeNo As String

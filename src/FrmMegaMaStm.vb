@@ -216,21 +216,17 @@ Partial Public Class FrmMegaMaStm
     Dim PageBeginItem As String
     Dim PageNowItem As String
     Dim PageEndItem As String
-    Dim BeginShow As String
     Dim ScreenTurns As String
     Dim Lti As Double
     ''' <summary>
     ''' Like the FldLen, FldChr, FldPnt and FLD groups, these start as Nothing. In late-bound
     ''' arithmetic a Nothing operand counts as zero, but a member call on Nothing throws.
     ''' </summary>
-    Dim FSTPRT As Object
     Dim PAGEHIGH As Object
     Dim TtlLin As Object
-    Dim FONTSZ As Object
     Dim LENPCNT As Object
     Dim MTIT As Object
     Dim CX As Object
-    Dim CY As Object
     Dim TX As Object
     Dim TY As Object
     ''' <summary>
@@ -245,14 +241,8 @@ Partial Public Class FrmMegaMaStm
     ''' run time and compile only with Option Strict Off. A type mismatch shows up as an exception
     ''' while running, not as a build error.
     ''' </summary>
-    Dim FldLen1 As Object
-    Dim FldLen2 As Object
     Dim FldLen3 As Object
-    Dim FldLen4 As Object
-    Dim FldLen5 As Object
-    Dim FldLen6 As Object
     Dim FldLen7 As Object
-    Dim FldLen8 As Object
     Dim FldLen9 As Object
     Dim FldLen10 As Object
     Dim FldLen11 As Object
@@ -271,15 +261,6 @@ Partial Public Class FrmMegaMaStm
     Dim FldChr11 As Object
     Dim FldChr12 As Object
     Dim FldChr13 As Object
-    Dim FldPnt1 As Object
-    Dim FldPnt2 As Object
-    Dim FldPnt3 As Object
-    Dim FldPnt4 As Object
-    Dim FldPnt5 As Object
-    Dim FldPnt6 As Object
-    Dim FldPnt7 As Object
-    Dim FldPnt8 As Object
-    Dim FldPnt9 As Object
     Dim FldPnt10 As Object
     Dim FldPnt11 As Object
     Dim FldPnt12 As Object
@@ -301,7 +282,6 @@ Partial Public Class FrmMegaMaStm
     Dim BndLin As Integer
     Dim TtlWidth As Object
     Dim DifLen As Object
-    Dim EaMLen As Object
     Dim TwOrCn As String
     Dim NewItem As String
     Dim PIQTTLE As String

@@ -252,7 +252,6 @@ Partial Public Class FrmNoMrpMatOdrStm
     Dim GOMRP As String
     Dim OCSTM As String
     Dim OCNTY As String
-    Dim MSNME As String
     Dim MNAME As String
     Dim MADD As String
     Dim MTEL As String
@@ -269,15 +268,9 @@ Partial Public Class FrmNoMrpMatOdrStm
     Dim SPMK8 As String
     Dim SPMK9 As String
     Dim SPMK10 As String
-    Dim MNOTA As String
-    Dim MNOTB As String
-    Dim MNOTC As String
-    Dim MNOTD As String
-    Dim MNOTE As String
     Dim NORC As String
     Dim UORP As String
     Dim PDON As String
-    Dim SSA As Double
     Dim ODDTE As Date
     Dim DLDTE As Date
     Dim CHKDTE As Date

@@ -37,22 +37,7 @@ Partial Public Class FrmNoMrpMatOdrp
     ''' Txt49 are TextBox. They are not WithEvents, so a Handles clause cannot attach to them, and
     ''' any events must be wired with AddHandler.
     ''' </summary>
-    Private Txt1 As System.Windows.Forms.TextBox
-    Private Txt2 As System.Windows.Forms.TextBox
-    Private Txt3 As System.Windows.Forms.TextBox
-    Private Txt4 As System.Windows.Forms.TextBox
-    Private Txt5 As System.Windows.Forms.TextBox
-    Private Txt6 As System.Windows.Forms.TextBox
-    Private Txt7 As System.Windows.Forms.TextBox
-    Private Txt8 As System.Windows.Forms.TextBox
-    Private Txt9 As System.Windows.Forms.TextBox
-    Private Txt10 As System.Windows.Forms.TextBox
-    Private Txt11 As System.Windows.Forms.TextBox
-    Private Txt12 As System.Windows.Forms.TextBox
-    Private Txt13 As System.Windows.Forms.TextBox
-    Private Txt14 As System.Windows.Forms.TextBox
-    Private Txt15 As System.Windows.Forms.TextBox
-    Private Txt16, Txt17, Txt18, Txt19, Txt20, Txt21, Txt22, Txt23, Txt24, Txt25, Txt26, Txt27, Txt28, Txt29, Txt30, Txt31, Txt32, Txt33 As System.Windows.Forms.TextBox
+    Private Txt17, Txt18, Txt19, Txt20, Txt21, Txt22, Txt23, Txt24, Txt25, Txt26, Txt27, Txt28, Txt29, Txt30, Txt31, Txt32, Txt33 As System.Windows.Forms.TextBox
     Private Txt34, Txt35, Txt36, Txt37, Txt38, Txt39, Txt40, Txt41, Txt42, Txt43, Txt44, Txt45, Txt46, Txt47, Txt48, Txt49 As System.Windows.Forms.TextBox
     Private T1, T2 As Integer
     Private MaxLen1 As Double, MaxLen2 As Double, MaxLen3 As Double, MaxLen4 As Double, MaxLen5 As Double, MaxLen6 As Double

@@ -1,4 +1,5 @@
 Imports ADOX
+Imports DataTypeEnum = ADOX.DataTypeEnum
 Imports ADODB
 Imports System.Reflection
 

@@ -5,8 +5,6 @@ Partial Public Class NetPath
     ''' CHOFILE is read as the picked folder and never set by these routines, so it must be filled
     ''' in before MakePath5 or MakePath6 is called.
     ''' </summary>
-    Dim CHOFILE$, ALLLEN$, CHODIR$, MKDIR1 As Object
-    Dim MkDirOrNo$
 
     ''' <summary>
     ''' Saves the picked folder into the "5" fields of the settings row. Para chooses the server or

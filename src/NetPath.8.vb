@@ -2,7 +2,7 @@ Imports ADODB
 Partial Public Class NetPath
     Inherits System.Windows.Forms.Form
 
-    Dim CHOFILE$, ALLLEN$, CHODIR$, MKDIR1, MkDirOrNo$
+    Dim CHOFILE$, MKDIR1, MkDirOrNo$
     ''' <summary>
     ''' Handles the folder the user picked (CHOFILE) for the 07 set. SETPATH and SETAZUREPATH save a
     ''' Topexp07 folder, and SETPICPATH saves a PICTURE7 folder. An empty pick only turns CmdEnd

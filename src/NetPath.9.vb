@@ -5,7 +5,6 @@ Partial Public Class NetPath
     ''' CHOFILE must hold the chosen folder before MakePath9 or MakePath10 runs. A blank value means
     ''' nothing was picked.
     ''' </summary>
-    Dim MKDIR1 As Object
 
     ''' <summary>
     ''' Saves the folder picked in CHOFILE as the version 9 storage path for the mode in

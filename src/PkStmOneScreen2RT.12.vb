@@ -1,5 +1,6 @@
 Imports System.Data.OleDb
 Imports ADODB
+Imports DataTypeEnum = ADODB.DataTypeEnum
 Imports ADOX
 Imports JRO
 Partial Public Class PkStmOneScreen2RT

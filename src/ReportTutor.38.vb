@@ -9,7 +9,6 @@ Imports System.DBNull
 Imports System.Decimal
 Imports System.Type
 Imports System.Security.Cryptography
-Imports Interop.ADOX
 
 Partial Public Class ReportTutor
     Inherits System.Windows.Forms.Form
