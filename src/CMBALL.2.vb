@@ -112,7 +112,7 @@ Partial Public Class CMBALL
         MyBase.Dispose()
         Me.Close()
     End Sub
-    Private Sub CMBALL_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CMBALL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Cursor = Cursors.Default
         Me.AutoSize = False
         Me.AutoScroll = True

@@ -460,7 +460,7 @@ Partial Public Class EXPALL
             Me.Controls("CmdQtA" & I).Visible = True
             ' The font size scales with FontRate from a 9-point base, so with FontRate 1.2 it
             ' becomes 10.8 points.
-            Me.Controls("CmdQtA" & I).Font = New System.Drawing.Font("細明體", ((FontRate) * (9)), (System.Drawing.FontStyle.Bold))
+            Me.Controls("CmdQtA" & I).Font = New System.Drawing.Font("細明體", CSng(((FontRate) * (9))), (System.Drawing.FontStyle.Bold))
             ' Items stack downward from the bottom edge of CmdQtStm, 300*ScrRate pixels apart.
             ' With ScrRate 0.05 each step is 15 pixels, so item 12 sits 180 pixels below.
             Me.Controls("CmdQtA" & I).Top = CmdQtStm.Top + CmdQtStm.Height + (ScrRate * I * 400) * 0.75

@@ -210,7 +210,7 @@ Partial Public Class EXPALL
             ' lookup ignores case, which is why CMdPiA10 is still found. A missing name returns
             ' Nothing and the next property access throws.
             Controls("CmdPiA" & i).Visible = True
-            Controls("CmdPiA" & i).Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Controls("CmdPiA" & i).Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Items stack below CmdPiStm. For example, with ScrRate 0.1, item 2 sits 0.1 * 2 * 400
             ' * 0.75 = 60 below the parent's bottom edge.
             Controls("CmdPiA" & i).Top = CmdPiStm.Top + CmdPiStm.Height + ScrRate * i * 400 * 0.75

@@ -65,7 +65,7 @@ Partial Public Class EXPALL
             ' missing name makes Controls() return Nothing and this line throw.
             Me.Controls("CmdPkgA" & I).Visible = True
             ' The font scales with FontRate. For example, FontRate = 1.2 gives a 10.8 pt font.
-            Me.Controls("CmdPkgA" & I).Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Me.Controls("CmdPkgA" & I).Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Buttons are stacked below CmdPkg at a pitch of ScrRate * 400 * 0.75. For example,
             ' with ScrRate = 0.1 the pitch is 30, so CmdPkgA2 sits 60 below CmdPkg's bottom edge.
             ' The 0.75 factor matches the height set below.

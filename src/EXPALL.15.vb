@@ -16,7 +16,7 @@ Partial Public Class EXPALL
             ' into a container, returns Nothing here and the property access throws.
             Me.Controls("CmdPkg2A" + CStr(f)).Visible = True
             ' Font size scales with FontRate. At FontRate 1.5 the items are 13.5 point bold.
-            Me.Controls("CmdPkg2A" + CStr(f)).Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Me.Controls("CmdPkg2A" + CStr(f)).Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Items stack below the hovered button in steps of ScrRate * 300. With ScrRate = 1,
             ' item 0 sits directly under the button and item 2 sits 600 lower.
             Me.Controls("CmdPkg2A" + CStr(f)).Top = CmdPkg2.Top + CmdPkg2.Height + ScrRate * f * 400 * 0.75
@@ -270,7 +270,7 @@ Partial Public Class EXPALL
             ' must all be direct children of the form, and the bound of 13 must match the highest
             ' suffix.
             Me.Controls("CmdPayA" + CStr(f)).Visible = True
-            Me.Controls("CmdPayA" + CStr(f)).Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Me.Controls("CmdPayA" + CStr(f)).Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             Me.Controls("CmdPayA" + CStr(f)).Top = CmdPay.Top + CmdPay.Height + ScrRate * f * 400 * 0.75
             Me.Controls("CmdPayA" + CStr(f)).Left = CmdPay.Left
             Me.Controls("CmdPayA" + CStr(f)).Height = CmdPay.Height * 0.75

@@ -156,7 +156,7 @@ Partial Public Class EXPALL
             For I = 0 To 1
                 Me.Controls("CmdStkA" & I).Visible = True
                 ' The font size scales with FontRate. With FontRate 1.2 the size is 10.8.
-                Me.Controls("CmdStkA" & I).Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+                Me.Controls("CmdStkA" & I).Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
                 ' Each button sits one scaled step of 400 below the previous one. With ScrRate 1,
                 ' CmdStkA1 is 400 below CmdStkA0.
                 Me.Controls("CmdStkA" & I).Top = CmdStk.Top + CmdStk.Height + ScrRate * I * 400
@@ -180,7 +180,7 @@ Partial Public Class EXPALL
 
         For I = 0 To 7
             Me.Controls("CmdStatA" & I).Visible = True
-            Me.Controls("CmdStatA" & I).Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Me.Controls("CmdStatA" & I).Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             Me.Controls("CmdStatA" & I).Top = CmdStat.Top + CmdStat.Height + ScrRate * I * 400
             Me.Controls("CmdStatA" & I).Left = CmdStat.Left
             Me.Controls("CmdStatA" & I).Height = CmdStat.Height
@@ -294,7 +294,7 @@ Partial Public Class EXPALL
         ' The loop runs 0 to 10, so CmdMtnA0 to CmdMtnA10 must all exist.
         For I = 0 To 10
             Me.Controls("CmdMtnA" & I).Visible = True
-            Me.Controls("CmdMtnA" & I).Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Me.Controls("CmdMtnA" & I).Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Maintenance buttons use three quarters of the normal step so that eleven fit. With
             ' ScrRate 1, CmdMtnA4 sits 4 × 400 × 0.75 = 1200 below the parent button.
             Me.Controls("CmdMtnA" & I).Top = CmdMtnStm.Top + CmdMtnStm.Height + ScrRate * I * 400 * 0.75

@@ -12,7 +12,7 @@ Partial Public Class EXPALL
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ExpBrarorexA.FlashObj = "START001" Then
             LblExp0.Visible = True
-            LblExp0.Font = New System.Drawing.Font("細明體", FontRate * 9, System.Drawing.FontStyle.Bold)
+            LblExp0.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
             LblExp0.AutoSize = False
             LblExp0.Top = (Me.Top) + ScrRate * 2000
             LblExp0.Left = (Me.Left) + ScrRate * 2800

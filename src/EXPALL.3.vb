@@ -10,19 +10,19 @@ Partial Public Class EXPALL
             ' Hidden buttons are also taken out of the tab order, so keyboard focus cannot land on
             ' them. The font is 9 points scaled by FontRate, so a FontRate of 1.2 gives 10.8
             ' points.
-            If Mnu <> 0 Then Me.Controls("CmdQtA" & MnI).Visible = False : Me.Controls("CmdQtA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdQtA" & MnI).TabIndex = 0 : Me.Controls("CmdQtA" & MnI).TabStop = False
-            If Mnu <> 1 Then Me.Controls("CmdPiA" & MnI).Visible = False : Me.Controls("CmdPiA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdPiA" & MnI).TabIndex = 0 : Me.Controls("CmdPiA" & MnI).TabStop = False
-            If Mnu <> 2 Then Me.Controls("CmdFaA" & MnI).Visible = False : Me.Controls("CmdFaA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdFaA" & MnI).TabIndex = 0 : Me.Controls("CmdFaA" & MnI).TabStop = False
-            If Mnu <> 3 Then Me.Controls("CmdOdrA" & MnI).Visible = False : Me.Controls("CmdOdrA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdOdrA" & MnI).TabIndex = 0 : Me.Controls("CmdOdrA" & MnI).TabStop = False
-            If Mnu <> 4 Then Me.Controls("CmdCstmA" & MnI).Visible = False : Me.Controls("CmdCstmA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdCstmA" & MnI).TabIndex = 0 : Me.Controls("CmdCstmA" & MnI).TabStop = False
-            If Mnu <> 5 Then Me.Controls("CmdCntyA" & MnI).Visible = False : Me.Controls("CmdCntyA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdCntyA" & MnI).TabIndex = 0 : Me.Controls("CmdCntyA" & MnI).TabStop = False
-            If Mnu <> 6 Then Me.Controls("CmdAllA" & MnI).Visible = False : Me.Controls("CmdAllA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdAllA" & MnI).TabIndex = 0 : Me.Controls("CmdAllA" & MnI).TabStop = False
-            If Mnu <> 7 Then Me.Controls("CmdPkgA" & MnI).Visible = False : Me.Controls("CmdPkgA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdPkgA" & MnI).TabIndex = 0 : Me.Controls("CmdPkgA" & MnI).TabStop = False
-            If Mnu <> 8 Then Me.Controls("CmdPkg2A" & MnI).Visible = False : Me.Controls("CmdPkg2A" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdPkg2A" & MnI).TabIndex = 0 : Me.Controls("CmdPkg2A" & MnI).TabStop = False
-            If Mnu <> 9 Then Me.Controls("CmdPayA" & MnI).Visible = False : Me.Controls("CmdPayA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdPayA" & MnI).TabIndex = 0 : Me.Controls("CmdPayA" & MnI).TabStop = False
-            If Mnu <> 10 Then Me.Controls("CmdStkA" & MnI).Visible = False : Me.Controls("CmdStkA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdStkA" & MnI).TabIndex = 0 : Me.Controls("CmdStkA" & MnI).TabStop = False
-            If Mnu <> 11 Then Me.Controls("CmdStatA" & MnI).Visible = False : Me.Controls("CmdStatA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdStatA" & MnI).TabIndex = 0 : Me.Controls("CmdStatA" & MnI).TabStop = False
-            If Mnu <> 12 Then Me.Controls("CmdMtnA" & MnI).Visible = False : Me.Controls("CmdMtnA" & MnI).Font = New Font("細明體", FontRate * 9, (FontStyle.Bold)) : Me.Controls("CmdMtnA" & MnI).TabIndex = 0 : Me.Controls("CmdMtnA" & MnI).TabStop = False
+            If Mnu <> 0 Then Me.Controls("CmdQtA" & MnI).Visible = False : Me.Controls("CmdQtA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdQtA" & MnI).TabIndex = 0 : Me.Controls("CmdQtA" & MnI).TabStop = False
+            If Mnu <> 1 Then Me.Controls("CmdPiA" & MnI).Visible = False : Me.Controls("CmdPiA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdPiA" & MnI).TabIndex = 0 : Me.Controls("CmdPiA" & MnI).TabStop = False
+            If Mnu <> 2 Then Me.Controls("CmdFaA" & MnI).Visible = False : Me.Controls("CmdFaA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdFaA" & MnI).TabIndex = 0 : Me.Controls("CmdFaA" & MnI).TabStop = False
+            If Mnu <> 3 Then Me.Controls("CmdOdrA" & MnI).Visible = False : Me.Controls("CmdOdrA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdOdrA" & MnI).TabIndex = 0 : Me.Controls("CmdOdrA" & MnI).TabStop = False
+            If Mnu <> 4 Then Me.Controls("CmdCstmA" & MnI).Visible = False : Me.Controls("CmdCstmA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdCstmA" & MnI).TabIndex = 0 : Me.Controls("CmdCstmA" & MnI).TabStop = False
+            If Mnu <> 5 Then Me.Controls("CmdCntyA" & MnI).Visible = False : Me.Controls("CmdCntyA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdCntyA" & MnI).TabIndex = 0 : Me.Controls("CmdCntyA" & MnI).TabStop = False
+            If Mnu <> 6 Then Me.Controls("CmdAllA" & MnI).Visible = False : Me.Controls("CmdAllA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdAllA" & MnI).TabIndex = 0 : Me.Controls("CmdAllA" & MnI).TabStop = False
+            If Mnu <> 7 Then Me.Controls("CmdPkgA" & MnI).Visible = False : Me.Controls("CmdPkgA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdPkgA" & MnI).TabIndex = 0 : Me.Controls("CmdPkgA" & MnI).TabStop = False
+            If Mnu <> 8 Then Me.Controls("CmdPkg2A" & MnI).Visible = False : Me.Controls("CmdPkg2A" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdPkg2A" & MnI).TabIndex = 0 : Me.Controls("CmdPkg2A" & MnI).TabStop = False
+            If Mnu <> 9 Then Me.Controls("CmdPayA" & MnI).Visible = False : Me.Controls("CmdPayA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdPayA" & MnI).TabIndex = 0 : Me.Controls("CmdPayA" & MnI).TabStop = False
+            If Mnu <> 10 Then Me.Controls("CmdStkA" & MnI).Visible = False : Me.Controls("CmdStkA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdStkA" & MnI).TabIndex = 0 : Me.Controls("CmdStkA" & MnI).TabStop = False
+            If Mnu <> 11 Then Me.Controls("CmdStatA" & MnI).Visible = False : Me.Controls("CmdStatA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdStatA" & MnI).TabIndex = 0 : Me.Controls("CmdStatA" & MnI).TabStop = False
+            If Mnu <> 12 Then Me.Controls("CmdMtnA" & MnI).Visible = False : Me.Controls("CmdMtnA" & MnI).Font = New Font("細明體", CSng(FontRate * 9), (FontStyle.Bold)) : Me.Controls("CmdMtnA" & MnI).TabIndex = 0 : Me.Controls("CmdMtnA" & MnI).TabStop = False
             MnI += 1
         Loop
     End Sub
@@ -124,6 +124,6 @@ Partial Public Class EXPALL
             End If
         End If
     End Sub
-    Private Sub EXPALL_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub EXPALL_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     End Sub
 End Class

@@ -5,7 +5,7 @@ Imports ADODB
 Partial Public Class EXPALL
     Inherits System.Windows.Forms.Form
 
-    Private Sub EXPALL_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EXPALL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cursor = Cursors.Default
         AutoSize = False
         AutoScroll = True

@@ -64,7 +64,7 @@ Partial Public Class EXPALL
             BtnWatchMv.Left = ScrRate2 * 7500
             BtnWatchMv.Height = ScrRate * 400
             BtnWatchMv.Width = ScrRate2 * 1800
-            BtnWatchMv.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            BtnWatchMv.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             BtnWatchMv.Text = "觀看本系統教學影片"
         Else
             CmdMenu.Visible = True
@@ -72,7 +72,7 @@ Partial Public Class EXPALL
             CmdMenu.Left = ScrRate2 * 7500
             CmdMenu.Height = ScrRate * 400
             CmdMenu.Width = ScrRate2 * 1800
-            CmdMenu.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            CmdMenu.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             CmdMenu.Text = "如何操作本系統說明"
         End If
         If NETORSIN = "BIG" Then
@@ -397,7 +397,7 @@ Partial Public Class EXPALL
             Label112.Left = Text10.Left + Text10.Width
             Label112.Height = 400 * ProSinMdl01.ScrRate
             Label112.Width = 4000 * ProSinMdl01.ScrRate2
-            Label112.Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+            Label112.Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             Label112.Text = "如果您從未設定過使用者, 請輸入 USER "
 
             Label113.Visible = True
@@ -405,7 +405,7 @@ Partial Public Class EXPALL
             Label113.Left = Text11.Left + Text11.Width
             Label113.Height = 400 * ProSinMdl01.ScrRate
             Label113.Width = 4000 * ProSinMdl01.ScrRate2
-            Label113.Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+            Label113.Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             Label113.Text = "不用密碼, 直接按 Enter 鍵 或 PageDown 鍵"
 
             BtnEnter.Visible = True
@@ -414,7 +414,7 @@ Partial Public Class EXPALL
             BtnEnter.Height = ScrRate * 400
             BtnEnter.Width = Text11.Width
             BtnEnter.ForeColor = Color.Blue
-            BtnEnter.Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+            BtnEnter.Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             BtnEnter.Text = "或輸好點此進入系統"
             Text10.Focus()
         Else

@@ -290,4 +290,384 @@ CMDAPEXIT:
         End If
 
     End Sub
+    ''' <summary>
+    ''' Fills Dgd1 with one page of 15 PIRECORD rows, starting at PageBeginItem. Rs2 must already be
+    ''' open with at least one record, because several branches call MoveFirst.
+    ''' </summary>
+    Public Sub PiQtRcdShow()
+        Dim DgdRow As DataGridViewRow
+
+        Dgd1.Rows.Clear()
+        CMD10P.Visible = True
+        CMD11P.Visible = True
+        CMD10P.Text = "上一頁 "
+        CMD11P.Text = "下一頁 "
+
+        Dgd1.Visible = True
+        ' There are 17 columns, one for each field Txt0–Txt16. Only columns 0–13 are given names
+        ' below.
+        Dgd1.ColumnCount = 17
+        Dgd1.ColumnHeadersVisible = True
+        Dgd1.AllowUserToAddRows = False
+        Dgd1.AllowUserToDeleteRows = False
+
+        ' The header and 15 rows each take a sixteenth of the grid height. For example, a height
+        ' of 480 gives 30 per row.
+        Dgd1.ColumnHeadersHeight = Dgd1.Height / 16
+        Dgd1.Columns(0).Name = "訂單編號"
+
+        Dgd1.Columns(1).Name = "客戶訂單號"
+        Dgd1.Columns(2).Name = "發文日期"
+        Dgd1.Columns(3).Name = "客戶簡名"
+        Dgd1.Columns(4).Name = "國家代碼"
+
+        Dgd1.Columns(5).Name = "交貨條件"
+        Dgd1.Columns(6).Name = "幣別"
+        Dgd1.Columns(7).Name = "匯率"
+        Dgd1.Columns(8).Name = "利計"
+        Dgd1.Columns(9).Name = "小數"
+
+        Dgd1.Columns(10).Name = "下單"
+        Dgd1.Columns(11).Name = "客戶全名"
+        Dgd1.Columns(12).Name = "地址"
+        Dgd1.Columns(13).Name = "城市國家"
+        ' On the first display the start key comes from the table, not from the page buttons.
+        If BeginShow = "Y" Then
+            If ARAD = "Y" Then
+                Rs2.MoveFirst()
+                ' This is a prefix match on the typed key (LIKE 'key*'). If nothing matches, the
+                ' page starts at the first record.
+                Rs2.Find("PINUMBER like '" & PageBeginItem & "*'", 1, SearchDirectionEnum.adSearchForward)
+                If Rs2.EOF Then
+                    ' EOF and BOF together mean an empty table, and PageBeginItem is left
+                    ' unchanged.
+                    If Rs2.EOF And Rs2.BOF Then
+                    Else
+                        Rs2.MoveFirst()
+                        PageBeginItem = Rs2.Fields("PINUMBER").Value
+                    End If
+
+                Else
+                    PageBeginItem = Rs2.Fields("PINUMBER").Value
+                End If
+                BeginShow = "N"
+            Else
+                ' Without ARAD the display always starts from the very first key after a requery.
+                Rs2.Requery()
+                Rs2.Index = "PINUMBER"
+                Rs2.MoveFirst()
+                PageBeginItem = Rs2.Fields("PINUMBER").Value
+                BeginShow = "N"
+            End If
+        Else
+            'When BeginShow is "N"   PageBeginItem 是 由 cmd11 , cmd10 cmd13 控制的 
+            If Rs2.EOF = False Then
+                PageBeginItem = Rs2.Fields("PINUMBER").Value
+            Else
+                Rs2.MoveFirst()
+                PageBeginItem = Rs2.Fields("PINUMBER").Value
+            End If
+        End If
+
+        ' Index is set again before Seek, which needs a named index on this table-direct server
+        ' cursor.
+        Rs2.Requery()
+        Rs2.Index = "PINUMBER"
+        ' adSeekFirstEQ needs an exact key match. A key that no longer exists leaves EOF, and the
+        ' Else branch steps back to the previous record.
+        Rs2.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        ' Txt0–Txt16 are overwritten by the next FieldValueAdd. Copying their Text into an array
+        ' now keeps this row's values for the grid.
+        Dim TXTV0 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        ' Each of the 15 steps works the same way. Past the last record the cursor steps back one
+        ' so Fields can still be read, and GG is "0" instead of "1". A page that runs off the end
+        ' of the table therefore never reads at EOF.
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+
+
+        ' 以下為 第 1 W Paper
+        Dim TXTV1 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+
+
+        ' 以下為 第 2 Paper
+        Dim TXTV2 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        ' 以下為 第 3  Paper
+        Dim TXTV3 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        ' 以下為 第 4  Paper
+        Dim TXTV4 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為 第 5  Paper
+        Dim TXTV5 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為 第 6  Paper
+        Dim TXTV6 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 7  Paper
+        Dim TXTV7 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 8  Paper
+        Dim TXTV8 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 9  Paper
+        Dim TXTV9 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 10 Paper
+        Dim TXTV10 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+
+        End If
+        '以下為第 11 Paper
+        Dim TXTV11 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 12 Paper
+        Dim TXTV12 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+
+        Rs2.MoveNext()
+
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        '以下為第 13 Paper
+        Dim TXTV13 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+        Else
+            Rs2.MovePrevious()
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+
+
+        '以下為第 14 Paper
+        Dim TXTV14 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, _
+Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, _
+Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, _
+Txt15.Text, Txt16.Text}
+        Rs2.MoveNext()
+
+        If Rs2.EOF = False Then
+            GG = "1"
+            Call FieldValueAdd()
+            ' PageEndItem is the key on the 15th row. When the table ran out, it is the last
+            ' record instead.
+            PageEndItem = Rs2.Fields("PINUMBER").Value
+        Else
+            Rs2.MovePrevious()
+            PageEndItem = Rs2.Fields("PINUMBER").Value
+            GG = "0"
+            Call FieldValueAdd()
+        End If
+        ' The 15 snapshots become rows 0–14 in order. Each holds 17 values to match ColumnCount.
+        Dim VDATA = New Object() {TXTV0, TXTV1, TXTV2, TXTV3, TXTV4, _
+                 TXTV5, TXTV6, TXTV7, TXTV8, TXTV9, _
+                 TXTV10, TXTV11, TXTV12, TXTV13, TXTV14}
+        Dim RowValues As String()
+        For Each RowValues In VDATA
+            Dgd1.Rows.Add(CType(RowValues, String()))
+        Next
+        ' Row heights can only be set after the rows are added, and the rows run from index 0 to
+        ' 14.
+        DgdRow = Dgd1.Rows.Item(0)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(1)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(2)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(3)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(4)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(5)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(6)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(7)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(8)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(9)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(10)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(11)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(12)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(13)
+        DgdRow.Height = Dgd1.Height / 16
+        DgdRow = Dgd1.Rows.Item(14)
+        DgdRow.Height = Dgd1.Height / 16
+        Dgd1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+
+    End Sub
 End Class

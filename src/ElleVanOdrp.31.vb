@@ -269,19 +269,14 @@ Partial Public Class ElleVanOdrp
 
         Dim connectionString As String = "Provider=microsoft.jet.oledb.4.0; " _
 + "Data Source=" & Mdb6 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As OleDbConnection = New OleDbConnection(connectionString)
 
-        Dim command As OleDbCommand = New OleDbCommand(sqlCommand, connection)
-        Dim adapter As OleDbDataAdapter = New OleDbDataAdapter()
-        adapter.SelectCommand = command
 
         Dim tabl As DataTable = New DataTable()
         ' The invariant culture keeps culture-sensitive handling of the table from depending on
         ' the machine's locale.
         tabl.Locale = CultureInfo.InvariantCulture
 
-        ' Fill opens and closes the connection itself, so no explicit Open is needed.
-        adapter.Fill(tabl)
+        JetFill(tabl, sqlCommand, connectionString)
         Return tabl
     End Function
     Private Sub DGd3_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGd3.CellClick

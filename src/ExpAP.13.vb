@@ -82,7 +82,7 @@ Partial Public Class ExpAP
                     ITMSTRG2 = Rs5.Fields.Item("CODE").Value & Space(8 - Len(Rs5.Fields.Item("CODE").Value)) & " " & Rs5.Fields.Item("SNME").Value & Space(8 - Len(Rs5.Fields.Item("SNME").Value)) & " " & Rs5.Fields.Item("PINUMBER").Value & Space(14 - Len(Rs5.Fields.Item("PINUMBER").Value))
                     List1.Items.Add(ITMSTRG)
                     ' Courier New is monospaced, which the padding in ITMSTRG2 depends on.
-                    List2.Font = New System.Drawing.Font("COURIER NEW", FontRate * 9, System.Drawing.FontStyle.Underline)
+                    List2.Font = New System.Drawing.Font("COURIER NEW", CSng(FontRate * 9), System.Drawing.FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

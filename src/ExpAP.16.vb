@@ -1,6 +1,5 @@
 Imports ADODB
 Imports System.io
-Imports System.String
 
 Partial Public Class ExpAP
     Inherits System.Windows.Forms.Form

@@ -200,7 +200,7 @@ Partial Public Class ExpAR
                     ' so a List2 index picks out the matching record in List1.
                     List1.Items.Add(ITMSTRG)
                     '980000001     ㄩㄣㄩ  1234567890  22222222222222 ILLIILILIILILILILILLIILILILILLIILI
-                    List2.Font = New Font("COURIER NEW", FontRate * 9, System.Drawing.FontStyle.Underline)
+                    List2.Font = New Font("COURIER NEW", CSng(FontRate * 9), System.Drawing.FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

@@ -232,4 +232,71 @@ Partial Public Class ExpAR
 
     End Sub
 
+    ''' <summary>
+    ''' Fills Dgd12 with one page of fifteen Rs14 entries for the voucher of the clicked Dgd11 row, as
+    ''' ExpAP's Dgd12In does for payables: Rs12 is sought on UNINVAMTARNO, LoopRS12ToRS14 copies the
+    ''' voucher's rows into Rs14, and the page shows them in WATERNO order, blank rows after the last.
+    ''' </summary>
+    Sub Dgd12In()
+        With Me.Dgd12
+            .Rows.Clear()
+            .Visible = True
+            .ColumnCount = 17
+            .ColumnHeadersVisible = True
+            .AllowUserToAddRows = False
+            .AllowUserToDeleteRows = False
+            .ColumnHeadersHeight = .Height / 16
+            .Columns(0).Name = "日期加序號"
+            .Columns(1).Name = "科目"
+            .Columns(2).Name = "科目名稱"
+            .Columns(3).Name = "客戶代碼"
+            .Columns(4).Name = "客戶名稱"
+            .Columns(5).Name = "原PI號碼"
+            .Columns(6).Name = "歸屬批次"
+            .Columns(7).Name = "金額或餘額"
+            .Columns(8).Name = "實際收款日"
+            .Columns(9).Name = "預計收款日"
+            .Columns(10).Name = "日期"
+            .Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns(11).Name = "單筆沖轉碼"
+            .Columns(12).Name = "單筆沖轉序"
+            .Columns(13).Name = "聯合沖轉碼"
+            .Columns(14).Name = "聯合沖轉序"
+            If RsOp14 <> "Y" Then OpenRS14()
+            RS14delete()
+            If RsOp12 <> "Y" Then OpenRS12()
+            Rs12.Requery()
+            Rs12.Index = "UNIN"
+            If Not (Rs12.BOF And Rs12.EOF) Then Rs12.Seek(MAdoOdrAcntAR9UNINVAMTARNO, ADODB.SeekEnum.adSeekFirstEQ)
+            If Rs12.EOF = True Or Rs12.BOF = True Then
+                MsgBox("dgd12IN 沒有任何Rs12")
+            Else
+                MAdoOdrAcntAR9UNINVAMTARNO = CStr(Rs12.Fields("UNINVAMTARNO").Value)
+                OMAdoOdrAcntAR9UNINVAMTARNO = CStr(Rs12.Fields("UNINVAMTARNO").Value)
+                KeyDo = ""
+                Call LoopRS12ToRS14()
+            End If
+            Rs14.Requery()
+            Rs14.Index = "WATERNO"
+            If Not (Rs14.BOF And Rs14.EOF) Then Rs14.MoveFirst()
+            For I As Integer = 1 To 15
+                If I > 1 And Not (Rs14.BOF And Rs14.EOF) Then Rs14.MoveNext()
+                If Rs14.EOF = False Then
+                    GG = "1"
+                    If I = 15 Then PageEndItem = CStr(Rs14.Fields("ARDATEPOSINO").Value)
+                Else
+                    If Not (Rs14.BOF And Rs14.EOF) Then
+                        Rs14.MovePrevious()
+                        If I = 15 Then PageEndItem = CStr(Rs14.Fields("ARDATEPOSINO").Value)
+                    End If
+                    GG = "0"
+                End If
+                Call FieldValueAdd12()
+                .Rows.Add(New String() {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text})
+                .Rows(I - 1).Height = 3333.3333333333335 * ScrRate / 16
+            Next
+            .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+        End With
+    End Sub
+
 End Class

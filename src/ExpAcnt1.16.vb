@@ -81,7 +81,7 @@ Partial Public Class ExpAcnt1
                     ' List1 stays hidden and holds ITMREC for each row; both lists are filled in
                     ' the same loop, so index i in List2 matches index i in List1.
                     List1.Items.Add(ITMSTRG)
-                    List2.Font = New System.Drawing.Font("COURIER NEW", FontRate * 9, FontStyle.Underline)
+                    List2.Font = New System.Drawing.Font("COURIER NEW", CSng(FontRate * 9), FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

@@ -99,15 +99,10 @@ Partial Public Class ExpAcnt1
         Mdb6 = OOdrAcntDir + Trim(PINO) + ".MDB;"
         Dim connectionString As String = _
         "Provider=microsoft.jet.oledb.4.0; Data Source=" + Mdb6 + " Jet OLEDB:Database Password=" + PSWD + ";"
-        Dim connection As New OleDbConnection(connectionString)
-        Dim command As New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter()
 
-        adapter.SelectCommand = command
         Dim table As New DataTable()
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        ' Fill opens the connection itself and closes it again after loading.
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connectionString)
 
         Return table
     End Function

@@ -61,7 +61,7 @@ Partial Public Class ExpAcnt1
                 ' order date falls back to today.
                 If IsDBNull(Rs2.Fields("ODRDTE").Value) = False And Rs2.Fields("ODRDTE").Value <> #12/30/1899# Then : Text80.Text = Rs2.Fields("ODRDTE").Value : AA = Rs2.Fields("ODRDTE").Value : Else : Text80.Text = Today : AA = Today : End If
                 ' A missing or zero delivery date defaults to today plus 30 days.
-                If IsDBNull(Rs2.Fields("DELDTE").Value) = False And Rs2.Fields("DELDTE").Value <> #12/30/1899# Then : Text81.Text = Rs2.Fields("DELDTE").Value : Else : Text81.Text = Today + 30 : End If
+                If IsDBNull(Rs2.Fields("DELDTE").Value) = False And Rs2.Fields("DELDTE").Value <> #12/30/1899# Then : Text81.Text = Rs2.Fields("DELDTE").Value : Else : Text81.Text = Today.AddDays(30) : End If
                 ' The ten shipping marks map to numbered boxes. For I=2, SHMK1 goes to Text82 and
                 ' SDMK1 to Text812. For I=11, SHMK10 goes to Text811 and SDMK10 to Text821.
                 For I = 2 To 11

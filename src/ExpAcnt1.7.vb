@@ -15,6 +15,29 @@ Partial Public Class ExpAcnt1
     Dim TXJN As String, TAXP As String
     Dim OSORM As String
     Dim MoreRec As Double
+    Private ADN, SOMP, PKBT, OCHKN, OCHKB, OCHKC, OCHKN2, OCHKB2, OCHKC2, MPSHA As String
+    Private MPPAY, MDNT, MDNTA, MADVR, MINRA, MINRB, MOURA, MOURB, MINVNEA, MINVTXA As String
+    Private EUNIP, CBEPAY, MCODE, MTL, MFX, MAD, MINVNB, SNAME, MAILC, MCHKN As String
+    Private MCHKB, MCHKC, MCHKN2, MCHKB2, MCHKC2, NOSAME, MFT, EXT, LASTPINO, MSNM As String
+    Private CTAXA, CTXPT, CAVRS, CINAA, CINAB, COUAA, COUAB, CPPAYA, CTNOPAY, MUNIB As String
+    Private CDCNT, ISAMT, CSAMT, CSDNTAM, CSNETAM, CTAMT, CTINVA, CTNETA, CTXAMT, CTBEPAY As String
+    Private CINAMT, COUAMT, DEPTCODE, DEPTDIR, ODBGN As String
+    Private PiRec, CY, PAGEREST, CX, PAGEHIGH, MTIT, ODACREC, FONTSZ, FldLen8, FldLen9 As Object
+    Private DifLen, FldLen10, FldLen11, FldLen12, TtlWidth, FldLen1, FldLen2, FldLen3, FldLen4, FldLen5 As Object
+    Private FldLen6, FldLen7, EaMLen, FldPnt1, FldChr1, FldPnt2, FldChr2, FldPnt3, FldChr3, FldPnt4 As Object
+    Private FldChr4, FldPnt5, FldChr5, FldChr6, FldPnt6, FldChr7, FldChr8, FldPnt7, FldChr9, FldChr10 As Object
+    Private FldPnt8, FldChr11, FldChr12, FldPnt9, LASTREC, FLD4, FLD5, FLD6, FLD7, FLD8 As Object
+    Private FLD9, FLD10, FLD11, FLD12, FLD1, FLD2, FLD3, VOTP1, OTEXPN As Object
+    Private TBEPAY, OCHKA, OCHKA2, MINAA, MINAB, MOUAA, MOUAB, MBEPAY, NPSHA, NPPAY As Double
+    Private NDNT, NDNTA, NADVR, NINAA, NINAB, NOUAA, NOUAB, NINVNEA, NINVTXA, GBEPAY As Double
+    Private TTINVA, TTNETA, MTTAXA, TINAMT, TOUAMT, RCT, MDCNT, NTSHA, NTAXA, NUNETA As Double
+    Private NTINVA, NAVRS, PIRECNO, NPPAYA, NTNOPAY, NBEPAY, NISAM, NSDNTAM, NSNETAM, MCHKA As Double
+    Private MCHKA2, MTPAID, MTUSED, TRESTA, Lti, MaxLen, TEMPQ, TTNW, TTGW, TTMEA As Double
+    Private TTPKG As Double
+    Private Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
+    Private XFont As System.Drawing.Font
+    Private LINH As Single
+    Private Pag, Rect As Integer
 
     ''' <summary>
     ''' Lays out the option screen for the current PRTFORM. CAC gets nine fields and PAY gets six.

@@ -75,7 +75,7 @@ Partial Public Class ExpAcnt1Rt
                     ' row, so both lists must be filled and cleared together.
                     List1.Items.Add(ITMSTRG)
                     ' A monospaced font keeps the padded columns lined up in List2.
-                    List2.Font = New System.Drawing.Font("COURIER NEW", FontRate * 9, Drawing.FontStyle.Underline)
+                    List2.Font = New System.Drawing.Font("COURIER NEW", CSng(FontRate * 9), Drawing.FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

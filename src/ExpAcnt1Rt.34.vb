@@ -116,14 +116,10 @@ Partial Public Class ExpAcnt1Rt
         ' PINO " A12 " gives "...A12.MDB; Jet OLEDB:Database Password=...".
         Dim path As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" _
                              + Mdb6 + " Jet OLEDB:Database Password=" + PSWD + ";"
-        Dim connection As New OleDbConnection(path)
-        Dim command As OleDbCommand = New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter
-        adapter.SelectCommand = command
         Dim table As DataTable
         table = New DataTable()
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, path)
         Return table
     End Function
 

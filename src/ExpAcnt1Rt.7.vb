@@ -30,6 +30,28 @@ Partial Public Class ExpAcnt1Rt
     Dim TXJN, TAXP As String '應稅是否分開付Y/N
 
     Dim MoreRec As Double
+    Private MTPAID, MTUSED, MCHKA, MCHKA2, MBEPAY, TRESTA, GBEPAY, OCHKA, OCHKA2, RCT As Double
+    Private MDCNT, NTSHA, NTAXA, NUNETA, NTINVA, NAVRS, MINAA, MINAB, MOUAA, MOUAB As Double
+    Private NPPAYA, NTNOPAY, NBEPAY, PIRECNO, NISAM, NSDNTAM, NSNETAM, MTTAXA, TBEPAY, TTINVA As Double
+    Private TTNETA, TOUAMT, TINAMT, NPSHA, NPPAY, NDNT, NDNTA, NADVR, NINAA, NINAB As Double
+    Private NOUAA, NOUAB, NINVNEA, NINVTXA, MaxLen, TEMPQ, TTNW, TTGW, TTMEA, TTPKG As Double
+    Private PKBT, MCHKN, MCHKB, MCHKC, MCHKN2, MCHKB2, MCHKC2, MINVNB, OCHKN, OCHKB As String
+    Private OCHKC, OCHKN2, OCHKB2, OCHKC2, MSNM, CTAXA, CTXPT, CAVRS, MINRA, MINRB As String
+    Private CINAA, CINAB, MOURA, MOURB, COUAA, COUAB, CPPAYA, CTNOPAY, CBEPAY, MUNIB As String
+    Private CDCNT, MFT, ISAMT, CSAMT, CSDNTAM, CSNETAM, CTAMT, CTINVA, CTNETA, CTXAMT As String
+    Private CTBEPAY, CINAMT, COUAMT, EXT, LASTPINO, ADN, SOMP, NOSAME, MPSHA, MPPAY As String
+    Private MDNT, MDNTA, MADVR, MINVNEA, MINVTXA, EUNIP, MCODE, MTL, MFX, MAD As String
+    Private SNAME, MAILC, DEPTCODE, DEPTDIR, ODBGN As String
+    Private DifLen, FONTSZ, FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8 As Object
+    Private FldLen9, FldLen10, FldLen11, FldChr1, FldChr5, FldChr7, FldChr8, PAGEREST, MTIT, FldPnt1 As Object
+    Private CY, FldPnt9, PAGEHIGH, CX, FldLen12, TtlWidth, EaMLen, FldPnt2, FldChr2, FldPnt3 As Object
+    Private FldChr3, FldPnt4, FldChr4, FldPnt5, FldChr6, FldPnt6, FldPnt7, FldChr9, FldChr10, FldPnt8 As Object
+    Private FldChr12, FldChr11, PiRec, LASTREC, FLD6, FLD7, FLD8, FLD9, FLD1, FLD2 As Object
+    Private FLD3, FLD4, FLD5, FLD10, FLD11, FLD12, ODACREC, VOTP1, OTEXPN As Object
+    Private XFont As System.Drawing.Font
+    Private Rect, Pag As Integer
+    Private LINH As Single
+    Private Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
     ''' <summary>
     ''' Lays out the option rows for PRTFORM. "CAC" gets nine boxes (Text50 to Text58); any other
     ''' value gets the six-box payment layout, though only "CAC" and "PAY" get a title and keyboard

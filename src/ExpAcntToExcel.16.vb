@@ -134,7 +134,7 @@ Partial Public Class ExpAcntToExcel
                     ITMSTRG2 = Rs5.Fields("CODE").Value & Space(8 - Len(Rs5.Fields("CODE").Value)) & " " & Rs5.Fields("SNME").Value & Space(8 - Len(Rs5.Fields("SNME").Value)) &
                         " " & Rs5.Fields("PINUMBER").Value & Space(14 - Len(Rs5.Fields("PINUMBER").Value))
                     List1.Items.Add(ITMSTRG)
-                    List2.Font = New Font("COURIER NEW", 9 * FontRate, FontStyle.Underline)
+                    List2.Font = New Font("COURIER NEW", CSng(9 * FontRate), FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

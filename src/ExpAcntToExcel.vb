@@ -276,6 +276,9 @@ Partial Public Class ExpAcntToExcel
     Dim InsertRec As Double
     Dim XlsOpen As String
     Dim RowTrn As Double
+    ' Font sizes of the list title and of the column headers in ClmTle (ExpAcntToExcelRt's ClmTle uses 17 and 11), and the row height ClmTle measures.
+    Dim ClmFtSze1 As Single = 17, ClmFtSze5 As Single = 11
+    Dim Wid As Double
     ''' <summary>
     ''' Range1 and Range2 are both Object, so every member used on them is resolved at run time.
     ''' </summary>

@@ -124,7 +124,7 @@ Partial Public Class ExpAcntToExcelRt
                     ITMSTRG2 = Rs5.Fields("CODE").Value & Space(8 - Len(Rs5.Fields("CODE").Value)) & " " & Rs5.Fields("SNME").Value & Space(8 - Len(Rs5.Fields("SNME").Value)) & " " & Rs5.Fields("PINUMBER").Value & Space(14 - Len(Rs5.Fields("PINUMBER").Value))
                     ' The hidden List1 keeps ITMREC at the same index as each visible List2 row.
                     List1.Items.Add(ITMSTRG)
-                    List2.Font = New System.Drawing.Font("COURIER NEW", FontRate * 9, System.Drawing.FontStyle.Underline)
+                    List2.Font = New System.Drawing.Font("COURIER NEW", CSng(FontRate * 9), System.Drawing.FontStyle.Underline)
                     List2.Items.Add(ITMSTRG2)
                     Rs5.MoveNext()
                 Loop

@@ -399,13 +399,9 @@ Partial Public Class ExpMix
 
     Private Shared Function GetData(ByVal sqlCommand As String) As DataTable         '使用 Microsoft JET OLE DB Provider (Access)
         Dim connectionString As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" & DGd3dbsName & " Jet OLEDB:Database Password=<db-password>;"         ' Connect to the database.       
-        Dim connection As New System.Data.OleDb.OleDbConnection(connectionString)
-        Dim command As New System.Data.OleDb.OleDbCommand(sqlCommand, connection)
-        Dim adapter As New System.Data.OleDb.OleDbDataAdapter()
-        adapter.SelectCommand = command
         Dim table As New DataTable()
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connectionString)
         Return table
     End Function
 

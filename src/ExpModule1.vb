@@ -150,6 +150,40 @@ Partial Module ExpModule1
         System.Windows.Forms.Application.Run(New Form1)
     End Sub
 
+    ' The VB runtime's IsDBNull tests only the object's type; a field of the Jet replacement stands for
+    ' its value, so its null is seen through Convert.IsDBNull.
+    Public Function IsDBNull(ByVal Expression As Object) As Boolean
+        Return Convert.IsDBNull(Expression)
+    End Function
+
+    ' Fills a grid's table from a SELECT on a .MDB through the Jet replacement (the OleDb Jet provider
+    ' is not there under Mono): the same SQL, the same table.
+    Public Sub JetFill(ByVal table As DataTable, ByVal sql As String, ByVal connectionString As String)
+        Dim conn As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        Dim i As Integer
+        conn.Open(connectionString)
+        rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
+        For i = 0 To rs.Fields.Count - 1
+            Select Case rs.Fields(i).Type
+                Case ADODB.DataTypeEnum.adDate : table.Columns.Add(rs.Fields(i).Name, GetType(Date))
+                Case ADODB.DataTypeEnum.adDouble : table.Columns.Add(rs.Fields(i).Name, GetType(Double))
+                Case ADODB.DataTypeEnum.adInteger : table.Columns.Add(rs.Fields(i).Name, GetType(Integer))
+                Case Else : table.Columns.Add(rs.Fields(i).Name, GetType(String))
+            End Select
+        Next
+        Do While Not rs.EOF
+            Dim row As DataRow = table.NewRow()
+            For i = 0 To rs.Fields.Count - 1
+                row(i) = rs.Fields(i).Value
+            Next
+            table.Rows.Add(row)
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        conn.Close()
+    End Sub
+
     '---------------------------------------------
 
     Public Sub LocalConnRecord()

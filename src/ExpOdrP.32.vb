@@ -264,15 +264,11 @@ Partial Public Class ExpOdrP
         ' every GetData call opens a new connection to it.
         Mdb6 = OOdrAcntDir & Trim(ExpTableStru.PINO) & ".MDB;"
         Dim connectionString As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb6 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As New OleDbConnection(connectionString)
-        Dim command As New OleDbCommand(sqlCommand, connection)
 
-        Dim adapter As New OleDbDataAdapter()
-        adapter.SelectCommand = command
 
         Dim table As New DataTable()
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connectionString)
 
         Return table
     End Function

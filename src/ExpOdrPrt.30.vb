@@ -319,17 +319,11 @@ Partial Public Class ExpOdrPrt
         ' entry appended next parses as a separate key.
         Mdb6 = OOdrAcntDir & Trim(ExpTableStru.PINO) & ".MDB;"
         Dim OonStr As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb6 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As New OleDbConnection(OonStr)
-        Dim command As New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter()
-        adapter.SelectCommand = command
         Dim table As New DataTable()
         ' Invariant culture keeps sorting and filtering of the table independent of the
         ' workstation's regional settings.
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        ' Fill opens the closed connection and closes it again, so no connection is left open
-        ' between calls.
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, OonStr)
         Return table
     End Function
 End Class

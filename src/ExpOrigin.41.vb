@@ -3,6 +3,8 @@ Imports PELNEREX.ExpTableStru
 Imports System.Drawing.Printing
 Imports Microsoft.Office.Interop
 Imports Microsoft.Office.Interop.Excel
+Imports Microsoft.Office.Interop.Excel.Constants
+Imports Microsoft.Office.Interop.Excel.XlBordersIndex
 Imports PELNEREX.PublicQty
 
 Partial Public Class ExpOrigin

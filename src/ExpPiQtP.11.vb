@@ -100,13 +100,9 @@ Partial Public Class ExpPiQtP
         ' string.
         Mdb19 = "C:\TOPEXP\ENQFILE\" & PINO & ".MDB;"
         Dim connection_String As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb19 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As New System.Data.OleDb.OleDbConnection(connection_String)
-        Dim command As New System.Data.OleDb.OleDbCommand(sqlCommand, connection)
-        Dim adapter As New System.Data.OleDb.OleDbDataAdapter()
-        adapter.SelectCommand = command
         Dim table As New DataTable
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connection_String)
 
         Return table
     End Function

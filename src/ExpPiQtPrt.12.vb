@@ -107,13 +107,9 @@ Partial Public Class ExpPiQtPrt
         Mdb19 = "C:\TOPEXP\ENQFILE\" & PINO & ".MDB;"
         Dim con19 As String
         con19 = "Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb19 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As New OleDbConnection(con19)
-        Dim command As New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter()
-        adapter.SelectCommand = command
         Dim table As New DataTable
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, con19)
 
         Return table
     End Function

@@ -248,14 +248,10 @@ Partial Public Class ExpPkStm2
         ' There is a space before "Jet OLEDB", so DGd3dbsName must end in ";". Fill opens and
         ' closes the connection itself.
         Dim connectionString As String = "Provider=microsoft.jet.oledb.4.0; Data Source=" & DGd3dbsName & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connection As New OleDbConnection(connectionString)
-        Dim command As New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter()
 
-        adapter.SelectCommand = command
         Dim table As New DataTable()
         table.Locale = System.Globalization.CultureInfo.InvariantCulture
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connectionString)
         Return table
     End Function
 

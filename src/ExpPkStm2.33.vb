@@ -9,6 +9,14 @@ Partial Public Class ExpPkStm2
     Dim MPCOD As String
     Dim SECOD As String
     Dim HAVEPRT As String
+    Dim oXL As Microsoft.Office.Interop.Excel.Application
+    Dim oBook As Microsoft.Office.Interop.Excel.Workbook
+    Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Dim RowTrn As Double
+    Dim Range1, Range2 As Object
+    Dim FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6 As Object
+    Dim FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6 As Object
+    Dim CMBPI, OMFA, BGN, BGN2 As String
 
     Friend WithEvents PDialog1 As System.Windows.Forms.PrintDialog
 

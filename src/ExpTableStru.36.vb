@@ -2,6 +2,8 @@ Option Strict Off
 Option Explicit On
 Imports ADODB
 Imports ADOX
+Imports ADOX.DataTypeEnum
+Imports ADOX.ColumnAttributesEnum
 Imports VB = Microsoft.VisualBasic
 
 Partial Module ExpTableStru

@@ -314,19 +314,14 @@ Partial Public Class FrmNoMrpMatOdrPrt
         "Data Source=" & Mdb6 & " " & _
         "Jet OLEDB:Database Password=" & PSWD & ";"
 
-        Dim connection As New OleDbConnection(connectionString)
-        Dim command As New OleDbCommand(sqlCommand, connection)
-        Dim adapter As New OleDbDataAdapter()
 
-        adapter.SelectCommand = command
 
         Dim table As New DataTable()
         ' The invariant locale keeps number and date parsing in the table independent of the
         ' machine settings.
         table.Locale = CultureInfo.InvariantCulture
 
-        ' Fill opens the connection if it is closed and returns it to closed afterwards.
-        adapter.Fill(table)
+        JetFill(table, sqlCommand, connectionString)
 
         Return table
     End Function

@@ -309,18 +309,12 @@ Partial Public Class FrmNoMrpMatOdrp
         ' Connection string to use. 
         Dim strConnection As String
         strConnection = "Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb6 & " Jet OLEDB:Database Password=" & PSWD & ";"
-        Dim connectionToAccess As OleDb.OleDbConnection = New OleDb.OleDbConnection(strConnection)
-        Dim connectionToAccessCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(sqlCommand, connectionToAccess)
-        Dim adapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter()
-        adapter.SelectCommand = connectionToAccessCmd
 
         Dim data As System.Data.DataTable = New System.Data.DataTable()
         ' The invariant culture keeps the table's sorting and comparing the same on every user's
         ' regional settings.
         data.Locale = CultureInfo.InvariantCulture
-        ' Fill opens the connection and closes it again, so no connection stays open after this
-        ' call.
-        adapter.Fill(data)
+        JetFill(data, sqlCommand, strConnection)
 
         Return data
 

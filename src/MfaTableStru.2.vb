@@ -159,8 +159,8 @@ Partial Module MfaTableStru
 
         ' Chr$(34) is the double quote, which cannot be written directly inside a string literal
         ' here.
-        If InStr(1, Trim(ExpTableStru.WCStr), Chr$(34)) Then
-            ExpTableStru.WCPos = InStr(1, Trim(ExpTableStru.WCStr), Chr$(34))
+        If InStr(1, Trim(ExpTableStru.WCStr), Chr(34)) Then
+            ExpTableStru.WCPos = InStr(1, Trim(ExpTableStru.WCStr), Chr(34))
             ExpTableStru.NewStr = Trim(Mid(ExpTableStru.WCStr, 1, ExpTableStru.WCPos - 1) & "_" & Mid(ExpTableStru.WCStr, ExpTableStru.WCPos + 1, 14))
             ExpTableStru.WCChk = "R" ' Replaced - The original String is NO LOGER VALID
         End If

@@ -16,21 +16,21 @@ Public Class OperExplain
             Me.Controls.Item("Cmd0" & I).Visible = False
             ' A new Font is built on every call, so a change to FontRate takes effect the next
             ' time this runs.
-            Me.Controls("Cmd0" & I).Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+            Me.Controls("Cmd0" & I).Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
             Me.Controls.Item("Cmd1" & I).Visible = False
-            Me.Controls("Cmd1" & I).Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+            Me.Controls("Cmd1" & I).Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
             Me.Controls.Item("Cmd2" & I).Visible = False
-            Me.Controls("Cmd2" & I).Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+            Me.Controls("Cmd2" & I).Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
         Next I
         Me.CmdStart.Visible = False
-        Me.CmdStart.Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+        Me.CmdStart.Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
         Me.CmdReturn.Visible = False
-        Me.CmdReturn.Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+        Me.CmdReturn.Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
         Me.CmdBack.Visible = False
         ' CmdBack's blue text comes only from this line; the designer leaves it at the default
         ' color.
         Me.CmdBack.ForeColor = Color.Blue
-        Me.CmdBack.Font = New Font("細明體", 9 * FontRate, FontStyle.Bold)
+        Me.CmdBack.Font = New Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
         Web1.Visible = False
     End Sub
 

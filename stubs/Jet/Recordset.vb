@@ -240,7 +240,7 @@ Namespace ADODB
             If row Is Nothing OrElse row.Deleted Then
                 Throw JetError.Make(3021, "Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.")
             End If
-            If LockType = 1 Then Throw JetError.Make(3251, "Current Recordset does not support updating.")
+            If m_Table Is Nothing Then Throw JetError.Make(3251, "Current Recordset does not support updating. This may be a limitation of the provider, or of the selected locktype.")
             Dim value = Columns(col).Coerce(Field.Unwrap(v))
             If m_Mode = EditModes.None Then
                 m_Mode = EditModes.Edit
@@ -395,6 +395,7 @@ Namespace ADODB
                     Reposition(cur)
                     Return
                 End If
+                If m_Key IsNot Nothing AndAlso String.Equals(Trim(value), m_Index, StringComparison.OrdinalIgnoreCase) Then Return
                 If m_Table Is Nothing OrElse m_Sql IsNot Nothing Then
                     Throw JetError.Make(3251, "Current provider does not support the necessary interface for Index functionality.")
                 End If

@@ -70,7 +70,6 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property Visible As Boolean
         Public Property UserControl As Boolean
-        Public Property DisplayAlerts As Boolean = True
         Public Property PrintCommunication As Boolean = True
 
         ''' <summary>Closes every workbook without saving.</summary>
@@ -322,7 +321,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim book As Workbook = _book
             If book Is Nothing Then
                 book = New Workbook(Nothing, "Book1", False)
-                book.Worksheets.AddSheet(Name)
+                book.Worksheets.List.Add(Me)
             End If
             book.SaveAs(Filename, FileFormat)
         End Sub
@@ -665,7 +664,7 @@ Namespace Microsoft.Office.Interop.Excel
             _range = range
         End Sub
 
-        Public ReadOnly Property Item(Index As XlBordersIndex) As Border
+        Public ReadOnly Property Item(Index As Integer) As Border
             Get
                 Return New Border(_range, Index)
             End Get
@@ -675,9 +674,9 @@ Namespace Microsoft.Office.Interop.Excel
     ''' <summary>One edge of a range: the line style is kept on the cells along that edge.</summary>
     Public Class Border
         Private ReadOnly _range As Range
-        Private ReadOnly _index As XlBordersIndex
+        Private ReadOnly _index As Integer
 
-        Friend Sub New(range As Range, index As XlBordersIndex)
+        Friend Sub New(range As Range, index As Integer)
             _range = range
             _index = index
         End Sub
@@ -695,10 +694,10 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property LineStyle As Object
             Get
-                Return If(EdgeCells().GetProp("Border" & CInt(_index)), CObj(XlLineStyle.xlLineStyleNone))
+                Return If(EdgeCells().GetProp("Border" & _index), CObj(XlLineStyle.xlLineStyleNone))
             End Get
             Set(value As Object)
-                EdgeCells().SetProp("Border" & CInt(_index), value)
+                EdgeCells().SetProp("Border" & _index, value)
             End Set
         End Property
     End Class

@@ -11,27 +11,26 @@ Namespace Microsoft.Office.Interop.Excel
         xlGeneral = 1
     End Enum
 
-    Public Enum XlBordersIndex
-        xlEdgeLeft = 7
-        xlEdgeTop = 8
-        xlEdgeBottom = 9
-        xlEdgeRight = 10
-    End Enum
+    ' XlBordersIndex and XlLineStyle are classes of constants, not enums: files import them as types
+    ' (Imports ...Excel.XlBordersIndex) to write bare xlEdgeBottom, and an imported enum would also
+    ' bring in System.Enum's shared Format, which hides Visual Basic's Format(value, "####") there.
+    Public NotInheritable Class XlBordersIndex
+        Private Sub New()
+        End Sub
+        Public Const xlEdgeLeft As Integer = 7
+        Public Const xlEdgeTop As Integer = 8
+        Public Const xlEdgeBottom As Integer = 9
+        Public Const xlEdgeRight As Integer = 10
+    End Class
 
-    Public Enum XlLineStyle
-        xlContinuous = 1
-        xlDot = -4118
-        xlDouble = -4119
-        xlLineStyleNone = -4142
-    End Enum
-
-    ' Named only by an Imports alias (ElleVanOdrp.2.vb).
-    Public Enum XlBorderWeight
-        xlHairline = 1
-        xlThin = 2
-        xlMedium = -4138
-        xlThick = 4
-    End Enum
+    Public NotInheritable Class XlLineStyle
+        Private Sub New()
+        End Sub
+        Public Const xlContinuous As Integer = 1
+        Public Const xlDot As Integer = -4118
+        Public Const xlDouble As Integer = -4119
+        Public Const xlLineStyleNone As Integer = -4142
+    End Class
 
     Public Enum XlHAlign
         xlHAlignGeneral = 1
@@ -48,12 +47,6 @@ Namespace Microsoft.Office.Interop.Excel
     Public Enum XlPaperSize
         xlPaperLetter = 1
         xlPaperA4 = 9
-    End Enum
-
-    ' Named by Imports (ExpOdrP2.vb, ExpAcntToExcelRt.27.vb); SaveAs reads it as FileFormat.
-    Public Enum XlFileFormat
-        xlOpenXMLWorkbook = 51
-        xlExcel8 = 56
     End Enum
 
     Public Enum XlPictureAppearance

@@ -186,7 +186,8 @@ Namespace Microsoft.Office.Interop.Excel
             Dim ext As String = System.IO.Path.GetExtension(fileName).ToLowerInvariant()
             Dim asXls As Boolean
             If Not IsOmitted(fileFormat) Then
-                asXls = CInt(fileFormat) = XlFileFormat.xlExcel8 OrElse CInt(fileFormat) = -4143
+                ' 56 is Excel 97-2003 (xlExcel8), -4143 the older normal workbook.
+                asXls = CInt(fileFormat) = 56 OrElse CInt(fileFormat) = -4143
                 If ext <> ".xls" AndAlso ext <> ".xlsx" Then fileName &= If(asXls, ".xls", ".xlsx")
             ElseIf ext = ".xls" Then
                 asXls = True

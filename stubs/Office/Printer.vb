@@ -107,18 +107,6 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
             End SyncLock
         End Function
 
-        ''' <summary>Width in twips of the text's widest line in the current font.</summary>
-        Public Function TextWidth(Str As String) As Single
-            Dim widest As Single = 0
-            SyncLock Measure
-                For Each part As String In If(Str, "").Replace(vbCr, "").Split(ChrW(10))
-                    If part = "" Then Continue For
-                    widest = Math.Max(widest, Measure.MeasureString(part, CurrentFont(), PointF.Empty, StringFormat.GenericTypographic).Width)
-                Next
-            End SyncLock
-            Return widest * 20
-        End Function
-
         ''' <summary>A surface to measure on, in points.</summary>
         Private Shared ReadOnly Measure As Graphics = MakeMeasure()
 
