@@ -10,52 +10,52 @@ Public Class BuyRegist
     Dim KeyTfrStr As String
     Public Sub ControlHide()
         Me.Label1.Visible = False
-        Me.Label1.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.Label1.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.Label1.TabIndex = 0
         Me.Label1.TabStop = False
 
         Me.Label2.Visible = False
-        Me.Label2.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.Label2.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.Label2.TabIndex = 0
         Me.Label2.TabStop = False
 
         Me.BtnBuy.Visible = False
-        Me.BtnBuy.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.BtnBuy.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.BtnBuy.TabIndex = 0
         Me.BtnBuy.TabStop = False
 
         Me.BtnCfm.Visible = False
-        Me.BtnCfm.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.BtnCfm.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.BtnCfm.TabIndex = 0
         Me.BtnCfm.TabStop = False
 
         Me.BtnReg.Visible = False
-        Me.BtnReg.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.BtnReg.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.BtnReg.TabIndex = 0
         Me.BtnReg.TabStop = False
 
         Me.TxtEndDate.Visible = False
-        Me.TxtEndDate.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.TxtEndDate.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.TxtEndDate.TabIndex = 0
         Me.TxtEndDate.TabStop = False
 
         Me.TxtHdNbr.Visible = False
-        Me.TxtHdNbr.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.TxtHdNbr.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.TxtHdNbr.TabIndex = 0
         Me.TxtHdNbr.TabStop = False
 
         Me.TxtKey.Visible = False
-        Me.TxtKey.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.TxtKey.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.TxtKey.TabIndex = 0
         Me.TxtKey.TabStop = False
 
         Me.TxtToWeb.Visible = False
-        Me.TxtToWeb.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.TxtToWeb.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.TxtToWeb.TabIndex = 0
         Me.TxtToWeb.TabStop = False
 
         Me.TxtEmailNbr.Visible = False
-        Me.TxtEmailNbr.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Me.TxtEmailNbr.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Me.TxtEmailNbr.TabIndex = 0
         Me.TxtEmailNbr.TabStop = False
     End Sub

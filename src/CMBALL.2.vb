@@ -133,9 +133,21 @@ Partial Public Class CMBALL
         Me.ImeMode = System.Windows.Forms.ImeMode.Alpha
         Call ControlHide()
         If Trim(Dir("C:\TOPEXP", FileAttribute.Directory)) = "" Then MkDir("C:\TOPEXP")
+        If Trim(Dir("C:\TOPEXP\OPERATE", FileAttribute.Directory)) = "" Then MkDir("C:\TOPEXP\OPERATE")
+        If Trim(Dir("C:\TOPEXP\OPERATE\ALLDATA", FileAttribute.Directory)) = "" Then MkDir("C:\TOPEXP\OPERATE\ALLDATA")
+        If Trim(Dir("C:\ProgramData", FileAttribute.Directory)) = "" Then MkDir("C:\ProgramData")
+        If Trim(Dir("C:\ProgramData\Temp", FileAttribute.Directory)) = "" Then MkDir("C:\ProgramData\Temp")
         PSWD = "<PSWD_PLACEHOLDER>"
         SOFTTYPE = "MFA"
+        ' As in EXPALL_Load: the key and trial record (ABOUTMFA.MDB) is made or read, then checked.
+        CreateKey()
         DistFile()
+        If Trim(Mkey) <> "" Then GetPcKey()
+        ChkHdNbrExpiryDate()
+        CmdSin.Visible = True
+        CmdSin.Text = "點此進入單機版"
+        CmdNet.Visible = True
+        CmdNet.Text = "點此進入網路版"
     End Sub
     Public Sub MainForm()
         Call ControlHide()
@@ -185,7 +197,12 @@ Partial Public Class CMBALL
         Label15.Height = ScrRate * 350
         Label15.Width = ScrRate2 * 4500
         Label15.Text = "網站: https://www.vendor.example"
-        Call MainForm2()
+        ' As in EXPALL.MainForm: an expired trial or a key from another machine gets the expiry notice, not the login.
+        If DayOver = "Y" Or HdWrong = "Y" Then
+            RequestReg()
+        Else
+            Call MainForm2()
+        End If
         T1 = 0                                            ' 設定錯誤時視窗指標從0開始作用
     End Sub
     Public Sub MainForm2()

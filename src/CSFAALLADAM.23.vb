@@ -47,7 +47,7 @@ Partial Public Class CsFaAllAdAm
             Cmd20.Height = ScrRate * 600
             Cmd20.Width = ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Para2 "DL" changes only the button caption here. The action itself is handled
             ' elsewhere.
             If Para2 = "DL" Then
@@ -249,7 +249,7 @@ Partial Public Class CsFaAllAdAm
             Cmd20.Height = ScrRate * 600
             Cmd20.Width = ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             If Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"
             Else

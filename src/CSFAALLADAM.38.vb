@@ -147,7 +147,7 @@ Partial Public Class CsFaAllAdAm
             ' part, from 6800 to 9300 units times ScrRate2.
             Cmd20.Visible = True : Cmd20.Top = LblExp0.Top : Cmd20.Left = Me.Left + ScrRate2 * 6800
             Cmd20.Height = ScrRate * 300 : Cmd20.Width = ScrRate2 * 2500
-            Cmd20.ForeColor = Color.Red : Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.ForeColor = Color.Red : Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' When Para2 is "DL" the button reads as delete. Any other value makes it read as
             ' save.
             If Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"
@@ -315,7 +315,7 @@ Partial Public Class CsFaAllAdAm
             LblExp0.Text = "該客戶如有特別附註條款, 請於此改. 輸完後按 PAGEDOWN 鍵存檔 !!"
             Cmd20.Visible = True : Cmd20.Top = LblExp0.Top : Cmd20.Left = Me.Left + ScrRate2 * 6800
             Cmd20.Height = ScrRate * 300 : Cmd20.Width = ScrRate2 * 2500
-            Cmd20.ForeColor = Color.Red : Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.ForeColor = Color.Red : Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             If Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"
             For I = 40 To 69
                 Me.Controls("Label1" & I).Visible = True

@@ -15,6 +15,9 @@ Partial Public Class CreateBigDataBase
     Dim OperMode As String
 
     Dim PIRECNO As Double
+    Dim FaNowQty, FaTotal, InsertRec As Double
+    Dim OPIC, OPUP As Object
+    Dim CSDO, ALLDO, AMDKIND As String
     ''' <summary>
     ''' Opens the PI or quotation file named by PINO. The PRC modes stop after counting its records;
     ''' the other modes also open the customer, country and status files and renumber lines.

@@ -57,7 +57,7 @@ Partial Public Class CsFaAllAdAm
                 TxtNbr0.Text = ""
             End If
             LblExp20.Visible = True
-            LblExp20.Font = New Font("標楷體", 9 * FontRate, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(9 * FontRate), FontStyle.Bold)
             LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = Me.Top + ScrRate * 4000
             LblExp20.Left = LblExp0.Left

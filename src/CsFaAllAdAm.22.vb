@@ -89,7 +89,7 @@ Partial Public Class CsFaAllAdAm
 				Cmd20.Height = ScrRate * 300
 				Cmd20.Width = ScrRate2 * 2500
 				Cmd20.ForeColor = System.Drawing.Color.Red
-				Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, System.Drawing.FontStyle.Bold)
+				Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
 				' When Para2 is "DL", the button deletes instead of saving, and its caption says
 				' so.
 				If Para2 = "DL" Then
@@ -192,7 +192,7 @@ Partial Public Class CsFaAllAdAm
 				Cmd20.Height = ScrRate * 300
 				Cmd20.Width = ScrRate2 * 2500
 				Cmd20.ForeColor = System.Drawing.Color.Red
-				Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, System.Drawing.FontStyle.Bold)
+				Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
 				If Para2 = "DL" Then
 					Cmd20.Text = "或點此按鈕刪除"
 				Else
@@ -364,7 +364,7 @@ Partial Public Class CsFaAllAdAm
 				Cmd20.Height = ScrRate * 300
 				Cmd20.Width = ScrRate2 * 2500
 				Cmd20.ForeColor = System.Drawing.Color.Red
-				Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, System.Drawing.FontStyle.Bold)
+				Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
 				If Para2 = "DL" Then
 					Cmd20.Text = "或點此按鈕刪除"
 				Else
@@ -458,7 +458,7 @@ Partial Public Class CsFaAllAdAm
 				Cmd20.Height = ScrRate * 300
 				Cmd20.Width = ScrRate2 * 2500
 				Cmd20.ForeColor = System.Drawing.Color.Red
-				Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, System.Drawing.FontStyle.Bold)
+				Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
 				If Para2 = "DL" Then
 					Cmd20.Text = "或點此按鈕刪除"
 				Else

@@ -28,7 +28,7 @@ Partial Public Class CsFaAllAdAm
         Cmd20.Height = ScrRate * 300
         Cmd20.Width = ScrRate2 * 2500
         Cmd20.ForeColor = Color.Red
-        Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         ' Only DL shows the delete caption. Every other mode, including CK, shows the save
         ' caption.
         If Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"

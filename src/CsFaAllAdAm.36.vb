@@ -41,7 +41,7 @@ Partial Public Class CsFaAllAdAm
         Cmd20.Height = ScrRate * 600
         Cmd20.Width = ScrRate2 * 2500
         Cmd20.ForeColor = Color.Red
-        Cmd20.Font = New System.Drawing.Font("細明體", 9 * FontRate, FontStyle.Bold)
+        Cmd20.Font = New System.Drawing.Font("細明體", CSng(9 * FontRate), FontStyle.Bold)
         If Para2 = "DL" Then
             Cmd20.Text = "或點此按鈕刪除, 不刪按 F4 鍵 "
         Else

@@ -8,6 +8,9 @@ Partial Public Class CsFaAllAdAm
     Dim CY As Object
     Dim LINH As Single
     Dim Pag, Rect As Integer
+    Dim FldPnt1, FldPnt2, FldPnt3, FldPnt4, FldPnt5 As Object
+    Dim PAGEREST, PAGEHIGH As Object
+    Dim OnbNoSame, BigCHave As String
     Public Sub CsListPrt()
         CmdPrt.Visible = False
         ' FSTPRT "Y" shows the printer dialog. Any result other than OK becomes "STOP", and OK

@@ -75,7 +75,7 @@ Partial Public Class CsFaAllAdAm
         Cmd20.Height = ScrRate * 300
         Cmd20.Width = ScrRate2 * 2500
         Cmd20.ForeColor = Drawing.Color.Red
-        Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         ' Only Para2 = "DL" labels Cmd20 as delete. Every other mode labels it as save.
         If Para2 = "DL" Then
             Cmd20.Text = "或點此按鈕刪除"

@@ -32,7 +32,7 @@ Partial Public Class CsFaAllAdAm
         Cmd20.Width = ScrRate2 * 2500
 
         Cmd20.ForeColor = Color.Red
-        Cmd20.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd20.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         ' Para2 "DL" means this screen is opened for deletion, so the button is captioned for
         ' delete instead of save.
         If Para2 = "DL" Then

@@ -12,7 +12,7 @@ Partial Public Class CsFaAllAdAm
     ''' matches, nothing is changed or saved.
     ''' </summary>
     Sub DoFctyToAllgroup()
-        With ProSinMdl01
+        With New With {.Rs1 = ProSinMdl01.Rs1, .Rs9 = ProSinMdl01.Rs9}
             ' Requery first so the seek sees current rows. Index must be set before Seek, and EOF
             ' afterwards means there was no match.
             .Rs1.Requery()

@@ -98,7 +98,7 @@ Partial Public Class CsFaAllAdAm
             Cmd20.Height = ProSinMdl01.ScrRate * 300
             Cmd20.Width = ProSinMdl01.ScrRate2 * 2500
             Cmd20.ForeColor = System.Drawing.Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9, System.Drawing.FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(ProSinMdl01.FontRate * 9), System.Drawing.FontStyle.Bold)
             ' Para2 = "DL" changes only the button caption, which then offers delete instead of
             ' save. What the button does is decided elsewhere.
             If ProSinMdl01.Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"
@@ -248,7 +248,7 @@ Partial Public Class CsFaAllAdAm
                 Cmd20.Height = ProSinMdl01.ScrRate * 300
                 Cmd20.Width = ProSinMdl01.ScrRate2 * 2500
                 Cmd20.ForeColor = System.Drawing.Color.Red
-                Cmd20.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9, System.Drawing.FontStyle.Bold)
+                Cmd20.Font = New System.Drawing.Font("細明體", CSng(ProSinMdl01.FontRate * 9), System.Drawing.FontStyle.Bold)
                 If ProSinMdl01.Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"
                 For I As Integer = 40 To 69
                     Me.Controls("Label1" & I).Visible = True
@@ -340,7 +340,7 @@ Partial Public Class CsFaAllAdAm
                 Cmd20.Height = ProSinMdl01.ScrRate * 300
                 Cmd20.Width = ProSinMdl01.ScrRate2 * 2500
                 Cmd20.ForeColor = System.Drawing.Color.Red
-                Cmd20.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9, System.Drawing.FontStyle.Bold)
+                Cmd20.Font = New System.Drawing.Font("細明體", CSng(ProSinMdl01.FontRate * 9), System.Drawing.FontStyle.Bold)
                 If ProSinMdl01.Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"
                 ' This path does no Requery or Seek. The caller must leave Rs1 positioned on the
                 ' customer's record, not at EOF, or these field reads fail.

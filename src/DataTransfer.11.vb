@@ -5,6 +5,7 @@ Partial Public Class DataTransfer
     Inherits System.Windows.Forms.Form
 
     Dim SHIPPED As String
+    Dim ALLBLANK As Integer
 
     '改 PiQt 檔案
     Sub CreatePiQtFile()

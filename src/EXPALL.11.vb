@@ -97,7 +97,7 @@ Partial Public Class EXPALL
         ' Notice only. It explains where picture files go and how they are named so the edit
         ' screen can embed them in the spreadsheet.
         MsgBox("此程式已併入修改程式中 !! 由修改程式進入即可 !!!" & vbCrLf &
-               "1. 請將圖片檔 COPY 到 C:\JALMETRO\PICTURE 的目錄 [單機] 或 " & vbCrLf &
+               "1. 請將圖片檔 COPY 到 C:\TOPEXP\PICTURE 的目錄 [單機] 或 " & vbCrLf &
                "   伺服器電腦名\分享資料夾\Jalmetro01\PICTURE 的目錄 [網路] ! " & vbCrLf &
                "2. 圖片的檔名請用 產品的公司編號.JPG 或 .PNG 或 .BMP " & vbCrLf &
                "3. 在修改程序中選轉EXCEL, 再選附圖片... 就可將圖片崁進 EXCEL !")

@@ -13,7 +13,7 @@ Partial Public Class ExpPkStm1
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Top
-        Cmd21.Font = New Font("細明體", 10 * FontRate, FontStyle.Bold)
+        Cmd21.Font = New Font("細明體", CSng(10 * FontRate), FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         Cmd21.Text = "或點此或點此存檔"
         ' The extra fields Text18 to Text117 are hidden before any branch runs, so every packing

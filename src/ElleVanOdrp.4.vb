@@ -55,7 +55,7 @@ Partial Public Class ElleVanOdrp
             RsOp21 = "Y"
         End If
     End Sub
-    Private Sub ExpOdrP_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExpOdrP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics
         T1 = 0
         FormBgn = "Y"

@@ -24,6 +24,17 @@ Partial Public Class ElleVanOdrp
     Private Txt14 As TextBox
     Private Txt15 As TextBox
     Private Txt16 As TextBox
+    Private DESVAR1, DifLen, EaMLen, FASNME, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9, FldChr10 As Object
+    Private FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, LASTDO, LeftSpace, LENPCNT As Object
+    Private LinhTwip, MTIT, NBRATLE1, NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3, NowRec, PAGEHIGH, PIQTTLE, SAMT As Object
+    Private TAMT, TopLine, TopSpace, TtlWidth As Object
+    Private BigC, OldBigC, QtyAll0, Text7NotDecide As String
+    Private BarLin, FONTSZ2, LastOdrAmt, PIRECNO, PrintQty, TaxAmt, TutorQty, ZZD As Double
+    Private BndLin As Integer
+    Private oBook As Microsoft.Office.Interop.Excel.Workbook
+    Private oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Private TTL1, TTL2 As TextBox
+    Private R As Microsoft.Office.Interop.Excel.Range
     ''' <summary>
     ''' PINUMBER keys that bound the current page. They keep paging in place between calls.
     ''' </summary>

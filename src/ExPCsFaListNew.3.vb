@@ -116,7 +116,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Height = 300 * ProSinMdl01.ScrRate
             Cmd20.Width = 2500 * ProSinMdl01.ScrRate2
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", 9 * ProSinMdl01.FontRate, FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(9 * ProSinMdl01.FontRate), FontStyle.Bold)
             ' Para2 = "DL" changes only the button caption, between delete and save. The layout
             ' stays the same in both cases.
             If ProSinMdl01.Para2 = "DL" Then
@@ -275,7 +275,7 @@ Partial Public Class ExpCsFaListNew
                 Cmd20.Height = 300 * ProSinMdl01.ScrRate
                 Cmd20.Width = 2500 * ProSinMdl01.ScrRate2
                 Cmd20.ForeColor = Color.Red
-                Cmd20.Font = New System.Drawing.Font("細明體", 9 * ProSinMdl01.FontRate, FontStyle.Bold)
+                Cmd20.Font = New System.Drawing.Font("細明體", CSng(9 * ProSinMdl01.FontRate), FontStyle.Bold)
                 If ProSinMdl01.Para2 = "DL" Then
                     Cmd20.Text = "或點此按鈕刪除"
                 Else
@@ -370,7 +370,7 @@ Partial Public Class ExpCsFaListNew
                 Cmd20.Height = 300 * ProSinMdl01.ScrRate
                 Cmd20.Width = 2500 * ProSinMdl01.ScrRate2
                 Cmd20.ForeColor = Color.Red
-                Cmd20.Font = New System.Drawing.Font("細明體", 9 * ProSinMdl01.FontRate, FontStyle.Bold)
+                Cmd20.Font = New System.Drawing.Font("細明體", CSng(9 * ProSinMdl01.FontRate), FontStyle.Bold)
                 If ProSinMdl01.Para2 = "DL" Then
                     Cmd20.Text = "或點此按鈕刪除"
                 Else

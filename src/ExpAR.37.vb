@@ -1,7 +1,6 @@
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window
 Imports system.math
 Imports ADODB
-Imports adodb.DataTypeEnum
 Imports System.IO.File   '檔案複製.
 Imports System.IO   '檔案複製.
 Imports PelneRex.ARMOD  '加入此行在計算收款時,有空白值時會回傳為0  20170314

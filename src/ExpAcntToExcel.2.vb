@@ -296,6 +296,7 @@ Partial Public Class ExpAcntToExcel
             CmdSave = New Button
             Me.Controls.Add(CmdSave)
             CmdSave.Text = ""
+            AddHandler CmdSave.Click, AddressOf CmdSave_Click
         End If
         CmdSave.Font = New Font("細明體", 9 * FontRate)
         CmdSave.Visible = False

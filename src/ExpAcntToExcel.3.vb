@@ -2,7 +2,7 @@ Imports ADODB
 Partial Public Class ExpAcntToExcel
     Inherits System.Windows.Forms.Form
 
-    Private Sub ExpAcntToExcel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpAcntToExcel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         g = Pic1.CreateGraphics
 

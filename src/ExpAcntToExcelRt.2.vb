@@ -298,6 +298,7 @@ Partial Public Class ExpAcntToExcelRt
             CmdSave = New System.Windows.Forms.Button
             Me.Controls.Add(CmdSave)
             CmdSave.Text = ""
+            AddHandler CmdSave.Click, AddressOf Me.CmdSave_Click
         End If
         CmdSave.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9))
         CmdSave.Visible = False

@@ -12,7 +12,7 @@ Partial Public Class ExpAcntToExcelRt
     ''' Load picks the screen from PRTFORM and Para: CAC with Para "CMB" opens the combined view,
     ''' CAC otherwise forces Para to "NOCMB", and PAY forces Para to "PAY".
     ''' </summary>
-    Private Sub ExpAcntToExcel_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub ExpAcntToExcel_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         g = Pic1.CreateGraphics()
         ' FormBgn is "Y" only while ControlHide runs and is set back to "N" right after it.

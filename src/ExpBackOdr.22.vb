@@ -11,6 +11,17 @@ Partial Public Class ExpBackOdr
             MNOTA, MNOTB, MNOTC, MNOTD, MNOTE As String
     Private ZZD, SSA As Double
     Private ODDTE, DLDTE As Date
+    Private DESVAR1, DifLen, EaMLen, FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7, FLD8, FLD9 As Object
+    Private FLD10, FLD11, FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9, FldChr10 As Object
+    Private FldChr11, FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, FldLen10, FldPnt1 As Object
+    Private FldPnt2, FldPnt3, FldPnt4, FldPnt5, FldPnt6, FldPnt7, FldPnt8, FldPnt9, FONTSZ, IPK1, LENPCNT, NBRATLE1 As Object
+    Private NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3, PAGEHIGH, PAGTRN, PKITMQTY, PKREC, SAMT, TTGW, TtlLin As Object
+    Private TtlWidth, TTMEA As Object
+    Private BndLin, Pag, Rect As Integer
+    Private AllShip, CHK, FONTNME, PkTailChr, QtyAll0, WinPkMdb, XlsOpen As String
+    Private TTPKG, xxi As Double
+    Private oBook As Microsoft.Office.Interop.Excel.Workbook
+    Private oSheet As Microsoft.Office.Interop.Excel.Worksheet
 
     ''' <summary>
     ''' T1 holds the index (0 to 18) of the field that has focus, so it stays correct only while

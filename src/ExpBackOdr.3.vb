@@ -7,7 +7,7 @@ Partial Public Class ExpBackOdr
     Dim TxtR1Show As String, OldPiDir As String, NewPiDir As String
     Dim RECN, TXT1SHOW, QTYCHK, LASTPKG
 
-    Private Sub ExpBackOdr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpBackOdr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics
         T1 = 0
         ' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run.

@@ -291,23 +291,23 @@ Partial Public Class ExpBackOdr
                 ' Rounding happens before multiplying, so 0.123456 over 3 cartons gives a TMEA of
                 ' 0.3705 with 4 decimals and 0.36 with 2.
                 If FRTCAC = "2" Then
-                    Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4) 'MEA
+                    Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4) 'MEA
                     If Text11.Text <> 0 Then
-                        Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) 'TMEA
-                        TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) 'MEASUREMENT
+                        Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) 'TMEA
+                        TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) 'MEASUREMENT
                     Else
-                        Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4) 'TMEA
-                        TTMEA = TTMEA + Math.Round(Text15.Text, 4) 'MEASUREMENT
+                        Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4) 'TMEA
+                        TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) 'MEASUREMENT
                     End If
 
                 Else
-                    Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2) 'MEA
+                    Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2) 'MEA
                     If Text11.Text <> 0 Then
-                        Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) 'TMEA
-                        TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) 'MEASUREMENT
+                        Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) 'TMEA
+                        TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) 'MEASUREMENT
                     Else
-                        Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2) 'TMEA
-                        TTMEA = TTMEA + Math.Round(Text15.Text, 2) 'MEASUREMENT
+                        Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2) 'TMEA
+                        TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) 'MEASUREMENT
                     End If
                 End If
             Else

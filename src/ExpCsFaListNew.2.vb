@@ -136,7 +136,7 @@ Partial Public Class ExpCsFaListNew
         Label168.AutoSize = False
     End Sub
 
-    Private Sub ExpCsFaListNew_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub ExpCsFaListNew_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The Graphics object is kept in g for drawing straight onto Pic1.
         g = Pic1.CreateGraphics()
 

@@ -113,7 +113,7 @@ Partial Public Class ExpCsFaListNew
                 TxtNbr0.Text = Trim(Text10.Text)
             Else : TxtNbr0.Text = ""
             End If
-            LblExp20.Visible = True : LblExp20.Font = New System.Drawing.Font("標楷體", FontRate * 9, FontStyle.Bold) : LblExp20.BorderStyle = BorderStyle.FixedSingle
+            LblExp20.Visible = True : LblExp20.Font = New System.Drawing.Font("標楷體", CSng(FontRate * 9), FontStyle.Bold) : LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = Me.Top + 4000 * ScrRate : LblExp20.Left = LblExp0.Left : LblExp20.Height = ScrRate * 800 : LblExp20.Width = LblExp0.Width
             If PiQtItemTrn <= 2 Then
                 LblExp20.Text = "這個畫面是要你輸入一個編號, 系統會去看這個編號是否有建檔[總資料庫或產品檔中有沒有, " + Chr(13) + Chr(13) +

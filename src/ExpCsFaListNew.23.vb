@@ -47,7 +47,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Height = ScrRate * 600
             Cmd20.Width = ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             If Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"
             Else
@@ -178,7 +178,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Height = ScrRate * 600
             Cmd20.Width = ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             If Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"
             Else

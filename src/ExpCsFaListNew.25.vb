@@ -52,7 +52,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Height = ProSinMdl01.ScrRate * 600
             Cmd20.Width = ProSinMdl01.ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
             If ProSinMdl01.Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"
             Else
@@ -257,7 +257,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Height = ProSinMdl01.ScrRate * 600
             Cmd20.Width = ProSinMdl01.ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
             If ProSinMdl01.Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"
             Else

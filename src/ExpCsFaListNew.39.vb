@@ -140,7 +140,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Visible = True : Cmd20.Top = LblExp0.Top
             Cmd20.Left = Me.Left + (ScrRate2 * 6800) : Cmd20.Height = ScrRate * 300
             Cmd20.Width = ScrRate2 * 2500 : Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' Para2 "DL" only changes the button caption to delete. The edit boxes are still
             ' filled and editable.
             If Para2 = "DL" Then
@@ -295,7 +295,7 @@ Partial Public Class ExpCsFaListNew
             Cmd20.Visible = True : Cmd20.Top = LblExp0.Top
             Cmd20.Left = Me.Left + (ScrRate2 * 6800) : Cmd20.Height = ScrRate * 300
             Cmd20.Width = ScrRate2 * 2500 : Cmd20.ForeColor = Color.Red
-            Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+            Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
             ' "DL" only changes the caption. The edit boxes are still filled.
             If Para2 = "DL" Then
                 Cmd20.Text = "或點此按鈕刪除"

@@ -8,6 +8,10 @@ Partial Public Class ExpCsFaListNew
     Dim FSTPRT, CX, CY As Object
     Dim LINH As Single
     Dim Pag, Rect As Integer
+    Dim FldPnt1, FldPnt2, FldPnt3, FldPnt4, FldPnt5 As Object
+    Dim PAGEREST, PAGEHIGH As Object
+    Dim MaxLen As Double
+    Dim CHK, OnbNoSame, BigCHave As String
     Sub CsListPrt()
         CmdPrt.Visible = False
         ' The printer dialog is shown only while FSTPRT is "Y". A result of 1 (OK) sets "N" so the

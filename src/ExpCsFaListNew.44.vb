@@ -93,7 +93,7 @@ Partial Public Class ExpCsFaListNew
         Cmd20.Height = ProSinMdl01.ScrRate * 300
         Cmd20.Width = ProSinMdl01.ScrRate2 * 1600
         Cmd20.ForeColor = Color.Red
-        Cmd20.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        Cmd20.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
 
         ' When Para2 is "DL", the same button deletes instead of saving.
         If ProSinMdl01.Para2 = "DL" Then
@@ -108,7 +108,7 @@ Partial Public Class ExpCsFaListNew
         Cmd40.Height = ProSinMdl01.ScrRate * 300
         Cmd40.Width = ProSinMdl01.ScrRate2 * 1300
         Cmd40.ForeColor = Color.Blue
-        Cmd40.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        Cmd40.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         Cmd40.Text = "圖片作業"
 
         Label10.Text = "原廠編號"

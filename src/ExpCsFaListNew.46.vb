@@ -15,7 +15,7 @@ Partial Public Class ExpCsFaListNew
 
         Cmd20.Visible = True : Cmd20.Top = LblExp0.Top
         Cmd20.Left = Me.Left + (ScrRate2 * 6800) : Cmd20.Height = ScrRate * 300 : Cmd20.Width = ScrRate2 * 2500 : Cmd20.ForeColor = Color.Red
-        Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         ' In delete mode (Para2 = "DL") the same button is captioned for deletion instead of
         ' saving.
         If Para2 = "DL" Then Cmd20.Text = "或點此按鈕刪除" Else Cmd20.Text = "或點此按鈕存檔"

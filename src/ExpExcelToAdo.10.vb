@@ -1,6 +1,7 @@
 Imports ADODB
 Partial Public Class ExpExcelToAdo
     Inherits System.Windows.Forms.Form
+    Dim ALLBLANK As Integer, AddItem As Integer, BarCodeChg As Integer, PiNbrChg As Integer
 
     ''' <summary>
     ''' This imports the chosen worksheet into TABLE1 of the customer database named by Text80.

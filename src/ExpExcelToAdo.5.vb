@@ -19,7 +19,7 @@ Partial Public Class ExpExcelToAdo
 
     End Sub
 
-    Private Sub ExpExcelToAdo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpExcelToAdo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Pic1 為容器物件 !! 通常是一個 Frame
 
         g = Pic1.CreateGraphics

@@ -117,24 +117,24 @@ Partial Public Class ExpFileRepair
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG <= 30 Then
                             ' CInt rounds halves to even. CCHI=10, CENG=6 gives 10 characters;
                             ' CCHI=5, CENG=6 gives 7.5, which rounds to 8.
-                            ExpTableStru.MDE1 = Trim(Left(ExpOdrToHistory.CHRTYPE, CInt(ExpOdrToHistory.CCHI / 2 + ExpOdrToHistory.CENG - 1)))
-                            ExpOdrToHistory.SeekChr1 = Trim(Right(ExpTableStru.MDE1, 1))
+                            ExpTableStru.MDE1 = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, CInt(ExpOdrToHistory.CCHI / 2 + ExpOdrToHistory.CENG - 1)))
+                            ExpOdrToHistory.SeekChr1 = Trim(Microsoft.VisualBasic.Right(ExpTableStru.MDE1, 1))
                         End If
                         If ExpOdrToHistory.CCHI2 + ExpOdrToHistory.CENG2 > 0 And ExpOdrToHistory.CCHI2 + ExpOdrToHistory.CENG2 <= 30 Then
                             If ExpOdrToHistory.Tbyte3 = 0 Then
-                                ExpTableStru.MDE2 = Trim(Right(ExpOdrToHistory.CHRTYPE, CInt(ExpOdrToHistory.CCHI2 / 2 + ExpOdrToHistory.CENG2 + 1)))
-                                ExpOdrToHistory.SeekChr2 = Trim(Right(ExpTableStru.MDE2, 1))
+                                ExpTableStru.MDE2 = Trim(Microsoft.VisualBasic.Right(ExpOdrToHistory.CHRTYPE, CInt(ExpOdrToHistory.CCHI2 / 2 + ExpOdrToHistory.CENG2 + 1)))
+                                ExpOdrToHistory.SeekChr2 = Trim(Microsoft.VisualBasic.Right(ExpTableStru.MDE2, 1))
                             Else
                                 If InStr(1, Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) <> 0 Then
                                     ExpTableStru.MDE2 = Trim(Mid(ExpOdrToHistory.CHRTYPE, InStr(1, Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) + 1, ExpOdrToHistory.Tbyte2))
-                                    ExpOdrToHistory.SeekChr2 = Trim(Right(ExpTableStru.MDE2, 1))
+                                    ExpOdrToHistory.SeekChr2 = Trim(Microsoft.VisualBasic.Right(ExpTableStru.MDE2, 1))
                                 End If
                             End If
                         End If
 
                         If ExpOdrToHistory.CCHI3 + ExpOdrToHistory.CENG3 > 0 And ExpOdrToHistory.CCHI3 + ExpOdrToHistory.CENG3 <= 30 Then
                             If ExpOdrToHistory.Tbyte4 = 0 Then
-                                ExpTableStru.MDE3 = Trim(Right(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.Tbyte3))
+                                ExpTableStru.MDE3 = Trim(Microsoft.VisualBasic.Right(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.Tbyte3))
                             Else
                                 ' InStr needs a start of at least 1, so TByte1 + Tbyte2 below 3
                                 ' makes this call throw.

@@ -24,6 +24,8 @@ Partial Public Class ExpMdbChk
     Dim NPassTrn As Double
 
     Dim OMFA As String
+    Dim FADO, CNDO, CSDO, ALLDO As String
+    Dim Fa1Rec, CsItemRec, CnItemRec, AllItemRec As Object
 
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
@@ -103,7 +105,7 @@ Partial Public Class ExpMdbChk
         End If
     End Sub
 
-    Private Sub ExpMdbChk_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpMdbChk_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The calling screen stays hidden while this one is open. CmdEnd and CmdReturn0 show it
         ' again.
         EXPALL.Visible = False

@@ -110,7 +110,7 @@ Partial Public Class ExpMix
         CompanyTitleForLogoPrint()
         ' The preview size is the source size times the rates, e.g. 200x80 at 1.5 gives 300x120. A
         ' rate that makes either side 0 makes the Bitmap constructor throw.
-        bm_dest = New Bitmap(bm_source.Width * PicRateW, bm_source.Height * PicRateH)
+        bm_dest = New Bitmap(CInt(bm_source.Width * PicRateW), CInt(bm_source.Height * PicRateH))
         gr_dest = Graphics.FromImage(bm_dest)
         gr_dest.DrawImage(bm_source, 0, 0, bm_dest.Width, bm_dest.Height)
         PicLogoA.Visible = True
@@ -191,8 +191,8 @@ Partial Public Class ExpMix
         PicTop = CInt(Text23.Text)
         If PicType = "LOGOEXCEL" Then
             ' The LOGOEXCEL size is divided by 0.75, e.g. 200 px at rate 1 becomes 267 px.
-            Bm_ResetDest = New Bitmap((bm_source.Width * PicRateW / 0.75), (bm_source.Height * PicRateH / 0.75))
-        Else : Bm_ResetDest = New Bitmap(bm_source.Width * PicRateW, bm_source.Height * PicRateH)
+            Bm_ResetDest = New Bitmap(CInt((bm_source.Width * PicRateW / 0.75)), CInt((bm_source.Height * PicRateH / 0.75)))
+        Else : Bm_ResetDest = New Bitmap(CInt(bm_source.Width * PicRateW), CInt(bm_source.Height * PicRateH))
         End If
         gr_Reset = Graphics.FromImage(Bm_ResetDest)
         gr_Reset.DrawImage(bm_source, 0, 0, Bm_ResetDest.Width, Bm_ResetDest.Height)

@@ -38,6 +38,10 @@ Partial Public Class ExpMix
     Dim FldChr9
     Dim FldChr10
     Dim EaMLen
+    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7, FLD8, FLD9, FLD10 As Object
+    Dim FldPnt1, FldPnt8, CX, FONTSZ, VOTP1 As Object
+    Dim FSTPRT As String, TOPRINT As String, SHIPPED As String, TextHeightRate As Double
     Dim oBook As Microsoft.Office.Interop.Excel.Workbook
     Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
 
@@ -60,13 +64,13 @@ Partial Public Class ExpMix
         If PicType = "PIQTEXCEL" Or PicType = "ODREXCEL" Or PicType = "PKINEXCEL" Or PicType = "ODRENEXCEL" Then
             ' Excel path: the preview at 0.75 points per pixel matches the point size AddPicture
             ' gets later. Example: a 300 px width at rate 0.5 gives 300 * 0.5 / 0.75 = 200 px.
-            Bm_ResetDest = New Bitmap(bm_source.Width * ProSinMdl01.PicRateW / 0.75, bm_source.Height * ProSinMdl01.PicRateH / 0.75)
+            Bm_ResetDest = New Bitmap(CInt(bm_source.Width * ProSinMdl01.PicRateW / 0.75), CInt(bm_source.Height * ProSinMdl01.PicRateH / 0.75))
         End If
         If PicType = "PIQTPRINT" Or PicType = "ODRPRINT" Or PicType = "PKINPRINT" Then
             ' Print path: width times 10773/9600 (about 1.122), height times 14000/7200 (about
             ' 1.944). Example: 100 x 100 at rate 1 gives 112 x 194. Any other PicType leaves
             ' Bm_ResetDest unchanged.
-            Bm_ResetDest = New Bitmap(bm_source.Width * ProSinMdl01.PicRateW * 10773 / 9600, bm_source.Height * ProSinMdl01.PicRateH * 14000 / 7200)
+            Bm_ResetDest = New Bitmap(CInt(bm_source.Width * ProSinMdl01.PicRateW * 10773 / 9600), CInt(bm_source.Height * ProSinMdl01.PicRateH * 14000 / 7200))
         End If
         gr_Reset = Graphics.FromImage(Bm_ResetDest)
         gr_Reset.DrawImage(bm_source, 0, 0, Bm_ResetDest.Width, Bm_ResetDest.Height)

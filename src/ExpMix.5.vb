@@ -7,7 +7,7 @@ Partial Public Class ExpMix
     ''' Lays out the form for the task in PIQT, or the SETMIX menu when TfrOrNo asks for it. The
     ''' tests are separate Ifs, not ElseIf, so the SETMIX block can run alongside a PIQT block.
     ''' </summary>
-    Private Sub ExpMix_Load(sender As Object, e As EventArgs)
+    Private Sub ExpMix_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' A Graphics from CreateGraphics draws straight onto Pic1's surface, so anything drawn
         ' through g is lost when Pic1 repaints.
         g = Pic1.CreateGraphics

@@ -188,7 +188,7 @@ Partial Module ExpModule1
 
     Public Sub LocalConnRecord()
         Dim iii As Double
-        MdbLocal = "C:\JALMETRO\OPERATE\CONNRECORD.MDB"
+        MdbLocal = "C:\TOPEXP\OPERATE\CONNRECORD.MDB"
         TblName = "TABLE1"
         If Trim(Dir(MdbLocal)) = "" Then
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MdbLocal & _

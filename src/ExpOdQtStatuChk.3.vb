@@ -19,7 +19,7 @@ Partial Public Class ExpOdQtStatuChk
         Me.Close()
         EXPALL.Show()
     End Sub
-    Private Sub ExpOdQtStatuChk_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpOdQtStatuChk_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run.
         FormBgn = "Y"
         Call ControlHide()

@@ -897,4 +897,162 @@ Partial Public Class ExpOdrP
 
     End Sub
 
+    ''' <summary>
+    ''' Closing block of the order sheet that Odrp writes without pictures, on the A:J layout of
+    ''' NoPicChtTitle/NoPicEngTitle. It writes the rows OdrP2ForPictureCht/Eng write on the picture
+    ''' layout: order amount, discount, tax, two deductions, two surcharges, prepayment, rule,
+    ''' grand total, V row, shipping marks, terms and the sign image. Labels go in A:F and amounts
+    ''' in G:J; shipping and side marks in A:E and F:J.
+    ''' </summary>
+    Sub OdrP2()
+        OdrP2NoPic(False)
+    End Sub
+
+    Sub OdrP2Eng()
+        OdrP2NoPic(True)
+    End Sub
+
+    Private Sub OdrP2NoPic(ByVal Eng As Boolean)
+        Dim I2 As Integer
+        Dim PicExt As String
+        HavePic = ""
+        If Eng Then
+            LogoName = "ODRENSIGN"
+        ElseIf TutorStatus = "Y" Or TutorStatus = "X" Then
+            LogoName = "ORDERSAMPLE"
+        Else
+            LogoName = "ORDERSIGN"
+        End If
+        CallSignFile()
+        Rs29.Requery()
+        Rs29.Index = "PICNAME"
+        Rs29.Seek(LogoName, ADODB.SeekEnum.adSeekFirstEQ)
+        If Rs29.EOF = False Then
+            PicRateW = Rs29.Fields("PICERATEWIDTH").Value
+            PicrateH = Rs29.Fields("PICERATEHEIGHT").Value
+            PicLeft = Rs29.Fields("PICELEFT").Value
+            For Each PicExt In New String() {".BMP", ".PNG", ".JPG"}
+                If HavePic = "" And Trim(Dir("C:\JALMETRO\" & LogoName & PicExt)) <> "" Then
+                    PicFileName = "C:\JALMETRO\" & LogoName & PicExt
+                    HavePic = "Y"
+                End If
+            Next
+            Rs29.Close()
+            Conn29.Close()
+            RsOp29 = "N"
+        End If
+
+        OTAMT = Math.Round(TAMT * (ZZD / 100), 0)
+        TaxAmt = Math.Round(((TAMT - OTAMT) * (CDbl(Text431.Text) / 100)) * CDbl(Text432.Text), 0)
+        LastOdrAmt = TAMT - OTAMT + TaxAmt - CDbl(Text434.Text) - CDbl(Text436.Text) + CDbl(Text438.Text) + CDbl(Text440.Text) - CDbl(Text841.Text)
+        OdrP2Line(Eng, If(Eng, "ORDER AMOUNT :............... ", "訂單金額 :............... "), "  " & MDLR & Format(TAMT, "##,###,##0.00"), "F", 4, LINH * 1.5)
+        If OTAMT > 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Discount : ", "折扣 : ") & Text70.Text), "- " & MDLR & Format(OTAMT, "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If TaxAmt > 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Tax: Amount- " & Text831.Text & " Rate:", "應稅: 發票" & Text831.Text & " 稅率:") & Text832.Text), "+ " & MDLR & Format(TaxAmt, "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If Trim(Text833.Text) <> "" Or CDbl(Text834.Text) <> 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Less: ", "扣除: ") & Text833.Text), "- " & MDLR & Format(CDbl(Text834.Text), "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If Trim(Text835.Text) <> "" Or CDbl(Text836.Text) <> 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Less: ", "扣除: ") & Text835.Text), "- " & MDLR & Format(CDbl(Text836.Text), "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If Trim(Text837.Text) <> "" Or CDbl(Text838.Text) <> 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Plus: ", "增加: ") & Text837.Text), "+ " & MDLR & Format(CDbl(Text838.Text), "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If Trim(Text839.Text) <> "" Or CDbl(Text840.Text) <> 0 Then
+            OdrP2Line(Eng, Trim(If(Eng, "Plus: ", "增加: ") & Text839.Text), "+ " & MDLR & Format(CDbl(Text840.Text), "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        If CDbl(Text841.Text) <> 0 Then
+            OdrP2Line(Eng, If(Eng, "Advance Payment :...............", "預付貨款 :..............."), "- " & MDLR & Format(CDbl(Text841.Text), "##,###,##0.00"), "F", 4, LINH * 1.5)
+        End If
+        OdrP2Line(Eng, "", "================", "F", 4, LINH)
+        OdrP2Line(Eng, If(Eng, "Total Amount", "總金額"), " :............... " & MDLR & Format(LastOdrAmt, "##,###,##0.00"), "F", 4, LINH)
+        OdrP2Line(Eng, "", "VVVVVVVVVVVVVVVV", "F", 4, LINH)
+        RowTrn = RowTrn + 1
+        PAGEREST = PAGEREST - LINH
+
+        ' Shipping marks (Text82..Text811) beside side marks (Text812..Text821); a box holding
+        ' the literal "Text8" counts as empty.
+        For I2 = 2 To 11
+            If Trim(Controls("Text8" & I2).Text) = "Text8" Then Controls("Text8" & I2).Text = ""
+            If Trim(Controls("Text8" & I2).Text) <> "" Or Trim(Controls("Text8" & I2 + 10).Text) <> "" Then
+                If I2 = 2 Then OdrP2Line(Eng, If(Eng, "Shipping Mark:", "裝船嘜頭:"), If(Eng, " Side Mark:", " 側嘜:"), "E", 2, LINH)
+                OdrP2Line(Eng, Controls("Text8" & I2).Text, Controls("Text8" & I2 + 10).Text, "E", 2, LINH)
+            End If
+        Next I2
+
+        ' Terms Text73..Text731 under one heading; none print while Text71 holds "Text7".
+        For I2 = 2 To 30
+            If Trim(Controls("Text7" & I2 + 1).Text) = "Text7" Then Controls("Text7" & I2 + 1).Text = ""
+            If I2 = 2 Then
+                RowTrn = RowTrn + 1
+                PAGEREST = PAGEREST - LINH
+                OdrP2Line(Eng, If(Eng, "Remark Terms :", "附註條款:"), "", "J", 2, LINH * 2)
+            End If
+            If Trim(Controls("Text7" & I2 + 1).Text) <> "" And Trim(Text71.Text) <> "Text7" Then
+                OdrP2Line(Eng, Controls("Text7" & I2 + 1).Text, "", "J", 2, LINH)
+            End If
+        Next I2
+
+        ' The sign image goes two rows below the last row, on a new page when it does not fit.
+        If HavePic = "Y" Then
+            Dim bm As New Bitmap(PicFileName)
+            PicHeight = bm.Height
+            PicWidth = bm.Width
+            bm.Dispose()
+            OdrP2Line(Eng, "", "", "J", 2, PicHeight * 15 / 15.2851 * PicrateH * 1.02)
+            R = oSheet.Cells(RowTrn + 1, 1)
+            oSheet.Shapes.AddPicture(PicFileName, Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, PicLeft, R.Top, PicWidth * PicRateW, PicHeight * PicrateH)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes one closing row: TxtA merged over A..LastA, TxtB merged over the next column..J
+    ''' (none when LastA is "J"). When PAGEREST is not above Need, a "PAGE n" footer first fills
+    ''' the rest of the page and the short header (MTIT "2") starts the next one.
+    ''' </summary>
+    Private Sub OdrP2Line(ByVal Eng As Boolean, ByVal TxtA As String, ByVal TxtB As String, ByVal LastA As String, ByVal Align As Integer, ByVal Need As Double)
+        If PAGEREST <= Need Then
+            If PAGEREST < 0 Then PAGEREST = 0
+            RowTrn = RowTrn + 1
+            Range1 = "A" & RowTrn
+            Range2 = "J" & RowTrn
+            oXL.Range(Range1, Range2).Merge()
+            oXL.Range(Range1).HorizontalAlignment = 3
+            oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
+            oXL.Range(Range1).Font.Size = 10
+            oXL.Range(Range1, Range2).Cells.Borders(Microsoft.Office.Interop.Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
+            oXL.Range(Range1).RowHeight = LINH + PAGEREST
+            oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & If(Eng, "     To be Continued", "     接 下 頁")
+            Pag = Pag + 1
+            SignHeight += PAGEHIGH
+            PAGEREST = PAGEHIGH
+            MTIT = "2"
+            If Eng Then NoPicEngTitle() Else NoPicChtTitle()
+        End If
+        RowTrn = RowTrn + 1
+        Range1 = "A" & RowTrn
+        Range2 = LastA & RowTrn
+        oXL.Range(Range1, Range2).Merge()
+        oXL.Range(Range1).HorizontalAlignment = Align
+        oXL.Range(Range1).Font.Name = If(Eng, "TIMES NEW ROMAN", "標楷體")
+        oXL.Range(Range1).Font.Size = 11
+        oXL.Range(Range1).VerticalAlignment = 3
+        oXL.Range(Range1).RowHeight = LINH
+        oXL.Range(Range1).Value = TxtA
+        If LastA <> "J" Then
+            Range1 = Chr(Asc(LastA) + 1) & RowTrn
+            Range2 = "J" & RowTrn
+            oXL.Range(Range1, Range2).Merge()
+            oXL.Range(Range1).HorizontalAlignment = Align
+            oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
+            oXL.Range(Range1).Font.Size = 11
+            oXL.Range(Range1).VerticalAlignment = 3
+            oXL.Range(Range1).Value = TxtB
+        End If
+        PAGEREST = PAGEREST - LINH
+    End Sub
+
 End Class

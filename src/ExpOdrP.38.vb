@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Imports EXPORTBASE = PELNEREX
 Partial Public Class ExpOdrP
 	Inherits System.Windows.Forms.Form
 #Region "列印出單"

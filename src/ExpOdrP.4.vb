@@ -40,7 +40,7 @@ Partial Public Class ExpOdrP
             RsOp21 = "Y"
         End If
     End Sub
-    Private Sub ExpOdrP_Load(sender As Object, e As EventArgs)
+    Private Sub ExpOdrP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics()
         T1 = 0
         ' FormBgn is "Y" only while these two calls run.

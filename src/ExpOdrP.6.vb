@@ -25,6 +25,18 @@ Partial Public Class ExpOdrP
     Dim Txt15 As TextBox
     Dim Txt16 As TextBox
     Dim PageEndItem As String '每頁最後一筆
+    Dim DESVAR1, DifLen, EaMLen, FASNME, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9, FldChr10 As Object
+    Dim FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, LASTDO, LeftSpace, LENPCNT As Object
+    Dim LinhTwip, NBRATLE1, NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3, NowRec, PIQTTLE, SAMT, TAMT, TopLine As Object
+    Dim TopSpace, TtlWidth As Object
+    Dim BndLin As Integer
+    Dim BigC, OldBigC, QtyAll0, Text7NotDecide As String
+    Dim oBook As Microsoft.Office.Interop.Excel.Workbook
+    Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Dim LastOdrAmt, PIRECNO, PrintQty, TaxAmt, TutorQty, ZZD As Double
+    Dim R As Microsoft.Office.Interop.Excel.Range
+    Dim TTL1, TTL2 As TextBox
+    Dim MTEXT80, MTEXT81 As Date
     ''' <summary>
     ''' Lays out the form and fills DGd1 with one page of 15 rows from Rs2. The rows follow the
     ''' PINUMBER index and start at PageBeginItem. Heights and tops scale by ScrRate, lefts and

@@ -1,6 +1,5 @@
 Imports ADODB
 Imports Microsoft.Office.Interop
-Imports Microsoft.Office.Interop.Excel.XlFileFormat
 Partial Public Class ExpOdrP
     ''' <summary>
     ''' Writes the closing block of the order sheet. It writes the order total, then the optional

@@ -43,7 +43,7 @@ Partial Public Class ExpOdrPrt
     End Sub
 
 
-    Private Sub ExpOdrPrt_Load(sender As Object, e As EventArgs)
+    Private Sub ExpOdrPrt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics()
         T1 = 0
         ' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run.

@@ -21,6 +21,21 @@ Partial Public Class ExpOdrPrt
     Dim Txt15 As TextBox
     Dim Txt16 As TextBox
     Dim PageEndItem As String
+    Dim BarLin, FAQTY, LastOdrAmt, PIRECNO, PrintQty, SignSpaceLin, TaxAmt, xxi, ZZD As Double
+    Dim CX, CY, DESVAR1, DifLen, EaMLen, FASNME, FLD1, FLD2, FLD3, FLD4, FLD5, FLD6 As Object
+    Dim FLD7, FLD8, FLD9, FLD10, FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8 As Object
+    Dim FldChr9, FldChr10, FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, FldPnt1 As Object
+    Dim FldPnt2, FldPnt3, FldPnt4, FldPnt5, FldPnt6, FldPnt7, FldPnt8, FONTSZ, LASTDO, LENPCNT, MTIT, NBRATLE1 As Object
+    Dim NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3, OTAMT, PAGEHIGH, PAGEREST, PAGTRN, PIQTTLE, SAMT, TAMT As Object
+    Dim TtlLin, TtlWidth, TX As Object
+    Dim MTEXT80, MTEXT81 As Date
+    Dim Xsz As System.Drawing.SizeF
+    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim XFont As System.Drawing.Font
+    Dim LINH As Single
+    Dim QtyAll0, Text7NotDecide As String
+    Dim BndLin, Pag, Rect As Integer
+    Dim TTL1, TTL2 As TextBox
     ''' <summary>
     ''' Lays out the screen for the task in Para. Then fills the grid with fifteen consecutive
     ''' records by PINUMBER, starting at PageBeginItem, and sets PageEndItem for paging.

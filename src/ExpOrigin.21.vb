@@ -9,6 +9,15 @@ Partial Public Class ExpOrigin
     Dim Rect As Integer
     Dim TtlLin As Object
     Dim FldLen1, FldLen4, FldLen6, FldLen7 As Object
+    Dim FldLen2, FldLen3, FldLen9, FldLen10, FldLen11, FldLen12, FldLen13, FldLen14, FldLen15 As Object
+    Dim FldLen16, FldLen17, FldLen18, FldLen19, FldLen20, FldLen21, FldLen22, FldLen23 As Object
+    Dim FldPnt7, FldPnt8, FldPnt9, FldPnt10, FldPnt11 As Object
+    Dim TtlWidth, DifLen, Frest1, Frest2, Frest3, Frest4, PIQTTLE, FASNME, OTAMT, NewDci As Object
+    Dim NoTitleHigh As Double
+    Dim ToPrt, HAVEPRT, XlsOpen, ODBGN, OPINO2, DEPTCODE, DEPTDIR As String
+    Dim PiRec As Object
+    Dim TEMPQ, SHPBTH, PIRECNO As Double
+    Dim TTNW, TTGW, TTMEA, TTPKG As Double
     Dim FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9 As Object
     Dim FldPnt2 As Object
     Dim FldPnt3 As Object

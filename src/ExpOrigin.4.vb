@@ -70,7 +70,7 @@ Partial Public Class ExpOrigin
         End If
     End Sub
 
-    Private Sub ExpOrigin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpOrigin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics()
 
         FormBgn = "Y"

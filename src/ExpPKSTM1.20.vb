@@ -265,7 +265,7 @@ Partial Public Class ExpPkStm1
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Width
         ' The font size follows FontRate, so it scales with the screen like the positions do.
-        Cmd21.Font = New System.Drawing.Font("細明體", FontRate * 10, System.Drawing.FontStyle.Bold)
+        Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         Cmd21.Text = "或點此或點此存檔"
 

@@ -17,6 +17,21 @@ Partial Public Class ExpPiQtP
     Dim OURADD2
     Dim OURTEL
     Dim OURFAX, OUREMAIL
+    Dim XFont As System.Drawing.Font, Xsz As System.Drawing.SizeF, CacalWidth As Object, PIQTTLE As Object
+    Dim FONTNME As String, FONTSZ As Object, FONTSZ2 As Double, PAGEHIGH As Object, HAVEPRT As String, TOPRINT As String
+    Dim Pag As Integer, Rect As Integer, xxi As Double, PIRECNO As Double, R2 As Microsoft.Office.Interop.Excel.Range
+    Dim TAMT, SAMT, SUBA, OTAMT, VOTP1, DESVAR1, OMK, OMK2 As Object
+    Dim NBRATLE1, NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3 As Object
+    Dim MDOR As String, CFOB As String, CCIF As String, CFOR As String, NFOB As Double, NCIF As Double
+    Dim TFOBA As Double, TCIFA As Double, TFORA As Double, TCUFT As Double, TTNW As Double, TTGW As Double, TTMEA As Double
+    Dim ENQPRT As String, ZEROP As String, Qty0PorNo As String, PrintDlr As String, NcmLin As Integer
+    Dim BigC, OldBigC As Object, BigcNoRec As String
+    Dim BTLLEN As Double, BTL1WIDTH As Double, BTLOK As Integer
+    Dim BndLin As Integer, TtlWidth, DifLen, EaMLen As Object
+    Dim FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7, FLD8, FLD9, FLD10, FLD11, FLD12, FLD13 As Object
+    Dim FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, FldLen10, FldLen11, FldLen12, FldLen13 As Object
+    Dim FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9, FldChr10, FldChr11, FldChr12, FldChr13 As Object
+    Dim pgs As Microsoft.Office.Interop.Excel.PageSetup
 
     ''' <summary>
     ''' Steps the variant forward one at a time and stops at "4". Any other value, including an

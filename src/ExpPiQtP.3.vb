@@ -177,7 +177,7 @@ Partial Public Class ExpPiQtP
             End If
         End If
     End Sub
-    Private Sub ExpPiQtP_Load(sender As Object, e As System.EventArgs)
+    Private Sub ExpPiQtP_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics()
         T1 = 0
         ' FormBgn stays "Y" only while ControlHide and CHANGETEXTBOXSTYLE run, and it is set back

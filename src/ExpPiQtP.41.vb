@@ -255,4 +255,131 @@ Partial Public Class ExpPiQtP
         CmdReturn.Width = FramPrtKind.Width / 5 * 1.3
         CmdReturn.Text = "回前一畫面"
     End Sub
+
+    ''' <summary>
+    ''' Inquiry factory check for the Excel and e-mail inquiry sheets, as ExpPiQtPrt.EnqChk does for
+    ''' print: builds the per-PI inquiry database C:\TOPEXP\ENQFILE\<PINO>.MDB with one record per
+    ''' factory of the rows (ZZZZZZZZ for rows without a factory code), loads our letterhead from
+    ''' the factory list under the code in Text50, then converts or mails all factories at once, or
+    ''' lets the user choose them in DGd3.
+    ''' </summary>
+    Sub EnqChk()                                                    '詢價工廠確認
+        Dim DyNum As Integer
+        Dim FldName As String
+        If PAGTRN = "N" Then
+            OpenRs1()
+            AdoPiQtEnqFile()                                    '詢價 DB
+            Mdb19 = "C:\TOPEXP\ENQFILE\" & PINO & ".MDB;"
+            SqlString19 = "TABLE1"
+            Conn19 = New ADODB.Connection
+            Rs19 = New ADODB.Recordset
+            Conn19.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb19 & "Jet OLEDB:Database Password=" & PSWD & ";")
+            Rs19.CursorLocation = 2
+            Rs19.Index = "CODE"
+            Rs19.Open(SqlString19, Conn19, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+            RsOp19 = "Y"
+            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
+                AdoFaList()                                         'MIS工廠表
+                Mdb12 = OFctyDir & "FCTYLIST.MDB;"
+                SqlString12 = "FCTYLIST"
+                Conn12 = New ADODB.Connection
+                Rs12 = New ADODB.Recordset
+                Conn12.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb12 & "Jet OLEDB:Database Password=" & PSWD & ";")
+                Rs12.CursorLocation = 2
+                Rs12.Index = "CODE"
+                Rs12.Open(SqlString12, Conn12, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+                RsOp12 = "Y"
+            Else
+                TempMdb = OFctyDir & "FCTYLIST.MDB"
+                TempsqlStr = "FCTYLIST"
+                CheckDbConnecting()
+                Rs12 = New ADODB.RecordsetClass
+                Rs12.CursorLocation = 2
+                Rs12.Index = "CODE"
+                Rs12.Open(TempsqlStr, TempConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+                RsOp12 = "Y"
+            End If
+            Rs12.Seek(Text50.Text)
+            If Rs12.EOF = False Then
+                OURCO = Trim(Rs12.Fields("NAME").Value) : OURADD1 = Trim(Rs12.Fields("ADD1").Value) : OURADD2 = Trim(Rs12.Fields("ADD2").Value)
+                OURTEL = Trim(Rs12.Fields("TEL1").Value) : OURFAX = Trim(Rs12.Fields("FAX1").Value) : OUREMAIL = Trim(Rs12.Fields("EMAIL1").Value)
+            Else
+                OURCO = "" : OURADD1 = "" : OURADD2 = "" : OURTEL = "" : OURFAX = "" : OUREMAIL = ""
+            End If
+            Text = "整理要詢價的工廠家數 !!!"
+            ' For a PI of case ST only rows with QTY above zero are taken unless OptPSRec2 is checked.
+            Rs1.MoveFirst()
+            While Rs1.EOF = False
+                If PIQT <> "PI" Or CaseType <> "ST" Or OptPSRec2.Checked = True Or Rs1.Fields("QTY").Value > 0 Then
+                    VOTP1 = Rs1.Bookmark
+                    MFA = Rs1.Fields("FCTY").Value
+                    If IsDBNull(MFA) Or Trim(MFA) = "" Then MFA = "ZZZZZZZZ"
+                    Rs19.Requery()
+                    Rs19.Index = "CODE"
+                    Rs19.Seek(MFA)
+                    If Rs19.EOF = True Then
+                        Rs12.Requery()
+                        Rs12.Index = "CODE"
+                        Rs12.Seek(MFA)
+                        Rs19.AddNew()
+                        For DyNum = 0 To Rs19.Fields.Count - 1
+                            If Rs19.Fields(DyNum).Type = 202 Then
+                                Rs19.Fields(DyNum).Value = ""
+                            Else
+                                Rs19.Fields(DyNum).Value = 0
+                            End If
+                        Next
+                        Rs19.Fields("CODE").Value = MFA
+                        If Rs12.EOF = False Then
+                            For Each FldName In New String() {"SNME", "NAME", "ADD1", "ADD2", "MAILCODE", "TEL1", "TEL2", "FAX1", "FAX2", "EMAIL1", "EMAIL2"}
+                                Rs19.Fields(FldName).Value = Rs12.Fields(FldName).Value
+                            Next
+                        End If
+                        Rs19.Fields("PRTMK").Value = ""
+                        Rs19.Update()
+                    End If
+                End If
+                Rs1.MoveNext()
+            End While
+            If Rs19.RecordCount = 0 Then
+                MsgBox("這張 PI 或 報價單都沒有工廠代碼, 無法詢價 !!!")
+                ControlHide()
+                PrtDocKind()
+                Exit Sub
+            End If
+        End If
+        If OptKind1.Checked = True Then
+            If PRTFORM = "PIENQMAIL" Or PRTFORM = "QTENQMAIL" Then
+                MSG = "你確定要將全部工廠詢價單一次寄送 ? 請注意 ! 沒有 E-MAIL ADDRESS 的工廠是不會寄的 !!"
+            Else
+                MSG = "你確定要將全部工廠詢價單一次轉 EXCEL ?"
+            End If
+            MSGREPLY = MsgBox(MSG, vbYesNo + vbMsgBoxRight)
+            If MSGREPLY <> vbYes Then
+                ControlHide()
+                PrtDocKind()
+                Exit Sub
+            End If
+            ' Excel marks every factory; mail marks only factories with EMAIL1 and an inquiry
+            ' sheet already in C:\EXCEL-ENQ\<PINO>\.
+            Rs19.MoveFirst()
+            While Rs19.EOF = False
+                If PRTFORM = "PIENQEXCEL" Or PRTFORM = "QTENQEXCEL" Then
+                    Rs19.Fields("PRTMK").Value = "*"
+                    Rs19.Update()
+                ElseIf Trim(Rs19.Fields("EMAIL1").Value) <> "" Then
+                    MFA = Rs19.Fields("CODE").Value
+                    If Trim(Dir("C:\EXCEL-ENQ\" & PINO & "\" & MFA & ".XLS")) <> "" Then
+                        Rs19.Fields("PRTMK").Value = "*"
+                        Rs19.Update()
+                    End If
+                End If
+                Rs19.MoveNext()
+            End While
+            If PRTFORM = "PIENQEXCEL" Or PRTFORM = "QTENQEXCEL" Then PiQtEnqToExcel() Else PiQtEnqEmail()
+        End If
+        If OptKind2.Checked = True Then
+            Dgd3Refresh()                                           '---- ROC 詢價工廠選擇
+        End If
+    End Sub
 End Class

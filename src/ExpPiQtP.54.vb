@@ -19,11 +19,11 @@ Partial Public Class ExpPiQtP
         If OptIndex1.Checked = True Then
             ' The index is shown with a trailing period, so 7 becomes "7.". A zero index formats
             ' to an empty string, leaving only ".".
-            FLD1 = Format(Rs1.Fields("CSREC").Value, "####") & "."
+            FLD1 = Microsoft.VisualBasic.Format(Rs1.Fields("CSREC").Value, "####") & "."
 
         Else
 
-            FLD1 = Format(Rs1.Fields("ITMREC").Value, "####") & "."
+            FLD1 = Microsoft.VisualBasic.Format(Rs1.Fields("ITMREC").Value, "####") & "."
 
         End If
 
@@ -160,13 +160,13 @@ ZZZ:
         ' writes blanks and adds nothing to the totals.
         If TtlLin <= 1 Then
 
-            FLD5 = Format(Rs1.Fields("QNTY").Value, "####0")
+            FLD5 = Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "####0")
 
-            FLD6 = Format(Rs1.Fields("PACK").Value, "#0.000")
+            FLD6 = Microsoft.VisualBasic.Format(Rs1.Fields("PACK").Value, "#0.000")
 
-            FLD7 = Format(Rs1.Fields("NW").Value, "##0.00")
+            FLD7 = Microsoft.VisualBasic.Format(Rs1.Fields("NW").Value, "##0.00")
 
-            FLD8 = Format(Rs1.Fields("GW").Value, "##0.00")
+            FLD8 = Microsoft.VisualBasic.Format(Rs1.Fields("GW").Value, "##0.00")
 
             ' A null or zero PACK or QNTY leaves the cell empty and the total unchanged, which
             ' also keeps zero out of the divisor.
@@ -175,24 +175,24 @@ ZZZ:
                 ' whole number before dividing. For example, PACK 0.36, QNTY 12 and QTY 30 give
                 ' 0.03 * 30 = "0.90". Column F shows PACK to three decimals, so the cell and this
                 ' figure can differ.
-                FLD9 = Format((Format(Rs1.Fields("PACK").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
+                FLD9 = Microsoft.VisualBasic.Format((Microsoft.VisualBasic.Format(Rs1.Fields("PACK").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
                 ' The total is rounded to two decimals again after every row, so rounding builds
                 ' up row by row rather than once at the end.
-                TTMEA = Format(TTMEA + ((Format(Rs1.Fields("PACK").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
+                TTMEA = Microsoft.VisualBasic.Format(TTMEA + ((Microsoft.VisualBasic.Format(Rs1.Fields("PACK").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
             Else
                 FLD9 = ""
             End If
 
             If Not IsDBNull(Rs1.Fields("NW").Value) And Rs1.Fields("NW").Value <> 0 And Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 Then
-                FLD10 = Format((Format(Rs1.Fields("NW").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
-                TTNW = Format(TTNW + ((Format(Rs1.Fields("NW").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
+                FLD10 = Microsoft.VisualBasic.Format((Microsoft.VisualBasic.Format(Rs1.Fields("NW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
+                TTNW = Microsoft.VisualBasic.Format(TTNW + ((Microsoft.VisualBasic.Format(Rs1.Fields("NW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
             Else
                 FLD10 = ""
             End If
 
             If Not IsDBNull(Rs1.Fields("GW").Value) And Rs1.Fields("GW").Value <> 0 And Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 Then
-                FLD11 = Format((Format(Rs1.Fields("GW").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
-                TTGW = Format(TTGW + ((Format(Rs1.Fields("GW").Value, "##0.00") / Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
+                FLD11 = Microsoft.VisualBasic.Format((Microsoft.VisualBasic.Format(Rs1.Fields("GW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
+                TTGW = Microsoft.VisualBasic.Format(TTGW + ((Microsoft.VisualBasic.Format(Rs1.Fields("GW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
             Else
                 FLD11 = ""
             End If

@@ -3,6 +3,24 @@ Partial Public Class ExpPiQtPrt
 
     Dim PIQTTLE, PAGEREST, MTIT, CX, CY, TX, FldPnt1, FldPnt14 As Object
     Dim XFont As Font
+    Dim FONTNME As String, FONTSZ As Object, FONTSZ2 As Double, PAGEHIGH As Object, HAVEPRT As String, TOPRINT As String
+    Dim Pag As Integer, Rect As Integer, RowTrn As Double, xxi As Double, PIRECNO As Double
+    Dim TAMT, SUBA, OTAMT, VOTP1, DESVAR1, OMK, OMK2 As Object
+    Dim NBRATLE1, NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3 As Object
+    Dim MDOR As String, CFOB As String, CCIF As String, CFOR As String, NFOB As Double, NCIF As Double
+    Dim TFOBA As Double, TCIFA As Double, TFORA As Double, TCUFT As Double, TTNW As Double
+    Dim ENQPRT As String, ZEROP As String, Qty0PorNo As String, NcmLin As Integer
+    Dim BTLLEN As Double, BTL1WIDTH As Double, BTLOK As Integer
+    Dim BndLin As Integer, TtlWidth, DifLen, EaMLen As Object
+    Dim FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7, FLD9, FLD10, FLD11, FLD12, FLD13 As Object
+    Dim FldLen1, FldLen2, FldLen3, FldLen4, FldLen5, FldLen6, FldLen7, FldLen8, FldLen9, FldLen10, FldLen11, FldLen12, FldLen13 As Object
+    Dim FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9, FldChr10, FldChr11, FldChr12, FldChr13 As Object
+    Dim FldPnt2, FldPnt3, FldPnt4, FldPnt5, FldPnt6, FldPnt7, FldPnt9, FldPnt10, FldPnt11, FldPnt12, FldPnt13 As Object
+    Dim oXL As Microsoft.Office.Interop.Excel.Application
+    Dim oBook As Microsoft.Office.Interop.Excel.Workbook
+    Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Dim pgs As Microsoft.Office.Interop.Excel.PageSetup
+    Dim Range1, Range2 As Object
     ''' <summary>
     ''' Prints the sheet heading and advances CY, keeping PAGEREST reduced by the same amounts. MTIT
     ''' "0" prints the full heading, "1" only the title, reference and date, and "2" adds a double

@@ -208,7 +208,7 @@ Partial Public Class ExpPiQtPrt
 
     End Sub
 
-    Private Sub ExpPiQtPrt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpPiQtPrt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.g = Me.Pic1.CreateGraphics()
         Me.T1 = 0
         ' FormBgn stays "Y" only while the two setup calls below run.

@@ -257,7 +257,7 @@ L0:
         Cmd115.Height = ScrRate * 400
         Cmd115.Width = ScrRate2 * 2000
         Cmd115.ForeColor = Color.Red
-        Cmd115.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd115.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd115.Text = "或點此進下一畫面"
         HelpCode = "LodrQtNbrAdd"
         CmdHelp.Visible = True
@@ -288,7 +288,7 @@ L0:
             End If
 
             LblExp20.Visible = True
-            LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
             LblExp20.Top = Label1103.Top + Label1103.Height + ScrRate * 300
             LblExp20.Left = LblExp0.Left

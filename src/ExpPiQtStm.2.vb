@@ -431,7 +431,7 @@ Partial Public Class ExpPiQtStm
         CmdHelp.BackColor = Color.Yellow
         ' The size is still 9 points times FontRate, so it scales the same way as the other
         ' controls.
-        CmdHelp.Font = New Drawing.Font("標楷體", 9 * FontRate, Drawing.FontStyle.Bold)
+        CmdHelp.Font = New Drawing.Font("標楷體", CSng(9 * FontRate), Drawing.FontStyle.Bold)
 
     End Sub
 

@@ -78,9 +78,8 @@ Partial Public Class ExpPiQtStm
                 Text10.Text = TxtNbr0.Text
                 Text11.Text = RsAuto.Fields("OURNBR").Value
                 ' MNBR and MON are set in both the found and the new-item branches.
-                With ExpTableStru : .MNBR = Trim(Text10.Text)
-                    .MON = Trim(Text11.Text)
-                End With 'r1bf
+                ExpTableStru.MNBR = Trim(Text10.Text)
+                    ExpTableStru.MON = Trim(Text11.Text)
                 ' The serial and factory number come from ExpTableStru, not from the master
                 ' record.
                 Text12.Text = ExpTableStru.PIN    'S/N 203
@@ -565,9 +564,8 @@ Partial Public Class ExpPiQtStm
             Text110.Text = ExpTableStru.MPFT   'Price From 121 ='
             ' The "Text1" prefix makes this clear Text120 to Text129.
             For ii = 20 To 29 : Me.Controls("Text1" & ii).Text = "" : Next 'Desc 01-10
-            With ExpTableStru : .MNBR = Trim(Text10.Text)
-                .MON = Trim(Text11.Text)
-            End With
+            ExpTableStru.MNBR = Trim(Text10.Text)
+                ExpTableStru.MON = Trim(Text11.Text)
         End If
         ' The caption is reset on both branches.
         Me.Text = ""

@@ -13,6 +13,13 @@ Partial Public Class ExpPiQtStm
     Dim Txt10 As System.Windows.Forms.TextBox
     Dim Txt11 As System.Windows.Forms.TextBox
     Dim Txt12, Txt13, Txt14, Txt15, Txt16 As System.Windows.Forms.TextBox
+    Dim Txt17 As System.Windows.Forms.TextBox
+    Dim NowPiRec As Double, OLDUP As Double, OLDQNTY As Double, OLDMEA As Double, OLDGW As Double, OPUP As Double, OPIC As Double
+    Dim CSTMON, CNTYON, MDBCHKON, ChkNbr, OMFA, NowFaDlr, NowFaMea, SPFT, MTIT, PiPict2 As Object
+    Dim CNDO As String, FADO As String, FAMEA As String, NewAdd As String
+    Dim PageBeginItem2 As String, PageEndItem2 As String
+    Dim DoNotDo As String, RsAutoNbrNoHave As String, RsAutoOnHave As String, PICTOPON As String
+    Dim WkFa As String, WkPft As Object
 
     ''' <summary>
     ''' Lays out the window for the task in Para and fills DGd1 with one page of fifteen records

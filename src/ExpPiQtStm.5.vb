@@ -7,7 +7,7 @@ Partial Public Class ExpPiQtStm
     Dim ShowColum As Double
     Dim ItmOrCsRec As String
 
-    Private Sub ExpPiQtStm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ExpPiQtStm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' FormBgn stays "Y" only while ControlHide and CHANGETEXTBOXSTYLE run.
         FormBgn = "Y"
         ControlHide()
@@ -193,7 +193,7 @@ Partial Public Class ExpPiQtStm
         CmdEnd.Text = "如不要做就請點此返回主畫面 !!"
         Cmd010.Visible = True
         Cmd010.ForeColor = Color.Red
-        Cmd010.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd010.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd010.Top = Text31.Top + ScrRate * 600
         Cmd010.Left = Me.Left + ScrRate2 * 4800
         Cmd010.Width = ScrRate2 * 4800
@@ -201,7 +201,7 @@ Partial Public Class ExpPiQtStm
         Cmd010.Text = "請按 PageDown 鍵 或點此按紐 !!"
         HelpCode = "InputPiQtNoCstm"
         CmdHelp.Visible = True
-        CmdHelp.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+        CmdHelp.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
         CmdHelp.BackColor = Color.Yellow
         CmdHelp.ForeColor = Color.Red
         CmdHelp.Top = CmdEnd.Top + CmdEnd.Height + ScrRate * 100
@@ -222,7 +222,7 @@ Partial Public Class ExpPiQtStm
                 DelePI20171117()
             End If
             LblExp20.Visible = True
-            LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = CmdHelp.Top
             LblExp20.Left = CmdHelp.Left + CmdHelp.Width + ScrRate2 * 50

@@ -148,7 +148,7 @@ Partial Public Class ExpPiQtStm2
         Cmd115.Height = ScrRate * 400
         Cmd115.Width = ScrRate2 * 2000
         Cmd115.ForeColor = Color.Red
-        Cmd115.Font = New Drawing.Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd115.Font = New Drawing.Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd115.Text = "或點此進下一畫面"
         ' The button for going back to edit mode is shown only for ODAM and QTAM.
         If Para = "ODAM" Or Para = "QTAM" Then

@@ -44,7 +44,7 @@ Partial Public Class ExpPiQtStm2
         Cmd120.Height = ScrRate * 400
         Cmd120.Width = ScrRate2 * 1500
         Cmd120.ForeColor = Color.Red
-        Cmd120.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd120.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd120.Text = "或點此存檔"
 
 

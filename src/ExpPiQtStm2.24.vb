@@ -40,7 +40,7 @@ Partial Public Class ExpPiQtStm2
         Cmd120.Height = ProSinMdl01.ScrRate * 400 '高度
         Cmd120.Width = ProSinMdl01.ScrRate2 * 1500 '寬度
         Cmd120.ForeColor = Color.Red
-        Cmd120.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        Cmd120.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         Cmd120.Text = "或點此存檔"
         Label10.Text = "原廠編號"
         Label11.Text = "公司編號"

@@ -17,6 +17,12 @@ Partial Public Class ExpPiQtStm2
     Dim StatuChkMark As String
     Dim AMDKIND As String
     Dim PICTOPON As String
+    Dim Txt17 As System.Windows.Forms.TextBox
+    Dim NowPiRec As Double, OLDUP As Double, OLDQNTY As Double, OLDMEA As Double, OLDGW As Double, OPUP As Double, OPIC As Double
+    Dim CSTMON, CNTYON, MDBCHKON, ChkNbr, OMFA, NowFaDlr, NowFaMea, SPFT, MTIT, PiPict2 As Object
+    Dim CNDO As String, FADO As String, FAMEA As String, NewAdd As String
+    Dim PageBeginItem2 As String, PageEndItem2 As String
+    Dim AllMdbNohave As String
 
     ''' <summary>
     ''' This applies the chosen item-type option, hides the option frame and brings fields 22 to 43

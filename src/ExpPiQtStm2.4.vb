@@ -213,7 +213,7 @@ Partial Public Class ExpPiQtStm2
 
         Cmd010.Visible = True
         Cmd010.ForeColor = Color.Red
-        Cmd010.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        Cmd010.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         Cmd010.Top = Text31.Top + ProSinMdl01.ScrRate * 600
         Cmd010.Left = Me.Left + ProSinMdl01.ScrRate2 * 4800
         Cmd010.Width = ProSinMdl01.ScrRate2 * 4800
@@ -223,7 +223,7 @@ Partial Public Class ExpPiQtStm2
         ExpBrarorexA.HelpCode = "InputPiQtNoCstm"
 
         CmdHelp.Visible = True
-        CmdHelp.Font = New Font("標楷體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        CmdHelp.Font = New Font("標楷體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         CmdHelp.BackColor = Color.Yellow
         CmdHelp.ForeColor = Color.Red
         CmdHelp.Top = CmdEnd.Top + CmdEnd.Height + ProSinMdl01.ScrRate * 100
@@ -244,7 +244,7 @@ Partial Public Class ExpPiQtStm2
                 DelePI20171117()
             End If
             LblExp20.Visible = True
-            LblExp20.Font = New Font("標楷體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = CmdHelp.Top
             LblExp20.Left = CmdHelp.Left + CmdHelp.Width + ProSinMdl01.ScrRate2 * 50

@@ -525,7 +525,7 @@ Partial Public Class ExpPiQtStm2
         CmdHelp.BackColor = System.Drawing.Color.Yellow
         ' The help button is styled apart from the rest: a different typeface, bold, red on
         ' yellow. It is still hidden like everything else.
-        CmdHelp.Font = New System.Drawing.Font("標楷體", 9 * FontRate, FontStyle.Bold)
+        CmdHelp.Font = New System.Drawing.Font("標楷體", CSng(9 * FontRate), FontStyle.Bold)
 
         NumericUpDown1.Visible = False
         NumericUpDown1.Font = New System.Drawing.Font("細明體", 9 * FontRate)

@@ -27,6 +27,15 @@ Partial Public Class ExpPkInvP
     Dim FSTPRT As String
     Dim PSETRTN As String
     Dim TaxIndex As String
+    Dim DEPTCODE, DEPTDIR, OPINO2, ODBGN, WrongUnitMrk, MOTODR, NBRLINE, PrintDlr, OMFA, SPCMFA As String
+    Dim NowPkNo, ToPrt, OMK3, OMK2 As String
+    Dim PiRec, VOTP1, OTAMT, PIQTTLE, DifLen, DESVAR1, TtlWidth, NBRATLE3, NBRATLE1, NBRATLE2 As Object
+    Dim NBRBTLE1, NBRBTLE2, NBRBTLE3, FASNME, FldLen20, FldLen21, FldLen22, FldLen23, FldLen24, FldLen25 As Object
+    Dim SAMT, Message, DefaultValue, Title, Myvalue, NewDci As Object
+    Dim TEMPQ, TTNW, TTGW, TTMEA, TTPKG, SHPBTH, TAMTINV, TAMTCBC, TAMTUDR, BTLLEN As Double
+    Dim BTL1WIDTH, NcmLin, OmkLin As Double
+    Dim FONTSZ2 As Single
+    Dim BndLin, BTLOK As Integer
     Sub TEXTX()
     End Sub
 
@@ -149,7 +158,7 @@ Partial Public Class ExpPkInvP
         End If
     End Sub
 
-    Private Sub ExpPkInvP_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub ExpPkInvP_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         'PIC1 
         g = Pic1.CreateGraphics
         ' FormBgn is "Y" only while these setup routines run and goes back to "N" right after.

@@ -88,7 +88,7 @@ Partial Public Class ExpPkInvP
                     ' The footer row absorbs the rest of the page so the next title starts on a
                     ' fresh page. With LINH 15 and PAGEREST 10, the row is 25 high.
                     oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                    oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "     "
+                    oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
                     Pag = Pag + 1
                     ' SignHeight grows by one page height for each page break. PAGEREST restarts
                     ' at a full page before the title rows are written.
@@ -103,7 +103,7 @@ Partial Public Class ExpPkInvP
                     ' The 5-high bordered row separates the repeated title from the continued
                     ' content. It is charged against PAGEREST like any other row.
                     oXL.Range(Range1).RowHeight = 5
-                    oXL.Range(Range1) = ""
+                    oXL.Range(Range1).Value = ""
                     PAGEREST = PAGEREST - 5
                     If i = 0 Then
                         RowTrn = RowTrn + 1
@@ -406,7 +406,7 @@ Partial Public Class ExpPkInvP
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
@@ -445,7 +445,7 @@ Partial Public Class ExpPkInvP
                 oXL.Range(Range1).Font.Size = 10
                 oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                 oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "     "
+                oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
                 Pag = Pag + 1
                 ProSinMdl01.SignHeight = ProSinMdl01.SignHeight + PAGEHIGH
                 PAGEREST = PAGEHIGH
@@ -456,12 +456,12 @@ Partial Public Class ExpPkInvP
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                 oXL.Range(Range1).RowHeight = 5
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - 5
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
@@ -624,7 +624,7 @@ Partial Public Class ExpPkInvP
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
@@ -660,7 +660,7 @@ Partial Public Class ExpPkInvP
                 oXL.Range(Range1).Font.Bold = False
                 oXL.Range(Range1).VerticalAlignment = 3
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
             Else
                 If PAGEREST < 0 Then
@@ -675,7 +675,7 @@ Partial Public Class ExpPkInvP
                 oXL.Range(Range1).Font.Size = 10
                 oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                 oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "     "
+                oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
                 Pag = Pag + 1
                 ProSinMdl01.SignHeight = ProSinMdl01.SignHeight + PAGEHIGH
                 PAGEREST = PAGEHIGH
@@ -686,12 +686,12 @@ Partial Public Class ExpPkInvP
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                 oXL.Range(Range1).RowHeight = 5
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - 5
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
@@ -726,7 +726,7 @@ Partial Public Class ExpPkInvP
                 oXL.Range(Range1).Font.Bold = False
                 oXL.Range(Range1).VerticalAlignment = 3
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1) = ""
+                oXL.Range(Range1).Value = ""
                 PAGEREST = PAGEREST - LINH
             End If
 
@@ -767,9 +767,9 @@ Partial Public Class ExpPkInvP
                                 ' For example, "  123" gets 110 spaces, making 5+110 characters,
                                 ' then the period. A DD above 116 makes the count negative, and
                                 ' Space raises an error.
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
                             Else
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text
                             End If
                             PAGEREST = PAGEREST - LINH
                         Else
@@ -785,7 +785,7 @@ Partial Public Class ExpPkInvP
                             oXL.Range(Range1).Font.Size = 10
                             oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                             oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                            oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "     "
+                            oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
                             Pag = Pag + 1
                             ProSinMdl01.SignHeight = ProSinMdl01.SignHeight + PAGEHIGH
                             PAGEREST = PAGEHIGH
@@ -796,7 +796,7 @@ Partial Public Class ExpPkInvP
                             Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                             oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                             oXL.Range(Range1).RowHeight = 5
-                            oXL.Range(Range1) = ""
+                            oXL.Range(Range1).Value = ""
                             PAGEREST = PAGEREST - 5
                             RowTrn = RowTrn + 1
                             Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
@@ -808,9 +808,9 @@ Partial Public Class ExpPkInvP
                             oXL.Range(Range1).VerticalAlignment = 3
                             oXL.Range(Range1).RowHeight = LINH
                             If GG = "NUM" Then
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
                             Else
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text
                             End If
                             PAGEREST = PAGEREST - LINH
                         End If
@@ -843,9 +843,9 @@ Partial Public Class ExpPkInvP
                             oXL.Range(Range1).VerticalAlignment = 3
                             oXL.Range(Range1).RowHeight = LINH
                             If GG = "NUM" Then
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
                             Else
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text
                             End If
                             PAGEREST = PAGEREST - LINH
                         Else
@@ -862,7 +862,7 @@ Partial Public Class ExpPkInvP
                             oXL.Range(Range1).Font.Size = 10
                             oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                             oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                            oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "     "
+                            oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
                             Pag = Pag + 1
                             ProSinMdl01.SignHeight = ProSinMdl01.SignHeight + PAGEHIGH
                             PAGEREST = PAGEHIGH
@@ -873,7 +873,7 @@ Partial Public Class ExpPkInvP
                             Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
                             oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                             oXL.Range(Range1).RowHeight = 5
-                            oXL.Range(Range1) = ""
+                            oXL.Range(Range1).Value = ""
                             PAGEREST = PAGEREST - 5
                             RowTrn = RowTrn + 1
                             Range1 = "A" & RowTrn : Range2 = "J" & RowTrn
@@ -885,9 +885,9 @@ Partial Public Class ExpPkInvP
                             oXL.Range(Range1).VerticalAlignment = 3
                             oXL.Range(Range1).RowHeight = LINH
                             If GG = "NUM" Then
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text & Space(CInt((80 - DD) + 36)) & "."
                             Else
-                                oXL.Range(Range1) = Me.Controls("Text8" & i).Text
+                                oXL.Range(Range1).Value = Me.Controls("Text8" & i).Text
                             End If
                             PAGEREST = PAGEREST - LINH
                         End If
@@ -913,7 +913,7 @@ Partial Public Class ExpPkInvP
                     oXL.Range(Range1).Font.Size = 10
                     oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
                     oXL.Range(Range1).RowHeight = LINH + PAGEREST
-                    oXL.Range(Range1) = "PAGE   " & Format(Pag, "####") & "   To be Continued "
+                    oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "   To be Continued "
                     Pag = Pag + 1
                     PAGEREST = PAGEHIGH
                     MTIT = "2"

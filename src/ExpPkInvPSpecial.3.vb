@@ -19,6 +19,16 @@ Partial Public Class ExpPkInvPSpecial
     Dim oBook As EXCEL.Workbook
     Dim oSheet As EXCEL.Worksheet
     Dim TaxIndex As String
+    Dim PiRec, VOTP1, OTAMT, PIQTTLE, FldChr1, FldChr5, FldChr7, FldChr8, DESVAR1, EaMLen As Object
+    Dim NewDci, FldChr2, PAGTRN, FldChr3, FASNME, FldChr4, FldChr6, FldChr9, FldChr10, NBRATLE2 As Object
+    Dim NBRATLE3, NBRATLE1, NBRBTLE1, NBRBTLE2, NBRBTLE3, FldChr11, DefaultValue, Title, Myvalue, Message As Object
+    Dim FldChr12 As Object
+    Dim DEPTCODE, DEPTDIR, OPINO2, ODBGN, WrongUnitMrk, HAVEPRT, OMK3, OMK2, ToPrt, PGM As String
+    Dim NBRLINE, PrintDlr, SPCMFA, NowPkNo, TOPRINT As String
+    Dim TEMPQ, TTNW, TTGW, TTMEA, TTPKG, SHPBTH, TAMTINV, TAMTCBC, TAMTUDR As Double
+    Dim FONTSZ2 As Single
+    Dim BTL1WIDTH, BTLLEN, NcmLin, OmkLin, LW, LH, RH As Double
+    Dim BndLin, BTLOK, Rect As Integer
 
     Sub TEXTX()
     End Sub
@@ -508,5 +518,17 @@ Partial Public Class ExpPkInvPSpecial
             Me.Close()
             CallPiRcReturnToPkstm()
         End If
+    End Sub
+
+    Sub ShowProgressBar()
+        PanelBar.Visible = True : PanelBar.BorderStyle = BorderStyle.Fixed3D
+        PanelBar.BackColor = Color.Azure
+        PanelBar.Top = ScrRate * 500 : PanelBar.Left = ScrRate2 * 100
+        PanelBar.Width = ScrRate2 * 5000 : PanelBar.Height = ScrRate * 2000
+        ProgressBar1.Visible = True : ProgressBar1.Width = PanelBar.Width
+        ProgressBar1.Dock = DockStyle.Top : ProgressBar1.Height = ScrRate * 200
+        ProgressBar1.Value = 0
+        LabelBar.Visible = True : LabelBar.Top = PanelBar.Top + ScrRate * 500
+        LabelBar.Left = PanelBar.Left + ScrRate2 * 200 : LabelBar.ForeColor = Color.Blue
     End Sub
 End Class

@@ -61,7 +61,7 @@ Partial Public Class ExpPkInvPrt
                             End If
                             ' Otherwise one character less than the sum is kept: a sum of 31 keeps
                             ' the first 30 characters. Trim then strips spaces left at the cut.
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             ' In layout 1 the matching Text1 box for the same index is also cut to
                             ' its first 19 characters.
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
@@ -83,7 +83,7 @@ Partial Public Class ExpPkInvPrt
                                 ' 9 - CENG + CENG - 1 keeps 8 characters.
                                 ExpOdrToHistory.CCHI = 9 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -100,7 +100,7 @@ Partial Public Class ExpPkInvPrt
                                 ' Keeps 38 characters.
                                 ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -116,7 +116,7 @@ Partial Public Class ExpPkInvPrt
                             If ExpOdrToHistory.CCHI > 28 Then
                                 ExpOdrToHistory.CCHI = 14 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -133,7 +133,7 @@ Partial Public Class ExpPkInvPrt
                                 ' Keeps 28 characters.
                                 ExpOdrToHistory.CCHI = 29 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -150,7 +150,7 @@ Partial Public Class ExpPkInvPrt
                                 ' Keeps 23 characters.
                                 ExpOdrToHistory.CCHI = 24 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -168,7 +168,7 @@ Partial Public Class ExpPkInvPrt
                             If ExpOdrToHistory.CCHI > 48 Then
                                 ExpOdrToHistory.CCHI = 24 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -186,7 +186,7 @@ Partial Public Class ExpPkInvPrt
                                 ' converted to CCHI's type on assignment.
                                 ExpOdrToHistory.CCHI = 53 / 2 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -203,7 +203,7 @@ Partial Public Class ExpPkInvPrt
                                 ' Keeps 5 characters.
                                 ExpOdrToHistory.CCHI = 6 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -305,7 +305,7 @@ Partial Public Class ExpPkInvPrt
                             If ExpOdrToHistory.CCHI > 73 Then
                                 ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
                         End If
@@ -354,7 +354,7 @@ Partial Public Class ExpPkInvPrt
                             If ExpOdrToHistory.CCHI > 73 Then
                                 ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
                             End If
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
                         End If
@@ -412,7 +412,7 @@ Partial Public Class ExpPkInvPrt
                                     ' 52 / 2 is 26, so 26 - CENG + CENG - 1 keeps 25 characters.
                                     ExpOdrToHistory.CCHI = 52 / 2 - ExpOdrToHistory.CENG
                                 End If
-                                Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                                Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                                 Me.Controls("Text8" & T1).Refresh()
                                 Me.Controls("Text8" & T1).Focus()
                             End If

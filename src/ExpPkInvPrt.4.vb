@@ -24,6 +24,16 @@ Partial Public Class ExpPkInvPrt
     Dim NewPiDir As String
     Dim FSTPRT As String
     Dim PSETRTN As String
+    Dim TTGW, TTMEA, TTPKG, TTNW, TEMPQ, TAMTCBC, TAMTINV, BTL1WIDTH, PIRECNO As Double
+    Dim FONTSZ2 As Single
+    Dim BTLLEN, NcmLin, OmkLin, Lti, SHPBTH, TAMTUDR As Double
+    Dim WrongUnitMrk, HAVEPRT, OMK3, OMK2, NBRLINE, OPINO2, DEPTCODE, DEPTDIR, ODBGN As String
+    Dim PiRec, OTAMT, PIQTTLE, PAGEREST, CX, TX, FldLen3, DESVAR1, DifLen, FldLen7 As Object
+    Dim FldLen8, FldLen9, TtlWidth, EaMLen, PAGEHIGH, OMK, PAGTRN, VOTP1, NBRBTLE1, NBRBTLE2 As Object
+    Dim NBRBTLE3, NBRATLE1, NBRATLE2, NBRATLE3, FASNME, LENPCNT, FldLen10, FldLen12, FldLen13, FldLen15 As Object
+    Dim FldLen17, FldLen19, Message, DefaultValue, Title, Myvalue As Object
+    Dim Xsz As SizeF
+    Dim BndLin, BTLOK, Pag, Rect As Integer
 
     Sub TEXTX()
     End Sub
@@ -120,7 +130,7 @@ Partial Public Class ExpPkInvPrt
         End If
     End Sub
 
-    Private Sub ExpPkInvPrt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpPkInvPrt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         g = Pic1.CreateGraphics
         T1 = 0
         PSWD = "<DB_PASSWORD>"

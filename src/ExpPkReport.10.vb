@@ -6,6 +6,24 @@ Partial Public Class ExpPkReport
 
     Dim PkTailChr As String
     Dim BoxQty
+    Dim CHK As String
+    Dim OTEXPN
+    Dim T2 As Integer
+    Dim Message, Title, DefaultValue
+    Dim Myvalue
+    Dim PKRCN
+    Dim TEMPI
+    Dim TTNW As Double
+    Dim IPK1
+    Dim PKITMQTY
+    Dim PKCHG As String
+    Dim PIODQ, OTARQ, OPARQ, OTSHQ, OPSHQ
+    Dim OPKTRN As Integer
+    Dim NewPkTrn As Integer
+    Dim ODDTE, DLDTE As Date
+    Dim FASNME As Object
+    Dim MaxLen As Double
+    Dim ModQty As Double
     ''' <summary>
     ''' Lays out the packing-item entry screen and sets its fixed captions. ScrRate scales vertical
     ''' values and ScrRate2 horizontal ones. Most entry controls are left disabled here, so this

@@ -478,7 +478,7 @@ Partial Public Class ExpPkReport
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Width
         ' The font size follows FontRate, so it scales with the same screen factors as the layout.
-        Cmd21.Font = New Font("細明體", FontRate * 10, FontStyle.Bold)
+        Cmd21.Font = New Font("細明體", CSng(FontRate * 10), FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         If Para2 = "DL" Then
             Cmd21.Text = "或點此或點此刪除此項"

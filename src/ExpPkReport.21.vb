@@ -248,7 +248,7 @@ Partial Public Class ExpPkReport
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Width
 
-        Cmd21.Font = New System.Drawing.Font("細明體", FontRate * 10, System.Drawing.FontStyle.Bold)
+        Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = System.Drawing.Color.Red
         Cmd21.Text = "或點此或點此存檔"
 

@@ -153,11 +153,11 @@ Partial Public Class ExpPkReport
                 ' is stored as 0.1235 or as 0.12, and the rounded value is what gets multiplied
                 ' into TMEA.
                 If FRTCAC = "2" Then
-                    Rs1!MEA = System.Math.Round(Text15.Text, 4)
+                    Rs1!MEA = System.Math.Round(CDbl(Text15.Text), 4)
                     If Text11.Text <> 0 Then
-                        Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 4))
+                        Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 4))
                         If Para2 = "AM" Then
-                            TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 4)))) - OTMEA
+                            TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 4)))) - OTMEA
                         End If
                         ' On delete, all four totals are reset at the end and rebuilt from the
                         ' remaining lines, so this adjustment does not survive the method.
@@ -165,25 +165,25 @@ Partial Public Class ExpPkReport
                             TTMEA = TTMEA - OTMEA
                         End If
                     Else
-                        Rs1!TMEA = System.Math.Round(Text15.Text, 4)
+                        Rs1!TMEA = System.Math.Round(CDbl(Text15.Text), 4)
                         If Para2 = "AM" Then
-                            TTMEA = (TTMEA + System.Math.Round(Text15.Text, 4)) - OTMEA
+                            TTMEA = (TTMEA + System.Math.Round(CDbl(Text15.Text), 4)) - OTMEA
                         End If
                         If Para2 = "DL" Then
                             TTMEA = TTMEA - OTMEA
                         End If
                     End If
                 Else
-                    Rs1!MEA = System.Math.Round(Text15.Text, 2)
+                    Rs1!MEA = System.Math.Round(CDbl(Text15.Text), 2)
                     If Text11.Text <> 0 Then
-                        Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 2))
+                        Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 2))
                         If Para2 = "AM" Then
-                            TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 2)))) - OTMEA
+                            TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 2)))) - OTMEA
                         End If
                     Else
-                        Rs1!TMEA = System.Math.Round(Text15.Text, 2)
+                        Rs1!TMEA = System.Math.Round(CDbl(Text15.Text), 2)
                         If Para2 = "AM" Then
-                            TTMEA = (TTMEA + System.Math.Round(Text15.Text, 2)) - OTMEA
+                            TTMEA = (TTMEA + System.Math.Round(CDbl(Text15.Text), 2)) - OTMEA
                         End If
                     End If
                 End If
@@ -425,29 +425,29 @@ Partial Public Class ExpPkReport
                 End If
                 If Text15.Text <> 0 Then
                     If FRTCAC = "2" Then
-                        Rs1!MEA = System.Math.Round(Text15.Text, 4)
+                        Rs1!MEA = System.Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 4))
+                            Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 4))
                             If Para2 = "AM" Then
-                                TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 4)))) - OTMEA
+                                TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 4)))) - OTMEA
                             End If
                         Else
-                            Rs1!TMEA = System.Math.Round(Text15.Text, 4)
+                            Rs1!TMEA = System.Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
-                                TTMEA = (TTMEA + System.Math.Round(Text15.Text, 4)) - OTMEA
+                                TTMEA = (TTMEA + System.Math.Round(CDbl(Text15.Text), 4)) - OTMEA
                             End If
                         End If
                     Else
-                        Rs1!MEA = System.Math.Round(Text15.Text, 2)
+                        Rs1!MEA = System.Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 2))
+                            Rs1!TMEA = ((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 2))
                             If Para2 = "AM" Then
-                                TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(Text15.Text, 2)))) - OTMEA
+                                TTMEA = (TTMEA + (((Text11.Text - Text10.Text) + 1) * (System.Math.Round(CDbl(Text15.Text), 2)))) - OTMEA
                             End If
                         Else
-                            Rs1!TMEA = System.Math.Round(Text15.Text, 2)
+                            Rs1!TMEA = System.Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
-                                TTMEA = (TTMEA + System.Math.Round(Text15.Text, 2)) - OTMEA
+                                TTMEA = (TTMEA + System.Math.Round(CDbl(Text15.Text), 2)) - OTMEA
                             End If
                         End If
                     End If

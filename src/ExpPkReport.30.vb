@@ -224,7 +224,7 @@ Partial Public Class ExpPkReport
                 LblExp18.Visible = False  ' 121
                 LblExp19.Visible = True ' 122
                 LblExp19.ForeColor = Color.Red
-                LblExp19.Font = New System.Drawing.Font("標楷體", 9 * FontRate, FontStyle.Bold)
+                LblExp19.Font = New System.Drawing.Font("標楷體", CSng(9 * FontRate), FontStyle.Bold)
                 LblExp19.BorderStyle = BorderStyle.FixedSingle
                 LblExp19.Top = Me.Top + 3000 * ScrRate
                 LblExp19.Left = 500 * ScrRate2

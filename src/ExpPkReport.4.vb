@@ -250,7 +250,7 @@ Partial Public Class ExpPkReport
         End If
     End Sub
 
-    Private Sub ExpPkReport_Load(sender As Object, e As EventArgs)
+    Private Sub ExpPkReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Visible = True
         Me.Top = 0
         Me.Left = 0
@@ -288,7 +288,7 @@ Partial Public Class ExpPkReport
                     If Para = "PKAD" Then
                         LblExp20.Visible = True
                         LblExp20.ForeColor = Color.Red
-                        LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+                        LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
                         LblExp20.BorderStyle = BorderStyle.FixedSingle
                         LblExp20.Top = Me.Top + ScrRate * 2000
                         LblExp20.Left = ScrRate2 * 500

@@ -494,7 +494,7 @@ Partial Class ExpPkStm1
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Top
-        Cmd21.Font = New System.Drawing.Font("細明體", FontRate * 10, System.Drawing.FontStyle.Bold)
+        Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         ' The caption follows the mode. Delete mode offers deletion, and every other mode offers
         ' saving.

@@ -47,7 +47,7 @@ Partial Public Class ExpPkStm1
         DbsName = OPIDIR & "PI20171117.MDB"
         If Trim(Dir(DbsName, FileAttribute.Normal)) = "" Then
             LblExp20.Visible = True
-            LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = Me.Top + ScrRate * 1000
             LblExp20.Left = Me.Left + ScrRate2 * 500
@@ -81,7 +81,7 @@ Partial Public Class ExpPkStm1
             If Rs11.RecordCount <= 12 Then      ' 錯誤訊息改成沒有12筆以上的發票資料 !!
 
                 LblExp20.Visible = True
-                LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+                LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
                 LblExp20.BorderStyle = BorderStyle.FixedSingle
                 LblExp20.Top = Me.Top + ScrRate * 1000
                 LblExp20.Left = Me.Left + ScrRate2 * 500

@@ -28,6 +28,12 @@ Partial Public Class ExpPkStm1
     Dim Txt15 As System.Windows.Forms.TextBox
     Dim Txt16 As System.Windows.Forms.TextBox
     Dim PageEndItem As String
+    Dim T2, OPKTRN, NewPkTrn As Integer
+    Dim CHK, PKCHG, WrongQty As String
+    Dim Message, DefaultValue, Title, Myvalue, PKRCN, FASNME, IPK1, PKITMQTY, OTEXPN, TEMPI As Object
+    Dim PIODQ, OTARQ, OPARQ, OTSHQ, OPSHQ, ModQty As Object
+    Dim TTNW, MaxLen As Double
+    Dim ODDTE, DLDTE As Date
 
     ''' <summary>
     ''' Fills DGd1 with one page of fifteen Rs2 records, starting at PageBeginItem, and lays out the

@@ -256,7 +256,7 @@ Partial Public Class ExpPkStm1
         End If
     End Sub
 
-    Private Sub ExpPkStm1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpPkStm1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' FormBgn stays "Y" only while the controls are hidden and restyled.
         ProSinMdl01.FormBgn = "Y"

@@ -136,7 +136,7 @@ Partial Public Class ExpPkStm1
         Cmd20.Left = ScrRate2 * 7100
         Cmd20.Height = ScrRate * 800
         Cmd20.Width = ScrRate2 * 2000
-        Cmd20.Font = New System.Drawing.Font("細明體", FontRate * 10, System.Drawing.FontStyle.Bold)
+        Cmd20.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd20.ForeColor = Color.Red
         Cmd20.Text = "或點此進入下一畫面"
 

@@ -143,7 +143,7 @@ Partial Public Class ExpPkStm2
             Text186.Text = Rs7.Fields("DPT29").Value
             Text187.Text = Rs7.Fields("PI30").Value
             Text188.Text = Rs7.Fields("BTH30").Value
-            Text89.Text = Rs7.Fields("DPT30").Value
+            Text189.Text = Rs7.Fields("DPT30").Value
 
 
             LblExp0.Visible = True

@@ -13,7 +13,7 @@ Partial Public Class ExpPkStmA
 
     End Sub
 
-    Private Sub ExpPkStmA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpPkStmA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         g = Pic1.CreateGraphics
         ' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run during load, and is set

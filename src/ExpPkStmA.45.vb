@@ -24,6 +24,11 @@ Partial Public Class ExpPkStmA
     Dim oXL As Microsoft.Office.Interop.Excel.Application
     Dim oBook As Microsoft.Office.Interop.Excel.Workbook
     Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Dim XFont As System.Drawing.Font
+    Dim PIQTTLE, TX, FONTSZ, LENPCNT, DifLen, TAMT, FldPnt8 As Object
+    Dim FldLen20, FldLen21, FldLen22, FldLen23, FldLen24, FldLen25 As Object
+    Dim NBRATLE1, NBRATLE2, NBRATLE3, NBRBTLE1, NBRBTLE2, NBRBTLE3 As Object
+    Dim PIRECNO As Double
     Sub ExcelPkPHks()
         If TOOLONG = "Y" Then Exit Sub  '表頭太長,無法輸出,則資料都不出表
         ' Field lengths are turned into Excel column widths by dividing by 129.17118, with EaMLen

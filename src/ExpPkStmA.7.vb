@@ -20,6 +20,94 @@ Partial Public Class ExpPkStmA
     Dim CMPIAMT, CMPIMEA, CMPISHPAMT, CMPISHPMEA As Double
     Dim BGN As String
     Dim DLDTE As Date
+    Dim CMBTH, CMDEPT, CMPIDEPT, PKNO1ST, PKBTH1ST, PINO1ST, MPKTL, OMFA, OMK2, MfaBgn, Pi1stItem As String
+    Dim BGNPKG, ENDPKG, CMPISUBPKG As Double
+    Dim ODBGN, OTEXPN As String
+    Dim PiRec As Object
+    Dim TEMPQ, SHPBTH, MPIN As Double
+    Dim TTNW, TTGW, TTMEA, TTPKG As Double
+
+    ''' <summary>
+    ''' Closes each recordset this form opens, with its connection, when its RsOp flag is Y,
+    ''' and clears the flag, as the sibling forms' CloseRsConn do.
+    ''' </summary>
+    Public Sub CloseRsConn()
+        If RsOp1 = "Y" Then
+            Rs1.Close()
+            Conn1.Close()
+            RsOp1 = "N"
+        End If
+        If RsOp2 = "Y" Then
+            Rs2.Close()
+            Conn2.Close()
+            RsOp2 = "N"
+        End If
+        If RsOp3 = "Y" Then
+            Rs3.Close()
+            Conn3.Close()
+            RsOp3 = "N"
+        End If
+        If RsOp4 = "Y" Then
+            Rs4.Close()
+            Conn4.Close()
+            RsOp4 = "N"
+        End If
+        If RsOp6 = "Y" Then
+            Rs6.Close()
+            Conn6.Close()
+            RsOp6 = "N"
+        End If
+        If RsOp7 = "Y" Then
+            Rs7.Close()
+            Conn7.Close()
+            RsOp7 = "N"
+        End If
+        If RsOp8 = "Y" Then
+            Rs8.Close()
+            Conn8.Close()
+            RsOp8 = "N"
+        End If
+        If RsOp11 = "Y" Then
+            Rs11.Close()
+            Conn11.Close()
+            RsOp11 = "N"
+        End If
+        If RsOp12 = "Y" Then
+            Rs12.Close()
+            Conn12.Close()
+            RsOp12 = "N"
+        End If
+        If RsOp13 = "Y" Then
+            Rs13.Close()
+            Conn13.Close()
+            RsOp13 = "N"
+        End If
+        If RsOp15 = "Y" Then
+            Rs15.Close()
+            Conn15.Close()
+            RsOp15 = "N"
+        End If
+        If RsOp16 = "Y" Then
+            Rs16.Close()
+            Conn16.Close()
+            RsOp16 = "N"
+        End If
+        If RsOp17 = "Y" Then
+            Rs17.Close()
+            Conn17.Close()
+            RsOp17 = "N"
+        End If
+        If RsOp18 = "Y" Then
+            Rs18.Close()
+            Conn18.Close()
+            RsOp18 = "N"
+        End If
+        If RsOp19 = "Y" Then
+            Rs19.Close()
+            Conn19.Close()
+            RsOp19 = "N"
+        End If
+    End Sub
 
     ''' <summary>
     ''' Builds the per-factory, per-P/I totals in Rs15 in two passes. The first pass adds a row for

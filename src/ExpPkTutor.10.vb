@@ -5,6 +5,24 @@ Partial Public Class ExpPkTutor
     Dim InsertType As String
     Dim BgnPinbrChs As String
     Dim MainItemMea As String
+    Dim CHK As String
+    Dim OTEXPN
+    Dim T2 As Integer
+    Dim Message, Title, DefaultValue
+    Dim Myvalue
+    Dim PKRCN
+    Dim TEMPI
+    Dim TTNW As Double
+    Dim IPK1
+    Dim PKITMQTY
+    Dim PKCHG As String
+    Dim PIODQ, OTARQ, OPARQ, OTSHQ, OPSHQ
+    Dim OPKTRN As Integer
+    Dim NewPkTrn As Integer
+    Dim ODDTE, DLDTE As Date
+    Dim FASNME As Object
+    Dim MaxLen As Double
+    Dim ModQty As Double
 
     ''' <summary>
     ''' Runs on any key in any packing-type button: the save button is shown on every key, but
@@ -19,7 +37,7 @@ Partial Public Class ExpPkTutor
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Width
-        Cmd21.Font = New Font("細明體", FontRate * 10, FontStyle.Bold)
+        Cmd21.Font = New Font("細明體", CSng(FontRate * 10), FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         Cmd21.Text = "或點此或點此存檔"
         ' The packing-method check runs only for the "BIG" setting while the tutor mode is on.

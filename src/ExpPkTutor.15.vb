@@ -356,27 +356,27 @@ Partial Public Class ExpPkTutor
             If Not Text15.Text = 0 Then                 'MEA
                 If ExpTableStru.FRTCAC = "2" Then
 
-                    Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                    Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
 
                     If Text11.Text <> 0 Then
-                        Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4))
-                        TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4))
+                        Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4))
+                        TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4))
                     Else
-                        Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
-                        TTMEA = TTMEA + Math.Round(Text15.Text, 4)
+                        Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
+                        TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4)
                     End If
 
 
                 Else
 
-                    Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                    Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
 
                     If Text11.Text <> 0 Then
-                        Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2))
-                        TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2))
+                        Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2))
+                        TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2))
                     Else
-                        Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
-                        TTMEA = TTMEA + Math.Round(Text15.Text, 2)
+                        Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
+                        TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2)
                     End If
 
 
@@ -740,26 +740,26 @@ Partial Public Class ExpPkTutor
                 If Not Text15.Text = 0 Then                 'MEA
                     If ExpTableStru.FRTCAC = "2" Then
 
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
 
                         If Not Text11.Text = 0 Then
-                            Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4))
-                            TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4))
+                            Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4))
+                            TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4))
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
-                            TTMEA = TTMEA + Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
+                            TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4)
                         End If
 
                     Else
 
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
 
                         If Not Text11.Text = 0 Then
-                            Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2))
-                            TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2))
+                            Rs1.Fields("TMEA").Value = ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2))
+                            TTMEA = TTMEA + ((Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2))
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
-                            TTMEA = TTMEA + Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
+                            TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2)
                         End If
 
                     End If

@@ -545,7 +545,7 @@ Partial Public Class ExpPkTutor
         Cmd21.Height = CmdReturn3.Height
         Cmd21.Width = CmdReturn3.Top
         ' The font size scales with FontRate the same way the positions scale with ScrRate.
-        Cmd21.Font = New System.Drawing.Font("細明體", FontRate * 10, System.Drawing.FontStyle.Bold)
+        Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = System.Drawing.Color.Red
         Cmd21.Text = "或點此或點此存檔"
 

@@ -122,7 +122,7 @@ Partial Public Class ExpPkTutor
         Cmd20.Height = ScrRate * 800
         Cmd20.Width = ScrRate2 * 2000
         ' The font size is scaled by FontRate so it keeps pace with the scaled layout.
-        Cmd20.Font = New Font("細明體", FontRate * 10, FontStyle.Bold)
+        Cmd20.Font = New Font("細明體", CSng(FontRate * 10), FontStyle.Bold)
         Cmd20.ForeColor = Color.Red
         Cmd20.Text = "或點此進入下一畫面"
         CmdItmCsRec.Visible = True

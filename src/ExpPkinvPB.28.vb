@@ -33,7 +33,7 @@ Partial Public Class ExpPkinvPB
                             ' Left counts characters, not bytes, and keeps CCHI + CENG - 1 of
                             ' them. For example, CCHI 4 and CENG 28 sum to 32, so 31 characters
                             ' stay.
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             ' The Text1 box with the same number is also cut to its first 19
                             ' characters. Only the blocks for section "1" do this.
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
@@ -51,7 +51,7 @@ Partial Public Class ExpPkinvPB
                             ' Here the reset to 9 - CENG makes the sum 9, so the text is cut to 8
                             ' characters.
                             If ExpOdrToHistory.CCHI > 18 Then ExpOdrToHistory.CCHI = 9 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -65,7 +65,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 80 Then
                             MsgBox("你你輸入的字元有超過 80 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 78 Then ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -79,7 +79,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 30 Then
                             MsgBox("你你輸入的字元有超過 30 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 28 Then ExpOdrToHistory.CCHI = 14 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -93,7 +93,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 60 Then
                             MsgBox("你你輸入的字元有超過 60 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 58 Then ExpOdrToHistory.CCHI = 29 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -107,7 +107,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 50 Then
                             MsgBox("你你輸入的字元有超過 50 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 48 Then ExpOdrToHistory.CCHI = 24 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -121,7 +121,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 51 Then
                             MsgBox("你你輸入的字元有超過 51 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 48 Then ExpOdrToHistory.CCHI = 24 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -135,7 +135,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 55 Then
                             MsgBox("你你輸入的字元有超過 55 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 53 Then ExpOdrToHistory.CCHI = 26.5 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -149,7 +149,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 14 Then
                             MsgBox("你你輸入的字元有超過 14 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 12 Then ExpOdrToHistory.CCHI = 6 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text1" & T1).Text = Trim(Mid(Me.Controls("Text1" & T1).Text, 1, 19))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
@@ -207,7 +207,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 80 Then
                             MsgBox("你你輸入的字元有超過 80 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 73 Then ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
                         End If
@@ -251,7 +251,7 @@ Partial Public Class ExpPkinvPB
                         If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 80 Then
                             MsgBox("你你輸入的字元有超過 80 個BYTE的, 中文字是 2 個BYTE !")
                             If ExpOdrToHistory.CCHI > 73 Then ExpOdrToHistory.CCHI = 39 - ExpOdrToHistory.CENG
-                            Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                            Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                             Me.Controls("Text8" & T1).Refresh()
                             Me.Controls("Text8" & T1).Focus()
                         End If
@@ -298,7 +298,7 @@ Partial Public Class ExpPkinvPB
                             If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 55 Then
                                 MsgBox("你你輸入的字元有超過 55 個BYTE的, 中文字是 2 個BYTE !")
                                 If ExpOdrToHistory.CCHI > 52 Then ExpOdrToHistory.CCHI = 26 - ExpOdrToHistory.CENG
-                                Me.Controls("Text8" & T1).Text = Trim(Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
+                                Me.Controls("Text8" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG - 1))
                                 Me.Controls("Text8" & T1).Refresh()
                                 Me.Controls("Text8" & T1).Focus()
                             End If

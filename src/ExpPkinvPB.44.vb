@@ -25,6 +25,19 @@ Partial Public Class ExpPkinvPB
     Dim FLD17 As Object
     Dim FLD18 As Object
     Dim FLD19 As Object
+    Dim Title, Myvalue, Message, DefaultValue, PiRec, VOTP1, OTAMT, PIQTTLE, FldLen1, FldLen2 As Object
+    Dim FldLen3, DifLen, FldLen4, FldLen5, FldLen6, DESVAR1, DESVAR2, FldLen7, FldLen8, FldLen9 As Object
+    Dim FldChr1, FldChr5, FldChr7, FldChr8, FldLen10, TtlWidth, EaMLen, FldChr10, FldChr11, NewDci As Object
+    Dim PAGTRN, FldChr2, FldChr3, FldChr4, FASNME, FldChr6, FldChr9, NBRATLE1, NBRATLE2, NBRATLE3 As Object
+    Dim NBRBTLE1, NBRBTLE2, NBRBTLE3, LENPCNT, FldLen11, FldLen12, FldLen13, FldLen14, FldLen15, FldLen16 As Object
+    Dim FldLen17, FldLen18, FldLen19, SAMT, FldLen20, FldLen21, FldLen22, FldLen23, FldLen24, FldLen25 As Object
+    Dim FldChr12, FldChr13 As Object
+    Dim OPINO2, DEPTCODE, DEPTDIR, ODBGN, SPCMFA, NowPkNo, WrongUnitMrk, HAVEPRT, ToPrt, OMK3 As String
+    Dim OMK2, NBRLINE, PrintDlr, TOPRINT, OMFA As String
+    Dim TTNW, TTGW, TTMEA, TTPKG, TEMPQ, SHPBTH, TAMTINV, TAMTCBC, TAMTUDR As Double
+    Dim FONTSZ2 As Single
+    Dim BTL1WIDTH, PIRECNO, BTLLEN, NcmLin, OmkLin As Double
+    Dim BndLin, BTLOK, Rect As Integer
 #End Region
 
 #Region "Print Form Excel"

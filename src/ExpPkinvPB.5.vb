@@ -195,7 +195,7 @@ Partial Public Class ExpPkinvPB
 
     End Sub
 
-    Private Sub ExpPkInvP_Load(sender As Object, e As EventArgs)
+    Private Sub ExpPkInvP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         g = Pic1.CreateGraphics
         ' FormBgn is "Y" only while controls are hidden and restyled.

@@ -5,6 +5,7 @@ Partial Public Class ExpStJalrinexInv
     Inherits System.Windows.Forms.Form
     Dim OTEXPN
     Dim OPINO2 As String
+    Dim ODBGN As String
     ''' <summary>
     ''' Moves the rows marked "*" in OTR1 from the current packing list into batch NewPkTrn of the
     ''' same order, then rebuilds the order's packing list index.

@@ -6,6 +6,7 @@ Partial Public Class ExpStJalrinexInv
     Inherits System.Windows.Forms.Form
 
     Public Sub CmbRcdShowOLD()
+        Dim Pic1 As Integer
         ControlHide()
         ShowColum = 11
         CmdReturn0.Visible = True

@@ -78,7 +78,7 @@ Partial Public Class ExpStJalrinexInv
     ''' <summary>
     ''' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run.
     ''' </summary>
-    Private Sub ExpStJalrinexInv_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub ExpStJalrinexInv_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ProSinMdl01.FormBgn = "Y"
         ControlHide()
         CHANGETEXTBOXSTYLE()

@@ -10,6 +10,10 @@ Partial Public Class ExpStat
     Inherits System.Windows.Forms.Form
 
     Dim Trec, TBAMT, TBCOST As Double
+    Dim TSHAMT, TSHCOST, ShowColum As Double
+    Dim FldLen14, FldLen15, FldLen16, FldLen17, FldLen18, FldLen19 As Object
+    Dim FldChr14, FldChr15, FldChr16, FldChr17, FldChr18, FldChr19 As Object
+    Dim FLD14, FLD15, FLD16, FLD17, FLD18, FLD19 As Object
     Dim TAMT, OTEXPN, PAGEREST, PAGEHIGH, TtlLin, MTIT As Object
     Dim LINH As Single
     Dim Pag, Rect As Integer
@@ -232,6 +236,41 @@ Partial Public Class ExpStat
         CmdEnd.Left = ProSinMdl01.ScrRate2 * 500
         CmdEnd.Height = ProSinMdl01.ScrRate * 900
         CmdEnd.Width = ProSinMdl01.ScrRate2 * 8600
+    End Sub
+
+    ''' <summary>
+    ''' Writes the current Rs1 record as one row A to G under the PftClmTleExcelVelnetro headings
+    ''' (NBR, PINBR, DES1, TQTY, UNIT, US$, TBUYAMT), only when MTIT is "1", and charges LINH to PAGEREST.
+    ''' </summary>
+    Sub PftFldKindExcelVelnetro()
+        If MTIT = "1" Then
+            FONTNME = "TIMES NEW ROMAN"
+            FLD1 = Rs1("NBR").Value
+            FLD2 = Rs1("PINBR").Value
+            FLD3 = Rs1("DES1").Value
+            FLD4 = Format(Rs1("TQTY").Value, "########")
+            FLD5 = Rs1("UNIT").Value
+            FLD6 = "US$"
+            FLD7 = Rs1("TBUYAMT").Value
+            RowTrn = RowTrn + 1
+            Dim Fld() As Object = {FLD1, FLD2, FLD3, FLD4, FLD5, FLD6, FLD7}
+            For Clm As Integer = 0 To 6
+                Range1 = Chr(65 + Clm) & RowTrn
+                oXL.Range(Range1).HorizontalAlignment = If(Clm = 3 Or Clm = 6, 4, 2)
+                oXL.Range(Range1).Font.Name = FONTNME
+                oXL.Range(Range1).Font.Size = FONTSZ
+                oXL.Range(Range1).Font.Bold = False
+                oXL.Range(Range1).VerticalAlignment = 3
+                oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
+                If Clm = 0 Then oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 9
+                oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
+                oXL.Range(Range1).RowHeight = 15.2851
+                oXL.Range(Range1).Value = Fld(Clm)
+            Next
+            oXL.Range(Range1).NumberFormat = "###,###,##0.00"
+            Rect = Rect + 1
+            PAGEREST = PAGEREST - LINH
+        End If
     End Sub
 
 End Class

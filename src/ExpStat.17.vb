@@ -99,7 +99,7 @@ Partial Public Class ExpStat
     ''' Same layout as PftTitleExcel but merged only to column G. The title is built the same way
     ''' whatever Para holds.
     ''' </summary>
-    Sub PftTitleExcelSoikon()
+    Sub PftTitleExcelVelnetro()
 
         '-----------------------準備列印到Excel
         '判斷有輸出資料---------------------------------------------------------start

@@ -16,7 +16,7 @@ Partial Public Class ExpStat
     ''' Writes the seven header cells A to G on the next row and charges that row against PAGEREST.
     ''' oXL, g and a positive FONTSZ must be set before the call, or the Font constructor throws.
     ''' </summary>
-    Sub PftClmTleExcelSoikon() '列印帳單明細表
+    Sub PftClmTleExcelVelnetro() '列印帳單明細表
 
         ' Advances before writing, so the header lands below the last written row and RowTrn is
         ' left pointing at the header row.

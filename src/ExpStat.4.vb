@@ -222,7 +222,7 @@ Partial Public Class ExpStat
 
 #Region "相關Load&More"
 
-    Private Sub ExpStat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpStat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.ImeMode() = System.Windows.Forms.ImeMode.Alpha
 

@@ -264,9 +264,9 @@ Module ExpTableStru
     Public Sub TstKeyFile()
         If TST = "Y" Then
             ' Both branches set the same path, so TST does not change which key file is used.
-            DbsName = "C:\JALMETRO\PRODUCTKEY.MDB"
+            DbsName = "C:\TOPEXP\PRODUCTKEY.MDB"
         Else
-            DbsName = "C:\JALMETRO\PRODUCTKEY.MDB"
+            DbsName = "C:\TOPEXP\PRODUCTKEY.MDB"
         End If
         TblName = "REGDATA"
         If Trim(Dir(DbsName)) = "" Then

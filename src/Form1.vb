@@ -1,3 +1,6 @@
+' The test project (tests/PELNEREX.Tests) drives the forms and module globals, which are Friend.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("PELNEREX.Tests")>
+
 ' Form1: the start form that Sub Main (ExpModule1.Main) runs. It offers the two main menus,
 ' EXPALL (export edition) and CMBALL (manufacturing edition), shows the one the user picks and
 ' hides itself; when that menu is closed (its CmdExit closes and disposes it), Form1 closes too,

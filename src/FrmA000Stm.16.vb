@@ -374,4 +374,47 @@ Partial Public Class FrmA000Stm
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the seventeen row boxes anew and fills them from the current record in the grid's
+    ''' column order: Rs10 for the part-name list (TxtR1Show "PARTSNAME"), otherwise Rs1 of the
+    ''' A000 file. GG "1" fills, GG "0" leaves the new boxes empty.
+    ''' </summary>
+    Sub FieldValueAdd()
+        Txt0 = New TextBox : Txt0.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt0.Height = 400 * ScrRate
+        Txt1 = New TextBox : Txt1.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt1.Height = 400 * ScrRate
+        Txt2 = New TextBox : Txt2.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt2.Height = 400 * ScrRate
+        Txt3 = New TextBox : Txt3.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt3.Height = 400 * ScrRate
+        Txt4 = New TextBox : Txt4.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt4.Height = 400 * ScrRate
+        Txt5 = New TextBox : Txt5.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt5.Height = 400 * ScrRate
+        Txt6 = New TextBox : Txt6.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt6.Height = 400 * ScrRate
+        Txt7 = New TextBox : Txt7.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt7.Height = 400 * ScrRate
+        Txt8 = New TextBox : Txt8.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt8.Height = 400 * ScrRate
+        Txt9 = New TextBox : Txt9.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt9.Height = 400 * ScrRate
+        Txt10 = New TextBox : Txt10.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt10.Height = 400 * ScrRate
+        Txt11 = New TextBox : Txt11.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt11.Height = 400 * ScrRate
+        Txt12 = New TextBox : Txt12.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt12.Height = 400 * ScrRate
+        Txt13 = New TextBox : Txt13.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt13.Height = 400 * ScrRate
+        Txt14 = New TextBox : Txt14.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt14.Height = 400 * ScrRate
+        Txt15 = New TextBox : Txt15.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt15.Height = 400 * ScrRate
+        Txt16 = New TextBox : Txt16.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt16.Height = 400 * ScrRate
+        If GG <> "1" Then Exit Sub
+        If TxtR1Show = "PARTSNAME" Then
+            Txt0.Text = Rs10.Fields("ITMREC").Value            '//零件編號
+            Txt1.Text = Rs10.Fields("BRAND").Value             '//廠牌
+            Txt2.Text = Rs10.Fields("PROMDL").Value            '//生產車型
+            Txt3.Text = Rs10.Fields("DES").Value               '//零件英文
+            Txt4.Text = Rs10.Fields("PRODES").Value            '//生產品名
+            Txt5.Text = Rs10.Fields("MATDES").Value            '//物料說明
+        Else
+            Txt0.Text = Rs1.Fields("NBR").Value                '//原廠編號
+            Txt1.Text = Rs1.Fields("OURNBR").Value             '//本廠編號
+            Txt2.Text = Rs1.Fields("PRONBR").Value             '//生產編號
+            Txt3.Text = Rs1.Fields("OURNB2").Value             '//它廠編號
+            Txt4.Text = Rs1.Fields("FCTYNBR").Value            '//工廠編號
+            Txt5.Text = Rs1.Fields("PRODES").Value             '//品名
+            Txt6.Text = Rs1.Fields("RPRC").Value               '//警示價
+            Txt7.Text = Rs1.Fields("AORB").Value               '//A(組合品)
+            Txt8.Text = Rs1.Fields("MRP").Value                '//已加入MRP
+        End If
+    End Sub
 End Class

@@ -339,4 +339,39 @@ Partial Public Class FrmA000Stm
 
     End Sub
 
+    ''' <summary>
+    ''' Keys in the entry boxes Text1: Up goes to the box before, Down and Enter to the next shown
+    ''' box. PageDown saves the item (add or modify), returns to the list after a look (CK) or
+    ''' deletes the item shown (DL), as the screen's instruction line says; F4 leaves a delete
+    ''' undone.
+    ''' </summary>
+    Private Sub Text1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim Idx As Integer = Array.IndexOf(Text1, sender)
+        If e.KeyCode = Keys.Up And Idx > 0 Then Text1(Idx - 1).Focus()
+        If (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) And Idx < UBound(Text1) Then
+            If Text1(Idx + 1) IsNot Nothing AndAlso Text1(Idx + 1).Visible Then Text1(Idx + 1).Focus()
+        End If
+        If e.KeyCode = Keys.PageDown Then
+            If Para2 = "AD" Or Para2 = "AM" Then A000ItemSave()
+            If Para2 = "CK" Then A000ItemShow()
+            If Para2 = "DL" Then
+                Rs1.Requery()
+                Rs1.Index = "NBR"
+                Rs1.Seek(Text1(0).Text, SeekEnum.adSeekFirstEQ)
+                If Not Rs1.EOF Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
+                Rs1.Requery()
+                Rs1.Index = IndexField
+                If Rs1.RecordCount = 0 Then
+                    FormRenew()
+                Else
+                    BeginShow = "Y"
+                    A000ItemShow()
+                End If
+            End If
+        End If
+        If e.KeyCode = Keys.F4 And Para2 = "DL" Then A000ItemShow()
+    End Sub
 End Class

@@ -482,4 +482,109 @@ Partial Public Class FrmExpBom01
             End If
         End If
     End Sub
+    ''' <summary>
+    ''' Keys in the entry boxes Text1 of a BOM part's material page: Up goes to the box before,
+    ''' Down and Enter to the next shown box. PageDown (adding or changing a part) saves the page,
+    ''' then turns to page two, or on page two returns to the product's parts list, as the screen's
+    ''' instruction line says.
+    ''' </summary>
+    Private Sub Text1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim Idx As Integer = Array.IndexOf(Text1, sender)
+        If e.KeyCode = Keys.Up And Idx > 0 Then Text1(Idx - 1).Focus()
+        If (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) And Idx < UBound(Text1) Then
+            If Text1(Idx + 1) IsNot Nothing AndAlso Text1(Idx + 1).Visible Then Text1(Idx + 1).Focus()
+        End If
+        If Para <> "BOM" Or TxtR1Show <> "PARTS" Then Exit Sub
+        If e.KeyCode = Keys.PageDown And (Para3 = "AD" Or Para3 = "AM") Then
+            BomMatSaveItem()
+            If ScreenTurns = "1" Then
+                ScreenTurns = "2"
+                MatListAdd1()
+            Else
+                BeginShow = "N"
+                BomPartsItemShow()
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Saves a BOM part: the material page into MAT1 (Rs4), page one Text1(0) to Text1(31) and on
+    ''' page two the five factories Text1(41) to Text1(60), in the fields MatListAdd1 fills them
+    ''' from; then the part's line in the product's parts list (Rs5) with its name code TxtNbr(2),
+    ''' quantity TxtNbr(3) and process number TxtGmakeNo, added at the end when the part is new.
+    ''' </summary>
+    Sub BomMatSaveItem()
+        Dim FldNme() As String = {"MATNBR", "OURNBR", "PUNIT", "PH", "SFCTY", "SCST", "SFN", "SCSTDLR", _
+            "MATNME01", "MATNME02", "MATNME03", "MATNME04", "MATNME05", "MATNME06", "MATNME07", "MATNME08", _
+            "MATNME09", "MATNME10", "MATNME11", "MATNME12", "MATNME13", "MATNME14", "MATNME15", "MATNME16", _
+            "MATNME17", "MATNME18", "MATNME19", "MATNME20", "MATNME21", "MATNME22", "GMAKENBR", "MSTEP1", _
+            "", "", "", "", "", "", "", "", "", _
+            "FCTY1", "INSP1", "COST1", "FANBR", "FCTY2", "INSP2", "COST2", "FBNBR", "FCTY3", "INSP3", "COST3", "FCNBR", _
+            "FCTY4", "INSP4", "COST4", "FDNBR", "FCTY5", "INSP5", "COST5", "FENBR"}
+        Dim First As Integer = 0
+        Dim Last As Integer = 31
+        If ScreenTurns <> "1" Then First = 41 : Last = 60
+        If Trim(Text1(0).Text) = "" Then
+            MsgBox("分件編號不得空白 !!!")
+            Exit Sub
+        End If
+        Rs4.Requery()
+        Rs4.Index = "MATNBR"
+        Rs4.Seek(Text1(0).Text, ADODB.SeekEnum.adSeekFirstEQ)
+        If Rs4.EOF Then
+            Rs4.AddNew()
+            For I As Integer = 0 To Rs4.Fields.Count - 1
+                If Rs4.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
+                    Rs4.Fields(I).Value = ""
+                ElseIf Rs4.Fields(I).Type = ADODB.DataTypeEnum.adDate Then
+                    Rs4.Fields(I).Value = #12/30/1899#
+                Else
+                    Rs4.Fields(I).Value = 0
+                End If
+            Next
+        End If
+        For I As Integer = First To Last
+            ' The five factories go to the Taiwan columns when the material is bought in Taiwan
+            ' (TwOrCn "2"), as the material page reads them.
+            Dim Fld As String = FldNme(I)
+            If TwOrCn = "2" And I >= 41 Then Fld = "TW" & Fld
+            If Rs4.Fields(Fld).Type = ADODB.DataTypeEnum.adVarWChar Then
+                Rs4.Fields(Fld).Value = Trim(Text1(I).Text)
+            Else
+                Rs4.Fields(Fld).Value = Val(Text1(I).Text)
+            End If
+        Next
+        Rs4.Update()
+        NewItem = "N"
+
+        Rs5.Requery()
+        Rs5.Index = "MATNBR"
+        Rs5.Seek(Trim(Text1(0).Text), ADODB.SeekEnum.adSeekFirstEQ)
+        If Rs5.EOF Then
+            Dim NewPno As Double = Rs5.RecordCount + 1
+            Rs5.AddNew()
+            For I As Integer = 0 To Rs5.Fields.Count - 1
+                If Rs5.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
+                    Rs5.Fields(I).Value = ""
+                Else
+                    Rs5.Fields(I).Value = 0
+                End If
+            Next
+            Rs5.Fields("PNO").Value = NewPno
+        End If
+        Rs5.Fields("MATNBR").Value = Trim(Text1(0).Text)
+        Rs5.Fields("MATGPN").Value = Trim(TxtGmakeNo.Text)
+        Rs5.Fields("MATDES").Value = Trim(TxtNbr(2).Text)
+        Rs5.Fields("AQ").Value = Val(TxtNbr(3).Text)
+        For Each Fld As String In New String() {"CHKOK", "MODELSTATUS", "PH", "SCST", "SFCTY", "SCSTDLR"}
+            Rs5.Fields(Fld).Value = Rs4.Fields(Fld).Value
+        Next
+        For I As Integer = 1 To 22
+            Rs5.Fields("MATNME" & Format(I, "00")).Value = Rs4.Fields("MATNME" & Format(I, "00")).Value
+        Next
+        Rs5.Update()
+        PageBeginItem = Rs5.Fields("PNO").Value
+        Rs5.Requery()
+        Rs5.Index = "PNO"
+    End Sub
 End Class

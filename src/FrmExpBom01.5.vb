@@ -240,7 +240,7 @@ Partial Public Class FrmExpBom01
             End If
             If OptKind1.Checked = True Then
                 FSTPRT = "Y"
-                MatListPrint()
+                FrmMegaMaStm.MatListPrint()
             End If
         End If
 

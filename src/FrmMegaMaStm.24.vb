@@ -19,7 +19,7 @@ Partial Public Class FrmMegaMaStm
         ' calls.
         If FSTPRT = "Y" Then
             On Error GoTo L0
-            UserFm4.PrtDiag1.ShowDialog()
+            PDialog1.ShowDialog()
 L0:
             ' The label is reached both when the dialog returns normally and when it raises an
             ' error. Err.Number 32755 is taken as the user cancelling. Any other outcome,

@@ -358,7 +358,7 @@ Partial Public Class FrmMegaMaStm
 
     End Sub
 
-    Private Sub FrmMegaMaStm_Load(sender As Object, e As EventArgs)
+    Private Sub FrmMegaMaStm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' FormBgn is "Y" only for this call, so the controls are built once. Later ControlHide
         ' calls just hide them again.
         FormBgn = "Y" : Call ControlHide() : FormBgn = "N"
@@ -420,4 +420,101 @@ Partial Public Class FrmMegaMaStm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Keys in the entry boxes Text1 of the material master (MATLIST): Up goes to the box before,
+    ''' Down and Enter to the next shown box. PageDown saves the page and turns to page two, or on
+    ''' page two saves and goes on to the next material (AD) or back to the list (AM); after a look
+    ''' (CK) it turns the page or returns to the list; in DL it deletes the material shown, as the
+    ''' screen's instruction line says, and F4 leaves the delete undone.
+    ''' </summary>
+    Private Sub Text1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim Idx As Integer = Array.IndexOf(Text1, sender)
+        If e.KeyCode = Keys.Up And Idx > 0 Then Text1(Idx - 1).Focus()
+        If (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) And Idx < UBound(Text1) Then
+            If Text1(Idx + 1) IsNot Nothing AndAlso Text1(Idx + 1).Visible Then Text1(Idx + 1).Focus()
+        End If
+        If Para <> "MATLIST" Then Exit Sub
+        If e.KeyCode = Keys.PageDown Then
+            If Para2 = "AD" Or Para2 = "AM" Then MatListSaveItem()
+            If Para2 = "AD" Or Para2 = "AM" Or Para2 = "CK" Then
+                If ScreenTurns = "1" Then
+                    ScreenTurns = "2"
+                    MatListAdd1()
+                ElseIf Para2 = "AD" Then
+                    MatNbrAdd()
+                Else
+                    MatListItemShow()
+                End If
+            End If
+            If Para2 = "DL" Then
+                Rs1.Delete()
+                Rs1.Update()
+                Rs1.Requery()
+                If Rs1.RecordCount = 0 Then
+                    MsgBox("已經沒有資料了")
+                    FormRenew()
+                Else
+                    BeginShow = "Y"
+                    MatListItemShow()
+                End If
+            End If
+        End If
+        If e.KeyCode = Keys.F4 And Para2 = "DL" Then MatListItemShow()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the material entry boxes into MAT1 (Rs1): page one, Text1(0) to Text1(40), and page
+    ''' two, the five factories Text1(41) to Text1(60) with Text1(61) and Text1(62), in the fields
+    ''' MatListAdd1 fills them from. The material is found by its number (and the mould number
+    ''' TxtGmkNbr when one is set) and added when new. Number fields take the box's value, 0 when
+    ''' blank.
+    ''' </summary>
+    Sub MatListSaveItem()
+        Dim FldNme() As String = {"MATNBR", "OURNBR", "PUNIT", "PH", "SFCTY", "SCST", "SFN", "SCSTDLR", _
+            "MATNME01", "MATNME02", "MATNME03", "MATNME04", "MATNME05", "MATNME06", "MATNME07", "MATNME08", _
+            "MATNME09", "MATNME10", "MATNME11", "MATNME12", "MATNME13", "MATNME14", "MATNME15", "MATNME16", _
+            "MATNME17", "MATNME18", "MATNME19", "MATNME20", "MATNME21", "MATNME22", "STDPKQ", "IMPCNTY", _
+            "GMAKENBR", "MSTEP1", "MKLOW1", "GHIG", "MANW", "MAGW", "CACTYPE", "CODE1TO3", "NOBUYMAT", _
+            "FCTY1", "INSP1", "COST1", "FANBR", "FCTY2", "INSP2", "COST2", "FBNBR", "FCTY3", "INSP3", "COST3", "FCNBR", _
+            "FCTY4", "INSP4", "COST4", "FDNBR", "FCTY5", "INSP5", "COST5", "FENBR", "ATTR", "MATCODE"}
+        Dim Last As Integer = 40
+        If ScreenTurns <> "1" Then Last = 62
+        If Trim(Text1(0).Text) = "" Then
+            MsgBox("分件編號不得空白 !!!")
+            Exit Sub
+        End If
+        Rs1.Requery()
+        If Trim(TxtGmkNbr) <> "" Then
+            Rs1.Index = "MATGMKNO"
+            Rs1.Seek(New Object() {Text1(0).Text, TxtGmkNbr}, SeekEnum.adSeekFirstEQ)
+        Else
+            Rs1.Index = "MATNBR"
+            Rs1.Seek(Text1(0).Text, SeekEnum.adSeekFirstEQ)
+        End If
+        If Rs1.EOF Then
+            Rs1.AddNew()
+            For I As Integer = 0 To Rs1.Fields.Count - 1
+                If Rs1.Fields(I).Type = DataTypeEnum.adVarWChar Then
+                    Rs1.Fields(I).Value = ""
+                ElseIf Rs1.Fields(I).Type = DataTypeEnum.adDate Then
+                    Rs1.Fields(I).Value = #12/30/1899#
+                Else
+                    Rs1.Fields(I).Value = 0
+                End If
+            Next
+        End If
+        For I As Integer = 0 To Last
+            ' The five factories go to the Taiwan columns when the material is marked as bought
+            ' in Taiwan (TwOrCn "2"), as MatListAdd1 reads them.
+            Dim Fld As String = FldNme(I)
+            If TwOrCn = "2" And I >= 41 And I <= 60 Then Fld = "TW" & Fld
+            If Rs1.Fields(Fld).Type = DataTypeEnum.adVarWChar Then
+                Rs1.Fields(Fld).Value = Trim(Text1(I).Text)
+            Else
+                Rs1.Fields(Fld).Value = Val(Text1(I).Text)
+            End If
+        Next
+        Rs1.Update()
+        NewItem = "N"
+    End Sub
 End Class

@@ -172,7 +172,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
         Me.DGd1.Height = (ScrRate * 4050)
         Me.DGd1.Width = Me.Width - 20
         ' The grid starts directly below the paging buttons.
-        Me.DGd1.Top = Me.Cmd1(0).Top + Me.Cmd1(0).Height
+        Me.DGd1.Top = Cmd1(0).Top + Cmd1(0).Height
         Me.DGd1.Left = Me.Left + 20
         Me.DGd1.RowHeadersVisible = False
         ' The 17 columns must match the 17 entries in every List array passed to Rows.Add.
@@ -437,4 +437,38 @@ Partial Public Class FrmNoMrpMatOdrPrt
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the seventeen row boxes anew and fills them from the current Rs2 record of the
+    ''' order file (ODQTRCD view) in the grid's column order. GG "1" fills, GG "0" clears.
+    ''' </summary>
+    Sub FieldValueAdd()
+        Txt0 = New TextBox : Txt0.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt0.Height = 400 * ScrRate
+        Txt1 = New TextBox : Txt1.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt1.Height = 400 * ScrRate
+        Txt2 = New TextBox : Txt2.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt2.Height = 400 * ScrRate
+        Txt3 = New TextBox : Txt3.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt3.Height = 400 * ScrRate
+        Txt4 = New TextBox : Txt4.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt4.Height = 400 * ScrRate
+        Txt5 = New TextBox : Txt5.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt5.Height = 400 * ScrRate
+        Txt6 = New TextBox : Txt6.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt6.Height = 400 * ScrRate
+        Txt7 = New TextBox : Txt7.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt7.Height = 400 * ScrRate
+        Txt8 = New TextBox : Txt8.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt8.Height = 400 * ScrRate
+        Txt9 = New TextBox : Txt9.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt9.Height = 400 * ScrRate
+        Txt10 = New TextBox : Txt10.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt10.Height = 400 * ScrRate
+        Txt11 = New TextBox : Txt11.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt11.Height = 400 * ScrRate
+        Txt12 = New TextBox : Txt12.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt12.Height = 400 * ScrRate
+        Txt13 = New TextBox : Txt13.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt13.Height = 400 * ScrRate
+        Txt14 = New TextBox : Txt14.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt14.Height = 400 * ScrRate
+        Txt15 = New TextBox : Txt15.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt15.Height = 400 * ScrRate
+        Txt16 = New TextBox : Txt16.Font = New System.Drawing.Font("細明體", CSng(12 * ScrRate2)) : Txt16.Height = 400 * ScrRate
+        If TxtR1Show = "ODQTRCD" And GG = "1" Then
+            Txt0.Text = Rs2.Fields("MAODNBR").Value
+            Txt1.Text = Rs2.Fields("ODRNBR").Value
+            Txt2.Text = Rs2.Fields("CSTMCODE").Value
+            Txt3.Text = Rs2.Fields("CSTMSNME").Value
+            Txt4.Text = Rs2.Fields("CNTY").Value
+            Txt5.Text = Rs2.Fields("MDLR").Value
+            Txt6.Text = Rs2.Fields("RATE").Value
+            ' The zero date means the order is not closed yet.
+            If Rs2.Fields("MRPCLOSE").Value <> #12/30/1899 00:00:00# Then Txt7.Text = Rs2.Fields("MRPCLOSE").Value
+        End If
+    End Sub
 End Class

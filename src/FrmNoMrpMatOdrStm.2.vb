@@ -269,7 +269,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     Public Sub ControlHide2()
     End Sub
 
-    Private Sub FrmNoMrpMatOdrStm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FrmNoMrpMatOdrStm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The RsOp strings are cleared before any controls are built or records are loaded.
         ControlHide2()

@@ -1,10 +1,5 @@
 Imports ADODB
 Imports ADOX
-Imports ADODB.DataTypeEnum
-Imports ADODB.CursorTypeEnum
-Imports ADODB.CursorLocationEnum
-Imports ADODB.LockTypeEnum
-Imports ADODB.FieldAttributeEnum
 Partial Public Class FrmNoMrpMatOdrStm
     Inherits Form
 

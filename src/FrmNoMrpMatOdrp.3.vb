@@ -4,7 +4,7 @@ Imports ADODB
 Partial Public Class FrmNoMrpMatOdrp
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub FrmNoMrpMatOdrp_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub FrmNoMrpMatOdrp_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' FormBgn is "Y" only while ControlHide runs and is reset to "N" right after.
         ProSinMdl01.FormBgn = "Y" : ControlHide() : ProSinMdl01.FormBgn = "N"
 		g = Pic1.CreateGraphics

@@ -55,11 +55,11 @@ Partial Public Class FrmSfaLcsList
         ' CY starts 300 twips from the top of the page, and from here every change to CY is
         ' matched by the same change to PAGEREST.
         CX = 150 : CY = 300
-        ' With no records the method ends here with a message, closes the form and shows EXPALL,
+        ' With no records the method ends here with a message, closes the form and shows CMBALL,
         ' and nothing is sent to the printer.
         If Rs1.RecordCount = 0 Then
             MsgBox("工廠名錄沒有資料, 無資料可印 !!!!")
-            Close() : EXPALL.Show() : Exit Sub
+            Close() : CMBALL.Show() : Exit Sub
         End If
         Dim KK As Integer
         ' KK must match the number of data rows printed below. OptKind2 prints only the first row
@@ -523,7 +523,7 @@ Partial Public Class FrmSfaLcsList
         ' the form closed.
         Printer.EndDoc()
         MsgBox("工廠名錄資料印好了 !!!!")
-        Close() : EXPALL.Show()
+        Close() : CMBALL.Show()
     End Sub
 
 

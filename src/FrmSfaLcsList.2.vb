@@ -401,4 +401,78 @@ Partial Public Class FrmSfaLcsList
         Me.Close()
         EXPALL.Show()
     End Sub
+    ''' <summary>
+    ''' Keys in the entry boxes Text1: Up goes to the box before, Down and Enter to the next shown
+    ''' box. PageDown saves the factory (add or modify), returns to the list after a look (CK) or
+    ''' deletes the factory shown (DL), as the screen's instruction line says; F4 leaves a delete
+    ''' undone. For the order remark codes PageDown saves the remarks.
+    ''' </summary>
+    Private Sub Text1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim Idx As Integer = Array.IndexOf(Text1, sender)
+        If e.KeyCode = Keys.Up And Idx > 0 Then Text1(Idx - 1).Focus()
+        If (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) And Idx < UBound(Text1) Then
+            If Text1(Idx + 1) IsNot Nothing AndAlso Text1(Idx + 1).Visible Then Text1(Idx + 1).Focus()
+        End If
+        If e.KeyCode = Keys.PageDown Then
+            If Para = "CHODRMK" Or Para = "TWODRMK" Then
+                If Para2 = "AD" Or Para2 = "AM" Then OdrRmkSaveItem()
+            Else
+                If Para2 = "AD" Or Para2 = "AM" Then FctyListSaveItem()
+                If Para2 = "CK" Then FctyListItemShow()
+                If Para2 = "DL" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                    Rs1.Requery()
+                    If Rs1.RecordCount = 0 Then
+                        MsgBox("已經沒有資料了")
+                        FormRenew()
+                    Else
+                        BeginShow = "Y"
+                        FctyListItemShow()
+                    End If
+                End If
+            End If
+        End If
+        If e.KeyCode = Keys.F4 And Para2 = "DL" Then FctyListItemShow()
+    End Sub
+
+    ''' <summary>
+    ''' Saves Text1(0) to Text1(29) into the factory record keyed by CODE (Text1(0)), in the order
+    ''' FctyListAdd and FctyListItemAmd fill them, adding the record when the code is new. Then it
+    ''' asks for the next code (AD) or shows the list again (AM).
+    ''' </summary>
+    Public Sub FctyListSaveItem()
+        Dim FldNme() As String = {"CODE", "SNME", "NAME", "ADD1", "ADD2", "MAILCODE", "TEL1", "TEL2", "FAX1", "FAX2", _
+            "EMAIL1", "EMAIL2", "REGISNBR", "UNINBR", "PROD", "BOSS", "OPER", "ASIT", "SHIP", "SUBNAME", _
+            "SUBADD1", "SUBADD2", "SUBTEL1", "SUBTEL2", "SUBFAX1", "SUBFAX2", "SUBEMAIL1", "SUBEMAIL2", "SUBOPER", "SCSTDLR"}
+        Dim OldIndex As String = Rs1.Index
+        If Trim(Text1(0).Text) = "" Then
+            MsgBox("工廠代碼欄不得空白 !!!")
+            Exit Sub
+        End If
+        Rs1.Requery()
+        Rs1.Index = "CODE"
+        Rs1.Seek(Trim(Text1(0).Text), ADODB.SeekEnum.adSeekFirstEQ)
+        If Rs1.EOF Then
+            Rs1.AddNew()
+            For I As Integer = 0 To Rs1.Fields.Count - 1
+                If Rs1.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
+                    Rs1.Fields(I).Value = ""
+                Else
+                    Rs1.Fields(I).Value = 0
+                End If
+            Next
+        End If
+        For I As Integer = 0 To 29
+            Rs1.Fields(FldNme(I)).Value = Trim(Text1(I).Text)
+        Next
+        Rs1.Update()
+        Rs1.Requery()
+        Rs1.Index = OldIndex
+        If Para2 = "AM" Then
+            FctyListItemShow()
+        Else
+            FctyCodeAdd()
+        End If
+    End Sub
 End Class

@@ -130,7 +130,7 @@ Partial Public Class FrmSfaLcsList
                         If Trim(Dir(ProdTempDir + PINO + ".MDB")) <> "" Then
                             Kill(ProdTempDir + PINO + ".MDB")
                         End If
-                        MfaBrarorexA.ALexTempModrFile()
+                        MfaBrarorexA.SelreLiaTempModrFile()
 
                         Mdb10 = ProdTempDir + PINO + ".MDB;"
                         SqlString10 = "TABLE1"
@@ -334,7 +334,7 @@ Partial Public Class FrmSfaLcsList
             Kill(PrdTempDir + PMBOM + ".MDB")
         Else
         End If
-        MfaBrarorexA.AlexTempPmOdrWithBomList()
+        MfaBrarorexA.SelreliaTempPmOdrWithBomList()
         Mdb1 = PrdTempDir + PMBOM + ".MDB;"
         SqlString1 = "TABLE1"
         Conn1 = New ADODB.Connection

@@ -6,7 +6,7 @@ Partial Public Class FrmSfaLcsList
 #End Region
 
 #Region "From Load "
-    Private Sub FrmSfaLcsList_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub FrmSfaLcsList_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
 
         ' The drawing surface is bound to Pic1 here, so g is Nothing until load has run.
@@ -378,7 +378,7 @@ Partial Public Class FrmSfaLcsList
                 Rs1.Close()
                 Conn1.Close()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
 
         End If

@@ -307,7 +307,7 @@ Partial Module MaShipping
                 CatConn = Nothing
                 Cat = Nothing
                 If PKG <> "TFRUSE" Then
-                    MaPk2ToPk2()
+                    Pk2ToPk2()
                 End If
                 ' Cleanup is already done above, so this path leaves before the shared cleanup
                 ' that follows.

@@ -1,3 +1,4 @@
+Imports ADOX.DataTypeEnum
 Partial Module MaShipping
     ''' <summary>
     ''' Ensures PKMORE.MDB under MaPkDir holds a PIRECORD table with the current column set. It

@@ -4,7 +4,7 @@ Module MfaBom
     ''' Creates MATDES.MDB in ProdDir when it is absent, then adds the MATDES table. An existing
     ''' file is left in place, so repeated calls only attempt the table step.
     ''' </summary>
-    Public Sub AlexMatDesBase()
+    Public Sub SelreliaMatDesBase()
         Dim iTemNum As Integer
 
         'The code for the checking if MatDes.Mdb already exist in ProdDir

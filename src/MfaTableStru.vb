@@ -4,9 +4,9 @@ Partial Module MfaTableStru
     Public Sub TstKeyFilemfa()
         '------------------------------------------ Path ---------------------------------
         If TST = "Y" Then
-            DbsName = "C:\JALMETRO\PRODUCTKEY.MDB"
+            DbsName = "C:\TOPEXP\PRODUCTKEY.MDB"
         Else
-            DbsName = "C:\JALMETRO\PRODUCTKEY.MDB"
+            DbsName = "C:\TOPEXP\PRODUCTKEY.MDB"
         End If
         TblName = "REGDATA"
         ' Dir returns an empty string when the file is absent, so the database is created only on

@@ -169,7 +169,7 @@ Partial Public Class NetPath
             DistFile()
             Conn101 = New ADODB.Connection() '開啟資料庫
             Rs101 = New ADODB.Recordset() '開啟
-            Mdb101 = "C:\JALMETRO\DISTSIN.MDB;"
+            Mdb101 = "C:\TOPEXP\DISTSIN.MDB;"
             SqlString101 = "DISTLIST"
             Conn101.Open("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs101.CursorLocation = ADODB.CursorLocationEnum.adUseServer

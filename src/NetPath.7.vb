@@ -329,4 +329,300 @@ Partial Public Class NetPath
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Mirrors MakePath5 for the "3" fields (NTDIR3/NTDPT3, NOTDIR3/NOTPT3, PICDIR3) and the
+    ''' topexp03/picture3 folders.
+    ''' </summary>
+    Sub MakePath3()
+        If Para = "SETPATH" Or Para = "SETAZUREPATH" Then
+            If Trim(CHOFILE) = "" Then
+                CmdEnd.Visible = True
+                CmdEnd.Top = ScrRate * 2500
+                CmdEnd.Left = ScrRate2 * 2500
+                CmdEnd.Height = ScrRate * 500
+                CmdEnd.Width = ScrRate2 * 4600
+                CmdEnd.Text = "你沒有選任何路徑資料夾 !!  請於此點一下 !!"
+            Else
+                ALLLEN = InStr(LCase(CHOFILE), "topexp03")
+                If InStr(LCase(CHOFILE), "topexp03") = 0 Then
+                    MkDirOrNo = "Y"
+                    CHODIR = CHOFILE & "\Topexp03\"
+                    MKDIR1 = CHOFILE & "\Topexp03"
+                Else
+                    MkDirOrNo = "N"
+                    CHODIR = CHOFILE & "\"
+                    MKDIR1 = CHOFILE
+                End If
+
+                If Trim(CHODIR) <> "" Then
+                    If Trim(Text1(0).Text) <> "" Then
+                        If Trim(Text1(0).Text) <> Trim(CHODIR) Then
+                            If Para = "SETAZUREPATH" Then
+                                MSG = "你所選的雲端資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            Else
+                                MSG = "你所選的伺服器資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            End If
+                            STYLE = vbYesNo + vbMsgBoxRight
+                            MSGREPLY = MsgBox(MSG, STYLE)
+                            If MSGREPLY = vbYes Then
+                                CHODIR = CHODIR
+                                Text1(0).Text = MKDIR1
+                                Text1(0).Refresh()
+                            Else
+                                CloseDistFile()
+                                Close()
+                                EXPALL.Show()
+                            End If
+                        Else
+                            CHODIR = CHODIR
+                        End If
+                    Else
+                        CHODIR = CHODIR
+                    End If
+                    If MkDirOrNo = "Y" Then
+                        If Trim(MKDIR1) <> "" Then
+                            If Dir(MKDIR1, FileAttribute.Directory) = "" Then
+                                MkDir(MKDIR1)
+                            End If
+                        End If
+                    End If
+
+                    Rs101.MoveFirst()
+                    If Para = "SETAZUREPATH" Then
+                        Rs101.Fields("NOTDIR3").Value = CHODIR
+                        Rs101.Fields("NOTPT3").Value = Trim(Text1(1).Text)
+                    Else
+                        Rs101.Fields("NTDIR3").Value = CHODIR
+                        Rs101.Fields("NTDPT3").Value = Trim(Text1(1).Text)
+                    End If
+                    Rs101.Update()
+
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                Else
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                    CloseDistFile()
+                    Close()
+                    EXPALL.Show()
+                End If
+            End If
+        End If
+        If Para = "SETPICPATH" Then
+            If Trim(CHOFILE) = "" Then
+                CmdEnd.Visible = True
+                CmdEnd.Top = ScrRate * 2500
+                CmdEnd.Left = ScrRate2 * 2500
+                CmdEnd.Height = ScrRate * 500
+                CmdEnd.Width = ScrRate2 * 4600
+                CmdEnd.Text = "你沒有選任何路徑資料夾 !!  請於此點一下 !!"
+            Else
+                ALLLEN = InStr(LCase(CHOFILE), "picture3")
+                If InStr(LCase(CHOFILE), "picture3") = 0 Then
+                    MkDirOrNo = "Y"
+                    CHODIR = CHOFILE & "\PICTURE3\"
+                    MKDIR1 = CHOFILE & "\PICTURE3"
+                Else
+                    MkDirOrNo = "N"
+                    CHODIR = CHOFILE & "\"
+                    MKDIR1 = CHOFILE
+                End If
+
+                If Trim(CHODIR) <> "" Then
+                    If Trim(Text1(0).Text) <> "" Then
+                        If Trim(Text1(0).Text) <> Trim(CHODIR) Then
+                            MSG = "你所選的圖片資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            STYLE = vbYesNo + vbMsgBoxRight
+                            MSGREPLY = MsgBox(MSG, STYLE)
+                            If MSGREPLY = vbYes Then
+                                CHODIR = CHODIR
+                                Text1(0).Text = MKDIR1
+                                Text1(0).Refresh()
+                            Else
+                                CloseDistFile()
+                                Close()
+                                EXPALL.Show()
+                            End If
+                        Else
+                            CHODIR = CHODIR
+                        End If
+                    Else
+                        CHODIR = CHODIR
+                    End If
+                    If Trim(MKDIR1) <> "" Then
+                        If MkDirOrNo = "Y" Then
+                            If Trim(MKDIR1) <> "" Then
+                                If Dir(MKDIR1, FileAttribute.Directory) = "" Then
+                                    MkDir(MKDIR1)
+                                End If
+                            End If
+                        End If
+
+                        Rs101.MoveFirst()
+                        Rs101.Fields("PICDIR3").Value = CHODIR
+                        Rs101.Update()
+                    End If
+
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                Else
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                    CloseDistFile()
+                    Close()
+                    EXPALL.Show()
+                End If
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Mirrors MakePath6 for the "4" fields (NTDIR4/NTDPT4, NOTDIR4/NOTPT4, PICDIR4) and the
+    ''' topexp04/picture4 folders.
+    ''' </summary>
+    Sub MakePath4()
+        If Para = "SETPATH" Or Para = "SETAZUREPATH" Then
+            If Trim(CHOFILE) = "" Then
+                CmdEnd.Visible = True
+                CmdEnd.Top = ScrRate * 2500
+                CmdEnd.Left = ScrRate2 * 2500
+                CmdEnd.Height = ScrRate * 500
+                CmdEnd.Width = ScrRate2 * 4600
+                CmdEnd.Text = "你沒有選任何路徑資料夾 !!  請於此點一下 !!"
+            Else
+                ALLLEN = InStr(LCase(CHOFILE), "topexp04")
+                If InStr(LCase(CHOFILE), "topexp04") = 0 Then
+                    MkDirOrNo = "Y"
+                    CHODIR = CHOFILE & "\Topexp04\"
+                    MKDIR1 = CHOFILE & "\Topexp04"
+                Else
+                    MkDirOrNo = "N"
+                    CHODIR = CHOFILE & "\"
+                    MKDIR1 = CHOFILE
+                End If
+
+                If Trim(CHODIR) <> "" Then
+                    If Trim(Text1(0).Text) <> "" Then
+                        If Trim(Text1(0).Text) <> Trim(CHODIR) Then
+                            If Para = "SETAZUREPATH" Then
+                                MSG = "你所選的雲端資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            Else
+                                MSG = "你所選的伺服器資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            End If
+                            STYLE = vbYesNo + vbMsgBoxRight
+                            MSGREPLY = MsgBox(MSG, STYLE)
+                            If MSGREPLY = vbYes Then
+                                CHODIR = CHODIR
+                                Text1(0).Text = MKDIR1
+                                Text1(0).Refresh()
+                            Else
+                                CloseDistFile()
+                                Close()
+                                EXPALL.Show()
+                            End If
+                        Else
+                            CHODIR = CHODIR
+                        End If
+                    Else
+                        CHODIR = CHODIR
+                    End If
+                    If MkDirOrNo = "Y" Then
+                        If Trim(MKDIR1) <> "" Then
+                            If Dir(MKDIR1, FileAttribute.Directory) = "" Then
+                                MkDir(MKDIR1)
+                            End If
+                        End If
+                    End If
+
+                    Rs101.MoveFirst()
+                    If Para = "SETAZUREPATH" Then
+                        Rs101.Fields("NOTDIR4").Value = CHODIR
+                        Rs101.Fields("NOTPT4").Value = Trim(Text1(1).Text)
+                    Else
+                        Rs101.Fields("NTDIR4").Value = CHODIR
+                        Rs101.Fields("NTDPT4").Value = Trim(Text1(1).Text)
+                    End If
+                    Rs101.Update()
+
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                Else
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                    CloseDistFile()
+                    Close()
+                    EXPALL.Show()
+                End If
+            End If
+        End If
+        If Para = "SETPICPATH" Then
+            If Trim(CHOFILE) = "" Then
+                CmdEnd.Visible = True
+                CmdEnd.Top = ScrRate * 2500
+                CmdEnd.Left = ScrRate2 * 2500
+                CmdEnd.Height = ScrRate * 500
+                CmdEnd.Width = ScrRate2 * 4600
+                CmdEnd.Text = "你沒有選任何路徑資料夾 !!  請於此點一下 !!"
+            Else
+                ALLLEN = InStr(LCase(CHOFILE), "picture4")
+                If InStr(LCase(CHOFILE), "picture4") = 0 Then
+                    MkDirOrNo = "Y"
+                    CHODIR = CHOFILE & "\PICTURE4\"
+                    MKDIR1 = CHOFILE & "\PICTURE4"
+                Else
+                    MkDirOrNo = "N"
+                    CHODIR = CHOFILE & "\"
+                    MKDIR1 = CHOFILE
+                End If
+
+                If Trim(CHODIR) <> "" Then
+                    If Trim(Text1(0).Text) <> "" Then
+                        If Trim(Text1(0).Text) <> Trim(CHODIR) Then
+                            MSG = "你所選的圖片資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?"
+                            STYLE = vbYesNo + vbMsgBoxRight
+                            MSGREPLY = MsgBox(MSG, STYLE)
+                            If MSGREPLY = vbYes Then
+                                CHODIR = CHODIR
+                                Text1(0).Text = MKDIR1
+                                Text1(0).Refresh()
+                            Else
+                                CloseDistFile()
+                                Close()
+                                EXPALL.Show()
+                            End If
+                        Else
+                            CHODIR = CHODIR
+                        End If
+                    Else
+                        CHODIR = CHODIR
+                    End If
+                    If Trim(MKDIR1) <> "" Then
+                        If MkDirOrNo = "Y" Then
+                            If Trim(MKDIR1) <> "" Then
+                                If Dir(MKDIR1, FileAttribute.Directory) = "" Then
+                                    MkDir(MKDIR1)
+                                End If
+                            End If
+                        End If
+
+                        Rs101.MoveFirst()
+                        Rs101.Fields("PICDIR4").Value = CHODIR
+                        Rs101.Update()
+                    End If
+
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                Else
+                    Text1(0).Text = CHODIR
+                    Text1(0).Refresh()
+                    CloseDistFile()
+                    Close()
+                    EXPALL.Show()
+                End If
+            End If
+        End If
+
+    End Sub
 End Class

@@ -266,7 +266,7 @@ Partial Public Class NetPath
                 End If
                 ' Font size scales from 9 points. For example, a FontRate of 1.25 gives 11.25
                 ' points.
-                Label2(I).Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+                Label2(I).Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
                 Label2(I).Visible = False
             End If
 
@@ -278,28 +278,28 @@ Partial Public Class NetPath
                     ' never attach it twice to the same box.
                     AddHandler Text1(I).KeyDown, AddressOf Text1_KeyDown
                 End If
-                Text1(I).Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+                Text1(I).Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
                 Text1(I).Visible = False
 
                 If QuareTecMdl01.FormBgn = "Y" Then
                     Label1(I) = New Label
                     Me.Controls.Add(Label1(I))
                 End If
-                Label1(I).Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+                Label1(I).Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
                 Label1(I).Visible = False
             End If
 
             If I > 0 And I <= 10 Then
                 Me.Controls.Item("CmdSet" & I).Visible = False
-                Me.Controls.Item("CmdSet" & I).Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+                Me.Controls.Item("CmdSet" & I).Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
             End If
         Next I
         Label10.Visible = False
-        Label10.Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+        Label10.Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
         CmdEnd.Visible = False
-        CmdEnd.Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+        CmdEnd.Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
         CmdSetNet.Visible = False
-        CmdSetNet.Font = New Font("細明體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+        CmdSetNet.Font = New Font("細明體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
     End Sub
 
     Public Sub Text1_KeyDown(sender As Object, e As KeyEventArgs)

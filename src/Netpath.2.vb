@@ -21,7 +21,7 @@ Partial Public Class NetPath
         Call ProSinMdl01.DistFile()
         Conn101 = New Connection
         Rs101 = New Recordset
-        Mdb101 = "C:\JALMETRO\DISTSIN.MDB;"
+        Mdb101 = "C:\TOPEXP\DISTSIN.MDB;"
         SqlString101 = "DISTLIST"
         ' Nothing separates the Data Source value from the password key, so the value placed there
         ' must already end with ";".

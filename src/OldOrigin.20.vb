@@ -6,6 +6,20 @@ Partial Class OldOrigin
     Dim xxi, Rect As Integer
     Dim TtlLin As Object
     Dim FldLen1, FldLen4, FldLen6, FldLen7 As Object
+    Dim FldLen2, FldLen3, FldLen9, FldLen10, FldLen11 As Object
+    Dim FldPnt7, FldPnt8, FldPnt9, FldPnt10, FldPnt11 As Object
+    Dim TtlWidth, DifLen, Frest1, Frest2, Frest3, Frest4, PIQTTLE, FASNME, OTAMT, NewDci As Object
+    Dim NoTitleHigh As Double
+    Dim ToPrt, HAVEPRT, XlsOpen, ODBGN, OPINO2, DEPTCODE, DEPTDIR As String
+    Dim PiRec As Object
+    Dim TEMPQ, SHPBTH, PIRECNO As Double
+    Dim TTNW, TTGW, TTMEA, TTPKG As Double
+    Dim RowTrn As Double
+    Dim Range1, Range2 As Object
+    Dim oXL As Microsoft.Office.Interop.Excel.Application
+    Dim oBook As Microsoft.Office.Interop.Excel.Workbook
+    Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
+    Dim InsuAmt As Double
     Dim FldChr1, FldChr2, FldChr3, FldChr4, FldChr5, FldChr6, FldChr7, FldChr8, FldChr9 As Object
     Dim FldPnt2 As Object
     Dim FldPnt3 As Object

@@ -15,7 +15,7 @@ Partial Public Class OldOrigin
             If ExpTableStru.PK1ST <> "Y" Then
                 For IJK As Integer = 1 To OPKTRN
                     ' "##" gives no leading zero, so batch 3 of PI "A100" becomes PKNO "3A100".
-                    ExpTableStru.PKNO = Format(IJK, "##") & ExpTableStru.PINO
+                    ExpTableStru.PKNO = Microsoft.VisualBasic.Format(IJK, "##") & ExpTableStru.PINO
                     ' Dir returns "" when the batch file is absent, and only then is that file
                     ' created.
                     If Trim(Dir(ProSinMdl01.OPKDIR & ExpTableStru.PKNO & ".MDB")) = "" Then

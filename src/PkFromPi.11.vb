@@ -157,7 +157,7 @@ Partial Public Class PkFromPi
         For j As Integer = 0 To 5
             PanelRs5Pi.Controls("LblPiExp" & j).Visible = True
             PanelRs5Pi.Controls("LblPiExp" & j).ForeColor = Color.Purple
-            PanelRs5Pi.Controls("LblPiExp" & j).Font = New Font("細明體", FontRate * 8, FontStyle.Bold)
+            PanelRs5Pi.Controls("LblPiExp" & j).Font = New Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             ' Labels are stacked 225 units apart under LabelProcessPi. For example, label 2 sits
             ' 50 + 2 × 225 = 500 units below it.
             PanelRs5Pi.Controls("LblPiExp" & j).Top = LabelProcessPi.Top + LabelProcessPi.Height + ScrRate * 50 + ScrRate * j * 225

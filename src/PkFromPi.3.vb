@@ -66,7 +66,7 @@ Partial Public Class PkFromPi
                 LblExp(I).ForeColor = Color.Blue
                 ' Explanation labels use 8 points bold, one point smaller than the 9-point font
                 ' the other controls get.
-                LblExp(I).Font = New Font("細明體", ProSinMdl01.FontRate * 8.0F, FontStyle.Bold)
+                LblExp(I).Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 8.0F), FontStyle.Bold)
 
             Next I
         End If

@@ -422,7 +422,7 @@ Partial Public Class PkFromPi
             For ExpNo As Integer = 0 To 5
                 PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Visible = True
                 PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).ForeColor = Color.Purple
-                PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Font = New Font("細明體", FontRate * 8, FontStyle.Bold)
+                PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Font = New Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
                 PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Top = LabelNwGw.Top + LabelNwGw.Height + ScrRate * 50 + ScrRate * ExpNo * (250 - 25)
                 PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Left = DGd5.Left
                 PanelRs1Pk.Controls("LblPkExp" & CStr(ExpNo)).Width = DGd5.Width

@@ -241,7 +241,7 @@ Partial Public Class PkFromPi2
                 ' user is asked through DptChoose.
                 If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(Rs1.Fields("PIODNB").Value) Then
                     If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
-                        DEPTCODE = DptChoose()
+                        DEPTCODE = DptChoose
                     Else
                         DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
                     End If

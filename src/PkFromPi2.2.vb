@@ -276,7 +276,7 @@ Partial Public Class PkFromPi2
 
         End If
     End Sub
-    Private Sub PkFromPi2_Load(sender As Object, e As EventArgs)
+    Private Sub PkFromPi2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' EXPALL stays hidden while this form is open, and each exit path shows it again.
         EXPALL.Visible = False
         ' FormBgn is set around ControlHide so the instruction labels are built exactly once.

@@ -417,7 +417,7 @@ Partial Public Class PkFromPi2
             For J As Integer = 0 To 5
                 PanelRs1Pk.Controls("LblPkExp" & J).Visible = True
                 PanelRs1Pk.Controls("LblPkExp" & J).ForeColor = Color.Purple
-                PanelRs1Pk.Controls("LblPkExp" & J).Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+                PanelRs1Pk.Controls("LblPkExp" & J).Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
                 PanelRs1Pk.Controls("LblPkExp" & J).Top = LabelNwGw.Top + LabelNwGw.Height + (ScrRate * 50) + (ScrRate * J * 225)
                 PanelRs1Pk.Controls("LblPkExp" & J).Left = DGd5.Left
                 PanelRs1Pk.Controls("LblPkExp" & J).Width = DGd5.Width

@@ -49,7 +49,7 @@ Partial Public Class PkStmOneScreen
                 Me.Controls.Add(LblExp(i))
                 LblExp(i).Visible = False
                 LblExp(i).ForeColor = Color.Blue
-                LblExp(i).Font = New Font("細明體", FontRate * 8, FontStyle.Bold)
+                LblExp(i).Font = New Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             Next
         End If
         LabelProcessPi.Visible = False
@@ -264,7 +264,7 @@ Partial Public Class PkStmOneScreen
         End If
     End Sub
 
-    Private Sub PkStmOneScreen_Load(sender As Object, e As EventArgs)
+    Private Sub PkStmOneScreen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         EXPALL.Visible = False
         ' FormBgn is "Y" only for this first ControlHide call, so the explanation labels are built
         ' once per load.

@@ -269,20 +269,20 @@ Partial Public Class PkStmOneScreen
         ' 0.36.
         If Text15.Text <> 0 Then
             If FRTCAC = "2" Then
-                Rs1("MEA").Value = Math.Round(Text15.Text, 4)
+                Rs1("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                 If Text11.Text <> 0 Then
-                    Rs1("TMEA").Value = ((Text11.Text - Text10.Text) + 1) * Math.Round(Text15.Text, 4)
-                    TTMEA = TTMEA + (((Text11.Text - Text10.Text) + 1) * Math.Round(Text15.Text, 4))
+                    Rs1("TMEA").Value = ((Text11.Text - Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 4)
+                    TTMEA = TTMEA + (((Text11.Text - Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 4))
                 Else
-                    Rs1("TMEA").Value = Math.Round(Text15.Text, 4) : TTMEA = TTMEA + Math.Round(Text15.Text, 4)
+                    Rs1("TMEA").Value = Math.Round(CDbl(Text15.Text), 4) : TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4)
                 End If
             Else
-                Rs1("MEA").Value = Math.Round(Text15.Text, 2)
+                Rs1("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                 If Text11.Text <> 0 Then
-                    Rs1("TMEA").Value = ((Text11.Text - Text10.Text) + 1) * Math.Round(Text15.Text, 2)
-                    TTMEA = TTMEA + (((Text11.Text - Text10.Text) + 1) * Math.Round(Text15.Text, 2))
+                    Rs1("TMEA").Value = ((Text11.Text - Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 2)
+                    TTMEA = TTMEA + (((Text11.Text - Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 2))
                 Else
-                    Rs1("TMEA").Value = Math.Round(Text15.Text, 2) : TTMEA = TTMEA + Math.Round(Text15.Text, 2)
+                    Rs1("TMEA").Value = Math.Round(CDbl(Text15.Text), 2) : TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2)
                 End If
             End If
         Else

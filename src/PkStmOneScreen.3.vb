@@ -76,7 +76,7 @@ Partial Public Class PkStmOneScreen
             LblExp(7).Text = "                                你可以觀看教學影片 # 8 [3分8秒處],[3分41秒處],[轉INVOICE-25分45秒處]"
             LblExp(8).Text = ""
             BtnVideo1.Visible = True
-            BtnVideo1.Font = New Font("細明體", FontRate * 8, FontStyle.Bold)
+            BtnVideo1.Font = New Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             BtnVideo1.ForeColor = Color.Red
             ' This is placed from LblExp(8), so it must come after the loop that positions the
             ' labels.

@@ -55,7 +55,7 @@ Partial Public Class PkStmOneScreen2
                 Me.Controls.Add(LblExp(I))
                 LblExp(I).Visible = False
                 LblExp(I).ForeColor = System.Drawing.Color.Blue
-                LblExp(I).Font = New System.Drawing.Font("細明體", FontRate * 8, System.Drawing.FontStyle.Bold)
+                LblExp(I).Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), System.Drawing.FontStyle.Bold)
                 ' The lookup by name needs TxtExplain0 to TxtExplain19 inside PanelExplain. A
                 ' missing name returns Nothing and the assignment throws.
                 PanelExplain.Controls("TxtExplain" & I).Text = ""
@@ -307,7 +307,7 @@ Partial Public Class PkStmOneScreen2
         End If
     End Sub
 
-    Private Sub PkStmOneScreen2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PkStmOneScreen2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         EXPALL.Visible = False
         ' FormBgn is "Y" only around this call, so the one-time setup in ControlHide runs once per
         ' load. Later calls only hide and rescale.

@@ -163,25 +163,25 @@ Partial Public Class PkStmOneScreen2
                     ' value is rounded before it is multiplied. Example: 0.123456 becomes 0.1235,
                     ' and 5 cartons give TMEA = 0.6175.
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             If Para2 = "DL" Then TTMEA = TTMEA - OTMEA
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             If Para2 = "DL" Then TTMEA = TTMEA - OTMEA
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         Else
 
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         End If
                     End If
                 Else
@@ -247,25 +247,25 @@ Partial Public Class PkStmOneScreen2
                 End If
                 If Text15.Text <> 0 Then
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             If Para2 = "DL" Then TTMEA = TTMEA - OTMEA
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             If Para2 = "DL" Then TTMEA = TTMEA - OTMEA
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         Else
 
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         End If
                     End If
                 Else
@@ -573,23 +573,23 @@ Partial Public Class PkStmOneScreen2
                 End If
                 If Text15.Text <> 0 Then
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) - OTMEA
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 4) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) - OTMEA
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         Else
 
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
-                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(Text15.Text, 2) - OTMEA
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
+                            If Para2 = "AM" Then TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) - OTMEA
                         End If
                     End If
                 Else

@@ -90,7 +90,7 @@ Partial Public Class PkStmOneScreen2
             ' from its Top.
             LblExp(8).Text = ""
             BtnVideo1.Visible = True
-            BtnVideo1.Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+            BtnVideo1.Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             BtnVideo1.ForeColor = Color.Red
             BtnVideo1.Top = LblExp(8).Top + (ScrRate * 500)
             BtnVideo1.Left = 0

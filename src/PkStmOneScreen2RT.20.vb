@@ -174,11 +174,11 @@ Partial Public Class PkStmOneScreen2RT
                 ' 0.1235, times 5 cartons gives 0.6175.
                 If Text15.Text <> 0 Then
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) - OTMEA
+                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             End If
                             ' On delete the old volume is taken out here, but when rows remain the
                             ' delete path resets TTMEA and sums it again from every row.
@@ -186,25 +186,25 @@ Partial Public Class PkStmOneScreen2RT
                                 TTMEA = TTMEA - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + Math.Round(Text15.Text, 4) - OTMEA
+                                TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             End If
                             If Para2 = "DL" Then
                                 TTMEA = TTMEA - OTMEA
                             End If
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) - OTMEA
+                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + Math.Round(Text15.Text, 2) - OTMEA
+                                TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) - OTMEA
                             End If
                         End If
                     End If
@@ -280,9 +280,9 @@ Partial Public Class PkStmOneScreen2RT
                 End If
                 If Text15.Text <> 0 Then
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
                                 TTMEA = TTMEA - OTMEA
                             End If
@@ -290,7 +290,7 @@ Partial Public Class PkStmOneScreen2RT
                                 TTMEA = TTMEA - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
                                 TTMEA = TTMEA - OTMEA
                             End If
@@ -299,14 +299,14 @@ Partial Public Class PkStmOneScreen2RT
                             End If
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
                                 TTMEA = TTMEA - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
                                 TTMEA = TTMEA - OTMEA
                             End If
@@ -633,29 +633,29 @@ Partial Public Class PkStmOneScreen2RT
                 End If
                 If Text15.Text <> 0 Then
                     If ExpTableStru.FRTCAC = "2" Then
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 4)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 4) - OTMEA
+                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 4)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + Math.Round(Text15.Text, 4) - OTMEA
+                                TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4) - OTMEA
                             End If
                         End If
                     Else
-                        Rs1.Fields("MEA").Value = Math.Round(Text15.Text, 2)
+                        Rs1.Fields("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         If Text11.Text <> 0 Then
-                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(Text15.Text, 2) - OTMEA
+                                TTMEA = TTMEA + (Text11.Text - Text10.Text + 1) * Math.Round(CDbl(Text15.Text), 2) - OTMEA
                             End If
                         Else
-                            Rs1.Fields("TMEA").Value = Math.Round(Text15.Text, 2)
+                            Rs1.Fields("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
                             If Para2 = "AM" Then
-                                TTMEA = TTMEA + Math.Round(Text15.Text, 2) - OTMEA
+                                TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2) - OTMEA
                             End If
                         End If
                     End If

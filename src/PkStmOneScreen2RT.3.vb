@@ -117,7 +117,7 @@ Partial Public Class PkStmOneScreen2RT
 
     End Sub
 
-    Private Sub PkStmOneScreen2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PkStmOneScreen2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         EXPALL.Visible = False
         FormBgn = "Y"
         Call ControlHide()
@@ -247,7 +247,7 @@ Partial Public Class PkStmOneScreen2RT
 
 
             BtnVideo1.Visible = True
-            BtnVideo1.Font = New System.Drawing.Font("細明體", FontRate * 8, FontStyle.Bold)
+            BtnVideo1.Font = New System.Drawing.Font("細明體", CSng(FontRate * 8), FontStyle.Bold)
             BtnVideo1.ForeColor = Color.Red
             ' The video button sits 500*ScrRate under the last help line, at 349 when ScrRate is
             ' 0.1.

@@ -10,7 +10,7 @@ Partial Module ProSinMdl01
         HDSN = HDNBR
         ' This is reset on every call. It becomes "Y" only when the yearly count is restarted.
         ChkResult = "N"
-        ExpTableStru.DbsName = "C:\JALMETRO\OPERATE\ALLDATA\EXPALL.MDB"
+        ExpTableStru.DbsName = "C:\TOPEXP\OPERATE\ALLDATA\EXPALL.MDB"
         ExpTableStru.TblName = "USETIME"
         TstFlg = "Y"
         ' The database is created, with its password, whenever the file is missing. Every branch
@@ -77,7 +77,7 @@ Partial Module ProSinMdl01
                 Rs = New ADODB.Recordset
                 ' The trailing semicolon in Mdb is what separates Data Source from the password
                 ' key in the connection string built below.
-                Mdb = "C:\JALMETRO\OPERATE\ALLDATA\EXPALL.MDB;"
+                Mdb = "C:\TOPEXP\OPERATE\ALLDATA\EXPALL.MDB;"
                 Conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & _
                   Mdb & " Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;")
                 Rs.CursorType = ADODB.CursorTypeEnum.adOpenDynamic
@@ -200,7 +200,7 @@ Partial Module ProSinMdl01
                 RstDay = 365
                 Conn = New ADODB.Connection
                 Rs = New ADODB.Recordset
-                Mdb = "C:\JALMETRO\OPERATE\ALLDATA\EXPALL.MDB;"
+                Mdb = "C:\TOPEXP\OPERATE\ALLDATA\EXPALL.MDB;"
                 Conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & _
                  Mdb & " Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;")
                 Rs.CursorType = ADODB.CursorTypeEnum.adOpenDynamic

@@ -20,13 +20,15 @@ Partial Module ProSinMdl01
         ' other value runs it.
         If ConOPUser <> "Y" Then
             ExpTableStru.DbsName = AlldtaDir & "EXPALL.MDB"
+            ' The manufacturing edition (CMBALL) keeps its USERLIST in CMBALL.MDB.
+            If SOFTTYPE = "MFA" Then ExpTableStru.DbsName = AlldtaDir & "CMBALL.MDB"
             ExpTableStru.TblName = "USERLIST"
             ' Dir returns an empty string when the file is not found, so the database is created
             ' only when it is missing. ADOX Catalog.Create fails on a file that already exists.
             ' AlldtaDir is joined directly to the file name, so it must end with a path separator.
             ' If the folder is missing, Create raises before errors are ignored, and the exception
             ' leaves this routine.
-            If Trim(Dir(AlldtaDir & "EXPALL.MDB")) = "" Then
+            If Trim(Dir(ExpTableStru.DbsName)) = "" Then
                 ' The database password given at creation is the one every later open must supply.
                 ' This string and the one opened below must carry the same password.
                 strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & _

@@ -168,14 +168,14 @@ Partial Module ProSinMdl01
         Dim DbdName As String
 
         ' This folder is fixed and does not follow DistDir.
-        DbdName = "C:\JALMETRO\UNITFILE"
+        DbdName = "C:\TOPEXP\UNITFILE"
 
         If Trim(Dir(DbdName, FileAttribute.Directory)) = "" Then
             MkDir(DbdName)
         End If
 
         ' Each proforma invoice gets its own file, named after PINO.
-        DbsName = "C:\JALMETRO\UNITFILE\" & PINO & ".MDB" : TblName = "TABLE1"
+        DbsName = "C:\TOPEXP\UNITFILE\" & PINO & ".MDB" : TblName = "TABLE1"
 
         If Trim(Dir(DbsName, FileAttribute.Normal)) = "" Then
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"

@@ -9,15 +9,15 @@ Partial Module ProSinMdl01
 
         If SOFTTYPE = "MFA" Then
             If TST = "Y" Then '测试模式
-                ExpTableStru.DbsName = "C:\JALMETRO\OPERATE\ALLDATA\ABOUTMFA.MDB"
+                ExpTableStru.DbsName = "C:\TOPEXP\OPERATE\ALLDATA\ABOUTMFA.MDB"
             Else
-                ExpTableStru.DbsName = "C:\JALMETRO\OPERATE\ALLDATA\ABOUTMFA.MDB"
+                ExpTableStru.DbsName = "C:\TOPEXP\OPERATE\ALLDATA\ABOUTMFA.MDB"
             End If
         Else
             If TST = "Y" Then '测试模式
-                ExpTableStru.DbsName = "C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB"
+                ExpTableStru.DbsName = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB"
             Else
-                ExpTableStru.DbsName = "C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB"
+                ExpTableStru.DbsName = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB"
             End If
         End If
 

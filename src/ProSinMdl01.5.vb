@@ -10,10 +10,10 @@ Imports ADOX
 Partial Module ProSinMdl01
 
     Public Sub ChangeVerSta()
-        ' Unlike the other routines, this path is fixed to C:\JALMETRO rather than built from
+        ' Unlike the other routines, this path is fixed to C:\TOPEXP rather than built from
         ' DistDir. The trailing ";" ends the Data Source part, because the password clause is
         ' appended straight after it.
-        Mdb4 = "C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB;"
+        Mdb4 = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB;"
         SqlString4 = "REGDATA"
         Conn4 = New ADODB.Connection
         Rs4 = New ADODB.Recordset
@@ -86,7 +86,7 @@ Partial Module ProSinMdl01
         Conn4 = Nothing
         ' TstKeyFile runs before PRODUCTKEY.MDB is opened.
         ExpTableStru.TstKeyFile()
-        Mdb5 = "C:\JALMETRO\PRODUCTKEY.MDB;"
+        Mdb5 = "C:\TOPEXP\PRODUCTKEY.MDB;"
         Conn5 = New ADODB.Connection
         Rs5 = New ADODB.Recordset
         Conn5.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb5 & "Jet OLEDB:Database Password=" & "<database-password>" & ";")
@@ -159,7 +159,7 @@ Partial Module ProSinMdl01
         Rs4 = Nothing
         Conn4 = Nothing
         ExpTableStru.TstKeyFile()
-        Mdb5 = "C:\JALMETRO\PRODUCTKEY.MDB;"
+        Mdb5 = "C:\TOPEXP\PRODUCTKEY.MDB;"
         Conn5 = New ADODB.Connection
         Rs5 = New ADODB.Recordset
         Conn5.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb5 & "Jet OLEDB:Database Password=" & "<database-password>" & ";")
@@ -184,15 +184,15 @@ Partial Module ProSinMdl01
     Public Sub ChkHdNbrExpiryDate()
         If GoVer = "NET" Or GoVer = "NOTE" Or GoVer = "BIG" Then
             If SOFTTYPE = "MFA" Then
-                ' A missing database under DistDir is first copied from C:\JALMETRO, so the open
+                ' A missing database under DistDir is first copied from C:\TOPEXP, so the open
                 ' below has a file to work on.
                 If Trim(Dir(DistDir & "OPERATE\ALLDATA\ABOUTMFA.MDB")) = "" Then
-                    FileCopy("C:\JALMETRO\OPERATE\ALLDATA\ABOUTMFA.MDB", DistDir & "OPERATE\ALLDATA\ABOUTMFA.MDB")
+                    FileCopy("C:\TOPEXP\OPERATE\ALLDATA\ABOUTMFA.MDB", DistDir & "OPERATE\ALLDATA\ABOUTMFA.MDB")
                 End If
                 Mdb4 = DistDir & "OPERATE\ALLDATA\ABOUTMFA.MDB;"
             Else
                 If Trim(Dir(DistDir & "OPERATE\ALLDATA\ABOUT2.MDB")) = "" Then
-                    FileCopy("C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB", DistDir & "OPERATE\ALLDATA\ABOUT2.MDB")
+                    FileCopy("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", DistDir & "OPERATE\ALLDATA\ABOUT2.MDB")
                 End If
                 Mdb4 = DistDir & "OPERATE\ALLDATA\ABOUT2.MDB;"
             End If
@@ -323,7 +323,7 @@ Partial Module ProSinMdl01
             Conn4 = Nothing
         Else
             ' Branch for any other GoVer, including "" and "SIN". The file is read once, and it is
-            ' not copied from C:\JALMETRO when missing.
+            ' not copied from C:\TOPEXP when missing.
             If SOFTTYPE = "MFA" Then
                 Mdb4 = DistDir & "OPERATE\ALLDATA\ABOUTMFA.MDB;"
             Else

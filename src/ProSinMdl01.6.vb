@@ -11,9 +11,9 @@ Module ProSinMdl01
     Public Sub ChkHdNbrExpiryDateEXP()
         If GoVer = "NET" Or GoVer = "NOTE" Or GoVer = "BIG" Then
             ' DistDir must end in a backslash because the path is joined directly. A missing
-            ' database is first copied from the fixed C:\JALMETRO copy.
+            ' database is first copied from the fixed C:\TOPEXP copy.
             If Trim(Dir$(DistDir + "OPERATE\ALLDATA\ABOUT2.MDB")) = "" Then
-                FileCopy("C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB", DistDir + "OPERATE\ALLDATA\ABOUT2.MDB")
+                FileCopy("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", DistDir + "OPERATE\ALLDATA\ABOUT2.MDB")
             End If
             ' The trailing semicolon separates Data Source from the password clause in the
             ' connection string.
@@ -133,7 +133,7 @@ Module ProSinMdl01
             Rs4 = Nothing : Conn4 = Nothing
         Else
             ' Other editions read the fixed path directly and never copy the file.
-            Mdb4 = "C:\JALMETRO\OPERATE\ALLDATA\ABOUT2.MDB;"
+            Mdb4 = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB;"
             SqlString4 = "REGDATA"
             Conn4 = New ADODB.Connection
             Rs4 = New ADODB.Recordset

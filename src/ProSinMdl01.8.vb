@@ -14,13 +14,13 @@ Partial Module ProSinMdl01
     ''' </summary>
     Sub DistFile()
         ' Dir returns an empty string when the file does not exist.
-        If Dir("C:\JALMETRO\DISTSIN.MDB") = "" Then
+        If Dir("C:\TOPEXP\DISTSIN.MDB") = "" Then
             Call AdoDistMdb()
             Conn = New ADODB.Connection
             Rs = New ADODB.Recordset
             ' The trailing semicolon ends Data Source so the password keyword appended next parses
             ' as its own setting.
-            Mdb = "C:\JALMETRO\DISTSIN.MDB" & ";"
+            Mdb = "C:\TOPEXP\DISTSIN.MDB" & ";"
             Conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             SqlString = "DISTLIST"
@@ -49,9 +49,9 @@ Partial Module ProSinMdl01
                 Else
                     Rs.Fields("AUT").Value = "1"
                 End If
-                ' RTD and SBD match the C:\JALMETRO folder checked above.
+                ' RTD and SBD match the C:\TOPEXP folder checked above.
                 Rs.Fields("RTD").Value = "C:"
-                Rs.Fields("SBD").Value = "JALMETRO"
+                Rs.Fields("SBD").Value = "TOPEXP"
                 Rs.Fields("BRD1").Value = "ACCOUNT"
                 Rs.Fields("BRD2").Value = "OPERATE"
                 Rs.Fields("BRD3").Value = "SHIPPING"

@@ -186,7 +186,7 @@ L0:
         CmdReturn0.Text = "回主畫面"
         Cmd115.Visible = True : Cmd115.Top = LblNbr0.Top + ScrRate * 800 : Cmd115.Left = Me.Left + ScrRate2 * 7500 : Cmd115.Height = ScrRate * 400 : Cmd115.Width = ScrRate2 * 2000
         Cmd115.ForeColor = Color.Red
-        Cmd115.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd115.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd115.Text = "或點此進下一畫面"
         ExpBrarorexA.HelpCode = "LodrQtNbrAdd"
         CmdHelp.Visible = True
@@ -223,7 +223,7 @@ L0:
                     Else
                         TxtNbr0.Text = ""
                     End If
-                    LblExp20.Visible = True : LblExp20.ForeColor = Color.Red : LblExp20.BackColor = Color.White : LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+                    LblExp20.Visible = True : LblExp20.ForeColor = Color.Red : LblExp20.BackColor = Color.White : LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
                     LblExp20.BorderStyle = BorderStyle.FixedSingle
                     LblExp20.Top = Label1103.Top + Label1103.Height + ScrRate * 300 : LblExp20.Left = LblExp0.Left : LblExp20.Height = ScrRate * 800 : LblExp20.Width = LblExp0.Width
                     Timer1.Enabled = False

@@ -69,7 +69,7 @@ Sub LodQtTextAdd()
         Cmd120.Height = ProSinMdl01.ScrRate * 400
         Cmd120.Width = ProSinMdl01.ScrRate2 * 1500
         Cmd120.ForeColor = Color.Red
-        Cmd120.Font = New Font("細明體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+        Cmd120.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         Cmd120.Text = "或點此存檔"
 
         Label10.Text = "原廠編號"

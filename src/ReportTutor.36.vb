@@ -1,7 +1,6 @@
 Imports ADODB
 Imports ADOX
 Imports System.DateTime
-Imports System.String
 Imports System.Math
 Imports System.runtime.InteropServices
 

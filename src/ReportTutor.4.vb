@@ -483,7 +483,7 @@ Partial Class ReportTutor
         CmdHelp.Visible = False
         CmdHelp.ForeColor = Color.Red
         CmdHelp.BackColor = Color.Yellow
-        CmdHelp.Font = New System.Drawing.Font("標楷體", 9 * FontRate, FontStyle.Bold)
+        CmdHelp.Font = New System.Drawing.Font("標楷體", CSng(9 * FontRate), FontStyle.Bold)
 
         ' Unlike the FormBgn-gated clears above, these two prompt captions are rewritten on every
         ' call. A step that changes their text keeps it only until the next ControlHide.

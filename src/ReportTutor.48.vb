@@ -377,7 +377,7 @@ Partial Public Class ReportTutor
             LblExp20.Visible = True
             LblExp20.ForeColor = Color.Red
             LblExp20.BackColor = Color.White
-            LblExp20.Font = New System.Drawing.Font("標楷體", QuareTecMdl01.FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New System.Drawing.Font("標楷體", CSng(QuareTecMdl01.FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = BorderStyle.FixedSingle
             LblExp20.Top = Label51.Top + Label51.Height + QuareTecMdl01.ScrRate * (300)
             LblExp20.Left = Me.Left + QuareTecMdl01.ScrRate2 * (100)

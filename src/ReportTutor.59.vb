@@ -813,7 +813,7 @@ Partial Public Class ReportTutor
                     LblExp20.Visible = True
                     LblExp20.ForeColor = Color.Red
                     ' Font size scales with FontRate, so 1 gives 9 points and 1.5 gives 13.5.
-                    LblExp20.Font = New Font("標楷體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+                    LblExp20.Font = New Font("標楷體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
                     LblExp20.BorderStyle = BorderStyle.FixedSingle
                     ' ScrRate only scales vertical values (Top, Height) and ScrRate2 only
                     ' horizontal ones (Left, Width). With both at 1, the label is 3500 wide and
@@ -852,7 +852,7 @@ Partial Public Class ReportTutor
                         ControlHide()
                         LblExp20.Visible = True
                         LblExp20.ForeColor = Color.Red
-                        LblExp20.Font = New Font("標楷體", ProSinMdl01.FontRate * 9, FontStyle.Bold)
+                        LblExp20.Font = New Font("標楷體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
                         LblExp20.BorderStyle = BorderStyle.FixedSingle
                         LblExp20.Top = Me.Top + ProSinMdl01.ScrRate * 2000
                         LblExp20.Left = ProSinMdl01.ScrRate2 * 3000

@@ -4,6 +4,23 @@ Partial Public Class ReportTutor
     Dim CHK As String
     Dim ItmOrCsRec As String
     Dim PiQtItemTrn As Double
+    Dim MDBCHKON, CSTMON, ChkNbr, CNTYON, CNDO As String
+    Dim OMFA, NowFaDlr, NowFaMea, FADO, NewAdd, FAMEA As String
+    Dim OPUP, OPIC, OLDUP, OLDMEA, OLDQNTY, OLDGW As Double
+    Dim NowPiRec As Double
+    Dim FaNowQty As Double
+    Dim MTIT As Object
+    Dim PICTOPON As String
+    Dim PiPict2 As Object
+    Dim SPFT As String
+    Dim Txt17 As TextBox
+    Dim PageBeginItem2, PageEndItem2 As String
+    ' Flags for ExpBrarorexA.mouse_event under the names the tutorial steps use.
+    Private Class VBtoC2005
+        Public Enum MouseEventFlag
+            MOVE_And_ABSOLUTE = MOUSEEVENTF_MOVE Or MOUSEEVENTF_ABSOLUTE
+        End Enum
+    End Class
     Private Sub ReportTutor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         EXPALL.Visible = False
         ' FormBgn is "Y" only while ControlHide runs during load, and is reset right after.
@@ -48,7 +65,7 @@ Partial Public Class ReportTutor
                           & "此程序大約花您 15 - 30 分的時間, 比您要去上課是省時多了 !! " & vbCrLf & vbCrLf _
                           & "此程序可以重複做, 多看幾次慢慢就會懂了 !!       " & vbCrLf
             LblExp19.Visible = True
-            LblExp19.Font = New Font("標楷體", FontRate * 12, FontStyle.Bold)
+            LblExp19.Font = New Font("標楷體", CSng(FontRate * 12), FontStyle.Bold)
             LblExp19.ForeColor = Color.Blue
             LblExp19.BackColor = Color.White
             LblExp19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -191,14 +208,14 @@ Partial Public Class ReportTutor
 
         Cmd010.Visible = True
         Cmd010.ForeColor = Color.Red
-        Cmd010.Font = New Font("細明體", FontRate * 9, FontStyle.Bold)
+        Cmd010.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd010.Top = Text31.Top + ScrRate * 600 : Cmd010.Left = Left + ScrRate2 * 4800
         Cmd010.Width = ScrRate2 * 4800 : Cmd010.Height = ScrRate * 400
         Cmd010.Text = "請按 PageDown 鍵 或點此按紐 !!"
         '--------------------------------------------
         HelpCode = "InputPiQtNoCstm"
         CmdHelp.Visible = True
-        CmdHelp.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+        CmdHelp.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
         CmdHelp.BackColor = Color.Yellow : CmdHelp.ForeColor = Color.Red
         CmdHelp.Top = CmdEnd.Top + CmdEnd.Height + ScrRate * 100 : CmdHelp.Left = LblExp10.Left + ScrRate2 * 100
         CmdHelp.Height = ScrRate * 400 : CmdHelp.Width = LblExp10.Width
@@ -217,7 +234,7 @@ Partial Public Class ReportTutor
             LblExp20.Visible = True
             LblExp20.ForeColor = Color.Red
             LblExp20.BackColor = Color.White
-            LblExp20.Font = New Font("標楷體", FontRate * 9, FontStyle.Bold)
+            LblExp20.Font = New Font("標楷體", CSng(FontRate * 9), FontStyle.Bold)
             LblExp20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
             LblExp20.Top = CmdEnd.Top + CmdEnd.Height + ScrRate * 50
             LblExp20.Left = CmdEnd.Left

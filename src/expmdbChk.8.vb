@@ -105,7 +105,7 @@ Partial Public Class ExpMdbChk
         ' Null fields on the current record are overwritten in the database before paging. Type
         ' 202 is the ADO adVarWChar text type and gets "", and any other type gets 0. Update
         ' writes each change at once.
-        For int = 0 To RsAuto.Fields.Count - 1
+        For int As Integer = 0 To RsAuto.Fields.Count - 1
             If IsDBNull(RsAuto.Fields(int)) Then
                 If RsAuto.Fields(int).Type = 202 Then RsAuto.Fields(int).Value = "" Else RsAuto.Fields(int).Value = 0
                 RsAuto.Update()

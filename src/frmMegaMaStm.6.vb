@@ -2,6 +2,7 @@ Imports ADODB
 Partial Public Class FrmMegaMaStm
     Inherits System.Windows.Forms.Form
 
+    Private AldaRixOpen As String
 
     Private Sub TxtNbr_KeyDown(sender As Object, e As KeyEventArgs)
         Dim i As Integer
