@@ -144,9 +144,18 @@ Partial Public Class CMBALL
         DistFile()
         If Trim(Mkey) <> "" Then GetPcKey()
         ChkHdNbrExpiryDate()
+        ' The mode buttons as EXPALL_Load lays them out.
         CmdSin.Visible = True
+        CmdSin.Top = ScrRate * 6000
+        CmdSin.Left = ScrRate2 * 1200
+        CmdSin.Height = ScrRate * 600
+        CmdSin.Width = ScrRate2 * 1800
         CmdSin.Text = "點此進入單機版"
         CmdNet.Visible = True
+        CmdNet.Top = ScrRate * 6000
+        CmdNet.Left = ScrRate2 * 3000
+        CmdNet.Height = ScrRate * 600
+        CmdNet.Width = ScrRate2 * 1800
         CmdNet.Text = "點此進入網路版"
     End Sub
     Public Sub MainForm()

@@ -341,38 +341,47 @@ L0:
 
     Private Sub CmdMaPuA1_Click(sender As Object, e As EventArgs) Handles CmdMaPuA1.Click
         Para = "PUAM"
+        FrmNoMrpMatOdrPrt.Show()
     End Sub
 
     Private Sub CmdMaPuA2_Click(sender As Object, e As EventArgs) Handles CmdMaPuA2.Click
         Para = "PUAM"
+        FrmNoMrpMatOdrp.Show()
     End Sub
 
     Private Sub CmdMaPuA3_Click(sender As Object, e As EventArgs) Handles CmdMaPuA3.Click
         Para = "ODAD"
+        FrmNoMrpMatOdrStm.Show()
     End Sub
 
     Private Sub CmdMaPuA4_Click(sender As Object, e As EventArgs) Handles CmdMaPuA4.Click
         Para = "ODAM"
+        FrmNoMrpMatOdrStm.Show()
     End Sub
 
     Private Sub CmdMaPuA5_Click(sender As Object, e As EventArgs) Handles CmdMaPuA5.Click
         Para = "EXTEND"
+        FrmNoMrpMatOdrStm.Show()
     End Sub
 
     Private Sub CmdMaPuA6_Click(sender As Object, e As EventArgs) Handles CmdMaPuA6.Click
         Para = "PUAM"
+        FrmNoMrpMatOdrPrt.Show()
     End Sub
 
     Private Sub CmdMaPuA7_Click(sender As Object, e As EventArgs) Handles CmdMaPuA7.Click
         Para = "PUAM"
+        FrmNoMrpMatOdrp.Show()
     End Sub
 
     Private Sub CmdMaPuA8_Click(sender As Object, e As EventArgs) Handles CmdMaPuA8.Click
         Para = "CLOSE"
+        FrmNoMrpMatOdrStm.Show()
     End Sub
 
     Private Sub CmdMaPuA9_Click(sender As Object, e As EventArgs) Handles CmdMaPuA9.Click
         Para = "CANCEL"
+        FrmNoMrpMatOdrStm.Show()
     End Sub
 
     Private Sub CmdMaPuA10_Click(sender As Object, e As EventArgs) Handles CmdMaPuA10.Click

@@ -6,7 +6,7 @@ Imports System.Globalization
 Partial Public Class ElleVanOdrp
     Inherits System.Windows.Forms.Form
 
-    Private bindingSource1 As BindingSource
+    Private bindingSource1 As New BindingSource
 
     Public Sub OdRcdChgA()
         ControlHide()

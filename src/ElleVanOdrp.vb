@@ -2,6 +2,7 @@ Imports ADODB
 Imports Microsoft.Office.Interop
 Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports System.Deployment.Application
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ElleVanOdrp
     Inherits System.Windows.Forms.Form
 

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ExpAcnt1Rt
     Inherits System.Windows.Forms.Form
 

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ExpBackOdr
     Inherits System.Windows.Forms.Form
 #Region "Windows 窗体设计器生成的代码 "

@@ -4,7 +4,7 @@ Partial Public Class ExpCsFaListNew
 
     Friend WithEvents PDialog1 As System.Windows.Forms.PrintDialog
 
-    Dim Printer As Printer
+    Dim Printer As New Printer()
     Dim FSTPRT, CX, CY As Object
     Dim LINH As Single
     Dim Pag, Rect As Integer

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class ExpOdrP
     Inherits System.Windows.Forms.Form
 
-    Private bindingSource1 As BindingSource
+    Private bindingSource1 As New BindingSource
     Private Text506$
 
     ''' <summary>

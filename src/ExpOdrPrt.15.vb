@@ -30,23 +30,23 @@ Partial Public Class ExpOdrPrt
             If Rs6.RecordCount > 0 Then
                 Rs6.MoveFirst()
                 FAQTY = 0
-                ' 1/1/1900 means "no date", both in these variables and in the ODRDTE/DELDTE
+                ' 12/30/1899 (date 0, what a zero-filled date field holds) means "no date", both in these variables and in the ODRDTE/DELDTE
                 ' columns checked below.
                 If IsDate(Text80.Text) = True Then
                     MTEXT80 = CDate(Text80.Text)
                 Else
-                    MTEXT80 = #1/1/1900#
+                    MTEXT80 = #12/30/1899#
                 End If
                 If IsDate(Text81.Text) = True Then
                     MTEXT81 = CDate(Text81.Text)
                 Else
-                    MTEXT81 = #1/1/1900#
+                    MTEXT81 = #12/30/1899#
                 End If
 
                 Do While Not Rs6.EOF
                     If FSTPRT <> "STOP" Then
                         ' In marked-only mode, marked rows take the typed dates. Other rows keep
-                        ' their stored dates and copy them into the text boxes. A stored 1/1/1900
+                        ' their stored dates and copy them into the text boxes. A stored 12/30/1899
                         ' is filled from the box when the box holds a valid date.
                         If OptKind2.Checked = True Then
                             If Rs6.Fields("CHOS1").value = "*" Then
@@ -62,7 +62,7 @@ Partial Public Class ExpOdrPrt
                             Else
                                 ' Each row with a stored date overwrites the text box, so the box
                                 ' ends up with the last such row's date.
-                                If Rs6.Fields("ODRDTE").value <> #1/1/1900# Then
+                                If Rs6.Fields("ODRDTE").value <> #12/30/1899# Then
                                     Text80.Text = Rs6.Fields("ODRDTE").value
                                 Else
                                     If IsDate(Text80.Text) = True Then
@@ -70,7 +70,7 @@ Partial Public Class ExpOdrPrt
                                         Rs6.Update()
                                     End If
                                 End If
-                                If Rs6.Fields("DELDTE").value <> #1/1/1900# Then
+                                If Rs6.Fields("DELDTE").value <> #12/30/1899# Then
                                     Text81.Text = Rs6.Fields("DELDTE").value
                                 Else
                                     If IsDate(Text81.Text) = True Then
@@ -80,7 +80,7 @@ Partial Public Class ExpOdrPrt
                                 End If
                             End If
                         Else
-                            If Rs6.Fields("ODRDTE").value <> #1/1/1900# Then
+                            If Rs6.Fields("ODRDTE").value <> #12/30/1899# Then
                                 Text80.Text = Rs6.Fields("ODRDTE").value
                             Else
                                 If IsDate(Text80.Text) = True Then
@@ -88,7 +88,7 @@ Partial Public Class ExpOdrPrt
                                     Rs6.Update()
                                 End If
                             End If
-                            If Rs6.Fields("DELDTE").value <> #1/1/1900# Then
+                            If Rs6.Fields("DELDTE").value <> #12/30/1899# Then
                                 Text81.Text = Rs6.Fields("DELDTE").value
                             Else
                                 If IsDate(Text81.Text) = True Then

@@ -6,7 +6,7 @@ Imports System.Math
 Partial Public Class ExpOdrPrt
     Inherits System.Windows.Forms.Form
 
-    Dim bindingSource1 As BindingSource
+    Dim bindingSource1 As New BindingSource
     Dim Text506 As String
     Private Sub Text816_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text816.Click
         T1 = 16

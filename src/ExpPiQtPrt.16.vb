@@ -243,7 +243,7 @@ Partial Public Class ExpPiQtPrt
         SignPictureFile()
         ' The trailing semicolon is needed for the same connection-string joining as the other
         ' list paths.
-        Mdb29 = "C:\JALMETRO\SIGNFILE.MDB;"
+        Mdb29 = "C:\TOPEXP\SIGNFILE.MDB;"
         SqlString29 = "TABLE1"
         Conn29 = New ADODB.ConnectionClass
         Rs29 = New ADODB.RecordsetClass

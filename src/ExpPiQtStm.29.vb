@@ -700,8 +700,8 @@ Partial Public Class ExpPiQtStm
             End If
          End If
 
-         ' For PI rows with SHMRK "N", and for QT rows being added or inserted, UPINV, UPCBC and
-         ' UPUDR are reset to QUP with the MDCI decimals. This overrides any values set above.
+         ' For PI rows with SHMRK "N", UPINV, UPCBC and UPUDR are reset to QUP with the MDCI decimals.
+         ' The quotation file has no such columns, so, as everywhere else, only order modes write them.
          If PIQT = "PI" Then
             If SHMRK = "N" Then
                If MDCI = "2" Then
@@ -727,7 +727,7 @@ Partial Public Class ExpPiQtStm
                End If
             End If
          Else
-            If Para2 = "AD" Or Para2 = "IN" Then
+            If (Para2 = "AD" Or Para2 = "IN") And (Para = "ODAD" Or Para = "ODAM") Then
                If MDCI = "2" Then
                   Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0.00"))
                   Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.00"))

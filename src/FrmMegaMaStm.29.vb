@@ -182,7 +182,7 @@ Partial Public Class FrmMegaMaStm
                 End While
                 If FSTPRT = "STOP" Then
                     MsgBox("你點選了取消 !!")
-                    Me.Close() : EXPALL.Show()
+                    Me.Close() : CMBALL.Show()
                 Else
                     ' The last page gets its closing rule and page number here. EndDoc then sends
                     ' the job to the printer.
@@ -194,7 +194,7 @@ Partial Public Class FrmMegaMaStm
                     Printer.EndDoc()
                     MsgBox("印好了 !!!  請按任一鍵 !!!")
                     Rs1.Close() : Conn1.Close() : RsOp1 = "N"
-                    Me.Close() : EXPALL.Show()
+                    Me.Close() : CMBALL.Show()
                 End If
             Else
                 ' When the recordset reports no records, the same cancel message is shown and the
@@ -202,7 +202,7 @@ Partial Public Class FrmMegaMaStm
                 FSTPRT = "STOP"
                 MsgBox("你點選了取消 !!")
                 CloseRsConn()
-                Me.Close() : EXPALL.Show()
+                Me.Close() : CMBALL.Show()
             End If
         End If
     End Sub

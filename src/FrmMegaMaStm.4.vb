@@ -220,19 +220,19 @@ Partial Public Class FrmMegaMaStm
             End If
         End If
         ' For these Para values, button 0 is the exit. The recordset and connection are closed
-        ' before the form closes and EXPALL is shown again.
+        ' before the form closes and CMBALL is shown again.
         If Para = "SFLPQSET" Or Para = "CHKMASTK" Or Para = "MASTKP" Or Para = "STKSCRAP" Or Para = "REALSTK" Then
             If ICount.TabIndex = 0 Then
                 CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "OPENMODE" Then
             If ICount.TabIndex = 0 Then
                 CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
     End Sub
@@ -302,7 +302,7 @@ Partial Public Class FrmMegaMaStm
             If ICount.TabIndex = 6 Then
                 CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "MATLIST" Then
@@ -366,7 +366,7 @@ Partial Public Class FrmMegaMaStm
             If ICount.TabIndex = 5 Then
                 CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
     End Sub

@@ -87,10 +87,10 @@ Partial Public Class FrmNoMrpMatOdrStm
                         If CloseCase <> #12/30/1899# Then
                             MsgBox("此張非 MRP 物料訂單已於 " & CloseCase & " 結案了 !!!" & " 不能再做展開了 !!")
                             ' Rs2 and Conn2 are closed and RsOp2 is set to "N" before the form
-                            ' closes, and control returns to EXPALL.
+                            ' closes, and control returns to CMBALL.
                             Rs2.Close() : Conn2.Close() : RsOp2 = "N"
                             Close()
-                            EXPALL.Show()
+                            CMBALL.Show()
                         Else
                             Call CallLodrQtFile()
                         End If
@@ -104,7 +104,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                             If MsgResponse = vbNo Then
                                 Rs2.Close() : Conn2.Close() : RsOp2 = "N"
                                 Close()
-                                EXPALL.Show()
+                                CMBALL.Show()
                             Else
                                 Call CallLodrQtFile()
                             End If
@@ -112,7 +112,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                             MsgBox("此張非 MRP 物料訂單已於 " & CloseCase & " 結案了 !!!" & " 不能再結案了 !!")
                             Rs2.Close() : Conn2.Close() : RsOp2 = "N"
                             Close()
-                            EXPALL.Show()
+                            CMBALL.Show()
                         End If
                     End If
                     ' REDO, and CANCEL below, only act on closed orders. An open order is only
@@ -270,7 +270,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Select Case sender.Tabindex
             Case 0
                 ' Only PageDown on Text8(0) saves the date. After that, all recordsets are closed
-                ' and control returns to EXPALL.
+                ' and control returns to CMBALL.
                 If e.KeyCode = Keys.PageDown Then
                     ' Rs2 is still on the record found by the Seek in LodQtRcdSeek, because the
                     ' RCDAMD branch exits without closing it. This writes the typed text to that
@@ -279,7 +279,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     Rs2.Update()
                     MsgBox("結案日已改成 " & Text8(0).Text & " 了 !!")
                     Call CloseRsConn() : Me.Close()
-                    EXPALL.Show()
+                    CMBALL.Show()
                 End If
         End Select
     End Sub

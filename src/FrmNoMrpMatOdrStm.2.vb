@@ -19,11 +19,11 @@ Partial Public Class FrmNoMrpMatOdrStm
     Public Sub ControlHide()
 
         Dim I As Integer
-        ' One loop fills all arrays. Each If caps its array: Cmd0 and Text1/Text4 go to 150,
-        ' Label1 to 130, Text3/Text7 to 30, Cmd1 and LblExp to 15, LblNbr/TxtNbr to 7, CmdReturn
+        ' One loop fills all arrays. Each If caps its array: Cmd0 to 12, Text1/Text4 go to 150,
+        ' Label1 to 130, Label3/Text3/Text7 to 40, Cmd1 and LblExp to 15, LblNbr/TxtNbr to 7, CmdReturn
         ' to 5, and CmdOdQtSt to 1.
         For I = 0 To 150
-            If I <= 150 Then
+            If I <= 12 Then
                 If FormBgn = "Y" Then
                     Cmd0(I) = New System.Windows.Forms.Button
                     Me.Controls.Add(Cmd0(I))
@@ -137,7 +137,15 @@ Partial Public Class FrmNoMrpMatOdrStm
 
             End If
 
-            If I <= 30 Then
+            If I <= 40 Then
+                If FormBgn = "Y" Then
+                    Label3(I) = New System.Windows.Forms.Label
+                    Me.Controls.Add(Label3(I))
+                    Label3(I).Text = ""
+                End If
+                Label3(I).Font = New System.Drawing.Font("細明體", FontRate * 9)
+                Label3(I).Visible = False
+
                 If FormBgn = "Y" Then
                     Text3(I) = New System.Windows.Forms.TextBox
                     Me.Controls.Add(Text3(I))

@@ -390,6 +390,6 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' screen is shown again.
         CloseRsConn()
         Me.Close()
-        EXPALL.Show()
+        CMBALL.Show()
     End Sub
 End Class

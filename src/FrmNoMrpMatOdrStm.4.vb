@@ -266,13 +266,13 @@ Partial Public Class FrmNoMrpMatOdrStm
             Call CallLodrQtFile()
         Else
             ' With an existing number, the message is shown only in "ODAD" mode, but the form
-            ' closes in every mode and returns to EXPALL.
+            ' closes in every mode and returns to CMBALL.
             If Para = "ODAD" Then
                 MsgBox("系統中已經有此物料訂單號了, 如果是要在此訂單中添, 修, 刪 資料, 請由添修刪印程式去做 !!!!")
             End If
             Call CloseRsConn()
             Close()
-            EXPALL.Show()
+            CMBALL.Show()
         End If
     End Sub
 

@@ -6,7 +6,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     ''' Opens the order's item file (Rs1), the material totals file MAT1 (Rs4) and the stock
     ''' collection file PREMASTK (Rs15). In ODAD and ODAM it also opens three order files. It then
     ''' carries out the step named by Para. Most modes end by closing all connections, closing this
-    ''' form and showing EXPALL. ODAD, ODAM, REDO with items, ODCHK, and a successful CLOSETOALL or
+    ''' form and showing CMBALL. ODAD, ODAM, REDO with items, ODCHK, and a successful CLOSETOALL or
     ''' AFTER0SET0 leave the form open with a new display instead.
     ''' </summary>
     Public Sub CallLodrQtFile()
@@ -566,10 +566,10 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
             End If
             ' Every CLOSE or EXTEND outcome ends here, including each refusal. All connections are
-            ' closed, the form closes and EXPALL is shown.
+            ' closed, the form closes and CMBALL is shown.
             Call CloseRsConn()
             Me.Close()
-            EXPALL.Show()
+            CMBALL.Show()
         End If
         If Para = "REDO" Then
             If Rs1.RecordCount > 0 Then
@@ -580,7 +580,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 MsgBox("沒有資料 !")
                 Call CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "CANCEL" Then
@@ -602,7 +602,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 MsgBox("此張 非 MRP 訂單  " & PINO & "已經有入庫了 !! 請將庫存全退掉再來做撤銷 !!")
                 Call CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             Else
                 GG1 = MsgBox("你確定要撤銷這張訂單的結案 ! 是點 [Y] , 否點 [N] ", MsgBoxStyle.YesNo)
                 If GG1 = (MsgBoxResult.Yes) Then
@@ -622,11 +622,11 @@ Partial Public Class FrmNoMrpMatOdrStm
                     MsgBox("非 MRP 訂單 " & PINO & " 的 [結案] 已經撤銷了 !!!")
                     Call CloseRsConn()
                     Me.Close()
-                    EXPALL.Show()
+                    CMBALL.Show()
                 Else
                     Call CloseRsConn()
                     Me.Close()
-                    EXPALL.Show()
+                    CMBALL.Show()
                 End If
             End If
         End If
@@ -983,19 +983,19 @@ Partial Public Class FrmNoMrpMatOdrStm
                         MsgBox("目前物料庫存尚未開放 !!  無法匯入 !!!")
                         Call CloseRsConn()
                         Me.Close()
-                        EXPALL.Show()
+                        CMBALL.Show()
                     End If
                 Else
                     MsgBox("此張非 MRP 物料訂單沒有任何一筆資料, 無資料可匯 !!")
                     Call CloseRsConn()
                     Me.Close()
-                    EXPALL.Show()
+                    CMBALL.Show()
                 End If
             Else
                 MsgBox("此張非 MRP 物料訂單不入總物料庫存, 不可匯入 !!")
                 Call CloseRsConn()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         ' AFTER0SET0 zeroes every item's quantities and dates 01 to 05 (BQ, BADQ, RTNQ, DT). It
@@ -1073,7 +1073,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             MsgBox("訂單 " & PINO & " 的 ITEMS 都已匯入報價及成交記錄檔了 !!!")
             Call CloseRsConn()
             Me.Close()
-            EXPALL.Show()
+            CMBALL.Show()
         End If
     End Sub
 End Class

@@ -129,7 +129,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         MsgBox("FINISHED !!!!")
         Call CloseRsConn()
         Me.Close()
-        EXPALL.Show()
+        CMBALL.Show()
 
     End Sub
 

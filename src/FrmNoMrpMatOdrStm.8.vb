@@ -4,7 +4,7 @@ Partial Public Class FrmNoMrpMatOdrStm
 
     ''' <summary>
     ''' Handles both return buttons. Index 0 saves (in ODAD, and in ODAM from ODAM or QTAM), closes
-    ''' this screen and shows EXPALL. Index 1 only acts in ODAM, where it switches the entry mode to
+    ''' this screen and shows CMBALL. Index 1 only acts in ODAM, where it switches the entry mode to
     ''' amend.
     ''' </summary>
     Private Sub CmdReturn_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -38,7 +38,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 ' Recordsets are closed before the form closes and the main menu is shown.
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "ODAM" Or Para = "ODAM" Then
@@ -64,7 +64,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
             ' Only Para2 values AD, IN and PR are switched to amend. Any other value leaves the
             ' button with no effect.
@@ -91,7 +91,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "ODCHK" Then
@@ -103,7 +103,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "RCDAMD" Then
@@ -115,7 +115,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
         If Para = "TOHISTORY" Or Para = "MTN" Then
@@ -127,7 +127,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 End If
                 Call CloseRsConn()
                 Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
         End If
     End Sub
@@ -292,7 +292,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     If Trim(TxtNbr(0).Text) = "" And Trim(TxtNbr(1).Text) = "" Then
                         Call CloseRsConn()
                         Close()
-                        EXPALL.Show()
+                        CMBALL.Show()
                     Else
                         ScreenTurns = "1"
                         Call ChkMatListHaveOrNo()

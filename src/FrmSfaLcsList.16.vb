@@ -8,7 +8,7 @@ Partial Public Class FrmSfaLcsList
 
     ''' <summary>
     ''' Prints every row of Rs1 in NAMEA index order, 14 entry boxes per page, and then closes Rs1,
-    ''' Conn1 and this form and shows EXPALL. If the print dialog is cancelled, it only shows a
+    ''' Conn1 and this form and shows CMBALL. If the print dialog is cancelled, it only shows a
     ''' return button.
     ''' </summary>
     Public Sub OdrRmkListPrt()
@@ -308,14 +308,14 @@ Partial Public Class FrmSfaLcsList
                 Rs1.Close()
                 Conn1.Close()
                 Me.Close()
-                My.Forms.EXPALL.Show()
+                My.Forms.CMBALL.Show()
 
             Else
                 MsgBox("客戶名錄沒有資料, 請點一下這裏離開!!")
                 Rs1.Close()
                 Conn1.Close()
                 Me.Close()
-                My.Forms.EXPALL.Show()
+                My.Forms.CMBALL.Show()
             End If
 
         End If

@@ -357,14 +357,14 @@ Partial Public Class FrmSfaLcsList
 
     ''' <summary>
     ''' Starts the import for the order number typed into Text1(0). A blank entry or a missing
-    ''' package file closes this screen and reopens EXPALL without importing anything.
+    ''' package file closes this screen and reopens CMBALL without importing anything.
     ''' </summary>
     Private Sub CmdDo_Click()
         ' An entry of only spaces counts as blank, so it leads back to the main menu and is not
         ' treated as an order number.
         If Trim(Text1(0).Text) = "" Then
             Me.Close()
-            EXPALL.Show()
+            CMBALL.Show()
             Exit Sub
         Else
             ' These order names are set before the file check. They keep the new order's values
@@ -384,7 +384,7 @@ Partial Public Class FrmSfaLcsList
             If Trim(Dir(DbsName)) = "" Then
                 MsgBox("目錄 C:\MAILTOTAIWAN 中沒有 " & MAODR & " 這個封包 !! 請將大陸來的封包 COPY 到 C:\MAILTOTAIWAN 這個目錄 !!")
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
                 Exit Sub
             End If
         End If
@@ -399,7 +399,7 @@ Partial Public Class FrmSfaLcsList
     ''' </summary>
     Private Sub CmdEnd_Click()
         Me.Close()
-        EXPALL.Show()
+        CMBALL.Show()
     End Sub
     ''' <summary>
     ''' Keys in the entry boxes Text1: Up goes to the box before, Down and Enter to the next shown

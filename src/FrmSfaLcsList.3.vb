@@ -363,9 +363,9 @@ Partial Public Class FrmSfaLcsList
         ' Reached only after all copy passes finish without an exception.
         MsgBox("大陸傳來的訂單封包 " + MAODR + " 已經成功的匯到系統 !! 可以下台灣的訂單了 !!!")
 
-        ' The form closes before EXPALL is shown, so the user returns to the main screen.
+        ' The form closes before CMBALL is shown, so the user returns to the main screen.
         Close()
-        EXPALL.Show()
+        CMBALL.Show()
 
     End Sub
 

@@ -316,7 +316,7 @@ Partial Public Class FrmSfaLcsList
                 Rs1.Close()
                 Conn1.Close()
                 Me.Close()
-                EXPALL.Show()
+                CMBALL.Show()
             End If
 
         End If

@@ -171,7 +171,7 @@ Partial Public Class NetPath
             Rs101 = New ADODB.Recordset() '開啟
             Mdb101 = "C:\TOPEXP\DISTSIN.MDB;"
             SqlString101 = "DISTLIST"
-            Conn101.Open("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
+            Conn101.Open("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mdb101 & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs101.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             ' The keyset cursor with optimistic locking on the table itself is what lets the click
             ' handlers write a field and call Update. Every read and write goes to the first

@@ -25,7 +25,7 @@ Partial Public Class NetPath
         SqlString101 = "DISTLIST"
         ' Nothing separates the Data Source value from the password key, so the value placed there
         ' must already end with ";".
-        Conn101.Open("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Conn101.Open("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Mdb101 & "Jet OLEDB:Database Password=" & PSWD & ";")
         Rs101.CursorLocation = CursorLocationEnum.adUseServer
         ' adCmdTableDirect takes SqlString101 as a table name, not as SQL, so it must stay a bare
         ' table name. Keyset with optimistic locking leaves DISTLIST open for editing.

@@ -53,6 +53,9 @@ Public Module ServerConnectivity
     Public Function IsShareAccessible(uncPath As String) As Boolean
         Try
             If String.IsNullOrWhiteSpace(uncPath) Then Return False
+            ' DistDir keeps a trailing "\" to join file names; the folder's own name has none (where "\" is no separator,
+            ' as under Mono, the two names differ).
+            uncPath = uncPath.TrimEnd("\"c)
             ' Exists also returns False when access is denied, so "missing" and "not permitted"
             ' look the same to the caller.
             If Not Directory.Exists(uncPath) Then Return False

@@ -1,15 +1,14 @@
-' TestSupport: what the area tests share. The program's Friend members (modules, form controls) are visible here.
-'   Using t As New TestSupport()      a fresh temp data folder becomes the working directory (under Mono C:\TOPEXP\X.MDB is one
-'                                     flat file name in it); module globals go back to their start values; dialog watcher on.
-'                                     Dispose closes every form, goes back to the old directory and deletes the folder.
-'   t.StartExp() / t.StartCmb()       Form1 as Sub Main runs it, its EXPALL / CMBALL button clicked: the loaded main menu.
-'   t.LoginExp() / t.LoginCmb()       start, single-user (CmdSin), log in as USER with no password: behind the licence check.
-'   t.Click(ctl) / t.Key(ctl, Keys.Enter)   raise a control's (or menu item's) Click / KeyDown through the program's handlers.
-'   t.Answers.Enqueue("N")            answers for dialogs that ask: MsgBox "Y","N","OK","C","A","R","I"; InputBox: the text typed
-'                                     (Nothing = Cancel); folder/file dialog: the path. Unanswered: first button, or Cancel.
-'   t.Messages                        text of every MsgBox/InputBox/dialog the watcher closed, in order. t.Pump(ms): DoEvents.
-'   t.Forms.EXPALL                    the program's default form instances (what EXPALL.Show() in the program shows).
-'   t.FilePath("C:\TOPEXP\X.MDB")     full path of a program file in the data folder.
+' TestSupport (shared by the area tests; the program's Friend modules and controls are visible here):
+'   Using t As New TestSupport(): fresh temp data folder as working directory (under Mono C:\TOPEXP\X.MDB is one flat file in
+'     it), module globals back to start values, dialog watcher on; Dispose closes all forms and deletes the folder.
+'   t.StartExp()/t.StartCmb(): Form1 as Sub Main runs it, EXPALL/CMBALL button clicked. t.LoginExp()/t.LoginCmb(): plus
+'     single-user (CmdSin) and login as USER, no password. t.Restart(): forms closed, globals reset, data kept.
+'   t.Click(ctl) / t.Key(ctl, Keys.Enter): raise Click (also of menu items) / KeyDown through the program's handlers.
+'   t.Answers.Enqueue(...): MsgBox "Y","N","OK","C","A","R","I"; InputBox the text (Nothing = Cancel); folder/file dialog the
+'     path. Unanswered: first button / Cancel. t.Messages: texts of the dialogs closed, in order. t.Pump(ms): DoEvents.
+'   t.Forms.EXPALL: the program's default instances. t.FilePath(name), t.Query(mdb, sql) As DataTable, t.OpenTable(mdb, table)
+'     As ADODB.Recordset (table-direct, editable): read back or prepare what the program stores.
+Imports System.Data
 Imports System.IO
 Imports System.Linq
 Imports System.Reflection
@@ -91,7 +90,6 @@ Friend Class TestSupport
         Catch ex As TargetInvocationException
             Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
         End Try
-        Application.DoEvents()
     End Sub
 
     Public Sub Pump(Optional ByVal ms As Integer = 100)
@@ -164,8 +162,26 @@ Friend Class TestSupport
         Return value
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Watcher.Stop()
+    Public Function Query(ByVal mdb As String, ByVal sql As String) As DataTable
+        Dim table As New DataTable
+        Global.PELNEREX.ExpModule1.JetFill(table, sql, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";")
+        Return table
+    End Function
+
+    Public Function OpenTable(ByVal mdb As String, ByVal table As String) As ADODB.Recordset
+        Dim conn As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        conn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";")
+        rs.Open(table, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+        Return rs
+    End Function
+
+    Public Sub Restart()
+        CloseForms()
+        ResetGlobals()
+    End Sub
+
+    Private Sub CloseForms()
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
@@ -173,6 +189,11 @@ Friend Class TestSupport
             Dim form = TryCast(f.GetValue(Forms), Form)
             If form IsNot Nothing Then form.Dispose()
         Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Watcher.Stop()
+        CloseForms()
         Watcher.Dispose()
         Environment.CurrentDirectory = OldDir
         Try

@@ -98,7 +98,8 @@ Namespace ADODB
             Dim size = If(m.Success AndAlso m.Groups(2).Success, CInt(m.Groups(2).Value), 0)
             Select Case t
                 Case "VARWCHAR" : Return New JetColumn(name, DataTypeEnum.adVarWChar, size)
-                Case "WCHAR" : Return New JetColumn(name, DataTypeEnum.adWChar, size)
+                ' A text column reads back as adVarWChar however it was made (adWChar text is not padded here).
+                Case "WCHAR" : Return New JetColumn(name, DataTypeEnum.adVarWChar, size)
                 Case "LONGINTEGER" : Return New JetColumn(name, DataTypeEnum.adInteger, 0)
                 Case "SINGLEFLOAT" : Return New JetColumn(name, DataTypeEnum.adSingle, 0)
                 Case "DOUBLEFLOAT" : Return New JetColumn(name, DataTypeEnum.adDouble, 0)

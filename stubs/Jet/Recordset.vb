@@ -25,6 +25,8 @@ Namespace ADODB
         Private m_Pos As Integer
         Private m_Open As Boolean
         Private m_Index As String = ""
+        ''' <summary>An Index name set while the recordset is closed: applied when Open loads a table.</summary>
+        Private m_PendingIndex As String = ""
         Private m_Key As JetIndex
         Private m_Mode As EditModes = EditModes.None
         Private m_EditRow As JetRow
@@ -127,6 +129,11 @@ Namespace ADODB
             conn.Attach(Me)
             m_Open = True
             m_Pos = If(m_Rows.Count > 0, 0, m_Rows.Count)
+            If m_PendingIndex <> "" Then
+                Dim pending As String = m_PendingIndex
+                m_PendingIndex = ""
+                Index = pending
+            End If
         End Sub
 
         ''' <summary>Fills this recordset with the table list (Connection.OpenSchema(adSchemaTables)).</summary>
@@ -384,7 +391,10 @@ Namespace ADODB
                 Return m_Index
             End Get
             Set(ByVal value As String)
-                CheckOpen()
+                If Not m_Open Then
+                    m_PendingIndex = If(value, "")
+                    Return
+                End If
                 If m_Mode <> EditModes.None Then Throw JetError.Make(3219, "Operation is not allowed in this context.")
                 If value Is Nothing Then value = ""
                 If value = "" Then
