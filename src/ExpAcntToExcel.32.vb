@@ -21,6 +21,8 @@ Partial Public Class ExpAcntToExcel
             End If
         ElseIf TxtR1Show = "CMBRCRD" Then
             TxtNbr(0).Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
+            ' The combined record's key is its first P/I and that P/I's batch (column 1), as TxtR1_Click takes them.
+            TxtNbr(1).Text = DGd1.Item(1, DGd1.CurrentRow.Index).Value
             If Trim(TxtNbr(0).Text) <> "" Then
                 DGd1.Rows.Clear()
                 LodQtRcdSeek()

@@ -199,7 +199,7 @@ Partial Public Class ExpFileRepair
             End If
             ' The old records now live in PIRECORDNEW.MDB and are the source of the copy. Rs12
             ' reads this file even though the comment calls it the new copy.
-            My.Computer.FileSystem.RenameFile(OperDir + "PIRECORD.MDB", "PIRECORDNEW.MDB")
+            Rename(OperDir + "PIRECORD.MDB", OperDir & "PIRECORDNEW.MDB")
             '=================
             '開啟新複本
             Mdb12 = OperDir + "PIRECORDNEW.MDB;"

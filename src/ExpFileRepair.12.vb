@@ -7,7 +7,7 @@ Partial Public Class ExpFileRepair
             If Trim(Dir(OperDir & "QTSTATUNEW.MDB")) <> "" Then Kill(OperDir & "QTSTATUNEW.MDB")
             ' The old file becomes the copy source under the NEW name. Any NEW file left from an
             ' earlier run is deleted first so the rename can go ahead.
-            My.Computer.FileSystem.RenameFile(OperDir & "QTSTATU.MDB", "QTSTATUNEW.MDB")
+            Rename(OperDir & "QTSTATU.MDB", OperDir & "QTSTATUNEW.MDB")
             Mdb12 = OperDir & "QTSTATUNEW.MDB;"
             SqlString12 = "QTSTATU"
             Conn12 = New ADODB.Connection
@@ -99,7 +99,7 @@ Partial Public Class ExpFileRepair
         MsgResponse = MsgBox("請通知所有工作站跳出系統 !!!  是否現在進行------- !!", vbYesNo)
         If MsgResponse = vbYes Then
             If Trim(Dir(OperDir & "ALLGROUPNEW.MDB")) <> "" Then Kill(OperDir & "ALLGROUPNEW.MDB")
-            My.Computer.FileSystem.RenameFile(OperDir & "ALLGROUP.MDB", "ALLGROUPNEW.MDB")
+            Rename(OperDir & "ALLGROUP.MDB", OperDir & "ALLGROUPNEW.MDB")
             Mdb12 = OperDir & "ALLGROUPNEW.MDB;"
             SqlString12 = "AUTODATA"
             Conn12 = New ADODB.Connection

@@ -66,10 +66,10 @@ Partial Public Class ExpFileRepair
                     RsAuto.Update()
                 Else
                     If DoMethod = "2" Then
-                        ' RenameFile takes a bare new name, so the file stays in OFctyDir. The
+                        ' Both names carry OFctyDir, so the file stays in OFctyDir. The
                         ' rename runs before the update, so if it throws, the field keeps its old
                         ' value.
-                        My.Computer.FileSystem.RenameFile(OFctyDir & MFAOLD & ".MDB", MFANEW & ".MDB")
+                        Rename(OFctyDir & MFAOLD & ".MDB", OFctyDir & MFANEW & ".MDB")
                         RsAuto.Fields("FCTY1").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else
@@ -116,7 +116,7 @@ Partial Public Class ExpFileRepair
                     RsAuto.Update()
                 Else
                     If DoMethod = "2" Then
-                        My.Computer.FileSystem.RenameFile(OFctyDir & MFAOLD & ".MDB", MFANEW & ".MDB")
+                        Rename(OFctyDir & MFAOLD & ".MDB", OFctyDir & MFANEW & ".MDB")
                         RsAuto.Fields("FCTY2").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else
@@ -160,7 +160,7 @@ Partial Public Class ExpFileRepair
                     RsAuto.Update()
                 Else
                     If DoMethod = "2" Then
-                        My.Computer.FileSystem.RenameFile(OFctyDir & MFAOLD & ".MDB", MFANEW & ".MDB")
+                        Rename(OFctyDir & MFAOLD & ".MDB", OFctyDir & MFANEW & ".MDB")
                         RsAuto.Fields("FCTY3").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else
@@ -204,7 +204,7 @@ Partial Public Class ExpFileRepair
                     RsAuto.Update()
                 Else
                     If DoMethod = "2" Then
-                        My.Computer.FileSystem.RenameFile(OFctyDir & MFAOLD & ".MDB", MFANEW & ".MDB")
+                        Rename(OFctyDir & MFAOLD & ".MDB", OFctyDir & MFANEW & ".MDB")
                         RsAuto.Fields("FCTY4").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else
@@ -248,7 +248,7 @@ Partial Public Class ExpFileRepair
                     RsAuto.Update()
                 Else
                     If DoMethod = "2" Then
-                        My.Computer.FileSystem.RenameFile(OFctyDir & MFAOLD & ".MDB", MFANEW & ".MDB")
+                        Rename(OFctyDir & MFAOLD & ".MDB", OFctyDir & MFANEW & ".MDB")
                         RsAuto.Fields("FCTY5").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else

@@ -14,7 +14,7 @@ Partial Public Class ExpFileRepair
         MsgResponse = MsgBox("請通知所有工作站跳出系統 !!!  是否現在進行---ODSTATU---- !!", vbYesNo)
         If MsgResponse = vbYes Then
 
-            ' A leftover ODSTATUNEW.MDB must be removed first, because RenameFile fails when the
+            ' A leftover ODSTATUNEW.MDB must be removed first, because Rename fails when the
             ' target name already exists.
             If Trim(Dir(OperDir & "ODSTATUNEW.MDB")) <> "" Then
                 Kill(OperDir & "ODSTATUNEW.MDB")
@@ -22,8 +22,7 @@ Partial Public Class ExpFileRepair
 
             ' Every workstation must be out of the system, since the rename fails while another
             ' session holds ODSTATU.MDB open.
-            My.Computer.FileSystem.RenameFile(OperDir & "ODSTATU.MDB", "ODSTATUNEW.MDB")
-
+            Rename(OperDir & "ODSTATU.MDB", OperDir & "ODSTATUNEW.MDB")
             '此時ODSTATU.MDB已更名為ODSTATUNEW.MDB,且為空檔.....
 
             '讀取ODSTATUNEW.MDB(含舊格式的資料......)

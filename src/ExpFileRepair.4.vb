@@ -100,7 +100,7 @@ L0:
                     Cat = Nothing
                     ' Compaction writes to a new file that must not already exist, so the live
                     ' file is renamed first and compacted back under its original name.
-                    My.Computer.FileSystem.RenameFile(OperDir & "ALLGROUP.MDB", "ALLGROUPOLD.MDB")
+                    Rename(OperDir & "ALLGROUP.MDB", OperDir & "ALLGROUPOLD.MDB")
                     JRO = New JetEngine
                     OldFile = OperDir & "ALLGROUPOLD.MDB"
                     NewFile = OperDir & "ALLGROUP.MDB"
@@ -229,7 +229,7 @@ L1:
                     Cat = Nothing
                     ' The catalog connection must be closed first, or Jet still holds the file
                     ' open and the rename fails.
-                    My.Computer.FileSystem.RenameFile(OperDir & "ALLGROUP.MDB", "ALLGROUPOLD.MDB")
+                    Rename(OperDir & "ALLGROUP.MDB", OperDir & "ALLGROUPOLD.MDB")
                     JRO = New JetEngine
                     OldFile = OperDir & "ALLGROUPOLD.MDB"
                     NewFile = OperDir & "ALLGROUP.MDB"

@@ -118,9 +118,9 @@ L0:
             '維修ACCESS檔
             If Trim(Dir(OperDir & "QTSTATUOLD.MDB", vbNormal)) <> "" Then
                 Kill(OperDir & "QTSTATUOLD.MDB")
-                My.Computer.FileSystem.RenameFile(OperDir & "QTSTATU.MDB", "QTSTATUOLD.MDB")
+                Rename(OperDir & "QTSTATU.MDB", OperDir & "QTSTATUOLD.MDB")
             Else
-                My.Computer.FileSystem.RenameFile(OperDir & "QTSTATU.MDB", "QTSTATUOLD.MDB")
+                Rename(OperDir & "QTSTATU.MDB", OperDir & "QTSTATUOLD.MDB")
             End If
 
             JRO = New JRO.JetEngineClass
@@ -199,9 +199,9 @@ L0:
             '維修ACCESS檔
             If Trim(Dir(OperDir & "ODSTATUOLD.MDB", vbNormal)) <> "" Then
                 Kill(OperDir & "ODSTATUOLD.MDB")
-                My.Computer.FileSystem.RenameFile(OperDir & "ODSTATU.MDB", "ODSTATUOLD.MDB")
+                Rename(OperDir & "ODSTATU.MDB", OperDir & "ODSTATUOLD.MDB")
             Else
-                My.Computer.FileSystem.RenameFile(OperDir & "ODSTATU.MDB", "ODSTATUOLD.MDB")
+                Rename(OperDir & "ODSTATU.MDB", OperDir & "ODSTATUOLD.MDB")
             End If
             JRO = New JRO.JetEngineClass
             OldFile = OperDir & "ODSTATUOLD.MDB"

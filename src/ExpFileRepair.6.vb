@@ -48,13 +48,13 @@ Partial Public Class ExpFileRepair
             CatConn = Nothing
             Cat = Nothing
             ' Dir returns "" when the file is absent. A leftover OLD copy is deleted first,
-            ' because RenameFile fails if the target name exists.
+            ' because Rename fails if the target name exists.
             If Trim(Dir(OperDir & "PIRECORDOLD.MDB")) <> "" Then
                 Kill(OperDir & "PIRECORDOLD.MDB")
-                ' RenameFile takes a bare name, so the renamed file stays in OperDir.
-                My.Computer.FileSystem.RenameFile(OperDir & "PIRECORD.MDB", "PIRECORDOLD.MDB")
+                ' Both names carry OperDir, so the renamed file stays in OperDir.
+                Rename(OperDir & "PIRECORD.MDB", OperDir & "PIRECORDOLD.MDB")
             Else
-                My.Computer.FileSystem.RenameFile(OperDir & "PIRECORD.MDB", "PIRECORDOLD.MDB")
+                Rename(OperDir & "PIRECORD.MDB", OperDir & "PIRECORDOLD.MDB")
             End If
 
             JRO = New JRO.JetEngine
@@ -122,9 +122,9 @@ Partial Public Class ExpFileRepair
             Cat = Nothing
             If Trim(Dir(OperDir & "QTRECORDOLD.MDB")) <> "" Then
                 Kill(OperDir & "QTRECORDOLD.MDB")
-                My.Computer.FileSystem.RenameFile(OperDir & "QTRECORD.MDB", "QTRECORDOLD.MDB")
+                Rename(OperDir & "QTRECORD.MDB", OperDir & "QTRECORDOLD.MDB")
             Else
-                My.Computer.FileSystem.RenameFile(OperDir & "QTRECORD.MDB", "QTRECORDOLD.MDB")
+                Rename(OperDir & "QTRECORD.MDB", OperDir & "QTRECORDOLD.MDB")
             End If
 
             JRO = New JRO.JetEngine

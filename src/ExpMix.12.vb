@@ -19,7 +19,7 @@ Partial Public Class ExpMix
     ''' Matched to Rs5 and Rs10 fields by position, so it needs one entry per field in their column
     ''' order.
     ''' </summary>
-    Dim fldsqty() As Object
+    Dim fldsqty(255) As Object      ' a Jet table holds at most 255 fields
 
     Sub QtrcToPirc()
         For i As Integer = 0 To ProSinMdl01.Rs5.Fields.Count - 1

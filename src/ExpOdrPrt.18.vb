@@ -516,9 +516,9 @@ Partial Public Class ExpOdrPrt
                                                     .Requery()
                                                     .Index = "CODE"
                                                     If PrintLang = "EN" Then
-                                                        .Seek("GENERAL", 1)
-                                                    Else
                                                         .Seek("ENGRMK", 1)
+                                                    Else
+                                                        .Seek("GENERAL", 1)
                                                     End If
                                                     If .EOF = False Then
                                                         For JJ = 1 To 30

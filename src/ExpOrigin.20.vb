@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 Partial Public Class ExpOrigin
     Inherits System.Windows.Forms.Form
 
-    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
 
     Dim XFont As System.Drawing.Font
     Dim OMK As Object

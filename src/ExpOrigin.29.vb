@@ -77,18 +77,18 @@ Partial Public Class ExpOrigin
         PINO = Cmb1stPino
 
         If PIQT = "CMB" Then
-            CC = "CMB"
-            CC1 = ""
+            InvKind = "CMB"
+            InvKind2 = ""
             TblName = "TABLE1"
             If FALST = "Y" Then
                 Call AdoInFile()
             End If
-            CC = ""
+            InvKind = ""
 
             Mdb4 = ExpCmbInvDir & PINO & ".MDB;"
         Else
-            CC = ""
-            CC1 = ""
+            InvKind = ""
+            InvKind2 = ""
             TblName = "TABLE1"
             If FALST = "Y" Then
                 Call AdoInFile()

@@ -374,42 +374,42 @@ Partial Public Class ExpOrigin
         ' use ExpCmbInvDir, plain ST cases use StTemInvDir, and the rest use ExpInvDir.
         If PIQT = "CMB" Then
             If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Then
-                CC = "CMB"
-                CC1 = "ST"
+                InvKind = "CMB"
+                InvKind2 = "ST"
                 TblName = "TABLE1"
-                ' AdoInFile runs only after PrtDocKind has set FALST to "Y". CC and CC1 are set
+                ' AdoInFile runs only after PrtDocKind has set FALST to "Y". InvKind and InvKind2 (AdoInFile's flags) are set
                 ' just for that call and cleared afterwards.
                 If FALST = "Y" Then
                     AdoInFile()
                 End If
-                CC = ""
-                CC1 = ""
+                InvKind = ""
+                InvKind2 = ""
                 Mdb4 = CmbInvDir & PINO & ".MDB;"
             Else
-                CC = "CMB"
+                InvKind = "CMB"
                 TblName = "TABLE1"
                 If FALST = "Y" Then
                     AdoInFile()
                 End If
-                CC = ""
+                InvKind = ""
                 Mdb4 = ExpCmbInvDir & PINO & ".MDB;"
             End If
         Else
             If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Then
-                CC1 = "ST"
+                InvKind2 = "ST"
                 TblName = "TABLE1"
                 If FALST = "Y" Then
                     AdoInFile()
                 End If
-                CC1 = ""
+                InvKind2 = ""
                 Mdb4 = StTemInvDir & PINO & ".MDB;"
             Else
-                CC1 = ""
+                InvKind2 = ""
                 TblName = "TABLE1"
                 If FALST = "Y" Then
                     AdoInFile()
                 End If
-                CC1 = ""
+                InvKind2 = ""
                 Mdb4 = ExpInvDir & PINO & ".MDB;"
             End If
         End If

@@ -232,7 +232,6 @@ Partial Public Class ExpPiQtP
         ' Only PIEXCEL and PIFBND ask for a percentage. Blank input gives 0 and non-numeric input
         ' gives 0 after a message, so PCNT is always a number.
         If PRTFORM = "PIEXCEL" Or PRTFORM = "PIFBND" Then
-            ControlHide()
             Dim AAAA As Object
             OptKind2.Checked = True
             OptKind1.Checked = False
@@ -422,7 +421,7 @@ Partial Public Class ExpPiQtP
     ''' </summary>
     Private Sub CmdPrtSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPrtSend.Click
         ControlHide()
-        If PRTFORM = "PICPIEXCEL" Or PRTFORM = "CNPIEXCEL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PIMEAGW" Or PRTFORM = "PIBIG" Then
+        If PRTFORM = "PICPIEXCEL" Or PRTFORM = "CNPIEXCEL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PIMEAGW" Or PRTFORM = "PIBIG" Or PRTFORM = "QTBIG" Then
             ' OTEXPN is set to "1" before every call to PiRcdChk.
             OTEXPN = "1"
             PiRcdChk()

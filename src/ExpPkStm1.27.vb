@@ -453,6 +453,7 @@ Partial Public Class ExpPkStm1
             PINO = HeadPino
             Call CloseRsConn()
             PRTFORM = "PKPRNT"
+            FromAorB = "A"
             Me.Close()
             ExpPkInvPrt.Show()
         End If
@@ -468,6 +469,7 @@ Partial Public Class ExpPkStm1
                 PINO = HeadPino
                 Call CloseRsConn()
                 PRTFORM = "PKPRNT"
+                FromAorB = "A"
                 Me.Close()
                 ExpPkInvP.Show()
             End If

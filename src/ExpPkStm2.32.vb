@@ -1,7 +1,7 @@
 Partial Public Class ExpPkStm2
     Inherits System.Windows.Forms.Form
 
-    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
     Dim XFont As Font
     Dim Xsz As SizeF
     Dim g As Graphics

@@ -300,7 +300,7 @@ Partial Public Class ExpPkStm2
                     ' These calls take no arguments, so the globals set above are their only input
                     ' from this handler.
                     AdoPkFile()
-                    AdoInFile()
+                    InvKind = "CMB" : AdoInFile() : InvKind = ""
                     DoCmbOperation()
                 Else
                     MsgBox("為首的 P/I 編號或部門或批次沒有填, 無法進行合併作業 !!!!")

@@ -1,7 +1,7 @@
 Partial Public Class ExpPkStmA
     Inherits System.Windows.Forms.Form
 
-    Dim Printer As Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+    Dim Printer As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
     Dim CX, CY
     Dim LINH As Single
     Dim FldPnt1, FldPnt2, FldPnt3, FldPnt4, FldPnt5, FldPnt6, FldPnt7

@@ -28,7 +28,7 @@ Partial Public Class ExpPkStmA
                         ' AdoPkFile, then ExpOdrToHistory.AdoInFile, then DoCmbOperation are
                         ' called in this order once the lead row has passed the check.
                         Call AdoPkFile()
-                        Call ExpOdrToHistory.AdoInFile()
+                        InvKind = "CMB" : Call ExpOdrToHistory.AdoInFile() : InvKind = ""
                         Call DoCmbOperation()
                     Else
                         MsgBox("為首的 P/I 編號或部門或批次沒有填, 無法進行合併作業 !!!!")

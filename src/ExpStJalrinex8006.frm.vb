@@ -284,11 +284,11 @@ Partial Public Class ExpStJalrinexInv
                     FormReNew()
                 Else
                     KillMdb = "N"
-                    ' CC is CMB only while AdoInFile runs and is cleared straight after, so later
+                    ' InvKind is CMB only while AdoInFile runs and is cleared straight after, so later
                     ' calls see it empty.
-                    CC = "CMB"
+                    InvKind = "CMB"
                     Call AdoInFile()
-                    CC = ""
+                    InvKind = ""
 
                     TblName = "TABLE1"
                     Mdb1 = ExpCmbInvDir & PINO & ".MDB;"

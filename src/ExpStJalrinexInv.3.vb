@@ -386,7 +386,7 @@ Partial Public Class ExpStJalrinexInv
                     ' These three calls run after PINO, PKNO, OPINO and OPKNO are set, and in this
                     ' order.
                     ExpTableStru.AdoPkFile()
-                    ExpOdrToHistory.AdoInFile()
+                    InvKind = "CMB" : ExpOdrToHistory.AdoInFile() : InvKind = ""
                     DoCmbOperation()
                 Else
                     MsgBox("為首的 P/I 編號或部門或批次沒有填, 無法進行合併作業 !!!!")

@@ -162,6 +162,7 @@ Partial Public Class ExpStJalrinexInv
                 TxtR1Show = "CMBRCRD"
                 CmbRcdShow()
             Else
+                Para2 = "CMBRCAD"
                 CmbRcrdAddAmd()
             End If
         End With

@@ -301,13 +301,9 @@ Partial Public Class FrmNoMrpMatOdrPrt
         DGd3.Focus()
     End Sub
     Private Shared Function GetData(ByVal sqlCommand As String) As DataTable
-        ' Any ChOrTw value other than "TW" uses the LfaChAcntDir folder. The file name is the
+        ' The order's factory file that OpenRs6 opens and the print reads: NoMrpAcntDir, the
         ' trimmed PINO plus ".MDB".
-        If ChOrTw = "TW" Then
-            Mdb6 = LfaTwAcntDir & Trim(PINO) & ".MDB;"
-        Else
-            Mdb6 = LfaChAcntDir & Trim(PINO) & ".MDB;"
-        End If
+        Mdb6 = NoMrpAcntDir & Trim(PINO) & ".MDB;"
         ' Mdb6 already ends in ";", which closes the Data Source key before the password key.
         Dim connectionString As String = _
         "Provider=microsoft.jet.oledb.4.0; " & _

@@ -230,8 +230,8 @@ Partial Public Class FrmNoMrpMatOdrPrt
         ' to PageBeginItem is repeated below, and it must stay after this line.
         Rs2.Requery()
 
-        Rs2.Index = "MRPNBR"
-        ' The seek now uses the MRPNBR index, not the one used for the first seek. If nothing
+        Rs2.Index = "MAODNBR"
+        ' The seek runs again on the order-number index after the requery. If nothing
         ' matches, the cursor steps back one record before the first row is filled.
         Rs2.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
         If Rs2.EOF <> True Then
@@ -396,12 +396,12 @@ Partial Public Class FrmNoMrpMatOdrPrt
         If Rs2.EOF <> True Then
             GG = "1"
             FieldValueAdd()
-            ' PageEndItem takes the MRPNBR of the record the cursor is on after the 15th step. At
+            ' PageEndItem takes the order number of the record the cursor is on after the 15th step. At
             ' the end of the data that is the last record.
-            PageEndItem = Rs2.Fields("MRPNBR").Value
+            PageEndItem = Rs2.Fields("MAODNBR").Value
         Else
             Rs2.MovePrevious()
-            PageEndItem = Rs2.Fields("MRPNBR").Value
+            PageEndItem = Rs2.Fields("MAODNBR").Value
             GG = "0"
             FieldValueAdd()
         End If

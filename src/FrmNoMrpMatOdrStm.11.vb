@@ -118,8 +118,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Next i
                 Rs1.Update()
             End If
-            ' Quantities change only while CloseCase holds 1/1/1900.
-            If CloseCase = #1/1/1900# Then
+            ' Quantities change only while the order is open (CloseCase holds the zero date 12/30/1899).
+            If CloseCase = #12/30/1899# Then
                 If IsNumeric((Text1(0).Text)) Then
                     ' QtyDif is the change from the previous ordered quantity, kept to 4 decimals.
                     ' Example: old 10, new 12.5, BEODRQ1ST 8 gives QtyDif 2.5 and BEODRQ1ST 10.5.
@@ -171,7 +171,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Rs1("LSTEP").Value = Trim(TxtNbr(2).Text)
             End If
             Rs1.Update()
-            If CloseCase = #1/1/1900# Then
+            If CloseCase = #12/30/1899# Then
                 ' Keeps BEODRQ1ST between 0 and BEODRQ. Example: BEODRQ 5 and BEODRQ1ST 7 resets
                 ' BEODRQ1ST to 5.
                 If CDbl(Format(Rs1("BEODRQ1ST").Value, "####0.####")) > CDbl(Format(Rs1("BEODRQ").Value, "####0.####")) Or CDbl(Format(Rs1("BEODRQ1ST").Value, "####0.####")) < CDbl(Format(0, "####0.####")) Then

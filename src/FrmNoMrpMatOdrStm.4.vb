@@ -260,6 +260,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             TxtCstm = MCSTM
             TxtCnty = MCNTY
             NoMrpInStk = Rs2("JOINMSTK").Value
+            CloseCase = #12/30/1899#
 
             ' The detail entry reads the header values set above, so they must be assigned
             ' before this call.

@@ -72,7 +72,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Dim SC As Double = Format(Rs11.Fields("SCRAP").Value, "####0.####")
         Dim C As Double = Format(Rs11.Fields("LESSODRQ").Value, "####0.####")
     End Sub
-    Private Sub DGd1_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub DGd1_MouseClick(sender As Object, e As MouseEventArgs) Handles DGd1.MouseClick
         If TxtR1Show = "ODQTRCD" Then
             ' For other Para2 values TxtNbr is left as is, but the lookup still runs.
             If Para2 = "ODQTRCD" Then TxtNbr(0).Text = DGd1(0, DGd1.CurrentRow.Index).Value

@@ -51,6 +51,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Rs4.Open(SqlString4, Conn4, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp4 = "Y"
         '庫存物料庫存檔
+        Call AllPreStockMatOdrList()
         Mdb15 = StkDir & "PREMASTK.MDB;"
         ' PREMASTK's PINOITEM index is keyed on order number, then item record. Both copy loops
         ' seek it with {PINO, ITMREC of the item}.

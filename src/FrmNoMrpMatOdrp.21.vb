@@ -298,13 +298,9 @@ Partial Public Class FrmNoMrpMatOdrp
     End Sub
     Private Shared Function GetData(ByVal sqlCommand As String) As DataTable
 
-        If ChOrTw = "TW" Then
-            ' Mdb6 ends with ";", which is what separates Data Source from the password key in the
-            ' string built below.
-            Mdb6 = LfaTwAcntDir & Trim(ExpTableStru.PINO) & ".MDB;"
-        Else
-            Mdb6 = LfaChAcntDir & Trim(ExpTableStru.PINO) & ".MDB;"
-        End If
+        ' The order's factory file that OpenRs6 opens. Mdb6 ends with ";", which is what separates
+        ' Data Source from the password key in the string built below.
+        Mdb6 = NoMrpAcntDir & Trim(ExpTableStru.PINO) & ".MDB;"
 
         ' Connection string to use. 
         Dim strConnection As String

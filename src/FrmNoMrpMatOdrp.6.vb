@@ -141,7 +141,7 @@ Partial Public Class FrmNoMrpMatOdrp
         ' Requery reloads the recordset after those updates and loses the current position. The
         ' index is set again and the start key sought again before any row is read.
         Rs2.Requery()
-        Rs2.Index = "MRPNBR"
+        Rs2.Index = "MAODNBR"
         Rs2.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
         If Not Rs2.EOF Then
             GG = "1"
@@ -360,10 +360,10 @@ Partial Public Class FrmNoMrpMatOdrp
         If Not Rs2.EOF Then
             GG = "1"
             FieldValueAdd()
-            PageEndItem = Rs2.Fields("MRPNBR").Value
+            PageEndItem = Rs2.Fields("MAODNBR").Value
         Else
             Rs2.MovePrevious()
-            PageEndItem = Rs2.Fields("MRPNBR").Value
+            PageEndItem = Rs2.Fields("MAODNBR").Value
             GG = "0"
             FieldValueAdd()
         End If

@@ -2,7 +2,7 @@ Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 Partial Class OldOrigin
     Inherits System.Windows.Forms.Form
 
-    Private Printer As Printer 'Report Printer
+    Private Printer As New Printer 'Report Printer
 
     Dim XFont As System.Drawing.Font
     Private OMK As Object

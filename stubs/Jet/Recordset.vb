@@ -265,7 +265,7 @@ Namespace ADODB
             Get
                 CheckOpen()
                 If m_Mode = EditModes.Add Then Return False
-                Return m_Pos >= m_Rows.Count OrElse LiveCount() = 0
+                Return m_Pos >= m_Rows.Count OrElse (LiveCount() = 0 AndAlso Not OnDeleted())
             End Get
         End Property
 
@@ -273,12 +273,17 @@ Namespace ADODB
             Get
                 CheckOpen()
                 If m_Mode = EditModes.Add Then Return False
-                Return m_Pos < 0 OrElse LiveCount() = 0
+                Return m_Pos < 0 OrElse (LiveCount() = 0 AndAlso Not OnDeleted())
             End Get
         End Property
 
         Private Function LiveCount() As Integer
             Return m_Rows.Count - m_DeletedCount
+        End Function
+
+        ''' <summary>A deleted row stays current until the cursor moves (so EOF and BOF stay False, as in ADO).</summary>
+        Private Function OnDeleted() As Boolean
+            Return m_Pos >= 0 AndAlso m_Pos < m_Rows.Count AndAlso m_Rows(m_Pos).Deleted
         End Function
 
         Public ReadOnly Property RecordCount As Integer
@@ -354,14 +359,14 @@ Namespace ADODB
         Public Sub MoveNext()
             CheckOpen()
             FinishEdit()
-            If m_Pos >= m_Rows.Count OrElse LiveCount() = 0 Then NoCurrent()
+            If m_Pos >= m_Rows.Count OrElse (LiveCount() = 0 AndAlso Not OnDeleted()) Then NoCurrent()
             m_Pos = Skip(m_Pos + 1, 1)
         End Sub
 
         Public Sub MovePrevious()
             CheckOpen()
             FinishEdit()
-            If m_Pos < 0 OrElse LiveCount() = 0 Then NoCurrent()
+            If m_Pos < 0 OrElse (LiveCount() = 0 AndAlso Not OnDeleted()) Then NoCurrent()
             m_Pos = Skip(m_Pos - 1, -1)
         End Sub
 
