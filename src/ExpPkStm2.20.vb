@@ -265,10 +265,10 @@ Partial Public Class ExpPkStm2
                     Call FormReNew()
                 Else
                     KillMdb = "N"
-                    ' PkKind is "CMB" only for this one AdoInFile call and is cleared right after.
-                    PkKind = "CMB"
+                    ' InvKind is "CMB" only for this one AdoInFile call and is cleared right after.
+                    InvKind = "CMB"
                     Call AdoInFile()
-                    PkKind = ""
+                    InvKind = ""
                     TblName = "TABLE1"
                     Mdb1 = ExpCmbInvDir & PINO & ".MDB;"
                     SqlString1 = "TABLE1"

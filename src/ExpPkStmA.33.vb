@@ -110,7 +110,7 @@ Partial Public Class ExpPkStmA
 		' Requery reloads the recordset and moves the cursor, so the page start has to be found
 		' again by Seek.
 		ProSinMdl01.Rs2.Requery()
-		ProSinMdl01.Rs2.Index = ""
+		ProSinMdl01.Rs2.Index = "PINUMBER"
 		ProSinMdl01.Rs2.Seek(PageBeginItem)
 		If Not ProSinMdl01.Rs2.EOF Then
 			ProSinMdl01.GG = "1"

@@ -153,18 +153,18 @@ Partial Public Class ExpPkStmA
         ' Four items of three fields each fill Txt0 to Txt11.
         If TxtR1Show = "CMBRCRD" Then
             If GG = "1" Then
-                Txt0.Text = Rs12.Fields("PI01").Value
-                Txt1.Text = Rs12.Fields("BTH01").Value
-                Txt2.Text = Rs12.Fields("DPT01").Value
-                Txt3.Text = Rs12.Fields("PI02").Value
-                Txt4.Text = Rs12.Fields("BTH02").Value
-                Txt5.Text = Rs12.Fields("DPT02").Value
-                Txt6.Text = Rs12.Fields("PI03").Value
-                Txt7.Text = Rs12.Fields("BTH03").Value
-                Txt8.Text = Rs12.Fields("DPT03").Value
-                Txt9.Text = Rs12.Fields("PI04").Value
-                Txt10.Text = Rs12.Fields("BTH04").Value
-                Txt11.Text = Rs12.Fields("DPT04").Value
+                Txt0.Text = Rs7.Fields("PI01").Value
+                Txt1.Text = Rs7.Fields("BTH01").Value
+                Txt2.Text = Rs7.Fields("DPT01").Value
+                Txt3.Text = Rs7.Fields("PI02").Value
+                Txt4.Text = Rs7.Fields("BTH02").Value
+                Txt5.Text = Rs7.Fields("DPT02").Value
+                Txt6.Text = Rs7.Fields("PI03").Value
+                Txt7.Text = Rs7.Fields("BTH03").Value
+                Txt8.Text = Rs7.Fields("DPT03").Value
+                Txt9.Text = Rs7.Fields("PI04").Value
+                Txt10.Text = Rs7.Fields("BTH04").Value
+                Txt11.Text = Rs7.Fields("DPT04").Value
             End If
             If GG = "0" Then
                 Txt0.Text = ""
@@ -190,13 +190,13 @@ Partial Public Class ExpPkStmA
         ' groups.
         If TxtR1Show = "ODQTRCD" Then
             If GG = "1" Then
-                Txt0.Text = Rs12.Fields("PINUMBER").Value
-                Txt1.Text = Rs12.Fields("ODRNBR").Value
-                Txt2.Text = Rs12.Fields("TLE").Value
-                Txt3.Text = Rs12.Fields("COUNTRY").Value
-                Txt4.Text = Rs12.Fields("TERMS").Value
-                Txt5.Text = Rs12.Fields("QDLR").Value
-                Txt6.Text = Rs12.Fields("QRAT").Value
+                Txt0.Text = Rs2.Fields("PINUMBER").Value
+                Txt1.Text = Rs2.Fields("ODRNBR").Value
+                Txt2.Text = Rs2.Fields("TLE").Value
+                Txt3.Text = Rs2.Fields("COUNTRY").Value
+                Txt4.Text = Rs2.Fields("TERMS").Value
+                Txt5.Text = Rs2.Fields("QDLR").Value
+                Txt6.Text = Rs2.Fields("QRAT").Value
             End If
             If GG = "0" Then
                 Txt0.Text = ""

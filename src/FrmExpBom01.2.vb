@@ -501,7 +501,7 @@ Partial Public Class FrmExpBom01
                 ScreenTurns = "2"
                 MatListAdd1()
             Else
-                BeginShow = "N"
+                BeginShow = "Y"
                 BomPartsItemShow()
             End If
         End If
@@ -583,7 +583,6 @@ Partial Public Class FrmExpBom01
             Rs5.Fields("MATNME" & Format(I, "00")).Value = Rs4.Fields("MATNME" & Format(I, "00")).Value
         Next
         Rs5.Update()
-        PageBeginItem = Rs5.Fields("PNO").Value
         Rs5.Requery()
         Rs5.Index = "PNO"
     End Sub

@@ -8,6 +8,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         'StkOdr Name^^
 
         ExpTableStru.TODES = "NOMRP"
+        Call LowNbrFile()
         ExpTableStru.TODES = ""
 
         ' The trailing semicolon ends Data Source in the connection string, because the password

@@ -36,14 +36,14 @@ Partial Public Class FrmNoMrpMatOdrStm
         Rs1.Close()
         Conn1.Close()
         RsOp1 = "N"
-        ' The old backup is deleted first because RenameFile raises an error when the target name
+        ' The old backup is deleted first because Rename raises an error when the target name
         ' already exists.
         If Trim(Dir(MatStkOdrDir & "OLD" & ExpTableStru.PINO & ".MDB", vbNormal)) <> "" Then
             Kill(MatStkOdrDir & "OLD" & ExpTableStru.PINO & ".MDB")
         End If
         If Trim(Dir(MatStkOdrDir & ExpTableStru.PINO & ".MDB", vbNormal)) <> "" Then
-            ' RenameFile takes only the new file name, so the backup stays in MatStkOdrDir.
-            My.Computer.FileSystem.RenameFile(MatStkOdrDir & ExpTableStru.PINO & ".MDB", "OLD" & ExpTableStru.PINO & ".MDB")
+            ' The backup is named with its full path, so it stays in MatStkOdrDir.
+            Rename(MatStkOdrDir & ExpTableStru.PINO & ".MDB", MatStkOdrDir & "OLD" & ExpTableStru.PINO & ".MDB")
         End If
         ' This is set before AllMatOdrFile runs, so anything that call reads from TODES sees
         ' NOMRP.

@@ -148,13 +148,13 @@ Partial Public Class FrmNoMrpMatOdrStm
         Rs1.Close()
         Conn1.Close()
         RsOp1 = "N"
-        ' RenameFile fails when the target name already exists, so the previous OLD copy is
+        ' Rename fails when the target name already exists, so the previous OLD copy is
         ' deleted first.
         If Trim(Dir(MatStkOdrDir & "OLD" & PINO & ".MDB", vbNormal)) <> "" Then
             Kill(MatStkOdrDir & "OLD" & PINO & ".MDB")
         End If
         If Trim(Dir(MatStkOdrDir & PINO & ".MDB", vbNormal)) <> "" Then
-            My.Computer.FileSystem.RenameFile(MatStkOdrDir & PINO & ".MDB", "OLD" & PINO & ".MDB")
+            Rename(MatStkOdrDir & PINO & ".MDB", MatStkOdrDir & "OLD" & PINO & ".MDB")
         End If
         TODES = "NOMRP"
         MfaBrarorexA.AllMatOdrFile()

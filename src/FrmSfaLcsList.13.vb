@@ -126,18 +126,18 @@ Partial Public Class FrmSfaLcsList
         End If
         If TxtR1Show = "FALIST" Then
             If ProSinMdl01.GG = "1" Then
-                ' Factory rows fill ten boxes (Txt0 to Txt9), more than any other list. Txt10 to
+                ' Factory rows fill the five named grid columns (Txt0 to Txt4). Txt5 to
                 ' Txt16 stay blank for every list type.
                 Txt0.Text = CStr(ProSinMdl01.Rs1.Fields("CODE").Value)
                 Txt1.Text = CStr(ProSinMdl01.Rs1.Fields("SNME").Value)
                 Txt2.Text = CStr(ProSinMdl01.Rs1.Fields("NAME").Value)
                 Txt3.Text = CStr(ProSinMdl01.Rs1.Fields("TEL1").Value)
                 Txt4.Text = CStr(ProSinMdl01.Rs1.Fields("ADD1").Value)
-                Txt5.Text = CStr(ProSinMdl01.Rs1.Fields("QUP").Value)
-                Txt6.Text = CStr(ProSinMdl01.Rs1.Fields("QRAT").Value)
-                Txt7.Text = CStr(ProSinMdl01.Rs1.Fields("QTY").Value)
-                Txt8.Text = CStr(ProSinMdl01.Rs1.Fields("FCTY").Value)
-                Txt9.Text = CStr(ProSinMdl01.Rs1.Fields("CST").Value)
+                Txt5.Text = ""
+                Txt6.Text = ""
+                Txt7.Text = ""
+                Txt8.Text = ""
+                Txt9.Text = ""
                 Txt10.Text = ""
                 Txt11.Text = ""
                 Txt12.Text = ""

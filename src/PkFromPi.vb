@@ -300,13 +300,9 @@ Partial Public Class PkFromPi
     Dim BgnItemRec
     Dim Rs5ColmSise
     Dim Rs1ColmSize
+    Dim LblExp(19) As System.Windows.Forms.Label
     ''' <summary>
-    ''' LblExp starts as Nothing because the array has no size. It must be created with ReDim or
-    ''' assigned before any element is indexed, or a NullReferenceException follows.
-    ''' </summary>
-    Dim LblExp() As System.Windows.Forms.Label
-    ''' <summary>
-    ''' RowColor is an Object array with no size. The same rule applies: it is Nothing until
+    ''' RowColor is an Object array with no size: it is Nothing until
     ''' created.
     ''' </summary>
     Dim RowColor()

@@ -93,10 +93,10 @@ Partial Public Class PkFromPi2
     Dim BgnRecNoRs5, EndRecNoRs5, NowIndexRs5, NowRs5Size, ChAllRs5Size, Rs5NoStdPk As Object
     Dim NowRs1Size, Rs5ColmSise, Rs1ColmSize, TxtR1Show As Object
     ''' <summary>
-    ''' LblExp and RowColor start as Nothing. They need ReDim or an assigned array before any
-    ''' element is read or written, or the access throws NullReferenceException.
+    ''' RowColor starts as Nothing. It needs ReDim or an assigned array before any element is
+    ''' read or written, or the access throws NullReferenceException.
     ''' </summary>
-    Dim LblExp() As System.Windows.Forms.Label, RowColor As Object()
+    Dim LblExp(19) As System.Windows.Forms.Label, RowColor As Object()
     Dim PkgItemPiNo As String, ChkPkTypeRec As Double, NowOPerType, NowPkgType As String
     ''' <summary>
     ''' These quantities are Double, so sums of decimal fractions can carry tiny binary errors. For

@@ -212,11 +212,10 @@ Partial Public Class PkStmOneScreen
     '********************************************************************
     Dim TxtR1Show As Object
 
+    Dim LblExp(19) As Label '說明
     ''' <summary>
-    ''' Declared without a size, LblExp and RowColor are Nothing until ReDim or an assignment
-    ''' creates them. Indexing either one before that throws NullReferenceException.
+    ''' Declared without a size, RowColor is Nothing until ReDim or an assignment creates it.
     ''' </summary>
-    Dim LblExp() As Label '說明
     Dim RowColor() As Object
     Dim PkgItemPiNo As String
 

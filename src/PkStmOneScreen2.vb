@@ -193,11 +193,7 @@ Partial Public Class PkStmOneScreen2
     Dim NowRs1Size
     Dim Rs5ColmSise, Rs1ColmSize
 
-    ''' <summary>
-    ''' LblExp is Nothing until an array is assigned or ReDim runs. Indexing it earlier throws
-    ''' NullReferenceException.
-    ''' </summary>
-    Dim LblExp() As System.Windows.Forms.Label
+    Dim LblExp(19) As System.Windows.Forms.Label
     ''' <summary>
     ''' RowColor is Nothing until an array is assigned or ReDim runs. Its elements are Object.
     ''' </summary>

@@ -123,13 +123,9 @@ Partial Public Class PkStmOneScreen2RT
     Dim Rs5ColmSise As Object
     Dim Rs1ColmSize As Object
     Dim TxtR1Show As Object
+    Dim LblExp(19) As Label
     ''' <summary>
-    ''' The array starts as Nothing. It must be sized with ReDim or assigned before any element is
-    ''' read or written, or a NullReferenceException is thrown.
-    ''' </summary>
-    Dim LblExp() As Label
-    ''' <summary>
-    ''' Like the label array above, this starts as Nothing and needs ReDim or an assignment before
+    ''' This starts as Nothing and needs ReDim or an assignment before
     ''' its elements are used.
     ''' </summary>
     Dim RowColor() As Object
