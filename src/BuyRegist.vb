@@ -84,7 +84,7 @@ Public Class BuyRegist
         End If
     End Sub
     Public Sub CallAboutFile()
-        Mdb5 = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB;"
+        If SOFTTYPE = "MFA" Then Mdb5 = "C:\TOPEXP\OPERATE\ALLDATA\ABOUTMFA.MDB;" Else Mdb5 = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB;"
         SqlString5 = "REGDATA"
         Conn5 = CreateObject("ADODB.Connection")
         Rs5 = CreateObject("ADODB.Recordset")
@@ -176,7 +176,7 @@ Public Class BuyRegist
             Else
                 MsgBox("你沒有輸入產品金鑰 !!!!")
                 Me.Close()
-                EXPALL.Show()
+                If SOFTTYPE = "MFA" Then CMBALL.Show() Else EXPALL.Show()
             End If
         End If
 
@@ -202,7 +202,7 @@ Public Class BuyRegist
             Else
                 MsgBox("你沒有輸入產品金鑰 !!!!")
                 Me.Close()
-                EXPALL.Show()
+                If SOFTTYPE = "MFA" Then CMBALL.Show() Else EXPALL.Show()
             End If
         End If
 
@@ -218,7 +218,7 @@ Public Class BuyRegist
             Else
                 MsgBox("你沒有輸入產品金鑰 !!!!")
                 Me.Close()
-                EXPALL.Show()
+                If SOFTTYPE = "MFA" Then CMBALL.Show() Else EXPALL.Show()
             End If
         End If
     End Sub
@@ -522,7 +522,7 @@ L0:
             Rs5.Close() : Conn5.Close() : RsOp5 = "N"
             ControlBox = True
             Me.Close()
-            EXPALL.Show()
+            If SOFTTYPE = "MFA" Then CMBALL.Show() Else EXPALL.Show()
         End If
 
         If Para = "TFR" Or Para = "CASE" Or Para = "STD" Or Para = "FREE" Then
@@ -579,7 +579,7 @@ L0:
             Rs5.Close() : Conn5.Close() : RsOp5 = "N"
             ControlBox = True
             Me.Close()
-            EXPALL.Show()
+            If SOFTTYPE = "MFA" Then CMBALL.Show() Else EXPALL.Show()
         End If
 
     End Sub

@@ -139,6 +139,7 @@ Partial Public Class CMBALL
         If Trim(Dir("C:\ProgramData\Temp", FileAttribute.Directory)) = "" Then MkDir("C:\ProgramData\Temp")
         PSWD = "<PSWD_PLACEHOLDER>"
         SOFTTYPE = "MFA"
+        Version = "TW"
         ' As in EXPALL_Load: the key and trial record (ABOUTMFA.MDB) is made or read, then checked.
         CreateKey()
         DistFile()

@@ -299,8 +299,10 @@ Partial Public Class ExpAR
         Dim Row10 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, Txt6.Text,
              Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text,
              Txt14.Text, Txt15.Text, Txt16.Text}
-        ' Unlike the other steps, this MoveNext has no check for an empty set.
-        Rs15.MoveNext()
+        If Rs15.EOF And Rs15.BOF Then
+        Else
+            Rs15.MoveNext()
+        End If
 
         If (Rs15.EOF = False) Then          'MOVE下一筆
             GG = "1"

@@ -164,12 +164,18 @@ Partial Module ExpModule1
         Dim i As Integer
         conn.Open(connectionString)
         rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
+        Dim name As String, n As Integer
         For i = 0 To rs.Fields.Count - 1
+            ' A column named twice in the SELECT gets a number, as OleDb's Fill names it (SNME, SNME1).
+            name = rs.Fields(i).Name : n = 0
+            Do While table.Columns.Contains(name)
+                n += 1 : name = rs.Fields(i).Name & n
+            Loop
             Select Case rs.Fields(i).Type
-                Case ADODB.DataTypeEnum.adDate : table.Columns.Add(rs.Fields(i).Name, GetType(Date))
-                Case ADODB.DataTypeEnum.adDouble : table.Columns.Add(rs.Fields(i).Name, GetType(Double))
-                Case ADODB.DataTypeEnum.adInteger : table.Columns.Add(rs.Fields(i).Name, GetType(Integer))
-                Case Else : table.Columns.Add(rs.Fields(i).Name, GetType(String))
+                Case ADODB.DataTypeEnum.adDate : table.Columns.Add(name, GetType(Date))
+                Case ADODB.DataTypeEnum.adDouble : table.Columns.Add(name, GetType(Double))
+                Case ADODB.DataTypeEnum.adInteger : table.Columns.Add(name, GetType(Integer))
+                Case Else : table.Columns.Add(name, GetType(String))
             End Select
         Next
         Do While Not rs.EOF

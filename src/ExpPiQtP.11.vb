@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class ExpPiQtP
     Inherits System.Windows.Forms.Form
 
-    Dim bindingSource1 As BindingSource
+    Dim bindingSource1 As New BindingSource
 
     Private Sub DGd3_MouseDoubleClick1(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DGd3.MouseDoubleClick
         ' Column 1 holds the key sought on the CODE index; column 0 mirrors the PRTMK mark.

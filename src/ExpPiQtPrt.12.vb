@@ -9,7 +9,7 @@ Imports JRO
 Partial Public Class ExpPiQtPrt
     Inherits System.Windows.Forms.Form
 
-    Private bindingSource1 As System.Windows.Forms.BindingSource
+    Private bindingSource1 As New System.Windows.Forms.BindingSource
 
     Private Sub DGd3_MouseDoubleClick1(sender As Object, e As MouseEventArgs) Handles DGd3.MouseDoubleClick
 

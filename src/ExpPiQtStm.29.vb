@@ -518,23 +518,6 @@ Partial Public Class ExpPiQtStm
                   End If
 
                End If
-
-               If MDCI = "2" Then
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.00"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.00"))
-               ElseIf MDCI = "4" Then
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.00"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.00"))
-               ElseIf MDCI = "1" Then
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0"))
-               ElseIf MDCI = "0" Then
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "#####"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "#####"))
-               Else
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.000"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.000"))
-               End If
             Else
                ' Both margins are rounded to 2 places before comparing, so a change below half a
                ' hundredth keeps the existing price; 15.004 against 15 counts as unchanged.

@@ -34,7 +34,8 @@ Partial Public Class ExpPkInvPrt
             Or ExpTableStru.PRTFORM = "QTPRT" Or ExpTableStru.PRTFORM = "QTMAIL" Or ExpTableStru.PRTFORM = "QTEXCEL" _
             Or ExpTableStru.PRTFORM = "PRCPRT" Or ExpTableStru.PRTFORM = "PRCMAIL" Or ExpTableStru.PRTFORM = "PRCEXCEL" _
             Or ExpTableStru.PRTFORM = "PIFBND" Or ExpTableStru.PRTFORM = "HKSINV" Or ExpTableStru.PRTFORM = "SASOINV" _
-            Or ExpTableStru.PRTFORM = "NTURMK" Or ExpTableStru.PRTFORM = "RTMEXICO" Or ExpTableStru.PRTFORM = "MEXICOPI" Then
+            Or ExpTableStru.PRTFORM = "NTURMK" Or ExpTableStru.PRTFORM = "RTMEXICO" Or ExpTableStru.PRTFORM = "MEXICOPI" _
+            Or ExpTableStru.PRTFORM = "NCMINV" Or ExpTableStru.PRTFORM = "NCMPI" Then
             ExpTableStru.MTN = "Y"
             Me.Text = " *********  系統開啟檔案 [4] ************"
             Call OpenRs4()

@@ -462,13 +462,13 @@ Partial Public Class ExpStJalrinexInv
                 ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value)
                 ExpTableStru.PIQT = "CMB"
                 ExpTableStru.PRTFORM = "JALRINEX"
-                ' This closes like the print buttons, but no print form is shown afterwards;
-                ' KillMdb is cleared instead.
+                ' This closes like the print buttons, clears KillMdb and shows the JALRINEX print form.
                 ProSinMdl01.Rs7.Close()
                 ProSinMdl01.Conn7.Close()
                 ProSinMdl01.RsOp7 = "N"
                 Me.Close()
                 ExpOdrToHistory.KillMdb = ""
+                ExpOrigin.Show()
             Else
                 MsgBox("合併記錄檔沒有任何一筆資料, 請先加一筆合併清單 !!")
             End If

@@ -87,8 +87,7 @@ Partial Public Class ExpStJalrinexInv
                 RsOp1 = "N"
             End If
 
-            ' Unlike Cmd015 and Cmd016, this branch only closes the form and does not open another
-            ' one.
+            ' Like Cmd015 and Cmd016, this branch closes the form and opens the export form, here ExpOrigin.
             If Rs7.RecordCount > 0 Then
                 PINO = Trim(Rs7.Fields("PI01").Value)
                 PKNO = Trim(Rs7.Fields("BTH01").Value) & Trim(Rs7.Fields("PI01").Value)
@@ -99,6 +98,7 @@ Partial Public Class ExpStJalrinexInv
                 Conn7.Close()
                 RsOp7 = "N"
                 Me.Close()
+                ExpOrigin.Show()
 
             Else
                 MsgBox("合併記錄檔沒有任何一筆資料, 請先加一筆合併清單 !!")

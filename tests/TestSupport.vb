@@ -3,6 +3,7 @@
 '     it), module globals back to start values, dialog watcher on; Dispose closes all forms and deletes the folder.
 '   t.StartExp()/t.StartCmb(): Form1 as Sub Main runs it, EXPALL/CMBALL button clicked. t.LoginExp()/t.LoginCmb(): plus
 '     single-user (CmdSin) and login as USER, no password. t.Restart(): forms closed, globals reset, data kept.
+'   New TestSupport(copyOf) / t.Keep(): begin from a copy of a data folder made once per class (IClassFixture) / keep one.
 '   t.Click(ctl) / t.Key(ctl, Keys.Enter): raise Click (also of menu items) / KeyDown through the program's handlers.
 '   t.Answers.Enqueue(...): MsgBox "Y","N","OK","C","A","R","I"; InputBox the text (Nothing = Cancel); folder/file dialog the
 '     path. Unanswered: first button / Cancel. t.Messages: texts of the dialogs closed, in order. t.Pump(ms): DoEvents.
@@ -25,12 +26,31 @@ Friend Class TestSupport
     Private ReadOnly OldDir As String = Environment.CurrentDirectory
     Private WithEvents Watcher As New Timer With {.Interval = 50}
 
-    Public Sub New()
+    ' copyOf: a data folder kept by Keep(), copied into the fresh one (documents a class fixture made once).
+    Public Sub New(Optional ByVal copyOf As String = Nothing)
         DataDir = Path.Combine(Path.GetTempPath(), "pelnerex-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(DataDir)
+        If copyOf IsNot Nothing Then CopyTree(copyOf, DataDir)
         Environment.CurrentDirectory = DataDir
         ResetGlobals()
         Watcher.Start()
+    End Sub
+
+    ' A copy of the data folder as it is now (forms' files closed by the program), for New(copyOf); the caller deletes it.
+    Public Function Keep() As String
+        Dim copy = Path.Combine(Path.GetTempPath(), "pelnerex-kept-" & Guid.NewGuid().ToString("N"))
+        CopyTree(DataDir, copy)
+        Return copy
+    End Function
+
+    Private Shared Sub CopyTree(ByVal source As String, ByVal target As String)
+        Directory.CreateDirectory(target)
+        For Each f In Directory.GetFiles(source)
+            File.Copy(f, Path.Combine(target, Path.GetFileName(f)), True)
+        Next
+        For Each d In Directory.GetDirectories(source)
+            CopyTree(d, Path.Combine(target, Path.GetFileName(d)))
+        Next
     End Sub
 
     Public Function FilePath(ByVal name As String) As String

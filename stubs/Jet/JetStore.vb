@@ -362,6 +362,10 @@ Namespace ADODB
                     Dim n As Long
                     Changes.TryGetValue(ChangeKey, n)
                     Changes(ChangeKey) = n + 1
+                    If sql.StartsWith("CREATE") OrElse sql.StartsWith("DROP") OrElse sql.StartsWith("ALTER") Then
+                        SchemaChanges.TryGetValue(ChangeKey, n)
+                        SchemaChanges(ChangeKey) = n + 1
+                    End If
                 End SyncLock
             End If
         End Sub
@@ -370,6 +374,28 @@ Namespace ADODB
         ' a recordset whether Requery must read the table again.
         Private Shared ReadOnly Changes As New Dictionary(Of String, Long)
         Private ChangeKey As String
+
+        ' The schema as read from the file (table list, each table's columns and indexes), kept
+        ' until a CREATE, DROP or ALTER is run on the same file in this process: the program reads
+        ' Catalog.Tables(..).Columns(i) in loops, and every Index it sets looks the index up.
+        Private Shared ReadOnly SchemaChanges As New Dictionary(Of String, Long)
+        Private m_SchemaSeen As Long = -1
+        Private m_TableList As List(Of String)
+        Private ReadOnly m_Cols As New Dictionary(Of String, List(Of JetColumn))(StringComparer.OrdinalIgnoreCase)
+        Private ReadOnly m_Ixs As New Dictionary(Of String, List(Of IndexInfo))(StringComparer.OrdinalIgnoreCase)
+
+        Private Sub CheckSchema()
+            Dim n As Long
+            SyncLock Changes
+                SchemaChanges.TryGetValue(ChangeKey, n)
+            End SyncLock
+            If n <> m_SchemaSeen Then
+                m_TableList = Nothing
+                m_Cols.Clear()
+                m_Ixs.Clear()
+                m_SchemaSeen = n
+            End If
+        End Sub
 
         Friend Function Version() As String
             Dim n As Long
@@ -405,18 +431,30 @@ Namespace ADODB
 
 #Region "Schema"
         Friend Function TableNames() As List(Of String)
-            Dim l As New List(Of String)
-            For Each r In Rows("SELECT name FROM sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name COLLATE NOCASE")
-                l.Add(CStr(r(0)))
-            Next
-            Return l
+            CheckSchema()
+            If m_TableList Is Nothing Then
+                Dim l As New List(Of String)
+                For Each r In Rows("SELECT name FROM sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name COLLATE NOCASE")
+                    l.Add(CStr(r(0)))
+                Next
+                m_TableList = l
+            End If
+            Return New List(Of String)(m_TableList)
         End Function
 
         ''' <summary>The table's name as stored, or Nothing.</summary>
         Friend Function FindTable(ByVal name As String) As String
-            Dim r = Scalar("SELECT name FROM sqlite_master WHERE type='table' AND name=@p0 COLLATE NOCASE", name)
-            If r Is Nothing OrElse TypeOf r Is DBNull Then Return Nothing
-            Return CStr(r)
+            ' as SQLite's NOCASE compares names: only A-Z and a-z are taken as one
+            Dim key = AsciiUpper(name)
+            Return TableNames().Find(Function(t) String.Equals(AsciiUpper(t), key, StringComparison.Ordinal))
+        End Function
+
+        Private Shared Function AsciiUpper(ByVal s As String) As String
+            Dim c = If(s, "").ToCharArray()
+            For i = 0 To c.Length - 1
+                If c(i) >= "a"c AndAlso c(i) <= "z"c Then c(i) = ChrW(AscW(c(i)) - 32)
+            Next
+            Return New String(c)
         End Function
 
         Friend Function ResolveTable(ByVal name As String) As String
@@ -431,11 +469,16 @@ Namespace ADODB
         End Function
 
         Friend Function GetColumns(ByVal table As String) As List(Of JetColumn)
-            Dim l As New List(Of JetColumn)
-            For Each r In Rows("PRAGMA table_info(" & JetText.Quote(table) & ")")
-                l.Add(JetColumn.FromDecl(CStr(r(1)), Convert.ToString(r(2))))
-            Next
-            Return l
+            CheckSchema()
+            Dim l As List(Of JetColumn) = Nothing
+            If Not m_Cols.TryGetValue(table, l) Then
+                l = New List(Of JetColumn)
+                For Each r In Rows("PRAGMA table_info(" & JetText.Quote(table) & ")")
+                    l.Add(JetColumn.FromDecl(CStr(r(1)), Convert.ToString(r(2))))
+                Next
+                m_Cols(table) = l
+            End If
+            Return New List(Of JetColumn)(l)
         End Function
 
         Friend Class IndexInfo
@@ -447,6 +490,16 @@ Namespace ADODB
         End Class
 
         Friend Function GetIndexes(ByVal table As String) As List(Of IndexInfo)
+            CheckSchema()
+            Dim l As List(Of IndexInfo) = Nothing
+            If Not m_Ixs.TryGetValue(table, l) Then
+                l = ReadIndexes(table)
+                m_Ixs(table) = l
+            End If
+            Return New List(Of IndexInfo)(l)
+        End Function
+
+        Private Function ReadIndexes(ByVal table As String) As List(Of IndexInfo)
             Dim l As New List(Of IndexInfo)
             For Each r In Rows("SELECT name FROM sqlite_master WHERE type='index' AND tbl_name=@p0 COLLATE NOCASE AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY rowid", table)
                 Dim sqlName = CStr(r(0))

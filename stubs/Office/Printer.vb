@@ -107,11 +107,13 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
             End SyncLock
         End Function
 
-        ''' <summary>A surface to measure on, in points.</summary>
+        ''' <summary>A surface to measure on, in points. Its bitmap is kept referenced: Mono's Graphics
+        ''' does not hold the image, and a collected bitmap would free the graphics' surface.</summary>
+        Private Shared ReadOnly MeasureBitmap As New Bitmap(1, 1)
         Private Shared ReadOnly Measure As Graphics = MakeMeasure()
 
         Private Shared Function MakeMeasure() As Graphics
-            Dim g As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+            Dim g As Graphics = Graphics.FromImage(MeasureBitmap)
             g.PageUnit = GraphicsUnit.Point
             Return g
         End Function

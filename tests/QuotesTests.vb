@@ -1,0 +1,424 @@
+' Quotation and proforma-invoice jobs (JOBS.md 3.1 Q01-Q19, 3.2 P01-P23), driven from EXPALL after login the way a
+' user runs them: ExpPiQtStm (add, modify, record, recalculation), ExpPiQtPrt (print documents, read back from the
+' Printer stand-in's PRINTnnn.txt), ExpPiQtP (Excel documents, read back from the Excel stand-in's workbook),
+' ExpMix (copy and conversion) and ExpExcelToAdo (customer Excel import).
+Imports System.Data
+Imports System.IO
+Imports System.Linq
+Imports PELNEREX
+
+Public Class QuotesTests
+    Private Const All As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+
+    Private Shared ReadOnly TwoLines As String()() = {
+        New String() {"A-100", "100", "2.5", "RED WIDGET", "F01", "50"},
+        New String() {"B-200", "20", "10", "BLUE GADGET", "F02", "200"}}
+
+    ' Makes a P/I the way a user does from the logged-in main menu (EXPALL CmdPiA0, ExpPiQtStm in ODAD mode) and
+    ' returns to the menu. pino: the P/I number; customer: the customer's short name (its customer file is made);
+    ' lines(i) = {maker number, quantity, unit price, description, factory code, factory cost (CST)}; factory code
+    ' and cost may be "". Country USA, US$ at rates 30/30. Rows land in C:\TOPEXP\OPERATE\PI-FILE\<pino>.MDB TABLE1,
+    ' the header in C:\TOPEXP\OPERATE\PIRECORD.MDB.
+    Friend Shared Sub MakePi(ByVal t As TestSupport, ByVal pino As String, ByVal customer As String, ByVal lines As String()())
+        MakeDoc(t, t.Forms.EXPALL.CmdPiA0, pino, customer, lines)
+    End Sub
+
+    ' The same for a quotation (EXPALL CmdQtA0, QTAD): QT-FILE\<no>.MDB and QTRECORD.MDB.
+    Friend Shared Sub MakeQuotation(ByVal t As TestSupport, ByVal no As String, ByVal customer As String, ByVal lines As String()())
+        MakeDoc(t, t.Forms.EXPALL.CmdQtA0, no, customer, lines)
+    End Sub
+
+    Private Shared Sub MakeDoc(ByVal t As TestSupport, ByVal button As Control, ByVal no As String, ByVal customer As String, ByVal lines As String()())
+        t.Click(button)
+        Dim f = t.Forms.ExpPiQtStm
+        f.Text30.Text = no : f.Text31.Text = customer
+        t.Click(f.Cmd010)
+        f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+        t.Click(f.Cmd010)
+        For Each it In lines
+            EnterLine(t, f, it)
+        Next
+        f.TxtNbr0.Text = ""
+        t.Key(f.TxtNbr0, Keys.PageDown)
+    End Sub
+
+    ' One line on the item-number screen: number, PageDown, the price-history screen, the item screen, save.
+    Private Shared Sub EnterLine(ByVal t As TestSupport, ByVal f As ExpPiQtStm, ByVal it As String())
+        f.TxtNbr0.Text = it(0)
+        t.Key(f.TxtNbr0, Keys.PageDown)
+        t.Click(f.CmdHiLowRtn)
+        f.Text18.Text = it(1) : f.Text19.Text = "PCS" : f.Text111.Text = it(2) : f.Text120.Text = it(3)
+        If it.Length > 4 Then f.Text112.Text = it(4)
+        If it.Length > 5 Then f.Text114.Text = it(5)
+        t.Click(f.Cmd120)
+    End Sub
+
+    ' The modify screen (CmdQtA1 / CmdPiA1): the document's row in the record list opens its item list.
+    Private Shared Function OpenModify(ByVal t As TestSupport, ByVal button As Control, ByVal row As Integer) As ExpPiQtStm
+        t.Click(button)
+        Dim f = t.Forms.ExpPiQtStm
+        GridClick(f.DGd1, row)
+        Return f
+    End Function
+
+    ' A user's click on a grid row: the current cell moves there and CellMouseClick is raised.
+    Private Shared Sub GridClick(ByVal g As DataGridView, ByVal row As Integer)
+        g.CurrentCell = g.Item(0, row)
+        GetType(DataGridView).GetMethod("OnCellMouseClick", All).Invoke(g, {New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+    End Sub
+
+    ' A choice in the Excel column map's field list: pick the item, press Enter.
+    Private Shared Sub ComboPick(ByVal c As ComboBox, ByVal index As Integer)
+        c.SelectedIndex = index
+        GetType(Control).GetMethod("OnKeyPress", All).Invoke(c, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    Private Shared Function Rows(ByVal t As TestSupport, ByVal mdb As String, ByVal sql As String) As String()
+        Return t.Query(t.FilePath(mdb), sql).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray.Select(Function(v) CStr(v)))).ToArray()
+    End Function
+
+    ' Print the open document (ExpPiQtStm modify screen, Cmd04) as document kind doc; returns the printed text.
+    Private Shared Function PrintDoc(ByVal t As TestSupport, ByVal f As ExpPiQtStm, ByVal doc As Integer, ByVal ParamArray answers As String()) As String
+        t.Click(f.Cmd04)
+        Dim p = t.Forms.ExpPiQtPrt
+        DirectCast(p.FramDocKind.Controls("OptDocKind" & doc), RadioButton).Checked = True
+        t.Click(p.CmdDocKind)
+        For Each a In answers
+            t.Answers.Enqueue(a)
+        Next
+        If doc = 4 Then t.Click(p.OptKind2)
+        t.Answers.Enqueue("OK")                                   ' the print dialog
+        t.Click(p.CmdPrtSend)
+        If p.CmdDo.Visible Then t.Click(p.CmdDo)
+        If p.CmdAray0.Visible Then t.Click(p.CmdAray0)
+        t.Answers.Clear()
+        Dim text = String.Join(vbLf, Directory.GetFiles(t.DataDir, "PRINT*.txt").OrderBy(Function(x) x).Select(Function(x) File.ReadAllText(x)))
+        For Each x In Directory.GetFiles(t.DataDir, "PRINT*.txt")
+            File.Delete(x)
+        Next
+        t.Click(p.CmdEnd)                                         ' back to the modify screen
+        Return text
+    End Function
+
+    ' Convert the open document to Excel (Cmd05) as document kind doc; returns the workbook's text (what Excel shows).
+    Private Shared Function ExcelDoc(ByVal t As TestSupport, ByVal f As ExpPiQtStm, ByVal doc As Integer, ByVal ParamArray answers As String()) As String
+        t.Click(f.Cmd05)
+        Dim p = t.Forms.ExpPiQtP
+        DirectCast(p.FramDocKind.Controls("OptDocKind" & doc), RadioButton).Checked = True
+        t.Click(p.CmdDocKind)
+        For Each a In answers
+            t.Answers.Enqueue(a)
+        Next
+        If doc = 4 Then t.Click(p.OptKind2)
+        If p.CmdPrtSend.Visible Then t.Click(p.CmdPrtSend)
+        If p.CmdDo.Visible Then t.Click(p.CmdDo)
+        If p.CmdAray0.Visible Then t.Click(p.CmdAray0)
+        t.Answers.Clear()
+        Dim book = CType(GetType(ExpPiQtP).GetField("oBook", All).GetValue(p), Microsoft.Office.Interop.Excel.Workbook)
+        Dim text = ""
+        If book IsNot Nothing Then
+            Dim path = t.FilePath("shown.xlsx")
+            book.SaveAs(path)
+            text = BookText(path)
+            File.Delete(path)
+        End If
+        t.Click(p.CmdEnd)
+        Return text
+    End Function
+
+    Private Shared Function BookText(ByVal path As String) As String
+        Dim sb As New Text.StringBuilder
+        Using fs = File.OpenRead(path)
+            Dim sh = NPOI.SS.UserModel.WorkbookFactory.Create(fs).GetSheetAt(0)
+            For r = 0 To sh.LastRowNum
+                If sh.GetRow(r) IsNot Nothing Then sb.AppendLine(String.Join("|", sh.GetRow(r).Cells.Select(Function(c) c.ToString().Trim()).Where(Function(s) s <> "")))
+            Next
+        End Using
+        Return sb.ToString()
+    End Function
+
+    Private Shared Function Visible(ByVal name As String) As Boolean
+        Return Application.OpenForms.Cast(Of Form)().Any(Function(x) x.Visible AndAlso x.Name = name)
+    End Function
+
+    <Fact>
+    Public Sub Q01_AddQuotation()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            t.Click(f.Cmd010)                                     ' a first try with no country and rates 0 is refused
+            Assert.Contains("輸入規則不合", String.Join("|", t.Messages))
+            Assert.Empty(Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER FROM QTRECORD"))
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            EnterLine(t, f, TwoLines(0))
+            ProSinMdl01.CaseType = "RT"                           ' the RT build prices a line given directly the same way
+            EnterLine(t, f, TwoLines(1))
+            t.Key(f.TxtNbr0, Keys.PageDown)                       ' empty numbers end the entry
+            Assert.True(Visible("EXPALL"))
+            Assert.Equal({"Q001/ACME/USA/30/30"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TLE, COUNTRY, RATE, QRAT FROM QTRECORD"))
+            Assert.Equal({"1/A-100/RED WIDGET/100/2.5/F01/50", "2/B-200/BLUE GADGET/20/10/F02/200"},
+                         Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR, DES1, QTY, QUP, FCTY, CST FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
+    ' Q02 (P02 runs the same screens on a P/I), then Q03 and Q05 printed from the modified quotation.
+    <Fact>
+    Public Sub Q02_Q03_Q05_ModifyAndPrintQuotation()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            GridClick(f.DGd1, 0)                                  ' modify mode: line 1
+            f.Text18.Text = "150"
+            t.Click(f.Cmd120)
+            t.Click(f.Cmd02)                                      ' delete mode: line 2, confirmed
+            GridClick(f.DGd1, 1)
+            t.Click(f.Cmd03)                                      ' insert mode: after line 1
+            GridClick(f.DGd1, 0)
+            EnterLine(t, f, {"C-300", "5", "7", "GREEN THING", "F01", "3"})
+            t.Click(f.Cmd00)                                      ' add mode: at the end
+            EnterLine(t, f, {"D-400", "8", "3", "BLACK BOX", "F01", "1"})
+            t.Click(f.CmdReturn1)
+            Assert.Contains("你確定要刪除這筆資料", String.Join("|", t.Messages))
+            Assert.Equal({"1/A-100/150", "2/C-300/5", "3/D-400/8"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR, QTY FROM TABLE1 ORDER BY ITMREC"))
+            Assert.Contains("US$434.00", f.LblExp3.Text)          ' 150*2.5 + 5*7 + 8*3
+            Dim quote = PrintDoc(t, f, 0)                         ' Q03
+            Assert.Contains("text=""QUOTATION""", quote)
+            Assert.Contains("text=""OUR REF: Q001""", quote)
+            Assert.Contains("text=""GREEN THING""", quote)
+            Assert.DoesNotContain("BLUE GADGET", quote)
+            Dim pft = PrintDoc(t, t.Forms.ExpPiQtStm, 2)          ' Q05 (the print form returned to the modify screen)
+            Assert.Contains("報價單成本利潤分析表", pft)
+            Assert.Contains("text=""D-400""", pft)
+            Assert.True(t.Forms.ExpPiQtStm.Visible)
+        End Using
+    End Sub
+
+    ' P01, then the P/I print documents; the inquiry (P04) and the FOR/FOB/CIF sheet (P06) run the same code as
+    ' the quotation's Q04 and Q06.
+    <Fact>
+    Public Sub P01_P03_P08_CreateAndPrintPi()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", TwoLines)
+            Assert.Equal({"P001/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\PIRECORD.MDB", "SELECT PINUMBER, TLE FROM PIRECORD"))
+            ' a P/I line also carries the invoice price UPINV, seeded from the quoted price
+            Assert.Equal({"1/A-100/100/2.5/2.5/F01/50", "2/B-200/20/10/10/F02/200"},
+                         Rows(t, "C:\TOPEXP\OPERATE\PI-FILE\P001.MDB", "SELECT ITMREC, NBR, QTY, QUP, UPINV, FCTY, CST FROM TABLE1 ORDER BY ITMREC"))
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            Dim pi = PrintDoc(t, f, 0)                            ' P03
+            Assert.Contains("text=""PROFORMA INVOICE""", pi)
+            Assert.Contains("TOTAL:  .......  450.00", pi)
+            Dim enq = PrintDoc(t, t.Forms.ExpPiQtStm, 1, "Y", "Y") ' P04/Q04: one sheet per factory
+            Assert.Contains("詢價單號碼:  P001", enq)
+            Assert.Contains("[代碼]: F01", enq)
+            Assert.Contains("[代碼]: F02", enq)
+            Dim under = PrintDoc(t, t.Forms.ExpPiQtStm, 4, "80")  ' P07: 80 % of each price
+            Assert.Contains("text=""2.00""", under)
+            Assert.Contains("TOTAL:  .......  360.00", under)
+            ProSinMdl01.CaseType = "RT"                           ' P06/Q06 are the RT build's
+            Dim spp = PrintDoc(t, t.Forms.ExpPiQtStm, 3)
+            Assert.Contains("PEDIDO NUMERO: P001", spp)
+            Assert.Contains("FOR:  NT$", spp)
+            ProSinMdl01.CaseType = "ELBEFEN"                      ' P08 is the ELBEFEN build's
+            Assert.Contains("TOTAL:  .......  450.00", PrintDoc(t, t.Forms.ExpPiQtStm, 5))
+        End Using
+    End Sub
+
+    ' The quotation's Excel documents; P10, P11, P12 and P15 run the same code on a P/I.
+    <Fact>
+    Public Sub Q07_Q14_QuotationToExcel()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            ProSinMdl01.MAUT = "1"                                ' the simple edition has no Excel
+            t.Click(f.Cmd05)
+            Assert.Contains("此功能專業版以上才有", t.Messages)
+            Assert.False(Visible("ExpPiQtP"))
+            ProSinMdl01.MAUT = "4"
+            Assert.Contains("1.|A-100|RED WIDGET|100|PCS|US$|2.50", ExcelDoc(t, f, 0))           ' Q07
+            t.Click(t.Forms.ExpPiQtStm.Cmd05)                     ' Q08, for the factories the user picks: F02 only
+            Dim x = t.Forms.ExpPiQtP
+            x.OptDocKind1.Checked = True
+            t.Click(x.CmdDocKind)
+            t.Click(x.OptKind2)
+            t.Answers.Enqueue("Y")
+            t.Click(x.CmdPrtSend)
+            x.DGd3.CurrentCell = x.DGd3.Item(1, 1)
+            GetType(Control).GetMethod("OnMouseDoubleClick", All).Invoke(x.DGd3, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+            Assert.Equal("*", CStr(x.DGd3.Item(0, 1).Value))
+            t.Click(x.CmdDo)
+            Assert.Contains("B-200", BookText(t.FilePath("C:\EXCEL-ENQ\Q001\F02.xlsx")))
+            Assert.False(File.Exists(t.FilePath("C:\EXCEL-ENQ\Q001\F01.xlsx")))
+            t.Click(x.CmdEnd)
+            ExcelDoc(t, t.Forms.ExpPiQtStm, 2)                    ' Q09: the program has no mail sender, only this notice
+            Assert.Contains("此功能專案板才有, 且須具備自己架設的 SMTP 郵件伺服器", t.Messages)
+            Assert.Contains("Amount: US$200.00", ExcelDoc(t, t.Forms.ExpPiQtStm, 7))          ' Q12
+            Assert.Equal("", ExcelDoc(t, t.Forms.ExpPiQtStm, 9))  ' Q14 needs a project build: ENT is refused
+            Assert.Contains("這個功能要專案版才有, 而且要有一些設備 !! ", t.Messages)
+            ProSinMdl01.CaseType = "NTU"
+            Dim cat = ExcelDoc(t, t.Forms.ExpPiQtStm, 9)
+            Assert.Contains("CATALOG", cat)
+            Assert.Contains("B-200", cat)
+            ProSinMdl01.CaseType = "RT"                           ' Q10
+            Assert.Contains("PEDIDO NUMERO: Q001", ExcelDoc(t, t.Forms.ExpPiQtStm, 3))
+        End Using
+    End Sub
+
+    ' The P/I's Excel documents; P09 and P16 share their code with Q07 and Q13 (P16 below, P13 covers P09's).
+    <Fact>
+    Public Sub P09_P18_PiToExcel()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            Assert.Contains("TOTAL:  .......  US$450.00", ExcelDoc(t, f, 4, "ABC"))   ' P13 with a mistyped percentage: full prices
+            Assert.Contains("輸入的資料必須是數字", String.Join("|", t.Messages))
+            Assert.Contains("TOTAL:  .......  US$360.00", ExcelDoc(t, t.Forms.ExpPiQtStm, 4, "80"))   ' P13
+            ExcelDoc(t, t.Forms.ExpPiQtStm, 6)                                                ' P14 (Q11)
+            Assert.Contains("官式發票成本利潤分析表", BookText(t.FilePath("C:\EXCEL-PFT\P001.XLSX")))
+            Assert.Contains("2.|B-200|BLUE GADGET|20|PCS|10.00|200.00", ExcelDoc(t, t.Forms.ExpPiQtStm, 8))   ' P16 (Q13)
+            ProSinMdl01.CaseType = "ELBEFEN"                                                   ' P17
+            Assert.Contains("TOTAL:  .......  US$450.00", ExcelDoc(t, t.Forms.ExpPiQtStm, 5))
+            ProSinMdl01.CaseType = "LAUREL"                                                    ' P18
+            ExcelDoc(t, t.Forms.ExpPiQtStm, 9)
+            Assert.Contains("MEA. & WEIGHT LIST", BookText(t.FilePath("C:\EXCEL-MEA\P001.XLSX")))
+        End Using
+    End Sub
+
+    ' A customer's workbook: item number, description, quantity, unit, price; no title row.
+    Private Shared Function CustomerBook(ByVal t As TestSupport) As String
+        Dim p = t.FilePath("ACME-ORDER.xlsx")
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim sh = wb.CreateSheet("ORDER")
+        Dim data = {New Object() {"X-1", "STEEL PIPE", 50, "PCS", 3.5}, New Object() {"X-2", "BRASS VALVE", 12, "SET", 8}}
+        For r = 0 To data.Length - 1
+            Dim row = sh.CreateRow(r)
+            For c = 0 To data(r).Length - 1
+                If TypeOf data(r)(c) Is String Then row.CreateCell(c).SetCellValue(CStr(data(r)(c))) Else row.CreateCell(c).SetCellValue(CDbl(data(r)(c)))
+            Next
+        Next
+        Using fs = File.Create(p)
+            wb.Write(fs)
+        End Using
+        Return p
+    End Function
+
+    ' Q15/P19 path: column map for the customer (A..E to number, name, quantity, unit, price), then the import.
+    Private Shared Function Import(ByVal t As TestSupport, ByVal button As Control, ByVal no As String) As ExpExcelToAdo
+        t.Click(button)
+        Dim x = t.Forms.ExpExcelToAdo
+        t.Click(x.Cmd40)
+        x.Text80.Text = "ACME"
+        t.Answers.Enqueue(CustomerBook(t))                        ' the file dialog
+        t.Click(x.CmdChoose0)
+        Dim map = {1, 9, 11, 10, 12}
+        For col = 0 To 4
+            t.Click(x.Controls("Cmd1" & col))
+            ComboPick(x.Combo1, map(col))
+        Next
+        x.TextPiNo.Text = no
+        t.Click(x.CmdDo)
+        Return x
+    End Function
+
+    ' Q15 (P19 is the same form with PIQT CSXLSINPI); an empty document number is refused first.
+    <Fact>
+    Public Sub Q15_P19_ImportCustomerExcel()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            Import(t, exp.CmdPiA5, "")
+            Assert.Contains("PI 文件編號不能空白 !!!", t.Messages)
+            Assert.True(Visible("EXPALL"))
+            Import(t, exp.CmdQtA6, "Q010")
+            Assert.Equal({"1/X-1/STEEL PIPE/50/PCS/3.5", "2/X-2/BRASS VALVE/12/SET/8"},
+                         Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q010.MDB", "SELECT ITMREC, NBR, DES1, QTY, UNIT, QUP FROM TABLE1 ORDER BY ITMREC"))
+            Assert.Empty(Directory.GetFiles(t.DataDir, "*PI-FILE*"))
+            Assert.True(Visible("EXPALL"))
+        End Using
+    End Sub
+
+    ' Q16 (P20 is the same screen on PIRECORD).
+    <Fact>
+    Public Sub Q16_P20_RecordQueryModify()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            t.Click(exp.CmdQtA7)
+            Dim f = t.Forms.ExpPiQtStm
+            GridClick(f.DGd1, 0)
+            Assert.Equal("ACME", f.Text31.Text)
+            Assert.Equal("USA", f.Text32.Text)
+            f.Text34.Text = "FOB TAIPEI"
+            t.Click(f.CmdSave)
+            Assert.Equal({"Q001/FOB TAIPEI"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TERMS FROM QTRECORD"))
+            Assert.True(Visible("EXPALL"))
+        End Using
+    End Sub
+
+    ' Q17 (P21 is the same screen on a P/I); a missing percentage is refused first.
+    <Fact>
+    Public Sub Q17_P21_RecalculatePrices()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            t.Click(exp.CmdQtA8)
+            Dim f = t.Forms.ExpPiQtStm
+            GridClick(f.DGd1, 0)
+            f.OptIndex0.Checked = True                            ' from the quoted price, all lines
+            f.OptDes0.Checked = True
+            t.Click(f.CmdPrt)
+            Assert.Contains("你沒有輸入要以幾 % 來算 !!", t.Messages)
+            Assert.Equal({"2.5", "10"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT QUP FROM TABLE1 ORDER BY ITMREC"))
+            GridClick(f.DGd1, 0)
+            f.OptIndex0.Checked = True
+            f.OptDes0.Checked = True
+            f.TextPcnt.Text = "110"
+            t.Click(f.CmdPrt)
+            Assert.Equal({"2.75", "11"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT QUP FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
+    ' Q18 (P22 copies a P/I the same way), Q19 and P23; missing or unknown numbers are refused first.
+    <Fact>
+    Public Sub Q18_Q19_P22_P23_CopyAndConvert()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            t.Click(exp.CmdQtA10)
+            Dim m = t.Forms.ExpMix
+            m.TextQtNo.Text = "Q001" : m.TextPiNo.Text = ""
+            t.Click(m.CmdPiOdr)
+            Assert.Equal("報價單的編號或官式發票的編號都不能空白 !!!! , 請點此處離開", m.CmdEnd.Text)
+            m.TextPiNo.Text = "P100"
+            t.Click(m.CmdPiOdr)
+            Assert.Contains("報價記錄檔沒有 Q001 這張報價單", m.CmdEnd.Text)
+            Assert.Empty(Rows(t, "C:\TOPEXP\OPERATE\PIRECORD.MDB", "SELECT PINUMBER FROM PIRECORD"))
+            t.Click(m.CmdEnd)
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            For Each pass In {"QTCOPY Q001 Q002", "QTTOPI Q002 P100", "PITOQT P100 Q003"}
+                Dim a = pass.Split(" "c)
+                If a(0) = "PITOQT" Then ProSinMdl01.CaseType = "RT"   ' P23 is the RT build's
+                t.Click(If(a(0) = "QTCOPY", exp.CmdQtA9, If(a(0) = "QTTOPI", exp.CmdQtA10, DirectCast(exp.CMdPiA10, Control))))
+                m = t.Forms.ExpMix
+                m.TextQtNo.Text = If(a(0) = "PITOQT", a(2), a(1))
+                m.TextPiNo.Text = If(a(0) = "PITOQT", a(1), a(2))
+                t.Click(m.CmdPiOdr)
+                t.Click(m.CmdEnd)
+                Assert.True(Visible("EXPALL"))
+                Dim folder = If(a(2).StartsWith("Q"), "QT-FILE", "PI-FILE")
+                Assert.Equal({"1/A-100/100/2.5", "2/B-200/20/10"}, Rows(t, "C:\TOPEXP\OPERATE\" & folder & "\" & a(2) & ".MDB", "SELECT ITMREC, NBR, QTY, QUP FROM TABLE1 ORDER BY ITMREC"))
+            Next
+            Assert.Equal({"Q001/ACME", "Q002/ACME", "Q003/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TLE FROM QTRECORD ORDER BY PINUMBER"))
+            Assert.Equal({"P100/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\PIRECORD.MDB", "SELECT PINUMBER, TLE FROM PIRECORD"))
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,395 @@
+' Tests of issue 13 (licence screens, tutorials) and issue 14 (the manufacturing edition CMBALL and
+' its forms), driven the way the menus drive them, on data the program itself makes.
+Imports System.IO
+Imports System.Linq
+Imports System.Reflection
+Imports PELNEREX
+Imports PELNEREX.ProSinMdl01
+
+<Collection("GUI")>
+Public Class TutorMfaTests
+
+    ' Clicks a run-time button whose handler takes the mouse arguments a real click brings.
+    Private Shared Sub MouseClick(ByVal target As Control)
+        Dim m = target.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(EventArgs)}, Nothing)
+        Try
+            m.Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+        Catch ex As TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
+        Application.DoEvents()
+    End Sub
+
+    ' Picks a grid row as a click on it does: the row becomes current and the form's DGd1_MouseClick runs.
+    Private Shared Sub GridClick(ByVal grid As DataGridView, ByVal row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(0)
+        Dim frm = grid.FindForm()
+        Dim m = frm.GetType().GetMethod("DGd1_MouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Try
+            m.Invoke(frm, {grid, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Catch ex As TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
+        Application.DoEvents()
+    End Sub
+
+    ' A button the form keeps in a private field (made at run time, not by the designer).
+    Private Shared Function FormControl(ByVal frm As Form, ByVal name As String) As Control
+        Return DirectCast(frm.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm), Control)
+    End Function
+
+    ' Reads a table of a program database back through the Jet replacement.
+    Private Shared Function Rows(ByVal mdb As String, ByVal sql As String) As List(Of Dictionary(Of String, Object))
+        Dim conn As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        Dim result As New List(Of Dictionary(Of String, Object))
+        conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & mdb & ";Jet OLEDB:Database Password=" & PSWD & ";")
+        rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        Do While Not rs.EOF
+            Dim row As New Dictionary(Of String, Object)
+            For i As Integer = 0 To rs.Fields.Count - 1
+                row(rs.Fields(i).Name) = rs.Fields(i).Value
+            Next
+            result.Add(row)
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        conn.Close()
+        Return result
+    End Function
+
+    ' 本廠成品檔: a new finished good through 新增資料, its number and the entry page saved with PageDown.
+    Private Shared Sub AddFinishedGood(ByVal t As TestSupport, ByVal nbr As String, ByVal name As String, ByVal price As String)
+        MouseClick(ExpModule1.Cmd0(0))
+        ExpModule1.TxtNbr(0).Text = nbr
+        t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+        ExpModule1.Text1(21).Text = name
+        ExpModule1.Text1(32).Text = price
+        t.Key(ExpModule1.Text1(21), Keys.PageDown)
+    End Sub
+
+    ' 物料總擋: a new material, page one (number, unit, factory, price, name) and page two saved with PageDown.
+    Private Shared Sub AddMaterial(ByVal t As TestSupport, ByVal nbr As String, ByVal name As String, ByVal price As String)
+        MouseClick(ExpModule1.Cmd0(0))
+        ExpModule1.TxtNbr(0).Text = nbr
+        t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+        ExpModule1.Text1(2).Text = "PC"
+        ExpModule1.Text1(4).Text = "F001"
+        ExpModule1.Text1(5).Text = price
+        ExpModule1.Text1(8).Text = name
+        t.Key(ExpModule1.Text1(8), Keys.PageDown)
+        ExpModule1.Text1(41).Text = "F002"
+        t.Key(ExpModule1.Text1(41), Keys.PageDown)
+    End Sub
+
+    ' 非MRP外購物料訂單製作: the order header saved with PageDown, then one line per material.
+    Private Shared Sub AddOrder(ByVal t As TestSupport, ByVal cmb As CMBALL, ByVal order As String, ByVal lines As String()())
+        t.Click(cmb.CmdMaPuA3)
+        ExpModule1.Text3(0).Text = order
+        t.Key(ExpModule1.Text3(0), Keys.PageDown)
+        For Each l In lines
+            ExpModule1.TxtNbr(0).Text = l(0)
+            ExpModule1.TxtNbr(2).Text = "N"
+            t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+            ExpModule1.Text1(0).Text = l(1)
+            t.Key(ExpModule1.Text1(0), Keys.PageDown)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FinishedGoods_TwoItemsAddedFromCmball_AreListedAndKeptAfterRestart()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            Dim frm = t.Forms.FrmA000Stm
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            AddFinishedGood(t, "P200", "GADGET", "120")
+            MouseClick(ExpModule1.Cmd0(7))
+            Assert.False(frm.Visible)
+            Assert.True(cmb.Visible)
+
+            Dim got = Rows(ProdDir & "A000.MDB", "SELECT NBR, PRODES, RPRC FROM A000 ORDER BY NBR")
+            Assert.Equal({"P100", "P200"}, got.Select(Function(r) CStr(r("NBR"))).ToArray())
+            Assert.Equal({"WIDGET", "GADGET"}, got.Select(Function(r) CStr(r("PRODES"))).ToArray())
+            Assert.Equal(120.0, CDbl(got(1)("RPRC")))
+
+            ' Opened again from the menu, 修改資料 lists both in the grid.
+            t.Click(cmb.CmdMaStmA0)
+            MouseClick(ExpModule1.Cmd0(1))
+            frm = t.Forms.FrmA000Stm
+            Assert.Equal("P100", frm.DGd1.Rows(0).Cells(0).Value)
+            Assert.Equal("GADGET", frm.DGd1.Rows(1).Cells(5).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinishedGoods_ModifyOnEmptyFile_AsksToAddFirst()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            MouseClick(ExpModule1.Cmd0(1))
+            Assert.Contains("沒有任何資料 !  請先添加資料 !!", t.Messages.Last())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinishedGoods_DeleteOfShownItem_RemovesOnlyIt()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            Dim frm = t.Forms.FrmA000Stm
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            AddFinishedGood(t, "P200", "GADGET", "120")
+            MouseClick(ExpModule1.Cmd0(2))
+            GridClick(frm.DGd1, 1)
+            t.Key(ExpModule1.Text1(0), Keys.PageDown)
+            Dim got = Rows(ProdDir & "A000.MDB", "SELECT NBR FROM A000")
+            Assert.Equal({"P100"}, got.Select(Function(r) CStr(r("NBR"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Bom_PartsAddedToAFinishedGood_AreWrittenToTheBomAndTheMaterialMaster()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            MouseClick(ExpModule1.Cmd0(7))
+
+            t.Click(cmb.CmdMaStmA1)
+            Dim frm = t.Forms.FrmExpBom01
+            MouseClick(ExpModule1.Cmd0(0))
+            GridClick(frm.DGd1, 0)
+            For Each part In {({"M001", "D01", "4", "SCREW M3"}), ({"M002", "D02", "2", "NUT M3"})}
+                MouseClick(ExpModule1.Cmd1(2))
+                ExpModule1.TxtNbr(1).Text = part(0)
+                ExpModule1.TxtNbr(2).Text = part(1)
+                ExpModule1.TxtNbr(3).Text = part(2)
+                t.Key(ExpModule1.TxtNbr(1), Keys.PageDown)
+                ExpModule1.Text1(8).Text = part(3)
+                t.Key(ExpModule1.Text1(8), Keys.PageDown)
+                t.Key(ExpModule1.Text1(41), Keys.PageDown)
+            Next
+            Assert.Equal("M002", frm.DGd1.Rows(1).Cells(1).Value)
+            MouseClick(ExpModule1.CmdReturn(4))
+
+            Dim bom = Rows(ProdDir & "ABOM01.MDB", "SELECT * FROM ABOM01").Single()
+            Assert.Equal("P100", bom("PRONBR"))
+            Assert.Equal("M001", bom("P01NBR"))
+            Assert.Equal(4.0, CDbl(bom("P01AQ")))
+            Assert.Equal("M002", bom("P02NBR"))
+            Assert.Equal("D02", bom("P02NME"))
+            Dim mats = Rows(ProdDir & "MAT1.MDB", "SELECT MATNBR, MATNME01 FROM MAT1 ORDER BY MATNBR")
+            Assert.Equal({"SCREW M3", "NUT M3"}, mats.Select(Function(r) CStr(r("MATNME01"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MaterialMaster_TwoMaterialsAdded_AreStoredAndListed()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            Dim frm = t.Forms.FrmMegaMaStm
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            AddMaterial(t, "M002", "NUT M3", "3")
+
+            Dim got = Rows(ProdDir & "MAT1.MDB", "SELECT * FROM MAT1 ORDER BY MATNBR")
+            Assert.Equal(2, got.Count)
+            Assert.Equal("F001", got(0)("SFCTY"))
+            Assert.Equal(12.5, CDbl(got(0)("SCST")))
+            Assert.Equal("F002", got(1)("FCTY1"))
+            MouseClick(ExpModule1.Cmd0(1))
+            Assert.Equal("M002", frm.DGd1.Rows(1).Cells(0).Value)
+            Assert.Equal("NUT M3", frm.DGd1.Rows(1).Cells(3).Value)
+            MouseClick(ExpModule1.CmdReturn(0))
+            MouseClick(ExpModule1.Cmd0(5))
+            Assert.False(frm.Visible)
+            Assert.True(cmb.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Suppliers_TwoAddedAndOneChanged_AreStored()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaPuA0)
+            Dim frm = t.Forms.FrmSfaLcsList
+            For Each f In {({"F001", "ACME"}), ({"F002", "BOLTS"})}
+                MouseClick(ExpModule1.Cmd0(0))
+                ExpModule1.TxtNbr(0).Text = f(0)
+                t.Key(ExpModule1.TxtNbr(0), Keys.Enter)
+                ExpModule1.Text1(1).Text = f(1)
+                ExpModule1.Text1(29).Text = "NT$"
+                t.Key(ExpModule1.Text1(1), Keys.PageDown)
+            Next
+            MouseClick(ExpModule1.CmdReturn(0))
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(frm.DGd1, 1)
+            ExpModule1.Text1(6).Text = "02-1234"
+            t.Key(ExpModule1.Text1(6), Keys.PageDown)
+
+            Dim got = Rows(LmfaDir & "CHPARTFA.MDB", "SELECT CODE, SNME, TEL1, SCSTDLR FROM TABLE1 ORDER BY CODE")
+            Assert.Equal({"ACME", "BOLTS"}, got.Select(Function(r) CStr(r("SNME"))).ToArray())
+            Assert.Equal("02-1234", got(1)("TEL1"))
+            Assert.Equal("NT$", got(0)("SCSTDLR"))
+            MouseClick(ExpModule1.CmdReturn(0))
+            MouseClick(ExpModule1.Cmd0(5))
+            Assert.True(cmb.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NonMrpOrder_EnteredChangedPrintedAndExported()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            AddMaterial(t, "M002", "NUT M3", "3")
+            MouseClick(ExpModule1.Cmd0(5))
+
+            AddOrder(t, cmb, "MO001", {({"M001", "100"}), ({"M002", "40"})})
+            MouseClick(ExpModule1.CmdReturn(0))
+            Assert.True(cmb.Visible)
+            Dim lines = Rows(MatStkOdrDir & "MO001.MDB", "SELECT MATNBR, BEODRQ FROM TABLE1 ORDER BY ITMREC")
+            Assert.Equal({"M001", "M002"}, lines.Select(Function(r) CStr(r("MATNBR"))).ToArray())
+            Assert.Equal(40.0, CDbl(lines(1)("BEODRQ")))
+            Assert.Equal(1370.0, CDbl(Rows(StkDir & "PMAODRCD.MDB", "SELECT ODRAMT FROM TABLE1").Single()("ODRAMT")))
+
+            ' 修刪: the order is picked from the list, its first line from the order, quantity changed.
+            t.Click(cmb.CmdMaPuA4)
+            Dim stm = t.Forms.FrmNoMrpMatOdrStm
+            GridClick(stm.DGd1, 0)
+            GridClick(stm.DGd1, 0)
+            ExpModule1.Text1(0).Text = "150"
+            t.Key(ExpModule1.Text1(0), Keys.PageDown)
+            Assert.Equal(150.0, CDbl(Rows(MatStkOdrDir & "MO001.MDB", "SELECT BEODRQ FROM TABLE1 WHERE MATNBR='M001'").Single()("BEODRQ")))
+            stm.Close()
+
+            ' 印表: order picked, per-factory data made, printed on the Printer stand-in.
+            t.Click(cmb.CmdMaPuA6)
+            Dim prt = t.Forms.FrmNoMrpMatOdrPrt
+            GridClick(prt.DGd1, 0)
+            MouseClick(FormControl(prt, "CmdPrtSend"))
+            MouseClick(FormControl(prt, "CmdToWord"))
+            t.Answers.Enqueue("OK")
+            MouseClick(ExpModule1.CmdDo)
+            Dim printed = File.ReadAllText(Directory.GetFiles(t.DataDir, "PRINT*.txt").Single())
+            Assert.Contains("物 料 採 購 單", printed)
+            Assert.Contains("MRP NO. MO001", printed)
+            Assert.Contains("M002", printed)
+            prt.Close()
+
+            ' 轉 EXCEL: the same order to a workbook per factory.
+            t.Click(cmb.CmdMaPuA7)
+            Dim xl = t.Forms.FrmNoMrpMatOdrp
+            GridClick(xl.DGd1, 0)
+            MouseClick(FormControl(xl, "CmdPrtSend"))
+            MouseClick(FormControl(xl, "CmdToWord"))
+            MouseClick(ExpModule1.CmdDo)
+            Dim book = t.FilePath("C:\EXCEL-ODR\MO001\F001.XLSX")
+            Dim cells As New List(Of String)
+            Using wb = NPOI.SS.UserModel.WorkbookFactory.Create(book)
+                Dim sh = wb.GetSheetAt(0)
+                For r As Integer = 0 To sh.LastRowNum
+                    If sh.GetRow(r) Is Nothing Then Continue For
+                    For Each c In sh.GetRow(r).Cells
+                        cells.Add(c.ToString())
+                    Next
+                Next
+            End Using
+            Assert.Contains("M001", cells)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NonMrpOrder_NumberAlreadyUsed_IsRefusedAndBackToCmball()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            AddOrder(t, cmb, "MO001", {})
+            MouseClick(ExpModule1.CmdReturn(0))
+            AddOrder(t, cmb, "MO001", {})
+            Assert.Contains("系統中已經有此物料訂單號了", t.Messages.Last())
+            Assert.False(t.Forms.FrmNoMrpMatOdrStm.Visible)
+            Assert.True(cmb.Visible)
+            Assert.Single(Rows(StkDir & "PMAODRCD.MDB", "SELECT MAODNBR FROM TABLE1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BuyByTransfer_ShowsThePurchasePage_AndNothingRegisters()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim before = Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
+            t.Click(exp.CmdTfrBuy)
+            Dim frm = t.Forms.BuyRegist
+            Assert.True(frm.BtnCfm.Visible)
+            Assert.True(frm.Web1.Visible)
+            ' The page is asked for with the machine's data, which GETPCDATA put into TxtToWeb.
+            Assert.Contains("{", frm.TxtToWeb.Text)
+            t.Click(frm.BtnCfm)
+            Assert.Contains("你的註冊或並未成功", t.Messages.Last())
+            Assert.False(frm.Visible)
+            Dim after = Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
+            Assert.Equal(before("REGKEY"), after("REGKEY"))
+            Assert.Equal(before("EXPIRYDATE"), after("EXPIRYDATE"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreeEdition_RegisterWithoutKey_IsRefused()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdSeed)
+            Dim frm = t.Forms.BuyRegist
+            Assert.Equal("請點此註冊(免費版)", frm.BtnReg.Text)
+            Assert.Equal("", frm.TxtKey.Text)
+            t.Click(frm.BtnReg)
+            Assert.Contains("你沒有輸入產品金鑰", t.Messages.Last())
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub NonMrpOrder_ClosedThenCancelled_MovesItsQuantityIntoAndOutOfTheMaterialMaster()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            MouseClick(ExpModule1.Cmd0(5))
+            AddOrder(t, cmb, "MO001", {({"M001", "100"})})
+            MouseClick(ExpModule1.CmdReturn(0))
+
+            t.Click(cmb.CmdMaPuA5)
+            GridClick(t.Forms.FrmNoMrpMatOdrStm.DGd1, 0)
+            Assert.Contains("已經展好了", t.Messages.Last())
+
+            t.Answers.Enqueue("Y")
+            t.Click(cmb.CmdMaPuA8)
+            GridClick(t.Forms.FrmNoMrpMatOdrStm.DGd1, 0)
+            Assert.Contains("已經結案了", t.Messages.Last())
+            Assert.Equal(Today, CDate(Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
+            Assert.Equal(100.0, CDbl(Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
+
+            t.Answers.Enqueue("Y")
+            t.Click(cmb.CmdMaPuA9)
+            GridClick(t.Forms.FrmNoMrpMatOdrStm.DGd1, 0)
+            Assert.Contains("已經撤銷了", t.Messages.Last())
+            Assert.Equal(#12/30/1899#, CDate(Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
+            Assert.Equal(0.0, CDbl(Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
+            Assert.True(cmb.Visible)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub BuyFromCmball_RefusedWithoutTheVendor_ReturnsToCmball()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdTfrBuy)
+            Dim frm = t.Forms.BuyRegist
+            Assert.True(frm.BtnCfm.Visible)
+            t.Click(frm.BtnCfm)
+            Assert.Contains("你的註冊或並未成功", t.Messages.Last())
+            Assert.False(frm.Visible)
+            Assert.True(cmb.Visible)
+            Assert.False(t.Forms.EXPALL.Visible)
+        End Using
+    End Sub
+End Class
