@@ -24,6 +24,7 @@ Partial Public Class ExpExcelToAdo
                     ControlHide()
                     Me.Close()
                     EXPALL.Show()
+                    Exit Sub
                 Else
                     ExpTableStru.XlsToAusCstmRcd()
                     Conn5 = New ADODB.Connection

@@ -73,23 +73,23 @@ Partial Module ExpTableStru
             .Columns.Append("UNIT", ADOX.DataTypeEnum.adVarWChar, 5)
             .Columns.Append("FCTY", ADOX.DataTypeEnum.adVarWChar, 8)
             ''HAR
-            .Columns.Append("HUP", ADOX.DataTypeEnum.adInteger, 10)
-            .Columns.Append("HQRAT", ADOX.DataTypeEnum.adInteger, 7)
+            .Columns.Append("HUP", ADOX.DataTypeEnum.adDouble, 10)
+            .Columns.Append("HQRAT", ADOX.DataTypeEnum.adDouble, 7)
             .Columns.Append("HCRY", ADOX.DataTypeEnum.adVarWChar, 3)
-            .Columns.Append("HIPRC", ADOX.DataTypeEnum.adInteger, 10)
+            .Columns.Append("HIPRC", ADOX.DataTypeEnum.adDouble, 10)
             .Columns.Append("HDTE", ADOX.DataTypeEnum.adDate, 10)
 
             ''PUR
-            .Columns.Append("PUP", ADOX.DataTypeEnum.adInteger, 10)
-            .Columns.Append("PQRAT", ADOX.DataTypeEnum.adInteger, 7)
+            .Columns.Append("PUP", ADOX.DataTypeEnum.adDouble, 10)
+            .Columns.Append("PQRAT", ADOX.DataTypeEnum.adDouble, 7)
             .Columns.Append("PCRY", ADOX.DataTypeEnum.adVarWChar, 3)
-            .Columns.Append("NOWPRC", ADOX.DataTypeEnum.adInteger, 10)
+            .Columns.Append("NOWPRC", ADOX.DataTypeEnum.adDouble, 10)
             .Columns.Append("PDTE", ADOX.DataTypeEnum.adDate, 10)
             ''LST
-            .Columns.Append("LUP", ADOX.DataTypeEnum.adInteger, 10)
-            .Columns.Append("LQRAT", ADOX.DataTypeEnum.adInteger, 7)
+            .Columns.Append("LUP", ADOX.DataTypeEnum.adDouble, 10)
+            .Columns.Append("LQRAT", ADOX.DataTypeEnum.adDouble, 7)
             .Columns.Append("LCRY", ADOX.DataTypeEnum.adVarWChar, 3)
-            .Columns.Append("BSTPRC", ADOX.DataTypeEnum.adInteger, 10)
+            .Columns.Append("BSTPRC", ADOX.DataTypeEnum.adDouble, 10)
             .Columns.Append("LDTE", ADOX.DataTypeEnum.adDate, 10)
             ''----------
             .Columns.Append("FCTYNBR", ADOX.DataTypeEnum.adVarWChar, 22)
