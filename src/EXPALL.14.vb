@@ -286,13 +286,13 @@ Partial Public Class EXPALL
         ' This handler checks only CaseType. It is otherwise gated only by the Enabled state set
         ' in CmdPkg_MouseMove.
         If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Or CaseType = "ST" Then
-            PRTFORM = "2DESCRIP" : ExpPkinvPB.Show()
+            PRTFORM = "2DESCRIP" : Cmd0Trn = "1" : ExpPkinvPB.Show()
         End If
     End Sub
 
     Private Sub CmdPkgA6_Click(sender As System.Object, e As System.EventArgs) Handles CmdPkgA6.Click
         If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Or CaseType = "ST" Then
-            AUTo = "Y" : Cmd0Trn = "1" : ExpPkStm1.Show()
+            AUTo = "Y" : Para = "PKAD" : Cmd0Trn = "1" : ExpPkStm1.Show()
         End If
     End Sub
 

@@ -805,12 +805,12 @@ Partial Public Class ExpOrigin
             MsgBox("此批沒有出任何貨 !!!!")
             Me.Visible = False
             Me.Close()
-            ' With PIQT "CMB", control returns to ExpPkStm2. Otherwise, Cmd0Trn is set to "2"
-            ' before this form is shown again.
+            ' Control returns to ExpPkStm2, as in PkInPiRcChk; without PIQT "CMB" Cmd0Trn is set to "2"
+            ' first.
             If PIQT = "CMB" Then
                 ExpPkStm2.Show()
             Else
-                Cmd0Trn = "2" : Me.Show()
+                Cmd0Trn = "2" : ExpPkStm2.Show()
             End If
         End If
     End Sub

@@ -10,12 +10,12 @@ Partial Public Class ExpPkInvP
 
         If MTIT = "1" Then
             ' If TtlLin is zero, no lines are written, but the border below is still drawn.
-            For N = 1 To TtlLin
+            For xxi = 1 To TtlLin
                 ExcelPkFldKindAHks()
                 ' Only after the last line, and only when OMK is nonzero, the mixed block follows.
                 ' MTIT then becomes "M1", so the "2" and "3" checks below are skipped in this
                 ' call.
-                If TtlLin = N And OMK <> 0 Then
+                If TtlLin = xxi And OMK <> 0 Then
                     MTIT = "M1"
                     ExcelPkMixHks()
                 End If

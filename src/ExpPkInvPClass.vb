@@ -168,7 +168,7 @@ Partial Public Class ExpPkInvP
                     Rect = Rect + 1
                     Rs1.MoveNext()
                 Else
-                    For O = 1 To TtlLin
+                    For xxi = 1 To TtlLin
                         ' A line is placed only while at least 1.5 lines (37.5 with LINH 25)
                         ' remain, which keeps room for the page-number footer row of height LINH.
                         If PAGEREST >= LINH * 1.5 Then
@@ -176,7 +176,7 @@ Partial Public Class ExpPkInvP
                             Call ExcelPkFldKindHks()
                             ' The mix row follows only the last line of a record, and only when
                             ' PK2 is non-zero.
-                            If (TtlLin = O) And (OMK <> 0) Then
+                            If (TtlLin = xxi) And (OMK <> 0) Then
                                 MTIT = "M1"
                                 Call ExcelPkMixHks()
                             End If
@@ -185,7 +185,7 @@ Partial Public Class ExpPkInvP
                             ' Stepping the counter back makes the For loop redo this same
                             ' description line after the page break, so the line that did not fit
                             ' is printed at the top of the new page instead of being skipped.
-                            O = O - 1
+                            xxi = xxi - 1
                             ' Clamped so the footer is never shorter than LINH when earlier rows
                             ' overran the page.
                             If PAGEREST < 0 Then PAGEREST = 0
@@ -213,7 +213,7 @@ Partial Public Class ExpPkInvP
                             PAGTRN = "Y"
                             Call ExcelPkClmTleHks()
                         End If
-                    Next O
+                    Next xxi
                     ' NMK "Y" leaves B:C open below the row. Rows with PK2, NW and GW all zero
                     ' leave column A open. Every other row gets a full-width border. The ADVFA
                     ' form ends at column G instead of M.

@@ -236,8 +236,14 @@ Namespace ADOX
 
         Default Public ReadOnly Property Item(ByVal Index As Object) As Column
             Get
-                Dim l = List()
                 Dim n = Ordinal(Index)
+                If n >= 0 AndAlso m_Index Is Nothing AndAlso m_Table.Stored Then
+                    ' one column of a stored table (the program reads Columns(i) in loops over Count)
+                    Dim cols = m_Table.Cat.Db.GetColumns(m_Table.Name)
+                    If n >= cols.Count Then Throw NotFound()
+                    Return New Column With {.Name = cols(n).Name, .ColType = cols(n).FieldType, .Size = cols(n).FieldSize, .Owner = Me}
+                End If
+                Dim l = List()
                 If n >= 0 Then
                     If n >= l.Count Then Throw NotFound()
                     Return l(n)
