@@ -322,6 +322,7 @@ Partial Public Class ExpPkStm2
     End Sub
 
     Private Sub ExpPkStm2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        g = Pic1.CreateGraphics()
         ExpAll.Visible = False
         ' FormBgn is "Y" only while ControlHide and CHANGETEXTBOXSTYLE run during load.
         FormBgn = "Y"

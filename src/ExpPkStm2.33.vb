@@ -89,7 +89,7 @@ Partial Public Class ExpPkStm2
                         MODR = ProSinMdl01.Rs1.Fields("PINUMBER").Value
                     End If
                     ' A DELDTE of 0 means no due date, and prints blank.
-                    If ProSinMdl01.Rs1.Fields("DELDTE").Value = 0 Then
+                    If ProSinMdl01.Rs1.Fields("DELDTE").Value = #12/30/1899# Then
                         ExpTableStru.MDLDT = ""
                     Else
                         ExpTableStru.MDLDT = ProSinMdl01.Rs1.Fields("DELDTE").Value

@@ -61,7 +61,7 @@ Partial Public Class ExpPkStm2
                     End If
                     ' A DELDTE of 0 means no delivery date is set, and the date cell is left
                     ' empty.
-                    If Rs1.Fields("DELDTE").Value = 0 Then
+                    If Rs1.Fields("DELDTE").Value = #12/30/1899# Then
 
                         MDLDT = ""
                     Else

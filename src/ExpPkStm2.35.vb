@@ -63,9 +63,9 @@ Partial Public Class ExpPkStm2
         OMFA = ProSinMdl01.Rs6.Fields("FCTY").Value
         BGN = "Y"
         BGN2 = "Y"
-        Do Until ProSinMdl01.Rs6.EOF
-            MPCOD = ProSinMdl01.Rs6.Fields("PINUMBER").Value
-            MFA = ProSinMdl01.Rs6.Fields("FCTY").Value
+        Do Until ProSinMdl01.Rs6.EOF And BGN = "Y"
+            If Not ProSinMdl01.Rs6.EOF Then MPCOD = ProSinMdl01.Rs6.Fields("PINUMBER").Value
+            If ProSinMdl01.Rs6.EOF Then MFA = "*" Else MFA = ProSinMdl01.Rs6.Fields("FCTY").Value
             ' A row with a blank factory is skipped, and the factory of the following record
             ' becomes the next group key.
             If Trim(MFA) <> "" Then
@@ -78,7 +78,7 @@ Partial Public Class ExpPkStm2
                         MODR = ProSinMdl01.Rs6.Fields("PINUMBER").Value
                     End If
                     ' A delivery date of zero is treated as no date and leaves column F empty.
-                    If ProSinMdl01.Rs6.Fields("DELDTE").Value = 0 Then
+                    If ProSinMdl01.Rs6.Fields("DELDTE").Value = #12/30/1899# Then
                         MDLDT = ""
                     Else
                         MDLDT = ProSinMdl01.Rs6.Fields("DELDTE").Value
@@ -397,7 +397,7 @@ Partial Public Class ExpPkStm2
 
                     ' The new group key is read from the record that ended the previous group; BGN
                     ' and BGN2 make the next pass open a new workbook and write the heading again.
-                    OMFA = ProSinMdl01.Rs6.Fields("FCTY").Value
+                    If Not ProSinMdl01.Rs6.EOF Then OMFA = ProSinMdl01.Rs6.Fields("FCTY").Value
                     BGN = "Y"
                     BGN2 = "Y"
                 End If

@@ -65,7 +65,7 @@ Partial Public Class ExpPkStm2
         CmdEnd.Height = ProSinMdl01.ScrRate * 400
         CmdEnd.Text = "不做事,請點此按鈕返回"
     End Sub
-    Private Sub CmdPrt_Click()
+    Private Sub CmdPrt_Click(sender As Object, e As EventArgs) Handles CmdPrt.Click
         ' Both the merged and the per-order choices go through DeliveryListDoKinds; only the
         ' factory-picking choice opens DeliveryListShow.
         If OptKind0.Checked = True Or OptKind1.Checked = True Then
@@ -74,6 +74,9 @@ Partial Public Class ExpPkStm2
         If OptKind2.Checked = True Then
             DeliveryListShow()
         End If
+    End Sub
+    Private Sub CmdEnd_Click(sender As Object, e As EventArgs) Handles CmdEnd.Click
+        FormReNew()
     End Sub
     Public Sub DelAdvisePiInput()
         '**************************************************************

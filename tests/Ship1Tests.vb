@@ -330,7 +330,7 @@ Partial Public Class Ship1Tests
             Dim sheet = SheetText(p)
             Assert.Contains("5: A=PACKING LIST", sheet)
             Assert.Contains("| B=1 | C=A100 | E=WIDGET A100 | F=@10 | G=PCS | H=@8.00 | I=@9.00 | J=@1.20 | K=PI001", sheet)
-            Assert.Contains("| F=30 | H=24.00 | I=27.00 | J=3.60 | K=3", sheet)
+            Assert.Contains("23: F=30 | H=24.00 | I=27.00 | J=3.60 | K=3", sheet)
             Assert.Contains("A=TOTAL:      13CARTON                    N.W.:      104.00KGS          G.W.:      117.00KGS          MEA:      15.60CFT", sheet)
             t.Click(p.CmdEnd)
             Assert.True(t.Forms.ExpPkStm1.Visible)
@@ -493,6 +493,37 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' ---- K18-K19: ExpPkStm2 (ADVISE, NOCMB) ----
+
+    ' The P/I's factory is entered into the advice file (新增訂單, delivery place HOUSE), then its advice printed, one per order.
+    <Fact>
+    Public Sub K18_ShippingAdviceToFactories()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA9)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd00)
+            f.Text20.Text = "PI001"
+            t.Key(f.Text20, Keys.PageDown)
+            t.Click(f.Cmd04)
+            t.Click(f.CmdPrt)
+            f.Text20.Text = "PI001"
+            t.Key(f.Text20, Keys.Enter)
+            t.Answers.Enqueue("Y") : t.Answers.Enqueue("OK")
+            t.Key(f.Text20, Keys.Enter)
+            Assert.Equal("印好了, 請點一下這裏 !!", f.CmdEnd.Text)
+            Dim adv = t.Query(t.FilePath("C:\TOPEXP\OPERATE\DADVISE.MDB"), "SELECT * FROM TABLE1 WHERE PINUMBER = 'PI001'").Rows.Cast(Of DataRow)().Single()
+            Dim due = t.Query(t.FilePath("C:\TOPEXP\OPERATE\PIRECORD.MDB"), "SELECT DELDTE FROM PIRECORD WHERE PINUMBER = 'PI001'").Rows(0)("DELDTE")
+            Assert.Equal({"FA1", "HOUSE", "*"}, {CStr(adv("FCTY")), CStr(adv("WSCODE")), CStr(adv("PTMK"))})
+            Assert.Equal(due, adv("DELDTE"))
+            Dim text = String.Join(vbLf, File.ReadAllLines(Directory.GetFiles(t.DataDir, "PRINT*.txt").Single()).Where(Function(l) l.StartsWith("TEXT ")).Select(Function(l) l.Substring(l.IndexOf(" text=") + 7).TrimEnd(""""c)))
+            Assert.Contains("出 貨 通 知" & vbLf & "PI001" & vbLf, text)
+            Assert.Contains(" 交 貨 期" & vbLf & "PI001" & vbLf & CStr(due) & vbLf & "交貨地點: XX 貨櫃場, 碼頭, 公司倉庫...等 ", text)
+            t.Click(f.CmdEnd)
+            Assert.Equal("印    表", f.Cmd04.Text)
+            Assert.True(f.Cmd04.Visible)
+        End Using
+    End Sub
+
 
     ' The invoice is made first (to Excel, K10's way); its negotiation price is then edited in the item grid.
     <Fact>

@@ -502,6 +502,8 @@ Namespace Microsoft.Office.Interop.Excel
                     Next
                     Return
                 End If
+                ' A leading apostrophe only marks the entry as text; Excel does not keep it in the value.
+                If TypeOf value Is String AndAlso CStr(value).StartsWith("'") Then value = CStr(value).Substring(1)
                 If CellCount > 100000 Then
                     For Each cell As CellData In AllCells(False)
                         cell.Value = value
