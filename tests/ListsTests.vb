@@ -59,26 +59,6 @@ Public Class ListsTests
                                                    End Sub))
     End Function
 
-    ' Reads one table of a program database back through the Jet replacement.
-    Private Shared Function Rows(ByVal mdb As String, ByVal sql As String) As List(Of Dictionary(Of String, Object))
-        Dim conn As New ADODB.Connection
-        Dim rs As New ADODB.Recordset
-        Dim result As New List(Of Dictionary(Of String, Object))
-        conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & mdb & ";Jet OLEDB:Database Password=" & PSWD & ";")
-        rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        Do While Not rs.EOF
-            Dim row As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-            For i As Integer = 0 To rs.Fields.Count - 1
-                row(rs.Fields(i).Name) = rs.Fields(i).Value
-            Next
-            result.Add(row)
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        conn.Close()
-        Return result
-    End Function
-
 
     ' Clicks a grid cell the way the mouse does: the cell becomes current, then CellMouseClick runs.
     Private Shared Sub GridClick(ByVal grid As DataGridView, ByVal row As Integer, ByVal col As Integer)
@@ -127,7 +107,7 @@ Public Class ListsTests
             f.Text11.Text = "NEW"
             f.Text12.Text = "NEW FACTORY CO"
             t.Click(f.Cmd20)
-            Dim got = Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='NEWFA'")
+            Dim got = TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='NEWFA'")
             Assert.Single(got)
             Assert.Equal("NEW FACTORY CO", got(0)("NAME"))
             Assert.True(f.LblNbr0.Visible)      ' asks for the next code
@@ -145,7 +125,7 @@ Public Class ListsTests
             t.Key(f.TxtNbr0, Keys.Enter)
             Assert.Equal("這筆資料已經建檔, 可於此修改, 改完後按 PAGEDOWN 鍵存檔 !!", f.LblExp0.Text)
             Assert.Equal("東方", f.Text11.Text)
-            Assert.Single(Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='MEGA'"))
+            Assert.Single(TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='MEGA'"))
         End Using
     End Sub
 
@@ -159,7 +139,7 @@ Public Class ListsTests
             GridClick(f.DGd1, GridRow(f.DGd1, "MEGA"), 0)
             f.Text12.Text = "MEGA RENAMED CO"
             t.Click(f.Cmd20)
-            Assert.Equal("MEGA RENAMED CO", Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='MEGA'")(0)("NAME"))
+            Assert.Equal("MEGA RENAMED CO", TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='MEGA'")(0)("NAME"))
         End Using
     End Sub
 
@@ -175,7 +155,7 @@ Public Class ListsTests
             GridClick(f.DGd1, GridRow(f.DGd1, "A000"), 0)
             t.Click(f.Cmd20)
             Assert.Contains("這些是系統要使用的代碼, 不能刪除 !! ", t.Messages)
-            Dim codes = Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST").Select(Function(r) CStr(r("CODE"))).ToList()
+            Dim codes = TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST").Select(Function(r) CStr(r("CODE"))).ToList()
             Assert.DoesNotContain("TEST", codes)
             Assert.Contains("A000", codes)
             Assert.Contains("MEGA", codes)
@@ -225,7 +205,7 @@ Public Class ListsTests
             f.Text123.Text = "2"
             f.Text125.Text = "0.1"
             t.Click(f.Cmd20)
-            Dim row = Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='AMPLE'")(0)
+            Dim row = TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='AMPLE'")(0)
             Assert.Equal("US$", row("CSTDLR"))
             Assert.Equal("2", row("CFTCBM"))
             Assert.Equal(0.1, CDbl(row("TAXRATE")), 6)
@@ -266,12 +246,12 @@ Public Class ListsTests
             Dim exp = t.LoginExp()
             TwoProducts(t, exp)
             Assert.True(exp.Visible)
-            Dim fcty = Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 ORDER BY NBR")
+            Dim fcty = TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 ORDER BY NBR")
             Assert.Equal({"ITEM-001", "ITEM-002"}, fcty.Select(Function(r) CStr(r("NBR"))).ToArray())
             Assert.Equal("BLUE CUP", fcty(0)("DES1"))
             Assert.Equal(15.0, CDbl(fcty(1)("NOWPRC")))
             Assert.Equal("MEGA", fcty(1)("FCTY"))
-            Dim master = Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA ORDER BY NBR")
+            Dim master = TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA ORDER BY NBR")
             Assert.Equal({"BLUE CUP", "RED CUP"}, master.Select(Function(r) CStr(r("DES1"))).ToArray())
         End Using
     End Sub
@@ -299,7 +279,7 @@ Public Class ListsTests
             Assert.Equal("RED CUP", f.Text17.Text)
             f.Text17.Text = "GREEN CUP"
             t.Click(f.Cmd20)
-            Assert.Equal("GREEN CUP", Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 WHERE NBR='ITEM-002'")(0)("DES1"))
+            Assert.Equal("GREEN CUP", TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 WHERE NBR='ITEM-002'")(0)("DES1"))
         End Using
     End Sub
 
@@ -315,7 +295,7 @@ Public Class ListsTests
             GridClick(f.DGd1, GridRow(f.DGd1, "ITEM-001"), 0)
             t.Answers.Enqueue("Y")
             t.Click(f.Cmd20)
-            Assert.Equal({"ITEM-002"}, Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1").Select(Function(r) CStr(r("NBR"))).ToArray())
+            Assert.Equal({"ITEM-002"}, TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1").Select(Function(r) CStr(r("NBR"))).ToArray())
         End Using
     End Sub
 
@@ -346,7 +326,7 @@ Public Class ListsTests
             Assert.Equal("這是一筆新的資料, 請依序輸入, 輸完後按 PAGEDOWN 鍵存檔 !!", f.LblExp0.Text)
             f.Text11.Text = "ACME TRADING LTD"
             t.Click(f.Cmd20)
-            Dim got = Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST WHERE SNME='ACME'")
+            Dim got = TestSupport.Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST WHERE SNME='ACME'")
             Assert.Single(got)
             Assert.Equal("ACME TRADING LTD", got(0)("NAMEA"))
         End Using
@@ -363,7 +343,7 @@ Public Class ListsTests
             Assert.Equal("SAMPLE TRADING CO., LTD.", f.Text11.Text)
             f.Text11.Text = "PELNEREX EXPORT CO., LTD."
             t.Click(f.Cmd20)
-            Assert.Equal("PELNEREX EXPORT CO., LTD.", Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST WHERE SNME='A000'")(0)("NAMEA"))
+            Assert.Equal("PELNEREX EXPORT CO., LTD.", TestSupport.Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST WHERE SNME='A000'")(0)("NAMEA"))
         End Using
     End Sub
 
@@ -379,7 +359,7 @@ Public Class ListsTests
             Assert.Contains("這些是系統要使用的代碼, 不能刪除 !! ", t.Messages)
             GridClick(f.DGd1, GridRow(f.DGd1, "TEST"), 0)
             t.Click(f.Cmd20)
-            Assert.Equal({"A000"}, Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST").Select(Function(r) CStr(r("SNME"))).ToArray())
+            Assert.Equal({"A000"}, TestSupport.Rows(OCstmDir & "CSTMLIST.MDB", "SELECT * FROM CSTMLIST").Select(Function(r) CStr(r("SNME"))).ToArray())
         End Using
     End Sub
 
@@ -423,7 +403,7 @@ Public Class ListsTests
             Assert.Equal("RED CUP", f.Text47.Text)
             f.Text47.Text = "PINK CUP"
             t.Click(f.Cmd20)
-            Assert.Equal("PINK CUP", Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA WHERE NBR='ITEM-002'")(0)("DES1"))
+            Assert.Equal("PINK CUP", TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA WHERE NBR='ITEM-002'")(0)("DES1"))
         End Using
     End Sub
 
@@ -437,7 +417,7 @@ Public Class ListsTests
             GridClick(f.DGd1, GridRow(f.DGd1, "ITEM-001"), 0)
             t.Answers.Enqueue("Y")
             t.Click(f.Cmd20)
-            Assert.Equal({"ITEM-002"}, Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA").Select(Function(r) CStr(r("NBR"))).ToArray())
+            Assert.Equal({"ITEM-002"}, TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA").Select(Function(r) CStr(r("NBR"))).ToArray())
         End Using
     End Sub
 
@@ -466,7 +446,7 @@ Public Class ListsTests
             f.Text141.Text = "CUPS AND MUGS"
             f.Text146.Text = "杯類"
             t.Key(f.Text141, Keys.PageDown)
-            Dim got = Rows(OperDir & "BIGCLASS.MDB", "SELECT * FROM TABLE1")
+            Dim got = TestSupport.Rows(OperDir & "BIGCLASS.MDB", "SELECT * FROM TABLE1")
             Assert.Single(got)
             Assert.Equal("CUPS", got(0)("CODE"))
             Assert.Equal("CUPS AND MUGS", got(0)("DESEN1"))
@@ -485,7 +465,7 @@ Public Class ListsTests
             t.Click(r.Cmd00)
             Assert.Equal({"請通知所有工作站跳出系統 !!!  是否現在進行維修 !!", "維修好了  !!!!"}, t.Messages.Skip(t.Messages.Count - 2).ToArray())
             Assert.True(exp.Visible)
-            Assert.Equal(2, Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA").Count)
+            Assert.Equal(2, TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA").Count)
             Assert.False(IO.File.Exists(t.FilePath(OperDir & "ALLGROUPOLD.MDB")))
         End Using
     End Sub
@@ -517,7 +497,7 @@ Public Class ListsTests
             m.Text11.Text = "35"
             m.Text12.Text = "EURO"
             t.Click(m.Cmd015)
-            Dim rates = Rows(OperDir & "EXCHANGE.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("DLR")), Function(r) CDbl(r("RATE")))
+            Dim rates = TestSupport.Rows(OperDir & "EXCHANGE.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("DLR")), Function(r) CDbl(r("RATE")))
             Assert.Equal(31.5, rates("US$"))
             Assert.Equal(35.0, rates("EUR"))
             Assert.Equal(1.0, rates("NT$"))
@@ -535,7 +515,7 @@ Public Class ListsTests
             t.Click(m.CmdSave)
             Assert.Contains("系統的稅率已經改成 0.07 了 !!!!", t.Messages)
             Assert.Equal(0.07, CDbl(Mtax), 6)
-            Assert.Equal(0.07, CDbl(Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("TAXRATE")), 6)
+            Assert.Equal(0.07, CDbl(TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("TAXRATE")), 6)
             Assert.True(exp.Visible)
         End Using
     End Sub
@@ -551,7 +531,7 @@ Public Class ListsTests
             m.Text10.Text = "DOZ"
             m.Text11.Text = "DZN"
             t.Key(m.Text11, Keys.PageDown)
-            Dim units = Rows(DistDir & "UNITFILE\UNITSTD.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("UNIT")), Function(r) CStr(r("CUNIT")))
+            Dim units = TestSupport.Rows(DistDir & "UNITFILE\UNITSTD.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("UNIT")), Function(r) CStr(r("CUNIT")))
             Assert.Equal("DZN", units("DOZ"))
             Assert.Equal("PCE", units("PCS"))
         End Using
@@ -568,7 +548,7 @@ Public Class ListsTests
             GridMouseClick(m.DGd1, 0)
             m.Text11.Text = "OUR ITEM NO."
             t.Key(m.Text11, Keys.PageDown)
-            Dim row = Rows(OperDir & "FLDSNAME.MDB", "SELECT * FROM TABLE1").First(Function(r) CStr(r("ITMREC")) = first OrElse CDbl(r("ITMREC")).ToString() = first)
+            Dim row = TestSupport.Rows(OperDir & "FLDSNAME.MDB", "SELECT * FROM TABLE1").First(Function(r) CStr(r("ITMREC")) = first OrElse CDbl(r("ITMREC")).ToString() = first)
             Assert.Equal("OUR ITEM NO.", row("ENG"))
         End Using
     End Sub
@@ -582,7 +562,7 @@ Public Class ListsTests
             Assert.Equal(OldVer, m.Text1100.Text)
             m.Text1100.Text = "PROJ"
             t.Click(m.Cmd020)
-            Dim dist = Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)
+            Dim dist = TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)
             Assert.Equal("PROJ", dist("VERCASE"))
             Assert.Equal("4", CStr(dist("AUT")))
         End Using
@@ -630,7 +610,7 @@ Public Class ListsTests
             t.Click(m.Text80)
             Assert.Equal("N", m.Text80.Text)
             t.Click(m.Cmd04)
-            Dim user = Rows(AlldtaDir & "EXPALL.MDB", "SELECT * FROM USERLIST").Single(Function(r) CStr(r("USERNAME")) = "CLERK")
+            Dim user = TestSupport.Rows(AlldtaDir & "EXPALL.MDB", "SELECT * FROM USERLIST").Single(Function(r) CStr(r("USERNAME")) = "CLERK")
             Assert.Equal("N", user("R020"))
             Assert.Equal("Y", user("R021"))
             exp.Text10.Text = "CLERK"
@@ -671,7 +651,7 @@ Public Class ListsTests
             m.Text20.Text = "0.5"
             m.Text22.Text = "10"
             MouseClick(ExpModule1.Cmd3(22))
-            Dim row = Rows("C:\TOPEXP\SIGNFILE.MDB", "SELECT * FROM TABLE1").Single(Function(r) CStr(r("PICNAME")) = "COMPANYLOGO")
+            Dim row = TestSupport.Rows("C:\TOPEXP\SIGNFILE.MDB", "SELECT * FROM TABLE1").Single(Function(r) CStr(r("PICNAME")) = "COMPANYLOGO")
             Assert.Equal("C:\TOPEXP\", row("PICPATH"))
             Assert.Equal(0.5, CDbl(row("PICERATEWIDTH")))
             Assert.Equal(10.0, CDbl(row("PICELEFT")))
@@ -688,7 +668,7 @@ Public Class ListsTests
             ExpModule1.Text1(1).Text = "SALES"
             t.Answers.Enqueue("D:\SERVER")
             t.Click(n.CmdSetNet)
-            Dim dist = Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)
+            Dim dist = TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)
             Assert.Equal("D:\SERVER\Topexp01\", dist("NTDIR1"))
             Assert.Equal("SALES", dist("NTDPT1"))
             Assert.True(IO.Directory.Exists(t.FilePath("D:\SERVER\Topexp01")))
@@ -704,7 +684,7 @@ Public Class ListsTests
             t.Click(n.CmdSet2)
             t.Click(n.CmdSetNet)
             Assert.Contains("資料夾名稱處請保留 Topexp02 不要更改 !!!", t.Messages)
-            Assert.Equal("", CStr(Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("NTDIR2")))
+            Assert.Equal("", CStr(TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("NTDIR2")))
         End Using
     End Sub
 
@@ -717,7 +697,7 @@ Public Class ListsTests
             t.Click(n.CmdSet2)
             t.Answers.Enqueue("E:\PICS")
             t.Click(n.CmdSetNet)
-            Assert.Equal("E:\PICS\PICTURE2\", Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("PICDIR2"))
+            Assert.Equal("E:\PICS\PICTURE2\", TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("PICDIR2"))
             Assert.True(IO.Directory.Exists(t.FilePath("E:\PICS\PICTURE2")))
         End Using
     End Sub
@@ -756,10 +736,9 @@ Public Class ListsTests
             Assert.Contains("Finished !!", t.Messages)
             Dim copied = IO.Path.Combine(target, OperDir & "ALLGROUP.MDB")
             Assert.True(IO.File.Exists(copied))
-            Assert.Equal(2, Rows(copied, "SELECT * FROM AUTODATA").Count)
+            Assert.Equal(2, TestSupport.Rows(copied, "SELECT * FROM AUTODATA").Count)
         End Using
     End Sub
-
 
     Private Shared ReadOnly TwoLines As String()() = {
         New String() {"A-100", "100", "2.5", "RED WIDGET", "MEGA", "50"},
@@ -776,7 +755,6 @@ Public Class ListsTests
         t.Click(o.CmdDo)
         t.Click(o.CmdEnd)
     End Sub
-
 
 
     ' The visible grid rows of a DataGridView, cells joined by "|", blank rows left out.
@@ -947,8 +925,8 @@ Public Class ListsTests
             Next
             t.Click(x.CmdDo)
             Assert.Contains(" 工廠的 EXCEL 工作表已經轉入   MEGA   去了 !!!", t.Messages)
-            Assert.Equal({"M-1|STEEL PIPE|PCS", "M-2|BRASS VALVE|SET"}, Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 ORDER BY NBR").Select(Function(r) r("NBR") & "|" & r("DES1") & "|" & r("UNIT")).ToArray())
-            Assert.Equal({"M-1", "M-2"}, Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA ORDER BY NBR").Select(Function(r) CStr(r("NBR"))).ToArray())
+            Assert.Equal({"M-1|STEEL PIPE|PCS", "M-2|BRASS VALVE|SET"}, TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 ORDER BY NBR").Select(Function(r) r("NBR") & "|" & r("DES1") & "|" & r("UNIT")).ToArray())
+            Assert.Equal({"M-1", "M-2"}, TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA ORDER BY NBR").Select(Function(r) CStr(r("NBR"))).ToArray())
         End Using
     End Sub
 
@@ -980,7 +958,7 @@ Public Class ListsTests
             Next
             t.Click(x.CmdDo)
             Assert.Contains("客戶的 BARCODE 已經轉入客戶檔了 !! 共: 加了 1 筆,  BARCODE 更正了 0 筆 客戶編號 更正了 0 筆 !!!", t.Messages)
-            Dim items = Rows(OCstmDir & "ACME.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("NBR")), Function(r) CStr(r("BARCODENBR")))
+            Dim items = TestSupport.Rows(OCstmDir & "ACME.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("NBR")), Function(r) CStr(r("BARCODENBR")))
             Assert.Equal({"A-100", "B-200", "N-300"}, items.Keys.OrderBy(Function(k) k).ToArray())
             Assert.Equal("9312345000024", items("N-300"))
         End Using
@@ -1000,6 +978,5 @@ Public Class ListsTests
             Assert.True(exp.Visible)
         End Using
     End Sub
-
 
 End Class

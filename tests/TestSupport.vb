@@ -182,6 +182,26 @@ Friend Class TestSupport
         Return value
     End Function
 
+    ' Reads one table of a program database back through the Jet replacement.
+    Friend Shared Function Rows(ByVal mdb As String, ByVal sql As String) As List(Of Dictionary(Of String, Object))
+        Dim conn As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        Dim result As New List(Of Dictionary(Of String, Object))
+        conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & mdb & ";Jet OLEDB:Database Password=" & Global.PELNEREX.ProSinMdl01.PSWD & ";")
+        rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        Do While Not rs.EOF
+            Dim row As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+            For i As Integer = 0 To rs.Fields.Count - 1
+                row(rs.Fields(i).Name) = rs.Fields(i).Value
+            Next
+            result.Add(row)
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        conn.Close()
+        Return result
+    End Function
+
     Public Function Query(ByVal mdb As String, ByVal sql As String) As DataTable
         Dim table As New DataTable
         Global.PELNEREX.ExpModule1.JetFill(table, sql, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";")

@@ -38,26 +38,6 @@ Public Class TutorMfaTests
         Return DirectCast(frm.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm), Control)
     End Function
 
-    ' Reads a table of a program database back through the Jet replacement.
-    Private Shared Function Rows(ByVal mdb As String, ByVal sql As String) As List(Of Dictionary(Of String, Object))
-        Dim conn As New ADODB.Connection
-        Dim rs As New ADODB.Recordset
-        Dim result As New List(Of Dictionary(Of String, Object))
-        conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & mdb & ";Jet OLEDB:Database Password=" & PSWD & ";")
-        rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
-        Do While Not rs.EOF
-            Dim row As New Dictionary(Of String, Object)
-            For i As Integer = 0 To rs.Fields.Count - 1
-                row(rs.Fields(i).Name) = rs.Fields(i).Value
-            Next
-            result.Add(row)
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        conn.Close()
-        Return result
-    End Function
-
     ' 本廠成品檔: a new finished good through 新增資料, its number and the entry page saved with PageDown.
     Private Shared Sub AddFinishedGood(ByVal t As TestSupport, ByVal nbr As String, ByVal name As String, ByVal price As String)
         MouseClick(ExpModule1.Cmd0(0))
@@ -108,7 +88,7 @@ Public Class TutorMfaTests
             Assert.False(frm.Visible)
             Assert.True(cmb.Visible)
 
-            Dim got = Rows(ProdDir & "A000.MDB", "SELECT NBR, PRODES, RPRC FROM A000 ORDER BY NBR")
+            Dim got = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT NBR, PRODES, RPRC FROM A000 ORDER BY NBR")
             Assert.Equal({"P100", "P200"}, got.Select(Function(r) CStr(r("NBR"))).ToArray())
             Assert.Equal({"WIDGET", "GADGET"}, got.Select(Function(r) CStr(r("PRODES"))).ToArray())
             Assert.Equal(120.0, CDbl(got(1)("RPRC")))
@@ -143,7 +123,7 @@ Public Class TutorMfaTests
             MouseClick(ExpModule1.Cmd0(2))
             GridClick(frm.DGd1, 1)
             t.Key(ExpModule1.Text1(0), Keys.PageDown)
-            Dim got = Rows(ProdDir & "A000.MDB", "SELECT NBR FROM A000")
+            Dim got = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT NBR FROM A000")
             Assert.Equal({"P100"}, got.Select(Function(r) CStr(r("NBR"))).ToArray())
         End Using
     End Sub
@@ -173,13 +153,13 @@ Public Class TutorMfaTests
             Assert.Equal("M002", frm.DGd1.Rows(1).Cells(1).Value)
             MouseClick(ExpModule1.CmdReturn(4))
 
-            Dim bom = Rows(ProdDir & "ABOM01.MDB", "SELECT * FROM ABOM01").Single()
+            Dim bom = TestSupport.Rows(ProdDir & "ABOM01.MDB", "SELECT * FROM ABOM01").Single()
             Assert.Equal("P100", bom("PRONBR"))
             Assert.Equal("M001", bom("P01NBR"))
             Assert.Equal(4.0, CDbl(bom("P01AQ")))
             Assert.Equal("M002", bom("P02NBR"))
             Assert.Equal("D02", bom("P02NME"))
-            Dim mats = Rows(ProdDir & "MAT1.MDB", "SELECT MATNBR, MATNME01 FROM MAT1 ORDER BY MATNBR")
+            Dim mats = TestSupport.Rows(ProdDir & "MAT1.MDB", "SELECT MATNBR, MATNME01 FROM MAT1 ORDER BY MATNBR")
             Assert.Equal({"SCREW M3", "NUT M3"}, mats.Select(Function(r) CStr(r("MATNME01"))).ToArray())
         End Using
     End Sub
@@ -193,7 +173,7 @@ Public Class TutorMfaTests
             AddMaterial(t, "M001", "SCREW M3", "12.5")
             AddMaterial(t, "M002", "NUT M3", "3")
 
-            Dim got = Rows(ProdDir & "MAT1.MDB", "SELECT * FROM MAT1 ORDER BY MATNBR")
+            Dim got = TestSupport.Rows(ProdDir & "MAT1.MDB", "SELECT * FROM MAT1 ORDER BY MATNBR")
             Assert.Equal(2, got.Count)
             Assert.Equal("F001", got(0)("SFCTY"))
             Assert.Equal(12.5, CDbl(got(0)("SCST")))
@@ -228,7 +208,7 @@ Public Class TutorMfaTests
             ExpModule1.Text1(6).Text = "02-1234"
             t.Key(ExpModule1.Text1(6), Keys.PageDown)
 
-            Dim got = Rows(LmfaDir & "CHPARTFA.MDB", "SELECT CODE, SNME, TEL1, SCSTDLR FROM TABLE1 ORDER BY CODE")
+            Dim got = TestSupport.Rows(LmfaDir & "CHPARTFA.MDB", "SELECT CODE, SNME, TEL1, SCSTDLR FROM TABLE1 ORDER BY CODE")
             Assert.Equal({"ACME", "BOLTS"}, got.Select(Function(r) CStr(r("SNME"))).ToArray())
             Assert.Equal("02-1234", got(1)("TEL1"))
             Assert.Equal("NT$", got(0)("SCSTDLR"))
@@ -250,10 +230,10 @@ Public Class TutorMfaTests
             AddOrder(t, cmb, "MO001", {({"M001", "100"}), ({"M002", "40"})})
             MouseClick(ExpModule1.CmdReturn(0))
             Assert.True(cmb.Visible)
-            Dim lines = Rows(MatStkOdrDir & "MO001.MDB", "SELECT MATNBR, BEODRQ FROM TABLE1 ORDER BY ITMREC")
+            Dim lines = TestSupport.Rows(MatStkOdrDir & "MO001.MDB", "SELECT MATNBR, BEODRQ FROM TABLE1 ORDER BY ITMREC")
             Assert.Equal({"M001", "M002"}, lines.Select(Function(r) CStr(r("MATNBR"))).ToArray())
             Assert.Equal(40.0, CDbl(lines(1)("BEODRQ")))
-            Assert.Equal(1370.0, CDbl(Rows(StkDir & "PMAODRCD.MDB", "SELECT ODRAMT FROM TABLE1").Single()("ODRAMT")))
+            Assert.Equal(1370.0, CDbl(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT ODRAMT FROM TABLE1").Single()("ODRAMT")))
 
             ' 修刪: the order is picked from the list, its first line from the order, quantity changed.
             t.Click(cmb.CmdMaPuA4)
@@ -262,7 +242,7 @@ Public Class TutorMfaTests
             GridClick(stm.DGd1, 0)
             ExpModule1.Text1(0).Text = "150"
             t.Key(ExpModule1.Text1(0), Keys.PageDown)
-            Assert.Equal(150.0, CDbl(Rows(MatStkOdrDir & "MO001.MDB", "SELECT BEODRQ FROM TABLE1 WHERE MATNBR='M001'").Single()("BEODRQ")))
+            Assert.Equal(150.0, CDbl(TestSupport.Rows(MatStkOdrDir & "MO001.MDB", "SELECT BEODRQ FROM TABLE1 WHERE MATNBR='M001'").Single()("BEODRQ")))
             stm.Close()
 
             ' 印表: order picked, per-factory data made, printed on the Printer stand-in.
@@ -311,7 +291,7 @@ Public Class TutorMfaTests
             Assert.Contains("系統中已經有此物料訂單號了", t.Messages.Last())
             Assert.False(t.Forms.FrmNoMrpMatOdrStm.Visible)
             Assert.True(cmb.Visible)
-            Assert.Single(Rows(StkDir & "PMAODRCD.MDB", "SELECT MAODNBR FROM TABLE1"))
+            Assert.Single(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT MAODNBR FROM TABLE1"))
         End Using
     End Sub
 
@@ -319,7 +299,7 @@ Public Class TutorMfaTests
     Public Sub BuyByTransfer_ShowsThePurchasePage_AndNothingRegisters()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
-            Dim before = Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
+            Dim before = TestSupport.Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
             t.Click(exp.CmdTfrBuy)
             Dim frm = t.Forms.BuyRegist
             Assert.True(frm.BtnCfm.Visible)
@@ -329,7 +309,7 @@ Public Class TutorMfaTests
             t.Click(frm.BtnCfm)
             Assert.Contains("你的註冊或並未成功", t.Messages.Last())
             Assert.False(frm.Visible)
-            Dim after = Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
+            Dim after = TestSupport.Rows("C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB", "SELECT REGKEY, AUT, EXPIRYDATE FROM REGDATA").Single()
             Assert.Equal(before("REGKEY"), after("REGKEY"))
             Assert.Equal(before("EXPIRYDATE"), after("EXPIRYDATE"))
         End Using
@@ -366,15 +346,15 @@ Public Class TutorMfaTests
             t.Click(cmb.CmdMaPuA8)
             GridClick(t.Forms.FrmNoMrpMatOdrStm.DGd1, 0)
             Assert.Contains("已經結案了", t.Messages.Last())
-            Assert.Equal(Today, CDate(Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
-            Assert.Equal(100.0, CDbl(Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
+            Assert.Equal(Today, CDate(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
+            Assert.Equal(100.0, CDbl(TestSupport.Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
 
             t.Answers.Enqueue("Y")
             t.Click(cmb.CmdMaPuA9)
             GridClick(t.Forms.FrmNoMrpMatOdrStm.DGd1, 0)
             Assert.Contains("已經撤銷了", t.Messages.Last())
-            Assert.Equal(#12/30/1899#, CDate(Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
-            Assert.Equal(0.0, CDbl(Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
+            Assert.Equal(#12/30/1899#, CDate(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT MRPCLOSE FROM TABLE1").Single()("MRPCLOSE")))
+            Assert.Equal(0.0, CDbl(TestSupport.Rows(ProdDir & "MAT1.MDB", "SELECT ODRQ FROM MAT1").Single()("ODRQ")))
             Assert.True(cmb.Visible)
         End Using
     End Sub
