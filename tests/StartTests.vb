@@ -154,6 +154,23 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' Step 1 of the tutorial: the pointer stays put (the mouse stand-in), so the user moves it onto 工廠 and clicks the flashing button.
+    <Fact> Public Sub TutorialStepOpensItsFormOnTheUsersClick()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            t.Click(exp.CmdBig)
+            t.Click(exp.CmdShow0)
+            t.Click(exp.CmdTutor0)
+            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(exp.CmdFaStm, {New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)})
+            Assert.Equal("TUTORBUTTON", ExpBrarorexA.FlashObj)
+            Assert.False(exp.CmdTutor0.Visible)
+            t.Click(exp.CmdFaA0)
+            Assert.True(t.Forms.ExpCsFaListNew.Visible)
+            Assert.Equal("FALIST", ProSinMdl01.Para)
+            Assert.False(exp.Timer1.Enabled)
+        End Using
+    End Sub
+
     <Fact> Public Sub FreshInstallGetsThirtyDayEnterpriseTrial()
         Using t As New TestSupport()
             Dim exp = t.StartExp()
