@@ -177,8 +177,8 @@ Partial Public Class ExpOdrPrt
                         Text66.Text = (g.MeasureString(CStr(Rs1.Fields("UNIT").Value), XFont).Width * 15) * LENPCNT
                         If CDbl(Text66.Text) > FldLen6 Then FldLen6 = CDbl(Text66.Text)
                         ' In the CHOITEMPRT form, only rows marked "*" in OTRB count toward the
-                        ' price width and TAMT. The other columns are measured for every row of
-                        ' the supplier.
+                        ' price width and TAMT; an unmarked row measures 0. The other columns are
+                        ' measured for every row of the supplier.
                         If ExpTableStru.PRTFORM = "CHOITEMPRT" Then
                             If Rs1.Fields("OTRB").Value = "*" Then
 
@@ -241,6 +241,8 @@ Partial Public Class ExpOdrPrt
                                     End If
                                 End If
 
+                            Else
+                                Text67.Text = CStr(0)
                             End If
                         Else
                             ' The OptDci options choose 0, 1, 3 or 4 decimals for the price; any

@@ -209,7 +209,7 @@ Public Class OrdersTests
         End Using
     End Sub
 
-    ' O05 (RT build): CmdOdrA4 -> ExpOdrPrt (ODCHOP). Mark A-100 and B-200, then print only the marked lines.
+    ' O05 (RT build): CmdOdrA4 -> ExpOdrPrt (ODCHOP). Mark B-200 alone (F01 has no marked line), then print only the marked line.
     <Fact>
     Public Sub O05_PrintSelectedOrderItems()
         Using t As New TestSupport()
@@ -221,9 +221,8 @@ Public Class OrdersTests
             t.Click(o.CmdChoose0)
             RowClick(o.DGd1, 0)
             Assert.Equal(3, GridRows(o.DGd1).Count)
-            RowClick(o.DGd1, 0)
             RowClick(o.DGd1, 2)
-            Assert.Equal({"1;1;A-100;100;1.5;F01;*", "3;3;C-300;10;3;F01;", "2;2;B-200;20;6;F02;*"}, GridRows(o.DGd1).Select(Function(r) String.Join(";", r.Split(";"c).Take(7))))
+            Assert.Equal({"1;1;A-100;100;1.5;F01;", "3;3;C-300;10;3;F01;", "2;2;B-200;20;6;F02;*"}, GridRows(o.DGd1).Select(Function(r) String.Join(";", r.Split(";"c).Take(7))))
             t.Click(o.CmdReturn0)
             t.Click(exp.CmdOdrA4)
             o = t.Forms.ExpOdrPrt
@@ -235,7 +234,7 @@ Public Class OrdersTests
             t.Click(o.CmdDo)
             Dim f01 = File.ReadAllText(t.FilePath("PRINT001.txt"))
             Dim f02 = File.ReadAllText(t.FilePath("PRINT002.txt"))
-            Assert.Contains("text=""A-100""", f01) : Assert.DoesNotContain("C-300", f01) : Assert.Contains("text=""150.00""", f01)
+            Assert.DoesNotContain("A-100", f01) : Assert.DoesNotContain("C-300", f01)
             Assert.Contains("text=""B-200""", f02) : Assert.Contains("text=""120.00""", f02)
         End Using
     End Sub
