@@ -73,14 +73,16 @@ Partial Public Class Ship1Tests
         t.Click(o.CmdEnd)
     End Sub
 
-    ' K01's way: EXPALL CmdPkgA0 (PKAD), the P/I chosen in the grid, each line a P/I item number with its carton range.
+    ' K01's way: EXPALL CmdPkgA0 (PKAD), the P/I chosen in the grid, each line a P/I item number with its carton range; the
+    ' number's Enter finds its full cartons, so ExpPkStm1 would click CmdItemType (MouseClickProcedore): the user clicks it.
     Friend Shared Function AddPk(ByVal t As TestSupport, ByVal exp As EXPALL, ByVal ParamArray lines()() As String) As ExpPkStm1
         t.Click(exp.CmdPkgA0)
         Dim f = t.Forms.ExpPkStm1
         ClickRow(f.DGd1, 0)
         For Each l In lines
-            f.Text21.Text = l(0)
+            t.Click(f.Text21) : f.Text21.Text = l(0) : t.Key(f.Text21, Keys.Enter)
             t.Click(f.Cmd20)
+            t.Click(f.CmdItemType)
             f.Text10.Text = l(1) : f.Text11.Text = l(2) : f.Text12.Text = l(3)
             t.Key(f.Text10, Keys.PageDown)
         Next
