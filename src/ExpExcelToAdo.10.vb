@@ -628,8 +628,8 @@ Partial Public Class ExpExcelToAdo
                         End If
                         If GetPoint = 1 Then
                             If QuareTecMdl01.Rs5.Fields("FLDB").Value <> "NOX" Then
-                                If Not IsDBNull(QuareTecMdl01.Rs3.Fields(1).Value) AndAlso Trim(QuareTecMdl01.Rs3.Fields(1).Value) = "" Then
-                                    QuareTecMdl01.Rs1.Fields(QuareTecMdl01.Rs5.Fields("FLDB").Value).Value = (Trim(Mid(QuareTecMdl01.Rs3.Fields(1).Value, 1, QuareTecMdl01.Rs1.Fields(QuareTecMdl01.Rs5.Fields("FLDA").Value).DefinedSize)))
+                                If Not IsDBNull(QuareTecMdl01.Rs3.Fields(1).Value) Then
+                                    QuareTecMdl01.Rs1.Fields(QuareTecMdl01.Rs5.Fields("FLDB").Value).Value = (Trim(Mid(QuareTecMdl01.Rs3.Fields(1).Value, 1, QuareTecMdl01.Rs1.Fields(QuareTecMdl01.Rs5.Fields("FLDB").Value).DefinedSize)))
                                 Else
                                     QuareTecMdl01.Rs1.Fields(QuareTecMdl01.Rs5.Fields("FLDB").Value).Value = ""
                                 End If

@@ -960,6 +960,7 @@ Public Class ListsTests
             Assert.Contains("客戶的 BARCODE 已經轉入客戶檔了 !! 共: 加了 1 筆,  BARCODE 更正了 0 筆 客戶編號 更正了 0 筆 !!!", t.Messages)
             Dim items = TestSupport.Rows(OCstmDir & "ACME.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("NBR")), Function(r) CStr(r("BARCODENBR")))
             Assert.Equal({"A-100", "B-200", "N-300"}, items.Keys.OrderBy(Function(k) k).ToArray())
+            Assert.Equal("9312345000017", items("A-100"))            ' the item already there takes its new barcode
             Assert.Equal("9312345000024", items("N-300"))
         End Using
     End Sub
