@@ -372,4 +372,29 @@ Public Class TutorMfaTests
             Assert.False(t.Forms.EXPALL.Visible)
         End Using
     End Sub
+    <Fact>
+    Public Sub ReportTutorial_StepsGoOnAsTheUserClicksWhereThePointerWouldHaveClicked()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            t.Click(exp.CmdBig)
+            t.Click(exp.CmdDoBig)
+            t.Click(exp.CmdRpt0)
+            Dim rt = t.Forms.ReportTutor
+            Assert.True(rt.Visible)
+            Assert.False(exp.Visible)
+            ' The welcome page's 下一頁 makes the demo lists and shows step 1 of the P/I.
+            MouseClick(rt.CmdNextPage)
+            Assert.Equal("PIC-PITEST", rt.Text30.Text)
+            Assert.True(rt.CmdNextStep.Visible)
+            Assert.Single(TestSupport.Rows(OCstmDir & "CSTMLIST.MDB", "SELECT SNME FROM CSTMLIST WHERE SNME='TEST'"))
+            ' The step buttons, and where the program clicked for the user (Cmd010, CmdSave) the user clicks.
+            For Each b In {rt.CmdNextStep, rt.CmdNextPage, rt.Cmd010, rt.CmdNextStep, rt.CmdNextPage, rt.CmdSave}
+                MouseClick(b)
+            Next
+            Dim pi = TestSupport.Rows(OperDir & "PIRECORD.MDB", "SELECT TLE, COUNTRY FROM PIRECORD WHERE PINUMBER='PIC-PITEST'").Single()
+            Assert.Equal("TEST", pi("TLE"))
+            Assert.Equal("KUWAIT", pi("COUNTRY"))
+            Assert.True(File.Exists(t.FilePath(OPIDIR & "PIC-PITEST.MDB")))
+        End Using
+    End Sub
 End Class
