@@ -372,6 +372,7 @@ Public Class TutorMfaTests
             Assert.False(t.Forms.EXPALL.Visible)
         End Using
     End Sub
+
     <Fact>
     Public Sub ReportTutorial_StepsGoOnAsTheUserClicksWhereThePointerWouldHaveClicked()
         Using t As New TestSupport()
