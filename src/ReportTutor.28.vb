@@ -12,7 +12,7 @@ Partial Public Class ReportTutor
         Cmd22.Visible = False
 
         '要換別之前要先與要換新的別相同
-        If Text70.Text = ExpTableStru.PiQtMfaDlr Then
+        If Text710.Text = ExpTableStru.PiQtMfaDlr Then
             ' Nothing to convert, so the cost fields are put back and the tutorial moves on to the
             ' volume step.
             MsgBox("你沒變更幣別")
@@ -269,10 +269,9 @@ Partial Public Class ReportTutor
         FrameItemType.Visible = False
         Cmd24.Visible = False
         ' Option 1 changes only the currency code and rate; the costs in Text113/Text114 keep the
-        ' numbers as typed. The code is taken from Text70 here, while option 2 takes it from
-        ' Text710.
+        ' numbers as typed. Both options take the new code from Text710.
         If OptItem0.Checked = True Then
-            ExpTableStru.PiQtMfaDlr = Text70.Text
+            ExpTableStru.PiQtMfaDlr = Text710.Text
             Text183.Text = "幣別" & ExpTableStru.PiQtMfaDlr
             ExpTableStru.PiQtMfaRate = CDbl(Text713.Text)
         End If
