@@ -398,4 +398,56 @@ Public Class TutorMfaTests
             Assert.True(File.Exists(t.FilePath(OPIDIR & "PIC-PITEST.MDB")))
         End Using
     End Sub
+
+    ' The report tutorial led through the P/I (three lines typed, the rest made by the program) and the quotation's first
+    ' line to its currency step: every step button and every button the pointer would have clicked, in order.
+    Private Shared Function ReachCurrencyStep(ByVal t As TestSupport) As ReportTutor
+        Dim exp = t.StartExp()
+        t.Click(exp.CmdBig)
+        t.Click(exp.CmdDoBig)
+        t.Click(exp.CmdRpt0)
+        Dim rt = t.Forms.ReportTutor
+        Dim nextLine As Control() = {rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd115, rt.CmdNextPage, rt.CmdHiLowRtn}
+        Dim steps As New List(Of Control) From {rt.CmdNextPage, rt.CmdNextStep, rt.CmdNextPage, rt.Cmd010, rt.CmdNextStep, rt.CmdNextPage,
+            rt.CmdSave, rt.CmdNextPage, rt.Cmd115, rt.CmdNextStep, rt.CmdNextStep, rt.CmdNextPage, rt.CmdHiLowRtn}
+        steps.AddRange(Enumerable.Repeat(Of Control)(rt.CmdNextStep, 6))
+        steps.AddRange(nextLine)
+        steps.AddRange(nextLine)
+        steps.AddRange({rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd010, rt.CmdNextPage, rt.CmdSave, rt.CmdNextPage, rt.Cmd115,
+            rt.CmdNextPage, rt.CmdHiLowRtn, rt.CmdOdQtSt0, rt.Cmd12, rt.CmdOdQtSt1, rt.Cmd20})
+        For Each b In steps
+            MouseClick(b)
+        Next
+        Assert.Equal("PIC-QTTEST", rt.Text30.Text)
+        Assert.True(rt.Text710.Visible)
+        Assert.Equal("NT$", rt.Text710.Text)
+        Return rt
+    End Function
+
+    <Fact>
+    Public Sub ReportTutorial_CurrencyLeftUnchanged_SaysSoAndGoesOnToTheVolumeStep()
+        Using t As New TestSupport()
+            Dim rt = ReachCurrencyStep(t)
+            MouseClick(rt.Cmd22)
+            Assert.Equal("你沒變更幣別", t.Messages.Last())
+            Assert.False(rt.FrameItemType.Visible)
+            Assert.Equal("NT$", ExpTableStru.PiQtMfaDlr)
+            Assert.Equal("接下來請你將滑鼠移到[要修改材積請點此按鈕]", rt.Text832.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportTutorial_NewCurrencyWithOption1_TakesTheTypedCode()
+        Using t As New TestSupport()
+            Dim rt = ReachCurrencyStep(t)
+            rt.Text710.Text = "US$"
+            MouseClick(rt.Cmd22)
+            Assert.True(rt.FrameItemType.Visible)
+            rt.OptItem0.Checked = True
+            MouseClick(rt.Cmd24)
+            Assert.Equal("US$", ExpTableStru.PiQtMfaDlr)
+            Assert.Equal("幣別US$", rt.Text183.Text)
+            Assert.Equal(30.1, ExpTableStru.PiQtMfaRate)
+        End Using
+    End Sub
 End Class
