@@ -20,6 +20,7 @@ Partial Module APMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -333,12 +334,12 @@ Partial Module APMOD
 
         ' The table, its columns and its indexes are written to the file only by this call. If it
         ' fails, nothing from the With block exists in the database.
+        Err.Clear()
         Cat.Tables.Append(tbl)
 
-        ' This branch is the upgrade path for a TABLE1 that already exists. Err is never cleared
-        ' after On Error Resume Next, so the code tested here is the last error raised anywhere
-        ' since then, not only by the table append. Any other error code skips the upgrade and
-        ' falls through to the normal close.
+        ' This branch is the upgrade path for a TABLE1 that already exists. Err is cleared just
+        ' before the table append, so the code tested here is the append's own. Any other error
+        ' code skips the upgrade and falls through to the normal close, which raises it again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             AA1 = ""
@@ -394,7 +395,12 @@ Partial Module APMOD
             If AA1 <> "HAVE" Then
                 ' The new column is added to the stored table immediately. Its property can only
                 ' be set after this append, so these two lines must stay in this order.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
 
@@ -407,11 +413,17 @@ Partial Module APMOD
             Exit Sub
         End If
 
+        Dim AppendErrNo As Integer = Err.Number
+        Dim AppendErrDesc As String = Err.Description
         tbl = Nothing
 
         CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
+        If AppendErrNo <> 0 Then
+            On Error GoTo 0
+            Err.Raise(AppendErrNo, , AppendErrDesc)
+        End If
     End Sub
 
 End Module
