@@ -22,6 +22,7 @@ Partial Module APMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         ' The catalog is bound to an explicit ADODB.Connection, so both paths below can close it
@@ -320,11 +321,11 @@ Partial Module APMOD
             tbl.Indexes.Append(indx16)
 
         End With
+        Err.Clear()
         Cat.Tables.Append(tbl)
-        ' Err is not cleared between statements, so this reads the most recent error raised since
-        ' On Error Resume Next. That error may come from any column, index or table step above,
-        ' not only the last one. Only this exact code leads to the column upgrade; any other code,
-        ' or none, takes the Else path.
+        ' Err is cleared just before the table append, so this reads the append's own error. Only
+        ' this exact code leads to the column upgrade; any other code, or none, takes the Else
+        ' path, which raises any other error again after the cleanup.
         If Err.Number = -2147217857 Then
             ' The new table definition is discarded. This branch works on the TABLE1 already
             ' stored in the catalog.
@@ -379,7 +380,12 @@ Partial Module APMOD
             If AA1 <> "HAVE" Then
                 ' This uses the same type and size as TAXPCNT in the full definition above, so
                 ' upgraded and newly created tables match.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             ' AA1 is not declared in this routine, so it is cleared here after its use as a
@@ -391,10 +397,16 @@ Partial Module APMOD
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
             ' This path leaves right after the cleanup. The other path reaches End Sub with the
             ' same cleanup already done.
             Return
