@@ -23,6 +23,7 @@ Partial Module APMOD
             Cat.Create(strConn)
             ' The catalog here is used only to create the file. The table work below runs on a
             ' fresh Catalog bound to its own Connection.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog
@@ -344,11 +345,12 @@ Partial Module APMOD
         End With
 
         '加入Catalog
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Tables.Append raises this code when a table named TABLE1 is already in the file, so only
-        ' an existing database takes this upgrade path. Err is never cleared above, so the test
-        ' sees the latest error raised anywhere after On Error Resume Next. Any other code, or no
-        ' error at all, falls to the Else branch, which only closes.
+        ' an existing database takes this upgrade path. Err is cleared just before the append, so
+        ' the test sees the append's own error. Any other code, or no error at all, falls to the
+        ' Else branch, which closes and raises any other error again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             '05/02/2018
@@ -404,7 +406,12 @@ Partial Module APMOD
             If AA1 <> "HAVE" Then
                 ' Name, type and size match the TAXPCNT append in the new-table layout, so old and
                 ' new files end up with the same column. Keep the two in step.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' -1 is True for this Jet column property.
                 Cat.Tables("TABLE1").Columns.Item("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
@@ -414,10 +421,16 @@ Partial Module APMOD
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module
