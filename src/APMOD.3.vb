@@ -19,6 +19,7 @@ Partial Module APMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The creating catalog is released before the file is opened again through its own
             ' connection.
             Cat = Nothing
@@ -299,6 +300,7 @@ Partial Module APMOD
         ' Appending the table writes columns and indexes in one step. On a database that already
         ' holds TABLE1 this raises the error handled next, and nothing from the in-memory
         ' definition is applied.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         If Err.Number = -2147217857 Then
             ' The in-memory definition is discarded; the rest of this branch alters the stored
@@ -356,7 +358,12 @@ Partial Module APMOD
             ' The column is only added when absent, so running this routine again on an upgraded
             ' table changes nothing.
             If AA1 <> "HAVE" Then
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' The property is set on the stored column right after it is appended; -1 is the
                 ' true value for this Jet setting.
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
@@ -369,10 +376,16 @@ Partial Module APMOD
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module

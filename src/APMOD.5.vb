@@ -32,6 +32,7 @@ Partial Module APMOD
             ' This creates a new Jet database file protected by PSWD. The same password must be
             ' supplied on every later open, including the connection below.
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used for creation is released here. The schema work below runs through a
             ' separately opened connection.
             ProSinMdl01.Cat = Nothing
@@ -347,6 +348,7 @@ Partial Module APMOD
         ' Columns, nullability and indexes are created together in this one step. When TABLE1
         ' already exists, none of the definitions above reach the file; only the upgrade branch
         ' below alters it.
+        Err.Clear()
         ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
         ' Only this one error code leads to the upgrade path, and the branch then reads the TABLE1
         ' already in the catalog. Any other failure of the append falls through to the normal
@@ -404,7 +406,12 @@ Partial Module APMOD
             ' to the create list above must also get its own check here, or older files will lack
             ' it.
             If ProSinMdl01.AA1 <> "HAVE" Then
-                ProSinMdl01.Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                ProSinMdl01.Cat.Tables("TABLE1").Columns.Append(colTax)
                 ProSinMdl01.Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = True
             End If
             ' AA1 is cleared again so that no "HAVE" is left in the shared field for the next
@@ -423,11 +430,17 @@ Partial Module APMOD
         End If
 
         ' This is the normal path after a successful create, or after an append failure with any
-        ' other error code.
+        ' other error code, which is raised to the caller once cleanup is done.
+        Dim lngErr As Integer = Err.Number
+        Dim strErr As String = Err.Description
         ProSinMdl01.tbl = Nothing
         ProSinMdl01.CatConn.Close()
         ProSinMdl01.CatConn = Nothing
         ProSinMdl01.Cat = Nothing
+        If lngErr <> 0 Then
+            On Error GoTo 0
+            Err.Raise(lngErr, , strErr)
+        End If
 
     End Sub
 

@@ -23,6 +23,7 @@ Partial Module ARMOD
                        "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog()
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         '-------------------------------------------------------------------------------------------
@@ -311,10 +312,11 @@ Partial Module ARMOD
             End With
             tbl.Indexes.Append(indx15)
         End With
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' On this error number the code assumes TABLE1 is already in the catalog and upgrades it
-        ' in place. With no error, or any other error, the Else branch runs. That branch only
-        ' releases the objects, so the caller sees no error in either case.
+        ' in place. With no error, or any other error, the Else branch runs. That branch
+        ' releases the objects and then raises any other error again to the caller.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             '--------------------
@@ -367,7 +369,12 @@ Partial Module ARMOD
             If AA1 <> "HAVE" Then
                 ' Same type and size as TAXPCNT in the fresh-table layout above, so upgraded files
                 ' and new files match for this column.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' This runs only on the upgrade path. Columns created in a fresh table never get
                 ' this property set.
                 Cat.Tables("TABLE1").Columns.Item("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
@@ -382,10 +389,16 @@ Partial Module ARMOD
         Else
             ' The newly built table object is dropped here. Whether TABLE1 now exists depends only
             ' on whether Cat.Tables.Append succeeded.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module

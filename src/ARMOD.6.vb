@@ -24,6 +24,7 @@ Partial Module ARMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -291,9 +292,10 @@ Partial Module ARMOD
         End With
         ' Appending writes TABLE1 into the file. If a table with that name already exists, the
         ' append fails and On Error Resume Next carries on to the check below.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Only this error code leads to upgrading an existing table. Success, or any other error,
-        ' goes to the Else branch, which only releases the objects.
+        ' goes to the Else branch, which releases the objects and raises any other error again.
         If Err.Number = -2147217857 Then
             ' The unsaved table definition is dropped. All further work addresses the TABLE1 that
             ' already exists in the file.
@@ -348,7 +350,12 @@ Partial Module ARMOD
                 ' This brings older tables in line with the new layout, which already includes
                 ' TAXPCNT. The type and size match the definition used for new tables, so both
                 ' paths give the same column.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' -1 is True in this property, so the column is set to allow zero-length values.
                 ' This must follow the Append, because the column has to exist in the table before
                 ' its provider properties can be set.
@@ -361,10 +368,16 @@ Partial Module ARMOD
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module
