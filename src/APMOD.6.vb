@@ -22,6 +22,7 @@ Partial Module APMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog()
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used for creation is released so that the file is opened again through a
             ' single connection below.
             Cat = Nothing
@@ -325,9 +326,10 @@ Partial Module APMOD
         ' Appending the table creates all the columns and indexes in one step. When TABLE1 already
         ' exists, none of the definition above is applied, and only the changes in the branch
         ' below reach the old table.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Only this error number starts the upgrade of an existing table. Any other failure goes
-        ' to the Else branch and just closes the connection.
+        ' to the Else branch, which closes the connection and raises the error again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             AA1 = ""
@@ -382,7 +384,11 @@ Partial Module APMOD
             If AA1 <> "HAVE" Then
                 ' Only this column is added to an existing table. Other columns in the definition
                 ' above that an older table lacks are not added here.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", DataTypeEnum.adInteger, 7)
+                Dim taxCol As New Column()
+                taxCol.Name = "TAXPCNT"
+                taxCol.Type = DataTypeEnum.adInteger
+                taxCol.Attributes = ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(taxCol, DataTypeEnum.adInteger, 7)
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = True
             End If
             AA1 = ""
@@ -393,11 +399,18 @@ Partial Module APMOD
             Cat = Nothing
         Else
             ' A new table was created or the append failed for another reason. Either way, the
-            ' table object and connection are released without further changes.
+            ' table object and connection are released without further changes, and another
+            ' error is then raised again.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 
