@@ -29,8 +29,9 @@ Partial Module APMOD
 
             Cat = New ADOX.Catalog()
             Cat.Create(strConn)
-            ' The creating catalog is dropped, and the file is reopened through CatConn so every
-            ' later step shares one connection.
+            ' The creating catalog's connection is closed and the catalog dropped, and the file is
+            ' reopened through CatConn so every later step shares one connection.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog()
@@ -351,10 +352,11 @@ Partial Module APMOD
         ' is discarded, including every new column and index. An existing file gains only TAXPCNT
         ' through the branch below, so new columns or indexes must also be added there to reach
         ' old files.
+        Err.Clear()
         Cat.Tables.Append(tbl)
 
         ' Any error code other than this one skips the upgrade and falls through to the plain
-        ' close, with nothing logged.
+        ' close, which then raises it again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             AA1 = ""
@@ -408,7 +410,12 @@ Partial Module APMOD
             If AA1 <> "HAVE" Then
                 ' Type and size must match the TAXPCNT definition in the create path. Otherwise
                 ' new and upgraded files differ.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)   '稅率
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)   '稅率
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = True
             End If
             AA1 = ""
@@ -421,10 +428,16 @@ Partial Module APMOD
         Else
             ' Reached after a successful create or after any error other than the one the upgrade
             ' path checks for.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
 
         End If
 
