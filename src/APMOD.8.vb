@@ -21,6 +21,7 @@ Partial Module APMOD
                  ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used for Create is released, and a new catalog is tied to its own
             ' connection below. This way both the new-file and the existing-file paths reach the
             ' table step the same way.
@@ -351,10 +352,12 @@ Partial Module APMOD
 
         ' If TABLE1 already exists, this call fails. Under Resume Next the failure shows up only
         ' in Err.Number, and nothing written above reaches the file.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' The hex literal is a signed 32-bit Integer, -2147217857, which matches how Err.Number
         ' reports it. The code treats this error code as the table already existing. Any other
-        ' error, or none, goes to the Else branch and only closes the connection.
+        ' error, or none, goes to the Else branch, which closes the connection and raises any
+        ' other error again.
         If Err().Number = &H80040E3F Then
 
             ' The unused definition is dropped. The rest of this branch works on the stored table
@@ -412,7 +415,12 @@ Partial Module APMOD
             ' The column is added only when it is absent, so running this method again on an
             ' upgraded file changes nothing.
             If AA1 <> "HAVE" Then
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' -1 is True for this Jet property. The property is read back through the column
                 ' just appended, so the Append must come first.
                 Cat.Tables("TABLE1").Columns.Item("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
@@ -426,10 +434,16 @@ Partial Module APMOD
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
 
     End Sub
