@@ -30,6 +30,7 @@ Partial Module APMOD
             ' Cat.Create makes the empty database file. The catalog is then dropped and a new one
             ' is bound to an explicit connection below.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -344,10 +345,12 @@ Partial Module APMOD
         End With
 
         '建立 
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' This branch treats this error code from Cat.Tables.Append as meaning TABLE1 already
         ' exists, and only then upgrades the existing table. Any other code, or no error, goes to
-        ' the Else branch, which only releases the catalog and connection.
+        ' the Else branch, which releases the catalog and connection and raises any other error
+        ' again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             '只要出現PK01欄位時，才將PK01~PK20和ST01~ST10欄位刪掉
@@ -412,7 +415,12 @@ Partial Module APMOD
             ' upgraded table adds nothing.
             If AA1 <> "HAVE" Then
                 '2010/3/31 追加欄位給時點任務TAXPCNT
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' -1 is the COM True value for this Jet provider property on the newly added
                 ' column.
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
@@ -427,10 +435,16 @@ Partial Module APMOD
         Else
 
             ' Dropping tbl here discards a table definition that was never added to the catalog.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
 
     End Sub

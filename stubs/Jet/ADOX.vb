@@ -304,10 +304,22 @@ Namespace ADOX
         Public Property Attributes As ColumnAttributesEnum
         Public Property SortOrder As SortOrderEnum = SortOrderEnum.adSortAscending
 
-        Public ReadOnly Property DefinedSize As Integer
+        Public Property Type As DataTypeEnum
+            Get
+                Return CType(ColType, DataTypeEnum)
+            End Get
+            Set(ByVal value As DataTypeEnum)
+                ColType = value
+            End Set
+        End Property
+
+        Public Property DefinedSize As Integer
             Get
                 Return Size
             End Get
+            Set(ByVal value As Integer)
+                Size = value
+            End Set
         End Property
 
         Public ReadOnly Property Properties As Properties
