@@ -32,6 +32,7 @@ Module ARMOD
 
             Cat = New ADOX.Catalog()
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             'Tell GC that it can remove this object now
             Cat = Nothing
@@ -350,10 +351,12 @@ Module ARMOD
 
         ' The table and all its columns and indexes are written to the file in this one call. If
         ' TABLE1 already exists, nothing from the block above is applied.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' This is the error number the code treats as "table already exists". Any other result,
-        ' including success or another error, goes to the Else branch with no migration. The
-        ' branch uses the literal "TABLE1", so renaming TblName means changing it here too.
+        ' including success or another error, goes to the Else branch with no migration; another
+        ' error is raised again there. The branch uses the literal "TABLE1", so renaming TblName
+        ' means changing it here too.
         If Err.Number = -2147217857 Then 'table existed
             '删除原有栏位
             tbl = Nothing
@@ -415,7 +418,12 @@ Module ARMOD
             If AA1 <> "HAVE" Then
                 ' On a table that already exists, the new column is added at once. Existing rows
                 ' get no value in it.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim TaxCol As New ADOX.Column
+                TaxCol.Name = "TAXPCNT"
+                TaxCol.Type = ADOX.DataTypeEnum.adDouble
+                TaxCol.DefinedSize = 7
+                TaxCol.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(TaxCol)
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             AA1 = ""
@@ -428,10 +436,16 @@ Module ARMOD
             ' Reached after a fresh table was created, or after an error other than the one
             ' checked above. Either way the connection is closed the same way as in the other
             ' branch.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 
