@@ -32,6 +32,7 @@ Partial Module ARMOD
             Cat.Create(strConn)
             ' The catalog used for creation is released, so the steps below open a new and an
             ' existing database the same way.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New Catalog
@@ -297,6 +298,7 @@ Partial Module ARMOD
 
         End With
 
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' A failed Tables.Append with this code is taken as the case where TABLE1 already exists.
         ' The table is then upgraded in place, not rebuilt, so a column added to the list above
@@ -352,7 +354,12 @@ Partial Module ARMOD
             If AA1 <> "HAVE" Then
                 ' Keep the same type and size as TAXPCNT in the create list, so new and upgraded
                 ' databases share one definition.
-                Cat.Tables(TblName).Columns.Append("TAXPCNT", 5, 7)
+                Dim TaxCol As New Column
+                TaxCol.Name = "TAXPCNT"
+                TaxCol.Type = DataTypeEnum.adDouble
+                TaxCol.DefinedSize = 7
+                TaxCol.Attributes = ColumnAttributesEnum.adColNullable
+                Cat.Tables(TblName).Columns.Append(TaxCol)
                 Cat.Tables(TblName).Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             AA1 = ""
@@ -362,11 +369,18 @@ Partial Module ARMOD
             Exit Sub
         Else
             ' Reached when the table was just created, or when the append failed with any other
-            ' code. No upgrade runs in either case, and the connection is closed.
+            ' code. No upgrade runs in either case, and the connection is closed. Another error
+            ' is then raised again.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 
