@@ -26,6 +26,7 @@ If Trim(Dir(DbsName, vbNormal)) = "" Then
     strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
     Cat = New ADOX.Catalog
     Call Cat.Create(strConn)
+    CType(Cat.ActiveConnection, ADODB.Connection).Close()
     Cat = Nothing
 End If
 Cat = New ADOX.Catalog
@@ -271,9 +272,11 @@ With tbl
     tbl.Indexes.Append(indx15)
 
 End With
+Err.Clear()
 Cat.Tables.Append(tbl)
 ' The upgrade branch runs only for this error code from the append. A successful append, or any
-' other error, goes to the Else branch, which just closes the connection.
+' other error, goes to the Else branch, which closes the connection and raises that other error
+' again.
 If Err.Number = -2147217857 Then
     '填入信息
     tbl = Nothing
@@ -334,7 +337,12 @@ If Err.Number = -2147217857 Then
             ' Older tables lack TAXPCNT, which new tables get from the column list above. Adding
             ' it here brings both layouts to the same columns. The indexes and other newer columns
             ' are not added to an existing table.
-            .Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+            Dim colTax As New ADOX.Column
+            colTax.Name = "TAXPCNT"
+            colTax.Type = ADOX.DataTypeEnum.adDouble
+            colTax.DefinedSize = 7
+            colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+            .Columns.Append(colTax)
             ' In Jet, -1 is True, so the property is set on the newly added column.
             .Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
         End With
@@ -348,10 +356,16 @@ If Err.Number = -2147217857 Then
 Else
     ' Reached after a successful create, or after any error other than the one tested above. In
     ' both cases the connection is closed the same way as in the upgrade branch.
+    Dim AppendErrNo As Integer = Err.Number
+    Dim AppendErrDesc As String = Err.Description
     tbl = Nothing
     CatConn.Close()
     CatConn = Nothing
     Cat = Nothing
+    If AppendErrNo <> 0 Then
+        On Error GoTo 0
+        Err.Raise(AppendErrNo, , AppendErrDesc)
+    End If
 
 End If
 
