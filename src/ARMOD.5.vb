@@ -16,7 +16,7 @@ Partial Module ARMOD
             ' kept. The password given here must match PSWD on every later open.
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             ' The creating catalog is released before the file is reopened on the next lines.
-            Cat = New ADOX.Catalog : Cat.Create(strConn) : Cat = Nothing
+            Cat = New ADOX.Catalog : Cat.Create(strConn) : CType(Cat.ActiveConnection, ADODB.Connection).Close() : Cat = Nothing
         End If
         Cat = New ADOX.Catalog : CatConn = New ADODB.Connection
         ' The provider and password are the same as at creation. The empty user and password
@@ -138,7 +138,7 @@ Partial Module ARMOD
             .Columns.Append("WATERITMREC", ADOX.DataTypeEnum.adInteger, 5)
             .Columns.Append("WATERNO8", ADOX.DataTypeEnum.adVarWChar, 8)      '供回寫幫補助 憑單號使用
             ' This must follow the last column append. Columns appended after this loop are not
-            ' made nullable, including TAXPCNT when it is added by the upgrade branch.
+            ' made nullable by it; the upgrade branch sets TAXPCNT nullable itself.
             For i = 0 To (.Columns.Count - 1)
                 .Columns(i).Attributes = ADOX.ColumnAttributesEnum.adColNullable
             Next i
@@ -177,10 +177,11 @@ Partial Module ARMOD
         ' already exists, none of that list is applied. A column added to the list therefore
         ' reaches existing files only if the upgrade branch below also adds it, as it does for
         ' TAXPCNT.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Err still holds the error from the append, because Resume Next does not clear it. Only
         ' this code takes the upgrade path. Any other failure skips it and goes straight to the
-        ' shared cleanup, leaving the file unchanged.
+        ' shared cleanup, leaving the file unchanged, and is raised again after it.
         If Err.Number = -2147217857 Then
             ' The unappended definition is discarded. From here the existing table is reached by
             ' the literal name TABLE1, which must stay equal to TblName.
@@ -211,12 +212,20 @@ Partial Module ARMOD
             If AA1 <> "HAVE" Then 'TAXPCNT
                 ' The type and size match the definition used for new tables, so old and new files
                 ' read the same way. Rows already in the table get no value for this column.
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adCurrency, 7)
+                Dim colTax As New ADOX.Column : colTax.Name = "TAXPCNT" : colTax.Type = ADOX.DataTypeEnum.adCurrency : colTax.DefinedSize = 7 : colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = True
             End If : AA1 = ""
             ' The connection is closed and the catalog released before leaving, so the shared
             ' cleanup after End If does not run a second time on this path.
             tbl = Nothing : CatConn.Close() : CatConn = Nothing : Cat = Nothing : Exit Sub
-        End If : tbl = Nothing : CatConn.Close() : CatConn = Nothing : Cat = Nothing
+        End If
+        Dim AppendErrNo As Integer = Err.Number
+        Dim AppendErrDesc As String = Err.Description
+        tbl = Nothing : CatConn.Close() : CatConn = Nothing : Cat = Nothing
+        If AppendErrNo <> 0 Then
+            On Error GoTo 0
+            Err.Raise(AppendErrNo, , AppendErrDesc)
+        End If
     End Sub
 End Module
