@@ -23,6 +23,7 @@ Partial Module ARMOD
             ProSinMdl01.strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";"
             ProSinMdl01.Cat = New ADOX.Catalog
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used for creation is released here, so the file is reopened below
             ' through a fresh connection whether it is new or existing.
             ProSinMdl01.Cat = Nothing
@@ -293,11 +294,12 @@ Partial Module ARMOD
             End With
             ProSinMdl01.tbl.Indexes.Append(ExpTableStru.indx15)
         End With
+        Err.Clear()
         ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
         ' With On Error Resume Next active, only this error number from Tables.Append leads into
         ' the upgrade of the existing TABLE1. No error, or any other error, takes the Else branch,
-        ' which only releases the objects. The new table definition built above is thrown away in
-        ' this branch.
+        ' which releases the objects and raises any other error again. The new table definition
+        ' built above is thrown away in this branch.
         If Err.Number = -2147217857 Then
             ProSinMdl01.tbl = Nothing
             ' AA1 is a shared flag set to "HAVE" when a column is found. It is cleared before each
@@ -356,7 +358,12 @@ Partial Module ARMOD
             If ProSinMdl01.AA1 <> "HAVE" Then
                 ' This must keep the same type and size as TAXPCNT in the new-table layout, so
                 ' that upgraded files and new files match.
-                ProSinMdl01.Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                ProSinMdl01.Cat.Tables("TABLE1").Columns.Append(colTax)
                 ProSinMdl01.Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = True
             End If
             ProSinMdl01.AA1 = ""
@@ -368,10 +375,16 @@ Partial Module ARMOD
         Else
             ' Reached when TABLE1 was created fresh, with all columns and indexes, or when
             ' appending failed with an error other than the one handled above.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             ProSinMdl01.tbl = Nothing
             ProSinMdl01.CatConn.Close()
             ProSinMdl01.CatConn = Nothing
             ProSinMdl01.Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module
