@@ -22,6 +22,7 @@ Partial Module ARMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         ' The catalog is bound to an explicit connection so the table, column and property changes
@@ -301,11 +302,12 @@ Partial Module ARMOD
         ' The columns and indexes above only take effect when TABLE1 does not exist yet. An
         ' existing table gets none of them. A column added to the list above must also be added in
         ' the upgrade branch, or older databases will lack it.
+        Err.Clear()
         Cat.Tables.Append(tbl)
 
-        ' Err is not cleared between the steps above, so this tests the last error raised since On
-        ' Error Resume Next. The code treats this number as meaning TABLE1 already exists, and
-        ' only then runs the upgrade. Any other outcome just closes the connection.
+        ' Err is cleared just before the append, so this tests the append's own error. The code
+        ' treats this number as meaning TABLE1 already exists, and only then runs the upgrade.
+        ' Any other outcome closes the connection and raises any other error again.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             AA1 = ""
@@ -355,7 +357,12 @@ Partial Module ARMOD
                 If Cat.Tables("TABLE1").Columns(EA).Name = "TAXPCNT" Then AA1 = "HAVE"
             Next EA
             If AA1 <> "HAVE" Then
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 ' -1 is the COM value for True in this Jet property.
                 Cat.Tables("TABLE1").Columns("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
@@ -365,9 +372,15 @@ Partial Module ARMOD
             CatConn.Close()
             CatConn = Nothing : Cat = Nothing
         Else
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing : Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module
