@@ -29,6 +29,7 @@ Partial Module ARMOD
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog
@@ -320,6 +321,7 @@ Partial Module ARMOD
         End With
         ' This is where the table is actually created. On an existing database it raises the error
         ' tested next, and the column and index definitions above are thrown away.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Only on this code does an existing table get upgraded. Indexes added above reach only
         ' tables created from now on, never existing ones.
@@ -372,7 +374,12 @@ Partial Module ARMOD
             ' TAXPCNT is appended only when the scan did not find it, so running this again does
             ' not try to add it twice.
             If AA1 <> "HAVE" Then
-                Cat.Tables("TABLE1").Columns.Append("TAXPCNT", ADOX.DataTypeEnum.adDouble, 7)
+                Dim colTax As New ADOX.Column
+                colTax.Name = "TAXPCNT"
+                colTax.Type = ADOX.DataTypeEnum.adDouble
+                colTax.DefinedSize = 7
+                colTax.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("TABLE1").Columns.Append(colTax)
                 Cat.Tables("TABLE1").Columns.Item("TAXPCNT").Properties("Jet OLEDB:allow zero length").Value = -1 '20181024
             End If
 
@@ -382,9 +389,16 @@ Partial Module ARMOD
             CatConn.Close() : CatConn = Nothing : Cat = Nothing
         Else
             ' This branch runs both when the table was just created and when Append failed with
-            ' any other code. In either case the connection is closed with no upgrade.
+            ' any other code. In either case the connection is closed with no upgrade, and another
+            ' error is then raised again.
+            Dim AppendErrNo As Integer = Err.Number
+            Dim AppendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close() : CatConn = Nothing : Cat = Nothing
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, , AppendErrDesc)
+            End If
         End If
     End Sub
 End Module
