@@ -18,16 +18,16 @@ Partial Public Class CsFaAllAdAm
         If Rs8.EOF() = False Then
             ' A null or zero price counts as unset, so the first cost seeds low, high and current
             ' price with the same date.
-            If IsDBNull(Rs8.Fields("BSTPRC").Value) Or Rs8.Fields("BSTPRC").Value = 0 Then
+            If IsDBNull(Rs8.Fields("BSTPRC").Value) OrElse Rs8.Fields("BSTPRC").Value = 0 Then
                 Rs8.Fields("BSTPRC").Value = ExpTableStru.MC
                 Rs8.Fields("LDTE").Value = ExpOdrToHistory.NDATE
             End If
-            If IsDBNull(Rs8.Fields("HIPRC").Value) Or Rs8.Fields("HIPRC").Value = 0 Then
+            If IsDBNull(Rs8.Fields("HIPRC").Value) OrElse Rs8.Fields("HIPRC").Value = 0 Then
                 Rs8.Fields("HIPRC").Value = ExpTableStru.MC
                 Rs8.Fields("HDTE").Value = ExpOdrToHistory.NDATE
             End If
             ' The current price is only filled when empty; a later cost does not replace it here.
-            If IsDBNull(Rs8.Fields("NOWPRC").Value) Or Rs8.Fields("NOWPRC").Value = 0 Then
+            If IsDBNull(Rs8.Fields("NOWPRC").Value) OrElse Rs8.Fields("NOWPRC").Value = 0 Then
                 Rs8.Fields("NOWPRC").Value = ExpTableStru.MC
                 Rs8.Fields("PDTE").Value = ExpOdrToHistory.NDATE
             End If

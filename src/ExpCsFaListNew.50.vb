@@ -18,15 +18,15 @@ Partial Public Class ExpCsFaListNew
             If Not .EOF Then
                 ' A null or zero price counts as unset and takes the new cost, with today's date
                 ' in the matching date field.
-                If IsDBNull(.Fields("BSTPRC").Value) = True Or .Fields("BSTPRC").Value = 0 Then
+                If IsDBNull(.Fields("BSTPRC").Value) = True OrElse .Fields("BSTPRC").Value = 0 Then
                     .Fields("BSTPRC").Value = MC
                     .Fields("LDTE").Value = NDATE
                 End If
-                If IsDBNull(.Fields("HIPRC").Value) = True Or .Fields("HIPRC").Value = 0 Then
+                If IsDBNull(.Fields("HIPRC").Value) = True OrElse .Fields("HIPRC").Value = 0 Then
                     .Fields("HIPRC").Value = MC
                     .Fields("HDTE").Value = NDATE
                 End If
-                If IsDBNull(.Fields("NOWPRC").Value) = True Or .Fields("NOWPRC").Value = 0 Then
+                If IsDBNull(.Fields("NOWPRC").Value) = True OrElse .Fields("NOWPRC").Value = 0 Then
                     .Fields("NOWPRC").Value = MC
                     .Fields("PDTE").Value = NDATE
                 End If
