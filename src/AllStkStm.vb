@@ -1,7 +1,7 @@
 Module AllStkStm
     ''' <summary>
     ''' Ensures StkDir holds STKODRCRD.MDB with TABLE1 and its three indexes. FirstOPenFile runs
-    ''' unless Err ends with the value that the note beside the check ties to an existing table.
+    ''' only when no error was recorded while the table was built and appended.
     ''' </summary>
     Public Sub AdoStkOdRcrd()
         ' StkDir is joined with no separator, so it must end in a backslash: "C:\STK\" gives
@@ -176,21 +176,22 @@ Module AllStkStm
         Cat.Tables.Append(tbl)
 
         ' Err keeps the latest error raised since On Error Resume Next, so an error from a column
-        ' or index Append can decide this test as well as one from Tables.Append. Any other value,
-        ' 0 included, takes the Else path and calls FirstOPenFile.
+        ' or index Append can decide this test as well as one from Tables.Append. Only a value of
+        ' 0 sends control to FirstOPenFile.
         If Err.Number = -2147217857 Then        'TABLE If exist
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
         Else
             ' The connection is closed before FirstOPenFile runs, so this routine no longer holds
             ' the file open.
+            Dim errNo As Integer = Err.Number
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
-            FirstOPenFile()
+            If errNo = 0 Then FirstOPenFile()
         End If
     End Sub
 
     ''' <summary>
     ''' Ensures the item file for order PINO exists with TABLE1 and its indexes. FirstOPenFile then
-    ''' runs on the same terms as in AdoStkOdRcrd.
+    ''' runs only when no error was recorded while the table was built and appended.
     ''' </summary>
     Public Sub AdoStkOdrFile()
         ' There is one file per order, named from PINO: PStkOdrDir "D:\ODR\" with PINO "A123"
@@ -428,14 +429,15 @@ Module AllStkStm
         Cat.Tables.Append(tbl)
 
         ' Same test as in AdoStkOdRcrd: Err holds the latest error since On Error Resume Next, and
-        ' every value except the one noted sends control to FirstOPenFile.
+        ' only a value of 0 sends control to FirstOPenFile.
         If Err.Number = -2147217857 Then        'TABLE If exist
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
         Else
             ' The file is closed before FirstOPenFile, so no second connection to this order file
             ' stays open.
+            Dim errNo As Integer = Err.Number
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
-            FirstOPenFile()
+            If errNo = 0 Then FirstOPenFile()
         End If
     End Sub
 
@@ -569,14 +571,15 @@ Module AllStkStm
         End With
         Cat.Tables.Append(tbl)
         ' Same rule as the other two routines: an existing STKLIST leaves the file as it is and
-        ' skips FirstOPenFile.
+        ' skips FirstOPenFile, and so does any other error.
         If Err.Number = -2147217857 Then        'TABLE If exist       
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
         Else
             ' The connection is closed before FirstOPenFile runs, so this routine no longer holds
             ' STKLIST.MDB open.
+            Dim errNo As Integer = Err.Number
             tbl = Nothing : CatConn.CLOSE() : CatConn = Nothing : Cat = Nothing
-            FirstOPenFile()
+            If errNo = 0 Then FirstOPenFile()
         End If
     End Sub
 End Module
