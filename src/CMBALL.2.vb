@@ -370,6 +370,7 @@ Partial Public Class CMBALL
             End If
             SqlString = "USERLIST"
         Else
+            If ConnUser IsNot Nothing AndAlso ConnUser.State = ADODB.ObjectStateEnum.adStateOpen Then ConnUser.Close()
             ConnUser = New ADODB.Connection
             Rs = New ADODB.Recordset
             If SOFTTYPE = "MFA" Then
@@ -397,6 +398,7 @@ Partial Public Class CMBALL
             Rs.Update()
             UserRight = Rs.Fields("CLASS").Value
             MsgBox("使用者尚未設定, 請立刻記下系統預設使用者為 USER  不用密碼 !! 進系統後請儘速重設使用者及密碼 !!")
+            UserChk()
         Else
             Rs.Requery()
             Rs.Index = "USERNAME"

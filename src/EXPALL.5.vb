@@ -255,6 +255,7 @@ Partial Public Class EXPALL
             Rs21.Update()
             UserRight = Rs21.Fields("CLASS").Value
             MsgBox("使用者尚未設定, 請立刻記下系統預設使用者為 USER  不用密碼 !! 進系統後請儘速重設使用者及密碼 !!")
+            Call UserChk()
         Else
             Rs21.Requery()
             Rs21.Index = "USERNAME"
