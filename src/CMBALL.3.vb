@@ -30,7 +30,7 @@ Partial Public Class CMBALL
             SqlString = "USERLIST"
             ConnUser.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb & " Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;")
         Else
-            ConnUser = New ADODB.Connection
+            ' When ConOPUser is "Y", the existing ConnUser is reused as it is.
             Rs = New Recordset
             If SOFTTYPE = "MFA" Then
                 Mdb = ExpTableStru.AlldtaDir + "CMBALL.MDB;"
@@ -71,6 +71,7 @@ Partial Public Class CMBALL
         Dim RWFIE As Object, FileStr As Object
 
         If ConOPUser <> "Y" Then
+            If ConnUser IsNot Nothing AndAlso ConnUser.State = ObjectStateEnum.adStateOpen Then ConnUser.Close()
             ConnUser = New ADODB.Connection
             Rs = New Recordset
             If SOFTTYPE = "MFA" Then
@@ -150,6 +151,7 @@ Partial Public Class CMBALL
             MsgBox("WRONG !!!!!")
             End
         End If
+        Rs.Close()
 
     End Sub
     Public Sub RequestReg()

@@ -55,6 +55,7 @@ Partial Public Class EXPALL
     Sub ChkUserRight()  '判斷使用者權限
         'REPLACE 999 FOR ADMINISTRATOR AUTHORITIES
         If ConOPUser <> "Y" Then
+            If ConnUser IsNot Nothing AndAlso ConnUser.State = ADODB.ObjectStateEnum.adStateOpen Then ConnUser.Close()
             ConnUser = New ADODB.Connection
             Rs = New ADODB.Recordset
             Mdb = AlldtaDir & "EXPALL.MDB" & ";"
@@ -155,6 +156,7 @@ Partial Public Class EXPALL
             MsgBox("WRONG !!!!!")
             End
         End If
+        Rs.Close()
     End Sub
     Sub RequestReg()
         ' Tutor status "Y" or "X" shows no expiry screen at all.
