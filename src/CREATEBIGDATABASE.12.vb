@@ -72,7 +72,7 @@ Partial Public Class CreateBigDataBase
                 ' become "", all others 0, and Update writes these back to the table.
                 For I As Integer = 0 To Rs2.Fields.Count - 1
                     If IsDBNull(Rs2.Fields(I).Value) = True Then
-                        If Rs2.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
+                        If Rs2.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Or Rs2.Fields(I).Type = ADODB.DataTypeEnum.adWChar Or Rs2.Fields(I).Type = ADODB.DataTypeEnum.adLongVarWChar Then
                             Rs2.Fields(I).Value = ""
                         Else
                             Rs2.Fields(I).Value = 0
@@ -145,7 +145,7 @@ Partial Public Class CreateBigDataBase
                 Text325.Text = Rs2.Fields("SHMK5").Value
                 Text326.Text = Rs2.Fields("SHMK6").Value
                 Text327.Text = Rs2.Fields("SHMK7").Value
-                Text338.Text = Rs2.Fields("SHMK8").Value
+                Text328.Text = Rs2.Fields("SHMK8").Value
                 Text329.Text = Rs2.Fields("SHMK9").Value
                 Text330.Text = Rs2.Fields("SHMK10").Value
                 Text331.Text = Rs2.Fields("OTMKA").Value

@@ -64,6 +64,7 @@ Namespace ADODB
         adDBTimeStamp = 135
         adVarChar = 200
         adVarWChar = 202
+        adLongVarWChar = 203
     End Enum
 
     Public Enum ExecuteOptionEnum
