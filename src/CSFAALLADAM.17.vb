@@ -82,12 +82,12 @@ Partial Public Class CsFaAllAdAm
                 Do While DD <= 15
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        ' This branch always reads CODE, whatever index is active.
-                        PageBeginItem = Rs1.Fields("CODE").Value
+                        ' This branch reads the key field that matches the active index.
+                        PageBeginItem = Rs1.Fields(If(Rs1.Index = "SNME", "SNME", "CODE")).Value
                         DD = DD + 1
                     Else
                         Rs1.MoveNext()
-                        PageBeginItem = Rs1.Fields("CODE").Value
+                        PageBeginItem = Rs1.Fields(If(Rs1.Index = "SNME", "SNME", "CODE")).Value
                         DD = 16
                         Exit Do
                     End If
@@ -140,13 +140,13 @@ Partial Public Class CsFaAllAdAm
             LblNbr1.Visible = True
             LblNbr1.AutoSize = True
             LblNbr1.Top = (300) * (ScrRate)
-            LblNbr1.Left = Me.Left + 0 * ScrRate2
+            LblNbr1.Left = 0 * ScrRate2
             LblNbr1.Height = (300) * (ScrRate)
             LblNbr1.Width = (6500) * (ScrRate2)
             LblNbr1.Text = "請先輸入一個客戶簡名後, 按 ENTER 鍵 !  "
             TxtNbr4.Visible = True
             TxtNbr4.Top = (300) * (ScrRate)
-            TxtNbr4.Left = Me.Left + 6500 * ScrRate2
+            TxtNbr4.Left = 6500 * ScrRate2
             TxtNbr4.Height = (300) * (ScrRate)
             TxtNbr4.Width = (2000) * (ScrRate2)
             TxtNbr4.Text = ""
@@ -158,13 +158,13 @@ Partial Public Class CsFaAllAdAm
             LblNbr1.Visible = True
             LblNbr1.AutoSize = True
             LblNbr1.Top = (300) * (ScrRate)
-            LblNbr1.Left = Me.Left + 0 * ScrRate2
+            LblNbr1.Left = 0 * ScrRate2
             LblNbr1.Height = (300) * (ScrRate)
             LblNbr1.Width = (6500) * (ScrRate2)
             LblNbr1.Text = "請先輸入一個工廠代碼後, 按 ENTER 鍵 !  "
             TxtNbr4.Visible = True
             TxtNbr4.Top = (300) * (ScrRate)
-            TxtNbr4.Left = Me.Left + 6500 * ScrRate2
+            TxtNbr4.Left = 6500 * ScrRate2
             TxtNbr4.Height = (300) * (ScrRate)
             TxtNbr4.Width = (2000) * (ScrRate2)
             TxtNbr4.Text = ""
