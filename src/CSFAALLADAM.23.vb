@@ -68,7 +68,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & x).Height = ScrRate * 300
                 Me.Controls("Text1" & x).Visible = True
                 Me.Controls("Text1" & x).Top = ScrRate * 1000 + ScrRate * 300 * x
-                Me.Controls("Text1" & x).Left = Me.Left + Me.Controls("Label1" & x).Left + Me.Controls("Label1" & x).Width
+                Me.Controls("Text1" & x).Left = Me.Controls("Label1" & x).Left + Me.Controls("Label1" & x).Width
                 Me.Controls("Text1" & x).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & x).Height = ScrRate * 300
                 ' Clearing each box keeps values from a previously shown record out of a new one.
@@ -84,7 +84,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & x).Height = ScrRate * 300
                 Me.Controls("Text1" & x).Visible = True
                 Me.Controls("Text1" & x).Top = Me.Controls("Label1" & x).Top
-                Me.Controls("Text1" & x).Left = Me.Left + Me.Controls("Label1" & x).Left + Me.Controls("Label1" & x).Width
+                Me.Controls("Text1" & x).Left = Me.Controls("Label1" & x).Left + Me.Controls("Label1" & x).Width
                 Me.Controls("Text1" & x).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & x).Height = ScrRate * 300
                 Me.Controls("Text1" & x).Text = ""
@@ -228,11 +228,11 @@ Partial Public Class CsFaAllAdAm
                     Text11.Focus()
                 Else
                     Text10.Enabled = True
-                    Text10.Text = Trim(TxtNbr0.Text)
+                    Text10.Text = If(Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
                 End If
             Else
                 Text10.Enabled = True
-                Text10.Text = Trim(TxtNbr0.Text)
+                Text10.Text = If(Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
             End If
 
         Else '<We Now Need to Modify Added Rcd in the File. -21>
@@ -417,7 +417,7 @@ Partial Public Class CsFaAllAdAm
             For x As Integer = 70 To 84
                 Me.Controls("Label1" & x).Visible = True
                 Me.Controls("Label1" & x).Top = Me.Controls("Label1" & x - 70).Top  'You can Change Top and Left
-                Me.Controls("Label1" & x).Left = Me.Left + Me.Controls("Label1" & x - 70).Left + _
+                Me.Controls("Label1" & x).Left = Me.Controls("Label1" & x - 70).Left + _
                 Me.Controls("Label1" & x - 70).Width + Me.Controls("Text1" & x - 70).Width
                 Me.Controls("Label1" & x).Width = ScrRate2 * 4800 - Me.Controls("Label1" & x).Left
                 Me.Controls("Label1" & x).Height = ScrRate * 300
@@ -428,7 +428,7 @@ Partial Public Class CsFaAllAdAm
             For x As Integer = 85 To 99
                 Me.Controls("Label1" & x).Visible = True
                 Me.Controls("Label1" & x).Top = Me.Controls("Label1" & x - 70).Top  'You can Change Top and Left
-                Me.Controls("Label1" & x).Left = Me.Left + Me.Controls("Label1" & x - 70).Left + _
+                Me.Controls("Label1" & x).Left = Me.Controls("Label1" & x - 70).Left + _
                 Me.Controls("Label1" & x - 70).Width + Me.Controls("Text1" & x - 70).Width
                 Me.Controls("Label1" & x).Width = ScrRate2 * 9600 - Me.Controls("Label1" & x).Left
                 Me.Controls("Label1" & x).Height = ScrRate * 300

@@ -50,7 +50,7 @@ Partial Public Class ExpCsFaListNew
                     Controls("Label1" & x).Height = ScrRate * 300
                     Controls("Text1" & x).Visible = True
                     Controls("Text1" & x).Top = ScrRate * 400 + ScrRate * 300 * x
-                    Controls("Text1" & x).Left = Me.Left + Controls("Label1" & x).Left + Controls("Label1" & x).Width
+                    Controls("Text1" & x).Left = Controls("Label1" & x).Left + Controls("Label1" & x).Width
                     Controls("Text1" & x).Width = ScrRate2 * 3000
                     Controls("Text1" & x).Height = ScrRate * 300
                     ' Blanking every field on a new entry keeps the previous record's values from
@@ -67,7 +67,7 @@ Partial Public Class ExpCsFaListNew
                     Controls("Label1" & x).Height = ScrRate * 300
                     Controls("Text1" & x).Visible = True
                     Controls("Text1" & x).Top = Controls("Label1" & x).Top
-                    Controls("Text1" & x).Left = Me.Left + Controls("Label1" & x).Left + Controls("Label1" & x).Width
+                    Controls("Text1" & x).Left = Controls("Label1" & x).Left + Controls("Label1" & x).Width
                     Controls("Text1" & x).Width = ScrRate2 * 3000
                     Controls("Text1" & x).Height = ScrRate * 300
                     Controls("Text1" & x).Text = ""
@@ -195,7 +195,7 @@ Partial Public Class ExpCsFaListNew
                     Controls("Label1" & x).Height = ScrRate * 300
                     Controls("Text1" & x).Visible = True
                     Controls("Text1" & x).Top = ScrRate * 400 + ScrRate * 300 * x
-                    Controls("Text1" & x).Left = Me.Left + Controls("Label1" & x).Left + Controls("Label1" & x).Width
+                    Controls("Text1" & x).Left = Controls("Label1" & x).Left + Controls("Label1" & x).Width
                     Controls("Text1" & x).Width = ScrRate2 * 3000
                     Controls("Text1" & x).Height = ScrRate * 300
                 Next x
@@ -207,7 +207,7 @@ Partial Public Class ExpCsFaListNew
                     Controls("Label1" & x).Height = ScrRate * 300
                     Controls("Text1" & x).Visible = True
                     Controls("Text1" & x).Top = Controls("Label1" & x).Top
-                    Controls("Text1" & x).Left = Me.Left + Controls("Label1" & x).Left + Controls("Label1" & x).Width
+                    Controls("Text1" & x).Left = Controls("Label1" & x).Left + Controls("Label1" & x).Width
                     Controls("Text1" & x).Width = ScrRate2 * 3000
                     Controls("Text1" & x).Height = ScrRate * 300
                 Next x
@@ -342,7 +342,7 @@ Partial Public Class ExpCsFaListNew
                 For x As Integer = 70 To 89
                     Controls("Label1" & x).Visible = True
                     Controls("Label1" & x).Top = Controls("Label1" & (x - 70)).Top
-                    Controls("Label1" & x).Left = Me.Left + Controls("Label1" & (x - 70)).Left + Controls("Label1" & (x - 70)).Width + Controls("Text1" & (x - 70)).Width
+                    Controls("Label1" & x).Left = Controls("Label1" & (x - 70)).Left + Controls("Label1" & (x - 70)).Width + Controls("Text1" & (x - 70)).Width
                     Controls("Label1" & x).Width = ScrRate2 * 4800 - Controls("Label1" & x).Left
                     Controls("Label1" & x).Height = ScrRate * 300
                 Next x
@@ -351,7 +351,7 @@ Partial Public Class ExpCsFaListNew
                 For x As Integer = 90 To 109
                     Controls("Label1" & x).Visible = True
                     Controls("Label1" & x).Top = Controls("Label1" & (x - 70)).Top
-                    Controls("Label1" & x).Left = Me.Left + Controls("Label1" & (x - 70)).Left + Controls("Label1" & (x - 70)).Width + Controls("Text1" & (x - 70)).Width
+                    Controls("Label1" & x).Left = Controls("Label1" & (x - 70)).Left + Controls("Label1" & (x - 70)).Width + Controls("Text1" & (x - 70)).Width
                     Controls("Label1" & x).Width = ScrRate2 * 9600 - Controls("Label1" & x).Left
                     Controls("Label1" & x).Height = ScrRate * 300
                 Next x

@@ -70,7 +70,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & i).Height = ScrRate * 300
                 Me.Controls("Text1" & i).Visible = True
                 Me.Controls("Text1" & i).Top = ScrRate * 400 + ScrRate * 300 * i
-                Me.Controls("Text1" & i).Left = Me.Left + Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
+                Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
                 Me.Controls("Text1" & i).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & i).Height = ScrRate * 300
                 ' Clearing every box here means any field not given a default below, such as
@@ -87,7 +87,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & i).Height = ScrRate * 300
                 Me.Controls("Text1" & i).Visible = True
                 Me.Controls("Text1" & i).Top = Me.Controls("Label1" & i).Top
-                Me.Controls("Text1" & i).Left = Me.Left + Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
+                Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
                 Me.Controls("Text1" & i).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & i).Height = ScrRate * 300
                 Me.Controls("Text1" & i).Text = ""
@@ -269,7 +269,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & i).Height = ScrRate * 300
                 Me.Controls("Text1" & i).Visible = True
                 Me.Controls("Text1" & i).Top = ScrRate * 400 + ScrRate * 300 * i
-                Me.Controls("Text1" & i).Left = Me.Left + Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
+                Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
                 Me.Controls("Text1" & i).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & i).Height = ScrRate * 300
             Next i
@@ -281,7 +281,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & i).Height = ScrRate * 300
                 Me.Controls("Text1" & i).Visible = True
                 Me.Controls("Text1" & i).Top = Me.Controls("Label1" & i).Top
-                Me.Controls("Text1" & i).Left = Me.Left + Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
+                Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left + Me.Controls("Label1" & i).Width
                 Me.Controls("Text1" & i).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & i).Height = ScrRate * 300
             Next i
@@ -430,14 +430,14 @@ Partial Public Class ExpCsFaListNew
             For i As Integer = 70 To 89
                 Me.Controls("Label1" & i).Visible = True
                 Me.Controls("Label1" & i).Top = Me.Controls("Label1" & i - 70).Top
-                Me.Controls("Label1" & i).Left = Me.Left + Me.Controls("Label1" & i - 70).Left + Me.Controls("Label1" & i - 70).Width + Me.Controls("Text1" & i - 70).Width
+                Me.Controls("Label1" & i).Left = Me.Controls("Label1" & i - 70).Left + Me.Controls("Label1" & i - 70).Width + Me.Controls("Text1" & i - 70).Width
                 Me.Controls("Label1" & i).Width = ScrRate2 * 4800 - Me.Controls("Label1" & i).Left
                 Me.Controls("Label1" & i).Height = ScrRate * 300
             Next i
             For i As Integer = 90 To 109
                 Me.Controls("Label1" & i).Visible = True
                 Me.Controls("Label1" & i).Top = Me.Controls("Label1" & i - 70).Top
-                Me.Controls("Label1" & i).Left = Me.Left + Me.Controls("Label1" & i - 70).Left + Me.Controls("Label1" & i - 70).Width + Me.Controls("Text1" & i - 70).Width
+                Me.Controls("Label1" & i).Left = Me.Controls("Label1" & i - 70).Left + Me.Controls("Label1" & i - 70).Width + Me.Controls("Text1" & i - 70).Width
                 Me.Controls("Label1" & i).Width = ScrRate2 * 9600 - Me.Controls("Label1" & i).Left
                 Me.Controls("Label1" & i).Height = ScrRate * 300
             Next i

@@ -67,7 +67,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & I).Height = ProSinMdl01.ScrRate * 300
                 Me.Controls("Text1" & I).Visible = True
                 Me.Controls("Text1" & I).Top = ProSinMdl01.ScrRate * 1000 + ProSinMdl01.ScrRate * 300 * I
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ProSinMdl01.ScrRate2 * 3000
                 Me.Controls("Text1" & I).Height = ProSinMdl01.ScrRate * 300
                 ' All 30 boxes are cleared before any guided sample values are filled in below.
@@ -86,7 +86,7 @@ Partial Public Class ExpCsFaListNew
                 '
                 Me.Controls("Text1" & I).Visible = True
                 Me.Controls("Text1" & I).Top = Me.Controls("Label1" & I).Top
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ProSinMdl01.ScrRate2 * 3000
                 Me.Controls("Text1" & I).Height = ProSinMdl01.ScrRate * 300
                 Me.Controls("Text1" & I).Text = ""
@@ -231,14 +231,14 @@ Partial Public Class ExpCsFaListNew
                     & "2.填好後按PAGEDOWN存檔，若您不修改就會按照預設值存入檔案。"
                     Text11.Focus()
                 Else
-                    ' With no guided prefill, the trimmed code typed in TxtNbr0 becomes the new
-                    ' record's code and can still be edited.
+                    ' With no guided prefill, the trimmed code typed in TxtNbr0 (A000 under
+                    ' FAA000ADD) becomes the new record's code and can still be edited.
                     Text10.Enabled = True
-                    Text10.Text = Trim(TxtNbr0.Text)
+                    Text10.Text = If(ProSinMdl01.Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
                 End If
             Else
                 Text10.Enabled = True
-                Text10.Text = Trim(TxtNbr0.Text)
+                Text10.Text = If(ProSinMdl01.Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
             End If
             '
         Else
@@ -429,7 +429,7 @@ Partial Public Class ExpCsFaListNew
             For I As Integer = 70 To 84
                 Me.Controls("Label1" & I).Visible = True
                 Me.Controls("Label1" & I).Top = Me.Controls("Label1" & I - 70).Top
-                Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
+                Me.Controls("Label1" & I).Left = Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
                 Me.Controls("Label1" & I).Width = ProSinMdl01.ScrRate2 * 4800 - Me.Controls("Label1" & I).Left
                 Me.Controls("Label1" & I).Height = ProSinMdl01.ScrRate * 300
             Next I
@@ -439,7 +439,7 @@ Partial Public Class ExpCsFaListNew
             For I As Integer = 85 To 100 - 1
                 Me.Controls("Label1" & I).Visible = True
                 Me.Controls("Label1" & I).Top = Me.Controls("Label1" & I - 70).Top
-                Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
+                Me.Controls("Label1" & I).Left = Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
                 Me.Controls("Label1" & I).Width = ProSinMdl01.ScrRate2 * 9600 - Me.Controls("Label1" & I).Left
                 Me.Controls("Label1" & I).Height = ProSinMdl01.ScrRate * 300
             Next I
