@@ -18,7 +18,7 @@ Partial Public Class CsFaAllAdAm
                 ' follows the screen scaling used for the positions.
                 Me.Controls("Text1" & I).Font = New Font("標楷體", FontRate * 8)
             Next
-            If Trim(CStr(Rs1.Fields("RMK01").Value)) = "" Then
+            If IsDBNull(Rs1.Fields("RMK01").Value) OrElse Trim(CStr(Rs1.Fields("RMK01").Value)) = "" Then
                 MSGREPLY = MsgBox("此工廠 " & TxtNbr0.Text & " 的附註條款是空白的. 是否要調一般條款 !!!", MsgBoxStyle.YesNo)
                 If MSGREPLY = vbYes Then
                     ' Requery reloads the recordset and drops the current position. From here on
@@ -30,7 +30,7 @@ Partial Public Class CsFaAllAdAm
                     Rs1.Seek("GENERAL", ADODB.SeekEnum.adSeekFirstEQ)
                     If Rs1.EOF = False Then
                         For I = 0 To Rs1.Fields.Count - 1
-                            If IsDBNull(Rs1.Fields(I)) = True Then
+                            If IsDBNull(Rs1.Fields(I).Value) = True Then
                                 ' The GENERAL row itself is written here, once for each null
                                 ' field. Text columns (ADO type 202, adVarWChar) get an empty
                                 ' string and all others get 0. This runs before the RMK fields are
@@ -98,7 +98,7 @@ Partial Public Class CsFaAllAdAm
                 End If
             Else
                 For I = 0 To Rs1.Fields.Count - 1
-                    If IsDBNull(Rs1.Fields(I)) = True Then
+                    If IsDBNull(Rs1.Fields(I).Value) = True Then
                         ' The null-to-default pass runs on the current record before the RMK
                         ' fields are read, so the CStr calls below never see DBNull. Text columns
                         ' (type 202) become "" and every other type becomes 0.
@@ -165,7 +165,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Text1" & I).Top = ScrRate * 400 + ScrRate * 225 * (I - 30)
                 ' Each text box starts where its label ends. The label is 800 units wide and the
                 ' line is 8800, so a full row spans about 9600 units times ScrRate2.
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 8800
                 Me.Controls("Text1" & I).Height = ScrRate * 225
             Next
@@ -197,7 +197,7 @@ Partial Public Class CsFaAllAdAm
             For I = 40 To 69
                 Me.Controls("Text1" & I).Font = New Font("標楷體", FontRate * 8)
             Next
-            If Trim(CStr(Rs1.Fields("RMK01").Value)) = "" Then
+            If IsDBNull(Rs1.Fields("RMK01").Value) OrElse Trim(CStr(Rs1.Fields("RMK01").Value)) = "" Then
                 MSGREPLY = MsgBox("此客戶 " & TxtNbr0.Text & " 的附註條款是空白的. 是否要調一般條款 !!!", MsgBoxStyle.YesNo)
                 If MSGREPLY = vbYes Then
                     Rs1.Requery()
@@ -207,7 +207,7 @@ Partial Public Class CsFaAllAdAm
                     Rs1.Seek("GENERAL", ADODB.SeekEnum.adSeekFirstEQ)
                     If Rs1.EOF = False Then
                         For I = 0 To Rs1.Fields.Count - 1
-                            If IsDBNull(Rs1.Fields(I)) = True Then
+                            If IsDBNull(Rs1.Fields(I).Value) = True Then
                                 ' Same rule as the factory branch. A null text field (type 202)
                                 ' becomes "" and any other null becomes 0, and the GENERAL row is
                                 ' updated once for each such field.
@@ -272,7 +272,7 @@ Partial Public Class CsFaAllAdAm
                 End If
             Else
                 For I = 0 To Rs1.Fields.Count - 1
-                    If IsDBNull(Rs1.Fields(I)) = True Then
+                    If IsDBNull(Rs1.Fields(I).Value) = True Then
                         ' Same null-to-default pass as the factory branch, applied to the current
                         ' customer record before its RMK fields are read.
                         If Rs1.Fields(I).Type = 202 Then Rs1.Fields(I).Value = "" Else Rs1.Fields(I).Value = 0
@@ -327,7 +327,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & I).Height = ScrRate * 225
                 Me.Controls("Text1" & I).Visible = True
                 Me.Controls("Text1" & I).Top = ScrRate * 400 + ScrRate * 225 * (I - 40)
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 8800
                 Me.Controls("Text1" & I).Height = ScrRate * 225
             Next

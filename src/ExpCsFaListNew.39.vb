@@ -23,7 +23,7 @@ Partial Public Class ExpCsFaListNew
             Next I
             ' Only RMK01 is checked. A row with a blank first line but text in later lines still
             ' counts as empty.
-            If Trim(Rs1.Fields("RMK01").Value) = "" Then
+            If IsDBNull(Rs1.Fields("RMK01").Value) OrElse Trim(Rs1.Fields("RMK01").Value) = "" Then
                 MSGREPLY = MsgBox("此工廠 " & TxtNbr0.Text & " 的附註條款是空白的. 是否要調一般條款 !!!", vbYesNo)
                 If MSGREPLY = vbYes Then
                     ' Requery drops the current position, so after this branch Rs1 sits on the
@@ -156,10 +156,9 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 0
                 Me.Controls("Label1" & I).Width = ScrRate2 * 800 : Me.Controls("Label1" & I).Height = ScrRate * 225
                 Me.Controls("Text1" & I).Visible = True : Me.Controls("Text1" & I).Top = ScrRate * 400 + ScrRate * 225 * (I - 30)
-                ' Label.Left already includes Me.Left, so Me.Left counts twice here. Example with
-                ' Me.Left 100 and ScrRate2 1: label left 100, width 800, text left 100 + 100 + 800
-                ' = 1000.
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                ' Label.Left already includes Me.Left, so the text box starts where its label ends.
+                ' Example with Me.Left 100 and ScrRate2 1: label left 100, width 800, text left 900.
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 8800 : Me.Controls("Text1" & I).Height = ScrRate * 225
             Next I
             Label130.Text = "附註 1行" : Label131.Text = "附註 2行" : Label132.Text = "附註 3行" : Label133.Text = "附註 4行"
@@ -188,7 +187,7 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Text1" & I).Font = New Font("標楷體", FontRate * 8)
             Next I
             ' As for factories, only RMK01 decides whether the remarks count as empty.
-            If Trim(Rs1.Fields("RMK01").Value) = "" Then
+            If IsDBNull(Rs1.Fields("RMK01").Value) OrElse Trim(Rs1.Fields("RMK01").Value) = "" Then
                 MSGREPLY = MsgBox("此客戶 " & TxtNbr0.Text & " 的附註條款是空白的. 是否要調一般條款 !!!", vbYesNo)
                 If MSGREPLY = vbYes Then
                     Rs1.Requery()
@@ -310,8 +309,8 @@ Partial Public Class ExpCsFaListNew
                 Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 0
                 Me.Controls("Label1" & I).Width = ScrRate2 * 800 : Me.Controls("Label1" & I).Height = ScrRate * 225
                 Me.Controls("Text1" & I).Visible = True : Me.Controls("Text1" & I).Top = ScrRate * 400 + ScrRate * 225 * (I - 40)
-                ' Me.Left is added twice, as in the FALIST layout.
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                ' The text box starts where its label ends, as in the FALIST layout.
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 8800 : Me.Controls("Text1" & I).Height = ScrRate * 225
             Next I
             Label140.Text = "附註 1行" : Label141.Text = "附註 2行" : Label142.Text = "附註 3行" : Label143.Text = "附註 4行"
