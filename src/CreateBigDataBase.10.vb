@@ -100,10 +100,10 @@ Partial Public Class CreateBigDataBase
                     Me.Text = "計算金額材積重量中, 請稍待 !!!!!!!!"
                     Dim I As Double
                     FOR I = 0 TO ProSinMdl01.Rs1.Fields.Count - 1
-                        ' Type 200 is adVarChar, so null text fields become "" and null fields of
+                        ' Type 200 is adVarChar and 202 is adVarWChar, so null text fields become "" and null fields of
                         ' every other type become 0; each change is saved at once.
-                        If IsDBNull(ProSinMdl01.Rs1.Fields(I)) = True Then
-                            If ProSinMdl01.Rs1.Fields(I).Type = 200 Then
+                        If IsDBNull(ProSinMdl01.Rs1.Fields(I).Value) = True Then
+                            If ProSinMdl01.Rs1.Fields(I).Type = 200 Or ProSinMdl01.Rs1.Fields(I).Type = 202 Then
                                 ProSinMdl01.Rs1.Fields(I).Value = ""
                             Else
                                 ProSinMdl01.Rs1.Fields(I).Value = 0
@@ -155,6 +155,7 @@ Partial Public Class CreateBigDataBase
         ProSinMdl01.RsOpOdst = "Y"
         ' ADO error 3021 means there is no current record, so an empty table gives TRecOdst 0;
         ' otherwise TRecOdst takes the ITMREC of the record MoveLast reached.
+        ProSinMdl01.RsOdst.Requery() : ProSinMdl01.RsOdst.Index = "ITMREC"
         On Error GoTo ErrOdst
         ProSinMdl01.RsOdst.MoveLast()
 ErrOdst:
