@@ -224,7 +224,7 @@ Partial Public Class CreateBigDataBase
                     Else
                         If Trim(Text115.Text) <> "" And IsNumeric(Text115.Text) Then
                             Rs1.Fields("MEA").Value = CDbl(Format(CDbl(Text115.Text), "0.000000"))
-                            Text115.Text = Format(CDbl(Format(CDbl(Text115.Text), "0.000000")), "##0.0000")
+                            Text115.Text = Format(CDbl(Format(CDbl(Text115.Text), "0.000000")), "0.000000")
                         Else
                             ' After this block Text115 always holds a numeric string, because the
                             ' freight formulas below read it with CDbl.
@@ -446,7 +446,7 @@ Partial Public Class CreateBigDataBase
                                 Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0000"))
                                 Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0000"))
                                 If ProSinMdl01.Para = "ODAD" Or ProSinMdl01.Para = "ODAM" Then
-                                    Rs1.Fields("UPINV").Value = CDbl(Format(MUP, "####0.0000"))
+                                    Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0.0000"))
                                     Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.0000"))
                                     Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0.0000"))
 
@@ -561,7 +561,7 @@ Partial Public Class CreateBigDataBase
                                 Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0000"))
                                 Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0000"))
                                 If ProSinMdl01.Para = "ODAD" Or ProSinMdl01.Para = "ODAM" Then
-                                    Rs1.Fields("UPINV").Value = CDbl(Format(MUP, "####0.0000"))
+                                    Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0.0000"))
                                     Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.0000"))
                                     Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0.0000"))
 
