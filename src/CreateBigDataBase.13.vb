@@ -36,7 +36,7 @@ Partial Public Class CreateBigDataBase
         Rs1.Open(SqlString1, Conn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp1 = "Y"
         ' MoveFirst raises an error when the source table is empty.
-        Rs1.MoveFirst()
+        If Rs1.EOF = False Then Rs1.MoveFirst()
         Do While Rs1.EOF = False
             MNBR = Trim(Rs1.Fields("NBR").Value)
             WCStr = Trim(Rs1.Fields("OURNBR").Value)
