@@ -416,7 +416,7 @@ Partial Public Class CreateBigDataBase
         Me.FramDept.TabIndex = 0
         Me.FrameStdPk.Font = New System.Drawing.Font("細明體", FontRate * 9)
         Me.FrameStdPk.Visible = False
-        Me.FrameStk.TabIndex = 0
+        Me.FrameStdPk.TabIndex = 0
         Me.OptStdPk.Font = New System.Drawing.Font("細明體", FontRate * 9)
         Me.OptStdPk.Visible = False
         Me.OptStdPk.TabIndex = 0
