@@ -88,7 +88,7 @@ Partial Public Class CreateBigDataBase
         Me.Top = CInt(ScrRate * 0)
         Me.Left = CInt(ScrRate2 * 0)
         Me.Height = CInt(ScrRate * 7200)
-        Me.Width = CInt(ScrRate * 9600)
+        Me.Width = CInt(ScrRate2 * 9600)
         Dim i As Integer
         ' Buttons are found by name, so controls named CMD00 to CMD08 must all exist on the form.
         ' The name lookup ignores case, so Cmd00 matches. Each button is 400 units high and its
@@ -135,75 +135,93 @@ Partial Public Class CreateBigDataBase
         If Trim(Dir(PictDir & "07-0331-G1-0101.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow1.Image)
             bm_source.Save(PictDir & "07-0331-G1-0101.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "07-0331-MC1-QF.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow2.Image)
             bm_source.Save(PictDir & "07-0331-MC1-QF.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "07-0331-MC1-SF.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow3.Image)
             bm_source.Save(PictDir & "07-0331-MC1-SF.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "07-0331-UV1-0101.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow4.Image)
             bm_source.Save(PictDir & "07-0331-UV1-0101.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "999257GY.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow5.Image)
             bm_source.Save(PictDir & "999257GY.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "999257PN.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow6.Image)
             bm_source.Save(PictDir & "999257PN.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "220901AC.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow7.Image)
             bm_source.Save(PictDir & "220901AC.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "099510B.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow8.Image)
             bm_source.Save(PictDir & "099510B.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "099510S.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow9.Image)
             bm_source.Save(PictDir & "099510S.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "0406-10NG.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow10.Image)
             bm_source.Save(PictDir & "0406-10NG.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "0406-10OR.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow11.Image)
             bm_source.Save(PictDir & "0406-10OR.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "1037D60N-24R.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow12.Image)
             bm_source.Save(PictDir & "1037D60N-24R.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "1037D60N-28R.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow13.Image)
             bm_source.Save(PictDir & "1037D60N-28R.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "30610-15G01.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow14.Image)
             bm_source.Save(PictDir & "30610-15G01.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir(PictDir & "16361-60010.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicShow15.Image)
             bm_source.Save(PictDir & "16361-60010.JPG")
+            bm_source.Dispose()
         End If
         ' The logo, signature and order samples go to fixed paths under C:\TOPEXP, not to PictDir.
         If Trim(Dir("C:\TOPEXP\LOGOSAMPLE.BMP")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicLogoA.Image)
             bm_source.Save("C:\TOPEXP\LOGOSAMPLE.BMP")
+            bm_source.Dispose()
         End If
         If Trim(Dir("C:\TOPEXP\PIQTSAMPLE.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicSignA.Image)
             bm_source.Save("C:\TOPEXP\PIQTSAMPLE.JPG")
+            bm_source.Dispose()
         End If
         If Trim(Dir("C:\TOPEXP\ORDERSAMPLE.JPG")) = "" Then
             bm_source = New System.Drawing.Bitmap(PicOrderA.Image)
             bm_source.Save("C:\TOPEXP\ORDERSAMPLE.JPG")
+            bm_source.Dispose()
         End If
 
     End Sub
