@@ -117,6 +117,16 @@ Partial Public Class CreateBigDataBase
                 ' never reaches 300.
                 FaNowQty += 1
             Else
+                Text10.Text = "A000" : Text11.Text = "DEMO TRADING CORPORATION" : Text12.Text = ""
+                Text13.Text = "1st fl., No. 1, Section 1," : Text14.Text = "Sample Road"
+                Text15.Text = "Sample City" : Text16.Text = ""
+                Text17.Text = "886-2-55501234" : Text18.Text = "" : Text19.Text = "886-2-55505678"
+                Text110.Text = ""
+                Text111.Text = "sales@demo-trading.example" : Text112.Text = "" : Text113.Text = "ROC" : Text114.Text = "" : Text115.Text = ""
+                Text116.Text = "" : Text117.Text = "" : Text118.Text = "" : Text119.Text = "" : Text120.Text = "" : Text121.Text = ""
+                Text122.Text = "" : Text123.Text = "" : Text124.Text = "" : Text125.Text = "" : Text126.Text = "" : Text127.Text = ""
+                Text128.Text = "" : Text129.Text = "" : Text130.Text = "" : Text131.Text = "" : Text132.Text = "" : Text133.Text = ""
+                Text134.Text = "" : Text135.Text = "" : Text136.Text = "" : Text137.Text = "" : Text138.Text = "" : Text139.Text = ""
                 If Mid(Format(FaNowQty, "000"), 3, 1) = "0" Or Mid(Format(FaNowQty, "000"), 3, 1) = "4" Or Mid(Format(FaNowQty, "000"), 3, 1) = "7" Then
                     Text10.Text = "CSTM" & Format(FaNowQty, "000")
                     Text11.Text = "CSTM" & Format(FaNowQty, "000") & "INTERNATIONAL TRADING"
@@ -187,17 +197,6 @@ Partial Public Class CreateBigDataBase
                     Text13.Text = "新北市XXXX區XXXX路XXXX號"
                     Text16.Text = "02-XXXXXXXX" : Text18.Text = "02-XXXXXXXX"
                 End If
-                Text10.Text = "A000" : Text11.Text = "DEMO TRADING CORPORATION" : Text12.Text = ""
-                Text13.Text = "1st fl., No. 1, Section 1," : Text14.Text = "Sample Road"
-                Text15.Text = "Sample City" : Text16.Text = ""
-                Text17.Text = "886-2-55501234" : Text18.Text = "" : Text19.Text = "886-2-55505678"
-                Text110.Text = ""
-                Text111.Text = "sales@demo-trading.example" : Text112.Text = "" : Text113.Text = "ROC" : Text114.Text = "" : Text115.Text = ""
-                Text116.Text = "" : Text117.Text = "" : Text118.Text = "" : Text119.Text = "" : Text120.Text = "" : Text121.Text = ""
-                Text122.Text = "" : Text123.Text = "" : Text124.Text = "" : Text125.Text = "" : Text126.Text = "" : Text127.Text = ""
-                Text128.Text = "" : Text129.Text = "" : Text130.Text = "" : Text131.Text = "" : Text132.Text = "" : Text133.Text = ""
-                Text134.Text = "" : Text135.Text = "" : Text136.Text = "" : Text137.Text = "" : Text138.Text = "" : Text139.Text = ""
-
                 ' The code is zero-padded to three digits, so the values stay fixed-width and sort
                 ' in numeric order as text. For example, pass 7 gives "CSTM007" and pass 300 gives
                 ' "CSTM300".
@@ -261,53 +260,6 @@ Partial Public Class CreateBigDataBase
             End If
         Loop
         Rs1.Close() : Conn1.Close() : RsOp1 = "N"
-
-        Rs1.AddNew()
-        For I As Integer = 0 To Rs1.Fields.Count - 1
-            If Rs1.Fields(I).Type = 202 Then
-                Rs1.Fields(I).Value = ""
-            Else
-                Rs1.Fields(I).Value = 0
-            End If
-        Next
-        Rs1.Update()
-        Rs1.Fields("SNME").Value = Trim(Text10.Text) : Rs1.Fields("NAMEA").Value = Trim(Text11.Text)
-        Rs1.Fields("NAMEB").Value = Text12.Text : Rs1.Fields("ADDA").Value = Trim(Text13.Text)
-        Rs1.Fields("ADDB").Value = Text14.Text : Rs1.Fields("ADDC").Value = Trim(Text15.Text)
-        Rs1.Fields("ADDD").Value = Text16.Text : Rs1.Fields("TEL1").Value = Trim(Text17.Text)
-        Rs1.Fields("TEL2").Value = Trim(Text18.Text) : Rs1.Fields("FAX1").Value = Trim(Text19.Text)
-        Rs1.Fields("FAX2").Value = Trim(Text110.Text) : Rs1.Fields("EMAIL1").Value = Trim(Text111.Text)
-        Rs1.Fields("EMAIL2").Value = Trim(Text112.Text) : Rs1.Fields("CNTY").Value = Trim(Text113.Text)
-        Rs1.Fields("TERM").Value = Trim(Text114.Text)
-        If IsNumeric(Text115.Text) = True Then Rs1.Fields("FRT").Value = CDbl(Text115.Text) Else Rs1.Fields("FRT").Value = 0
-        If IsNumeric(Text116.Text) = True Then Rs1.Fields("PRFT").Value = CDbl(Text116.Text) Else Rs1.Fields("PRFT").Value = 0
-        Rs1.Fields("GRADE").Value = Trim(Text117.Text) : Rs1.Fields("SHMK1").Value = Trim(Text118.Text)
-        Rs1.Fields("SHMK2").Value = Trim(Text119.Text) : Rs1.Fields("SHMK3").Value = Trim(Text120.Text)
-        Rs1.Fields("SHMK4").Value = Trim(Text121.Text) : Rs1.Fields("SHMK5").Value = Trim(Text122.Text)
-        Rs1.Fields("SHMK6").Value = Trim(Text123.Text) : Rs1.Fields("SHMK7").Value = Trim(Text124.Text)
-        Rs1.Fields("SHMK8").Value = Trim(Text125.Text) : Rs1.Fields("SHMK9").Value = Trim(Text126.Text)
-        Rs1.Fields("SHMK10").Value = Trim(Text127.Text)
-        Rs1.Fields("BOSS").Value = Trim(Text128.Text) : Rs1.Fields("BOSSTEL").Value = Trim(Text129.Text) : Rs1.Fields("BOSSCEL").Value = Trim(Text130.Text)
-        Rs1.Fields("OPERA").Value = Trim(Text131.Text) : Rs1.Fields("OPERATEL").Value = Trim(Text132.Text) : Rs1.Fields("OPERACEL").Value = Trim(Text133.Text)
-        Rs1.Fields("OPERB").Value = Trim(Text134.Text) : Rs1.Fields("OPERBTEL").Value = Trim(Text135.Text) : Rs1.Fields("OPERBCEL").Value = Trim(Text136.Text)
-        Rs1.Fields("OPERC").Value = Trim(Text137.Text) : Rs1.Fields("OPERCTEL").Value = Trim(Text138.Text) : Rs1.Fields("OPERCCEL").Value = Trim(Text139.Text)
-        Rs1.Fields("RMK01").Value = Text140.Text : Rs1.Fields("RMK02").Value = Text141.Text
-        Rs1.Fields("RMK03").Value = Text142.Text : Rs1.Fields("RMK04").Value = Text143.Text
-        Rs1.Fields("RMK05").Value = Text144.Text : Rs1.Fields("RMK06").Value = Text145.Text
-        Rs1.Fields("RMK07").Value = Text146.Text : Rs1.Fields("RMK08").Value = Text147.Text
-        Rs1.Fields("RMK09").Value = Text148.Text : Rs1.Fields("RMK10").Value = Text149.Text
-        Rs1.Fields("RMK11").Value = Text150.Text : Rs1.Fields("RMK12").Value = Text151.Text
-        Rs1.Fields("RMK13").Value = Text152.Text : Rs1.Fields("RMK14").Value = Text153.Text
-        Rs1.Fields("RMK15").Value = Text154.Text : Rs1.Fields("RMK16").Value = Text155.Text
-        Rs1.Fields("RMK17").Value = Text156.Text : Rs1.Fields("RMK18").Value = Text157.Text
-        Rs1.Fields("RMK19").Value = Text158.Text : Rs1.Fields("RMK20").Value = Text159.Text
-        Rs1.Fields("RMK21").Value = Text160.Text : Rs1.Fields("RMK22").Value = Text161.Text
-        Rs1.Fields("RMK23").Value = Text162.Text : Rs1.Fields("RMK24").Value = Text163.Text
-        Rs1.Fields("RMK25").Value = Text164.Text : Rs1.Fields("RMK26").Value = Text165.Text
-        Rs1.Fields("RMK27").Value = Text166.Text : Rs1.Fields("RMK28").Value = Text167.Text
-        Rs1.Fields("RMK29").Value = Text168.Text : Rs1.Fields("RMK30").Value = Text169.Text
-        If CaseType = "RT" Then Rs1.Fields("UNINBR").Value = Text140.Text
-        Rs1.Update()
 
     End Sub
 
