@@ -52,7 +52,7 @@ Partial Public Class CreateBigDataBase
                 End If
             Next
             If Trim(Text30.Text) <> "" Then
-                Rs2.Fields("PINUMBER").Value = UCase(Text30.Text)
+                Rs2.Fields("PINUMBER").Value = UCase(Trim(Text30.Text))
             Else : Rs2.Fields("PINUMBER").Value = "NOPINO"
             End If
             If Trim(Text31.Text) <> "" Then
