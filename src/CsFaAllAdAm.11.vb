@@ -637,10 +637,11 @@ ErrAL:
         End If
 
         If Para = "NTUCSRMK" Then
-            ' NTUCSRMK closes Rs1 and the connection but does not set RsOp1 to "N".
+            ' NTUCSRMK closes Rs1 and the connection and sets RsOp1 to "N".
             Rs1.Close()
 
             If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn1.Close()
+            RsOp1 = "N"
 
             Close()
 
