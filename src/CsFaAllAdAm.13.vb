@@ -91,9 +91,8 @@ Partial Public Class CsFaAllAdAm
                     ' Seek searches on the recordset's current index, so the index must be
                     ' assigned first.
                     Rs1.Index = "SASONBR"
-                    ' The key passed to Seek is the untrimmed text, although the blank check above
-                    ' uses the trimmed text.
-                    Rs1.Seek(TxtNbr0.Text, ADODB.SeekEnum.adSeekFirstEQ)
+                    ' The key passed to Seek is the trimmed text, as in the blank check above.
+                    Rs1.Seek(Trim(TxtNbr0.Text), ADODB.SeekEnum.adSeekFirstEQ)
                     ' Not EOF means a record with this SASO number already exists.
                     If Not Rs1.EOF Then
                         MsgBox("此 SASO 編號已經有了 !! 要修改請從修改功能去改!!")
@@ -108,7 +107,7 @@ Partial Public Class CsFaAllAdAm
                     FormReNew()
                 Else
                     Rs1.Index = "SASONBR"
-                    Rs1.Seek(TxtNbr0.Text, ADODB.SeekEnum.adSeekFirstEQ)
+                    Rs1.Seek(Trim(TxtNbr0.Text), ADODB.SeekEnum.adSeekFirstEQ)
                     If Not Rs1.EOF Then
                         MsgBox("此 SASO 編號已經有了 !! 要修改請從修改功能去改!!")
                         SasoNbrAdd()

@@ -101,7 +101,7 @@ Partial Public Class ExpCsFaListNew
                     ' Seek looks up the value in the current index, so Index must be set to
                     ' SASONBR first. EOF False afterwards means this SASO number already exists.
                     Rs1.Index = "SASONBR"
-                    Rs1.Seek(TxtNbr0.Text)
+                    Rs1.Seek(Trim(TxtNbr0.Text))
                     If Rs1.EOF = False Then
                         ' The message only informs. Once it is closed, SasoNbrAdd still runs for
                         ' the existing number.
@@ -117,7 +117,7 @@ Partial Public Class ExpCsFaListNew
                     FormReNew()
                 Else
                     Rs1.Index = "SASONBR"
-                    Rs1.Seek(TxtNbr0.Text)
+                    Rs1.Seek(Trim(TxtNbr0.Text))
                     If Rs1.EOF = False Then
                         MsgBox("此 SASO 編號已經有了 !! 要修改請從修改功能去改!!")
                         SasoNbrAdd()
