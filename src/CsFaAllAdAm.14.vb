@@ -33,7 +33,7 @@ Partial Public Class CsFaAllAdAm
                             ' codes A0, A12, B3, the input "A1" lands on A12 and the page starts
                             ' there; with only A0 and B3 it lands on B3, the prefix fails and the
                             ' input becomes a new category.
-                            If Not Rs1.EOF AndAlso Mid(Rs1.Fields("CODE").Value, 1, Len(TxtNbr1.Text)) = TxtNbr1.Text Then
+                            If Not Rs1.EOF AndAlso Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1.Fields("CODE").Value
                             Else
                                 BigCHave = "N"
@@ -243,7 +243,7 @@ Partial Public Class CsFaAllAdAm
                                 If Not RsAuto.EOF Then
                                     ' This is a prefix test on the next higher number. The length
                                     ' comes from the trimmed input.
-                                    If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = RsAuto.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [原廠編號] !!")
@@ -280,7 +280,7 @@ Partial Public Class CsFaAllAdAm
                             If Not RsAuto.EOF Then
                                 RsAuto.MoveNext()
                                 If Not RsAuto.EOF Then
-                                    If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = RsAuto.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [公司編號] !!")
@@ -320,7 +320,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [原廠編號] !!")
@@ -354,7 +354,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [公司編號] !!")
@@ -389,7 +389,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [工廠編號] !!")
@@ -434,7 +434,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 ' The nearest following number is accepted only if it starts with
                                 ' the input; otherwise the list restarts at the first record.
-                                If Mid(Rs1.Fields("SASONBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                If Mid(Rs1.Fields("SASONBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                     PageBeginItem = Rs1.Fields("SASONBR").Value
                                 Else
                                     MsgBox("沒有此系列的 [SASO編號] !!")

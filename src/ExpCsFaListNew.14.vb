@@ -29,7 +29,7 @@ Partial Public Class ExpCsFaListNew
                             ' The following key is accepted only if it begins with the typed text.
                             ' "BOX" passes for "BO", but "CUP" fails for "BZ", and the entry is
                             ' then treated as a new category.
-                            If Not Rs1.EOF AndAlso Mid(Rs1.Fields("CODE").Value, 1, Len(TxtNbr1.Text)) = TxtNbr1.Text Then
+                            If Not Rs1.EOF AndAlso Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1.Fields("CODE").Value
                             Else
                                 BigCHave = "N"
@@ -230,7 +230,7 @@ Partial Public Class ExpCsFaListNew
                                     ' Mid(value, 1, Len(text)) is the leading part of the key, as
                                     ' long as the typed text, so "A12" matches "A1234" but not
                                     ' "B1234".
-                                    If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = RsAuto.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [原廠編號] !!")
@@ -264,7 +264,7 @@ Partial Public Class ExpCsFaListNew
                             If Not RsAuto.EOF Then
                                 RsAuto.MoveNext()
                                 If Not RsAuto.EOF Then
-                                    If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = RsAuto.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [公司編號] !!")
@@ -304,7 +304,7 @@ Partial Public Class ExpCsFaListNew
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [原廠編號] !!")
@@ -335,7 +335,7 @@ Partial Public Class ExpCsFaListNew
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [公司編號] !!")
@@ -366,7 +366,7 @@ Partial Public Class ExpCsFaListNew
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                    If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                         PageBeginItem = Rs1.Fields(IndexField).Value
                                     Else
                                         MsgBox("沒有此系列的 [工廠編號] !!")
@@ -404,7 +404,7 @@ Partial Public Class ExpCsFaListNew
                         If Not Rs1.EOF Then
                             Rs1.MoveNext()
                             If Not Rs1.EOF Then
-                                If Mid(Rs1.Fields("SASONBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                If Mid(Rs1.Fields("SASONBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                     PageBeginItem = Rs1.Fields("SASONBR").Value
                                 Else
                                     MsgBox("沒有此系列的 [SASO編號] !!")

@@ -255,7 +255,7 @@ Partial Public Class ExpMdbChk
                                 If Not RsAuto.EOF Then
                                     RsAuto.MoveNext()
                                     If Not RsAuto.EOF Then
-                                        If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                        If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                             PageBeginItem = RsAuto.Fields(IndexField).Value
                                         Else
                                             MsgBox("沒有此系列的 [原廠編號] !!")
@@ -288,7 +288,7 @@ Partial Public Class ExpMdbChk
                                 If Not RsAuto.EOF Then
                                     RsAuto.MoveNext()
                                     If Not RsAuto.EOF Then
-                                        If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                                        If Mid(RsAuto.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                             PageBeginItem = RsAuto.Fields(IndexField).Value
                                         Else
                                             MsgBox("沒有此系列的 [公司編號] !!")

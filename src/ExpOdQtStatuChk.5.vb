@@ -27,7 +27,7 @@ Partial Public Class ExpOdQtStatuChk
             If Not Rs1.EOF Then
                 Rs1.MoveNext()
                 If Not Rs1.EOF Then
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                         PageBeginItem = Rs1(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -39,7 +39,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -60,7 +60,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             BeginRecNo = Rs1("ITMREC").Value
                             HaveFind = "Y"
@@ -71,7 +71,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -96,7 +96,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
 
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
@@ -107,7 +107,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -129,7 +129,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -139,7 +139,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 BeginRecNo = Rs1("ITMREC").Value
                                 HaveFind = "Y"
@@ -171,7 +171,7 @@ Partial Public Class ExpOdQtStatuChk
             If Not Rs1.EOF Then
                 Rs1.MoveNext()
                 If Not Rs1.EOF Then
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                         PageBeginItem = Rs1(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -181,7 +181,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -204,7 +204,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -214,7 +214,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -237,7 +237,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
 
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
@@ -248,7 +248,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -271,7 +271,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -281,7 +281,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If

@@ -39,7 +39,7 @@ Partial Public Class ExpPkStm2
                                 If Not Rs7.EOF Then
                                     ' The next key is accepted only if it starts with the typed
                                     ' text. For example, P12 matches P1234 but not P15.
-                                    If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                    If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                         PageBeginItem = Rs7.Fields("PI01").Value
                                         PageBeginItem2 = Rs7.Fields("BTH01").Value
                                     Else

@@ -28,7 +28,7 @@ Partial Public Class ExpPkStmA
                             If Not Rs7.EOF Then
                                 ' Accepted only if PI01 begins with the typed text. For example,
                                 ' "A12" accepts "A125" but rejects "A130".
-                                If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs7.Fields("PI01").Value
                                     PageBeginItem2 = Rs7.Fields("BTH01").Value
                                 Else

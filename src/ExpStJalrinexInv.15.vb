@@ -42,7 +42,7 @@ Partial Public Class ExpStJalrinexInv
                                     ' Here the next key is accepted only if it starts with the
                                     ' typed text. In the A05 example, A07 is rejected and message
                                     ' [1-1] appears. The page start is left unchanged.
-                                    If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                    If Mid(Rs7.Fields("PI01").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                         PageBeginItem = Rs7.Fields("PI01").Value
                                         PageBeginItem2 = Rs7.Fields("BTH01").Value
                                     Else
