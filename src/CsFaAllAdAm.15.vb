@@ -98,7 +98,7 @@ Partial Public Class CsFaAllAdAm
                                 ' The first Len(trimmed text) characters of the next key must
                                 ' equal the typed text. With keys "AA9" and "AC1", typing "AB"
                                 ' steps to "AC1", the test fails and message [1-1] is shown.
-                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("SNME").Value
                                 Else
                                     ' On every failed lookup PageBeginItem keeps its previous
@@ -150,7 +150,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 ' A match needs the first Len(trimmed text) characters of the next
                                 ' CODE to equal the typed text.
-                                If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("CODE").Value
                                 Else
                                     MsgBox("找不到此種系列的編號 [1-1] ! 請再試別的 !! ", MsgBoxStyle.OkOnly)
@@ -204,7 +204,7 @@ Partial Public Class CsFaAllAdAm
                             If Not Rs1.EOF Then
                                 ' A match needs the first Len(trimmed text) characters of the next
                                 ' SNME to equal the typed text.
-                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("SNME").Value
                                 Else
                                     MsgBox("找不到此種系列的編號 [1-1] ! 請再試別的 !! ", MsgBoxStyle.OkOnly)

@@ -106,7 +106,7 @@ Partial Public Class ExpCsFaListNew
                             If Not Rs1.EOF Then
                                 ' Mid returns the first Len(input) characters of the key, so "ABC"
                                 ' is cut to "AB" and counts as a match for the input "AB".
-                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("SNME").Value
                                 Else
                                     ' If no key starts with the text, PageBeginItem keeps its
@@ -153,7 +153,7 @@ Partial Public Class ExpCsFaListNew
                             If Not Rs1.EOF Then
                                 ' Prefix test on CODE. For example, the input "F1" matches the key
                                 ' "F123".
-                                If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("CODE").Value
                                 Else
                                     ' No code starts with the text, so the previous starting item
@@ -197,7 +197,7 @@ Partial Public Class ExpCsFaListNew
                         If Not Rs1.EOF Then
                             Rs1.MoveNext()
                             If Not Rs1.EOF Then
-                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = TxtNbr4.Text Then
+                                If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
                                     PageBeginItem = Rs1.Fields("SNME").Value
                                 Else
                                     MsgBox("找不到此種系列的編號 [1-1] ! 請再試別的 !! ", MsgBoxStyle.OkOnly)

@@ -102,7 +102,7 @@ Partial Public Class FrmSfaLcsList
                                     ' Accepts the next key only if it begins with the typed text.
                                     ' For example, "AB" matches "ABC TRADING" but not "AC".
                                     ' Otherwise the page is left as it was.
-                                    If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr(4).Text))) = TxtNbr(4).Text Then
+                                    If Mid(Rs1.Fields("SNME").Value, 1, Len(Trim(TxtNbr(4).Text))) = Trim(TxtNbr(4).Text) Then
                                         PageBeginItem = Rs1.Fields("SNME").Value
                                     Else
                                         MsgBox("找不到此種系列的編號 [1-1] ! 請再試別的 !!")
@@ -209,7 +209,7 @@ Partial Public Class FrmSfaLcsList
                                 If Not Rs1.EOF Then
                                     ' This prefix test always reads the CODE field, even when the
                                     ' active index is SNME.
-                                    If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr(4).Text))) = TxtNbr(4).Text Then
+                                    If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr(4).Text))) = Trim(TxtNbr(4).Text) Then
                                         If Rs1.Index = "SNME" Then
                                             PageBeginItem = Rs1.Fields("SNME").Value
                                         Else
