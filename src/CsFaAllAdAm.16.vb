@@ -51,7 +51,7 @@ Partial Public Class CsFaAllAdAm
                     T1 = T1 - 1
                 Else
                     Text140.Focus()
-                    T1 = 30
+                    T1 = 40
                 End If
             End If
             If e.KeyCode = Keys.Down Then
@@ -456,11 +456,6 @@ Partial Public Class CsFaAllAdAm
                                 Call FctyListSaveItem()
                             End If
                         End If
-                    Else
-                        Call FctyListSaveItem()
-                        ' FaA000 and CsA000 are cleared only on the AM path.
-                        FaA000 = ""
-                        CsA000 = ""
                     End If
                     If Para2 = "AM" Then
                         If ScreenTurns = "1" Then
@@ -471,6 +466,9 @@ Partial Public Class CsFaAllAdAm
                         Else
                             Call FctyListSaveItem()
                         End If
+                        ' FaA000 and CsA000 are cleared only on the AM path.
+                        FaA000 = ""
+                        CsA000 = ""
                     End If
                 End If
             End If
@@ -697,7 +695,7 @@ Partial Public Class CsFaAllAdAm
                         ' The cut is measured from the limit, not from the current length. For
                         ' example, CCHI 10 keeps 30 - 5 - 1 = 24 characters. Focus is not moved
                         ' back here.
-                        Controls("Text1" & T1).Text = Mid(CHRTYPE, 1, (30 - CCHI / 2 - 1))
+                        Controls("Text1" & T1).Text = Mid(CHRTYPE, 1, Math.Max(0, 30 - CCHI / 2 - 1))
                         Controls("Text1" & T1).Refresh()
                     End If
                 End If
@@ -708,7 +706,7 @@ Partial Public Class CsFaAllAdAm
 
                     If (CCHI + CENG) > 75 Then
                         MsgBox("你的內容超過 75 個字元, 中文字是 2 個字元 !")
-                        Controls("Text1" & T1).Text = Mid(CHRTYPE, 1, (75 - CCHI / 2 - 1))
+                        Controls("Text1" & T1).Text = Mid(CHRTYPE, 1, Math.Max(0, 75 - CCHI / 2 - 1))
                         Controls("Text1" & T1).Refresh()
                     End If
                 End If

@@ -64,7 +64,7 @@ Partial Public Class ExpOdQtStatuChk
                     If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 30 Then
                         MsgBox("你的內容超過 30 個字元, 中文字是 2 個字元 !")
                         ' Example: with CCHI 10 the text is cut to 30 - 5 - 1 = 24 characters.
-                        Me.Controls("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, 30 - ExpOdrToHistory.CCHI / 2 - 1)
+                        Me.Controls("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, Math.Max(0, 30 - ExpOdrToHistory.CCHI / 2 - 1))
                         Me.Controls("Text1" & T1).Refresh()
                     End If
                 End If

@@ -44,7 +44,7 @@ Partial Public Class ExpCsFaListNew
                     Me.Controls.Item("Text1" & T1 - 1).Focus()
                     T1 = T1 - 1
                 Else
-                    Text140.Focus() : T1 = 30
+                    Text140.Focus() : T1 = 40
                 End If
             End If
             If eventArgs.KeyCode = System.Windows.Forms.Keys.Down Then
@@ -420,10 +420,6 @@ Partial Public Class ExpCsFaListNew
                             Next
                             If Para2 = "AD" Then Call FctyListSaveItem()
                         End If
-                    Else
-                        Call FctyListSaveItem()
-                        ' Clears both FaA000 and CsA000 after an AM save.
-                        ExpBrarorexA.FaA000 = "" : ExpBrarorexA.CsA000 = ""
                     End If
 
                     If Para2 = "AM" Then
@@ -435,6 +431,8 @@ Partial Public Class ExpCsFaListNew
                         Else
                             Call FctyListSaveItem()
                         End If
+                        ' Clears both FaA000 and CsA000 after an AM save.
+                        ExpBrarorexA.FaA000 = "" : ExpBrarorexA.CsA000 = ""
                     End If
                 End If
             End If
@@ -660,7 +658,7 @@ Partial Public Class ExpCsFaListNew
                         ' This screen trims with a different formula, limit - CCHI / 2 - 1, and
                         ' without Trim. For example, with 10 Chinese characters (CCHI 20) it keeps
                         ' 30 - 10 - 1 = 19 characters.
-                        Me.Controls.Item("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, (30 - ExpOdrToHistory.CCHI / 2 - 1))
+                        Me.Controls.Item("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, Math.Max(0, 30 - ExpOdrToHistory.CCHI / 2 - 1))
                         Me.Controls.Item("Text1" & T1).Refresh()
                     End If
                 End If
@@ -670,7 +668,7 @@ Partial Public Class ExpCsFaListNew
                     Call ExpOdrToHistory.ChrChk()
                     If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 75 Then
                         MsgBox("你的內容超過 75 個字元, 中文字是 2 個字元 !")
-                        Me.Controls.Item("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, (75 - ExpOdrToHistory.CCHI / 2 - 1))
+                        Me.Controls.Item("Text1" & T1).Text = Mid(ExpOdrToHistory.CHRTYPE, 1, Math.Max(0, 75 - ExpOdrToHistory.CCHI / 2 - 1))
                         Me.Controls.Item("Text1" & T1).Refresh()
                     End If
                 End If
