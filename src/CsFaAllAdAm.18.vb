@@ -366,6 +366,13 @@ Partial Public Class CsFaAllAdAm
                 LblExp3.Text = "4. 在下訂單或詢價單時, 系統會根據[工廠代碼]分類 所以請好好規劃 !"
             End If
         Else
+            For o = 2 To 3
+                Me.Controls("LblExp" & o).Visible = True
+                Me.Controls("LblExp" & o).Top = ScrRate * 2000 + ScrRate * 300 * o
+                Me.Controls("LblExp" & o).Left = Me.Left + ScrRate2 * 500
+                Me.Controls("LblExp" & o).Height = ScrRate * 300
+                Me.Controls("LblExp" & o).Width = ScrRate2 * 8500
+            Next
             LblExp2.ForeColor = Color.Red
             LblExp3.ForeColor = Color.Red
             LblExp2.Text = "3. 工廠名錄中的 [代碼] 就是 [工廠檔] 的檔案名. 請花點心思去規劃 ! "

@@ -210,18 +210,15 @@ Partial Public Class ExpCsFaListNew
         LblExp0.Text = "1. 工廠代碼最多8碼, 請勿用中文當作工廠代碼, 請依照建檔規則 !"
         LblExp1.Text = "2. 如要結束輸入資料, 請點 [結束] 按紐, 或者讓代碼欄空白 按 PAGEDOWN 鍵 或 ENTER 鍵 !!"
 
+        For X = 2 To 3
+            Me.Controls("LblExp" & X).Visible = True
+            Me.Controls("LblExp" & X).Top = ScrRate * 2000 + ScrRate * 300 * X
+            Me.Controls("LblExp" & X).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & X).Height = ScrRate * 300
+            Me.Controls("LblExp" & X).Width = ScrRate2 * 8500
+        Next
+
         If TutorStatus = "Y" Or TutorStatus = "X" Then
-
-            ' Outside tutorial mode this loop is skipped. LblExp2 and LblExp3 still get text in
-            ' the Else branch, but this method does not make them visible.
-            For X = 2 To 3
-                Me.Controls("LblExp" & X).Visible = True
-                Me.Controls("LblExp" & X).Top = ScrRate * 2000 + ScrRate * 300 * X
-                Me.Controls("LblExp" & X).Left = Me.Left + ScrRate2 * 500
-                Me.Controls("LblExp" & X).Height = ScrRate * 300
-                Me.Controls("LblExp" & X).Width = ScrRate2 * 8500
-            Next
-
             LblExp2.Text = ""
             LblExp3.Text = ""
             ' LblExp4 and LblExp5 are only cleared here. They are not positioned or shown.
@@ -316,6 +313,14 @@ Partial Public Class ExpCsFaListNew
 
         LblExp0.Text = "1. 工廠代碼最多8碼, 請勿用中文當作工廠代碼, 請依照建檔規則 !"
         LblExp1.Text = "2. 如要結束輸入資料, 請點 [結束] 按紐, 或者讓代碼欄空白 按 PAGEDOWN 鍵 或 ENTER 鍵 !!"
+
+        For X = 2 To 3
+            Me.Controls("LblExp" & X).Visible = True
+            Me.Controls("LblExp" & X).Top = ScrRate * 2000 + ScrRate * 300 * X
+            Me.Controls("LblExp" & X).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & X).Height = ScrRate * 300
+            Me.Controls("LblExp" & X).Width = ScrRate2 * 8500
+        Next
 
         LblExp2.ForeColor = Color.Red
         LblExp3.ForeColor = Color.Red
