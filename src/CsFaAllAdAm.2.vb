@@ -405,7 +405,7 @@ Partial Public Class CsFaAllAdAm
         FrameStdPk.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9))
         FrameStdPk.Visible = False
         '20160420
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9))
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0
