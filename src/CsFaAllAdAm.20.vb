@@ -80,7 +80,7 @@ Partial Public Class CsFaAllAdAm
                 If Para = "CSLIST" Then ExpBrarorexA.HelpCode = "CSLISTADD"
 
                 If Para = "CSLIST" And HelpCode = "CSLISTADD" Then
-                    CmdHelp.Visible = False
+                    CmdHelp.Visible = True
                     CmdHelp.Top = ScrRate * 100
                     CmdHelp.Left = Text22.Left
                     CmdHelp.Height = ScrRate * 400
