@@ -88,7 +88,7 @@ Partial Public Class CsFaAllAdAm
             Next y
             If Para = "CSLIST" Then ExpBrarorexA.HelpCode = "CSLISTADD"
             If Para = "CSLIST" And ExpBrarorexA.HelpCode = "CSLISTADD" Then
-                CmdHelp.Visible = False
+                CmdHelp.Visible = True
                 CmdHelp.Top = Cmd120.Top
                 CmdHelp.Left = 0
                 CmdHelp.Height = ScrRate * 400
