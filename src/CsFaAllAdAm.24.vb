@@ -18,7 +18,7 @@ Partial Public Class CsFaAllAdAm
         ' end.
         If Trim(Text10.Text) <> "" Then
             '未輸入資料儲存時
-            rs1.Seek(Text10.Text, ADODB.SeekEnum.adSeekFirstEQ)
+            rs1.Seek(Trim(Text10.Text), ADODB.SeekEnum.adSeekFirstEQ)
             If rs1.EOF Then
                 rs1.AddNew()
                 For kx = 0 To rs1.Fields.Count - 1
