@@ -10,7 +10,7 @@ Partial Public Class CsFaAllAdAm
         ' Starts at index 1, so the first field is never changed here. Text columns get "" and all
         ' other columns get 0.
         For N As Integer = 1 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(N)) Then
+            If IsDBNull(Rs1.Fields(N).Value) Then
                 If Rs1.Fields(N).Type = DataTypeEnum.adVarWChar Then
                     Rs1.Fields(N).Value = ""
                 Else
@@ -48,7 +48,7 @@ Partial Public Class CsFaAllAdAm
         Rs1.Fields("OTMK21").Value = Text162.Text
         Rs1.Fields("OTMK22").Value = Text163.Text
         Rs1.Fields("OTMK23").Value = Text164.Text
-        Rs1.Fields("OTMK24").Value = Text166.Text
+        Rs1.Fields("OTMK24").Value = Text165.Text
         Rs1.Fields("OTMK25").Value = Text166.Text
         Rs1.Fields("OTMK26").Value = Text167.Text
         Rs1.Fields("OTMK27").Value = Text168.Text
@@ -72,7 +72,7 @@ Partial Public Class CsFaAllAdAm
             Rs1.Requery()
             ' Seek searches on the current index, so the index has to be set before calling Seek.
             Rs1.Index = "CODE"
-            Rs1.Seek(Text10.Text)
+            Rs1.Seek(Trim(Text10.Text))
             ' After Seek, EOF means no row has this code, so a new row is added. Otherwise Rs1 is
             ' left on the matching row, and that row is updated.
             If Rs1.EOF Then
@@ -107,8 +107,8 @@ Partial Public Class CsFaAllAdAm
                 Rs1.Fields("OPER").Value = Trim(Text116.Text)
                 Rs1.Fields("ASIT").Value = Trim(Text117.Text)
                 Rs1.Fields("SHIP").Value = Trim(Text118.Text)
-                ' The fields in this block are written only in mode "ADVANCE". In any other mode a
-                ' new row keeps the "" or 0 defaults set above.
+                ' Mode "ADVANCE" writes the second name, the extra addresses, the country code and
+                ' the tax rate. Any other mode writes the branch-office fields instead.
                 If Para3 = "ADVANCE" Then
                     Rs1.Fields("NAME2").Value = Trim(Text119.Text)
                     Rs1.Fields("ADD3").Value = Trim(Text120.Text)
@@ -124,6 +124,7 @@ Partial Public Class CsFaAllAdAm
                     Else
                         Rs1.Fields("TAXRATE").Value = 0
                     End If
+                Else
                     Rs1.Fields("SUBNAME").Value = Trim(Text119.Text)
                     Rs1.Fields("SUBADD1").Value = Trim(Text120.Text)
                     Rs1.Fields("SUBADD2").Value = Trim(Text121.Text)
@@ -140,7 +141,7 @@ Partial Public Class CsFaAllAdAm
             Else
                 ' Starts at index 1, so the first field of the existing row is never changed here.
                 For N As Integer = 1 To Rs1.Fields.Count - 1
-                    If IsDBNull(Rs1.Fields(N)) Then
+                    If IsDBNull(Rs1.Fields(N).Value) Then
                         If Rs1.Fields(N).Type = DataTypeEnum.adVarWChar Then
                             Rs1.Fields(N).Value = ""
                         Else

@@ -9,7 +9,7 @@ Partial Public Class ExpCsFaListNew
         ' This starts at field 1, so field 0 is never touched. Only fields that test as DBNull are
         ' changed, so a stored value is never overwritten here.
         For CntA = 1 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(CntA)) Then
+            If IsDBNull(Rs1.Fields(CntA).Value) Then
                 ' 202 is the ADO adVarWChar type. Such fields get an empty string, and every other
                 ' field type is set to 0.
                 If Rs1.Fields(CntA).Type = 202 Then
@@ -50,7 +50,7 @@ Partial Public Class ExpCsFaListNew
         Rs1.Fields("OTMK21").Value = Text162.Text
         Rs1.Fields("OTMK22").Value = Text163.Text
         Rs1.Fields("OTMK23").Value = Text164.Text
-        Rs1.Fields("OTMK24").Value = Text166.Text
+        Rs1.Fields("OTMK24").Value = Text165.Text
         Rs1.Fields("OTMK25").Value = Text166.Text
         Rs1.Fields("OTMK26").Value = Text167.Text
         Rs1.Fields("OTMK27").Value = Text168.Text
@@ -81,7 +81,7 @@ Partial Public Class ExpCsFaListNew
             Rs1.Index = "CODE"
             ' Seek needs the CODE index set just above. When no row matches, EOF is true and a new
             ' row is added.
-            Rs1.Seek(Text10.Text)
+            Rs1.Seek(Trim(Text10.Text))
             If Rs1.EOF Then
                 Rs1.AddNew()
                 ' A new row has every field set, starting from field 0, so it is saved with no
@@ -114,8 +114,8 @@ Partial Public Class ExpCsFaListNew
                 Rs1.Fields("ASIT").Value = Trim(Text117.Text) '進料請購人員
                 Rs1.Fields("SHIP").Value = Trim(Text118.Text) '成品出貨人員
 
-                ' On a new row in ADVANCE mode, Text119 to Text125 fill both the extra fields and
-                ' the SUB fields. Outside ADVANCE, all of these keep the blank or zero defaults.
+                ' On a new row, ADVANCE mode writes the extra fields and any other mode the SUB
+                ' fields, as on update.
                 If Para3 = "ADVANCE" Then
                     Rs1.Fields("NAME2").Value = Trim(Text119.Text)
                     Rs1.Fields("ADD3").Value = Trim(Text120.Text)
@@ -130,7 +130,7 @@ Partial Public Class ExpCsFaListNew
                     Else
                         Rs1.Fields("TAXRATE").Value = 0
                     End If
-                    ' SUBFAX2 gets the raw text of the same box that TAXRATE was parsed from.
+                Else
                     Rs1.Fields("SUBNAME").Value = Trim(Text119.Text) '部門 - 負責人
                     Rs1.Fields("SUBADD1").Value = Trim(Text120.Text) '部門 - 地址
                     Rs1.Fields("SUBADD2").Value = Trim(Text121.Text) '部門 - 地址2
@@ -154,7 +154,7 @@ Partial Public Class ExpCsFaListNew
                 ' Unlike the new-record loop, this one starts at 1 and changes only fields that
                 ' test as DBNull.
                 For CntA = 1 To Rs1.Fields.Count - 1
-                    If IsDBNull(Rs1.Fields(CntA)) Then
+                    If IsDBNull(Rs1.Fields(CntA).Value) Then
                         If Rs1.Fields(CntA).Type = 202 Then
                             Rs1.Fields(CntA).Value = ""
                         Else
