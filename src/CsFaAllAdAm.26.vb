@@ -6,7 +6,7 @@ Partial Public Class CsFaAllAdAm
         If Trim(Text10.Text) <> "" Then
             ' Seek leaves the recordset at EOF when no row matches this code, which selects the
             ' add branch; otherwise the matching row becomes current.
-            Rs1.Seek(Text10.Text, ADODB.SeekEnum.adSeekFirstEQ)
+            Rs1.Seek(Trim(Text10.Text), ADODB.SeekEnum.adSeekFirstEQ)
             If Rs1.EOF Then
                 Rs1.AddNew()
                 ' Every field of the new row gets a blank string (adVarWChar) or 0 (any other
@@ -68,7 +68,7 @@ Partial Public Class CsFaAllAdAm
                 Next
                 ' This commits the null replacements before the form values are written.
                 Rs1.Update()
-                ' The code is written back trimmed, even though the Seek above used the untrimmed
+                ' The code is written back trimmed, just as the Seek above used the trimmed
                 ' text.
                 Rs1.Fields("CODE").Value = Trim(Text10.Text)
                 Rs1.Fields("SNME").Value = Trim(Text11.Text)

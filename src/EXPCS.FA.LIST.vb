@@ -21,7 +21,7 @@ Partial Public Class ExpCsFaListNew
         ' A short name that is empty or only spaces saves nothing.
         If Trim(Text10.Text) <> "" Then
             '有輸入
-            Rs1.Seek(Text10.Text, SeekEnum.adSeekFirstEQ)
+            Rs1.Seek(Trim(Text10.Text), SeekEnum.adSeekFirstEQ)
 
             If Rs1.EOF Then
 
