@@ -34,7 +34,7 @@ Partial Public Class CsFaAllAdAm
 
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 5800
-        CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "結束"
@@ -44,7 +44,7 @@ Partial Public Class CsFaAllAdAm
         For I = 0 To 2
             Controls("LblExp" & CStr(I)).Visible = True
             Controls("LblExp" & CStr(I)).Top = ScrRate * 6000 + ScrRate * 300 * I
-            Controls("LblExp" & CStr(I)).Left = Me.Left + ScrRate2 * 500
+            Controls("LblExp" & CStr(I)).Left = ScrRate2 * 500
             Controls("LblExp" & CStr(I)).Height = ScrRate * 300
             Controls("LblExp" & CStr(I)).Width = ScrRate2 * 8500
 
@@ -57,7 +57,7 @@ Partial Public Class CsFaAllAdAm
         For I = 0 To 1
             Controls("Cmd1" & I).Visible = True
             Controls("Cmd1" & I).Top = ScrRate * 700
-            Controls("Cmd1" & I).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * I * 2000
+            Controls("Cmd1" & I).Left = ScrRate2 * 0 + ScrRate2 * I * 2000
             Controls("Cmd1" & I).Height = ScrRate * 500
             Controls("Cmd1" & I).Width = ScrRate2 * 2000
         Next
@@ -87,7 +87,7 @@ Partial Public Class CsFaAllAdAm
         DGd1.Width = Me.Width - 20
         ' Depends on Cmd10 already having its Top and Height from the loop above.
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Must stay 17 to match the 17 values (indexes 0 to 16) copied into each row below.
         ' Columns 7 to 16 have no header text.
         DGd1.ColumnCount = 17
