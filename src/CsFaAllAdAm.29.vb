@@ -130,6 +130,9 @@ Partial Public Class CsFaAllAdAm
         ' BeginShow "Y" means the first display. The page starts at the first record and the flag
         ' is cleared, so later calls resume from PageBeginItem.
         If Me.BeginShow = "Y" Then
+            If ProSinMdl01.Rs1.BOF = True And ProSinMdl01.Rs1.EOF = True Then
+                Exit Sub
+            End If
             ProSinMdl01.Rs1.MoveFirst()
             If ProSinMdl01.Rs1.Index = "SNME" Then
                 Me.PageBeginItem = ProSinMdl01.Rs1.Fields("SNME").Value

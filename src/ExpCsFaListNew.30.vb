@@ -94,8 +94,11 @@ Public Sub FctyListItemShow()
         ' On the first display, paging starts at the first record. BeginShow then becomes "N", so
         ' later calls resume from PageBeginItem.
         If BeginShow = "Y" Then
-            ' Rs1 must hold at least one record, because MoveFirst and the field reads here need a
-            ' current row.
+            ' An empty Rs1 has no current row for MoveFirst and the field reads here, so nothing
+            ' is shown.
+            If Rs1.BOF = True And Rs1.EOF = True Then
+                Exit Sub
+            End If
             Rs1.MoveFirst()
             If Rs1.Index = "SNME" Then
                 ' The key stored follows the active index: SNME when ordered by short name, CODE
