@@ -31,7 +31,7 @@ Partial Public Class CsFaAllAdAm
             If Para2 = "AM" Or Para2 = "CK" Or Para2 = "DL" Or Para2 = "CP" Or Para2 = "PR" Then
                 CmdReturn0.Visible = True
                 CmdReturn0.Top = ScrRate * 6000
-                CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+                CmdReturn0.Left = ScrRate2 * 8500
                 CmdReturn0.Height = ScrRate * 500
                 CmdReturn0.Width = ScrRate2 * 1100
                 CmdReturn0.Text = "結束"
@@ -39,7 +39,7 @@ Partial Public Class CsFaAllAdAm
             If Para2 = "PR" Then
                 CmdPrtA.Visible = True
                 CmdPrtA.Top = ScrRate * 6400
-                CmdPrtA.Left = Me.Left + ScrRate2 * 7600
+                CmdPrtA.Left = ScrRate2 * 7600
                 CmdPrtA.Height = ScrRate * 500
                 CmdPrtA.Width = ScrRate2 * 2000
                 CmdPrtA.Text = "選好後點此印表"
@@ -49,7 +49,7 @@ Partial Public Class CsFaAllAdAm
             For i As Integer = 0 To 2
                 Controls("LblExp" & i).Visible = True
                 Controls("LblExp" & i).Top = ScrRate * 6000 + ScrRate * 300 * i
-                Controls("LblExp" & i).Left = Me.Left + ScrRate2 * 500
+                Controls("LblExp" & i).Left = ScrRate2 * 500
                 Controls("LblExp" & i).Height = ScrRate * 300
                 Controls("LblExp" & i).Width = ScrRate2 * 8500
             Next
@@ -78,7 +78,7 @@ Partial Public Class CsFaAllAdAm
             For i As Integer = 0 To 3
                 Controls("Cmd1" & i).Visible = True
                 Controls("Cmd1" & i).Top = ScrRate * 700
-                Controls("Cmd1" & i).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * i * 2400
+                Controls("Cmd1" & i).Left = ScrRate2 * 0 + ScrRate2 * i * 2400
                 Controls("Cmd1" & i).Height = ScrRate * 500
                 Controls("Cmd1" & i).Width = ScrRate2 * 2400
             Next
@@ -88,9 +88,9 @@ Partial Public Class CsFaAllAdAm
             Cmd13.Text = "現在依[" & NowIndex & "]排序"
             DGd1.Visible = True
             DGd1.Height = ScrRate * 4050
-            DGd1.Width = Me.Width - 20
+            DGd1.Width = Me.ClientSize.Width - 20
             DGd1.Top = Cmd10.Top + Cmd10.Height
-            DGd1.Left = Me.Left + 20
+            DGd1.Left = 20
             ' Seventeen columns match the seventeen values in each row array built from Txt0 to
             ' Txt16.
             DGd1.ColumnCount = 17
@@ -363,7 +363,7 @@ Partial Public Class CsFaAllAdAm
         LblNbr1.Visible = True
         LblNbr1.AutoSize = True
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 1000
+        LblNbr1.Left = ScrRate2 * 1000
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         ' If IndexField is neither OURNBR nor NBR, the label keeps whatever text it had before.
@@ -376,7 +376,7 @@ Partial Public Class CsFaAllAdAm
         End If
         TxtNbr1.Visible = True
         TxtNbr1.Top = ScrRate * 300
-        TxtNbr1.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr1.Left = ScrRate2 * 6500
         TxtNbr1.Height = ScrRate * 300
         TxtNbr1.Width = ScrRate2 * 2000
         TxtNbr1.Text = ""
@@ -393,7 +393,7 @@ Partial Public Class CsFaAllAdAm
         LblNbr1.Visible = True
         LblNbr1.AutoSize = True
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 1000
+        LblNbr1.Left = ScrRate2 * 1000
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         If IndexField = "OURNBR" Then
@@ -405,7 +405,7 @@ Partial Public Class CsFaAllAdAm
         End If
         TxtNbr1.Visible = True
         TxtNbr1.Top = ScrRate * 300
-        TxtNbr1.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr1.Left = ScrRate2 * 6500
         TxtNbr1.Height = ScrRate * 300
         TxtNbr1.Width = ScrRate2 * 2000
         TxtNbr1.Text = ""
