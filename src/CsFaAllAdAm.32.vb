@@ -245,6 +245,7 @@ Partial Public Class CsFaAllAdAm
                 BeginShow = "Y"
                 AllDataItemShow()
             Else
+                RsAuto.Index = QuareTecMdl01.IndexField
                 RsAuto.Seek(TxtNbr0.Text, SeekEnum.adSeekFirstEQ)
                 If RsAuto.EOF Then
                     MsgBox("NOT FOUND !!")
@@ -291,13 +292,15 @@ Partial Public Class CsFaAllAdAm
         If QuareTecMdl01.Para = "SASO" Then
             Rs1.Requery()
             Rs1.Index = "SASONBR"
-            ' Unlike ALL and FCTY, the first record in SASONBR order is deleted without checking
-            ' whether its SASONBR is blank.
+            ' As in ALL and FCTY, the first record in SASONBR order is deleted only when its
+            ' SASONBR is blank.
             If Trim(TxtNbr0.Text) = "" Then
                 Rs1.MoveFirst()
-                Rs1.Delete(AffectEnum.adAffectCurrent)
-                Rs1.Update()
-                MsgBox("SASO編號空白者一律刪除 !!")
+                If Trim(Rs1.Fields("SASONBR").Value) = "" Then
+                    Rs1.Delete(AffectEnum.adAffectCurrent)
+                    Rs1.Update()
+                    MsgBox("SASO編號空白者一律刪除 !!")
+                End If
                 Rs1.Requery()
                 Rs1.Index = "SASONBR"
                 BeginShow = "Y"
