@@ -517,6 +517,7 @@ Partial Public Class CsFaAllAdAm
                 If ez >= 3 Then Controls("Text4" & ez + 38).Width = ScrRate2 * 1000
                 If ez >= 3 Then Controls("Text4" & ez + 38).Left = Me.Left + ScrRate2 * 5200 + ScrRate2 * (ez - 3) * 1000
                 Controls("Text4" & ez + 45).Visible = True
+                If Para2 = "CK" Then Controls("Text4" & ez + 45).Enabled = True
                 Controls("Text4" & ez + 45).Top = ScrRate * 6000
                 Controls("Text4" & ez + 45).Height = ScrRate * 300
                 If ez = 0 Then Controls("Text4" & ez + 45).Width = ScrRate2 * 1000
