@@ -229,22 +229,22 @@ Partial Public Class CsFaAllAdAm
 
         ' In any mode other than "ALL" every key is ignored here.
         If Para = "ALL" Then
-            ' Only for T1 from 7 to 16; the box checked is "Text1" followed by T1, e.g. T1 = 7
-            ' checks "Text17".
+            ' Only for T1 from 7 to 16; the box checked is "Text4" followed by T1, e.g. T1 = 7
+            ' checks "Text47".
             If (T1 >= 7) And (T1 <= 16) Then
                 ' Backspace and Delete are skipped so the user can shorten an over-long entry
                 ' without the message appearing again.
                 If (e.KeyCode <> Keys.Back) And (e.KeyCode <> Keys.Delete) Then
-                    CHRTYPE = Trim(Controls("Text1" + CStr(T1)).Text)
+                    CHRTYPE = Trim(Controls("Text4" + CStr(T1)).Text)
                     ChrChk()
                     If CCHI + CENG > 30 Then
                         MsgBox("你的內容超過 30 個字元, 中文字是 2 個字元 !")
                         ' With CCHI = 20 and CENG = 12 the total 32 is over the limit and Left
                         ' keeps 10 + 12 - 1 = 21 characters. An odd CCHI gives a .5 value that VB
                         ' rounds to the nearest even whole number.
-                        Controls("Text1" + CStr(T1)).Text = Trim(Strings.Left(CHRTYPE, CCHI / 2 + CENG - 1))
-                        Controls("Text1" + CStr(T1)).Refresh()
-                        Controls("Text1" + CStr(T1)).Focus()
+                        Controls("Text4" + CStr(T1)).Text = Trim(Strings.Left(CHRTYPE, CCHI / 2 + CENG - 1))
+                        Controls("Text4" + CStr(T1)).Refresh()
+                        Controls("Text4" + CStr(T1)).Focus()
                     End If
                 End If
             End If
@@ -422,8 +422,8 @@ Partial Public Class CsFaAllAdAm
     End Sub
 
     ''' <summary>
-    ''' Hides the picture and shows the fields again. In "FCTY" mode only boxes Text10 to Text142
-    ''' and their labels are restored.
+    ''' Hides the picture and shows the fields again. In "FCTY" mode both columns of boxes, their
+    ''' labels and LblExp0 are restored.
     ''' </summary>
     Private Sub PicItem_Click(sender As Object, e As EventArgs) Handles PicItem.Click
         Dim I As Integer
@@ -436,13 +436,18 @@ Partial Public Class CsFaAllAdAm
             Next
         End If
         If Para = "FCTY" Then
+            LblExp0.Visible = True
             For I = 0 To 42
                 Controls("Text1" + CStr(I)).Visible = True
                 Controls("Label1" + CStr(I)).Visible = True
+                Controls("Text1" + CStr(I + 43)).Visible = True
             Next
             PicItem.Visible = False
             Text10.Focus()
         End If
+        Dim OldImage As Image = PicItem.Image
+        PicItem.Image = Nothing
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 
 End Class

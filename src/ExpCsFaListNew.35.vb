@@ -233,13 +233,13 @@ Partial Public Class ExpCsFaListNew
         If Para = "ALL" Then
 
             ' The check runs in KeyDown, before the pressed key's character reaches the box, so it
-            ' measures the text as it stood before this key. It reads the box named "Text1"
-            ' followed by T1, so T1 = 12 gives "Text112".
+            ' measures the text as it stood before this key. It reads the box named "Text4"
+            ' followed by T1, so T1 = 12 gives "Text412".
             If T1 >= 7 And T1 <= 16 Then
                 ' Backspace and Delete skip the length check, so the user can shorten over-long
                 ' text without another prompt.
                 If e.KeyCode <> Keys.Back And e.KeyCode <> Keys.Delete Then
-                    ExpOdrToHistory.CHRTYPE = Trim(Me.Controls.Item("Text1" & T1).Text)
+                    ExpOdrToHistory.CHRTYPE = Trim(Me.Controls.Item("Text4" & T1).Text)
 
                     ExpOdrToHistory.ChrChk()
 
@@ -251,10 +251,10 @@ Partial Public Class ExpCsFaListNew
                         ' length is CInt(2.5 + 27 - 1) = CInt(28.5) = 28, because CInt rounds
                         ' halves to the even number. With CCHI = 10 and CENG = 22 the cut length
                         ' is 26.
-                        Me.Controls.Item("Text1" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, CInt((ExpOdrToHistory.CCHI / 2) + ExpOdrToHistory.CENG - 1)))
-                        Me.Controls.Item("Text1" & T1).Refresh()
+                        Me.Controls.Item("Text4" & T1).Text = Trim(Microsoft.VisualBasic.Left(ExpOdrToHistory.CHRTYPE, CInt((ExpOdrToHistory.CCHI / 2) + ExpOdrToHistory.CENG - 1)))
+                        Me.Controls.Item("Text4" & T1).Refresh()
                         ' Focus goes back to the box that was checked and cut.
-                        Me.Controls.Item("Text1" & T1).Focus()
+                        Me.Controls.Item("Text4" & T1).Focus()
                     End If
                 End If
             End If
