@@ -121,9 +121,9 @@ Partial Public Class CsFaAllAdAm
 
         If CaseType = "RT" Then
             If IsDBNull(Rs1.Fields("UNINBR").Value) Then
-                Text140.Text = ""
+                Text1110.Text = ""
             Else
-                Text140.Text = Rs1.Fields("UNINBR").Value
+                Text1110.Text = Rs1.Fields("UNINBR").Value
             End If
         End If
 
