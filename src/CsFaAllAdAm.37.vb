@@ -149,10 +149,10 @@ Partial Public Class CsFaAllAdAm
         Rs1.Fields("DESEN3").Value = Text143.Text
         Rs1.Fields("DESEN4").Value = Text144.Text
         Rs1.Fields("DESEN5").Value = Text145.Text
-        ' This tests the stored DESCH1 value, not Text146. When it is blank, the five Chinese
-        ' columns get the English boxes Text141 to Text145 instead. A new row takes this path when
-        ' DESCH1 is an adVarWChar column, because the loop above set it to an empty string.
-        If Trim(Rs1.Fields("DESCH1").Value) <> "" Then
+        ' This tests the typed first Chinese line in Text146. When it is blank, the five Chinese
+        ' columns get the English boxes Text141 to Text145 instead. A new row takes this path only
+        ' when Text146 is blank, like any other row.
+        If Trim(Text146.Text) <> "" Then
             Rs1.Fields("DESCH1").Value = Text146.Text
             Rs1.Fields("DESCH2").Value = Text147.Text
             Rs1.Fields("DESCH3").Value = Text148.Text

@@ -147,9 +147,9 @@ Partial Public Class ExpCsFaListNew
         Rs1.Fields("DESEN3").Value = Text143.Text  '  英文說明 3行
         Rs1.Fields("DESEN4").Value = Text144.Text  '  英文說明 4行
         Rs1.Fields("DESEN5").Value = Text145.Text  '  英文說明 5行
-        ' This test reads the stored DESCH1, not Text146. In add mode the step above has already
-        ' set that field to "".
-        If Trim(Rs1.Fields("DESCH1").Value) <> "" Then
+        ' This tests the typed first Chinese line in Text146. When it is blank, the Chinese
+        ' columns get the English boxes Text141 to Text145 instead.
+        If Trim(Text146.Text) <> "" Then
             Rs1.Fields("DESCH1").Value = Text146.Text  '  中文說明 1行
             Rs1.Fields("DESCH2").Value = Text147.Text  '  中文說明 2行
             Rs1.Fields("DESCH3").Value = Text148.Text  '  中文說明 3行
