@@ -20,7 +20,7 @@ Partial Public Class CsFaAllAdAm
         If ScreenTurns = "1" Then
             LblExp0.Visible = True
             LblExp0.Top = 0
-            LblExp0.Left = Me.Left + 0
+            LblExp0.Left = 0
             LblExp0.Width = ScrRate2 * 8000
             LblExp0.Height = ScrRate * 300
             If Para2 = "DL" Then
@@ -30,7 +30,7 @@ Partial Public Class CsFaAllAdAm
             End If
             Cmd20.Visible = True
             Cmd20.Top = LblExp0.Top
-            Cmd20.Left = Me.Left + ScrRate2 * 6800
+            Cmd20.Left = ScrRate2 * 6800
             Cmd20.Height = ScrRate * 600
             Cmd20.Width = ScrRate2 * 2500
             Cmd20.ForeColor = Color.Red
@@ -141,12 +141,12 @@ Partial Public Class CsFaAllAdAm
             For II As Integer = 0 To 14
                 Me.Controls("Label1" & II).Visible = True
                 Me.Controls("Label1" & II).Top = ScrRate * 1000 + ScrRate * 300 * II
-                Me.Controls("Label1" & II).Left = Me.Left + ScrRate2 * 0
+                Me.Controls("Label1" & II).Left = ScrRate2 * 0
                 Me.Controls("Label1" & II).Width = ScrRate2 * 800
                 Me.Controls("Label1" & II).Height = ScrRate * 300
                 Me.Controls("Text1" & II).Visible = True
                 Me.Controls("Text1" & II).Top = ScrRate * 1000 + ScrRate * 300 * II
-                Me.Controls("Text1" & II).Left = Me.Left + Me.Controls("Label1" & II).Left + Me.Controls("Label1" & II).Width
+                Me.Controls("Text1" & II).Left = Me.Controls("Label1" & II).Left + Me.Controls("Label1" & II).Width
                 Me.Controls("Text1" & II).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & II).Height = ScrRate * 300
             Next II
@@ -155,12 +155,12 @@ Partial Public Class CsFaAllAdAm
             For II As Integer = 15 To 29
                 Me.Controls("Label1" & II).Visible = True
                 Me.Controls("Label1" & II).Top = ScrRate * 1000 + ScrRate * 300 * (II - 15)
-                Me.Controls("Label1" & II).Left = Me.Left + ScrRate2 * 4800
+                Me.Controls("Label1" & II).Left = ScrRate2 * 4800
                 Me.Controls("Label1" & II).Width = ScrRate2 * 800
                 Me.Controls("Label1" & II).Height = ScrRate * 300
                 Me.Controls("Text1" & II).Visible = True
                 Me.Controls("Text1" & II).Top = Me.Controls("Label1" & II).Top
-                Me.Controls("Text1" & II).Left = Me.Left + Me.Controls("Label1" & II).Left + Me.Controls("Label1" & II).Width
+                Me.Controls("Text1" & II).Left = Me.Controls("Label1" & II).Left + Me.Controls("Label1" & II).Width
                 Me.Controls("Text1" & II).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & II).Height = ScrRate * 300
             Next II
@@ -314,8 +314,8 @@ Partial Public Class CsFaAllAdAm
             For II As Integer = 70 To 84     ' 先修正Lbl 之 Width
                 Me.Controls("Label1" & II).Visible = True
                 Me.Controls("Label1" & II).Top = Me.Controls("Label1" & II - 70).Top
-                Me.Controls("Label1" & II).Left = Me.Left + Me.Controls("Label1" & II - 70).Left + Me.Controls("Label1" & II - 70).Width + Me.Controls("Text1" & II - 70).Width
-                ' Stretches the hint to the column edge at 4700. With ScrRate2 = 1, Me.Left = 0
+                Me.Controls("Label1" & II).Left = Me.Controls("Label1" & II - 70).Left + Me.Controls("Label1" & II - 70).Width + Me.Controls("Text1" & II - 70).Width
+                ' Stretches the hint to the column edge at 4700. With ScrRate2 = 1
                 ' and Text10 width 1400, Left is 0 + 800 + 1400 = 2200 and Width is 4700 - 2200 =
                 ' 2500.
                 Me.Controls("Label1" & II).Width = ScrRate2 * 4700 - Me.Controls("Label1" & II).Left
@@ -324,7 +324,7 @@ Partial Public Class CsFaAllAdAm
             For II As Integer = 85 To 99     ' 先修正Lbl 之 Width
                 Me.Controls("Label1" & II).Visible = True
                 Me.Controls("Label1" & II).Top = Me.Controls("Label1" & II - 70).Top
-                Me.Controls("Label1" & II).Left = Me.Left + Me.Controls("Label1" & II - 70).Left + Me.Controls("Label1" & II - 70).Width + Me.Controls("Text1" & II - 70).Width
+                Me.Controls("Label1" & II).Left = Me.Controls("Label1" & II - 70).Left + Me.Controls("Label1" & II - 70).Width + Me.Controls("Text1" & II - 70).Width
                 ' Same rule for the right column, ending at 9500 instead of 4700.
                 Me.Controls("Label1" & II).Width = ScrRate2 * 9500 - Me.Controls("Label1" & II).Left
                 Me.Controls("Label1" & II).Height = ScrRate * 300
