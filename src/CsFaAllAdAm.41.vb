@@ -55,44 +55,44 @@ Partial Public Class CsFaAllAdAm
         Do While Not Rs1.EOF
             ' A null or blank field is replaced by spaces, so the box and its rows are still drawn
             ' for that record.
-            If Not IsDBNull(Rs1.Fields("SNME").Value) And Trim(Rs1.Fields("SNME").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("SNME").Value) AndAlso Trim(Rs1.Fields("SNME").Value) <> "" Then
                 Text10.Text = Rs1.Fields("SNME").Value()
             Else
                 Text10.Text = Space(14)
             End If
-            If Not IsDBNull(Rs1.Fields("CNTY").Value) And Trim(Rs1.Fields("CNTY").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("CNTY").Value) AndAlso Trim(Rs1.Fields("CNTY").Value) <> "" Then
                 Text11.Text = Rs1.Fields("CNTY").Value()
             Else
                 Text11.Text = Space(20)
             End If
-            If Not IsDBNull(Rs1.Fields("NAMEA").Value) And Trim(Rs1.Fields("NAMEA").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("NAMEA").Value) AndAlso Trim(Rs1.Fields("NAMEA").Value) <> "" Then
                 ' NAMEB is appended only when NAMEA is not blank. The same rule ties ADDB to ADDA
                 ' and ADDD to ADDC.
                 Text12.Text = Rs1.Fields("NAMEA").Value() & Rs1.Fields("NAMEB").Value()
             Else
                 Text12.Text = Space(60)
             End If
-            If Not IsDBNull(Rs1.Fields("ADDA").Value) And Trim(Rs1.Fields("ADDA").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("ADDA").Value) AndAlso Trim(Rs1.Fields("ADDA").Value) <> "" Then
                 Text13.Text = Rs1.Fields("ADDA").Value() & Rs1.Fields("ADDB").Value()
             Else
                 Text13.Text = Space(60)
             End If
-            If Not IsDBNull(Rs1.Fields("ADDC").Value) And Trim(Rs1.Fields("ADDC").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("ADDC").Value) AndAlso Trim(Rs1.Fields("ADDC").Value) <> "" Then
                 Text14.Text = Rs1.Fields("ADDC").Value() & Rs1.Fields("ADDD").Value()
             Else
                 Text14.Text = Space(60)
             End If
-            If Not IsDBNull(Rs1.Fields("TEL1").Value) And Trim(Rs1.Fields("TEL1").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("TEL1").Value) AndAlso Trim(Rs1.Fields("TEL1").Value) <> "" Then
                 Text15.Text = Rs1.Fields("TEL1").Value()
             Else
                 Text15.Text = Space(30)
             End If
-            If Not IsDBNull(Rs1.Fields("FAX1").Value) And Trim(Rs1.Fields("FAX1").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("FAX1").Value) AndAlso Trim(Rs1.Fields("FAX1").Value) <> "" Then
                 Text16.Text = Rs1.Fields("FAX1").Value()
             Else
                 Text16.Text = Space(20)
             End If
-            If Not IsDBNull(Rs1.Fields("EMAIL1").Value) And Trim(Rs1.Fields("EMAIL1").Value) <> "" Then
+            If Not IsDBNull(Rs1.Fields("EMAIL1").Value) AndAlso Trim(Rs1.Fields("EMAIL1").Value) <> "" Then
                 Text17.Text = Rs1.Fields("EMAIL1").Value()
             Else
                 Text17.Text = Space(40)
@@ -195,7 +195,7 @@ Partial Public Class CsFaAllAdAm
                     Printer.Line(10900, CY, 10900, CY + (LINH * 4), -1, False, False)
                     Printer.DrawWidth = 2
                     Printer.Line(CX, CY, 10900, CY, -1, False, False)
-                    If Rect = 15 Then
+                    If Rect = 14 Then
                         Printer.DrawWidth = 3
                         Printer.Line(CX, CY + (LINH * 4), 10900, CY + (LINH * 4), -1, False, False)
                         Printer.DrawWidth = 2
