@@ -21,7 +21,7 @@ Partial Public Class CsFaAllAdAm
             CmdReturn0.Text = "你選了取消, 請點一下這裏回主畫面 !!"
 
             CmdReturn0.Top = 2500 * ScrRate
-            CmdReturn0.Left = Me.Left + ScrRate2 * 500
+            CmdReturn0.Left = ScrRate2 * 500
             CmdReturn0.Height = 600 * ScrRate
             CmdReturn0.Width = 400 * 14 * ScrRate2
 
@@ -90,8 +90,10 @@ Partial Public Class CsFaAllAdAm
                     ' it. The Text assignments below take the field values as strings, and a
                     ' DBNull there would fail the conversion. Only adVarWChar fields get an empty
                     ' string; every other type, text or not, gets 0.
+                    Dim Filled As Boolean = False
                     For II As Integer = 0 To Rs1.Fields.Count - 1
                         If IsDBNull(Rs1.Fields(II).Value) = True Then
+                            Filled = True
                             If Rs1.Fields(II).Type = ADODB.DataTypeEnum.adVarWChar Then
                                 Rs1.Fields(II).Value = ""
                             Else
@@ -100,10 +102,9 @@ Partial Public Class CsFaAllAdAm
                         End If
                     Next
 
-                    ' The filled values are written back to the table, so printing changes stored
-                    ' nulls to "" or 0 for good. Update runs for every row, whether or not a field
-                    ' was null, so Rs1 must be updatable for the report to run at all.
-                    Rs1.Update()
+                    ' The filled values stay only in the row's pending edit while it is printed.
+                    ' That edit is cancelled before moving to the next row, so stored nulls are
+                    ' left as they are.
 
                     ' Rect is 1 only for the first row. It becomes 2 after that row and never
                     ' changes again, so this branch prints only page one's heading, and every
@@ -632,6 +633,9 @@ Partial Public Class CsFaAllAdAm
                     End If
 
 
+                    If Filled Then
+                        Rs1.CancelUpdate()
+                    End If
                     Rs1.MoveNext()
                 End While
 

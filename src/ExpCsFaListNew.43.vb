@@ -32,7 +32,7 @@ Partial Public Class ExpCsFaListNew
             CmdReturn0.Visible = True
             CmdReturn0.Text = "你選了取消, 請點一下這裏回主畫面 !!"
             CmdReturn0.Top = ScrRate * 2500
-            CmdReturn0.Left = Me.Left + ScrRate2 * 500
+            CmdReturn0.Left = ScrRate2 * 500
             CmdReturn0.Height = ScrRate * 600
             CmdReturn0.Width = ScrRate2 * 5600
             '================================================================================================  
@@ -92,11 +92,13 @@ Partial Public Class ExpCsFaListNew
             Rect = 1
             Rs1.MoveFirst()
             Do While Rs1.EOF = False
+                Dim Filled As Boolean = False
                 For iCols As Integer = 0 To Rs1.Fields.Count - 1
                     ' Any null field is overwritten so the later Text = Value assignments never
                     ' meet DBNull, which cannot be converted to a string. Type 202 is ADO
                     ' adVarWChar and gets an empty string; every other field type gets 0.
                     If IsDBNull(Rs1.Fields(iCols).Value) Then
+                        Filled = True
                         If Rs1.Fields(iCols).Type = 202 Then
                             Rs1.Fields(iCols).Value = ""
                         Else
@@ -104,9 +106,8 @@ Partial Public Class ExpCsFaListNew
                         End If
                     End If
                 Next
-                ' Update writes these replacements back to the table, so a print run also replaces
-                ' the stored nulls of every record it walks.
-                Rs1.Update()
+                ' The replacements stay in the row's pending edit, which is cancelled before the
+                ' next record, so the stored nulls are left as they are.
                 '=============================================================================================
                 If Rect = 1 Then
                     ' This branch runs only for the first record. The first page gets its title
@@ -570,6 +571,7 @@ Partial Public Class ExpCsFaListNew
                         Printer.Line(FldPnt1, CY, FldPnt5, CY)
                     End If
                 End If
+                If Filled Then Rs1.CancelUpdate()
                 Rs1.MoveNext()
             Loop
 
