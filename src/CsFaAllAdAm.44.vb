@@ -89,12 +89,6 @@ Partial Public Class CsFaAllAdAm
                         Call FctyListSaveItem()
                     End If
                 End If
-            Else
-                ' This Else covers every Para2 but AD, so AM, CK and DL each save and clear both
-                ' A000 markers before their own blocks below run.
-                Call FctyListSaveItem()
-                ExpBrarorexA.FaA000 = ""
-                ExpBrarorexA.CsA000 = ""
             End If
             If Para2 = "AM" Then
                 If ScreenTurns = "1" Then
@@ -105,6 +99,9 @@ Partial Public Class CsFaAllAdAm
                 Else
                     Call FctyListSaveItem()
                 End If
+                ' FaA000 and CsA000 are cleared only on the AM path.
+                ExpBrarorexA.FaA000 = ""
+                ExpBrarorexA.CsA000 = ""
             End If
             If Para2 = "CK" Then
                 Call FctyListItemShow()
@@ -311,9 +308,11 @@ Partial Public Class CsFaAllAdAm
             Text10.Focus()
             Exit Sub
         End If
-        ' Blank choices default to centimetres, a quantity of 1 and CFT.
+        ' Blank choices default to centimetres, a quantity of 1 and CFT. A quantity that is not
+        ' a number, or is zero, is also taken as 1.
         If Trim(Text73.Text) = "" Then Text73.Text = "1"
         If Trim(Text75.Text) = "" Then Text75.Text = "1"
+        If IsNumeric(Text75.Text) = False OrElse CDbl(Text75.Text) = 0 Then Text75.Text = "1"
         If Trim(Text76.Text) = "" Then Text76.Text = "1"
         ' Product of the three sides in the chosen unit, for example 50 x 40 x 30 = 60000 cubic
         ' centimetres.
@@ -329,7 +328,7 @@ Partial Public Class CsFaAllAdAm
             If Text76.Text = "1" Then   '1. CFT  2. CBM 
                 ' CFT totals keep two decimals and CBM totals keep four.
                 Text120.Text = Format(LWH * CmtoCbm * CbmToCftRate, "###0.##")
-                ' Text75 must be numeric, since only length, width and height are checked above.
+                ' Text75 is numeric and nonzero here, as set above.
                 ' The per-piece value is worked from the rounded total: a total of 2.40 with
                 ' quantity 12 gives 0.2.
                 Text123.Text = Format(CDbl(Text120.Text) / Text75.Text, "#0.####")

@@ -89,10 +89,6 @@ Partial Public Class ExpCsFaListNew
                     Loop
                     If Para2 = "AD" Then FctyListSaveItem()
                 End If
-            Else
-                FctyListSaveItem()
-                FaA000 = ""
-                CsA000 = ""
             End If
             If Para2 = "AM" Then
                 If ScreenTurns = "1" Then
@@ -105,6 +101,8 @@ Partial Public Class ExpCsFaListNew
                 Else
                     FctyListSaveItem()
                 End If
+                FaA000 = ""
+                CsA000 = ""
             End If
             If Para2 = "CK" Then FctyListItemShow()
             If Para2 = "DL" Then
@@ -297,6 +295,7 @@ Partial Public Class ExpCsFaListNew
             ' becomes 1, so the per-piece figure equals the total.
             If Trim(Text73.Text) = "" Then Text73.Text = "1"
             If Trim(Text75.Text) = "" Then Text75.Text = "1"
+            If IsNumeric(Text75.Text) = False OrElse CDbl(Text75.Text) = 0 Then Text75.Text = "1"
             If Trim(Text76.Text) = "" Then Text76.Text = "1"
 
             ' IsNumeric passed above, so the strings coerce to numbers. For example, 50 by 40 by

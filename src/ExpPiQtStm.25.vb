@@ -120,6 +120,7 @@ Partial Public Class ExpPiQtStm
         ' Blank unit, quantity and target default to "1": centimetres, one per carton, CFT.
         If Trim(Text73.Text) = "" Then Text73.Text = "1"
         If Trim(Text75.Text) = "" Then Text75.Text = "1"
+        If IsNumeric(Text75.Text) = False OrElse CDbl(Text75.Text) = 0 Then Text75.Text = "1"
         If Trim(Text76.Text) = "" Then Text76.Text = "1"
         ' The text boxes are converted to numbers and multiplied; e.g. 50, 40 and 30 give LWH
         ' 60000 in the entered unit cubed.
