@@ -136,8 +136,7 @@ Partial Public Class CsFaAllAdAm
         Text142.MaxLength = 30
 
         ' The widths here must match the MaxLength values set above; the box is 120 units per
-        ' character. For example, 22 characters gives ScrRate2 * 2640. Index 28 matches no case
-        ' and keeps the previous index's value of 10.
+        ' character. For example, 22 characters gives ScrRate2 * 2640.
         For I = 0 To 41
             If I = 0 Or I = 1 Or I = 2 Or I = 33 Then
                 MaxLen = 22
@@ -154,7 +153,7 @@ Partial Public Class CsFaAllAdAm
             If I = 18 Or I = 26 Or I = 27 Or I = 29 Or I = 30 Or I = 32 Then
                 MaxLen = 10
             End If
-            If I = 25 Or I = 31 Or I = 34 Then
+            If I = 25 Or I = 28 Or I = 31 Or I = 34 Then
                 MaxLen = 3
             End If
             If I = 20 Or I = 21 Or I = 22 Then
@@ -199,7 +198,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Text1" & CStr(I + 43)).TabIndex = 0
                 Me.Controls("Text1" & CStr(I + 43)).Height = (ScrRate * 290)
                 Me.Controls("Text1" & CStr(I + 43)).Top = ScrRate * 300 + ScrRate * I * 290
-                Me.Controls("Text1" & CStr(I + 43)).Left = Me.Left + (Me.Controls("Text1" & CStr(I)).Left + Me.Controls("Text1" & CStr(I)).Width)
+                Me.Controls("Text1" & CStr(I + 43)).Left = Me.Controls("Text1" & CStr(I)).Left + Me.Controls("Text1" & CStr(I)).Width
                 Me.Controls("Text1" & CStr(I + 43)).Width = ScrRate2 * 4800 - Me.Controls("Text1" & CStr(I + 43)).Left
                 Me.Controls("Text1" & CStr(I + 43)).Text = ""
             Else

@@ -68,7 +68,7 @@ Partial Public Class ExpCsFaListNew
             If J >= 7 And J <= 16 Then MaxLen = 30
             If J = 17 Or J = 19 Then MaxLen = 5
             If J = 18 Or J = 26 Or J = 27 Or J = 29 Or J = 30 Or J = 32 Then MaxLen = 10
-            If J = 25 Or J = 31 Or J = 34 Then MaxLen = 3
+            If J = 25 Or J = 28 Or J = 31 Or J = 34 Then MaxLen = 3
             If J = 20 Or J = 21 Or J = 22 Then MaxLen = 6
             If J = 23 Or J = 24 Then MaxLen = 8
             If J = 35 Then MaxLen = 1
@@ -83,7 +83,7 @@ Partial Public Class ExpCsFaListNew
                 ' MaxLen 30 gives ScrRate2 * 3600 and MaxLen 22 gives ScrRate2 * 2640.
                 Me.Controls("Text1" & J).Top = ScrRate * 300 + ScrRate * J * 290 : Me.Controls("Text1" & J).Width = ScrRate2 * MaxLen * 120 : Me.Controls("Text1" & J).Text = ""
                 Me.Controls("Text1" & J + 43).Enabled = True : Me.Controls("Text1" & J + 43).Visible = True : Me.Controls("Text1" & J + 43).TabIndex = 0
-                Me.Controls("Text1" & J + 43).Height = ScrRate * 290 : Me.Controls("Text1" & J + 43).Top = ScrRate * 300 + ScrRate * J * 290 : Me.Controls("Text1" & J + 43).Left = Me.Left + Me.Controls("Text1" & J).Left + Me.Controls("Text1" & J).Width
+                Me.Controls("Text1" & J + 43).Height = ScrRate * 290 : Me.Controls("Text1" & J + 43).Top = ScrRate * 300 + ScrRate * J * 290 : Me.Controls("Text1" & J + 43).Left = Me.Controls("Text1" & J).Left + Me.Controls("Text1" & J).Width
                 ' The second box fills the rest of the row up to ScrRate2 * 4800, where the right
                 ' column begins.
                 Me.Controls("Text1" & J + 43).Width = ScrRate2 * 4800 - Me.Controls("Text1" & J + 43).Left : Me.Controls("Text1" & J + 43).Text = ""
