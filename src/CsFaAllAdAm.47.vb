@@ -157,17 +157,17 @@ Partial Public Class CsFaAllAdAm
 
                     ' A zero or Null price counts as unset and is seeded from the entered price
                     ' with today's date, so on this row all three prices can start equal to MC.
-                    If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                         Rs1.Fields("BSTPRC").Value = MC
                         Rs1.Fields("LDTE").Value = Today
                     End If
 
-                    If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                         Rs1.Fields("HIPRC").Value = MC
                         Rs1.Fields("HDTE").Value = Today
                     End If
 
-                    If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                         Rs1.Fields("NOWPRC").Value = MC
                         Rs1.Fields("PDTE").Value = Today
                     End If
@@ -223,7 +223,7 @@ Partial Public Class CsFaAllAdAm
                             Rs1.Fields("LQRAT").Value = 1
                         End If
                     End If
-                    If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                    If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                         Rs100.Requery()
                         Rs100.Seek(Rs1.Fields("PCRY").Value, 1)
                         If Not Rs100.EOF Then
@@ -494,7 +494,7 @@ Partial Public Class CsFaAllAdAm
                 Rs1.Fields("FCTY").Value = Trim(Text124.Text)
 
 
-                Rs1.Fields("SASONBR").Value = Text135.Text
+                Rs1.Fields("SASONBR").Value = Text133.Text
                 Rs1.Fields("CSTDLR").Value = Text134.Text
                 Rs1.Fields("CFTCBM").Value = Text135.Text
                 Rs1.Update()
@@ -519,7 +519,7 @@ Partial Public Class CsFaAllAdAm
                     End If
                 End If
 
-                If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                     Rs100.Requery()
                     Rs100.Seek(Rs1.Fields("PCRY").Value, 1)
                     If Not Rs100.EOF Then
@@ -650,21 +650,21 @@ Partial Public Class CsFaAllAdAm
 
                 Rs1.Fields("FCTY").Value = Trim(Text124.Text)
 
-                Rs1.Fields("SASONBR").Value = Text135.Text
+                Rs1.Fields("SASONBR").Value = Text133.Text
                 Rs1.Fields("CSTDLR").Value = Text134.Text
                 Rs1.Fields("CFTCBM").Value = Text135.Text
 
-                If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                     Rs1.Fields("BSTPRC").Value = MC
                     Rs1.Fields("LDTE").Value = Today
                 End If
 
-                If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                     Rs1.Fields("HIPRC").Value = MC
                     Rs1.Fields("HDTE").Value = Today
                 End If
 
-                If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                     Rs1.Fields("NOWPRC").Value = MC
                     Rs1.Fields("PDTE").Value = Today
                 End If
@@ -716,7 +716,7 @@ Partial Public Class CsFaAllAdAm
                     End If
                 End If
 
-                If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                     Rs100.Requery()
                     Rs100.Seek(Rs1.Fields("PCRY").Value, 1)
                     If Not Rs100.EOF Then

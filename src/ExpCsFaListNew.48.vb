@@ -155,15 +155,15 @@ Partial Public Class ExpCsFaListNew
                     ' Null or 0 marks a price never set, so it is seeded from MC with today's date
                     ' before the lowest, highest and current comparisons below. With MC 0 the seed
                     ' stays 0.
-                    If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                         Rs1.Fields("BSTPRC").Value = ExpTableStru.MC
                         Rs1.Fields("LDTE").Value = Today
                     End If
-                    If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                         Rs1.Fields("HIPRC").Value = ExpTableStru.MC
                         Rs1.Fields("HDTE").Value = Today
                     End If
-                    If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                    If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                         Rs1.Fields("NOWPRC").Value = ExpTableStru.MC
                         Rs1.Fields("PDTE").Value = Today
                     End If
@@ -210,7 +210,7 @@ Partial Public Class ExpCsFaListNew
                             Rs1.Fields("LQRAT").Value = 1
                         End If
                     End If
-                    If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                    If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                         Rs100.Requery()
                         Rs100.Seek(Rs1.Fields("PCRY").Value, SeekEnum.adSeekFirstEQ)
                         If Not Rs100.EOF Then
@@ -440,7 +440,7 @@ Partial Public Class ExpCsFaListNew
                     End If
                 End If
                 Rs1.Fields("FCTY").Value = Trim(Text124.Text)
-                Rs1.Fields("SASONBR").Value = Text135.Text
+                Rs1.Fields("SASONBR").Value = Text133.Text
                 Rs1.Fields("CSTDLR").Value = Text134.Text
                 Rs1.Fields("CFTCBM").Value = Text135.Text
 
@@ -466,7 +466,7 @@ Partial Public Class ExpCsFaListNew
                         Rs1.Fields("LQRAT").Value = 1
                     End If
                 End If
-                If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                     Rs100.Requery()
                     Rs100.Seek(Rs1.Fields("PCRY").Value, SeekEnum.adSeekFirstEQ)
                     If Not Rs100.EOF Then
@@ -585,19 +585,19 @@ Partial Public Class ExpCsFaListNew
                     End If
                 End If
                 Rs1.Fields("FCTY").Value = Trim(Text124.Text)
-                Rs1.Fields("SASONBR").Value = Text135.Text
+                Rs1.Fields("SASONBR").Value = Text133.Text
                 Rs1.Fields("CSTDLR").Value = Text134.Text
                 Rs1.Fields("CFTCBM").Value = Text135.Text
-                If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                     Rs1.Fields("BSTPRC").Value = ExpTableStru.MC
                     Rs1.Fields("LDTE").Value = Today
                 End If
-                If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                     Rs1.Fields("HIPRC").Value = ExpTableStru.MC
                     Rs1.Fields("HDTE").Value = Today
                 End If
 
-                If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                     Rs1.Fields("NOWPRC").Value = ExpTableStru.MC
                     Rs1.Fields("PDTE").Value = Today
                 End If
@@ -644,7 +644,7 @@ Partial Public Class ExpCsFaListNew
                         Rs1.Fields("LQRAT").Value = 1
                     End If
                 End If
-                If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                     Rs100.Requery()
                     Rs100.Seek(Rs1.Fields("PCRY").Value, SeekEnum.adSeekFirstEQ)
                     If Not Rs100.EOF Then
@@ -825,20 +825,20 @@ Partial Public Class ExpCsFaListNew
                 End If
             End If
             Rs1.Fields("FCTY").Value = Trim(Text124.Text)
-            Rs1.Fields("SASONBR").Value = Text135.Text
+            Rs1.Fields("SASONBR").Value = Text133.Text
             Rs1.Fields("CSTDLR").Value = Text134.Text
             Rs1.Fields("CFTCBM").Value = Text135.Text
 
-            If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+            If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                 Rs1.Fields("BSTPRC").Value = ExpTableStru.MC
                 Rs1.Fields("LDTE").Value = Today
             End If
-            If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+            If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                 Rs1.Fields("HIPRC").Value = ExpTableStru.MC
                 Rs1.Fields("HDTE").Value = Today
             End If
 
-            If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+            If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                 Rs1.Fields("NOWPRC").Value = ExpTableStru.MC
                 Rs1.Fields("PDTE").Value = Today
             End If
@@ -885,7 +885,7 @@ Partial Public Class ExpCsFaListNew
                     Rs1.Fields("LQRAT").Value = 1
                 End If
             End If
-            If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+            If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                 Rs100.Requery()
                 Rs100.Seek(Rs1.Fields("PCRY").Value, SeekEnum.adSeekFirstEQ)
                 If Not Rs100.EOF Then
