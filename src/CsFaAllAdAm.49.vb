@@ -328,10 +328,10 @@ Partial Public Class CsFaAllAdAm
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -369,10 +369,10 @@ Partial Public Class CsFaAllAdAm
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -410,10 +410,10 @@ Partial Public Class CsFaAllAdAm
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -451,10 +451,10 @@ Partial Public Class CsFaAllAdAm
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
