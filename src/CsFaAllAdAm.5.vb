@@ -261,7 +261,7 @@ Partial Public Class CsFaAllAdAm
 
                     Me.Controls("Text1" & I).Visible = True
                     Me.Controls("Text1" & I).Top = ProSinMdl01.ScrRate * 300 + ProSinMdl01.ScrRate * 225 * (I - 40)
-                    Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                    Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                     Me.Controls("Text1" & I).Width = ProSinMdl01.ScrRate2 * 8800
                     Me.Controls("Text1" & I).Height = ProSinMdl01.ScrRate * 225
                 Next
@@ -384,40 +384,40 @@ Partial Public Class CsFaAllAdAm
 
                     Me.Controls("Text1" & I).Visible = True
                     Me.Controls("Text1" & I).Top = ProSinMdl01.ScrRate * 300 + ProSinMdl01.ScrRate * 225 * (I - 40)
-                    Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                    Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                     Me.Controls("Text1" & I).Width = ProSinMdl01.ScrRate2 * 8800
                     Me.Controls("Text1" & I).Height = ProSinMdl01.ScrRate * 225
                 Next
-                Label130.Text = "附註 1行"
-                Label131.Text = "附註 2行"
-                Label132.Text = "附註 3行"
-                Label133.Text = "附註 4行"
-                Label134.Text = "附註 5行"
-                Label135.Text = "附註 6行"
-                Label136.Text = "附註 7行"
-                Label137.Text = "附註 8行"
-                Label138.Text = "附註 9行"
-                Label139.Text = "附註10行"
-                Label140.Text = "附註11行"
-                Label141.Text = "附註12行"
-                Label142.Text = "附註13行"
-                Label143.Text = "附註14行"
-                Label144.Text = "附註15行"
-                Label145.Text = "附註16行"
-                Label146.Text = "附註17行"
-                Label147.Text = "附註18行"
-                Label148.Text = "附註19行"
-                Label149.Text = "附註20行"
-                Label150.Text = "附註21行"
-                Label151.Text = "附註22行"
-                Label152.Text = "附註23行"
-                Label153.Text = "附註24行"
-                Label154.Text = "附註25行"
-                Label155.Text = "附註26行"
-                Label156.Text = "附註27行"
-                Label157.Text = "附註28行"
-                Label158.Text = "附註29行"
-                Label159.Text = "附註30行"
+                Label140.Text = "附註 1行"
+                Label141.Text = "附註 2行"
+                Label142.Text = "附註 3行"
+                Label143.Text = "附註 4行"
+                Label144.Text = "附註 5行"
+                Label145.Text = "附註 6行"
+                Label146.Text = "附註 7行"
+                Label147.Text = "附註 8行"
+                Label148.Text = "附註 9行"
+                Label149.Text = "附註10行"
+                Label150.Text = "附註11行"
+                Label151.Text = "附註12行"
+                Label152.Text = "附註13行"
+                Label153.Text = "附註14行"
+                Label154.Text = "附註15行"
+                Label155.Text = "附註16行"
+                Label156.Text = "附註17行"
+                Label157.Text = "附註18行"
+                Label158.Text = "附註19行"
+                Label159.Text = "附註20行"
+                Label160.Text = "附註21行"
+                Label161.Text = "附註22行"
+                Label162.Text = "附註23行"
+                Label163.Text = "附註24行"
+                Label164.Text = "附註25行"
+                Label165.Text = "附註26行"
+                Label166.Text = "附註27行"
+                Label167.Text = "附註28行"
+                Label168.Text = "附註29行"
+                Label169.Text = "附註30行"
                 ' Text160 to Text169 get their cap here. The loop that follows covers Text140 to
                 ' Text159, so all thirty boxes end at 75.
                 Text160.MaxLength = 75
