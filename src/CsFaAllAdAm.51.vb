@@ -39,11 +39,11 @@ Partial Public Class CsFaAllAdAm
             If Not IsDBNull(Rs8.Fields("MEA").Value) Then ExpOdrToHistory.T3xt3(23) = Rs8.Fields("MEA").Value Else ExpOdrToHistory.T3xt3(23) = ""
             ' 12/30/1899 is the zero date, which a date column holds once it is given 0 below, so
             ' it is copied as blank.
-            If (Not IsDBNull(Rs8.Fields("PDTE").Value)) And (Rs8.Fields("PDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(25) = Rs8.Fields("PDTE").Value Else ExpOdrToHistory.T3xt3(25) = ""
+            If (Not IsDBNull(Rs8.Fields("PDTE").Value)) AndAlso (Rs8.Fields("PDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(25) = Rs8.Fields("PDTE").Value Else ExpOdrToHistory.T3xt3(25) = ""
             If Not IsDBNull(Rs8.Fields("HIPRC").Value) Then ExpOdrToHistory.T3xt3(26) = Rs8.Fields("HIPRC").Value Else ExpOdrToHistory.T3xt3(26) = ""
-            If (Not IsDBNull(Rs8.Fields("HDTE").Value)) And (Rs8.Fields("HDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(27) = Rs8.Fields("HDTE").Value Else ExpOdrToHistory.T3xt3(27) = ""
+            If (Not IsDBNull(Rs8.Fields("HDTE").Value)) AndAlso (Rs8.Fields("HDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(27) = Rs8.Fields("HDTE").Value Else ExpOdrToHistory.T3xt3(27) = ""
             If Not IsDBNull(Rs8.Fields("BSTPRC").Value) Then ExpOdrToHistory.T3xt3(28) = Rs8.Fields("BSTPRC").Value Else ExpOdrToHistory.T3xt3(28) = ""
-            If (Not IsDBNull(Rs8.Fields("LDTE").Value)) And (Rs8.Fields("LDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(29) = Rs8.Fields("LDTE").Value Else ExpOdrToHistory.T3xt3(29) = ""
+            If (Not IsDBNull(Rs8.Fields("LDTE").Value)) AndAlso (Rs8.Fields("LDTE").Value <> #12/30/1899#) Then ExpOdrToHistory.T3xt3(29) = Rs8.Fields("LDTE").Value Else ExpOdrToHistory.T3xt3(29) = ""
             If Not IsDBNull(Rs8.Fields("SASONBR").Value) Then ExpOdrToHistory.T3xt3(30) = Rs8.Fields("SASONBR").Value Else ExpOdrToHistory.T3xt3(30) = ""
             ' Every value is copied into T3xt3 first, because AddNew makes the new blank record
             ' current and the source row can no longer be read through Rs8.
@@ -81,17 +81,17 @@ Partial Public Class CsFaAllAdAm
             Rs8.Fields("DES9").Value = ExpOdrToHistory.T3xt3(15)
             Rs8.Fields("DES10").Value = ExpOdrToHistory.T3xt3(16)
             Rs8.Fields("UNIT").Value = ExpOdrToHistory.T3xt3(17)
-            Rs8.Fields("NOWPRC").Value = ExpOdrToHistory.T3xt3(18)
-            Rs8.Fields("QNTY").Value = ExpOdrToHistory.T3xt3(19)
-            Rs8.Fields("PACK").Value = ExpOdrToHistory.T3xt3(20)
-            Rs8.Fields("NW").Value = ExpOdrToHistory.T3xt3(21)
-            Rs8.Fields("GW").Value = ExpOdrToHistory.T3xt3(22)
-            Rs8.Fields("MEA").Value = ExpOdrToHistory.T3xt3(23)
-            Rs8.Fields("PDTE").Value = ExpOdrToHistory.T3xt3(25)
-            Rs8.Fields("HIPRC").Value = ExpOdrToHistory.T3xt3(26)
-            Rs8.Fields("HDTE").Value = ExpOdrToHistory.T3xt3(27)
-            Rs8.Fields("BSTPRC").Value = ExpOdrToHistory.T3xt3(28)
-            Rs8.Fields("LDTE").Value = ExpOdrToHistory.T3xt3(29)
+            If CStr(ExpOdrToHistory.T3xt3(18)) <> "" Then Rs8.Fields("NOWPRC").Value = ExpOdrToHistory.T3xt3(18)
+            If CStr(ExpOdrToHistory.T3xt3(19)) <> "" Then Rs8.Fields("QNTY").Value = ExpOdrToHistory.T3xt3(19)
+            If CStr(ExpOdrToHistory.T3xt3(20)) <> "" Then Rs8.Fields("PACK").Value = ExpOdrToHistory.T3xt3(20)
+            If CStr(ExpOdrToHistory.T3xt3(21)) <> "" Then Rs8.Fields("NW").Value = ExpOdrToHistory.T3xt3(21)
+            If CStr(ExpOdrToHistory.T3xt3(22)) <> "" Then Rs8.Fields("GW").Value = ExpOdrToHistory.T3xt3(22)
+            If CStr(ExpOdrToHistory.T3xt3(23)) <> "" Then Rs8.Fields("MEA").Value = ExpOdrToHistory.T3xt3(23)
+            If CStr(ExpOdrToHistory.T3xt3(25)) <> "" Then Rs8.Fields("PDTE").Value = ExpOdrToHistory.T3xt3(25)
+            If CStr(ExpOdrToHistory.T3xt3(26)) <> "" Then Rs8.Fields("HIPRC").Value = ExpOdrToHistory.T3xt3(26)
+            If CStr(ExpOdrToHistory.T3xt3(27)) <> "" Then Rs8.Fields("HDTE").Value = ExpOdrToHistory.T3xt3(27)
+            If CStr(ExpOdrToHistory.T3xt3(28)) <> "" Then Rs8.Fields("BSTPRC").Value = ExpOdrToHistory.T3xt3(28)
+            If CStr(ExpOdrToHistory.T3xt3(29)) <> "" Then Rs8.Fields("LDTE").Value = ExpOdrToHistory.T3xt3(29)
             Rs8.Fields("SASONBR").Value = ExpOdrToHistory.T3xt3(30)
             ' The record added above stays current after the first Update, so this second Update
             ' rewrites that same row instead of adding another.

@@ -42,11 +42,11 @@ Partial Public Class ExpCsFaListNew
             If Not IsDBNull(Rs8.Fields("MEA").Value) Then T3xt3(23) = Rs8.Fields("MEA").Value Else T3xt3(23) = ""
             ' 12/30/1899 is the date that a stored 0 becomes, as when the placeholder loop below
             ' fills a date field. It is treated as no date and copied as "".
-            If Not IsDBNull(Rs8.Fields("PDTE").Value) And Rs8.Fields("PDTE").Value <> #12/30/1899# Then T3xt3(25) = Rs8.Fields("PDTE").Value Else T3xt3(25) = ""
+            If Not IsDBNull(Rs8.Fields("PDTE").Value) AndAlso Rs8.Fields("PDTE").Value <> #12/30/1899# Then T3xt3(25) = Rs8.Fields("PDTE").Value Else T3xt3(25) = ""
             If Not IsDBNull(Rs8.Fields("HIPRC").Value) Then T3xt3(26) = Rs8.Fields("HIPRC").Value Else T3xt3(26) = ""
-            If Not IsDBNull(Rs8.Fields("HDTE").Value) And Rs8.Fields("HDTE").Value <> #12/30/1899# Then T3xt3(27) = Rs8.Fields("HDTE").Value Else T3xt3(27) = ""
+            If Not IsDBNull(Rs8.Fields("HDTE").Value) AndAlso Rs8.Fields("HDTE").Value <> #12/30/1899# Then T3xt3(27) = Rs8.Fields("HDTE").Value Else T3xt3(27) = ""
             If Not IsDBNull(Rs8.Fields("BSTPRC").Value) Then T3xt3(28) = Rs8.Fields("BSTPRC").Value Else T3xt3(28) = ""
-            If Not IsDBNull(Rs8.Fields("LDTE").Value) And Rs8.Fields("LDTE").Value <> #12/30/1899# Then T3xt3(29) = Rs8.Fields("LDTE").Value Else T3xt3(29) = ""
+            If Not IsDBNull(Rs8.Fields("LDTE").Value) AndAlso Rs8.Fields("LDTE").Value <> #12/30/1899# Then T3xt3(29) = Rs8.Fields("LDTE").Value Else T3xt3(29) = ""
             If Not IsDBNull(Rs8.Fields("SASONBR").Value) Then T3xt3(30) = Rs8.Fields("SASONBR").Value Else T3xt3(30) = ""
 
             ' Every field is first filled with "" for adVarWChar or 0 for any other type, so the
@@ -83,17 +83,17 @@ Partial Public Class ExpCsFaListNew
             Rs8.Fields("DES9").Value = T3xt3(15)
             Rs8.Fields("DES10").Value = T3xt3(16)
             Rs8.Fields("UNIT").Value = T3xt3(17)
-            Rs8.Fields("NOWPRC").Value = T3xt3(18)
-            Rs8.Fields("QNTY").Value = T3xt3(19)
-            Rs8.Fields("PACK").Value = T3xt3(20)
-            Rs8.Fields("NW").Value = T3xt3(21)
-            Rs8.Fields("GW").Value = T3xt3(22)
-            Rs8.Fields("MEA").Value = T3xt3(23)
-            Rs8.Fields("PDTE").Value = T3xt3(25)
-            Rs8.Fields("HIPRC").Value = T3xt3(26)
-            Rs8.Fields("HDTE").Value = T3xt3(27)
-            Rs8.Fields("BSTPRC").Value = T3xt3(28)
-            Rs8.Fields("LDTE").Value = T3xt3(29)
+            If CStr(T3xt3(18)) <> "" Then Rs8.Fields("NOWPRC").Value = T3xt3(18)
+            If CStr(T3xt3(19)) <> "" Then Rs8.Fields("QNTY").Value = T3xt3(19)
+            If CStr(T3xt3(20)) <> "" Then Rs8.Fields("PACK").Value = T3xt3(20)
+            If CStr(T3xt3(21)) <> "" Then Rs8.Fields("NW").Value = T3xt3(21)
+            If CStr(T3xt3(22)) <> "" Then Rs8.Fields("GW").Value = T3xt3(22)
+            If CStr(T3xt3(23)) <> "" Then Rs8.Fields("MEA").Value = T3xt3(23)
+            If CStr(T3xt3(25)) <> "" Then Rs8.Fields("PDTE").Value = T3xt3(25)
+            If CStr(T3xt3(26)) <> "" Then Rs8.Fields("HIPRC").Value = T3xt3(26)
+            If CStr(T3xt3(27)) <> "" Then Rs8.Fields("HDTE").Value = T3xt3(27)
+            If CStr(T3xt3(28)) <> "" Then Rs8.Fields("BSTPRC").Value = T3xt3(28)
+            If CStr(T3xt3(29)) <> "" Then Rs8.Fields("LDTE").Value = T3xt3(29)
             Rs8.Fields("SASONBR").Value = T3xt3(30)
             ' The second Update commits the copied values over the placeholders.
             Rs8.Update()
