@@ -551,7 +551,13 @@ Partial Public Class CsFaAllAdAm
                         ' Each matching row is committed before the cursor moves to the next one.
                         ProSinMdl01.Rs1.Update()
                         'move next 28/10/2014
-                        ProSinMdl01.Rs1.MoveNext()
+                        If Trim(ExpTableStru.MON) = Trim(ExpTableStru.OON) Then
+                            ProSinMdl01.Rs1.MoveNext()
+                        Else
+                            ' The row now sits under MON in the index, so seek the next row that
+                            ' still carries the old number.
+                            ProSinMdl01.Rs1.Seek(ExpTableStru.OON, ADODB.SeekEnum.adSeekFirstEQ)
+                        End If
                         'move next 28/10/2014
                     Else
                         ' The OURNBR index keeps equal keys together, so the first row whose

@@ -177,7 +177,7 @@ Partial Public Class ExpCsFaListNew
                     Rs1.Fields("LQRAT").Value = 1
                 End If
             End If
-            If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+            If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                 Rs100.Requery()
                 Rs100.Seek(Rs1.Fields("PCRY").Value)
                 If Not Rs100.EOF Then
@@ -215,7 +215,7 @@ Partial Public Class ExpCsFaListNew
                     Rs1.Fields("LQRAT").Value = 1
                 End If
             End If
-            If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+            If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                 Rs100.Requery()
                 Rs100.Seek(Rs1.Fields("PCRY").Value)
                 If Not Rs100.EOF Then
@@ -391,7 +391,7 @@ Partial Public Class ExpCsFaListNew
                                 Rs1.Fields("LQRAT").Value = 1
                             End If
                         End If
-                        If Trim(Rs1.Fields("HCRY").Value) <> "" Then
+                        If Trim(Rs1.Fields("PCRY").Value) <> "" Then
                             Rs100.Requery()
                             Rs100.Seek(Rs1.Fields("PCRY").Value)
                             If Not Rs100.EOF Then
@@ -402,7 +402,13 @@ Partial Public Class ExpCsFaListNew
                         End If
 
                         Rs1.Update()
-                        Rs1.MoveNext()
+                        If Trim(ExpTableStru.MON) = Trim(ExpTableStru.OON) Then
+                            Rs1.MoveNext()
+                        Else
+                            ' The row now sits under MON in the index, so seek the next row that
+                            ' still carries the old number.
+                            Rs1.Seek(ExpTableStru.OON)
+                        End If
                     Else
                         Rs1.MoveLast()
                         Rs1.MoveNext()
