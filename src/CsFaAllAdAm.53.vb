@@ -2,6 +2,7 @@ Partial Public Class CsFaAllAdAm
     Inherits System.Windows.Forms.Form
 
     Public Sub ChkFctyMdbHaveNbrOrNo()
+        Dim MbHave As Boolean = False
         RsAuto.Requery()
         ' Each Seek needs its Index set first. The Requery discards the position and picks up rows
         ' saved elsewhere since the last read.
@@ -42,9 +43,9 @@ Partial Public Class CsFaAllAdAm
             ' primary NBR before the fields are read.
             RsAuto.Index = "NBR" : RsAuto.Seek(MNBR, ADODB.SeekEnum.adSeekFirstEQ)
             If RsAuto.EOF = False Then
-                Text10.Text = TxtNbr0.Text
+                Text10.Text = RsAuto.Fields("NBR").Value
                 ONBR = Text10.Text
-                Text11.Text = RsAuto.Fields("OURNBR").Value : OON = Text11.Text
+                Text11.Text = RsAuto.Fields("OURNBR").Value : OON = Text11.Text : MbHave = True
                 Text12.Text = ""
                 If IsDBNull(RsAuto.Fields("BRAND").Value) = False Then Text13.Text = RsAuto.Fields("BRAND").Value Else Text13.Text = ""
                 If IsDBNull(RsAuto.Fields("MODELA").Value) = False Then Text14.Text = RsAuto.Fields("MODELA").Value Else Text14.Text = ""
@@ -111,13 +112,14 @@ Partial Public Class CsFaAllAdAm
                 ' DP 18 to 30 clears Text118 through Text130. The currency and measure boxes then
                 ' get their defaults.
                 For DP As Integer = 18 To 30 : Me.Controls("Text1" & DP).Text = "" : Next DP
+                Text132.Text = "" : Text133.Text = ""
                 Text125.Text = MfaDlr : Text128.Text = MfaDlr : Text131.Text = MfaDlr
                 Text134.Text = MfaDlr : Text135.Text = MfaMea
             End If
             ' Text124 is set even in the TutorStatus case.
             Text124.Text = Trim(MFA)
         Else
-            If Trim(MON) <> Trim(OON) Then
+            If MbHave And Trim(MON) <> Trim(OON) Then
                 MsgBox("請注意 ! 此工廠此原廠編號所對應的公司編號是 " & MON & " 與總資料庫所對應的公司編號 " & OON & " 不一樣 !! 系統將以總資料庫的公司編號為準 !!")
                 Rs1.Fields("OURNBR").Value = Trim(OON) : Rs1.Update() : MON = Trim(OON)
             End If
@@ -135,18 +137,18 @@ Partial Public Class CsFaAllAdAm
                 If IsDBNull(Rs1.Fields("MEA").Value) = False Then Text123.Text = Rs1.Fields("MEA").Value Else Text123.Text = ""
                 ' A blank or null currency falls back to the default currency in MfaDlr rather
                 ' than showing empty.
-                If IsDBNull(Rs1.Fields("PCRY").Value) = False And Trim(Rs1.Fields("PCRY").Value) <> "" Then Text125.Text = Rs1.Fields("PCRY").Value Else Text125.Text = MfaDlr
+                If IsDBNull(Rs1.Fields("PCRY").Value) = False AndAlso Trim(Rs1.Fields("PCRY").Value) <> "" Then Text125.Text = Rs1.Fields("PCRY").Value Else Text125.Text = MfaDlr
                 ' An ADO date of 12/30/1899 is the zero date, so it is shown as blank like a null.
-                If IsDBNull(Rs1.Fields("PDTE").Value) = False And Rs1.Fields("PDTE").Value <> #12/30/1899# Then Text126.Text = Rs1.Fields("PDTE").Value Else Text126.Text = ""
+                If IsDBNull(Rs1.Fields("PDTE").Value) = False AndAlso Rs1.Fields("PDTE").Value <> #12/30/1899# Then Text126.Text = Rs1.Fields("PDTE").Value Else Text126.Text = ""
                 If IsDBNull(Rs1.Fields("HIPRC").Value) = False Then Text127.Text = Rs1.Fields("HIPRC").Value Else Text127.Text = ""
-                If IsDBNull(Rs1.Fields("HCRY").Value) = False And Trim(Rs1.Fields("HCRY").Value) <> "" Then Text128.Text = Rs1.Fields("HCRY").Value Else Text128.Text = MfaDlr
-                If IsDBNull(Rs1.Fields("HDTE").Value) = False And Rs1.Fields("HDTE").Value <> #12/30/1899# Then Text129.Text = Rs1.Fields("HDTE").Value Else Text129.Text = ""
+                If IsDBNull(Rs1.Fields("HCRY").Value) = False AndAlso Trim(Rs1.Fields("HCRY").Value) <> "" Then Text128.Text = Rs1.Fields("HCRY").Value Else Text128.Text = MfaDlr
+                If IsDBNull(Rs1.Fields("HDTE").Value) = False AndAlso Rs1.Fields("HDTE").Value <> #12/30/1899# Then Text129.Text = Rs1.Fields("HDTE").Value Else Text129.Text = ""
                 If IsDBNull(Rs1.Fields("BSTPRC").Value) = False Then Text130.Text = Rs1.Fields("BSTPRC").Value Else Text130.Text = ""
-                If IsDBNull(Rs1.Fields("LCRY").Value) = False And Trim(Rs1.Fields("LCRY").Value) <> "" Then Text131.Text = Rs1.Fields("LCRY").Value Else Text131.Text = MfaDlr
-                If IsDBNull(Rs1.Fields("LDTE").Value) = False And Rs1.Fields("LDTE").Value <> #12/30/1899# Then Text132.Text = Rs1.Fields("LDTE").Value Else Text132.Text = ""
+                If IsDBNull(Rs1.Fields("LCRY").Value) = False AndAlso Trim(Rs1.Fields("LCRY").Value) <> "" Then Text131.Text = Rs1.Fields("LCRY").Value Else Text131.Text = MfaDlr
+                If IsDBNull(Rs1.Fields("LDTE").Value) = False AndAlso Rs1.Fields("LDTE").Value <> #12/30/1899# Then Text132.Text = Rs1.Fields("LDTE").Value Else Text132.Text = ""
                 If IsDBNull(Rs1.Fields("SASONBR").Value) = False Then Text133.Text = Rs1.Fields("SASONBR").Value Else Text133.Text = ""
-                If IsDBNull(Rs1.Fields("CSTDLR").Value) = False And Trim(Rs1.Fields("CSTDLR").Value) <> "" Then Text134.Text = Rs1.Fields("CSTDLR").Value Else Text134.Text = MfaDlr
-                If IsDBNull(Rs1.Fields("CFTCBM").Value) = False And Trim(Rs1.Fields("CFTCBM").Value) <> "" Then Text135.Text = Rs1.Fields("CFTCBM").Value Else Text135.Text = MfaMea
+                If IsDBNull(Rs1.Fields("CSTDLR").Value) = False AndAlso Trim(Rs1.Fields("CSTDLR").Value) <> "" Then Text134.Text = Rs1.Fields("CSTDLR").Value Else Text134.Text = MfaDlr
+                If IsDBNull(Rs1.Fields("CFTCBM").Value) = False AndAlso Trim(Rs1.Fields("CFTCBM").Value) <> "" Then Text135.Text = Rs1.Fields("CFTCBM").Value Else Text135.Text = MfaMea
             Else
                 If ExpBrarorexA.TutorStatus = "Y" Or ExpBrarorexA.TutorStatus = "X" Then
                 Else

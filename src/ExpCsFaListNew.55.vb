@@ -7,6 +7,7 @@ Partial Public Class ExpCsFaListNew
     ''' master's. CHK, MNBR, MON and FNBR are left as set by the last lookup that found a record.
     ''' </summary>
     Sub ChkFctyMdbHaveNbrOrNo()
+        Dim MbHave As Boolean = False
         With RsAuto
             ' Requery before each Seek so the search sees current data. Index must be set before
             ' Seek, and a failed adSeekFirstEQ leaves the recordset at EOF.
@@ -40,10 +41,10 @@ Partial Public Class ExpCsFaListNew
                 .Index = "NBR"
                 .Seek(MNBR, ADODB.SeekEnum.adSeekFirstEQ)   '此動作僅為配合程式設計方便，無任何實質意義
                 If Not .EOF Then
-                    Text10.Text = TxtNbr0.Text   '公司EXCEL檔編號，抓用戶在開窗時所 KEY的 "廠別原始檔編號"
+                    Text10.Text = .Fields("NBR").Value   '公司EXCEL檔編號，取總資料庫此筆記錄的 NBR
                     ONBR = Text10.Text
                     Text11.Text = .Fields("OURNBR").Value  '原廠編號(本程式僅用TxtNbr0，其它字串變數是配合"填寫廠別編號，主選單填寫"而新增的，因為要分公司編號與原廠編號)
-                    OON = Text11.Text
+                    OON = Text11.Text : MbHave = True
                     Text12.Text = ""     '廠別原始檔編號(是配合"填寫廠別編號，主選單填寫"而新增的)，由廠別自行輸入
                     If Not IsDBNull(.Fields("BRAND").Value) Then
                         Text13.Text = .Fields("BRAND").Value
@@ -209,8 +210,9 @@ Partial Public Class ExpCsFaListNew
         ' also come from the factory record from here on.
         If CHK <> "FANOHAVE" Then       '檢查原廠編號與公司EXCEL檔編號是否有不同，有不一樣者，以 xls或mdb 為主資料庫
             ' OON is the company number from the master catalogue, and it is only set when the
-            ' master record was found. When the two differ, the master catalogue wins.
-            If Trim(MON) <> Trim(OON) Then
+            ' master record was found by this lookup (MbHave). When the two differ, the master
+            ' catalogue wins.
+            If MbHave And Trim(MON) <> Trim(OON) Then
                 MsgBox("請注意 ! 此工廠此原廠編號所對應的公司編號是 " & MON & " 與總資料庫所對應的公司編號 " & OON & " 不一樣 !! 系統將以總資料庫的公司編號為準 !!")
                 ' Rs1 is still positioned on the record the Seek above found, so Update writes the
                 ' master's company number into that factory record.
@@ -336,6 +338,7 @@ Partial Public Class ExpCsFaListNew
                         For ES As Integer = 18 To 30
                             Me.Controls("Text1" & ES).Text = ""
                         Next ES
+                        Text132.Text = "" : Text133.Text = ""
                         Text125.Text = MfaDlr : Text128.Text = MfaDlr : Text131.Text = MfaDlr : Text134.Text = MfaDlr : Text135.Text = MfaMea
                     End If
                     '-- 0209
@@ -347,6 +350,7 @@ Partial Public Class ExpCsFaListNew
                 For EU As Integer = 18 To 30
                     Me.Controls("Text1" & EU).Text = ""
                 Next EU
+                Text132.Text = "" : Text133.Text = ""
                 Text125.Text = MfaDlr : Text128.Text = MfaDlr : Text131.Text = MfaDlr : Text134.Text = MfaDlr : Text135.Text = MfaMea
             End If
             ' This is outside the TutorStatus check, so with no factory record Text124 always gets
