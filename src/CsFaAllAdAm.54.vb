@@ -73,8 +73,8 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Text1" & CStr(i)).Visible = True 'text
                 Me.Controls("Text1" & CStr(i)).Top = Math.Round(ScrRate * 1000 + (ScrRate * 300) * i) 'text 隨著label起伏
                 ' The text box starts where its label ends. The label's Left already includes
-                ' Me.Left, and Me.Left is added again here.
-                Me.Controls("Text1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
+                ' Me.Left.
+                Me.Controls("Text1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
                 Me.Controls("Text1" & CStr(i)).Width = Math.Round(ScrRate2 * 3000) 'rate
                 Me.Controls("Text1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
                 Me.Controls("Text1" & CStr(i)).Text = ""
@@ -89,7 +89,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
                 Me.Controls("Text1" & CStr(i)).Visible = True 'text
                 Me.Controls("Text1" & CStr(i)).Top = Me.Controls("Label1" & CStr(i)).Top 'text 隨著label起伏
-                Me.Controls("Text1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
+                Me.Controls("Text1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
                 Me.Controls("Text1" & CStr(i)).Width = Math.Round(ScrRate2 * 3000) 'rate
                 Me.Controls("Text1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
                 Me.Controls("Text1" & CStr(i)).Text = ""
@@ -155,7 +155,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
                 Me.Controls("Text1" & CStr(i)).Visible = True 'text
                 Me.Controls("Text1" & CStr(i)).Top = Math.Round(ScrRate * 1000 + (ScrRate * 300) * i) 'text 隨著label起伏
-                Me.Controls("Text1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
+                Me.Controls("Text1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
                 Me.Controls("Text1" & CStr(i)).Width = Math.Round(ScrRate2 * 3000) 'rate
                 Me.Controls("Text1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
             Next
@@ -167,7 +167,7 @@ Partial Public Class CsFaAllAdAm
                 Me.Controls("Label1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
                 Me.Controls("Text1" & CStr(i)).Visible = True 'text
                 Me.Controls("Text1" & CStr(i)).Top = Me.Controls("Label1" & CStr(i)).Top 'text 隨著label起伏
-                Me.Controls("Text1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
+                Me.Controls("Text1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i)).Left + Me.Controls("Label1" & CStr(i)).Width
                 Me.Controls("Text1" & CStr(i)).Width = Math.Round(ScrRate2 * 3000) 'rate
                 Me.Controls("Text1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
             Next
@@ -277,7 +277,7 @@ Partial Public Class CsFaAllAdAm
         For i = 70 To 84
             Me.Controls("Label1" & CStr(i)).Visible = True 'label
             Me.Controls("Label1" & CStr(i)).Top = Me.Controls("Label1" & CStr(i - 70)).Top 'label 隨著label起伏
-            Me.Controls("Label1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i - 70)).Left + Me.Controls("Label1" & CStr(i - 70)).Width + Me.Controls("Text1" & CStr(i - 70)).Width
+            Me.Controls("Label1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i - 70)).Left + Me.Controls("Label1" & CStr(i - 70)).Width + Me.Controls("Text1" & CStr(i - 70)).Width
             ' The hint only gets room when its label and text box end before the column edge. A
             ' wider text box or a larger Me.Left shrinks it.
             Me.Controls("Label1" & CStr(i)).Width = Math.Round(ScrRate2 * 4800 - Me.Controls("Label1" & CStr(i)).Left) 'rate
@@ -287,7 +287,7 @@ Partial Public Class CsFaAllAdAm
         For i = 85 To 99
             Me.Controls("Label1" & CStr(i)).Visible = True 'label
             Me.Controls("Label1" & CStr(i)).Top = Me.Controls("Label1" & CStr(i - 70)).Top 'label 隨著label起伏
-            Me.Controls("Label1" & CStr(i)).Left = Me.Left + Me.Controls("Label1" & CStr(i - 70)).Left + Me.Controls("Label1" & CStr(i - 70)).Width + Me.Controls("Text1" & CStr(i - 70)).Width
+            Me.Controls("Label1" & CStr(i)).Left = Me.Controls("Label1" & CStr(i - 70)).Left + Me.Controls("Label1" & CStr(i - 70)).Width + Me.Controls("Text1" & CStr(i - 70)).Width
             Me.Controls("Label1" & CStr(i)).Width = Math.Round(ScrRate2 * 9600 - Me.Controls("Label1" & CStr(i)).Left) 'rate
             Me.Controls("Label1" & CStr(i)).Height = Math.Round(ScrRate * 300) 'rate
         Next

@@ -64,12 +64,12 @@ Partial Public Class ExpCsFaListNew
                     ' by ScrRate, widths and lefts by ScrRate2. For example, row 3 has Top =
                     ' 1000*ScrRate + 900*ScrRate = 1900*ScrRate.
                     Me.Controls("Label1" & X2).Visible = True : Me.Controls("Label1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Label1" & X2).Left = Me.Left + 0 * ScrRate2 : Me.Controls("Label1" & X2).Width = 800 * ScrRate2 : Me.Controls("Label1" & X2).Height = 300 * ScrRate
-                    Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Text1" & X2).Left = Me.Left + Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate : Me.Controls("Text1" & X2).Text = ""
+                    Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Text1" & X2).Left = Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate : Me.Controls("Text1" & X2).Text = ""
                 Else
                     ' Rows 15 to 29 restart at the top in a second column at 4800*ScrRate2. For
                     ' example, X2 = 16 is placed like row 1, at 1300*ScrRate.
                     Me.Controls("Label1" & X2).Visible = True : Me.Controls("Label1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * (X2 - 15) : Me.Controls("Label1" & X2).Left = Me.Left + 4800 * ScrRate2 : Me.Controls("Label1" & X2).Width = 800 * ScrRate2 : Me.Controls("Label1" & X2).Height = 300 * ScrRate
-                    Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = Me.Controls("Label1" & X2).Top : Me.Controls("Text1" & X2).Left = Me.Left + Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate : Me.Controls("Text1" & X2).Text = ""
+                    Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = Me.Controls("Label1" & X2).Top : Me.Controls("Text1" & X2).Left = Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate : Me.Controls("Text1" & X2).Text = ""
                 End If
             Next
             ' This comes after the clearing loop; otherwise the prefilled number would be wiped.
@@ -121,10 +121,10 @@ Partial Public Class ExpCsFaListNew
         For X2 = 0 To 29
             If X2 <= 14 Then
                 Me.Controls("Label1" & X2).Visible = True : Me.Controls("Label1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Label1" & X2).Left = Me.Left + 0 * ScrRate2 : Me.Controls("Label1" & X2).Width = 800 * ScrRate2 : Me.Controls("Label1" & X2).Height = 300 * ScrRate
-                Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Text1" & X2).Left = Me.Left + Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate
+                Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * X2 : Me.Controls("Text1" & X2).Left = Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate
             Else
                 Me.Controls("Label1" & X2).Visible = True : Me.Controls("Label1" & X2).Top = 1000 * ScrRate + 300 * ScrRate * (X2 - 15) : Me.Controls("Label1" & X2).Left = Me.Left + 4800 * ScrRate2 : Me.Controls("Label1" & X2).Width = 800 * ScrRate2 : Me.Controls("Label1" & X2).Height = 300 * ScrRate
-                Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = Me.Controls("Label1" & X2).Top : Me.Controls("Text1" & X2).Left = Me.Left + Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate
+                Me.Controls("Text1" & X2).Visible = True : Me.Controls("Text1" & X2).Top = Me.Controls("Label1" & X2).Top : Me.Controls("Text1" & X2).Left = Me.Controls("Label1" & X2).Left + Me.Controls("Label1" & X2).Width : Me.Controls("Text1" & X2).Width = 3000 * ScrRate2 : Me.Controls("Text1" & X2).Height = 300 * ScrRate
             End If
         Next
 
@@ -171,14 +171,14 @@ Partial Public Class ExpCsFaListNew
             If X1 <= 84 Then
                 Me.Controls("Label1" & X1).Visible = True
                 Me.Controls("Label1" & X1).Top = Me.Controls("Label1" & X1 - 70).Top
-                Me.Controls("Label1" & X1).Left = (Me.Left + Me.Controls("Label1" & X1 - 70).Left + Me.Controls("Label1" & X1 - 70).Width + Me.Controls("Text1" & X1 - 70).Width)
+                Me.Controls("Label1" & X1).Left = (Me.Controls("Label1" & X1 - 70).Left + Me.Controls("Label1" & X1 - 70).Width + Me.Controls("Text1" & X1 - 70).Width)
                 ' The left column's hints stretch up to 4800*ScrRate2, where the right column
                 ' begins. A wider text box leaves a narrower hint.
                 Me.Controls("Label1" & X1).Width = (4800 * ScrRate2 - Me.Controls("Label1" & X1).Left) : Me.Controls("Label1" & X1).Height = 300 * ScrRate
             Else
                 Me.Controls("Label1" & X1).Visible = True
                 Me.Controls("Label1" & X1).Top = Me.Controls("Label1" & X1 - 70).Top
-                Me.Controls("Label1" & X1).Left = (Me.Left + Me.Controls("Label1" & X1 - 70).Left + Me.Controls("Label1" & X1 - 70).Width + Me.Controls("Text1" & X1 - 70).Width)
+                Me.Controls("Label1" & X1).Left = (Me.Controls("Label1" & X1 - 70).Left + Me.Controls("Label1" & X1 - 70).Width + Me.Controls("Text1" & X1 - 70).Width)
                 ' The right column's hints stretch up to 9600*ScrRate2, the width of the banner.
                 Me.Controls("Label1" & X1).Width = (9600 * ScrRate2 - Me.Controls("Label1" & X1).Left) : Me.Controls("Label1" & X1).Height = 300 * ScrRate
             End If
