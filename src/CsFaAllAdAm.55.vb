@@ -15,7 +15,7 @@ Partial Public Class CsFaAllAdAm
         If Para2 = "AM" Or Para2 = "CK" Or Para2 = "DL" Or Para2 = "CP" Or Para2 = "PR" Then
             CmdReturn0.Visible = True
             CmdReturn0.Top = ScrRate * 5800
-            CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+            CmdReturn0.Left = ScrRate2 * 8500
             CmdReturn0.Height = ScrRate * 500
             CmdReturn0.Width = ScrRate2 * 1100
             CmdReturn0.Text = "結束"
@@ -23,7 +23,7 @@ Partial Public Class CsFaAllAdAm
         If Para2 = "PR" Then
             CmdPrtA.Visible = True
             CmdPrtA.Top = ScrRate * 6400
-            CmdPrtA.Left = Me.Left + ScrRate2 * 7600
+            CmdPrtA.Left = ScrRate2 * 7600
             CmdPrtA.Height = ScrRate * 500
             CmdPrtA.Width = ScrRate2 * 2000
             CmdPrtA.Text = "選好後點此印表"
@@ -35,7 +35,7 @@ Partial Public Class CsFaAllAdAm
             ' lookup return Nothing.
             Me.Controls("LblExp" & K).Visible = True
             Me.Controls("LblExp" & K).Top = ScrRate * 6000 + ScrRate * 300 * K
-            Me.Controls("LblExp" & K).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & K).Left = ScrRate2 * 500
             Me.Controls("LblExp" & K).Height = ScrRate * 300
             Me.Controls("LblExp" & K).Width = ScrRate2 * 8500
         Next
@@ -64,7 +64,7 @@ Partial Public Class CsFaAllAdAm
             ' and placed 3200 apart, so the three sit edge to edge at 0, 3200 and 6400.
             Me.Controls("Cmd1" & K).Visible = True
             Me.Controls("Cmd1" & K).Top = ScrRate * 700
-            Me.Controls("Cmd1" & K).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * K * 3200
+            Me.Controls("Cmd1" & K).Left = ScrRate2 * 0 + ScrRate2 * K * 3200
             Me.Controls("Cmd1" & K).Height = ScrRate * 500
             Me.Controls("Cmd1" & K).Width = ScrRate2 * 3200
         Next
@@ -74,7 +74,7 @@ Partial Public Class CsFaAllAdAm
         DGd1.Width = Me.Width - 20
         ' Puts the grid directly under the row of buttons.
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' There are 17 columns to match the 17 text boxes copied into each row. Columns 4 to 16
         ' have no header text.
         DGd1.ColumnCount = 17

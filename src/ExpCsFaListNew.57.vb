@@ -27,12 +27,12 @@ Partial Public Class ExpCsFaListNew
         If QuareTecMdl01.Para2 = "CP" Or QuareTecMdl01.Para2 = "CP" Then LblExp0.Text = "1. 你要用那一筆來複製, 就將滑鼠移到那筆資料, 點一下 !!!!" : LblExp1.Text = "2. 如果這些資料都不是你想要的資料, 可點選上面的按紐去找 !!!!" : LblExp2.Text = "3. 如要結束修改資料, 請點右邊 [結束] 按紐, !!"
         For I = 0 To 2
             ' The buttons sit side by side with no gap. With ScrRate2 0.1 they start 0, 320 and
-            ' 640 right of Me.Left, each 320 wide. The grid is placed under Cmd10 afterwards, so
-            ' this loop must run first.
-            Me.Controls("Cmd1" & I).Visible = True : Me.Controls("Cmd1" & I).Top = QuareTecMdl01.ScrRate * 700 : Me.Controls("Cmd1" & I).Left = Me.Left + QuareTecMdl01.ScrRate2 * 0 + QuareTecMdl01.ScrRate2 * I * 3200 : Me.Controls("Cmd1" & I).Height = QuareTecMdl01.ScrRate * 500 : Me.Controls("Cmd1" & I).Width = QuareTecMdl01.ScrRate2 * 3200
+            ' 640 from the form's left edge, each 320 wide. The grid is placed under Cmd10
+            ' afterwards, so this loop must run first.
+            Me.Controls("Cmd1" & I).Visible = True : Me.Controls("Cmd1" & I).Top = QuareTecMdl01.ScrRate * 700 : Me.Controls("Cmd1" & I).Left = QuareTecMdl01.ScrRate2 * 0 + QuareTecMdl01.ScrRate2 * I * 3200 : Me.Controls("Cmd1" & I).Height = QuareTecMdl01.ScrRate * 500 : Me.Controls("Cmd1" & I).Width = QuareTecMdl01.ScrRate2 * 3200
         Next
         Cmd10.Text = "上一頁[PageUp]" : Cmd11.Text = "下一頁[PageDown]" : Cmd12.Text = "輸某一SASO編號搜尋[F2]"
-        DGd1.Visible = True : DGd1.Height = QuareTecMdl01.ScrRate * 4050 : DGd1.Width = Me.Width - 20 : DGd1.Top = Cmd10.Top + Cmd10.Height : DGd1.Left = Me.Left + 20
+        DGd1.Visible = True : DGd1.Height = QuareTecMdl01.ScrRate * 4050 : DGd1.Width = Me.Width - 20 : DGd1.Top = Cmd10.Top + Cmd10.Height : DGd1.Left = 20
         ' With AllowUserToAddRows off there is no empty new row at the bottom, so Rows(14) is the
         ' last data row.
         DGd1.ColumnCount = 17 : DGd1.ColumnHeadersVisible = True : DGd1.AllowUserToAddRows = False : DGd1.AllowUserToDeleteRows = False : DGd1.Columns(0).Name = "SASO編號" : DGd1.Columns(1).Name = "工廠代碼" : DGd1.Columns(2).Name = "SASO品名" : DGd1.Columns(3).Name = "序號"
