@@ -53,7 +53,8 @@ Partial Public Class CsFaAllAdAm
                 Rs1.Fields("DES16").Value = Text120.Text
                 Rs1.Fields("DES17").Value = Text121.Text
                 Rs1.Fields("DES18").Value = Text122.Text
-                Rs1.Fields("DES19").Value = Text124.Text
+                Rs1.Fields("DES19").Value = Text123.Text
+                Rs1.Fields("DES20").Value = Text124.Text
                 Rs1.Update()
             Else
                 ' Seek left the cursor on the matching row, so only these fields change; ITMREC
@@ -80,7 +81,8 @@ Partial Public Class CsFaAllAdAm
                 Rs1.Fields("DES16").Value = Text120.Text
                 Rs1.Fields("DES17").Value = Text121.Text
                 Rs1.Fields("DES18").Value = Text122.Text
-                Rs1.Fields("DES19").Value = Text124.Text
+                Rs1.Fields("DES19").Value = Text123.Text
+                Rs1.Fields("DES20").Value = Text124.Text
                 Rs1.Update()
             End If
             ' Para2 picks the refresh: "AM" calls SasoItemShow and "AD" calls SasoNbrAdd. Any

@@ -54,7 +54,8 @@ Partial Public Class ExpCsFaListNew
                 Rs1.Fields("DES16").Value = Text120.Text
                 Rs1.Fields("DES17").Value = Text121.Text
                 Rs1.Fields("DES18").Value = Text122.Text
-                Rs1.Fields("DES19").Value = Text124.Text
+                Rs1.Fields("DES19").Value = Text123.Text
+                Rs1.Fields("DES20").Value = Text124.Text
 
                 Rs1.Update()
             Else
@@ -81,7 +82,8 @@ Partial Public Class ExpCsFaListNew
                 Rs1.Fields("DES16").Value = Text120.Text
                 Rs1.Fields("DES17").Value = Text121.Text
                 Rs1.Fields("DES18").Value = Text122.Text
-                Rs1.Fields("DES19").Value = Text124.Text
+                Rs1.Fields("DES19").Value = Text123.Text
+                Rs1.Fields("DES20").Value = Text124.Text
                 Rs1.Update()
 
             End If
