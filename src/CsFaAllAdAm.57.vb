@@ -19,7 +19,7 @@ Partial Public Class CsFaAllAdAm
             '提示訊息
             LblExp0.Visible = True
             LblExp0.Top = 0
-            LblExp0.Left = Me.Left + 1000
+            LblExp0.Left = 1000
             LblExp0.Width = ScrRate2 * 9600
             LblExp0.Height = ScrRate * 300
             LblExp0.Text = "這是一筆新的資料, 請依序輸入, 輸完後按 PAGEDOWN 鍵存檔 !!"
@@ -34,13 +34,13 @@ Partial Public Class CsFaAllAdAm
                 ' Rows are 300 units apart, starting at 1000, scaled by ScrRate. With ScrRate 1,
                 ' row 14 sits at 1000 + 300*14 = 5200.
                 Me.Controls("Label1" & I).Top = ScrRate * 1000 + ScrRate * 300 * I
-                Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 0
+                Me.Controls("Label1" & I).Left = ScrRate2 * 0
                 Me.Controls("Label1" & I).Width = ScrRate2 * 800
                 Me.Controls("Label1" & I).Height = ScrRate * 300
 
                 Me.Controls("Text1" & I).Visible = True
                 Me.Controls("Text1" & I).Top = ScrRate * 1000 + ScrRate * 300 * I
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & I).Height = ScrRate * 300
                 ' Boxes are cleared only for a new record. The shared layout loops below only
@@ -52,13 +52,13 @@ Partial Public Class CsFaAllAdAm
                 ' The right column reuses the same row positions: I - 15 maps 15..29 back onto
                 ' rows 0..14.
                 Me.Controls("Label1" & I).Top = ScrRate * 1000 + ScrRate * 300 * (I - 15)
-                Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 4800
+                Me.Controls("Label1" & I).Left = ScrRate2 * 4800
                 Me.Controls("Label1" & I).Width = ScrRate2 * 800
                 Me.Controls("Label1" & I).Height = ScrRate * 300
 
                 Me.Controls("Text1" & I).Visible = True
                 Me.Controls("Text1" & I).Top = Me.Controls("Label1" & I).Top
-                Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                 Me.Controls("Text1" & I).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & I).Height = ScrRate * 300
                 Me.Controls("Text1" & I).Text = ""
@@ -72,7 +72,7 @@ Partial Public Class CsFaAllAdAm
             '提示訊息
             LblExp0.Visible = True
             LblExp0.Top = 0
-            LblExp0.Left = Me.Left + 1000
+            LblExp0.Left = 1000
             LblExp0.Width = ScrRate2 * 9600
             LblExp0.Height = ScrRate * 300
             LblExp0.Text = "這筆資料已經調出, 可於此修改, 改完後按 PAGEDOWN 鍵存檔 !!"
@@ -115,26 +115,26 @@ Partial Public Class CsFaAllAdAm
         For I = 0 To 14
             Me.Controls("Label1" & I).Visible = True
             Me.Controls("Label1" & I).Top = ScrRate * 1000 + ScrRate * 300 * I
-            Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 0
+            Me.Controls("Label1" & I).Left = ScrRate2 * 0
             Me.Controls("Label1" & I).Width = ScrRate2 * 800
             Me.Controls("Label1" & I).Height = ScrRate * 300
 
             Me.Controls("Text1" & I).Visible = True
             Me.Controls("Text1" & I).Top = ScrRate * 1000 + ScrRate * 300 * I
-            Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+            Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
             Me.Controls("Text1" & I).Width = ScrRate2 * 3000
             Me.Controls("Text1" & I).Height = ScrRate * 300
         Next
         For I = 15 To 29
             Me.Controls("Label1" & I).Visible = True
             Me.Controls("Label1" & I).Top = ScrRate * 1000 + ScrRate * 300 * (I - 15)
-            Me.Controls("Label1" & I).Left = Me.Left + ScrRate2 * 4800
+            Me.Controls("Label1" & I).Left = ScrRate2 * 4800
             Me.Controls("Label1" & I).Width = ScrRate2 * 800
             Me.Controls("Label1" & I).Height = ScrRate * 300
 
             Me.Controls("Text1" & I).Visible = True
             Me.Controls("Text1" & I).Top = Me.Controls("Label1" & I).Top
-            Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+            Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
             Me.Controls("Text1" & I).Width = ScrRate2 * 3000
             Me.Controls("Text1" & I).Height = ScrRate * 300
         Next
@@ -241,9 +241,9 @@ Partial Public Class CsFaAllAdAm
         For I = 70 To 84
             Me.Controls("Label1" & I).Visible = True
             Me.Controls("Label1" & I).Top = Me.Controls("Label1" & (I - 70)).Top
-            Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & (I - 70)).Left + Me.Controls("Label1" & (I - 70)).Width + Me.Controls("Text1" & (I - 70)).Width
-            ' A left-column hint stretches to the right column's start at 4800. With ScrRate2 1
-            ' and Me.Left 0, the hint for Text10 starts at 0 + 800 + 1400 = 2200 and is 4800 -
+            Me.Controls("Label1" & I).Left = Me.Controls("Label1" & (I - 70)).Left + Me.Controls("Label1" & (I - 70)).Width + Me.Controls("Text1" & (I - 70)).Width
+            ' A left-column hint stretches to the right column's start at 4800. With ScrRate2 1,
+            ' the hint for Text10 starts at 0 + 800 + 1400 = 2200 and is 4800 -
             ' 2200 = 2600 wide. The hint for Text11 starts at 800 + 2500 = 3300 and is 1500 wide.
             Me.Controls("Label1" & I).Width = ScrRate2 * 4800 - Me.Controls("Label1" & I).Left
             Me.Controls("Label1" & I).Height = ScrRate * 300
@@ -251,9 +251,9 @@ Partial Public Class CsFaAllAdAm
         For I = 85 To 99
             Me.Controls("Label1" & I).Visible = True
             Me.Controls("Label1" & I).Top = Me.Controls("Label1" & (I - 70)).Top
-            Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & (I - 70)).Left + Me.Controls("Label1" & (I - 70)).Width + Me.Controls("Text1" & (I - 70)).Width
-            ' A right-column hint stretches to 9600, the same width as LblExp0. With ScrRate2 1
-            ' and Me.Left 0, it starts at 4800 + 800 + 3000 = 8600 and is 1000 wide.
+            Me.Controls("Label1" & I).Left = Me.Controls("Label1" & (I - 70)).Left + Me.Controls("Label1" & (I - 70)).Width + Me.Controls("Text1" & (I - 70)).Width
+            ' A right-column hint stretches to 9600, the same width as LblExp0. With ScrRate2 1,
+            ' it starts at 4800 + 800 + 3000 = 8600 and is 1000 wide.
             Me.Controls("Label1" & I).Width = ScrRate2 * 9600 - Me.Controls("Label1" & I).Left
             Me.Controls("Label1" & I).Height = ScrRate * 300
         Next

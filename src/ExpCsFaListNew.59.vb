@@ -24,12 +24,12 @@ Partial Public Class ExpCsFaListNew
                     ' = 0 to 29. Label113 is row J = 13. Renaming any of these controls makes the
                     ' lookup return Nothing and the next member access throws.
                     Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Label1" & J).Left = Me.Left + ScrRate2 * 0 : Me.Controls("Label1" & J).Width = ScrRate2 * 800 : Me.Controls("Label1" & J).Height = ScrRate * 300
-                    Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Text1" & J).Left = Me.Left + Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300 : Me.Controls("Text1" & J).Text = ""
+                    Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Text1" & J).Left = Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300 : Me.Controls("Text1" & J).Text = ""
                 Else
                     ' Entries 15 to 29 form the right column and restart at row 0. For example, J
                     ' = 17 takes row 2, so its top is ScrRate * 1600.
                     Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = ScrRate * 1000 + ScrRate * 300 * (J - 15) : Me.Controls("Label1" & J).Left = Me.Left + ScrRate2 * 4800 : Me.Controls("Label1" & J).Width = ScrRate2 * 800 : Me.Controls("Label1" & J).Height = ScrRate * 300
-                    Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = Me.Controls("Label1" & J).Top : Me.Controls("Text1" & J).Left = Me.Left + Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300 : Me.Controls("Text1" & J).Text = ""
+                    Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = Me.Controls("Label1" & J).Top : Me.Controls("Text1" & J).Left = Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300 : Me.Controls("Text1" & J).Text = ""
                 End If
             Next J
             ' The new record's number starts as the trimmed typed number, so the entered key
@@ -65,10 +65,10 @@ Partial Public Class ExpCsFaListNew
         For J As Integer = 0 To 29
             If J <= 14 Then
                 Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Label1" & J).Left = Me.Left + ScrRate2 * 0 : Me.Controls("Label1" & J).Width = ScrRate2 * 800 : Me.Controls("Label1" & J).Height = ScrRate * 300
-                Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Text1" & J).Left = Me.Left + Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300
+                Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = ScrRate * 1000 + ScrRate * 300 * J : Me.Controls("Text1" & J).Left = Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300
             Else
                 Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = ScrRate * 1000 + ScrRate * 300 * (J - 15) : Me.Controls("Label1" & J).Left = Me.Left + ScrRate2 * 4800 : Me.Controls("Label1" & J).Width = ScrRate2 * 800 : Me.Controls("Label1" & J).Height = ScrRate * 300
-                Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = Me.Controls("Label1" & J).Top : Me.Controls("Text1" & J).Left = Me.Left + Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300
+                Me.Controls("Text1" & J).Visible = True : Me.Controls("Text1" & J).Top = Me.Controls("Label1" & J).Top : Me.Controls("Text1" & J).Left = Me.Controls("Label1" & J).Left + Me.Controls("Label1" & J).Width : Me.Controls("Text1" & J).Width = ScrRate2 * 3000 : Me.Controls("Text1" & J).Height = ScrRate * 300
             End If
         Next J
 
@@ -128,11 +128,11 @@ Partial Public Class ExpCsFaListNew
         ' 1400 = 2200 and gets width 4800 - 2200 = 2600.
         For J As Integer = 70 To 99
             If J <= 84 Then
-                Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = Me.Controls("Label1" & (J - 70)).Top : Me.Controls("Label1" & J).Left = Me.Left + Me.Controls("Label1" & (J - 70)).Left + Me.Controls("Label1" & (J - 70)).Width + Me.Controls("Text1" & (J - 70)).Width : Me.Controls("Label1" & J).Width = ScrRate2 * 4800 - Me.Controls("Label1" & J).Left : Me.Controls("Label1" & J).Height = ScrRate * 300
+                Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = Me.Controls("Label1" & (J - 70)).Top : Me.Controls("Label1" & J).Left = Me.Controls("Label1" & (J - 70)).Left + Me.Controls("Label1" & (J - 70)).Width + Me.Controls("Text1" & (J - 70)).Width : Me.Controls("Label1" & J).Width = ScrRate2 * 4800 - Me.Controls("Label1" & J).Left : Me.Controls("Label1" & J).Height = ScrRate * 300
             Else
                 ' Right-column hints stretch to the 9600 edge rather than 4800. So Label185 starts
                 ' at 4800 + 800 + 3000 = 8600 and gets width 1000 under the same assumptions.
-                Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = Me.Controls("Label1" & (J - 70)).Top : Me.Controls("Label1" & J).Left = Me.Left + Me.Controls("Label1" & (J - 70)).Left + Me.Controls("Label1" & (J - 70)).Width + Me.Controls("Text1" & (J - 70)).Width : Me.Controls("Label1" & J).Width = ScrRate2 * 9600 - Me.Controls("Label1" & J).Left : Me.Controls("Label1" & J).Height = ScrRate * 300
+                Me.Controls("Label1" & J).Visible = True : Me.Controls("Label1" & J).Top = Me.Controls("Label1" & (J - 70)).Top : Me.Controls("Label1" & J).Left = Me.Controls("Label1" & (J - 70)).Left + Me.Controls("Label1" & (J - 70)).Width + Me.Controls("Text1" & (J - 70)).Width : Me.Controls("Label1" & J).Width = ScrRate2 * 9600 - Me.Controls("Label1" & J).Left : Me.Controls("Label1" & J).Height = ScrRate * 300
             End If
         Next J
         Label170.Text = "最多8碼"
