@@ -670,6 +670,7 @@ Partial Public Class CsFaAllAdAm
                 Else
                     Para2 = "AM"
                     UnitShow()
+                    Exit Sub
                 End If
             Else
                 Para2 = "AM"

@@ -470,6 +470,7 @@ Partial Public Class ExpCsFaListNew
                 Else
                     Para2 = "AM"
                     UnitShow()
+                    Exit Sub
                 End If
             Else
                 Para2 = "AM"
