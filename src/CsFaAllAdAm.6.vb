@@ -180,7 +180,7 @@ Partial Public Class CsFaAllAdAm
         Rs11.Open(SqlString11, Conn11, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
 
         RsOp11 = "Y"
-        Rs11.MoveFirst()
+        If Not Rs11.EOF Then Rs11.MoveFirst()
 
         While Not Rs11.EOF
 
@@ -195,7 +195,7 @@ Partial Public Class CsFaAllAdAm
                     If Not Rs1.EOF Then
                         ' Only a blank EMAIL1 is filled, so an address already held for the
                         ' factory is never overwritten.
-                        If Trim(Rs1.Fields("EMAIL1").Value) = "" Then
+                        If IsDBNull(Rs1.Fields("EMAIL1").Value) OrElse Trim(Rs1.Fields("EMAIL1").Value) = "" Then
                             Rs1.Fields("EMAIL1").Value = Trim(Rs11.Fields("EMAIL1").Value)
                             Rs1.Update()
                         End If

@@ -106,7 +106,7 @@ Partial Public Class ExpCsFaListNew
         Rs11.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs11.Open(SqlString11, Conn11, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp11 = "Y"
-        Rs11.MoveFirst()
+        If Not Rs11.EOF Then Rs11.MoveFirst()
         Do While Not Rs11.EOF
             ' A row is used only when both CODE and EMAIL1 are present.
             If Not IsDBNull(Rs11.Fields("CODE").Value) And Not IsDBNull(Rs11.Fields("EMAIL1").Value) Then
@@ -118,10 +118,9 @@ Partial Public Class ExpCsFaListNew
                     ' Codes not already in the list are skipped, so this import never adds
                     ' factories.
                     If Not Rs1.EOF Then
-                        ' Trim on a null EMAIL1 would fail, so this relies on list rows keeping
-                        ' non-null text, as FalistAddInAO's defaults do. An existing address is
-                        ' never overwritten.
-                        If Trim(Rs1.Fields("EMAIL1").Value) = "" Then
+                        ' Only a null or blank EMAIL1 is filled. An existing address is never
+                        ' overwritten.
+                        If IsDBNull(Rs1.Fields("EMAIL1").Value) OrElse Trim(Rs1.Fields("EMAIL1").Value) = "" Then
                             Rs1.Fields("EMAIL1").Value = Trim(Rs11.Fields("EMAIL1").Value)
                             Rs1.Update()
                         End If
