@@ -70,9 +70,9 @@ Partial Public Class CsFaAllAdAm
                             DlrSet = "N"
                             MeaSet = "N"
                             OldMfaDlr = OldMfaDlr
-                            OldMfaMea = OldMfaMea
-                            ' This branch does not read OldMfaMea from the record. MeaKind follows
-                            ' its current value, and an empty value gives CFT.
+                            OldMfaMea = Trim(Rs1.Fields("CFTCBM").Value)
+                            ' This branch reads OldMfaMea from the record. MeaKind follows its
+                            ' value, and an empty value gives CFT.
                             If Trim(OldMfaMea) = "2" Then
                                 MeaKind = "CBM"
                             Else

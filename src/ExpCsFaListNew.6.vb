@@ -105,13 +105,13 @@ Partial Public Class ExpCsFaListNew
             ' "SAME" and OldFaDlrExchange stays "Y".
             If GG1 <= 20 Then
                 ' An item with no currency, a zero HQRAT or no unit counts as unset ("N").
-                ' OldMfaDlr and OldMfaMea then keep whatever they held before.
+                ' OldMfaDlr then keeps whatever it held before; OldMfaMea is read from the item.
                 If Trim(Rs1.Fields("CSTDLR").Value) = "" Or Rs1.Fields("HQRAT").Value = 0 Or Trim(Rs1.Fields("CFTCBM").Value) = "" Then
                     OldFaDlrExchange = "N"
                     DlrSet = "N"
                     MeaSet = "N"
                     OldMfaDlr = OldMfaDlr
-                    OldMfaMea = OldMfaMea
+                    OldMfaMea = Trim(Rs1.Fields("CFTCBM").Value)
                     If Trim(OldMfaMea) = "2" Then
                         MeaKind = "CBM"
                     Else
