@@ -20,7 +20,7 @@ Partial Public Class CsFaAllAdAm
             ' the order the rows are visited in.
             Rs1.Requery()
             Rs1.Index = "NBR"
-            Rs1.MoveFirst()
+            If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
             Do While Not Rs1.EOF
                 ' Nulls are replaced first so the Trim and zero comparisons below never meet
                 ' DBNull. Only adVarWChar fields count as text; a null field of any other type is
@@ -69,7 +69,7 @@ Partial Public Class CsFaAllAdAm
                             Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate, "#0.####"))
                             ' The QNTY > 0 guard avoids division by zero. With zero or negative
                             ' QNTY, MEA keeps its old value.
-                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                         End If
                     Else
                         ' When MeaKind2 is neither CBM nor CFT, no volume is converted, but CFTCBM
@@ -78,7 +78,7 @@ Partial Public Class CsFaAllAdAm
                         Else
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate, "#0.####"))
-                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                             End If
                         End If
                     End If
@@ -114,14 +114,14 @@ Partial Public Class CsFaAllAdAm
                         If Rs1.Fields.Item("CFTCBM").Value = Trim(Text61.Text) Then
                         Else
                             Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate, "#0.####"))
-                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                         End If
                     Else
                         If Rs1.Fields.Item("CFTCBM").Value = Trim(Text61.Text) Then
                         Else
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate, "#0.####"))
-                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                             End If
                         End If
                     End If
@@ -184,14 +184,14 @@ Partial Public Class CsFaAllAdAm
                         If Rs1.Fields.Item("CFTCBM").Value = Trim(Text61.Text) Then
                         Else
                             Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate, "#0.####"))
-                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CftToCbmRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                            If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                         End If
                     Else
                         If Rs1.Fields.Item("CFTCBM").Value = Trim(Text61.Text) Then
                         Else
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields.Item("PACK").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate, "#0.####"))
-                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format((Rs1.Fields.Item("PACK").Value * ExpTableStru.CbmToCftRate) / Rs1.Fields.Item("QNTY").Value, "#0.####"))
+                                If Rs1.Fields.Item("QNTY").Value > 0 Then Rs1.Fields.Item("MEA").Value = CDbl(Format(Rs1.Fields.Item("PACK").Value / Rs1.Fields.Item("QNTY").Value, "#0.####"))
                             End If
                         End If
                     End If

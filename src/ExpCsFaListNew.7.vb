@@ -68,7 +68,7 @@ Partial Public Class ExpCsFaListNew
                             ' MEA is divided by QNTY, so it is recomputed only for a positive
                             ' quantity. Otherwise it keeps its old value.
                             If Rs1.Fields("QNTY").Value > 0 Then
-                                Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CftToCbmRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                             End If
                         End If
                     Else
@@ -79,7 +79,7 @@ Partial Public Class ExpCsFaListNew
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * CbmToCftRate, "#0.####"))
                                 If Rs1.Fields("QNTY").Value > 0 Then
-                                    Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CbmToCftRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                    Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                                 End If
                             End If
                         End If
@@ -141,7 +141,7 @@ Partial Public Class ExpCsFaListNew
                         Else
                             Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * CftToCbmRate, "#0.####"))
                             If Rs1.Fields("QNTY").Value > 0 Then
-                                Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CftToCbmRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                             End If
                         End If
                     Else
@@ -150,7 +150,7 @@ Partial Public Class ExpCsFaListNew
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * CbmToCftRate, "#0.####"))
                                 If Rs1.Fields("QNTY").Value > 0 Then
-                                    Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CbmToCftRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                    Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                                 End If
                             End If
                         End If
@@ -241,7 +241,7 @@ Partial Public Class ExpCsFaListNew
                         Else
                             Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * CftToCbmRate, "#0.####"))
                             If Rs1.Fields("QNTY").Value > 0 Then
-                                Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CftToCbmRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                             End If
                         End If
                     Else
@@ -250,7 +250,7 @@ Partial Public Class ExpCsFaListNew
                             If Trim(MeaKind2) = "CFT" Then
                                 Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * CbmToCftRate, "#0.####"))
                                 If Rs1.Fields("QNTY").Value > 0 Then
-                                    Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * CbmToCftRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                                    Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                                 End If
                             End If
                         End If
