@@ -5,7 +5,7 @@ Partial Public Class CsFaAllAdAm
         Me.Text = "轉換工廠 " & ExpTableStru.MFA & " 的幣別 及 材積 !!!! 請稍待 !!!"
         Rs1.Requery()
         Rs1.Index = "NBR"
-        Rs1.MoveFirst()
+        If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
         While Not Rs1.EOF
             Rs1.Fields("CSTDLR").Value = ExpTableStru.MfaDlr
             Rs1.Fields("CFTCBM").Value = Trim(Text61.Text)
@@ -24,7 +24,7 @@ Partial Public Class CsFaAllAdAm
                 ' A zero or negative QNTY skips MEA, which keeps the division from running on
                 ' zero.
                 If Rs1.Fields("QNTY").Value > 0 Then
-                    Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * ExpTableStru.CftToCbmRate) / Rs1.Fields("QNTY").Value, "#0.####"))
+                    Rs1.Fields("MEA").Value = CDbl(Format(Rs1.Fields("PACK").Value / Rs1.Fields("QNTY").Value, "#0.####"))
                 End If
             End If
             Rs1.Update()
