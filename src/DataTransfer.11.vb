@@ -53,6 +53,12 @@ Partial Public Class DataTransfer
                     Rs1.Close()
                     Conn1.Close()
                     RsOp1 = "N"
+                    Rs3.Close()
+                    Conn3.Close()
+                    RsOp3 = "N"
+                    Rs5.Close()
+                    Conn5.Close()
+                    RsOp5 = "N"
                     Me.Close()
                     EXPALL.Show()
                 Else

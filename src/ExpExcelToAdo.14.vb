@@ -60,6 +60,9 @@ Partial Public Class ExpExcelToAdo
                     Rs1.Close()
                     Conn1.Close()
                     RsOp1 = "N"
+                    Rs5.Close()
+                    Conn5.Close()
+                    RsOp5 = "N"
                     Call Me.Close()
                     EXPALL.Show()
                     Exit Sub
