@@ -47,7 +47,7 @@ Partial Public Class DataTransfer
                     ' mapping by name: FLDA for column 0, FLDB for column 1, and so on. A row
                     ' counts as an item only when the column mapped to NBR is not blank.
                     If Rs5.Fields(FLDdd).Value = "NBR" Then
-                        If Trim(.Fields(FLDdd).Value) <> "" Then
+                        If Not IsDBNull(.Fields(FLDdd).Value) AndAlso Trim(.Fields(FLDdd).Value) <> "" Then
                             TfrOrNo = "Y"
                         End If
                     End If
@@ -81,7 +81,7 @@ Partial Public Class DataTransfer
                                     If IsNumeric(Trim(Mid(Trim(.Fields(FLDdd).Value), 1, WCPos - 1))) Then
                                         Rs1.Fields("QNTY").Value = CDbl(Trim(Mid(Trim(.Fields(FLDdd).Value), 1, WCPos - 1)))
                                     End If
-                                    If WCPos2 <> 0 Then
+                                    If WCPos2 > WCPos Then
                                         If IsNumeric(Trim(Mid(Trim(.Fields(FLDdd).Value), WCPos + 1, WCPos2 - WCPos - 1))) Then
                                             Rs1.Fields("PACK").Value = CDbl(Trim(Mid(Trim(.Fields(FLDdd).Value), WCPos + 1, WCPos2 - WCPos - 1)))
                                         End If
@@ -102,64 +102,64 @@ Partial Public Class DataTransfer
                                     ' "NOX" marks a sheet column with no target field. Text is cut
                                     ' to the target field's DefinedSize, so a 50-character cell
                                     ' going into a 30-wide field keeps its first 30 characters.
-                                    If Rs5.Fields("FLDA").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDA").Value).Value = Mid(.Fields(0).Value, 1, Rs1.Fields(Rs5.Fields("FLDA").Value).DefinedSize)
+                                    If Rs5.Fields("FLDA").Value <> "NOX" AndAlso Not IsDBNull(.Fields(0).Value) Then Rs1.Fields(Rs5.Fields("FLDA").Value).Value = Mid(.Fields(0).Value, 1, Rs1.Fields(Rs5.Fields("FLDA").Value).DefinedSize)
                                 End If
                                 If FLDdd = 1 Then
-                                    If Rs5.Fields("FLDB").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDB").Value).Value = Mid(.Fields(1).Value, 1, Rs1.Fields(Rs5.Fields("FLDB").Value).DefinedSize)
+                                    If Rs5.Fields("FLDB").Value <> "NOX" AndAlso Not IsDBNull(.Fields(1).Value) Then Rs1.Fields(Rs5.Fields("FLDB").Value).Value = Mid(.Fields(1).Value, 1, Rs1.Fields(Rs5.Fields("FLDB").Value).DefinedSize)
                                 End If
                                 If FLDdd = 2 Then
-                                    If Rs5.Fields("FLDC").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDC").Value).Value = Mid(.Fields(2).Value, 1, Rs1.Fields(Rs5.Fields("FLDC").Value).DefinedSize)
+                                    If Rs5.Fields("FLDC").Value <> "NOX" AndAlso Not IsDBNull(.Fields(2).Value) Then Rs1.Fields(Rs5.Fields("FLDC").Value).Value = Mid(.Fields(2).Value, 1, Rs1.Fields(Rs5.Fields("FLDC").Value).DefinedSize)
                                 End If
                                 If FLDdd = 3 Then
-                                    If Rs5.Fields("FLDD").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDD").Value).Value = Mid(.Fields(3).Value, 1, Rs1.Fields(Rs5.Fields("FLDD").Value).DefinedSize)
+                                    If Rs5.Fields("FLDD").Value <> "NOX" AndAlso Not IsDBNull(.Fields(3).Value) Then Rs1.Fields(Rs5.Fields("FLDD").Value).Value = Mid(.Fields(3).Value, 1, Rs1.Fields(Rs5.Fields("FLDD").Value).DefinedSize)
                                 End If
                                 If FLDdd = 4 Then
-                                    If Rs5.Fields("FLDE").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDE").Value).Value = Mid(.Fields(4).Value, 1, Rs1.Fields(Rs5.Fields("FLDE").Value).DefinedSize)
+                                    If Rs5.Fields("FLDE").Value <> "NOX" AndAlso Not IsDBNull(.Fields(4).Value) Then Rs1.Fields(Rs5.Fields("FLDE").Value).Value = Mid(.Fields(4).Value, 1, Rs1.Fields(Rs5.Fields("FLDE").Value).DefinedSize)
                                 End If
                                 If FLDdd = 5 Then
-                                    If Rs5.Fields("FLDF").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDF").Value).Value = Mid(.Fields(5).Value, 1, Rs1.Fields(Rs5.Fields("FLDF").Value).DefinedSize)
+                                    If Rs5.Fields("FLDF").Value <> "NOX" AndAlso Not IsDBNull(.Fields(5).Value) Then Rs1.Fields(Rs5.Fields("FLDF").Value).Value = Mid(.Fields(5).Value, 1, Rs1.Fields(Rs5.Fields("FLDF").Value).DefinedSize)
                                 End If
                                 If FLDdd = 6 Then
-                                    If Rs5.Fields("FLDG").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDG").Value).Value = Mid(.Fields(6).Value, 1, Rs1.Fields(Rs5.Fields("FLDG").Value).DefinedSize)
+                                    If Rs5.Fields("FLDG").Value <> "NOX" AndAlso Not IsDBNull(.Fields(6).Value) Then Rs1.Fields(Rs5.Fields("FLDG").Value).Value = Mid(.Fields(6).Value, 1, Rs1.Fields(Rs5.Fields("FLDG").Value).DefinedSize)
                                 End If
                                 If FLDdd = 7 Then
-                                    If Rs5.Fields("FLDH").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDH").Value).Value = Mid(.Fields(7).Value, 1, Rs1.Fields(Rs5.Fields("FLDH").Value).DefinedSize)
+                                    If Rs5.Fields("FLDH").Value <> "NOX" AndAlso Not IsDBNull(.Fields(7).Value) Then Rs1.Fields(Rs5.Fields("FLDH").Value).Value = Mid(.Fields(7).Value, 1, Rs1.Fields(Rs5.Fields("FLDH").Value).DefinedSize)
                                 End If
                                 If FLDdd = 8 Then
-                                    If Rs5.Fields("FLDI").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDI").Value).Value = Mid(.Fields(8).Value, 1, Rs1.Fields(Rs5.Fields("FLDI").Value).DefinedSize)
+                                    If Rs5.Fields("FLDI").Value <> "NOX" AndAlso Not IsDBNull(.Fields(8).Value) Then Rs1.Fields(Rs5.Fields("FLDI").Value).Value = Mid(.Fields(8).Value, 1, Rs1.Fields(Rs5.Fields("FLDI").Value).DefinedSize)
                                 End If
                                 If FLDdd = 9 Then
-                                    If Rs5.Fields("FLDJ").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDJ").Value).Value = Mid(.Fields(9).Value, 1, Rs1.Fields(Rs5.Fields("FLDJ").Value).DefinedSize)
+                                    If Rs5.Fields("FLDJ").Value <> "NOX" AndAlso Not IsDBNull(.Fields(9).Value) Then Rs1.Fields(Rs5.Fields("FLDJ").Value).Value = Mid(.Fields(9).Value, 1, Rs1.Fields(Rs5.Fields("FLDJ").Value).DefinedSize)
                                 End If
                                 If FLDdd = 10 Then
-                                    If Rs5.Fields("FLDK").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDK").Value).Value = Mid(.Fields(10).Value, 1, Rs1.Fields(Rs5.Fields("FLDK").Value).DefinedSize)
+                                    If Rs5.Fields("FLDK").Value <> "NOX" AndAlso Not IsDBNull(.Fields(10).Value) Then Rs1.Fields(Rs5.Fields("FLDK").Value).Value = Mid(.Fields(10).Value, 1, Rs1.Fields(Rs5.Fields("FLDK").Value).DefinedSize)
                                 End If
                                 If FLDdd = 11 Then
-                                    If Rs5.Fields("FLDL").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDL").Value).Value = Mid(.Fields(11).Value, 1, Rs1.Fields(Rs5.Fields("FLDL").Value).DefinedSize)
+                                    If Rs5.Fields("FLDL").Value <> "NOX" AndAlso Not IsDBNull(.Fields(11).Value) Then Rs1.Fields(Rs5.Fields("FLDL").Value).Value = Mid(.Fields(11).Value, 1, Rs1.Fields(Rs5.Fields("FLDL").Value).DefinedSize)
                                 End If
                                 If FLDdd = 12 Then
-                                    If Rs5.Fields("FLDM").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDM").Value).Value = Mid(.Fields(12).Value, 1, Rs1.Fields(Rs5.Fields("FLDM").Value).DefinedSize)
+                                    If Rs5.Fields("FLDM").Value <> "NOX" AndAlso Not IsDBNull(.Fields(12).Value) Then Rs1.Fields(Rs5.Fields("FLDM").Value).Value = Mid(.Fields(12).Value, 1, Rs1.Fields(Rs5.Fields("FLDM").Value).DefinedSize)
                                 End If
                                 If FLDdd = 13 Then
-                                    If Rs5.Fields("FLDN").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDN").Value).Value = Mid(.Fields(13).Value, 1, Rs1.Fields(Rs5.Fields("FLDN").Value).DefinedSize)
+                                    If Rs5.Fields("FLDN").Value <> "NOX" AndAlso Not IsDBNull(.Fields(13).Value) Then Rs1.Fields(Rs5.Fields("FLDN").Value).Value = Mid(.Fields(13).Value, 1, Rs1.Fields(Rs5.Fields("FLDN").Value).DefinedSize)
                                 End If
                                 If FLDdd = 14 Then
-                                    If Rs5.Fields("FLDO").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDO").Value).Value = Mid(.Fields(14).Value, 1, Rs1.Fields(Rs5.Fields("FLDO").Value).DefinedSize)
+                                    If Rs5.Fields("FLDO").Value <> "NOX" AndAlso Not IsDBNull(.Fields(14).Value) Then Rs1.Fields(Rs5.Fields("FLDO").Value).Value = Mid(.Fields(14).Value, 1, Rs1.Fields(Rs5.Fields("FLDO").Value).DefinedSize)
                                 End If
                                 If FLDdd = 15 Then
-                                    If Rs5.Fields("FLDP").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDP").Value).Value = Mid(.Fields(15).Value, 1, Rs1.Fields(Rs5.Fields("FLDP").Value).DefinedSize)
+                                    If Rs5.Fields("FLDP").Value <> "NOX" AndAlso Not IsDBNull(.Fields(15).Value) Then Rs1.Fields(Rs5.Fields("FLDP").Value).Value = Mid(.Fields(15).Value, 1, Rs1.Fields(Rs5.Fields("FLDP").Value).DefinedSize)
                                 End If
                                 If FLDdd = 16 Then
-                                    If Rs5.Fields("FLDQ").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDQ").Value).Value = Mid(.Fields(16).Value, 1, Rs1.Fields(Rs5.Fields("FLDQ").Value).DefinedSize)
+                                    If Rs5.Fields("FLDQ").Value <> "NOX" AndAlso Not IsDBNull(.Fields(16).Value) Then Rs1.Fields(Rs5.Fields("FLDQ").Value).Value = Mid(.Fields(16).Value, 1, Rs1.Fields(Rs5.Fields("FLDQ").Value).DefinedSize)
                                 End If
                                 If FLDdd = 17 Then
-                                    If Rs5.Fields("FLDR").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDR").Value).Value = Mid(.Fields(17).Value, 1, Rs1.Fields(Rs5.Fields("FLDR").Value).DefinedSize)
+                                    If Rs5.Fields("FLDR").Value <> "NOX" AndAlso Not IsDBNull(.Fields(17).Value) Then Rs1.Fields(Rs5.Fields("FLDR").Value).Value = Mid(.Fields(17).Value, 1, Rs1.Fields(Rs5.Fields("FLDR").Value).DefinedSize)
                                 End If
                                 If FLDdd = 18 Then
-                                    If Rs5.Fields("FLDS").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDS").Value).Value = Mid(.Fields(18).Value, 1, Rs1.Fields(Rs5.Fields("FLDS").Value).DefinedSize)
+                                    If Rs5.Fields("FLDS").Value <> "NOX" AndAlso Not IsDBNull(.Fields(18).Value) Then Rs1.Fields(Rs5.Fields("FLDS").Value).Value = Mid(.Fields(18).Value, 1, Rs1.Fields(Rs5.Fields("FLDS").Value).DefinedSize)
                                 End If
                                 If FLDdd = 19 Then
-                                    If Rs5.Fields("FLDT").Value <> "NOX" Then Rs1.Fields(Rs5.Fields("FLDT").Value).Value = Mid(.Fields(19).Value, 1, Rs1.Fields(Rs5.Fields("FLDT").Value).DefinedSize)
+                                    If Rs5.Fields("FLDT").Value <> "NOX" AndAlso Not IsDBNull(.Fields(19).Value) Then Rs1.Fields(Rs5.Fields("FLDT").Value).Value = Mid(.Fields(19).Value, 1, Rs1.Fields(Rs5.Fields("FLDT").Value).DefinedSize)
                                 End If
                             Else
                                 If FLDdd = 0 Then

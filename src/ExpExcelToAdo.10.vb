@@ -142,7 +142,7 @@ Partial Public Class ExpExcelToAdo
                                 ' PACK 3. The PACK part reads at most 8 characters after the
                                 ' slash. With no slash, or a non-numeric part, that field keeps
                                 ' the 0 set above.
-                                ExpTableStru.WCPos = InStr(1, Trim(QuareTecMdl01.Rs3.Fields(GetPoint).Value), "/")
+                                If IsDBNull(QuareTecMdl01.Rs3.Fields(GetPoint).Value) Then ExpTableStru.WCPos = 0 Else ExpTableStru.WCPos = InStr(1, Trim(QuareTecMdl01.Rs3.Fields(GetPoint).Value), "/")
                                 If Not ExpTableStru.WCPos = 0 Then
                                     If IsNumeric(Trim(Mid(Trim(QuareTecMdl01.Rs3.Fields(GetPoint).Value), 1, ExpTableStru.WCPos - 1))) Then
                                         QuareTecMdl01.Rs1.Fields("QNTY").Value = CDbl(Trim(Mid(Trim(QuareTecMdl01.Rs3.Fields(GetPoint).Value), 1, ExpTableStru.WCPos - 1)))

@@ -119,7 +119,7 @@ Partial Public Class ExpExcelToAdo
                                 ' example, "120/12" gives WCPos 4, QNTY 120 and PACK 12. Without a
                                 ' slash neither field changes, and each part is stored only if it
                                 ' is numeric.
-                                WCPos = InStr(1, Trim(Rs3.Fields(i).Value), "/")
+                                If IsDBNull(Rs3.Fields(i).Value) Then WCPos = 0 Else WCPos = InStr(1, Trim(Rs3.Fields(i).Value), "/")
                                 If WCPos <> 0 Then
                                     If IsNumeric(Trim(Mid(Trim(Rs3.Fields(i).Value), 1, WCPos - 1))) Then
                                         Rs1.Fields("QNTY").Value = CDbl(Trim(Mid(Trim(Rs3.Fields(i).Value), 1, WCPos - 1)))

@@ -173,7 +173,7 @@ Partial Public Class ExpExcelToAdo
                             If Not IsDBNull(Rs3.Fields(NI).Value) Then
                                 ' A Q/C cell is split at the first "/". The text before it goes to
                                 ' QNTY. The text after it goes to PACK, up to the first "'" or, if
-                                ' there is no "'", at most 8 characters. For example, "24 / 6"
+                                ' there is no "'" after the "/", at most 8 characters. For example, "24 / 6"
                                 ' gives QNTY 24 and PACK 6, and "24/6'x" also gives PACK 6. A cell
                                 ' with no "/" sets neither field, and a part that is not numeric
                                 ' leaves the preset 0.
@@ -183,7 +183,7 @@ Partial Public Class ExpExcelToAdo
                                     If IsNumeric(Trim(Mid(Trim(Rs3.Fields(NI).Value), 1, WCPos - 1))) Then
                                         Rs1.Fields("QNTY").Value = CDbl(Trim(Mid(Trim(Rs3.Fields(NI).Value), 1, WCPos - 1)))
                                     End If
-                                    If Not WCPos2 = 0 Then
+                                    If WCPos2 > WCPos Then
                                         If IsNumeric(Trim(Mid(Trim(Rs3.Fields(NI).Value), WCPos + 1, WCPos2 - WCPos - 1))) Then
                                             Rs1.Fields("PACK").Value = CDbl(Trim(Mid(Trim(Rs3.Fields(NI).Value), WCPos + 1, WCPos2 - WCPos - 1)))
                                         End If
