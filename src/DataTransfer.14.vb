@@ -291,10 +291,10 @@ Partial Public Class DataTransfer
                                 ProSinMdl01.Rs1.Fields("GW").Value = ProSinMdl01.Rs8.Fields("GW").Value
                             End If
                             ProSinMdl01.Rs1.Update()
-                            ProSinMdl01.Rs8.Close()
-                            ProSinMdl01.Conn8.Close()
-                            ProSinMdl01.RsOp8 = "N"
                         End If
+                        ProSinMdl01.Rs8.Close()
+                        ProSinMdl01.Conn8.Close()
+                        ProSinMdl01.RsOp8 = "N"
                     End If
                 Else
                     ' With no buyer record, the buyer descriptions on the line come from the
@@ -512,10 +512,10 @@ Partial Public Class DataTransfer
                                     ProSinMdl01.Rs1.Fields("GW").Value = ProSinMdl01.Rs8.Fields("GW").Value
                                 End If
                                 ProSinMdl01.Rs1.Update()
-                                ProSinMdl01.Rs8.Close()
-                                ProSinMdl01.Conn8.Close()
-                                ProSinMdl01.RsOp8 = "N"
                             End If
+                            ProSinMdl01.Rs8.Close()
+                            ProSinMdl01.Conn8.Close()
+                            ProSinMdl01.RsOp8 = "N"
                         End If
                     Else
                         ProSinMdl01.Rs1.Fields("DESP1").Value = ProSinMdl01.Rs3.Fields("DES1").Value

@@ -324,11 +324,11 @@ Partial Public Class ExpExcelToAdo
                             End If
 
                             Rs1.Update()
-
-                            Rs8.Close()
-                            Conn8.Close()
-                            RsOp8 = "N"
                         End If
+
+                        Rs8.Close()
+                        Conn8.Close()
+                        RsOp8 = "N"
                     End If
                 Else
                     ' No customer row matched, so the DESP lines fall back to the master's DES
@@ -582,11 +582,11 @@ Partial Public Class ExpExcelToAdo
                                 End If
 
                                 Rs1.Update()
-
-                                Rs8.Close()
-                                Conn8.Close()
-                                RsOp8 = "N"
                             End If
+
+                            Rs8.Close()
+                            Conn8.Close()
+                            RsOp8 = "N"
                         End If
                     Else
                         Rs1.Fields("DESP1").Value = Rs3.Fields("DES1").Value
