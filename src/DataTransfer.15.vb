@@ -19,12 +19,14 @@ Partial Public Class DataTransfer
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             Kill(ExpTableStru.DbsNameA)
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -110,6 +112,7 @@ Partial Public Class DataTransfer
         ' in a single step.
         Cat.Tables.Append(tbl)
         tbl = Nothing
+        CType(Cat.ActiveConnection, ADODB.Connection).Close()
         Cat = Nothing
 
         ' The trailing semicolon is needed because the Open call below appends "Jet OLEDB:Database

@@ -21,6 +21,7 @@ Partial Public Class ExpExcelToAdo
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' An existing work database is deleted and rebuilt, so each run starts with an empty
@@ -29,6 +30,7 @@ Partial Public Class ExpExcelToAdo
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New ADOX.CatalogClass
@@ -115,6 +117,7 @@ Partial Public Class ExpExcelToAdo
             .Append(tbl)
         End With
         tbl = Nothing
+        CType(Cat.ActiveConnection, ADODB.Connection).Close()
         Cat = Nothing
         ' Mdb1 keeps a trailing ";" because the connection string on the Open line appends "Jet
         ' OLEDB" directly after it.

@@ -76,6 +76,7 @@ Namespace ADOX
                     Dim conn As New Connection
                     conn.Open(CStr(value))
                     m_Conn = conn
+                    value = conn   ' read back as the connection it opened
                 Else
                     Dim conn = TryCast(value, Connection)
                     If conn Is Nothing OrElse conn.Db Is Nothing Then
