@@ -58,7 +58,7 @@ Partial Public Class DataTransfer
             ' at least FldQty columns.
             For XX = 0 To FldQty - 1
                 If Rs5.Fields(XX).Value = "NBR" Then
-                    If Trim(Rs3.Fields(XX).Value) <> "" Then TfrOrNo = "Y"
+                    If Not IsDBNull(Rs3.Fields(XX).Value) AndAlso Trim(Rs3.Fields(XX).Value) <> "" Then TfrOrNo = "Y"
                 End If
             Next
             If TfrOrNo = "Y" Then
@@ -83,7 +83,7 @@ Partial Public Class DataTransfer
                     If Rs5.Fields(XX).Value = "Q/C" Then
                         ' Position of the first slash in the trimmed cell, counted from 1; 0 means
                         ' there is none.
-                        WCPos = InStr(1, Trim(Rs3.Fields(XX).Value), "/")
+                        If IsDBNull(Rs3.Fields(XX).Value) Then WCPos = 0 Else WCPos = InStr(1, Trim(Rs3.Fields(XX).Value), "/")
                         ' Without a slash, both fields keep the 0 set above.
                         If WCPos <> 0 Then
                             ' Example: in "24 / 1200" the slash is at 4, so the text before it,

@@ -64,7 +64,7 @@ Partial Public Class ExpExcelToAdo
             ' NBR column is enough, even if others are blank.
             For J = 0 To FldQty - 1
                 If Rs5.Fields(J).Value = "NBR" Then
-                    If Trim(Rs3.Fields(J).Value) <> "" Then TfrOrNo = "Y"
+                    If Not IsDBNull(Rs3.Fields(J).Value) AndAlso Trim(Rs3.Fields(J).Value) <> "" Then TfrOrNo = "Y"
                 End If
             Next
             ' A qualifying row clears the blank counter, so the 100-row stop only counts unbroken
@@ -95,7 +95,7 @@ Partial Public Class ExpExcelToAdo
                         ' For example, "12/ 24" gives WCPos 3, QNTY 12 and PACK 24. A cell with no
                         ' "/" sets neither field, so both keep 0 or a value from another mapped
                         ' column.
-                        WCPos = InStr(1, Trim(Rs3.Fields(KL).Value), "/")
+                        If IsDBNull(Rs3.Fields(KL).Value) Then WCPos = 0 Else WCPos = InStr(1, Trim(Rs3.Fields(KL).Value), "/")
                         If WCPos <> 0 Then
                             If IsNumeric(Trim(Mid(Trim(Rs3.Fields(KL).Value), 1, WCPos - 1))) Then
                                 ' Only the text before the slash is converted, after the outer and
