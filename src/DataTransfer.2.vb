@@ -398,7 +398,7 @@ Partial Public Class DataTransfer
         FramDept.TabIndex = 0
         FrameStdPk.Font = New Font("細明體", QuareTecMdl01.FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         ' OptStdPk and OptNoStd are reached as direct form fields, not through
         ' FrameStdPk.Controls.
         OptStdPk.Font = New Font("細明體", QuareTecMdl01.FontRate * 9)

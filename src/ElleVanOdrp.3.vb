@@ -419,7 +419,7 @@ Partial Public Class ElleVanOdrp
         FramDept.TabIndex = 0
         FrameStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -506,7 +506,7 @@ Partial Public Class ExpAcnt1
 
         FrameStdPk.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
 
         ' OptStdPk and OptNoStd are reset directly by name rather than through
         ' FrameStdPk.Controls.

@@ -440,7 +440,7 @@ Partial Public Class ExpAcnt1Rt
         FramDept.TabIndex = 0
         FrameStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

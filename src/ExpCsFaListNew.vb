@@ -497,7 +497,7 @@ Partial Public Class ExpCsFaListNew
 
         FrameStdPk.Font = New Font("細明體", (ProSinMdl01.FontRate * 9))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", (ProSinMdl01.FontRate * 9))
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -318,7 +318,7 @@ Partial Public Class ExpExcelToAdo
         FramDept.Visible = False : FramDept.TabIndex = 0
 
         FrameStdPk.Font = New Font("細明體", ProSinMdl01.FontRate * 9)
-        FrameStdPk.Visible = False : FrameStk.TabIndex = 0
+        FrameStdPk.Visible = False : FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", ProSinMdl01.FontRate * 9)
         OptStdPk.Visible = False : OptStdPk.TabIndex = 0
         OptNoStd.Font = New Font("細明體", ProSinMdl01.FontRate * 9)

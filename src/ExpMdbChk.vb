@@ -396,7 +396,7 @@ Partial Public Class ExpMdbChk
         FramDept.TabIndex = 0
         FrameStdPk.Font = New System.Drawing.Font("細明體", FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", FontRate * 9)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -423,7 +423,7 @@ Partial Public Class ExpOdrP
         FramDept.TabIndex = 0
         FrameStdPk.Font = New Font("細明體", FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         ' OptStdPk and OptNoStd are reached directly by name rather than through
         ' FrameStdPk.Controls.
         OptStdPk.Font = New Font("細明體", FontRate * 9)

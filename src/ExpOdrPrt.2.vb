@@ -424,7 +424,7 @@ Partial Class ExpOdrPrt
 
         FrameStdPk.Font = New System.Drawing.Font("細明體", CType(ProSinMdl01.FontRate * 9, Single))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         ' OptStdPk and OptNoStd are reached through their fields, not through FrameStdPk.Controls.
         ' The same holds for OptFcty and OptWhouse in FrameDelivery.
         OptStdPk.Font = New System.Drawing.Font("細明體", CType(ProSinMdl01.FontRate * 9, Single))

@@ -399,7 +399,7 @@ Partial Class ExpPiQtPrt
         FramDept.TabIndex = 0
         FrameStdPk.Font = New System.Drawing.Font("細明體", 9 * ProSinMdl01.FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", 9 * ProSinMdl01.FontRate)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -387,7 +387,7 @@ Partial Public Class ExpPiQtStm
         FramDept.TabIndex = 0
         FrameStdPk.Font = New Drawing.Font("細明體", 9 * FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Drawing.Font("細明體", 9 * FontRate)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -384,7 +384,7 @@ Partial Public Class ExpPkInvP
         FramDept.TabIndex = 0
         FrameStdPk.Font = New Font("細明體", 9 * FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", 9 * FontRate)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

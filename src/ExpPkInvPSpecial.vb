@@ -390,7 +390,7 @@ Partial Public Class ExpPkInvPSpecial
 
         FrameStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

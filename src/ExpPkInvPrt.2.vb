@@ -403,7 +403,7 @@ Partial Public Class ExpPkInvPrt
         FramDept.TabIndex = 0
         FrameStdPk.Font = New Font("細明體", (FontRate * 9))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", (FontRate * 9))
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -428,7 +428,7 @@ Partial Public Class ExpPkReport
 
         FrameStdPk.Font = New Font("細明體", ProSinMdl01.FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
 
         OptStdPk.Font = New Font("細明體", ProSinMdl01.FontRate * 9)
         OptStdPk.Visible = False

@@ -387,7 +387,7 @@ Partial Public Class ExpPkStm1
         '- 2005/04/04
         FrameStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         ' OptStdPk and OptNoStd are reset by name rather than through a frame's Controls.
         OptStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         OptStdPk.Visible = False

@@ -465,7 +465,7 @@ Partial Public Class ExpPkStm2
 
         FrameStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
 
         OptStdPk.Font = New System.Drawing.Font("細明體", ProSinMdl01.FontRate * 9)
         OptStdPk.Visible = False

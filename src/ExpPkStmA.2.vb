@@ -396,7 +396,7 @@ Partial Public Class ExpPkStmA
 
         FrameStdPk.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9))
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -467,7 +467,7 @@ Partial Public Class ExpStat
         ' next to their frame.
         FrameStdPk.Font = New Font("細明體", CSng(FontRate * 9))
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New Font("細明體", CSng(FontRate * 9))
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0

@@ -434,7 +434,7 @@ Partial Public Class OldOrigin
 
         FrameStdPk.Font = New Font("細明體", FontRate * 9)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
 
         OptStdPk.Font = New Font("細明體", FontRate * 9)
         OptStdPk.Visible = False

@@ -437,7 +437,7 @@ Partial Class ReportTutor
         ' here rather than in the loop.
         FrameStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         FrameStdPk.Visible = False
-        FrameStk.TabIndex = 0
+        FrameStdPk.TabIndex = 0
         OptStdPk.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         OptStdPk.Visible = False
         OptStdPk.TabIndex = 0
