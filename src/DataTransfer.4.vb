@@ -34,7 +34,7 @@ Partial Public Class DataTransfer
                 ' Password" is read as its own setting. Dropping that semicolon would merge the
                 ' password key into the file path.
                 Conn5.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb5 & "Jet OLEDB:Database Password=" & PSWD & ";", "", "", -1)
-                Rs5.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                Rs5.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 Rs5.Index = "CSTMFCTY"
                 SqlString5 = "CSXLSRCD"
                 Rs5.Open(SqlString5, Conn5, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -142,7 +142,7 @@ Partial Public Class DataTransfer
                 Mdb5 = OperDir & "CSXLSRCD.MDB;"
 
                 Conn5.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb5 & "Jet OLEDB:Database Password=" & PSWD & ";", "", "", -1)
-                Rs5.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                Rs5.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 Rs5.Index = "CSTMFCTY"
                 SqlString5 = "CSXLSRCD"
                 Rs5.Open(SqlString5, Conn5, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
