@@ -1,6 +1,7 @@
 Imports Microsoft.Office.Interop
 Imports ADODB
 Imports System
+Imports System.Runtime.InteropServices
 Partial Public Class DataTransfer
     Inherits System.Windows.Forms.Form
 
@@ -42,11 +43,20 @@ Partial Public Class DataTransfer
         ' through OLE DB.
         oXL = New Excel.Application
 
-        oBook = oXL.Workbooks.Open(CHOFILE)
-        oSheet = oBook.Worksheets(1)
-        WkSheet = oSheet.Name
-        oBook.Close()
-        oXL.Quit()
+        Try
+            oBook = oXL.Workbooks.Open(CHOFILE)
+            oSheet = oBook.Worksheets(1)
+            WkSheet = oSheet.Name
+            oBook.Close()
+        Finally
+            oXL.Quit()
+            If oSheet IsNot Nothing AndAlso Marshal.IsComObject(oSheet) Then Marshal.ReleaseComObject(oSheet)
+            If oBook IsNot Nothing AndAlso Marshal.IsComObject(oBook) Then Marshal.ReleaseComObject(oBook)
+            If Marshal.IsComObject(oXL) Then Marshal.ReleaseComObject(oXL)
+            oSheet = Nothing
+            oBook = Nothing
+            oXL = Nothing
+        End Try
 
         Conn3 = New Connection
         Rs3 = New Recordset
@@ -81,7 +91,7 @@ Partial Public Class DataTransfer
             ' sheet row and the first two rows are never imported.
             Rs3.MoveFirst()
             Rs3.MoveNext()
-            Rs3.MoveNext()
+            If Rs3.EOF = False Then Rs3.MoveNext()
 
             Do Until Rs3.EOF = True
                 If IsNumeric(Rs3.Fields(1).Value) Then
@@ -97,7 +107,7 @@ Partial Public Class DataTransfer
                 DD = Len(Text1106.Text)
                 ' The last character of the price cell is dropped, e.g. "12.5X" gives "12.5";
                 ' anything left that is not numeric becomes 0.
-                MC = Mid(Text1106.Text, 1, Len(Text1106.Text) - 1)
+                MC = Mid(Text1106.Text, 1, Math.Max(Len(Text1106.Text) - 1, 0))
 
                 If IsNumeric(MC) Then
                     MC = MC
