@@ -45,6 +45,7 @@ Partial Public Class DataTransfer
         Rs3.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         Rs3.ActiveConnection = Conn3
         Rs3.Source = "SELECT * FROM [" & WkSheet & "$]"
+        Try
         Rs3.Open()
         ' For an empty sheet, this closes the recordset and connection, closes this form and shows
         ' EXPALL. Nothing below runs.
@@ -97,14 +98,16 @@ Partial Public Class DataTransfer
             ' FldMark is 1-based. For example, a match on row 3 puts row 4 in the Text3 boxes and
             ' row 5 in the Text4 boxes.
             Rs3.Move(FldMark)
-            For X As Double = 0 To FldQty - 1
-                If IsDBNull(Rs3.Fields(X).Value) = False Then
-                    Me.Controls("Text3" & CStr(X)).Text = Rs3.Fields(X).Value
-                Else
-                    Me.Controls("Text3" & CStr(X)).Text = ""
-                End If
-            Next X
-            Rs3.MoveNext()
+            If Rs3.EOF = False Then
+                For X As Double = 0 To FldQty - 1
+                    If IsDBNull(Rs3.Fields(X).Value) = False Then
+                        Me.Controls("Text3" & CStr(X)).Text = Rs3.Fields(X).Value
+                    Else
+                        Me.Controls("Text3" & CStr(X)).Text = ""
+                    End If
+                Next X
+                Rs3.MoveNext()
+            End If
             ' The Text4 boxes are filled only when a second sample row exists. Otherwise they are
             ' left unchanged.
             If Rs3.EOF = False Then
@@ -289,6 +292,10 @@ Partial Public Class DataTransfer
 
 
         End If
+        Finally
+            If Rs3.State = ADODB.ObjectStateEnum.adStateOpen Then Rs3.Close()
+            If Conn3.State = ADODB.ObjectStateEnum.adStateOpen Then Conn3.Close()
+        End Try
 
     End Sub
 

@@ -169,15 +169,17 @@ Partial Public Class ExpExcelToAdo
     ' Move counts from the first record. If the third record qualifies, I = 3 and Move(3) lands on
     ' the fourth record, which fills the Text3 boxes.
     Rs3.Move(FldMark)
-    For K = 0 To FldQty - 1
-      If Not IsDBNull(Rs3.Fields(K).Value) Then   ''欄位有資料
+    If Not Rs3.EOF Then
+      For K = 0 To FldQty - 1
+        If Not IsDBNull(Rs3.Fields(K).Value) Then   ''欄位有資料
 
-        Me.Controls("Text3" & K).Text = Rs3.Fields(K).Value
-      Else
-        Me.Controls("Text3" & K).Text = ""
-      End If
-    Next K
-    Rs3.MoveNext()
+          Me.Controls("Text3" & K).Text = Rs3.Fields(K).Value
+        Else
+          Me.Controls("Text3" & K).Text = ""
+        End If
+      Next K
+      Rs3.MoveNext()
+    End If
     ' On the last record the Text4 boxes are not touched and keep their earlier text.
     If Not Rs3.EOF Then
       For P = 0 To FldQty - 1
