@@ -70,19 +70,21 @@ Partial Public Class DataTransfer
          strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
          Cat = New ADOX.Catalog()
          Cat.Create(strConn)
+         CType(Cat.ActiveConnection, ADODB.Connection).Close()
          Cat = Nothing
       Else
          Kill(DbsNameA)
          strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
          Cat = New ADOX.Catalog()
          Cat.Create(strConn)
+         CType(Cat.ActiveConnection, ADODB.Connection).Close()
          Cat = Nothing
       End If
 
 
       Cat = New ADOX.Catalog
       CatConn = New ADODB.Connection
-      CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";", "", "")
+      CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";", "", "")
       Cat.ActiveConnection = CatConn
       tbl = New ADOX.Table
       With tbl
@@ -155,6 +157,7 @@ Partial Public Class DataTransfer
       Cat.Tables.Append(tbl)
       tbl = Nothing
       Cat = Nothing
+      CatConn.Close()
       ' The trailing semicolon is needed because the Jet password clause is joined directly after
       ' this path when the connection opens.
       Mdb1 = "C:\TOPEXP\OPERATE\" & TempMfa & ".MDB;"
