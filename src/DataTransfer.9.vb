@@ -46,7 +46,7 @@ Partial Public Class DataTransfer
                 ' routine runs. Its field at position i names the item field for worksheet column
                 ' i.
                 If Rs5.Fields(i).Value = "NBR" Then
-                    If Trim(Rs3.Fields(i).Value) <> "" Then
+                    If Not IsDBNull(Rs3.Fields(i).Value) AndAlso Trim(Rs3.Fields(i).Value) <> "" Then
                         TfrOrNo = "Y"
                     End If
                 End If
@@ -71,7 +71,7 @@ Partial Public Class DataTransfer
                     ' value, and at most 8 characters after it are read as the pack. A part that
                     ' is not numeric, or a cell with no slash, leaves the 0 set by the prefill.
                     If Rs5.Fields(i).Value = "Q/C" Then
-                        WCPos = InStr(1, Trim(Rs3.Fields(i).Value), "/")
+                        If IsDBNull(Rs3.Fields(i).Value) Then WCPos = 0 Else WCPos = InStr(1, Trim(Rs3.Fields(i).Value), "/")
                         If WCPos <> 0 Then
                             If IsNumeric(Trim(Mid(Trim(Rs3.Fields(i).Value), 1, WCPos - 1))) Then
                                 Rs1.Fields("QNTY").Value = CDbl(Trim(Mid(Trim(Rs3.Fields(i).Value), 1, WCPos - 1)))
