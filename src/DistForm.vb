@@ -26,7 +26,7 @@ Public Class DistForm
         DistFile()
         Me.Top = 0
         Me.Left = 0
-        Me.Height = ScrRate * 1024 : Me.Width = ScrRate2 * 768
+        Me.Height = ScrRate * 768 : Me.Width = ScrRate2 * 1024
         BtonSin.Visible = True
         BtonSin.Font = New Font("細明體", CSng(ScrRate2 * 12))
         BtonSin.Height = ScrRate * 100
