@@ -25,17 +25,17 @@ Partial Public Class ExpAcnt1
         Rs4.Index = "FCTYPINO"
         Rs4.MoveFirst()
         SAMT = 0
-        If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
             OFA = Rs4.Fields("FCTY").Value
         Else
             OFA = ""
         End If
-        If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
             OPKPI = Rs4.Fields("PINO").Value
         Else
             OPKPI = ""
         End If
-        If Not IsDBNull(Rs4.Fields("PKNO").Value) And Trim(Rs4.Fields("PKNO").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
             OPKBT = Rs4.Fields("PKNO").Value
         Else
             OPKBT = ""
@@ -44,7 +44,7 @@ Partial Public Class ExpAcnt1
         ' "N" again.
         RsOp6 = "N"
         Do While Not Rs4.EOF
-            If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                 MFA = Rs4.Fields("FCTY").Value
             Else
                 MFA = ""
@@ -57,7 +57,7 @@ Partial Public Class ExpAcnt1
                 ACFA = OFA
             End If
             If MFA = OFA Then
-                If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                     PKPI = Rs4.Fields("PINO").Value
                 Else
                     PKPI = ""
@@ -68,12 +68,12 @@ Partial Public Class ExpAcnt1
                     SAMT = SAMT + (CDbl(Format(Rs4.Fields("CST").Value, "#####0.000")) * Rs4.Fields("PSHQTY").Value)
                     Rs4.MoveNext()
                     If Not Rs4.EOF Then
-                        If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                             MFA = Rs4.Fields("FCTY").Value
                         Else
                             MFA = ""
                         End If
-                        If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                             PKPI = Rs4.Fields("PINO").Value
                         Else
                             PKPI = ""
@@ -110,7 +110,7 @@ Partial Public Class ExpAcnt1
                                 ' Every path either moves to the next row or exits, and reaching a
                                 ' different PI means no row matched OPKBT.
                                 If Rs7.Fields("PINUMBER").Value = OPKPI Then
-                                    If IsDBNull(Rs7.Fields("PKNO").Value) Or Trim(Rs7.Fields("PKNO").Value) = "" Then
+                                    If IsDBNull(Rs7.Fields("PKNO").Value) OrElse Trim(Rs7.Fields("PKNO").Value) = "" Then
                                         Call CacS2()
                                         If PRTFORM = "PAY" Then
                                             Call DOSORM()
@@ -189,8 +189,10 @@ Partial Public Class ExpAcnt1
                         Rs7.Close()
                         Conn7.Close()
                         RsOp7 = "N"
-                        Rs6.Close()
-                        Conn6.Close()
+                        If Trim(OPKPI) <> "" Then
+                            Rs6.Close()
+                            Conn6.Close()
+                        End If
                         RsOp6 = "N"
                         ' SAMT restarts at zero for each group, and OPKPI takes the PI read from
                         ' the current row.
@@ -219,16 +221,25 @@ Partial Public Class ExpAcnt1
                     Rs7.Seek(OPKPI, SeekEnum.adSeekFirstEQ)
                     If Rs7.EOF = False Then
                         Call CacS1()
+                        If PRTFORM = "PAY" Then
+                            Call DOSORM()
+                        End If
                         ADN = " "
                         Do While 1
                             If Rs7.Fields("PINUMBER").Value = OPKPI Then
-                                If (IsDBNull(Rs7.Fields("PKNO").Value)) Or (Trim(Rs7.Fields("PKNO").Value) = "") Then
+                                If (IsDBNull(Rs7.Fields("PKNO").Value)) OrElse (Trim(Rs7.Fields("PKNO").Value) = "") Then
                                     Call CacS2()
+                                    If PRTFORM = "PAY" Then
+                                        Call DOSORM()
+                                    End If
                                     ADN = "N"
                                     Exit Do
                                 Else
                                     If Rs7.Fields("PKNO").Value = OPKBT Then
                                         Call CacS2()
+                                        If PRTFORM = "PAY" Then
+                                            Call DOSORM()
+                                        End If
                                         ADN = "N"
                                         Exit Do
                                     End If
@@ -292,11 +303,18 @@ Partial Public Class ExpAcnt1
                     Rs7.Close()
                     Conn7.Close()
                     RsOp7 = "N"
-                    Rs6.Close()
-                    Conn6.Close()
+                    If Trim(OPKPI) <> "" Then
+                        Rs6.Close()
+                        Conn6.Close()
+                    End If
                     RsOp6 = "N"
                     SAMT = 0
                     OPKPI = PKPI
+                    If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
+                        OPKBT = Rs4.Fields("PKNO").Value
+                    Else
+                        OPKBT = ""
+                    End If
                 End If
             Else
                 ' Factory changed. As with a PI change, the row stays current and becomes the
@@ -321,7 +339,7 @@ Partial Public Class ExpAcnt1
                     ADN = " "
                     Do While 1
                         If Rs7.Fields("PINUMBER").Value = OPKPI Then
-                            If (IsDBNull(Rs7.Fields("PKNO").Value)) Or (Trim(Rs7.Fields("PKNO").Value) = "") Then
+                            If (IsDBNull(Rs7.Fields("PKNO").Value)) OrElse (Trim(Rs7.Fields("PKNO").Value) = "") Then
                                 Call CacS2()
                                 If PRTFORM = "PAY" Then
                                     Call DOSORM()
@@ -397,14 +415,25 @@ Partial Public Class ExpAcnt1
                 Rs7.Close()
                 Conn7.Close()
                 RsOp7 = "N"
-                Rs6.Close()
-                Conn6.Close()
+                If Trim(OPKPI) <> "" Then
+                    Rs6.Close()
+                    Conn6.Close()
+                End If
                 RsOp6 = "N"
                 SAMT = 0
                 OPKPI = PKPI
                 ' OFA moves to the new factory only here, after the previous group was written
                 ' under the old one.
-                OFA = Rs4.Fields("FCTY").Value
+                If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
+                    OFA = Rs4.Fields("FCTY").Value
+                Else
+                    OFA = ""
+                End If
+                If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
+                    OPKBT = Rs4.Fields("PKNO").Value
+                Else
+                    OPKBT = ""
+                End If
                 MFA = OFA
             End If
         Loop
