@@ -220,31 +220,31 @@ Partial Public Class ExpAcnt1
                         Text18.Text = ""
                     End If
                     Text18.MaxLength = 15
-                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                     Else
                         MPSHA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PSHAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                         MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                     Else
                         MPPAY = Format(0, "###,###,##0.0")
                         Rs5.Fields("PPAIDAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                         MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                     Else
                         MDNT = ""
                         Rs5.Fields("DSCNT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                         MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                     Else
                         MDNTA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PDCNTAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                         MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                     Else
                         MADVR = Format(0, "###,###,##0.0")
@@ -260,13 +260,13 @@ Partial Public Class ExpAcnt1
                     Else
                         MINRB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                         MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                     Else
                         MINAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTINA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                         MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                     Else
                         MINAB = Format(0, "###,###,##0.0")
@@ -282,32 +282,33 @@ Partial Public Class ExpAcnt1
                     Else
                         MOURB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                         MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                     Else
                         MOUAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                         MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                     Else
                         MOUAB = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTB").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                         MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                     Else
                         MINVNEA = Format(0, "###,###,##0.0")
                         Rs5.Fields("UNNETAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
                     ' A null or zero percentage means the full 100 percent. It is written back as
                     ' 100.
-                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                     Else
                         EUNIP = Format(100, "###,###,##0.0")
@@ -451,10 +452,10 @@ Partial Public Class ExpAcnt1
                         ' the group.
                         Do
                             MFA = Rs5.Fields("CODE").Value
-                            ACFA = MFA
-                            PKPI = Rs5.Fields("PINUMBER").Value
-                            PKBT = Rs5.Fields("PKNO").Value
                             If MFA = OFA Then
+                                ACFA = MFA
+                                PKPI = Rs5.Fields("PINUMBER").Value
+                                PKBT = Rs5.Fields("PKNO").Value
                                 NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                 NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                 NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
