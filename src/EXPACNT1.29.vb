@@ -31,8 +31,10 @@ Partial Public Class ExpAcnt1
         ' First pass only decides whether anything is marked, and stops at the first "*".
         Rs5.Requery()
         Rs5.Index = "CODE"
-        Rs5.MoveFirst()
-        OFA = Rs5.Fields("CODE").Value
+        If Not Rs5.EOF Then
+            Rs5.MoveFirst()
+            OFA = Rs5.Fields("CODE").Value
+        End If
         While Not Rs5.EOF
             If Rs5.Fields("CHOS1").Value = "*" Then
                 MHAVE = "Y"
@@ -94,12 +96,15 @@ Partial Public Class ExpAcnt1
                     '判斷有Ｊ先後是否一樣
 
                     If Rs5.Fields("PAIDMRK").Value = "J" Then
-                        ' A "J" row ends its vendor only when the next row is EOF or has another
-                        ' CODE; then CHK is "Y", and the cheques and page eject follow. If the
-                        ' next row has the same CODE, CHK is "N" and only the order block prints.
-                        ' The next row's CHOS1 is not checked, so an unmarked row with the same
-                        ' CODE still keeps the cheques back.
+                        ' A "J" row ends its vendor only when no marked row follows or the next
+                        ' marked row has another CODE; then CHK is "Y", and the cheques and page
+                        ' eject follow. If the next marked row has the same CODE, CHK is "N" and
+                        ' only the order block prints. Unmarked rows with the same CODE are
+                        ' passed over first.
                         Rs5.MoveNext()
+                        While Not Rs5.EOF AndAlso Rs5.Fields("CODE").Value = MFA AndAlso Rs5.Fields("CHOS1").Value <> "*"
+                            Rs5.MoveNext()
+                        End While
                         If Rs5.EOF Then
                             CHK = "Y"
                             If XLIN = "" Then
@@ -117,8 +122,8 @@ Partial Public Class ExpAcnt1
                                     XLIN = "Y"
                                 End If
                             End If
-                            ' Step back onto the marked row. At EOF this step is skipped and the
-                            ' bookmark restore below does the job.
+                            ' Step back one row; the bookmark restore below returns to the marked
+                            ' row. At EOF this step is skipped and the restore does the job.
                             Rs5.MovePrevious()
                         End If
                     Else
@@ -742,7 +747,7 @@ Partial Public Class ExpAcnt1
                                 Printer.Line(6038 + 731, CY, 6038 + 731, CY + LINH)       '應稅
 
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY
+                                Printer.CurrentY = CY + 20
                                 Printer.Print("出 貨 掛 單")
 
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
@@ -1073,7 +1078,7 @@ Partial Public Class ExpAcnt1
 
 
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY
+                                    Printer.CurrentY = CY + 20
                                     Printer.Print("分 開 付")
 
                                     Printer.CurrentX = 6871
@@ -1332,7 +1337,7 @@ Partial Public Class ExpAcnt1
                                 Printer.Line(6769, CY, 6769, CY + LINH)                   '應稅
 
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY
+                                Printer.CurrentY = CY + 20
                                 Printer.Print("出 貨 掛 單")
 
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
@@ -1394,6 +1399,14 @@ Partial Public Class ExpAcnt1
                         ' line, but the page eject below still runs.
                         If Trim(TAXP) = "Y" Then
                         Else
+                            If PAGEREST < LINH * 10 Then
+                                Printer.Print("PAGE: " & (Pag) & "  ------接  下  頁------")
+                                Pag = Pag + 1
+                                Printer.NewPage()
+                                CX = 400
+                                CY = 400
+                                PAGEREST = PAGEHIGH
+                            End If
                             Printer.FontName = "標楷體"
                             Printer.FontSize = 11
                             Printer.FontBold = False
@@ -1405,7 +1418,7 @@ Partial Public Class ExpAcnt1
                             Printer.DrawWidth = 4                                    '畫邊線
                             ' Cheque table: a heading row and two cheque rows, with lines at 567,
                             ' 3261, 5953, 8645 and 10773, and text 100 right of each line. It
-                            ' follows the order block with no space check.
+                            ' follows the order block, on a new page when fewer than ten rows remain.
                             Printer.Line(567, CY, 10773, CY)                          '上
                             Printer.Line(567, CY + LINH, 10773, CY + LINH)            '下
                             Printer.Line(567, CY, 567, CY + LINH)                     '左
