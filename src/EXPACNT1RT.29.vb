@@ -106,16 +106,16 @@ Partial Public Class ExpAcnt1Rt
                         MTUSED = 0
                         Do While Not Rs7.EOF
                             ' Only the row matching both PKNO and PINUMBER gets the cheque data.
-                            ' Other rows of the same PINUMBER only have their nulls filled and
-                            ' their amounts added to the totals.
+                            ' Other rows of the same PINUMBER only have their nulls filled. The
+                            ' amounts of every row, this one included, are added to the totals.
                             If (Rs7.Fields("PKNO").Value = PKBT) And (Rs7.Fields("PINUMBER").Value = PKPI) Then
-                                ' Null fields are replaced before Update, and before any amounts
-                                ' are summed, so the additions never meet DBNull.
+                                ' Null text and number fields are replaced before Update, and before
+                                ' any amounts are summed, so the additions never meet DBNull.
                                 For I As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(I).Value) Then
-                                        If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""
-                                        Else
+                                        ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                             Rs7.Fields(I).Value = 0
                                         End If
                                     End If
@@ -152,6 +152,8 @@ Partial Public Class ExpAcnt1Rt
                                     Rs7.Fields("PAIDMRK").Value = "S"
                                 End If
                                 Rs7.Update()
+                                MTPAID = MTPAID + Rs7.Fields("PPAIDAMT").Value
+                                MTUSED = MTUSED + Rs7.Fields("ADVUSED").Value
                                 Rs7.MoveNext()
                             Else
                                 If Rs7.Fields("PINUMBER").Value <> PKPI Then
@@ -162,9 +164,9 @@ Partial Public Class ExpAcnt1Rt
                                 Else
                                     For I As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(I).Value) Then
-                                            If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                            If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                                 Rs7.Fields(I).Value = ""
-                                            Else
+                                            ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                                 Rs7.Fields(I).Value = 0
                                             End If
                                         End If
@@ -186,9 +188,9 @@ Partial Public Class ExpAcnt1Rt
                             If (Rs7.Fields("PINUMBER").Value = PKPI) Then
                                 For I As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(I).Value) Then
-                                        If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""
-                                        Else
+                                        ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                             Rs7.Fields(I).Value = 0
                                         End If
                                     End If
@@ -235,6 +237,7 @@ Partial Public Class ExpAcnt1Rt
                     PKPI = Rs5.Fields("PINUMBER").Value
                     PKBT = Rs5.Fields("PKNO").Value
                     If Rs5.Fields("CODE").Value = OFA Then
+                        MADU = Rs5.Fields("ADVUSED").Value
                         '計算前置款
                         If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                             MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - _
@@ -326,9 +329,9 @@ Partial Public Class ExpAcnt1Rt
                                 If (Rs7.Fields("PKNO").Value = PKBT) And (Rs7.Fields("PINUMBER").Value = PKPI) Then
                                     For I As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(I).Value) Then
-                                            If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                            If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                                 Rs7.Fields(I).Value = ""
-                                            Else
+                                            ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                                 Rs7.Fields(I).Value = 0
                                             End If
                                         End If
@@ -379,9 +382,9 @@ Partial Public Class ExpAcnt1Rt
                                     Else
                                         For I As Integer = 0 To Rs7.Fields.Count - 1
                                             If IsDBNull(Rs7.Fields(I).Value) Then
-                                                If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                                If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                                     Rs7.Fields(I).Value = ""
-                                                Else
+                                                ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                                     Rs7.Fields(I).Value = 0
                                                 End If
                                             End If
@@ -401,9 +404,9 @@ Partial Public Class ExpAcnt1Rt
                                 If (Rs7.Fields("PINUMBER").Value = PKPI) Then
                                     For I As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(I).Value) Then
-                                            If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                            If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                                 Rs7.Fields(I).Value = ""
-                                            Else
+                                            ElseIf Rs7.Fields(I).Type <> DataTypeEnum.adDate Then
                                                 Rs7.Fields(I).Value = 0
                                             End If
                                         End If
@@ -423,6 +426,7 @@ Partial Public Class ExpAcnt1Rt
                         ' The full due amount is subtracted even when less was paid, so TRESTA can
                         ' go negative. The TRESTA > 0 test above then gives later records 0.
                         TRESTA = TRESTA - MBEPAY
+                        MADR = MADR - (Rs5.Fields("ADVUSED").Value - MADU)
                         Rs5.MoveNext()
                         ' The EOF test must follow MoveNext, because the next pass reads fields at
                         ' once.
