@@ -175,7 +175,7 @@ Partial Public Class EXPALL
     Private Sub CmdQtA10_Click(sender As System.Object, e As System.EventArgs) Handles CmdQtA10.Click
 
         If PwdOk = "Y" Then
-            If Trim(Menu0(0)) = "Y" Then
+            If Trim(Menu0(10)) = "Y" Then
                 If MAUT <> "1" And MAUT <> "0" Then
                     PIQT = "QTTOPI"
                     ExpMix.Show()
