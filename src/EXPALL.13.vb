@@ -252,6 +252,7 @@ Partial Public Class EXPALL
                 Para = "CSLIST"
                 ExpCsFaListNew.Show()
             Else
+                MsgBox("你沒有權力使用此功能")
             End If
         End If
     End Sub
