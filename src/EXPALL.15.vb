@@ -456,7 +456,7 @@ Partial Public Class EXPALL
 
     Private Sub CmdPayA5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdPayA5.Click
         If PwdOk = "Y" Then
-            If Trim(Menu9(4)) = "Y" Then
+            If Trim(Menu9(5)) = "Y" Then
                 If MAUT = "3" Or MAUT = "4" Then
                     Para = "NOCMB"
                     PrTFORM = "CAC"
