@@ -14,15 +14,15 @@ Partial Public Class EXPALL
             LblExp0.Visible = True
             LblExp0.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9), System.Drawing.FontStyle.Bold)
             LblExp0.AutoSize = False
-            LblExp0.Top = (Me.Top) + ScrRate * 2000
-            LblExp0.Left = (Me.Left) + ScrRate * 2800
+            LblExp0.Top = ScrRate * 2000
+            LblExp0.Left = ScrRate * 2800
             LblExp0.Height = ScrRate * 900
             LblExp0.Width = ScrRate2 * 5000
             LblExp0.Text = "你還沒有看過本系統的 AI [人工智慧] 教學, 我們現在 " & vbCrLf & vbCrLf & "就進入 [進教學及展示版] 讓你看自動式教學 !"
             ' Ten ticks of flashing. On the eleventh tick the hint ends and CmdBig is clicked.
             If TextFlash.Text < 10 Then
                 TextFlash.Text += 1
-                If TextFlash.Text = "0" Or TextFlash.Text = "2" Then
+                If CInt(TextFlash.Text) Mod 2 = 0 Then
                     LblExp0.ForeColor = Color.Blue
                     LblExp0.Text = LblExp0.Text
                     CmdBig.ForeColor = Color.Blue
