@@ -46,8 +46,8 @@ Partial Public Class EXPALL
 		'電匯採購, 信用卡採購, 展期 不能用教學模式, 直接用 READONLY 模式
 		CmdTfrBuy.Visible = True
 		CmdTfrBuy.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdTfrBuy.Top = Me.Top + 8 * 100 * ScrRate
-		CmdTfrBuy.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdTfrBuy.Top = 8 * 100 * ScrRate
+		CmdTfrBuy.Left = 85 * 100 * ScrRate2
 		CmdTfrBuy.Height = 6 * 100 * ScrRate
 		' Width is a fixed 100 pixels, unlike the other sizes, which scale with ScrRate or
 		' ScrRate2.
@@ -57,8 +57,8 @@ Partial Public Class EXPALL
 
 		CmdCardBuy.Visible = True
 		CmdCardBuy.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdCardBuy.Top = Me.Top + 15 * 100 * ScrRate
-		CmdCardBuy.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdCardBuy.Top = 15 * 100 * ScrRate
+		CmdCardBuy.Left = 85 * 100 * ScrRate2
 		CmdCardBuy.Height = 6 * 100 * ScrRate
 		CmdCardBuy.Width = 100
 		CmdCardBuy.ForeColor = Color.Red
@@ -66,8 +66,8 @@ Partial Public Class EXPALL
 
 		CmdExtend.Visible = True
 		CmdExtend.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdExtend.Top = Me.Top + 22 * 100 * ScrRate
-		CmdExtend.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdExtend.Top = 22 * 100 * ScrRate
+		CmdExtend.Left = 85 * 100 * ScrRate2
 		CmdExtend.Height = 6 * 100 * ScrRate
 		CmdExtend.Width = 100
 		CmdExtend.ForeColor = Color.Red
@@ -165,12 +165,12 @@ Partial Public Class EXPALL
 				' is column * ScrRate2 * 2000 and Top is ScrRate * 400 + row * ScrRate * 800. With
 				' ScrRate = 0.1, row 2 starts at 40 + 160 = 200.
 				If I = 0 Then
-					Controls("CmdRpt" & I).Left = Me.Left + 0 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 4)).Left = Me.Left + 0 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 8)).Left = Me.Left + 0 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 12)).Left = Me.Left + 0 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 16)).Left = Me.Left + 0 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 20)).Left = Me.Left + 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & I).Left = 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 4)).Left = 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 8)).Left = 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 12)).Left = 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 16)).Left = 0 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 20)).Left = 0 * ScrRate2 * 2000
 					Controls("CmdRpt" & I).Top = ScrRate * 400 + 0 * ScrRate * 800
 					Controls("CmdRpt" & (I + 4)).Top = ScrRate * 400 + 1 * ScrRate * 800
 					Controls("CmdRpt" & (I + 8)).Top = ScrRate * 400 + 2 * ScrRate * 800
@@ -179,12 +179,12 @@ Partial Public Class EXPALL
 					Controls("CmdRpt" & (I + 20)).Top = ScrRate * 400 + 5 * ScrRate * 800
 				End If
 				If I = 1 Then
-					Controls("CmdRpt" & I).Left = Me.Left + 1 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 4)).Left = Me.Left + 1 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 8)).Left = Me.Left + 1 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 12)).Left = Me.Left + 1 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 16)).Left = Me.Left + 1 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 20)).Left = Me.Left + 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & I).Left = 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 4)).Left = 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 8)).Left = 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 12)).Left = 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 16)).Left = 1 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 20)).Left = 1 * ScrRate2 * 2000
 					Controls("CmdRpt" & I).Top = ScrRate * 400 + 0 * ScrRate * 800
 					Controls("CmdRpt" & (I + 4)).Top = ScrRate * 400 + 1 * ScrRate * 800
 					Controls("CmdRpt" & (I + 8)).Top = ScrRate * 400 + 2 * ScrRate * 800
@@ -193,12 +193,12 @@ Partial Public Class EXPALL
 					Controls("CmdRpt" & (I + 20)).Top = ScrRate * 400 + 5 * ScrRate * 800
 				End If
 				If I = 2 Then
-					Controls("CmdRpt" & I).Left = Me.Left + 2 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 4)).Left = Me.Left + 2 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 8)).Left = Me.Left + 2 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 12)).Left = Me.Left + 2 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 16)).Left = Me.Left + 2 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 20)).Left = Me.Left + 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & I).Left = 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 4)).Left = 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 8)).Left = 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 12)).Left = 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 16)).Left = 2 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 20)).Left = 2 * ScrRate2 * 2000
 					Controls("CmdRpt" & I).Top = ScrRate * 400 + 0 * ScrRate * 800
 					Controls("CmdRpt" & (I + 4)).Top = ScrRate * 400 + 1 * ScrRate * 800
 					Controls("CmdRpt" & (I + 8)).Top = ScrRate * 400 + 2 * ScrRate * 800
@@ -207,12 +207,12 @@ Partial Public Class EXPALL
 					Controls("CmdRpt" & (I + 20)).Top = ScrRate * 400 + 5 * ScrRate * 800
 				End If
 				If I = 3 Then
-					Controls("CmdRpt" & I).Left = Me.Left + 3 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 4)).Left = Me.Left + 3 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 8)).Left = Me.Left + 3 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 12)).Left = Me.Left + 3 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 16)).Left = Me.Left + 3 * ScrRate2 * 2000
-					Controls("CmdRpt" & (I + 20)).Left = Me.Left + 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & I).Left = 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 4)).Left = 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 8)).Left = 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 12)).Left = 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 16)).Left = 3 * ScrRate2 * 2000
+					Controls("CmdRpt" & (I + 20)).Left = 3 * ScrRate2 * 2000
 					Controls("CmdRpt" & I).Top = ScrRate * 400 + 0 * ScrRate * 800
 					Controls("CmdRpt" & (I + 4)).Top = ScrRate * 400 + 1 * ScrRate * 800
 					Controls("CmdRpt" & (I + 8)).Top = ScrRate * 400 + 2 * ScrRate * 800
@@ -238,8 +238,8 @@ Partial Public Class EXPALL
 		Next
 		CmdTfrBuy.Visible = True
 		CmdTfrBuy.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdTfrBuy.Top = Me.Top + 8 * 100 * ScrRate
-		CmdTfrBuy.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdTfrBuy.Top = 8 * 100 * ScrRate
+		CmdTfrBuy.Left = 85 * 100 * ScrRate2
 		CmdTfrBuy.Height = 6 * 100 * ScrRate
 		CmdTfrBuy.Width = 100
 		CmdTfrBuy.ForeColor = Color.Red
@@ -247,8 +247,8 @@ Partial Public Class EXPALL
 
 		CmdCardBuy.Visible = True
 		CmdCardBuy.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdCardBuy.Top = Me.Top + 15 * 100 * ScrRate
-		CmdCardBuy.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdCardBuy.Top = 15 * 100 * ScrRate
+		CmdCardBuy.Left = 85 * 100 * ScrRate2
 		CmdCardBuy.Height = 6 * 100 * ScrRate
 		CmdCardBuy.Width = 100
 		CmdCardBuy.ForeColor = Color.Red
@@ -256,8 +256,8 @@ Partial Public Class EXPALL
 
 		CmdExtend.Visible = True
 		CmdExtend.Font = New Drawing.Font("細明體", 9 * FontRate)
-		CmdExtend.Top = Me.Top + 22 * 100 * ScrRate
-		CmdExtend.Left = Me.Left + 85 * 100 * ScrRate2
+		CmdExtend.Top = 22 * 100 * ScrRate
+		CmdExtend.Left = 85 * 100 * ScrRate2
 		CmdExtend.Height = 6 * 100 * ScrRate
 		CmdExtend.Width = 100
 		CmdExtend.ForeColor = Color.Red

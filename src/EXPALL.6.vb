@@ -181,8 +181,8 @@ Partial Public Class EXPALL
                     With CmdTfrBuy
                         .Visible = True
                         .Font = New System.Drawing.Font("細明體", FontRate * 9)
-                        .Top = Me.Top + ScrRate * 800
-                        .Left = Me.Left + ScrRate2 * 8500
+                        .Top = ScrRate * 800
+                        .Left = ScrRate2 * 8500
                         .Height = ScrRate * 600
                         .Width = 100
                         .ForeColor = Color.Red
@@ -191,8 +191,8 @@ Partial Public Class EXPALL
                     With CmdCardBuy
                         .Visible = True
                         .Font = New System.Drawing.Font("細明體", FontRate * 9)
-                        .Top = Me.Top + ScrRate * 1500
-                        .Left = Me.Left + ScrRate2 * 8500
+                        .Top = ScrRate * 1500
+                        .Left = ScrRate2 * 8500
                         .Height = ScrRate * 600
                         .Width = 100
                         .ForeColor = Color.Red
@@ -201,8 +201,8 @@ Partial Public Class EXPALL
                     With CmdExtend
                         .Visible = True
                         .Font = New System.Drawing.Font("細明體", FontRate * 9)
-                        .Top = Me.Top + ScrRate * 2200
-                        .Left = Me.Left + ScrRate2 * 8500
+                        .Top = ScrRate * 2200
+                        .Left = ScrRate2 * 8500
                         .Height = ScrRate * 600
                         .Width = 100
                         .ForeColor = Color.Red
