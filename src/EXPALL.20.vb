@@ -90,7 +90,7 @@ Partial Public Class EXPALL
     End Sub
 
     Private Sub CmdRpt11_Click(sender As Object, e As EventArgs) Handles CmdRpt11.Click
-        ReportTurn = 9
+        ReportTurn = 11
         Cmd0Trn = "1"
         MsgBox("建置中")
     End Sub
