@@ -361,7 +361,7 @@ Partial Public Class EXPALL
         Mdb18 = OCstmDir & "CSTMLIST.MDB" & ";"
         SqlString18 = "CSTMLIST"
         Conn18.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb18 & "Jet OLEDB:Database Password=" & PSWD & ";")
-        Rs18.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs18.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs18.Index = "SNME"
         ' Option 512 is adCmdTableDirect, which opens the table itself and lets the Index and Seek
         ' calls on this recordset name a table index.
@@ -372,7 +372,7 @@ Partial Public Class EXPALL
         Mdb15 = OCstmDir & "CSTMLISTOLD.MDB" & ";"
         SqlString15 = "CSTMLIST"
         Conn15.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb15 & "Jet OLEDB:Database Password=" & PSWD & ";")
-        Rs15.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs15.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs15.Index = "SNME"
         Rs15.Open(SqlString15, Conn15, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, 512)
         RsOp15 = "Y"
@@ -423,15 +423,15 @@ Partial Public Class EXPALL
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            Conn15.Close()
-            Conn15 = Nothing
-            Rs18.Close()
-            Rs18 = Nothing
-            Conn18.Close()
-            Conn18 = Nothing
             Me.Text = ""
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        Conn15.Close()
+        Conn15 = Nothing
+        Rs18.Close()
+        Rs18 = Nothing
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub
 End Class
