@@ -293,12 +293,12 @@ Public Class QuotesTests
     End Sub
 
     ' A customer's workbook: item number, description, quantity, unit, price; no title row.
-    Private Shared Function CustomerBook(ByVal t As TestSupport) As String
+    Private Shared Function CustomerBook(ByVal t As TestSupport, Optional ByVal lines As Integer = 2) As String
         Dim p = t.FilePath("ACME-ORDER.xlsx")
         Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
         Dim sh = wb.CreateSheet("ORDER")
         Dim data = {New Object() {"X-1", "STEEL PIPE", 50, "PCS", 3.5}, New Object() {"X-2", "BRASS VALVE", 12, "SET", 8}}
-        For r = 0 To data.Length - 1
+        For r = 0 To lines - 1
             Dim row = sh.CreateRow(r)
             For c = 0 To data(r).Length - 1
                 If TypeOf data(r)(c) Is String Then row.CreateCell(c).SetCellValue(CStr(data(r)(c))) Else row.CreateCell(c).SetCellValue(CDbl(data(r)(c)))
@@ -311,12 +311,12 @@ Public Class QuotesTests
     End Function
 
     ' Q15/P19 path: column map for the customer (A..E to number, name, quantity, unit, price), then the import.
-    Private Shared Function Import(ByVal t As TestSupport, ByVal button As Control, ByVal no As String) As ExpExcelToAdo
+    Private Shared Function Import(ByVal t As TestSupport, ByVal button As Control, ByVal no As String, Optional ByVal lines As Integer = 2) As ExpExcelToAdo
         t.Click(button)
         Dim x = t.Forms.ExpExcelToAdo
         t.Click(x.Cmd40)
         x.Text80.Text = "ACME"
-        t.Answers.Enqueue(CustomerBook(t))                        ' the file dialog
+        t.Answers.Enqueue(CustomerBook(t, lines))                 ' the file dialog
         t.Click(x.CmdChoose0)
         Dim map = {1, 9, 11, 10, 12}
         For col = 0 To 4
@@ -342,6 +342,18 @@ Public Class QuotesTests
                          Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q010.MDB", "SELECT ITMREC, NBR, DES1, QTY, UNIT, QUP FROM TABLE1 ORDER BY ITMREC"))
             Assert.Empty(Directory.GetFiles(t.DataDir, "*PI-FILE*"))
             Assert.True(Visible("EXPALL"))
+        End Using
+    End Sub
+
+    ' Q15 with a one-line order: the column screen's sample rows stop at the end of the sheet.
+    <Fact>
+    Public Sub Q15_ImportOneLineCustomerExcel()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            Import(t, exp.CmdQtA6, "Q011", 1)
+            Assert.Equal({"1/X-1/STEEL PIPE/50/PCS/3.5"},
+                         Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q011.MDB", "SELECT ITMREC, NBR, DES1, QTY, UNIT, QUP FROM TABLE1 ORDER BY ITMREC"))
         End Using
     End Sub
 
@@ -419,6 +431,26 @@ Public Class QuotesTests
             Next
             Assert.Equal({"Q001/ACME", "Q002/ACME", "Q003/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TLE FROM QTRECORD ORDER BY PINUMBER"))
             Assert.Equal({"P100/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\PIRECORD.MDB", "SELECT PINUMBER, TLE FROM PIRECORD"))
+        End Using
+    End Sub
+
+    ' Q19's conversion is guarded by its own right (USERLIST R0010), not by the add-quotation right (R000).
+    <Fact>
+    Public Sub Q19_ConversionWithoutItsRight_IsRefused()
+        Using t As New TestSupport()
+            t.LoginExp()
+            Dim rs = t.OpenTable(ExpTableStru.AlldtaDir & "EXPALL.MDB", "USERLIST")
+            rs.MoveFirst()
+            rs.Fields("R0010").Value = "N"
+            rs.Update()
+            rs.Close()
+            t.Restart()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            t.Messages.Clear()
+            t.Click(exp.CmdQtA10)
+            Assert.Equal({"你沒有權力使用此功能"}, t.Messages.ToArray())
+            Assert.False(Visible("ExpMix"))
         End Using
     End Sub
 End Class
