@@ -115,6 +115,23 @@ Public Class ListsTests
     End Sub
 
     <Fact>
+    Public Sub F01_AddFactory_BranchOfficeIsStored()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdFaA0)
+            Dim f = t.Forms.ExpCsFaListNew
+            t.Click(f.Cmd00)
+            f.TxtNbr0.Text = "NEWFA"
+            t.Key(f.TxtNbr0, Keys.Enter)
+            f.Text12.Text = "NEW FACTORY CO"
+            f.Text119.Text = "NEW FACTORY SOUTH PLANT"
+            t.Click(f.Cmd20)
+            Dim row = TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='NEWFA'")(0)
+            Assert.Equal("NEW FACTORY SOUTH PLANT", row("SUBNAME"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub F01_ExistingCode_OpensTheStoredFactoryInsteadOfAddingOne()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
@@ -193,6 +210,25 @@ Public Class ListsTests
     End Sub
 
     <Fact>
+    Public Sub F05_PrintFactoryDirectory_LeavesAnEmptyFieldEmpty()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdFaA3)
+            Dim f = t.Forms.ExpCsFaListNew
+            Dim rs = t.OpenTable(OFctyDir & "FCTYLIST.MDB", "FCTYLIST")
+            rs.Fields("FAX1").Value = DBNull.Value
+            rs.Update()
+            Dim code = rs.Fields("CODE").Value
+            rs.Close()
+            t.Click(f.Cmd04)
+            t.Answers.Enqueue("OK")
+            t.Click(f.CmdPrt)
+            Dim got = TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE='" & code & "'")
+            Assert.True(IsDBNull(got(0)("FAX1")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub F06_FactoryCurrencyAndVolumeSettings_AreStored()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
@@ -240,6 +276,34 @@ Public Class ListsTests
         t.Click(f.CmdReturn0)
     End Sub
 
+    ' A product of 10 pieces in a 2 CBM pack, switched to CFT: PACK is converted once and MEA is the new PACK per piece.
+    <Fact>
+    Public Sub F06_VolumeUnitChange_ConvertsPackOnceAndMeaFollowsIt()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim f = OpenFcty(t, exp.CmdFaA4, "MEGA")
+            t.Click(f.Cmd00)
+            f.TxtNbr0.Text = "ITEM-001"
+            t.Key(f.TxtNbr0, Keys.Enter)
+            f.Text17.Text = "BLUE CUP" : f.Text117.Text = "PCS" : f.Text118.Text = "12"
+            f.Text119.Text = "10" : f.Text120.Text = "2" : f.Text135.Text = "2"
+            t.Click(f.Cmd20)
+            t.Click(f.CmdReturn0)
+            t.Click(exp.CmdFaA4)
+            f = t.Forms.ExpCsFaListNew
+            f.TextMfaCode.Text = "MEGA"
+            t.Key(f.TextMfaCode, Keys.Enter)
+            f.Text61.Text = "1"
+            t.Click(f.Cmd015)
+            Assert.True(f.OptItem2.Checked)
+            t.Click(f.Cmd016)
+            Dim row = TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1")(0)
+            Assert.Equal("1", row("CFTCBM"))
+            Assert.Equal(71.0, CDbl(row("PACK")))
+            Assert.Equal(7.0, CDbl(row("MEA")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub F07_AddFactoryProducts_BuildsFactoryAndMasterFiles()
         Using t As New TestSupport()
@@ -253,6 +317,23 @@ Public Class ListsTests
             Assert.Equal("MEGA", fcty(1)("FCTY"))
             Dim master = TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA ORDER BY NBR")
             Assert.Equal({"BLUE CUP", "RED CUP"}, master.Select(Function(r) CStr(r("DES1"))).ToArray())
+        End Using
+    End Sub
+
+    ' The SASO number box (Text133) is what a new product's SASONBR keeps, not the CFT/CBM box.
+    <Fact>
+    Public Sub F07_NewProduct_KeepsItsSasoNumber()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim f = OpenFcty(t, exp.CmdFaA4, "MEGA")
+            t.Click(f.Cmd00)
+            f.TxtNbr0.Text = "ITEM-001"
+            t.Key(f.TxtNbr0, Keys.Enter)
+            f.Text17.Text = "BLUE CUP"
+            f.Text133.Text = "SASO-7"
+            t.Click(f.Cmd20)
+            Dim fcty = TestSupport.Rows(OFctyDir & "MEGA.MDB", "SELECT * FROM TABLE1 WHERE NBR='ITEM-001'")
+            Assert.Equal("SASO-7", fcty.Single()("SASONBR"))
         End Using
     End Sub
 
@@ -450,6 +531,22 @@ Public Class ListsTests
             Assert.Single(got)
             Assert.Equal("CUPS", got(0)("CODE"))
             Assert.Equal("CUPS AND MUGS", got(0)("DESEN1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub G05_AddProductBigCategory_KeepsTheTypedChineseLine()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA3)
+            Dim f = t.Forms.ExpCsFaListNew
+            f.TxtNbr1.Text = "CUPS"
+            t.Key(f.TxtNbr1, Keys.Enter)
+            f.Text141.Text = "CUPS AND MUGS"
+            f.Text146.Text = "杯類"
+            t.Key(f.Text141, Keys.PageDown)
+            Dim got = TestSupport.Rows(OperDir & "BIGCLASS.MDB", "SELECT * FROM TABLE1")
+            Assert.Equal("杯類", got(0)("DESCH1"))
         End Using
     End Sub
 
