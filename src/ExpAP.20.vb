@@ -27,10 +27,8 @@ Partial Public Class ExpAP
         ' Ordering by the CODE index keeps all records of one supplier next to each other. The
         ' look-ahead in the main loop depends on that to find the supplier's last record.
         Rs5.Index = "CODE"
-        If Not Rs5.EOF Then
-            Rs5.MoveFirst()
-            OFA = Rs5.Fields("CODE").Value
-        End If
+        Rs5.MoveFirst()
+        OFA = Rs5.Fields("CODE").Value
         ' Pre-scan sets PASS to "Y" at the first marked record. With no marked record nothing is
         ' printed and no print job starts, but Rs5, Rs4 and Rs1 and their connections are still
         ' closed and the completion message still shows.
@@ -92,14 +90,11 @@ Partial Public Class ExpAP
                     ExpTableStru.MFA = Rs5.Fields("CODE").Value
                     '
                     If Rs5.Fields("PAIDMRK").Value = "J" Then
-                        ' Look ahead to the next marked record to decide whether this record ends
-                        ' the supplier's notice. LASFA is "N" when it has the same CODE. It is "Y"
-                        ' when the CODE changes or no marked record follows. Unmarked records of
-                        ' the same CODE are passed over first.
+                        ' Look ahead one record to decide whether this record ends the supplier's
+                        ' notice. LASFA is "N" when the next record has the same CODE. It is "Y"
+                        ' when the CODE changes or this is the last record. The look-ahead
+                        ' compares CODE only and does not check the next record's CHOS1 mark.
                         Rs5.MoveNext()
-                        While Not Rs5.EOF AndAlso Rs5.Fields("CODE").Value = ExpTableStru.MFA AndAlso Rs5.Fields("CHOS1").Value <> "*"
-                            Rs5.MoveNext()
-                        End While
                         If Rs5.EOF Then
                             LASFA = "Y"
                             If ADDAT = "" Then ADDAT = "Y"
@@ -111,8 +106,8 @@ Partial Public Class ExpAP
                                 LASFA = "Y"
                                 If ADDAT = "" Then ADDAT = "Y"
                             End If
-                            ' Step back one record; the bookmark restore further down returns to
-                            ' the marked record. At EOF there is no record to step back from.
+                            ' Step back after the peek. The EOF branch has no record to step back
+                            ' from, so the bookmark restore further down repositions it there.
                             Rs5.MovePrevious()
                         End If
                     Else
@@ -701,7 +696,7 @@ Partial Public Class ExpAP
                                 Printer.Line(6769, CY, 6769, CY + LINH)
                                 '
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -1017,7 +1012,7 @@ Partial Public Class ExpAP
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY + 20
+                                    Printer.CurrentY = CY
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
@@ -1265,7 +1260,7 @@ Partial Public Class ExpAP
                                 Printer.Line(6769, CY, 6769, CY + LINH)
                                 '
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -1322,14 +1317,6 @@ Partial Public Class ExpAP
                             ' dividers at 3261, 5953 and 8645 differ from those of the order
                             ' block. It takes ten rows in all: the header row, two cheque rows
                             ' with the gap, and the signature row.
-                            If PAGEREST < LINH * 10 Then
-                                Printer.Print("PAGE: " & Pag & "  ------接  下  頁------")
-                                Pag = Pag + 1
-                                Printer.NewPage()
-                                CX = 400
-                                CY = 400
-                                PAGEREST = PAGEHIGH
-                            End If
                             Printer.FontName = "標楷體"
                             Printer.FontSize = 11
                             Printer.FontBold = False

@@ -11,10 +11,9 @@ Partial Public Class ExpAR
         ' ** 檢查付款日期ATN記號
         Rs5.Requery()
         Rs5.Index = "CODE"
-        If Not Rs5.EOF Then
-            Rs5.MoveFirst()
-            OFA = Rs5.Fields("CODE").Value
-        End If
+        ' Reading CODE right after MoveFirst needs at least one row in Rs5.
+        Rs5.MoveFirst()
+        OFA = Rs5.Fields("CODE").Value
         Do While Not Rs5.EOF
             If Rs5.Fields("CHOS1").Value = "*" Then
                 PAYD23 = "Y"
@@ -63,12 +62,7 @@ Partial Public Class ExpAR
                     MFA = Rs5.Fields("CODE").Value
                     '查看是不是當天最後一筆
                     If Rs5.Fields("PAIDMRK").Value = "J" Then
-                        ' Unmarked rows of the same CODE are passed over, so the next marked row
-                        ' decides whether this one ends the group.
                         Rs5.MoveNext()
-                        While Not Rs5.EOF AndAlso Rs5.Fields("CODE").Value = MFA AndAlso Rs5.Fields("CHOS1").Value <> "*"
-                            Rs5.MoveNext()
-                        End While
                         ' At EOF there is no MovePrevious; the cursor stays past the end until the
                         ' bookmark is restored below.
                         If Rs5.EOF Then
@@ -634,7 +628,7 @@ Partial Public Class ExpAR
                                 Printer.Line(6769, CY, 6769, CY + LINH)
 
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -936,7 +930,7 @@ Partial Public Class ExpAR
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY + 20
+                                    Printer.CurrentY = CY
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
@@ -1165,7 +1159,7 @@ Partial Public Class ExpAR
                                 Printer.Line(6769, CY, 6769, CY + LINH)
 
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -1217,14 +1211,6 @@ Partial Public Class ExpAR
                         ' still breaks below.
                         If Trim(TAXP) = "Y" Then
                         Else
-                            If PAGEREST < LINH * 10 Then
-                                Printer.Print("PAGE: " + CStr(Pag) + "  ------接  下  頁------")
-                                Pag = Pag + 1
-                                Printer.NewPage()
-                                CX = 400
-                                CY = 400
-                                PAGEREST = PAGEHIGH
-                            End If
                             Printer.FontName = "標楷體"
                             Printer.FontSize = 11
                             Printer.FontBold = False

@@ -182,16 +182,8 @@ Partial Public Class ExpAcnt1
                 End If
                 ' Resets the sum and the group keys for the row that caused the break.
                 SAMT = 0
-                If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
-                    OFA = Rs4.Fields("FCTY").Value
-                Else
-                    OFA = ""
-                End If
-                If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
-                    OPKPI = Rs4.Fields("PINO").Value
-                Else
-                    OPKPI = ""
-                End If
+                OFA = Rs4.Fields("FCTY").Value
+                OPKPI = Rs4.Fields("PINO").Value
 
             End If
 

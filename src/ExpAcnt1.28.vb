@@ -38,8 +38,8 @@ Partial Public Class ExpAcnt1
         OCHKB2 = Trim(OCHKB2)
         OCHKC2 = Trim(OCHKC2)
 
-        ' MADR and MADU come from the first record of the code before anything is written. The
-        ' loop below reads MADU again for each record and takes the advance it uses off MADR.
+        ' MADR and MADU come from the first record of the code before anything is written, so
+        ' every record in the loop below shares these starting advance figures.
         Rs5.Index = "CODE"
         Rs5.Seek(ExpTableStru.MFA, SeekEnum.adSeekFirstEQ)
 
@@ -123,12 +123,12 @@ Partial Public Class ExpAcnt1
                             If Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI Then
                                 For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                     ' Null fields are filled before Update so the sums below never
-                                    ' meet DBNull; text fields get an empty string, date fields
-                                    ' stay null and every other type gets 0.
+                                    ' meet DBNull; fields of type adError get an empty string and
+                                    ' every other type gets 0.
                                     If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                        If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                        If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                             Rs7.Fields(KSP).Value = ""
-                                        ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                        Else
                                             Rs7.Fields(KSP).Value = 0
                                         End If
                                     End If
@@ -165,8 +165,6 @@ Partial Public Class ExpAcnt1
                                 End If
 
                                 Rs7.Update()
-                                MTPAID = MTPAID + Rs7.Fields("PPAIDAMT").Value
-                                MTUSED = MTUSED + Rs7.Fields("ADVUSED").Value
                                 Rs7.MoveNext()
                             Else
                                 If Rs7.Fields("PINUMBER").Value <> PKPI Then
@@ -178,9 +176,9 @@ Partial Public Class ExpAcnt1
                                 Else
                                     For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                                 Rs7.Fields(KSP).Value = ""
-                                            ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                            Else
                                                 Rs7.Fields(KSP).Value = 0
                                             End If
                                         End If
@@ -208,9 +206,9 @@ Partial Public Class ExpAcnt1
                             If (Rs7.Fields("PINUMBER").Value = PKPI) Then
                                 For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                        If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                        If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                             Rs7.Fields(KSP).Value = ""
-                                        ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                        Else
                                             Rs7.Fields(KSP).Value = 0
                                         End If
                                     End If
@@ -264,7 +262,6 @@ Partial Public Class ExpAcnt1
                     PKPI = Rs5.Fields("PINUMBER").Value
                     PKBT = Rs5.Fields("PKNO").Value
                     If Rs5.Fields("CODE").Value = OFA Then
-                        MADU = Rs5.Fields("ADVUSED").Value
                         If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                             ' The amount due is PSHAMT minus PDCNTAMT, minus the advance (ADVREST
                             ' + ADVUSED), minus OTINA and OTINB, plus OTOUTA and OUOUTB. UNTAXAMT
@@ -350,9 +347,9 @@ Partial Public Class ExpAcnt1
                                 If Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI Then
                                     For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                                 Rs7.Fields(KSP).Value = ""
-                                            ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                            Else
                                                 Rs7.Fields(KSP).Value = 0
                                             End If
                                         End If
@@ -404,9 +401,9 @@ Partial Public Class ExpAcnt1
                                     Else
                                         For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                             If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                                If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                                If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                                     Rs7.Fields(KSP).Value = ""
-                                                ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                                Else
                                                     Rs7.Fields(KSP).Value = 0
                                                 End If
                                             End If
@@ -429,9 +426,9 @@ Partial Public Class ExpAcnt1
                                 If (Rs7.Fields("PINUMBER").Value = PKPI) Then
                                     For KSP As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(KSP).Value) Then
-                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adVarWChar Then
+                                            If Rs7.Fields(KSP).Type = DataTypeEnum.adError Then
                                                 Rs7.Fields(KSP).Value = ""
-                                            ElseIf Rs7.Fields(KSP).Type <> DataTypeEnum.adDate Then
+                                            Else
                                                 Rs7.Fields(KSP).Value = 0
                                             End If
                                         End If
@@ -456,7 +453,6 @@ Partial Public Class ExpAcnt1
                         ' TRESTA drops by the full MBEPAY even when less was paid, so it can go
                         ' negative; the TRESTA > 0 test then gives later records 0.
                         TRESTA = TRESTA - MBEPAY
-                        MADR = MADR - (Rs5.Fields("ADVUSED").Value - MADU)
 
                         Rs5.MoveNext()
 

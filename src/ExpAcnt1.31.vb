@@ -242,13 +242,13 @@ Partial Public Class ExpAcnt1
                 ' A Null or zero amount is shown as "0.0" and written back as 0 on the row.
                 ' Rs5.Update below saves that 0, so the balance arithmetic never meets a Null in
                 ' these fields.
-                If IsDBNull(Rs5.Fields("PSHAMT").Value) = False AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PSHAMT").Value) = False And Rs5.Fields("PSHAMT").Value <> 0 Then
                     MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                 Else
                     MPSHA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PSHAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False And Rs5.Fields("PPAIDAMT").Value <> 0 Then
                     MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                 Else
                     MPPAY = Format(0, "###,###,##0.0")
@@ -256,19 +256,19 @@ Partial Public Class ExpAcnt1
                 End If
                 ' The percent is shown as "#0.0#" plus a sign, so 5 shows as "5.0%" and 2.25 as
                 ' "2.25%". A zero or Null discount leaves the label with no percent at all.
-                If IsDBNull(Rs5.Fields("DSCNT").Value) = False AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("DSCNT").Value) = False And Rs5.Fields("DSCNT").Value <> 0 Then
                     MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                 Else
                     MDNT = ""
                     Rs5.Fields("DSCNT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False And Rs5.Fields("PDCNTAMT").Value <> 0 Then
                     MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                 Else
                     MDNTA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PDCNTAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("ADVREST").Value) = False AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("ADVREST").Value) = False And Rs5.Fields("ADVREST").Value <> 0 Then
                     MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                 Else
                     MADVR = Format(0, "###,###,##0.0")
@@ -284,13 +284,13 @@ Partial Public Class ExpAcnt1
                 Else
                     MINRB = ""
                 End If
-                If IsDBNull(Rs5.Fields("OTINA").Value) = False AndAlso Rs5.Fields("OTINA").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTINA").Value) = False And Rs5.Fields("OTINA").Value <> 0 Then
                     MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                 Else
                     MINAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTINA").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("OTINB").Value) = False AndAlso Rs5.Fields("OTINB").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTINB").Value) = False And Rs5.Fields("OTINB").Value <> 0 Then
                     MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                 Else
                     MINAB = Format(0, "###,###,##0.0")
@@ -306,32 +306,31 @@ Partial Public Class ExpAcnt1
                 Else
                     MOURB = ""
                 End If
-                If IsDBNull(Rs5.Fields("OTOUTA").Value) = False AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTOUTA").Value) = False And Rs5.Fields("OTOUTA").Value <> 0 Then
                     MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                 Else
                     MOUAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTA").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTOUTB").Value) = False And Rs5.Fields("OTOUTB").Value <> 0 Then
                     MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                 Else
                     MOUAB = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTB").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False And Rs5.Fields("UNNETAMT").Value <> 0 Then
                     MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                 Else
                     MINVNEA = Format(0, "###,###,##0.0")
                     Rs5.Fields("UNNETAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False And Rs5.Fields("UNTAXAMT").Value <> 0 Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else
                     MINVTXA = Format(0, "###,###,##0.0")
-                    Rs5.Fields("UNTAXAMT").Value = 0
                 End If
                 ' A missing or zero taxable percentage defaults to 100 and is saved as 100.
-                If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNPCNT").Value) = False And Rs5.Fields("UNPCNT").Value <> 0 Then
                     EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                 Else
                     EUNIP = Format(100, "###,###,##0.0")
@@ -468,12 +467,12 @@ Partial Public Class ExpAcnt1
                     OFA = Rs5.Fields("CODE").Value
                     Do While Rs5.EOF = False
                         MFA = Rs5.Fields("CODE").Value
+                        ACFA = MFA
+                        PKPI = Rs5.Fields("PINUMBER").Value
+                        PKBT = Rs5.Fields("PKNO").Value
                         ' Every amount for the customer is added only while the row still has the
                         ' group's code.
                         If MFA = OFA Then
-                            ACFA = MFA
-                            PKPI = Rs5.Fields("PINUMBER").Value
-                            PKBT = Rs5.Fields("PKNO").Value
                             NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                             NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                             NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value

@@ -24,19 +24,19 @@ Partial Public Class ExpAcnt1Rt
         Rs4.MoveFirst()
         SAMT = 0
         ' The first row's values seed the group keys that later rows are compared against.
-        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
             OFA = Rs4.Fields.Item("FCTY").Value
         Else
             OFA = ""
         End If
-        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
             OPKPI = Rs4.Fields.Item("PINO").Value
         Else
             OPKPI = ""
         End If
-        ' OPKBT is set here and again at each group break, so every PKNO comparison below is
-        ' against the current group's first row.
-        If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) AndAlso Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
+        ' OPKBT is set only here, so every PKNO comparison below is against the first row's
+        ' packing number.
+        If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) And Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
             OPKBT = Rs4.Fields.Item("PKNO").Value
         Else
             OPKBT = ""
@@ -44,7 +44,7 @@ Partial Public Class ExpAcnt1Rt
         ' Rs6 starts marked as closed, so the first written group opens it.
         RsOp6 = "N"
         While Not Rs4.EOF
-            If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
                 ExpTableStru.MFA = Rs4.Fields.Item("FCTY").Value
             Else
                 ExpTableStru.MFA = ""
@@ -55,7 +55,7 @@ Partial Public Class ExpAcnt1Rt
                 ACFA = OFA
             End If
             If ExpTableStru.MFA = OFA Then
-                If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
                     PKPI = Rs4.Fields.Item("PINO").Value
                 Else
                     PKPI = ""
@@ -70,12 +70,12 @@ Partial Public Class ExpAcnt1Rt
                     ' The keys of the next row are read ahead. At the end of Rs4 the last group is
                     ' written here, because the loop will not run again.
                     If Not Rs4.EOF Then
-                        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
                             ExpTableStru.MFA = Rs4.Fields.Item("FCTY").Value
                         Else
                             ExpTableStru.MFA = ""
                         End If
-                        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
                             PKPI = Rs4.Fields.Item("PINO").Value
                         Else
                             PKPI = ""
@@ -110,7 +110,7 @@ Partial Public Class ExpAcnt1Rt
                             ' invoice, without such a row adds a new row instead.
                             While True
                                 If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                                    If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                                    If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                         CacS2()
                                         If ExpTableStru.PRTFORM = "PAY" Then
                                             DOSORM()
@@ -192,10 +192,8 @@ Partial Public Class ExpAcnt1Rt
                         Rs7.Close()
                         Conn7.Close()
                         RsOp7 = "N"
-                        If Trim(OPKPI) <> "" Then
-                            Rs6.Close()
-                            Conn6.Close()
-                        End If
+                        Rs6.Close()
+                        Conn6.Close()
                         RsOp6 = "N"
                         ' SAMT restarts from zero for the next group.
                         SAMT = 0
@@ -222,25 +220,16 @@ Partial Public Class ExpAcnt1Rt
                     Rs7.Seek(OPKPI, SeekEnum.adSeekFirstEQ)
                     If Not Rs7.EOF Then
                         CacS1()
-                        If ExpTableStru.PRTFORM = "PAY" Then
-                            DOSORM()
-                        End If
                         ADN = " "
                         While True
                             If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                                If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                                If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                     CacS2()
-                                    If ExpTableStru.PRTFORM = "PAY" Then
-                                        DOSORM()
-                                    End If
                                     ADN = "N"
                                     Exit While
                                 Else
                                     If Rs7.Fields.Item("PKNO").Value = OPKBT Then
                                         CacS2()
-                                        If ExpTableStru.PRTFORM = "PAY" Then
-                                            DOSORM()
-                                        End If
                                         ADN = "N"
                                         Exit While
                                     Else
@@ -307,20 +296,13 @@ Partial Public Class ExpAcnt1Rt
                     Rs7.Close()
                     Conn7.Close()
                     RsOp7 = "N"
-                    If Trim(OPKPI) <> "" Then
-                        Rs6.Close()
-                        Conn6.Close()
-                    End If
+                    Rs6.Close()
+                    Conn6.Close()
                     RsOp6 = "N"
                     ' The current row has not been added to SAMT yet. With OPKPI now equal to its
                     ' PINO, the next pass counts it as the first row of the new group.
                     SAMT = 0
                     OPKPI = PKPI
-                    If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) AndAlso Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
-                        OPKBT = Rs4.Fields.Item("PKNO").Value
-                    Else
-                        OPKBT = ""
-                    End If
                 End If
             Else
                 ' The factory changed, so the finished group is written before the key moves on.
@@ -344,7 +326,7 @@ Partial Public Class ExpAcnt1Rt
                     ADN = " "
                     While True
                         If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                            If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                            If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                 CacS2()
                                 If ExpTableStru.PRTFORM = "PAY" Then
                                     DOSORM()
@@ -423,25 +405,14 @@ Partial Public Class ExpAcnt1Rt
                 Rs7.Close()
                 Conn7.Close()
                 RsOp7 = "N"
-                If Trim(OPKPI) <> "" Then
-                    Rs6.Close()
-                    Conn6.Close()
-                End If
+                Rs6.Close()
+                Conn6.Close()
                 RsOp6 = "N"
                 SAMT = 0
                 OPKPI = PKPI
                 ' The current row has a new factory. It becomes the first row of the next group on
                 ' the next pass.
-                If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
-                    OFA = Rs4.Fields.Item("FCTY").Value
-                Else
-                    OFA = ""
-                End If
-                If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) AndAlso Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
-                    OPKBT = Rs4.Fields.Item("PKNO").Value
-                Else
-                    OPKBT = ""
-                End If
+                OFA = Rs4.Fields.Item("FCTY").Value
                 ExpTableStru.MFA = OFA
             End If
         End While

@@ -349,7 +349,6 @@ Partial Public Class ExpAcnt1Rt
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
-                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
 
 
@@ -500,12 +499,12 @@ Partial Public Class ExpAcnt1Rt
                         OFA = Rs5.Fields("CODE").Value
                         Do
                             ExpTableStru.MFA = Rs5.Fields("CODE").Value
+                            ACFA = ExpTableStru.MFA
+                            PKPI = Rs5.Fields("PINUMBER").Value
+                            PKBT = Rs5.Fields("PKNO").Value
                             ' The group ends at the first record with a different CODE. That
                             ' record is not counted.
                             If ExpTableStru.MFA = OFA Then
-                                ACFA = ExpTableStru.MFA
-                                PKPI = Rs5.Fields("PINUMBER").Value
-                                PKBT = Rs5.Fields("PKNO").Value
                                 NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                 NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                 NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value

@@ -21,10 +21,10 @@ Partial Public Class ExpAcnt1Rt
         ' any row is chosen and stops at the first "*".
         Rs5.Requery()
         Rs5.Index = "CODE"
-        If Not Rs5.EOF Then
-            Rs5.MoveFirst()
-            OFA = Rs5.Fields("CODE").Value
-        End If
+        ' Rs5 must hold at least one row, because CODE is read right after MoveFirst with no
+        ' EOF test.
+        Rs5.MoveFirst()
+        OFA = Rs5.Fields("CODE").Value
         While Not Rs5.EOF
             If Rs5.Fields("CHOS1").Value = "*" Then
                 CHOSMRK = "Y"
@@ -71,14 +71,10 @@ Partial Public Class ExpAcnt1Rt
                     ' Any other PAIDMRK ends the slip at this row, so a supplier with several
                     ' rows not marked J gets one page per row.
                     If Rs5.Fields("PAIDMRK").Value = "J" Then
-                        ' This look-ahead sets NextPAYMARK to N when the next chosen row has the
-                        ' same CODE. It sets Y when no chosen row follows or the next chosen row
-                        ' belongs to another supplier. Rows of the same CODE that are not chosen
-                        ' are passed over first.
+                        ' This look-ahead sets NextPAYMARK to N when the next row has the same
+                        ' CODE. It sets Y when this row is the last of the recordset or the
+                        ' next row belongs to another supplier.
                         Rs5.MoveNext()
-                        While Not Rs5.EOF AndAlso Rs5.Fields("CODE").Value = MFA AndAlso Rs5.Fields("CHOS1").Value <> "*"
-                            Rs5.MoveNext()
-                        End While
                         If (Rs5.EOF) Then
                             NextPAYMARK = "Y"
                             If FirstMFA = "" Then
@@ -87,7 +83,8 @@ Partial Public Class ExpAcnt1Rt
                         Else
 
                             ' The match relies on the CODE index keeping one supplier's rows
-                            ' next to each other. The next chosen row's PAIDMRK is not looked at.
+                            ' next to each other. Only CODE is compared here; the next row's
+                            ' CHOS1 and PAIDMRK are not looked at.
                             If Rs5.Fields("CODE").Value = MFA Then
                                 NextPAYMARK = "N"
                                 If FirstMFA = "" Then
@@ -99,8 +96,8 @@ Partial Public Class ExpAcnt1Rt
                                     FirstMFA = "Y"
                                 End If
                             End If
-                            ' This steps back one row. The bookmark restore below puts the
-                            ' chosen row back.
+                            ' This steps back to the current row. The bookmark restore below
+                            ' also puts it back.
                             Rs5.MovePrevious()
                         End If
                     Else
@@ -678,7 +675,7 @@ Partial Public Class ExpAcnt1Rt
                                 Printer.Line(6769, CY, 6769, CY + LINH)
 
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -985,7 +982,7 @@ Partial Public Class ExpAcnt1Rt
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY + 20
+                                    Printer.CurrentY = CY
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
@@ -1222,7 +1219,7 @@ Partial Public Class ExpAcnt1Rt
                                 Printer.Line(2771, CY, 2771, CY + LINH)   '第四行
                                 Printer.Line(6769, CY, 6769, CY + LINH)
                                 Printer.CurrentX = 667
-                                Printer.CurrentY = CY + 20
+                                Printer.CurrentY = CY
                                 Printer.Print("出 貨 掛 單")
                                 Printer.CurrentX = 5373 - g.MeasureString(MOURA, XFont).Width * 15
                                 Printer.CurrentY = CY + 20
@@ -1281,14 +1278,6 @@ Partial Public Class ExpAcnt1Rt
                         If Trim(TAXP) = "Y" Then
 
                         Else
-                            If PAGEREST < LINH * 10 Then
-                                Printer.Print("PAGE: " & Pag & "  ------接  下  頁------")
-                                Pag = Pag + 1
-                                Printer.NewPage()
-                                CX = 400
-                                CY = 400
-                                PAGEREST = PAGEHIGH
-                            End If
                             ' The cheque table has a header row and two cheque rows. Lines at
                             ' 3261, 5953 and 8645 split it into four cells, with text 100
                             ' units after each line.

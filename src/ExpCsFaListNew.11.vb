@@ -75,7 +75,6 @@ Partial Public Class ExpCsFaListNew
         If Para = "NTUCSRMK" Then
             Rs1.Close()
             If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn1.Close()
-            RsOp1 = "N"
             Call Close()
             EXPALL.Show()
         End If

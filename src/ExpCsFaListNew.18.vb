@@ -303,8 +303,8 @@ Partial Public Class ExpCsFaListNew
                 While DD <= 15
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        ' Customer pages are keyed by SNME, and factory pages by the key of the
-                        ' active index (SNME or CODE) in the FALIST block below.
+                        ' Customer pages are keyed by SNME, and factory pages by CODE in the
+                        ' FALIST block below.
                         PageBeginItem = Rs1.Fields("SNME").Value
                         DD = DD + 1
                     Else
@@ -330,11 +330,11 @@ Partial Public Class ExpCsFaListNew
                 While DD <= 15
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        PageBeginItem = Rs1.Fields(If(Rs1.Index = "SNME", "SNME", "CODE")).Value
+                        PageBeginItem = Rs1.Fields("CODE").Value
                         DD = DD + 1
                     Else
                         Rs1.MoveNext()
-                        PageBeginItem = Rs1.Fields(If(Rs1.Index = "SNME", "SNME", "CODE")).Value
+                        PageBeginItem = Rs1.Fields("CODE").Value
                         DD = 16
                         Exit While
                     End If
@@ -400,13 +400,13 @@ Partial Public Class ExpCsFaListNew
             ' starts 6500 scaled units from the form's left edge, right where the label's width
             ' ends.
             LblNbr1.Top = ScrRate * 300
-            LblNbr1.Left = ScrRate2 * 0
+            LblNbr1.Left = Left + ScrRate2 * 0
             LblNbr1.Height = ScrRate * 300
             LblNbr1.Width = ScrRate2 * 6500
             LblNbr1.Text = "請先輸入一個客戶簡名後, 按 ENTER 鍵 !  "
             TxtNbr4.Visible = True
             TxtNbr4.Top = ScrRate * 300
-            TxtNbr4.Left = ScrRate2 * 6500
+            TxtNbr4.Left = Left + ScrRate2 * 6500
             TxtNbr4.Height = ScrRate * 300
             TxtNbr4.Width = ScrRate2 * 2000
             ' The box is cleared and focused so the user can type a key and press Enter straight
@@ -423,13 +423,13 @@ Partial Public Class ExpCsFaListNew
             LblNbr1.Visible = True
             LblNbr1.AutoSize = True
             LblNbr1.Top = ScrRate * 300
-            LblNbr1.Left = ScrRate2 * 0
+            LblNbr1.Left = Left + ScrRate2 * 0
             LblNbr1.Height = ScrRate * 300
             LblNbr1.Width = ScrRate2 * 6500
             LblNbr1.Text = "請先輸入一個工廠代碼後, 按 ENTER 鍵 !  "
             TxtNbr4.Visible = True
             TxtNbr4.Top = ScrRate * 300
-            TxtNbr4.Left = ScrRate2 * 6500
+            TxtNbr4.Left = Left + ScrRate2 * 6500
             TxtNbr4.Height = ScrRate * 300
             TxtNbr4.Width = ScrRate2 * 2000
             TxtNbr4.Text = ""

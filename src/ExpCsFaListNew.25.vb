@@ -231,14 +231,14 @@ Partial Public Class ExpCsFaListNew
                     & "2.填好後按PAGEDOWN存檔，若您不修改就會按照預設值存入檔案。"
                     Text11.Focus()
                 Else
-                    ' With no guided prefill, the trimmed code typed in TxtNbr0 (A000 under
-                    ' FAA000ADD) becomes the new record's code and can still be edited.
+                    ' With no guided prefill, the trimmed code typed in TxtNbr0 becomes the new
+                    ' record's code and can still be edited.
                     Text10.Enabled = True
-                    Text10.Text = If(ProSinMdl01.Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
+                    Text10.Text = Trim(TxtNbr0.Text)
                 End If
             Else
                 Text10.Enabled = True
-                Text10.Text = If(ProSinMdl01.Para = "FAA000ADD", "A000", Trim(TxtNbr0.Text))
+                Text10.Text = Trim(TxtNbr0.Text)
             End If
             '
         Else

@@ -171,7 +171,7 @@ Partial Public Class ExpOdQtStatuChk
             If Not Rs1.EOF Then
                 Rs1.MoveNext()
                 If Not Rs1.EOF Then
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                         PageBeginItem = Rs1(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -181,7 +181,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -204,7 +204,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -214,7 +214,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -237,7 +237,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
 
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
@@ -248,7 +248,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -271,7 +271,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -281,7 +281,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If

@@ -26,7 +26,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     ' Prefix test. If "A12" is typed and the next record's NBR is "A123", then
                     ' Mid("A123", 1, 3) = "A12", so that record is taken.
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -40,7 +40,7 @@ Partial Public Class ExpOdQtStatuChk
                     ' MovePrevious can run past the first record. In that case BOF is set and no
                     ' record is taken.
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -67,7 +67,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -77,7 +77,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -100,7 +100,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -110,7 +110,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -134,7 +134,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -144,7 +144,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -176,7 +176,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     ' Prefix test against the trimmed length of the typed number. For example,
                     ' typed "B7" takes the next NBR "B70" when the first two characters are equal.
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -186,7 +186,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -208,7 +208,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -218,7 +218,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -240,7 +240,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -250,7 +250,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -274,7 +274,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -284,7 +284,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If

@@ -74,7 +74,7 @@ Partial Public Class ExpPiQtStm2
                                 RsAuto.Requery()
                                 RsAuto.Index = "NBR"
                                 ' This seek uses the untrimmed text, so leading or trailing spaces
-                                ' take part in it; the prefix test below uses the trimmed text.
+                                ' take part in it and in the prefix test below.
                                 RsAuto.Seek(Mid(TxtNbr4.Text, 1, Len(TxtNbr4.Text)), SeekEnum.adSeekBeforeEQ)
                                 If Not RsAuto.EOF Then
                                     ' The before-or-equal seek lands at or below the text.
@@ -83,7 +83,7 @@ Partial Public Class ExpPiQtStm2
                                     If Not RsAuto.EOF Then
                                         ' The next key counts only if it starts with the typed
                                         ' text. Typed "AB1" accepts "AB12" but rejects "AC01".
-                                        If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
+                                        If Mid(RsAuto.Fields("NBR").Value, 1, Len(TxtNbr4.Text)) = TxtNbr4.Text Then
                                             PageBeginItem = RsAuto.Fields("NBR").Value
                                         Else
                                             ' "Y" marks the number as a new product. Instead of
@@ -218,7 +218,7 @@ Partial Public Class ExpPiQtStm2
                                     If Not RsAuto.EOF Then
                                         RsAuto.MoveNext()
                                         If Not RsAuto.EOF Then
-                                            If Mid(RsAuto.Fields("NBR").Value, 1, Len(Trim(TxtNbr4.Text))) = Trim(TxtNbr4.Text) Then
+                                            If Mid(RsAuto.Fields("NBR").Value, 1, Len(TxtNbr4.Text)) = TxtNbr4.Text Then
                                                 PageBeginItem = RsAuto.Fields("NBR").Value
                                             Else
                                                 AllMdbNohave = "Y"
