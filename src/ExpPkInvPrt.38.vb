@@ -38,7 +38,7 @@ Partial Public Class ExpPkInvPrt
             OPINO = Rs4.Fields("PINO").Value
             ' The first header has no ">>>>> <<<<<" markers, unlike later ones. A null or zero
             ' BATCH gives "ORDER [PEDIDO] NO. 123"; BATCH 2 gives "ORDER [PEDIDO] NO. 123[2]".
-            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                 Rs4.Fields("OTL1").Value = "ORDER [PEDIDO] NO. " & OPINO
             Else
                 Rs4.Fields("OTL1").Value = "ORDER [PEDIDO] NO. " & OPINO & "[" &
@@ -57,7 +57,7 @@ Partial Public Class ExpPkInvPrt
             ' TtlLin is reset per row here, but the line count that gname depends on is made in
             ' pass two.
             TtlLin = 1
-            If IsDBNull(Rs4.Fields("BTL1").Value) = False And
+            If IsDBNull(Rs4.Fields("BTL1").Value) = False AndAlso
             Trim(Rs4.Fields("BTL1").Value) <> "" Then
                 ' The MeasureString width is multiplied by 15, so a 40 pixel text gives 600.
                 ' BTL1WIDTH keeps the widest BTL1 seen and is only ever raised in this method.
@@ -88,7 +88,7 @@ Partial Public Class ExpPkInvPrt
             If OptKind1.Checked = True Then
                 If OptDci0.Checked = True Then
                     Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "##########"), XFont).Width() * 15
-                    MQUP = Format(Rs4.Fields("UPCBC").Value, "##########")
+                    MQUP = Format(Rs4.Fields("UPCBC").Value, "#########0")
                 Else
                     If OptDci1.Checked = True Then
                         Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width() * 15
@@ -112,7 +112,7 @@ Partial Public Class ExpPkInvPrt
                 If OptKind3.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text6(7).Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width() * 15
-                        MQUP = Format(Rs4.Fields("QUP").Value, "##########")
+                        MQUP = Format(Rs4.Fields("QUP").Value, "#########0")
                     Else
                         If OptDci1.Checked = True Then
                             Text6(7).Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width() * 15
@@ -136,7 +136,7 @@ Partial Public Class ExpPkInvPrt
                     If Optkind4.Checked = True Then
                         If OptDci0.Checked = True Then
                             Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "##########"), XFont).Width() * 15
-                            MQUP = Format(Rs4.Fields("UPUDR").Value, "##########")
+                            MQUP = Format(Rs4.Fields("UPUDR").Value, "#########0")
                         Else
                             If OptDci1.Checked = True Then
                                 Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width() * 15
@@ -159,7 +159,7 @@ Partial Public Class ExpPkInvPrt
                     Else
                         If OptDci0.Checked = True Then
                             Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width() * 15
-                            MQUP = Format(Rs4.Fields("UPINV").Value, "##########")
+                            MQUP = Format(Rs4.Fields("UPINV").Value, "#########0")
                         Else
                             If OptDci1.Checked = True Then
                                 Text6(7).Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width() * 15
@@ -227,7 +227,7 @@ Partial Public Class ExpPkInvPrt
                 If Rs4.Fields("PINO").Value <> OPINO Then
                     OPINO = Rs4.Fields("PINO").Value
                     PINO = Rs4.Fields("PINO").Value
-                    If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                    If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                     Else
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -238,7 +238,7 @@ Partial Public Class ExpPkInvPrt
                     PINO = Rs4.Fields("PINO").Value
                     ' A batch change within the same order gives a header that always shows the
                     ' batch, even when the new batch is zero.
-                    If OldBatch <> Rs4.Fields("BATCH").Value Then
+                    If IIf(IsDBNull(OldBatch), 0, OldBatch) <> IIf(IsDBNull(Rs4.Fields("BATCH").Value), 0, Rs4.Fields("BATCH").Value) Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
                         Rs4.Update()
                     End If
@@ -277,20 +277,20 @@ Partial Public Class ExpPkInvPrt
             TtlLin = 1
             ' OMK3 keeps at most the first 70 characters of the header. OMK and OMK2 keep at most
             ' 90 characters of BTL1 and BTL2, and only for STA, STB and STM.
-            If Not IsDBNull(Rs4.Fields("OTL1").Value) And
+            If Not IsDBNull(Rs4.Fields("OTL1").Value) AndAlso
             Rs4.Fields("OTL1").Value <> "" Then
                 OMK3 = Mid(Rs4.Fields("OTL1").Value, 1, 70)
             Else
                 OMK3 = ""
             End If
             If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Then
-                If Not IsDBNull(Rs4.Fields("BTL1").Value) And
+                If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso
                 Rs4.Fields("BTL1").Value <> "" Then
                     OMK = Mid(Rs4.Fields("BTL1").Value, 1, 90)
                 Else
                     OMK = ""
                 End If
-                If Not IsDBNull(Rs4.Fields("BTL2").Value) And
+                If Not IsDBNull(Rs4.Fields("BTL2").Value) AndAlso
                 Rs4.Fields("BTL2").Value <> "" Then
                     OMK2 = Mid(Rs4.Fields("BTL2").Value, 1, 90)
                 Else
@@ -317,13 +317,14 @@ Partial Public Class ExpPkInvPrt
                 End If
 
                 If Lti > 1 Then
-                    If IsDBNull(Rs4.Fields(DESVAR1).Value) = False And
+                    If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso
                 Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
-                        TtlLin = TtlLin + 1
+                        TtlLin = Lti
                     End If
                 End If
                 Lti = Lti + 1
             Loop
+            If TtlLin > 5 Then TtlLin = 5
             ' The brand width measured here can still raise FldLen4, even though BndLin is forced
             ' to zero further down.
             If CaseType = "SAYO" Or
@@ -686,8 +687,8 @@ Partial Public Class ExpPkInvPrt
             ' "(INVOICE NO. :" with OPINO, then the OTL1 header, then the item line. At this point
             ' OPINO still holds the order number of the last row reached in pass one. The item
             ' line is SRCN, FLD2 and the first description line joined by spaces, with each
-            ' further description line on a line of its own. A TtlLin above 5 matches no branch,
-            ' so gname keeps the value it got when the row was blanked.
+            ' further description line on a line of its own. TtlLin is held at 5 above, so an item
+            ' with six or more description lines shows its first five.
             If Rs4.Fields("ITMREC").Value = 1 Then
                 If OptDes0.Checked Then
                     If TtlLin = 1 Then
