@@ -192,7 +192,7 @@ Partial Public Class ExpPkInvPrt
 
         ' Cmd0Trn "1" forces both FALST and FADATA to "Y". Otherwise FADATA keeps its current
         ' value, and FALST becomes "N" only when Dir finds the invoice database for this PINO.
-        If Cmd0Trn = "1" Then FALST = "Y" : FADATA = "Y" Else If Dir(Trim(ExpInvDir & PINO & ".MDB;"), FileAttribute.Normal) <> "" Then FALST = "N" Else FALST = "Y"
+        If Cmd0Trn = "1" Then FALST = "Y" : FADATA = "Y" Else If Dir(Trim(ExpInvDir & PINO & ".MDB"), FileAttribute.Normal) <> "" Then FALST = "N" Else FALST = "Y"
         FramDocKind.Visible = True
         FramDocKind.Top = ScrRate * 100
         FramDocKind.Left = ScrRate2 * 100
@@ -266,9 +266,9 @@ Partial Public Class ExpPkInvPrt
         ' For a case type other than RT, this option does nothing and shows no message. Options 7
         ' to 10 show a message instead.
         If OptDocKind5.Checked = True Then If CaseType = "RT" Then PRTFORM = "NCMINV" : PkInPiRcChk() : Exit Sub
-        ' In a single-line If, each Else binds to the nearest If. So SAYO, NTU and RT each get
-        ' their own form, and every other case type gets the message.
-        If OptDocKind6.Checked = True Then If CaseType = "SAYO" Then PRTFORM = "PIFBND" : PkInPiRcChk() : Exit Sub Else If CaseType = "NTU" Then PRTFORM = "NTURMK" : PkInPiRcChk() : Exit Sub Else If CaseType = "RT" Then PRTFORM = "RTMEXICO" : PkInPiRcChk() : Exit Sub Else MsgBox("YOU DIDN'T CHOOSE ANY ITEM ! PLEASE CHOOSE AN ITEM !!") : Exit Sub
+        ' In a single-line If, each Else binds to the nearest If. So SAYO and SOIKON share one
+        ' form, NTU and RT each get their own, and every other case type gets the message.
+        If OptDocKind6.Checked = True Then If CaseType = "SAYO" Or CaseType = "SOIKON" Then PRTFORM = "PIFBND" : PkInPiRcChk() : Exit Sub Else If CaseType = "NTU" Then PRTFORM = "NTURMK" : PkInPiRcChk() : Exit Sub Else If CaseType = "RT" Then PRTFORM = "RTMEXICO" : PkInPiRcChk() : Exit Sub Else MsgBox("YOU DIDN'T CHOOSE ANY ITEM ! PLEASE CHOOSE AN ITEM !!") : Exit Sub
         If OptDocKind7.Checked = True Then If CaseType = "RT" Then PRTFORM = "NCMPI" : PkInPiRcChk() : Exit Sub Else MsgBox("YOU DIDN'T CHOOSE ANY ITEM ! PLEASE CHOOSE AN ITEM !!") : Exit Sub
         If OptDocKind8.Checked = True Then If CaseType = "RT" Then PRTFORM = "MEXICOPI" : PkInPiRcChk() : Exit Sub Else MsgBox("YOU DIDN'T CHOOSE ANY ITEM ! PLEASE CHOOSE AN ITEM !!") : Exit Sub
         If OptDocKind9.Checked = True Then If CaseType = "RT" Then PRTFORM = "MEXICOPK" : PkInPiRcChk() : Exit Sub Else MsgBox("YOU DIDN'T CHOOSE ANY ITEM ! PLEASE CHOOSE AN ITEM !!") : Exit Sub
