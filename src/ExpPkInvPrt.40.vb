@@ -16,6 +16,7 @@ Partial Public Class ExpPkInvPrt
 
         ' All widths in this routine are measured with this font, so changing it changes every
         ' stored column width.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("TIMES NEW ROMAN", 11)
         ' Rs21 is opened only when RsOp21 is not "Y". A repeated call therefore adds rows to the
         ' table that is already open instead of opening it again.
@@ -45,7 +46,7 @@ Partial Public Class ExpPkInvPrt
             ' [PEDIDO] NO. P1".
             Rs4.MoveFirst()
             OPINO = Rs4.Fields("PINO").Value
-            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                 Rs4.Fields("OTL1").Value = "ORDER [PEDIDO] NO. " & OPINO
             Else
                 Rs4.Fields("OTL1").Value = "ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "]"
@@ -56,7 +57,7 @@ Partial Public Class ExpPkInvPrt
         PIRECNO = 1
         Do While Not Rs4.EOF
             TtlLin = 1                                  '記欄位行數變數歸1
-            If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
                 ' Every width kept here is the string width measured in XFont times 15. BTL1WIDTH,
                 ' FldLen4 and FldLen7 must therefore be held in that same scaled unit. These
                 ' maxima only ever grow in this routine and are not reset here, so a larger value
@@ -88,22 +89,22 @@ Partial Public Class ExpPkInvPrt
             If OptKind1.Checked = True Then         '單價給 公司項 計算欄寬
                 If OptDci0.Checked = True Then          '單價取整數
                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "##########"), XFont).Width * 15
-                    MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                    MQUP = If(IsDBNull(Rs4.Fields("UPCBC").Value), 0, CDbl(Format(Rs4.Fields("UPCBC").Value, "#########0")))
                 Else
                     If OptDci1.Checked = True Then          '單價取到小數第一位
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
+                        MQUP = If(IsDBNull(Rs4.Fields("UPCBC").Value), 0, CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0")))
                     Else
                         If OptDci3.Checked = True Then          '單價取到小數第三位
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#####0.000"), XFont).Width * 15
-                            MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#####0.000"))
+                            MQUP = If(IsDBNull(Rs4.Fields("UPCBC").Value), 0, CDbl(Format(Rs4.Fields("UPCBC").Value, "#####0.000")))
                         Else
                             If OptDci4.Checked = True Then          '單價取到小數第四位
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "####0.0000"), XFont).Width * 15
-                                MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "####0.0000"))
+                                MQUP = If(IsDBNull(Rs4.Fields("UPCBC").Value), 0, CDbl(Format(Rs4.Fields("UPCBC").Value, "####0.0000")))
                             Else                                    '單價取到小數第二位
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "######0.00"), XFont).Width * 15
-                                MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "######0.00"))
+                                MQUP = If(IsDBNull(Rs4.Fields("UPCBC").Value), 0, CDbl(Format(Rs4.Fields("UPCBC").Value, "######0.00")))
                             End If
                         End If
                     End If
@@ -112,7 +113,7 @@ Partial Public Class ExpPkInvPrt
                 If OptKind3.Checked = True Then         '含稅不含稅計算單價計欄寬
                     If OptDci0.Checked = True Then          '單價取整數
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                        MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#########0"))
                     Else
                         If OptDci1.Checked = True Then          '單價取到小數第一位
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
@@ -136,7 +137,7 @@ Partial Public Class ExpPkInvPrt
                     If Optkind4.Checked = True Then         '差幣給客戶項 計算欄寬
                         If OptDci0.Checked = True Then          '單價取整數
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "##########"), XFont).Width * 15
-                            MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                            MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#########0"))
                         Else
                             If OptDci1.Checked = True Then          '單價取到小數第一位
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width * 15
@@ -159,7 +160,7 @@ Partial Public Class ExpPkInvPrt
                     Else
                         If OptDci0.Checked = True Then          '單價取整數
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                            MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                            MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#########0"))
                         Else
                             If OptDci1.Checked = True Then          '單價取到小數第一位
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
@@ -228,7 +229,7 @@ Partial Public Class ExpPkInvPrt
                 If Rs4.Fields("PINO").Value <> OPINO Then
                     OPINO = Rs4.Fields("PINO").Value
                     PINO = Rs4.Fields("PINO").Value
-                    If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                    If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                     Else
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -237,7 +238,7 @@ Partial Public Class ExpPkInvPrt
                 Else
                     OPINO = Rs4.Fields("PINO").Value
                     PINO = Rs4.Fields("PINO").Value
-                    If OldBatch <> Rs4.Fields("BATCH").Value Then
+                    If IIf(IsDBNull(OldBatch), 0, OldBatch) <> IIf(IsDBNull(Rs4.Fields("BATCH").Value), 0, Rs4.Fields("BATCH").Value) Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
                         Rs4.Update()
                     End If
@@ -274,7 +275,7 @@ Partial Public Class ExpPkInvPrt
             TtlLin = 1                                  '記欄位行數變數歸1
             ' The heading is cut to its first 70 characters. BTL1 and BTL2 are cut to 90, and only
             ' for single-trade cases.
-            If Not IsDBNull(Rs4.Fields("OTL1").Value) And Rs4.Fields("OTL1").Value <> "" Then
+            If Not IsDBNull(Rs4.Fields("OTL1").Value) AndAlso Rs4.Fields("OTL1").Value <> "" Then
                 OMK3 = Mid(Rs4.Fields("OTL1").Value, 1, 70)
             Else
                 OMK3 = ""
@@ -310,12 +311,13 @@ Partial Public Class ExpPkInvPrt
                     End If
                 End If
                 If Lti > 1 Then
-                    If Not IsDBNull(Rs4.Fields(DESVAR1).Value) And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
-                        TtlLin = TtlLin + 1
+                    If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                        TtlLin = Lti
                     End If
                 End If
                 Lti = Lti + 1
             Loop
+            If TtlLin > 5 Then TtlLin = 5
             ' For SAYO, or SOIKON printing PIFBND, the brand column FldLen4 widens to fit FBND
             ' plus "BRAND: ". Other forms except NCMPI measure BRAND, MODELA, MODELB and YEA
             ' together. Only the FldLen4 update takes effect, because BndLin is set to 0 straight
@@ -670,9 +672,8 @@ Partial Public Class ExpPkInvPrt
             ' that is the first row written. Under the BRCN index it can be any row in the output.
             If Rs4.Fields("ITMREC").Value = 1 Then
                 If OptDes0.Checked = True Then
-                    ' Only TtlLin values 1 to 5 have a branch. With six or more description lines
-                    ' no branch matches, and gname keeps the blank it was given when the row was
-                    ' added.
+                    ' Only TtlLin values 1 to 5 have a branch. TtlLin is held at 5 above, so an
+                    ' item with six or more description lines shows its first five.
                     If TtlLin = 1 Then
                         ' OPINO still holds what the first pass left in it, the PINO of the last
                         ' item read there. When the items span several orders, the INVOICE NO. in
