@@ -416,7 +416,7 @@ Partial Public Class ExpPkInvPrt
                     FLD10 = ""
                 Else
                     FLD9 = ExpTableStru.MDLR
-                    FLD10 = Format$(ExpTableStru.MQUP * Rs4.Fields("PSHQTY").Value, "######0.00")
+                    FLD10 = Format$(If(ExpTableStru.MQUP = "", 0, CDbl(ExpTableStru.MQUP)) * Rs4.Fields("PSHQTY").Value, "######0.00")
                 End If
             Else
                 ' On a multi-line item the first line carries no figures. FLD7 and FLD9 become six
@@ -449,7 +449,7 @@ Partial Public Class ExpPkInvPrt
                 End If
                 ' A null or blank description line assigns nothing on this line. Every FLD column
                 ' then stays as the previous call left it.
-                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) And Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) AndAlso Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
                     ' Without brand lines, only the last description line (cccx = TtlLin) carries
                     ' quantity, unit, price and amount. Earlier lines carry the description only.
                     If cccx < TtlLin Then
@@ -603,7 +603,7 @@ Partial Public Class ExpPkInvPrt
                         End If
                     End If
                 End If
-                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) And Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) AndAlso Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD4 = Rs4.Fields(DESVAR1).Value
                     FLD5 = ""
                     FLD6 = ""
