@@ -78,17 +78,17 @@ Partial Public Class ExpPkInvPrt
                 ' The count is 1-based, so the title shows record 1 of TfrTrec on the first pass.
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub
     ''' <summary>
     ''' The same two-generation upgrade as CmbMoreOldToNew, applied to PIMORE.MDB under OperDir.
@@ -148,16 +148,16 @@ Partial Public Class ExpPkInvPrt
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub
 End Class
