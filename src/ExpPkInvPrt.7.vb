@@ -14,11 +14,11 @@ Partial Public Class ExpPkInvPrt
     Public Sub BatchFIleChoose()
         If PIQT <> "CMB" Then
             Text = " *********  系統計算批次 ************"
-            ' PKNO is kept as given, and the batch is its first character only. For example, PKNO
-            ' "2P001" gives PKTRN "2", so this path assumes a one-character batch prefix.
+            ' PKNO is kept as given, and the batch is the part before the PI number. For example,
+            ' PKNO "12P001" with PINO "P001" gives PKTRN "12".
             If FromAorB = "B" Then
                 PKNO = PKNO
-                PKTRN = Mid$(PKNO, 1, 1)
+                PKTRN = Mid$(PKNO, 1, Len(PKNO) - Len(Trim(PINO)))
             Else
                 Call PkBthChoose()
                 If PK1ST <> "Y" Then
@@ -34,7 +34,8 @@ Partial Public Class ExpPkInvPrt
                         End If
                     Next
                     ' Every prompt offers the current PKTRN as its default. InputBox returns an
-                    ' empty string on Cancel, and that value reaches PKTRN at the Trim below.
+                    ' empty string on Cancel, and the current PKTRN is then kept below.
+                    Myvalue = PKTRN
                     If PRTFORM = "PKPRNT" Or PRTFORM = "PKEXCEL" Or PRTFORM = "WTPRNT" Or PRTFORM = "MEXICOPK" Then
                         Message = "系統內定是列印第 " & PKTRN & " 批, 可於此改別批 !!"
                         DefaultValue = PKTRN
@@ -82,13 +83,15 @@ Partial Public Class ExpPkInvPrt
                         Myvalue = InputBox(Message, Title, DefaultValue, ScrRate * 2500, ScrRate2 * 2500)
                     End If
 
-                    ' ADVFA shows no prompt, so Myvalue keeps whatever it already holds.
+                    ' ADVFA shows no prompt, so Myvalue keeps the current PKTRN.
                     If PRTFORM = "ADVFA" Then
                     End If
 
-                    ' Any answer from the prompts above replaces the batch here, with spaces
+                    ' Any non-empty answer from the prompts above replaces the batch here, with spaces
                     ' trimmed.
-                    PKTRN = Trim(Myvalue)
+                    If Trim(Myvalue) <> "" Then
+                        PKTRN = Trim(Myvalue)
+                    End If
                 Else
                     ' When PK1ST is "Y" there is no prompt, and the batch is always "1".
                     PKTRN = "1"
@@ -328,7 +331,7 @@ Partial Public Class ExpPkInvPrt
                             For InII = 0 To Rs9.Fields.Count - 1
                                 If Rs9.Fields(InII).Name = Rs2.Fields(InII).Name Then
 
-                                    If IsDBNull(Rs9.Fields(InII)) Then
+                                    If IsDBNull(Rs9.Fields(InII).Value) Then
                                         If Rs2.Fields(InII).Type = 202 Then
                                             Rs2.Fields(InII).Value = ""
                                         Else
@@ -382,7 +385,7 @@ Partial Public Class ExpPkInvPrt
                         Next
                         For InII = 0 To Rs8.Fields.Count - 1
                             If Rs8.Fields(InII).Name = Rs2.Fields(InII).Name Then
-                                If IsDBNull(Rs8.Fields(InII)) Then
+                                If IsDBNull(Rs8.Fields(InII).Value) Then
                                     If Rs2.Fields(InII).Type = 202 Then
                                         Rs2.Fields(InII).Value = ""
                                     Else
@@ -415,7 +418,7 @@ Partial Public Class ExpPkInvPrt
                     ' The record already exists. Nulls are replaced with "" or 0 and saved, so
                     ' later reads of Rs2 see no DBNull.
                     For InII = 0 To Rs2.Fields.Count - 1
-                        If IsDBNull(Rs2.Fields(InII)) Then
+                        If IsDBNull(Rs2.Fields(InII).Value) Then
                             If Rs2.Fields(InII).Type = 202 Then
                                 Rs2.Fields(InII).Value = ""
                             Else
@@ -548,7 +551,7 @@ Partial Public Class ExpPkInvPrt
                         ' defaults.
                         For InII = 0 To Rs9.Fields.Count - 1
                             If Rs9.Fields(InII).Name = Rs2.Fields(InII).Name Then
-                                If IsDBNull(Rs9.Fields(InII)) Then
+                                If IsDBNull(Rs9.Fields(InII).Value) Then
                                     If Rs2.Fields(InII).Type = 202 Then
                                         Rs2.Fields(InII).Value = ""
                                     Else
@@ -590,7 +593,7 @@ Partial Public Class ExpPkInvPrt
                             Rs2.AddNew()
                             For InII = 0 To Rs9.Fields.Count - 1
                                 If Rs9.Fields(InII).Name = Rs2.Fields(InII).Name Then
-                                    If IsDBNull(Rs9.Fields(InII)) Then
+                                    If IsDBNull(Rs9.Fields(InII).Value) Then
                                         If Rs2.Fields(InII).Type = 202 Then
                                             Rs2.Fields(InII).Value = ""
                                         Else
