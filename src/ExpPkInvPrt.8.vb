@@ -388,9 +388,9 @@ Partial Public Class ExpPkInvPrt
             ' The form caption shows which file step is running.
             Text = " *********  系統開啟檔案 [1] ************"
             Call OpenRs1()
-            ' A batch holding one record with Q = 0 counts as empty. The form closes, and unless
-            ' PIQT is "CMB" control returns to EXPALL with Cmd0Trn = "2".
-            If Rs1.RecordCount = 1 And Rs1.Fields("Q").Value = 0 Then
+            ' A batch holding no record, or one record with Q = 0, counts as empty. The form closes,
+            ' and unless PIQT is "CMB" control returns to EXPALL with Cmd0Trn = "2".
+            If Rs1.RecordCount = 0 OrElse (Rs1.RecordCount = 1 AndAlso Rs1.Fields("Q").Value = 0) Then
                 MsgBox("此批裝箱單沒有任何資料 !!!!!!!", MsgBoxStyle.OkOnly)
                 Me.Close()
                 If PIQT = "CMB" Then
