@@ -28,7 +28,7 @@ Partial Public Class ExpPkInvPrt
         Call OpenRs3()
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Rs4 is opened, and MTN set to "Y", only for these print forms.
-        If ExpTableStru.PRTFORM = "ORINGIN" Or ExpTableStru.PRTFORM = "PRCADJ" _
+        If ExpTableStru.PRTFORM = "ORINGIN" Or ExpTableStru.PRTFORM = "PIPFT" Or ExpTableStru.PRTFORM = "PRCADJ" _
             Or ExpTableStru.PRTFORM = "INPRNT" Or ExpTableStru.PRTFORM = "INMAIL" Or ExpTableStru.PRTFORM = "INEXCEL" _
             Or ExpTableStru.PRTFORM = "PIPRT" Or ExpTableStru.PRTFORM = "PIMAIL" Or ExpTableStru.PRTFORM = "PIEXCEL" _
             Or ExpTableStru.PRTFORM = "QTPRT" Or ExpTableStru.PRTFORM = "QTMAIL" Or ExpTableStru.PRTFORM = "QTEXCEL" _
@@ -839,8 +839,8 @@ Partial Public Class ExpPkInvPrt
                             Else
                                 Rs1.Fields("UPBRANCH").Value = 0
                             End If
+                            Rs1.Fields("CSREC2").Value = Rs3.Fields("CSREC2").Value
                         End If
-                        Rs1.Fields("CSREC2").Value = Rs3.Fields("CSREC2").Value
                         Rs1.Update()
 
                         Rs1.MoveNext()
