@@ -89,7 +89,7 @@ Partial Public Class ExpPkReport
             ' already placed. Only their Left differs.
             Controls("Label2" & T2).Top = ScrRate * 100 + Label221.Top + ScrRate * 500
             Label222.Left = Label210.Left
-            Label223.Left = Label210.Left + ScrRate * 2300
+            Label223.Left = Label210.Left + ScrRate2 * 2300
             Label224.Left = Label210.Left + ScrRate2 * 4600 : Controls("Label2" & T2).Height = ScrRate * 280 : Controls("Label2" & T2).Width = ScrRate2 * 2300
         Next T2
         '文字標題
@@ -221,8 +221,9 @@ Partial Public Class ExpPkReport
             Controls("Text1" & T2).Enabled = False
         Next
         CmdReturn3.Visible = True
-        ' Anchored under Text116, so this relies on the loop above having placed it.
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        ' Anchored under Text117, the last description line, so this relies on the loop above
+        ' having placed it.
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
