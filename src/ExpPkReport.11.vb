@@ -117,7 +117,7 @@ Partial Public Class ExpPkReport
             ' values are fixed per label, not derived from i.
             Controls("Label2" & i).Top = CInt(100 * ProSinMdl01.ScrRate + Label221.Top + 500 * ProSinMdl01.ScrRate)
             Label222.Left = Label210.Left
-            Label223.Left = CInt(Label210.Left + 2300 * ProSinMdl01.ScrRate)
+            Label223.Left = CInt(Label210.Left + 2300 * ProSinMdl01.ScrRate2)
             Label224.Left = CInt(Label210.Left + 4600 * ProSinMdl01.ScrRate2)
             Controls("Label2" & i).Height = CInt(280 * ProSinMdl01.ScrRate)
             Controls("Label2" & i).Width = CInt(2300 * ProSinMdl01.ScrRate2)
@@ -261,7 +261,7 @@ Partial Public Class ExpPkReport
         Text116.MaxLength = 30
         Text117.MaxLength = 30
         CmdReturn3.Visible = True
-        CmdReturn3.Top = CInt(Text116.Top + 400 * ProSinMdl01.ScrRate)
+        CmdReturn3.Top = CInt(Text117.Top + 400 * ProSinMdl01.ScrRate)
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = CInt(600 * ProSinMdl01.ScrRate)
