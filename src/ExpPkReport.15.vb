@@ -253,19 +253,19 @@ Partial Public Class ExpPkReport
         Rs5.Seek(CDbl(RECN), ADODB.SeekEnum.adSeekFirstEQ)
 
         ' Null totals are saved as 0 so that the additions below give a number instead of DBNull.
-        If IsDBNull(Rs5.Fields("PSHQTY")) Then
+        If IsDBNull(Rs5.Fields("PSHQTY").Value) Then
             Rs5.Fields("PSHQTY").Value = 0
             Rs5.Update()
         End If
-        If IsDBNull(Rs5.Fields("TSHQTY")) Then
+        If IsDBNull(Rs5.Fields("TSHQTY").Value) Then
             Rs5.Fields("TSHQTY").Value = 0
             Rs5.Update()
         End If
-        If IsDBNull(Rs5.Fields("TARQTY")) Then
+        If IsDBNull(Rs5.Fields("TARQTY").Value) Then
             Rs5.Fields("TARQTY").Value = 0
             Rs5.Update()
         End If
-        If IsDBNull(Rs5.Fields("PARQTY")) Then
+        If IsDBNull(Rs5.Fields("PARQTY").Value) Then
             Rs5.Fields("PARQTY").Value = 0
             Rs5.Update()
         End If
