@@ -162,7 +162,7 @@ Partial Public Class ExpPkReport
                     ' rows 1..5, rows 4 and 5 become 5 and 6, and the new row takes 4.
                     Do While Rs1("ITMREC").Value > PKREC
                         Rs1("ITMREC").Value = Rs1("ITMREC").Value + 1
-                        Rs1("CTNIDX").Value = Rs1("ITMREC").Value + 1
+                        Rs1("CTNIDX").Value = Rs1("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     Loop
