@@ -71,6 +71,7 @@ Partial Public Class ExpPkReport
                 ControlHide()
                 ControlHide2()   '' 10/04/2005
                 PkItemChoose()
+                Exit Sub
             Else
                 Rs5.Requery()
                 Rs5.Index = "ITMREC"
@@ -440,9 +441,9 @@ Partial Public Class ExpPkReport
         Next
 
         CmdReturn3.Visible = True
-        ' The button is placed under Text116, so that box must already be positioned by the loop
-        ' above.
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        ' The button is placed under Text117, the last description line, so that box must already
+        ' be positioned by the loop above.
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
