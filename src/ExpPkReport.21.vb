@@ -220,9 +220,9 @@ Partial Public Class ExpPkReport
         Next
 
         CmdReturn3.Visible = True
-        ' The return button sits under Text116, the last description line, so it must be
+        ' The return button sits under Text117, the last description line, so it must be
         ' positioned after the loop above.
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
