@@ -304,7 +304,7 @@ Partial Public Class ExpPkReport
                     If (Rs5.Fields(OTEXPN).Value) = (PKNO) Then
                         VOTP1 = "Y"
                         Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
-                        Rs5!PSHQTY = Rs5.Fields(BB).Value + QTYCHK
+                        Rs5!PSHQTY = Rs5.Fields(BB).Value
                         ' Setting the counter past 10 ends the For loop at Next, so only one slot
                         ' is touched.
                         i1 = 11
@@ -360,6 +360,11 @@ Partial Public Class ExpPkReport
         Else
 
             If Para2 = "AM" Then
+                If Trim(Text10.Text) = "" Then Text10.Text = 0
+                If Trim(Text11.Text) = "" Then Text11.Text = 0
+                If Trim(Text13.Text) = "" Then Text13.Text = 0
+                If Trim(Text14.Text) = "" Then Text14.Text = 0
+                If Trim(Text15.Text) = "" Then Text15.Text = 0
                 If Text10.Text <> 0 Then
                     Rs1!PK1 = Text10.Text
                     Rs1!S1 = "NO."
@@ -545,7 +550,13 @@ Partial Public Class ExpPkReport
             Rs1.Seek(CDbl(PKREC))
             Rs1.Delete(ADODB.AffectEnum.adAffectCurrent)
             Rs1.Update()
-            Rs1.MoveFirst()
+            ' The deleted line stays current until the cursor moves, so Requery first: with no
+            ' line left, BOF and EOF are then both set and the loop below does not run.
+            Rs1.Requery()
+            Rs1.Index = "ITMREC"
+            If Not (Rs1.BOF And Rs1.EOF) Then
+                Rs1.MoveFirst()
+            End If
             TTNW = 0
             TTGW = 0
             TTMEA = 0
