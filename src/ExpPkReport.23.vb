@@ -65,7 +65,7 @@ Partial Public Class ExpPkReport
                         Me.Controls("TxtNbr" & CStr(T1 + 1)).Focus()
                         T1 = T1 + 1
                     Else
-                        If T1 = 1 Then
+                        If T1 = 3 Then
                             TxtNbr0.Focus()
                             T1 = 0
                         End If
@@ -103,11 +103,11 @@ Partial Public Class ExpPkReport
                                     Rs2.Requery()
                                     Rs2.Index = "PINUMBER"
                                     ' If nothing sorts below the input, this seek (adSeekAfterEQ)
-                                    ' is tried, then MovePrevious. Only when both fallbacks fail
-                                    ' does PageBeginItem keep its earlier value.
+                                    ' is tried, then MoveFirst, which stays on that first key. Only
+                                    ' when both fallbacks fail does PageBeginItem keep its earlier value.
                                     Rs2.Seek(Trim(TxtNbr4.Text), 4)
                                     If Not Rs2.EOF Then
-                                        Rs2.MovePrevious()
+                                        Rs2.MoveFirst()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
@@ -186,7 +186,7 @@ Partial Public Class ExpPkReport
                                         Rs1.Index = "ITMREC"
                                         Rs1.Seek(Trim(TxtNbr5.Text), 4)
                                         If Not Rs1.EOF Then
-                                            Rs1.MovePrevious()
+                                            Rs1.MoveFirst()
                                             If Not Rs1.BOF Then
                                                 PageBeginItem = Rs1.Fields("ITMREC").Value
                                             Else
