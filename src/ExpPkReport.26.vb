@@ -76,6 +76,7 @@ Partial Public Class ExpPkReport
         CC = 1
         Rs15.Requery()
         Rs15.Index = "FCTYPINO"
+        If Rs15.BOF And Rs15.EOF Then Exit Sub
         ' "Y" starts the page at the first record and is reset to "N", so later calls reopen at
         ' PageBeginItem.
         If BeginShow = "Y" Then
