@@ -127,7 +127,7 @@ Partial Public Class ExpPkReport
             ' Editing may only open an existing batch. Example: with 3 batches, entering 5 falls
             ' back to 3; with none, batch 1 is used.
             If Para = "PKAM" Then
-                If CDbl(PKTRN) > NewPkTrn Then
+                If Not IsNumeric(PKTRN) OrElse CDbl(PKTRN) > NewPkTrn Then
                     If NewPkTrn = 0 Then
                         PKTRN = "1"
                     Else
@@ -197,6 +197,7 @@ Partial Public Class ExpPkReport
                     CheckDbConnecting()
                     Rs1 = New ADODB.Recordset
                     Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
+                    Rs1.Index = "ITMREC"
                     Rs1.Open(TempsqlStr, TempConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                     RsOp1 = "Y"
                 End If
@@ -392,8 +393,8 @@ Partial Public Class ExpPkReport
                             Rs18.Update()
                             Rs18.Fields("PIODNB").Value = Rs1.Fields("PIODNB").Value
                             Rs18.Fields("DEPT").Value = Rs1.Fields("OTR5").Value
-                            Rs18.Fields("ODRDTE").Value = MODDT
-                            Rs18.Fields("DELDTE").Value = MDLDT
+                            Rs18.Fields("ODRDTE").Value = ODDTE
+                            Rs18.Fields("DELDTE").Value = DLDTE
                             Rs18.Update()
                         End If
                     End If
