@@ -82,10 +82,10 @@ Partial Public Class ExpPkReport
 
                         PageBeginItem = Rs1.Fields("ITMREC").Value
                         ScreenTurns = "1"
-                        If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(Rs1.Fields("PIODNB")) Then
+                        If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
                             ' The department comes from OTR5 and falls back to DptChoose when OTR5
                             ' is null or blank.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                             Else
                                 DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
