@@ -234,8 +234,13 @@ Partial Public Class ExpPkReport
                                 & vbCrLf & vbCrLf &
                                 "如果你還沒有明瞭, 可以再做一次  !!!" & vbCrLf & vbCrLf & "現在你就可以去看如何轉 P/I, 報價單, 印訂單, 裝箱單, INVOICE...的教學了 !     "
                 ' The finished state only blinks LblExp19 and, once FlashSec ticks have passed,
-                ' closes the form.
+                ' closes the form: 20 ticks of one second, as its countdown text says.
                 FlashObj = "FINISHED"
+                TextFlash.Text = "0"
+                FlashSec = 20
+                Timer1.Interval = 1000
+                Timer1.Enabled = True
+                Timer1.Start()
                 CmdNextPage.Visible = True
                 CmdNextPage.Top = LblExp19.Top + LblExp19.Height
                 ' Left is the label's right edge minus the button width, so the button's right
