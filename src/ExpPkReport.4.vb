@@ -131,23 +131,23 @@ Partial Public Class ExpPkReport
                             CMPIMEA = CMPIMEA + (Rs17.Fields("QTY").Value - Rs17.Fields("TSHQTY").Value) * Rs17.Fields("MEA").Value
                             Rs17.MoveNext()
                         Else
-                            ' The Requery resets the Rs15 cursor. The Seek below puts it back on
-                            ' the current supplier row, which the MoveNext after the loop then
-                            ' advances from.
-                            Rs15.Requery()
-                            Rs15.Index = "PINOFCTY"
-                            Rs15.Seek(New Object() {CMFA, CMPI})
-                            If Rs15.EOF <> True Then
-                                Rs15.Fields("RESAMT").Value = CMPIAMT
-                                Rs15.Fields("RESMEA").Value = CMPIMEA
-                                Rs15.Update()
-                            End If
                             ' Moving past the last record forces EOF and ends the loop once this
                             ' supplier's lines are done.
                             Rs17.MoveLast()
                             Rs17.MoveNext()
                         End If
                     Loop
+                    ' The Requery resets the Rs15 cursor. The Seek below puts it back on
+                    ' the current supplier row, which the MoveNext below then
+                    ' advances from.
+                    Rs15.Requery()
+                    Rs15.Index = "PINOFCTY"
+                    Rs15.Seek(New Object() {CMPI, CMFA})
+                    If Rs15.EOF <> True Then
+                        Rs15.Fields("RESAMT").Value = CMPIAMT
+                        Rs15.Fields("RESMEA").Value = CMPIMEA
+                        Rs15.Update()
+                    End If
                     Rs15.MoveNext()
                 Else
                     Rs17.Close()
