@@ -302,12 +302,12 @@ Partial Public Class ExpPkReport
                     OptDpt8.Text = ProSinMdl01.DPT9
                 End If
                 If Trim(ProSinMdl01.DistDir10) <> "" Then
-                    OptDpt10.Visible = True
-                    OptDpt10.Top = ProSinMdl01.ScrRate * 1560
-                    OptDpt10.Left = ProSinMdl01.ScrRate2 * 2500
-                    OptDpt10.Height = ProSinMdl01.ScrRate * 300
-                    OptDpt10.Width = ProSinMdl01.ScrRate2 * 2200
-                    OptDpt10.Text = ProSinMdl01.DPT10
+                    OptDpt9.Visible = True
+                    OptDpt9.Top = ProSinMdl01.ScrRate * 1560
+                    OptDpt9.Left = ProSinMdl01.ScrRate2 * 2500
+                    OptDpt9.Height = ProSinMdl01.ScrRate * 300
+                    OptDpt9.Width = ProSinMdl01.ScrRate2 * 2200
+                    OptDpt9.Text = ProSinMdl01.DPT10
                 End If
                 If DEPTFST = "Y" Then
                     DEPTFST = "N"
