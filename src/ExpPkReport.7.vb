@@ -110,13 +110,14 @@ Partial Public Class ExpPkReport ' 02. 等來自系統的“出貨”功能作�
                 If T1 = 1 Then
                     If Trim(Text20.Text) <> "" Then PiItemFind1st() ' 亦即訂單筆號
                     Me.Controls("Text2" & (T1 + 1)).Focus() : T1 = T1 + 1
+                Else
+                    ' The part, factory and customer fields search only when both the order number
+                    ' and that field have text. Either way, focus then moves to the next field.
+                    If T1 = 2 Then If Trim(Text20.Text) <> "" And Trim(Text22.Text) <> "" Then PiItemFind1st()
+                    If T1 = 3 Then If Trim(Text20.Text) <> "" And Trim(Text23.Text) <> "" Then PiItemFind1st()
+                    If T1 = 4 Then If Trim(Text20.Text) <> "" And Trim(Text24.Text) <> "" Then PiItemFind1st()
+                    Me.Controls("Text2" & (T1 + 1)).Focus() : T1 = T1 + 1
                 End If
-                ' The part, factory and customer fields search only when both the order number and
-                ' that field have text. Either way, focus then moves to the next field.
-                If T1 = 2 Then If Trim(Text20.Text) <> "" And Trim(Text22.Text) <> "" Then PiItemFind1st()
-                If T1 = 3 Then If Trim(Text20.Text) <> "" And Trim(Text23.Text) <> "" Then PiItemFind1st()
-                If T1 = 4 Then If Trim(Text20.Text) <> "" And Trim(Text24.Text) <> "" Then PiItemFind1st()
-                Me.Controls("Text2" & (T1 + 1)).Focus() : T1 = T1 + 1
             Else
                 ' Enter on the last field ends entry. It hides every entry label and box, then
                 ' searches, opens the item chooser, or goes back to the menu. Fields 6 and 7 never
