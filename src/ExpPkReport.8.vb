@@ -37,7 +37,7 @@ Partial Public Class ExpPkReport
         ' Reference fields are tried in a fixed order: Text21, then Text22 (NBR), Text23 (OURNBR),
         ' Text24 (PINBR) and Text25 (FCTYNBR). A blank field, or one whose Seek finds nothing,
         ' passes to the next, and the first hit wins.
-        If Trim(Text21.Text) <> "" Then
+        If Trim(Text21.Text) <> "" AndAlso IsNumeric(Text21.Text) Then
             ' Requery reruns the query before every seek, so the seek sees current rows and starts
             ' from a known position. Index is set after it and before Seek.
             Rs5.Requery()
@@ -48,9 +48,8 @@ Partial Public Class ExpPkReport
             Else
                 Rs5.Index = "ITMREC"
             End If
-            ' Both indexes used for Text21 take a numeric key. CDbl raises an error on a
-            ' non-numeric entry, which ends the method here instead of falling through to the
-            ' other fields.
+            ' Both indexes used for Text21 take a numeric key. A non-numeric entry never reaches
+            ' this point; it is passed over like a blank one and the other fields are tried.
             Rs5.Seek(CDbl(Text21.Text))
             ' When Seek finds no match the recordset is at EOF. CHK prefixes name the key that
             ' matched: CS CSREC, RC ITMREC, PN NBR, ON OURNBR, CN PINBR, FN FCTYNBR. TWO means a
@@ -432,7 +431,7 @@ Partial Public Class ExpPkReport
                 End If
             End If
         Else
-            ' Text21 is blank, so the chain starts directly at NBR.
+            ' Text21 is blank or not numeric, so the chain starts directly at NBR.
             If Trim(Text22.Text) <> "" Then
                 Rs5.Requery()
                 Rs5.Index = "NBR"
@@ -765,9 +764,9 @@ Partial Public Class ExpPkReport
                 End If
             End If
         End If
-        ' A duplicate on ITMREC, NBR, OURNBR, PINBR or FCTYNBR stops here with a message and a
-        ' call to PiNbrChs, and no quantities are shown.
-        If CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
+        ' A duplicate on CSREC, ITMREC, NBR, OURNBR, PINBR or FCTYNBR stops here with a message
+        ' and a call to PiNbrChs, and no quantities are shown.
+        If CHK = "CSTWO" Or CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
             If CHK = "RCTWO" Or CHK = "CSTWO" Then
                 If CHK = "RCTWO" Then
                     ' A duplicate ITMREC is treated as a data error: the message says packing must
@@ -785,7 +784,7 @@ Partial Public Class ExpPkReport
                 Call PiNbrChs()
             End If
         Else
-            ' Any code other than NOHAVE and the five TWO codes in the test above reaches here,
+            ' Any code other than NOHAVE and the six TWO codes in the test above reaches here,
             ' with RECN holding the ITMREC of the row to show.
             If CHK <> "NOHAVE" Then
                 BoxQty = 0 '有⾜Qty(件數足箱時)
