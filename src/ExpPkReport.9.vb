@@ -793,7 +793,7 @@ Partial Public Class ExpPkReport
             ' stop the screen: this seek could only land on the first of the duplicates.
             Rs5.Seek(CDbl(RECN))
             For J As Integer = 0 To Rs5.Fields.Count - 1
-                If IsDBNull(Rs5.Fields(J)) Then
+                If IsDBNull(Rs5.Fields(J).Value) Then
                     If Rs5.Fields(J).Type = DataTypeEnum.adVarWChar Then
                         Rs5.Fields(J).Value = ""
                     Else
@@ -1044,9 +1044,9 @@ Partial Public Class ExpPkReport
             Label218.Text = "一箱數量: " & Format(Rs5.Fields("QNTY").Value, "####0")
             If FRTCAC = "2" Then
                 If MainItemMea = "2" Then
-                    Label219.Text = "一箱CBM: " & Text115.Text
+                    Label219.Text = "一箱CBM: " & Text15.Text
                 Else
-                    Label219.Text = "一箱CBM: " & Text115.Text
+                    Label219.Text = "一箱CBM: " & Text15.Text
                 End If
             Else
                 If MainItemMea = "2" Then
