@@ -79,14 +79,14 @@ Partial Public Class ExpPkStm1
         For Idx = 15 To 17
             Me.Controls("Label2" & Idx).Visible = True
             Me.Controls("Label2" & Idx).Top = ScrRate * 100 + ScrRate * (Idx - 15) * 280
-            Me.Controls("Label2" & Idx).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Me.Controls("Label2" & Idx).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Me.Controls("Label2" & Idx).Height = ScrRate * 280
             Me.Controls("Label2" & Idx).Width = ScrRate2 * 1500
         Next
         For Idx = 18 To 21
             Me.Controls("Label2" & Idx).Visible = True
             Me.Controls("Label2" & Idx).Top = ScrRate * 100 + ScrRate * (Idx - 18) * 280
-            Me.Controls("Label2" & Idx).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Me.Controls("Label2" & Idx).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Me.Controls("Label2" & Idx).Height = ScrRate * 280
             Me.Controls("Label2" & Idx).Width = ScrRate2 * 2000
         Next
@@ -99,7 +99,7 @@ Partial Public Class ExpPkStm1
             ' The totals form three columns at offsets 0, 2300 and 4600 from Label210, each 2300
             ' wide.
             Label222.Left = Label210.Left
-            Label223.Left = Label210.Left + ScrRate * 2300
+            Label223.Left = Label210.Left + ScrRate2 * 2300
             Label224.Left = Label210.Left + ScrRate2 * 4600
             Me.Controls("Label2" & Idx).Height = ScrRate * 280
             Me.Controls("Label2" & Idx).Width = ScrRate2 * 2300
@@ -228,7 +228,7 @@ Partial Public Class ExpPkStm1
         Text116.MaxLength = 30
         Text117.MaxLength = 30
         CmdReturn3.Visible = True
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
