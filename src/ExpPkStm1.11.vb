@@ -11,7 +11,7 @@ Partial Public Class ExpPkStm1
         Cmd21.Top = CmdReturn3.Top + CmdReturn3.Height + ScrRate * 50
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
-        Cmd21.Width = CmdReturn3.Top
+        Cmd21.Width = CmdReturn3.Width
         Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         Cmd21.Text = "或點此或點此存檔"
