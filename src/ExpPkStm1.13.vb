@@ -812,11 +812,12 @@ Partial Public Class ExpPkStm1
             End If
             If ProSinMdl01.Para2 = "AM" Or ProSinMdl01.Para2 = "DL" Then
                 ' In "DL" mode this runs on every key, before the moves below. Enter, Up and Down
-                ' then move focus elsewhere, while any other key leaves focus on Text12 without
-                ' changing T1.
+                ' then move focus on from Text12, while any other key leaves focus on Text12 with
+                ' T1 set to 2.
                 If ProSinMdl01.Para2 = "DL" Then
                     Text12.Enabled = True
                     Text12.Focus()
+                    T1 = 2
                 End If
                 ' With PINO set, navigation covers only Text10–Text18. Enter reaches Text18 (T1 8)
                 ' before wrapping, but Down stops at Text17.
