@@ -635,7 +635,7 @@ Partial Public Class ExpPkStm1
                     ' Here CTNIDX is also rewritten on each moved row.
                     Do While Rs1!Itmrec > PKREC
                         Rs1!Itmrec = Rs1!Itmrec + 1
-                        Rs1!Ctnidx = Rs1!Itmrec + 1
+                        Rs1!Ctnidx = Rs1!Itmrec
                         Rs1.Update()
                         Rs1.MovePrevious()
                     Loop
@@ -669,6 +669,7 @@ Partial Public Class ExpPkStm1
                     Rs1!A1 = "@"
                     If Text10.Text = 0 Then
                         Rs1!PK1 = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     Rs1!CTN1 = CDbl(Text11.Text) - CDbl(Text10.Text) + 1
                     TTPKG = TTPKG + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1)
