@@ -203,7 +203,7 @@ Partial Public Class ExpPkStm1
                 Do While Rs1!ITMREC > PKREC
 
                     Rs1!ITMREC = Rs1!ITMREC + 1
-                    Rs1!CTNIDX = Rs1!ITMREC + 1
+                    Rs1!CTNIDX = Rs1!ITMREC
                     Rs1.Update()
                     Rs1.MovePrevious()
                 Loop
@@ -245,6 +245,7 @@ Partial Public Class ExpPkStm1
             Rs1!A1 = "@"
             If CDbl(Text10.Text) = 0 Then
                 Rs1!PK1 = Text11.Text
+                Text10.Text = Text11.Text
             End If
             ' Carton count is to minus from plus one. Cartons 11 to 20 give 10.
             Rs1!CTN1 = CDbl(Text11.Text) - CDbl(Text10.Text) + 1
