@@ -38,7 +38,7 @@ Partial Class ExpPkStm1
                                                 If Trim(DEPTCODE) = "10" Then
                                                     DEPTDIR = DistDir10
                                                 Else
-                                                    If DEPTCODE = "1" Then
+                                                    If Trim(DEPTCODE) = "1" Then
                                                         DEPTDIR = DistDir1
                                                     Else
                                                         DEPTDIR = DistDir
@@ -313,7 +313,7 @@ Partial Class ExpPkStm1
         For J = 15 To 17
             Me.Controls("Label2" & J).Visible = True
             Me.Controls("Label2" & J).Top = ScrRate * 300 + (ScrRate * (J - 15) * 300)
-            Me.Controls("Label2" & J).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Me.Controls("Label2" & J).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Me.Controls("Label2" & J).Height = ScrRate * 300
             Me.Controls("Label2" & J).Width = ScrRate2 * 1500
         Next
@@ -321,7 +321,7 @@ Partial Class ExpPkStm1
         For J = 18 To 21
             Me.Controls("Label2" & J).Visible = True
             Me.Controls("Label2" & J).Top = ScrRate * 300 + (ScrRate * (J - 18) * 300)
-            Me.Controls("Label2" & J).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Me.Controls("Label2" & J).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Me.Controls("Label2" & J).Height = ScrRate * 300
             Me.Controls("Label2" & J).Width = ScrRate2 * 1500
         Next
@@ -459,8 +459,8 @@ Partial Class ExpPkStm1
             End If
         Next
         CmdReturn3.Visible = True
-        ' The return button is anchored under Text116, so it follows the description column.
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        ' The return button is anchored under Text117, so it follows the description column.
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
@@ -493,7 +493,7 @@ Partial Class ExpPkStm1
         Cmd21.Top = CmdReturn3.Top + CmdReturn3.Height + ScrRate * 50
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
-        Cmd21.Width = CmdReturn3.Top
+        Cmd21.Width = CmdReturn3.Width
         Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         ' The caption follows the mode. Delete mode offers deletion, and every other mode offers
