@@ -24,33 +24,33 @@ Partial Public Class ExpPkStm1
                 Text16.Enabled = True
             End If
             '----------------
-            If Text10.Text = 0 Or Trim$(Text10.Text) = "" Then
+            If Trim$(Text10.Text) = "" OrElse Text10.Text = 0 Then
                 Text10.Text = 0
             Else
                 Text10.Text = CDbl(Text10.Text)
                 IPK1 = CDbl(Text10.Text)
             End If
-            If Text11.Text = 0 Or Trim$(Text11.Text) = "" Then
+            If Trim$(Text11.Text) = "" OrElse Text11.Text = 0 Then
                 Text11.Text = 0
             Else
                 Text11.Text = CDbl(Text11.Text)
             End If
-            If Text12.Text = 0 Or Trim$(Text12.Text) = "" Then
+            If Trim$(Text12.Text) = "" OrElse Text12.Text = 0 Then
                 Text12.Text = 0
             Else
                 Text12.Text = CDbl(Text12.Text)
             End If
-            If Text13.Text = 0 Or Trim$(Text13.Text) = "" Then
+            If Trim$(Text13.Text) = "" OrElse Text13.Text = 0 Then
                 Text13.Text = 0
             Else
                 Text13.Text = CDbl(Text13.Text)
             End If
-            If Text14.Text = 0 Or Trim$(Text14.Text) = "" Then
+            If Trim$(Text14.Text) = "" OrElse Text14.Text = 0 Then
                 Text14.Text = 0
             Else
                 Text14.Text = CDbl(Text14.Text)
             End If
-            If Text15.Text = 0 Or Trim$(Text15.Text) = "" Then
+            If Trim$(Text15.Text) = "" OrElse Text15.Text = 0 Then
                 Text15.Text = 0
             Else
                 Text15.Text = CDbl(Text15.Text)
@@ -69,7 +69,7 @@ Partial Public Class ExpPkStm1
                 Rs1.Fields("PK2").Value = Text11.Text
                 Rs1.Fields("S2").Value = "-"
                 Rs1.Fields("A1").Value = "@"
-                If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                If CDbl(Text10.Text) = 0 Then Text10.Text = Text11.Text : Rs1.Fields("PK1").Value = Text11.Text
                 ' The carton count is the last number minus the first plus one. Cartons 5 to 12
                 ' give 8 cartons, and 8 times 24 per carton gives Q = 192.
                 Rs1.Fields("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
@@ -348,7 +348,7 @@ Partial Public Class ExpPkStm1
                     Rs1.Fields("PK2").Value = Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                    If CDbl(Text10.Text) = 0 Then Text10.Text = Text11.Text : Rs1.Fields("PK1").Value = Text11.Text
                     Rs1.Fields("CTN1").Value = CDbl(Text11.Text) - CDbl(Text10.Text) + 1
                     If ProSinMdl01.Para2 = "AM" Then
                         TTPKG = TTPKG + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) - OCTN1
