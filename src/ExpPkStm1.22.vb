@@ -322,7 +322,6 @@ Partial Public Class ExpPkStm1
                         Rs2.Close() : If Not GoVer = "LOCAL" And Not GoVer = "AZURE" Then Conn2.Close()
                         RsOp2 = "N"
                         Rs3.Close() : If Not GoVer = "LOCAL" And Not GoVer = "AZURE" Then Conn3.Close()
-                        Conn3.Close()
                         RsOp3 = "N"
                         Rs4.Close() : If Not GoVer = "LOCAL" And Not GoVer = "AZURE" Then Conn4.Close()
                         RsOp4 = "N"
