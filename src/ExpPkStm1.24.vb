@@ -519,7 +519,7 @@ Partial Public Class ExpPkStm1
                 End If
             Else
                 ' For PKMEA the grid is only cleared; no further call is made here.
-                If TxtR1Show = "PKMEA" Then
+                If TxtR1Show = "PKMEA" AndAlso DGd1.CurrentRow IsNot Nothing Then
                     TxtNbr0.Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
                     If Trim(TxtNbr0.Text) <> "" Then
                         DGd1.Rows.Clear()
