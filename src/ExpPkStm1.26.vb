@@ -139,6 +139,9 @@ Partial Public Class ExpPkStm1
             ' BeginShow "Y" starts at the first record once and is then cleared. Later calls
             ' reopen at PageBeginItem and fall back to the first record when that ITMREC is not
             ' found.
+            If .BOF And .EOF Then
+                GoTo ItemRowsDone
+            End If
             If BeginShow = "Y" Then
                 .MoveFirst()
                 PageBeginItem = .Fields("ITMREC").Value
@@ -449,6 +452,7 @@ Partial Public Class ExpPkStm1
         dr13.Height = DGd1.Height / 18
         dr14 = DGd1.Rows(14)
         dr14.Height = DGd1.Height / 18
+ItemRowsDone:
 
         ' Columns are sized after the rows are in, so the widths fit this page's data.
         DGd1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
