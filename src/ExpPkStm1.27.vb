@@ -111,6 +111,10 @@ Partial Public Class ExpPkStm1
         Rs15.Requery()
         Rs15.Index = "FCTYPINO"
 
+        If Rs15.BOF And Rs15.EOF Then
+            Exit Sub
+        End If
+
         If BeginShow = "Y" Then
             Rs15.MoveFirst()
             PageBeginItem = Rs15.Fields("FCTY").Value
