@@ -34,7 +34,7 @@ Partial Public Class ExpPkStm1
                 If Para2 = "AM" Or Para2 = "DL" Then
                     ' A record that carries an order number but has RCN 0 is treated as broken and
                     ' is deleted instead of shown.
-                    If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+                    If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
                         MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                         Rs1.Requery()
                         Rs1.Index = "ITMREC"
@@ -86,9 +86,9 @@ Partial Public Class ExpPkStm1
                         ' Items linked to an order take their descriptions from it, so the ten
                         ' description boxes are cleared. The loop builds the names Text18, Text19,
                         ' Text110 … Text117.
-                        If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(Rs1.Fields("PIODNB").Value) Then ' 紀錄講 P/I 筆號 + 目次語言說明
+                        If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then ' 紀錄講 P/I 筆號 + 目次語言說明
                             ' A blank or null OTR5 falls back to DptChoose.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                             Else
                                 DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
