@@ -125,8 +125,9 @@ Partial Public Class ExpPkStm1
                 ' BQ10) times QUP. For example, QTY 100 with 30 already shipped and QUP 2 gives
                 ' 140, and MEA 0.05 gives a volume of 3.5.
                 Rs17.Seek(CMFA, SeekEnum.adSeekFirstEQ)
-                Do Until Rs17.EOF
-                    If Rs17.Fields("FCTY").Value = CMFA Then
+                Dim FctyDone As Boolean = False
+                Do Until FctyDone
+                    If Not Rs17.EOF AndAlso Rs17.Fields("FCTY").Value = CMFA Then
                         Dim ADLQT As Object
                         ADLQT = Rs17.Fields("BQ01").Value + Rs17.Fields("BQ02").Value + Rs17.Fields("BQ03").Value + Rs17.Fields("BQ04").Value + _
                                                          Rs17.Fields("BQ05").Value + Rs17.Fields("BQ06").Value + Rs17.Fields("BQ07").Value + Rs17.Fields("BQ08").Value + _
@@ -146,10 +147,11 @@ Partial Public Class ExpPkStm1
                             Rs15.Fields("RESMEA").Value = CMPIMEA
                             Rs15.Update()
                         End If
-                        ' MoveLast and then MoveNext force EOF, which ends the loop once the
-                        ' totals are written.
+                        ' MoveLast and then MoveNext force EOF, and FctyDone ends the loop once
+                        ' the totals are written.
                         Rs17.MoveLast()
                         Rs17.MoveNext()
+                        FctyDone = True
                     End If
                 Loop
                 Rs15.MoveNext()
