@@ -393,7 +393,7 @@ Partial Public Class ExpPkStm1
                                                     DEPTDIR = ProSinMdl01.DistDir9
                                                 Else
                                                     If ProSinMdl01.DptChoose = "10" Then
-                                                        OptDpt9.Checked = True
+                                                        OptDpt10.Checked = True
                                                         DEPTDIR = ProSinMdl01.DistDir10
                                                     Else
                                                         OptDpt0.Checked = True
