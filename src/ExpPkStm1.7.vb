@@ -116,11 +116,11 @@ Partial Public Class ExpPkStm1
     End Sub
 
     ''' <summary>
-    ''' One handler serves all eight boxes and works from T1, not sender, so T1 must name the
-    ''' focused box. Every focus move made below updates T1 right after Focus.
+    ''' One handler serves all eight boxes and first sets T1 from the sender's name, so T1 names
+    ''' the box that got the key. Every focus move made below updates T1 right after Focus.
     ''' </summary>
     Private Sub Text20_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text20.KeyDown, Text21.KeyDown, Text22.KeyDown, Text23.KeyDown, Text24.KeyDown, Text25.KeyDown, Text26.KeyDown, Text27.KeyDown
-        T1 = T1
+        T1 = CInt(CType(sender, Control).Name.Substring(5))
         If T1 = 0 Then
             ' KeyDown fires before a typed character reaches the box, so PINO holds the order
             ' number as it was before this key. It is current once Enter, the arrows or Page Down
