@@ -30,7 +30,7 @@ Partial Public Class ExpPkStm1
         ' and Text25 FCTYNBR. An empty box is skipped. A filled box whose key is not found passes
         ' on to the next box. NOHAVE results only when every filled box fails or all five are
         ' empty. Every path sets CHK, so no value from an earlier call survives.
-        If Trim(Text21.Text) <> "" Then    '客戶原始序號  要至少二筆才可.....
+        If Trim(Text21.Text) <> "" And IsNumeric(Text21.Text) Then    '客戶原始序號  要至少二筆才可.....
             ' Requery re-reads Rs5 and resets its position before the index changes. Each Seek
             ' needs Index set first, and Seek leaves EOF when no key matches.
             Rs5.Requery()
@@ -41,7 +41,7 @@ Partial Public Class ExpPkStm1
             Else
                 Rs5.Index = "ITMREC"
             End If
-            ' Text21 must hold a number; CDbl throws on letters or symbols. The CSREC and ITMREC
+            ' Text21 holds a number here; other text is treated as an empty box. The CSREC and ITMREC
             ' indexes are both sought with a Double key.
             Rs5.Seek(CDbl(Text21.Text))    '客戶原始序號 
             If Not Rs5.EOF Then
@@ -422,7 +422,7 @@ Partial Public Class ExpPkStm1
                 End If       '備註1: END, ===  If Not Rs5.EOF Then 工廠編號 new index 
             End If    '備註END: End If Not Rs5.Eof Then '價格?????????????????????????????????????????????????????????????
         Else      '表以原廠編號為主
-            ' Text21 is empty. This chain is the same as the one under the failed Text21 search,
+            ' Text21 is empty or not numeric. This chain is the same as the one under the failed Text21 search,
             ' starting from the maker number (NBR).
             If Trim(Text22.Text) <> "" Then    '原廠編號   要至少二筆才可.....
                 Rs5.Requery()
@@ -1091,9 +1091,9 @@ Partial Public Class ExpPkStm1
                     Label218.Text = "一箱數量: " + Format(Rs5.Fields("QNTY").Value, "####0")
                     If FRTCAC = "2" Then
                         If MainItemMea = "2" Then
-                            Label219.Text = "一箱CBM: " + Text115.Text
+                            Label219.Text = "一箱CBM: " + Text15.Text
                         Else
-                            Label219.Text = "一箱CBM: " + Text115.Text
+                            Label219.Text = "一箱CBM: " + Text15.Text
                         End If
                     Else
                         If MainItemMea = "2" Then
@@ -1165,7 +1165,7 @@ Partial Public Class ExpPkStm1
         ' Reference fields are tried in a fixed order: Text21, then Text22 (NBR), Text23 (OURNBR),
         ' Text24 (PINBR) and Text25 (FCTYNBR). A blank field, or one whose Seek finds nothing,
         ' passes to the next, and the first hit wins.
-        If Trim(Text21.Text) <> "" Then
+        If Trim(Text21.Text) <> "" And IsNumeric(Text21.Text) Then
             ' Requery reruns the query before every seek, so the seek sees current rows and starts
             ' from a known position. Index is set after it and before Seek.
             Rs5.Requery()
@@ -1176,9 +1176,8 @@ Partial Public Class ExpPkStm1
             Else
                 Rs5.Index = "ITMREC"
             End If
-            ' Both indexes used for Text21 take a numeric key. CDbl raises an error on a
-            ' non-numeric entry, which ends the method here instead of falling through to the
-            ' other fields.
+            ' Both indexes used for Text21 take a numeric key; a non-numeric entry is treated as
+            ' a blank field.
             Rs5.Seek(CDbl(Text21.Text))
             ' When Seek finds no match the recordset is at EOF. CHK prefixes name the key that
             ' matched: CS CSREC, RC ITMREC, PN NBR, ON OURNBR, CN PINBR, FN FCTYNBR. TWO means a
@@ -1560,7 +1559,7 @@ Partial Public Class ExpPkStm1
                 End If
             End If
         Else
-            ' Text21 is blank, so the chain starts directly at NBR.
+            ' Text21 is blank or not numeric, so the chain starts directly at NBR.
             If Trim(Text22.Text) <> "" Then
                 Rs5.Requery()
                 Rs5.Index = "NBR"
