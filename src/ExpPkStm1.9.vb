@@ -48,7 +48,7 @@ Partial Public Class ExpPkStm1
         For CtlNo = 15 To 17
             Controls("Label2" & CtlNo).Visible = True
             Controls("Label2" & CtlNo).Top = ProSinMdl01.ScrRate * 100 + ProSinMdl01.ScrRate * (CtlNo - 15) * 280
-            Controls("Label2" & CtlNo).Left = Label210.Left + ProSinMdl01.ScrRate * 150 + Label210.Width + ProSinMdl01.ScrRate2 * 50
+            Controls("Label2" & CtlNo).Left = Label210.Left + ProSinMdl01.ScrRate2 * 150 + Label210.Width + ProSinMdl01.ScrRate2 * 50
             Controls("Label2" & CtlNo).Height = ProSinMdl01.ScrRate * 280
             Controls("Label2" & CtlNo).Width = ProSinMdl01.ScrRate2 * 1500
         Next CtlNo
@@ -56,7 +56,7 @@ Partial Public Class ExpPkStm1
         For CtlNo = 18 To 21
             Controls("Label2" & CtlNo).Visible = True
             Controls("Label2" & CtlNo).Top = ProSinMdl01.ScrRate * 100 + ProSinMdl01.ScrRate * (CtlNo - 18) * 280
-            Controls("Label2" & CtlNo).Left = Label215.Left + ProSinMdl01.ScrRate * 150 + Label215.Width + ProSinMdl01.ScrRate2 * 100
+            Controls("Label2" & CtlNo).Left = Label215.Left + ProSinMdl01.ScrRate2 * 150 + Label215.Width + ProSinMdl01.ScrRate2 * 100
             Controls("Label2" & CtlNo).Height = ProSinMdl01.ScrRate * 280
             Controls("Label2" & CtlNo).Width = ProSinMdl01.ScrRate2 * 2000
         Next CtlNo
@@ -66,7 +66,7 @@ Partial Public Class ExpPkStm1
             Controls("Label2" & CtlNo).Visible = True
             Controls("Label2" & CtlNo).Top = ProSinMdl01.ScrRate * 100 + Label221.Top + ProSinMdl01.ScrRate * 500
             Label222.Left = Label210.Left
-            Label223.Left = Label210.Left + ProSinMdl01.ScrRate * 2300
+            Label223.Left = Label210.Left + ProSinMdl01.ScrRate2 * 2300
             Label224.Left = Label210.Left + ProSinMdl01.ScrRate2 * 4600
             Controls("Label2" & CtlNo).Height = ProSinMdl01.ScrRate * 280
             Controls("Label2" & CtlNo).Width = ProSinMdl01.ScrRate2 * 2300
@@ -206,9 +206,9 @@ Partial Public Class ExpPkStm1
             Controls("Text1" & CtlNo).Text = ""
             Controls("Text1" & CtlNo).Enabled = False
         Next CtlNo
-        ' CmdReturn3 is placed under Text116, which only the loop above positions.
+        ' CmdReturn3 is placed under Text117, which only the loop above positions.
         CmdReturn3.Visible = True
-        CmdReturn3.Top = Text116.Top + ProSinMdl01.ScrRate * 400
+        CmdReturn3.Top = Text117.Top + ProSinMdl01.ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ProSinMdl01.ScrRate * 600
