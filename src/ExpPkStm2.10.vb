@@ -229,25 +229,29 @@ Partial Public Class ExpPkStm2
                             ' adjacent reopen it each time they recur.
                             If Trim(CMPI) <> Trim(OCMPI) Then
                                 OCMPI = Trim(CMPI)
-                                Rs11.Close()                    '[Rs11]關閉
-                                Conn11.Close()
+                                If RsOp11 = "Y" Then
+                                    Rs11.Close()                    '[Rs11]關閉
+                                    Conn11.Close()
+                                End If
                                 RsOp11 = "N"
                                 Call OpenInvEachPi()
                             End If
                             ' Requery runs before Seek, and Index must be ITMREC before seeking.
                             ' Seek finds the first invoice row whose key equals this line's SRCN.
-                            Rs11.Requery()                                    '重新查詢
-                            Rs11.Index = "ITMREC"                                 '直接指向[ITMREC]這個索引
-                            Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)                                 ' 由MPIN 值開始搜尋 MKEY-RS11
-                            ' If no invoice line matches, the invoice is left unchanged but the
-                            ' Rs1 change stands.
-                            If Rs11.EOF = False Then
-                                If VOTP1 = "INVPCNT" Then
-                                    Rs11.Fields("UPINV").Value = Rs1.Fields("UPINV").Value
-                                Else
-                                    Rs11.Fields("UPCBC").Value = Rs1.Fields("UPCBC").Value
+                            If RsOp11 = "Y" Then
+                                Rs11.Requery()                                    '重新查詢
+                                Rs11.Index = "ITMREC"                                 '直接指向[ITMREC]這個索引
+                                Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)                                 ' 由MPIN 值開始搜尋 MKEY-RS11
+                                ' If no invoice line matches, the invoice is left unchanged but the
+                                ' Rs1 change stands.
+                                If Rs11.EOF = False Then
+                                    If VOTP1 = "INVPCNT" Then
+                                        Rs11.Fields("UPINV").Value = Rs1.Fields("UPINV").Value
+                                    Else
+                                        Rs11.Fields("UPCBC").Value = Rs1.Fields("UPCBC").Value
+                                    End If
+                                    Rs11.Update()                                '資料更新
                                 End If
-                                Rs11.Update()                                '資料更新
                             End If
 
                             Rs1.MoveNext()                              '到下一筆記錄
