@@ -21,9 +21,7 @@ Partial Public Class ExpPkStm2
         If Rs2.RecordCount = 0 Then
             MsgBox("目前系統中沒有一份 P/I, 無 P/I 可修改 !!!")
             Rs2.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                Conn2.Close()
-            End If
+            Conn2.Close()
             RsOp2 = "N"
             FormReNew()
             Exit Sub
@@ -170,7 +168,7 @@ Partial Public Class ExpPkStm2
                     Rs6.MoveFirst()
                     Do Until Rs6.EOF
                         ' Rows marked "*" in OTR1 are not merged.
-                        If Trim(Rs6.Fields("OTR1").Value) <> "*" Then
+                        If IsDBNull(Rs6.Fields("OTR1").Value) OrElse Trim(Rs6.Fields("OTR1").Value) <> "*" Then
                             Text = "開始匯入 " + PKNO + " 的資料 !  共 " & Rs6.RecordCount & " 筆   做到  " & Rs6.AbsolutePosition & " 筆"
                             For C As Integer = 0 To Rs6.Fields.Count - 1
                                 ' Nulls in the source row become "" for type 202 (adVarWChar) and
@@ -306,7 +304,7 @@ Partial Public Class ExpPkStm2
             End If
             ' Batches must be made in order. With batches 1 to 3 on file, asking for 5 falls back
             ' to 3, and asking for 4 is allowed.
-            If CDbl(PKTRN) > CDbl(NewPkTrn) + 1 Or PKTRN = "" Then
+            If Not IsNumeric(PKTRN) OrElse CDbl(PKTRN) > CDbl(NewPkTrn) + 1 Or PKTRN = "" Then
                 MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                 PKTRN = Format(NewPkTrn, "##")
             End If
