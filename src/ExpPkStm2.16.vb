@@ -72,7 +72,7 @@ Partial Public Class ExpPkStm2
             Rs1.MoveFirst()
             OCMPI = Trim(Rs1.Fields("PINO").Value)
             ' A null or blank OTR5 falls back to department "1".
-            If IsDBNull(Rs1.Fields("OTR5")) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+            If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                 DEPTCODE = "1"
             Else : DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
             End If
@@ -83,7 +83,7 @@ Partial Public Class ExpPkStm2
             Do While Not Rs1.EOF
                 CMPI = Trim(Rs1.Fields("PINO").Value)
                 ' DEPTCODE is taken from the current row before any reopen below.
-                If IsDBNull(Rs1.Fields("OTR5")) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                     DEPTCODE = "1"
                 Else : DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
                 End If
@@ -92,72 +92,77 @@ Partial Public Class ExpPkStm2
                 ' PINO open each invoice once; interleaved PINO values reopen on every switch.
                 If Not Trim(CMPI) = Trim(OCMPI) Then
                     OCMPI = Trim(CMPI)
-                    Rs11.Close()
-                    ' For LOCAL and AZURE the connection stays open and only the recordset is
-                    ' closed.
-                    If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn11.Close()
+                    If RsOp11 = "Y" Then
+                        Rs11.Close()
+                        ' For LOCAL and AZURE the connection stays open and only the recordset is
+                        ' closed.
+                        If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn11.Close()
+                    End If
                     ' RsOp11 is reset to "N" before OpenInvEachPi is called again.
                     RsOp11 = "N"
                     OpenInvEachPi()
                 End If
-                ' Requery refreshes Rs11 before the Seek. The Index must be set before Seek,
-                ' because Seek searches by the current index.
-                Rs11.Requery(-1)
-                Rs11.Index = "ITMREC"
-                ' Finds the first invoice item whose ITMREC key equals this row's SRCN.
-                Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
-                ' If no item matches, Seek leaves Rs11 at EOF and this row is skipped without an
-                ' error.
-                If Not Rs11.EOF Then
-                    If PCHK = "8" Then
-                        Rs11.Fields("DESE1").Value = Rs1.Fields("DESP1").Value
-                        Rs11.Fields("DESE2").Value = Rs1.Fields("DESP2").Value
-                        Rs11.Fields("DESE3").Value = Rs1.Fields("DESP3").Value
-                        Rs11.Fields("DESE4").Value = Rs1.Fields("DESP4").Value
-                        Rs11.Fields("DESE5").Value = Rs1.Fields("DESP5").Value
-                        Rs11.Fields("DESE6").Value = Rs1.Fields("DESP6").Value
-                        Rs11.Fields("DESE7").Value = Rs1.Fields("DESP7").Value
-                        Rs11.Fields("DESE8").Value = Rs1.Fields("DESP8").Value
-                        Rs11.Fields("DESE9").Value = Rs1.Fields("DESP9").Value
-                        Rs11.Fields("DESE10").Value = Rs1.Fields("DESP10").Value
+                ' With no invoice open (a blank or missing PI), the row is skipped.
+                If RsOp11 = "Y" Then
+                    ' Requery refreshes Rs11 before the Seek. The Index must be set before Seek,
+                    ' because Seek searches by the current index.
+                    Rs11.Requery(-1)
+                    Rs11.Index = "ITMREC"
+                    ' Finds the first invoice item whose ITMREC key equals this row's SRCN.
+                    Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                    ' If no item matches, Seek leaves Rs11 at EOF and this row is skipped without an
+                    ' error.
+                    If Not Rs11.EOF Then
+                        If PCHK = "8" Then
+                            Rs11.Fields("DESE1").Value = Rs1.Fields("DESP1").Value
+                            Rs11.Fields("DESE2").Value = Rs1.Fields("DESP2").Value
+                            Rs11.Fields("DESE3").Value = Rs1.Fields("DESP3").Value
+                            Rs11.Fields("DESE4").Value = Rs1.Fields("DESP4").Value
+                            Rs11.Fields("DESE5").Value = Rs1.Fields("DESP5").Value
+                            Rs11.Fields("DESE6").Value = Rs1.Fields("DESP6").Value
+                            Rs11.Fields("DESE7").Value = Rs1.Fields("DESP7").Value
+                            Rs11.Fields("DESE8").Value = Rs1.Fields("DESP8").Value
+                            Rs11.Fields("DESE9").Value = Rs1.Fields("DESP9").Value
+                            Rs11.Fields("DESE10").Value = Rs1.Fields("DESP10").Value
+                        End If
+                        If PCHK = "9" Then
+                            Rs11.Fields("DESC1").Value = Rs1.Fields("DESP1").Value
+                            Rs11.Fields("DESC2").Value = Rs1.Fields("DESP2").Value
+                            Rs11.Fields("DESC3").Value = Rs1.Fields("DESP3").Value
+                            Rs11.Fields("DESC4").Value = Rs1.Fields("DESP4").Value
+                            Rs11.Fields("DESC5").Value = Rs1.Fields("DESP5").Value
+                            Rs11.Fields("DESC6").Value = Rs1.Fields("DESP6").Value
+                            Rs11.Fields("DESC7").Value = Rs1.Fields("DESP7").Value
+                            Rs11.Fields("DESC8").Value = Rs1.Fields("DESP8").Value
+                            Rs11.Fields("DESC9").Value = Rs1.Fields("DESP9").Value
+                            Rs11.Fields("DESC10").Value = Rs1.Fields("DESP10").Value
+                        End If
+                        If PCHK = "12" Then
+                            Rs11.Fields("DESC1").Value = Rs1.Fields("DES1").Value
+                            Rs11.Fields("DESC2").Value = Rs1.Fields("DES2").Value
+                            Rs11.Fields("DESC3").Value = Rs1.Fields("DES3").Value
+                            Rs11.Fields("DESC4").Value = Rs1.Fields("DES4").Value
+                            Rs11.Fields("DESC5").Value = Rs1.Fields("DES5").Value
+                            Rs11.Fields("DESC6").Value = Rs1.Fields("DES6").Value
+                            Rs11.Fields("DESC7").Value = Rs1.Fields("DES7").Value
+                            Rs11.Fields("DESC8").Value = Rs1.Fields("DES8").Value
+                            Rs11.Fields("DESC9").Value = Rs1.Fields("DES9").Value
+                            Rs11.Fields("DESC10").Value = Rs1.Fields("DES10").Value
+                        End If
+                        If PCHK = "13" Then
+                            Rs11.Fields("DESE1").Value = Rs1.Fields("DES1").Value
+                            Rs11.Fields("DESE2").Value = Rs1.Fields("DES2").Value
+                            Rs11.Fields("DESE3").Value = Rs1.Fields("DES3").Value
+                            Rs11.Fields("DESE4").Value = Rs1.Fields("DES4").Value
+                            Rs11.Fields("DESE5").Value = Rs1.Fields("DES5").Value
+                            Rs11.Fields("DESE6").Value = Rs1.Fields("DES6").Value
+                            Rs11.Fields("DESE7").Value = Rs1.Fields("DES7").Value
+                            Rs11.Fields("DESE8").Value = Rs1.Fields("DES8").Value
+                            Rs11.Fields("DESE9").Value = Rs1.Fields("DES9").Value
+                            Rs11.Fields("DESE10").Value = Rs1.Fields("DES10").Value
+                        End If
+                        Rs11.Update()
                     End If
-                    If PCHK = "9" Then
-                        Rs11.Fields("DESC1").Value = Rs1.Fields("DESP1").Value
-                        Rs11.Fields("DESC2").Value = Rs1.Fields("DESP2").Value
-                        Rs11.Fields("DESC3").Value = Rs1.Fields("DESP3").Value
-                        Rs11.Fields("DESC4").Value = Rs1.Fields("DESP4").Value
-                        Rs11.Fields("DESC5").Value = Rs1.Fields("DESP5").Value
-                        Rs11.Fields("DESC6").Value = Rs1.Fields("DESP6").Value
-                        Rs11.Fields("DESC7").Value = Rs1.Fields("DESP7").Value
-                        Rs11.Fields("DESC8").Value = Rs1.Fields("DESP8").Value
-                        Rs11.Fields("DESC9").Value = Rs1.Fields("DESP9").Value
-                        Rs11.Fields("DESC10").Value = Rs1.Fields("DESP10").Value
-                    End If
-                    If PCHK = "12" Then
-                        Rs11.Fields("DESC1").Value = Rs1.Fields("DES1").Value
-                        Rs11.Fields("DESC2").Value = Rs1.Fields("DES2").Value
-                        Rs11.Fields("DESC3").Value = Rs1.Fields("DES3").Value
-                        Rs11.Fields("DESC4").Value = Rs1.Fields("DES4").Value
-                        Rs11.Fields("DESC5").Value = Rs1.Fields("DES5").Value
-                        Rs11.Fields("DESC6").Value = Rs1.Fields("DES6").Value
-                        Rs11.Fields("DESC7").Value = Rs1.Fields("DES7").Value
-                        Rs11.Fields("DESC8").Value = Rs1.Fields("DES8").Value
-                        Rs11.Fields("DESC9").Value = Rs1.Fields("DES9").Value
-                        Rs11.Fields("DESC10").Value = Rs1.Fields("DES10").Value
-                    End If
-                    If PCHK = "13" Then
-                        Rs11.Fields("DESE1").Value = Rs1.Fields("DES1").Value
-                        Rs11.Fields("DESE2").Value = Rs1.Fields("DES2").Value
-                        Rs11.Fields("DESE3").Value = Rs1.Fields("DES3").Value
-                        Rs11.Fields("DESE4").Value = Rs1.Fields("DES4").Value
-                        Rs11.Fields("DESE5").Value = Rs1.Fields("DES5").Value
-                        Rs11.Fields("DESE6").Value = Rs1.Fields("DES6").Value
-                        Rs11.Fields("DESE7").Value = Rs1.Fields("DES7").Value
-                        Rs11.Fields("DESE8").Value = Rs1.Fields("DES8").Value
-                        Rs11.Fields("DESE9").Value = Rs1.Fields("DES9").Value
-                        Rs11.Fields("DESE10").Value = Rs1.Fields("DES10").Value
-                    End If
-                    Rs11.Update()
                 End If
                 Rs1.MoveNext()
             Loop
