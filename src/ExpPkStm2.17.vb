@@ -140,7 +140,7 @@ Partial Public Class ExpPkStm2
             ' Null fields in the found row are filled first: "" for text and 0 otherwise. Each
             ' fill is saved at once.
             For K = 0 To Rs1.Fields.Count - 1
-                If IsDBNull(Rs1.Fields(K)) Then
+                If IsDBNull(Rs1.Fields(K).Value) Then
                     If Rs1.Fields(K).Type = 202 Then
                         Rs1.Fields(K).Value = ""
                     Else
@@ -175,7 +175,7 @@ Partial Public Class ExpPkStm2
         Rs1.Seek(EE, ADODB.SeekEnum.adSeekFirstEQ)
         If Rs1.EOF = False Then
             For K = 0 To Rs1.Fields.Count - 1
-                If IsDBNull(Rs1.Fields(K)) Then
+                If IsDBNull(Rs1.Fields(K).Value) Then
                     If Rs1.Fields(K).Type = 202 Then
                         Rs1.Fields(K).Value = ""
                     Else
