@@ -45,6 +45,7 @@ Partial Public Class ExpPkStm2
                     ' connection and recordset are opened again. This means Rs1 is always read
                     ' after that call.
                     If Rs1.Fields.Count <> MPIZ Then
+                        Rs1.Close()
                         Call AdoPiFile()
                         Call CheckDbConnecting()
                         Rs1 = New ADODB.Recordset
