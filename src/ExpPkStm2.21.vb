@@ -157,7 +157,7 @@ Partial Public Class ExpPkStm2
         RsOp4 = "N"
         Rs6.Close()
         Conn6.Close()
-        RsOp6 = "Y"
+        RsOp6 = "N"
         MsgBox("FINISHED !!!!!!")
         FormReNew()
     End Sub
