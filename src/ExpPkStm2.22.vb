@@ -130,7 +130,7 @@ Partial Public Class ExpPkStm2
             End If
         End If
         For i = 0 To Rs7.Fields.Count - 1
-            If IsDBNull(Rs7.Fields(i)) Then
+            If IsDBNull(Rs7.Fields(i).Value) Then
                 If Rs7.Fields(i).Type = DataTypeEnum.adVarWChar Then
                     Rs7.Fields(i).Value = ""
                 Else
