@@ -184,8 +184,11 @@ Partial Public Class ExpPkStm2
                 ProSinMdl01.Rs1.Update()
             End If
             ' This runs whether or not the delete was confirmed. The list is redrawn starting from
-            ' the record before the current one.
+            ' the record before the current one, or from the first record when none is before it.
             ProSinMdl01.Rs1.MovePrevious()
+            If ProSinMdl01.Rs1.BOF Then
+                ProSinMdl01.Rs1.MoveFirst()
+            End If
             PageBeginItem = ProSinMdl01.Rs1.Fields("PINUMBER").Value
             PageBeginItem2 = ProSinMdl01.Rs1.Fields("FCTY").Value
             ' "N" together with the two page keys tells DeliveryListShow where to start the
