@@ -94,6 +94,7 @@ Partial Public Class ExpPkStm2
             Rs7.Seek(PageEndItem, ADODB.SeekEnum.adSeekFirstEQ)
             If Rs7.EOF = False Then
                 PageBeginItem = PageEndItem
+                PageBeginItem2 = Rs7.Fields("BTH01").Value
             Else
                 PageBeginItem = PageBeginItem
             End If
