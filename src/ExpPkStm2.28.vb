@@ -351,6 +351,7 @@ Partial Public Class ExpPkStm2
     Private Sub DGd1_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DGd1.MouseClick
         ' The clicked row is read through CurrentRow, so the selection has to have moved to that
         ' row before this runs. Any TxtR1Show value not listed here ignores the click.
+        If DGd1.CurrentRow Is Nothing Then Exit Sub
         If TxtR1Show = "ODQTRCD" Or TxtR1Show = "CMBRCRD" Then
             TxtNbr0.Text = DGd1(0, DGd1.CurrentRow.Index).Value
             TxtNbr1.Text = DGd1(1, DGd1.CurrentRow.Index).Value
