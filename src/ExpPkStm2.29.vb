@@ -83,8 +83,8 @@ Partial Public Class ExpPkStm2
             ' Every view sets all seventeen boxes, blanking the ones it does not use. This keeps
             ' leftover text from a previous layout out of the unused positions.
             If GG = "1" Then
-                ' Only the first two fields are tested for DBNull here. The rest are converted
-                ' straight to String, so the record is expected to hold values in them.
+                ' The first two fields are tested for DBNull here. The rest are joined to "", which
+                ' shows a null field as a blank box.
                 If IsDBNull(Rs2.Fields("PINUMBER").Value) = False Then
                     Txt0.Text = Rs2.Fields("PINUMBER").Value
                 Else
@@ -97,19 +97,19 @@ Partial Public Class ExpPkStm2
                 End If
                 ' Dates and numbers become text through implicit conversion, so their format
                 ' follows the current culture.
-                Txt2.Text = Rs2.Fields("DATE").Value
-                Txt3.Text = Rs2.Fields("TLE").Value
-                Txt4.Text = Rs2.Fields("COUNTRY").Value
-                Txt5.Text = Rs2.Fields("TERMS").Value
-                Txt6.Text = Rs2.Fields("QDLR").Value
-                Txt7.Text = Rs2.Fields("QRAT").Value
-                Txt8.Text = Rs2.Fields("QCAC").Value
-                Txt9.Text = Rs2.Fields("AM").Value
-                Txt10.Text = Rs2.Fields("PUMRK").Value
-                Txt11.Text = Rs2.Fields("CUSTOMER").Value
-                Txt12.Text = Rs2.Fields("ADDRESS").Value
-                Txt13.Text = Rs2.Fields("CITY").Value
-                Txt14.Text = Rs2.Fields("ODRDTE").Value
+                Txt2.Text = "" & Rs2.Fields("DATE").Value
+                Txt3.Text = "" & Rs2.Fields("TLE").Value
+                Txt4.Text = "" & Rs2.Fields("COUNTRY").Value
+                Txt5.Text = "" & Rs2.Fields("TERMS").Value
+                Txt6.Text = "" & Rs2.Fields("QDLR").Value
+                Txt7.Text = "" & Rs2.Fields("QRAT").Value
+                Txt8.Text = "" & Rs2.Fields("QCAC").Value
+                Txt9.Text = "" & Rs2.Fields("AM").Value
+                Txt10.Text = "" & Rs2.Fields("PUMRK").Value
+                Txt11.Text = "" & Rs2.Fields("CUSTOMER").Value
+                Txt12.Text = "" & Rs2.Fields("ADDRESS").Value
+                Txt13.Text = "" & Rs2.Fields("CITY").Value
+                Txt14.Text = "" & Rs2.Fields("ODRDTE").Value
                 Txt15.Text = ""
                 Txt16.Text = ""
 
@@ -398,11 +398,11 @@ Partial Public Class ExpPkStm2
                 Else
                     Txt9.Text = ""
                 End If
-                ' NBR, DES1 and DESP1 are shown as they are, with no zero or null handling.
-                Txt10.Text = Rs1.Fields("NBR").Value
+                ' NBR, DES1 and DESP1 have no zero handling. A null one is shown as a blank box.
+                Txt10.Text = "" & Rs1.Fields("NBR").Value
 
-                Txt11.Text = Rs1.Fields("DES1").Value
-                Txt12.Text = Rs1.Fields("DESP1").Value
+                Txt11.Text = "" & Rs1.Fields("DES1").Value
+                Txt12.Text = "" & Rs1.Fields("DESP1").Value
                 Txt13.Text = ""
                 Txt14.Text = ""
                 Txt15.Text = ""
