@@ -54,7 +54,7 @@ Partial Public Class ExpPkStm2
         For P = 0 To 3
             Controls.Item("Cmd4" & P).Visible = True
             Controls.Item("Cmd4" & P).Top = ProSinMdl01.ScrRate * 700
-            Controls.Item("Cmd4" & P).Left = ProSinMdl01.ScrRate2 * 0 + ProSinMdl01.ScrRate * P * 2400
+            Controls.Item("Cmd4" & P).Left = ProSinMdl01.ScrRate2 * 0 + ProSinMdl01.ScrRate2 * P * 2400
             Controls.Item("Cmd4" & P).Height = ProSinMdl01.ScrRate * 500
             Controls.Item("Cmd4" & P).Width = ProSinMdl01.ScrRate2 * 2400
         Next
@@ -143,7 +143,7 @@ Partial Public Class ExpPkStm2
         ' Null fields in the current record are replaced with "" for type 202 (adVarWChar) and 0
         ' for every other type. The Update that follows writes these values back to the table.
         For J As Integer = 0 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(J)) Then
+            If IsDBNull(Rs1.Fields(J).Value) Then
                 If Rs1.Fields(J).Type = 202 Then
                     Rs1.Fields(J).Value = ""
                 Else
@@ -153,7 +153,7 @@ Partial Public Class ExpPkStm2
         Next
         Rs1.Update()
         If Rs1.Index = "PINUMBER" Then
-            Rs.Requery(-1)
+            Rs1.Requery(-1)
             ' The index is set again and the seek repeated so that, after the requery, the cursor
             ' is back on the page's first record.
             Rs1.Index = "PINUMBER"
