@@ -24,7 +24,7 @@ Partial Public Class ExpPkStm2
             Printer.FontName = "標楷體"
             Printer.FontSize = 20
             Printer.FontBold = False
-            XFont = New Font("標楷體", 20)
+            XFont = NewXFont(20)
             ' XFont must match the Printer font name and size, or the measured width will not
             ' match the printed width and centring will be off.
             Xsz = g.MeasureString(OURCO, XFont)
@@ -40,7 +40,7 @@ Partial Public Class ExpPkStm2
                 ' in step. Each line advances by its measured height plus a 10 gap.
                 PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
             Else
-                XFont = New Font("標楷體", 18)
+                XFont = NewXFont(18)
                 Xsz = g.MeasureString(OURCO, XFont)
                 If Xsz.Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -48,7 +48,7 @@ Partial Public Class ExpPkStm2
                     Printer.Print(OURCO)
                     PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                 Else
-                    XFont = New Font("標楷體", 14)
+                    XFont = NewXFont(14)
                     Xsz = g.MeasureString(OURCO, XFont)
                     If Xsz.Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -56,7 +56,7 @@ Partial Public Class ExpPkStm2
                         Printer.Print(OURCO)
                         PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                     Else
-                        XFont = New Font("標楷體", 12)
+                        XFont = NewXFont(12)
                         Xsz = g.MeasureString(OURCO, XFont)
                         If Xsz.Width * 15 <= 10773 Then
                             Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -69,7 +69,7 @@ Partial Public Class ExpPkStm2
             End If
             ' The address line steps down from 14 to 11 points, a different ladder from the
             ' company name's 20/18/14/12.
-            XFont = New Font("標楷體", 14)
+            XFont = NewXFont(14)
             Xsz = g.MeasureString(OURADD1, XFont)
             If Xsz.Width * 15 <= 10773 Then
                 Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -78,7 +78,7 @@ Partial Public Class ExpPkStm2
                 PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
             Else
                 Printer.FontSize = 13
-                XFont = New Font("標楷體", 13)
+                XFont = NewXFont(13)
                 Xsz = g.MeasureString(OURADD1, XFont)
                 If Xsz.Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -87,7 +87,7 @@ Partial Public Class ExpPkStm2
                     PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                 Else
                     Printer.FontSize = 12
-                    XFont = New Font("標楷體", 12)
+                    XFont = NewXFont(12)
                     Xsz = g.MeasureString(OURADD1, XFont)
                     If Xsz.Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -96,7 +96,7 @@ Partial Public Class ExpPkStm2
                         PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                     Else
                         Printer.FontSize = 11
-                        XFont = New Font("標楷體", 11)
+                        XFont = NewXFont(11)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width * 15 <= 10773 Then
                             Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -109,7 +109,7 @@ Partial Public Class ExpPkStm2
             End If
 
             Printer.FontSize = 12
-            XFont = New Font("標楷體", 12)
+            XFont = NewXFont(12)
             ' All three contact parts are measured together so the leftover width can be spread
             ' evenly.
             Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
@@ -132,7 +132,7 @@ Partial Public Class ExpPkStm2
                 PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
             Else
                 Printer.FontSize = 11
-                XFont = New Font("標楷體", 11)
+                XFont = NewXFont(11)
                 Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
                 If Xsz.Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 : Printer.CurrentY = CY
@@ -146,7 +146,7 @@ Partial Public Class ExpPkStm2
                     Printer.Print(OUREMAIL)
                     PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                 Else
-                    XFont = New Font("標楷體", 10)
+                    XFont = NewXFont(10)
                     Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
                     If Xsz.Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 : Printer.CurrentY = CY
@@ -162,7 +162,7 @@ Partial Public Class ExpPkStm2
                         Printer.Print(OUREMAIL)
                         PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                     Else
-                        XFont = New Font("標楷體", 9)
+                        XFont = NewXFont(9)
                         Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
                         If Xsz.Width * 15 <= 10773 Then
                             Printer.CurrentX = 567 : Printer.CurrentY = CY
@@ -186,7 +186,7 @@ Partial Public Class ExpPkStm2
             PAGEREST = PAGEREST - 100
             CY = CY + 100
             PIQTTLE = "出 貨 通 知"
-            XFont = New Font("標楷體", 17)
+            XFont = NewXFont(17)
             Xsz = g.MeasureString(PIQTTLE, XFont)
             ' The title has only one size. If it does not fit at 17 points, neither the title nor
             ' its underline is drawn.
@@ -212,7 +212,7 @@ Partial Public Class ExpPkStm2
             Printer.FontName = "標楷體"
             Printer.FontSize = 20
             Printer.FontBold = False
-            XFont = New Font("標楷體", 20)
+            XFont = NewXFont(20)
             Xsz = g.MeasureString(OURCO, XFont)
             If Xsz.Width * 15 <= 10773 Then
                 Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -220,7 +220,7 @@ Partial Public Class ExpPkStm2
                 Printer.Print(OURCO)
                 PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
             Else
-                XFont = New Font("標楷體", 18)
+                XFont = NewXFont(18)
                 Xsz = g.MeasureString(OURCO, XFont)
                 If Xsz.Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -228,7 +228,7 @@ Partial Public Class ExpPkStm2
                     Printer.Print(OURCO)
                     PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                 Else
-                    XFont = New Font("標楷體", 14)
+                    XFont = NewXFont(14)
                     Xsz = g.MeasureString(OURCO, XFont)
                     If Xsz.Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -236,7 +236,7 @@ Partial Public Class ExpPkStm2
                         Printer.Print(OURCO)
                         PAGEREST = PAGEREST - 10 - Xsz.Height * 15 : CY = 10 + CY + Xsz.Height * 15
                     Else
-                        XFont = New Font("標楷體", 12)
+                        XFont = NewXFont(12)
                         Xsz = g.MeasureString(OURCO, XFont)
                         If Xsz.Width * 15 <= 10773 Then
                             Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -251,7 +251,7 @@ Partial Public Class ExpPkStm2
             CY = CY + 100
             PAGEREST = PAGEREST - 100
             PIQTTLE = "採 購 訂 單"
-            XFont = New Font("標楷體", 17)
+            XFont = NewXFont(17)
             Xsz = g.MeasureString(PIQTTLE, XFont)
             If Xsz.Width * 15 <= 10773 Then
                 Printer.CurrentX = 567 + (10773 - Xsz.Width * 15) / 2 : Printer.CurrentY = CY
@@ -265,7 +265,7 @@ Partial Public Class ExpPkStm2
             End If
             PAGEREST = PAGEREST - 100
             CY = CY + 100
-            XFont = New Font("標楷體", 11)
+            XFont = NewXFont(11)
             Printer.FontName = "標楷體"
             Printer.FontSize = 11
             ' The order number is printed at FldPnt1 + 400 without moving CY, so for MTIT "1" the
@@ -282,5 +282,10 @@ Partial Public Class ExpPkStm2
             End If
         End If
     End Sub
+
+    Private Function NewXFont(ByVal size As Single) As Font
+        If XFont IsNot Nothing Then XFont.Dispose()
+        Return New Font("標楷體", size)
+    End Function
 
 End Class
