@@ -13,6 +13,7 @@ Partial Public Class ExpPkStm2
         ' file type: above 10 saves .XLSX, otherwise .XLS.
         oXL = New Excel.Application
         ExcelVer = oXL.VERSION
+        oXL.Quit()
         oXL = Nothing
         FldLen1 = 1600 : FldLen2 = 1000 : FldLen3 = 2300 : FldLen4 = 1500 : FldLen5 = 2300 : FldLen6 = 1670
         ' Each FldLen is divided into an Excel column width. For example, 1600 / 129.17118 ≈ 12.39
@@ -144,7 +145,7 @@ Partial Public Class ExpPkStm2
                     ' This row holds the column headings, and the next row holds one data row
                     ' under them.
                     RowTrn = RowTrn + 1
-                    Range1 = "A" & RowTrn & "" : oXL.Range(Range1).HorizontalAlignment = 3
+                    Range1 = "A" & RowTrn & "" : Range2 = "F" & RowTrn & "" : oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體" : oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 9
                     oXL.Range(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
@@ -194,7 +195,7 @@ Partial Public Class ExpPkStm2
                     oXL.Range(Range1).Value = " 交 貨 期"
                     '**************************************************************************************
                     RowTrn = RowTrn + 1
-                    Range1 = "A" & RowTrn & "" : oXL.Range(Range1).HorizontalAlignment = 3
+                    Range1 = "A" & RowTrn & "" : Range2 = "F" & RowTrn & "" : oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體" : oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 9
                     oXL.Range(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
@@ -290,6 +291,7 @@ Partial Public Class ExpPkStm2
                         oSheet.SaveAs("C:\ADVFILE\" & Trim(MPCOD) & "\" & Trim(MFA) & ".XLS")
                     End If
                     oBook.close()
+                    oXL.Quit()
                     oXL = Nothing
                     ' This moves on to the next line of the same order.
                     Rs1.MoveNext()
