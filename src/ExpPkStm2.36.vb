@@ -56,7 +56,7 @@ Partial Public Class ExpPkStm2
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name() = "標楷體"
-                        oXL.Range(Range1).Font.Size() = 18
+                        oXL.Range(Range1).Font.Size() = 16
                         oXL.Range(Range1).RowHeight() = Xsz.Height
                         oXL.Range(Range1).Value() = " " & ExpTableStru.OURCO & " "
                         PAGEREST = PAGEREST - Xsz.Height
@@ -67,7 +67,7 @@ Partial Public Class ExpPkStm2
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name() = "標楷體"
-                            oXL.Range(Range1).Font.Size() = 18
+                            oXL.Range(Range1).Font.Size() = 14
                             oXL.Range(Range1).RowHeight() = Xsz.Height
                             oXL.Range(Range1).Value() = " " & ExpTableStru.OURCO & " "
                             PAGEREST = PAGEREST - Xsz.Height
@@ -120,7 +120,7 @@ Partial Public Class ExpPkStm2
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name() = "標楷體"
-                            oXL.Range(Range1).Font.Size() = 12
+                            oXL.Range(Range1).Font.Size() = 11
                             oXL.Range(Range1).RowHeight() = Xsz.Height
                             oXL.Range(Range1).Value() = " " & ExpTableStru.OURADD1 & " "
                             PAGEREST = PAGEREST - Xsz.Height
