@@ -30,8 +30,9 @@ Partial Public Class ExpPkStm2
             ' Seek uses the two-column PINUMBER index with (PI number, batch), and EOF means no
             ' match. Requery comes first and the index is set again before every Seek.
             Rs2.Seek(New Object() {OPINO, OPKTRN}, SeekEnum.adSeekFirstEQ)
-            ' HH, II, GG and FF are only ever set in this method, never cleared. When a record is
-            ' absent, the checks below read whatever value the flag already holds.
+            ' HH, II, GG and FF are only ever set in this method. They are cleared here first, so
+            ' each flag is set only when its record is found in this run.
+            HH = "" : II = "" : GG = "" : FF = ""
             If Not Rs2.EOF Then HH = "OLDPIMHAVE"
             Rs2.Requery()
             Rs2.Index = "PINUMBER"
@@ -438,7 +439,7 @@ Partial Public Class ExpPkStm2
                     ' through this name match.
                     For I = 0 To Rs9.Fields.Count - 1
                         If Rs9.Fields(I).Name = Rs2.Fields(I).Name Then
-                            If IsDBNull(Rs9.Fields(I)) Then
+                            If IsDBNull(Rs9.Fields(I).Value) Then
                                 If Rs2.Fields(I).Type = 202 Then
                                     Rs2.Fields(I).Value = ""
                                 Else
@@ -544,7 +545,7 @@ Partial Public Class ExpPkStm2
                     SqlString9 = "PIRECORD"
                     Rs9.Index = "PINUMBER"
                     Rs9.Open(SqlString9, Conn9, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
-                    RsOp9 = "N"
+                    RsOp9 = "Y"
                     Rs9.Seek(New Object() {PINO, PKTRN}, SeekEnum.adSeekFirstEQ)
                     If Not Rs9.EOF Then
                         For I = 0 To Rs9.Fields.Count - 1
@@ -576,6 +577,10 @@ Partial Public Class ExpPkStm2
                         ' The branch ends with Rs2 positioned on the target order and batch, if it
                         ' exists.
                         Rs2.Seek(New Object() {PINO, PKTRN}, SeekEnum.adSeekFirstEQ)
+                    Else
+                        Rs9.Close()
+                        Conn9.Close()
+                        RsOp9 = "N"
                     End If
                 End If
             End If
