@@ -287,7 +287,7 @@ Partial Public Class ExpPkStm2
                             ' Rows of one P/I sit together in PINUMBER order. At the first row of
                             ' another P/I, MoveLast then MoveNext forces EOF to end the loop.
                             Do While Rs1.EOF = False
-                                If Trim(Rs1.Fields("PINUMBER").Value) = Trim(Text20.Text) Then
+                                If Trim(Rs1.Fields("PINUMBER").Value) = Trim(PINO) Then
                                     Rs6.AddNew()
                                     Dim ai As Int32
                                     For ai = 0 To Rs6.Fields.Count - 1
