@@ -72,7 +72,7 @@ Partial Public Class ExpPkStm2
             Rs11.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs11.Index = "ITMREC"
             ' 1 is adOpenKeyset and 3 is adLockOptimistic.
-            Rs11.Open(SqlString11, Conn11, 1, 3, ADODB.CommandTypeEnum.adCmdTable)
+            Rs11.Open(SqlString11, Conn11, 1, 3, ADODB.CommandTypeEnum.adCmdTableDirect)
             ' Reached only if both Open calls succeed.
             RsOp11 = "Y"
         Else
