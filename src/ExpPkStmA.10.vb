@@ -147,19 +147,23 @@ Partial Public Class ExpPkStmA
                         ' every change of PI closes it and opens the next.
                         If Trim(CMPI) <> Trim(OCMPI) Then
                             OCMPI = Trim(CMPI)
-                            Rs11.Close()
-                            Conn11.Close()
+                            If RsOp11 = "Y" Then
+                                Rs11.Close()
+                                Conn11.Close()
+                            End If
                             RsOp11 = "N"
                             Call OpenInvEachPi()
                         End If
                         ' Requery first so the reopened or updated item table is current before
                         ' Seek; Index must be set before Seek can be used.
-                        Rs11.Requery()
-                        Rs11.Index = "ITMREC"
-                        Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                        If RsOp11 = "Y" Then
+                            Rs11.Requery()
+                            Rs11.Index = "ITMREC"
+                            Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                        End If
                         ' When no item row matches MPIN, the new price stays in Rs1 only and
                         ' nothing is copied.
-                        If Not Rs11.EOF Then
+                        If RsOp11 = "Y" AndAlso Not Rs11.EOF Then
                             If VOTP1 = "INVPCNT" Then
                                 ' The rounded value from Rs1 is copied as is, so both tables hold
                                 ' the same figure.
@@ -253,7 +257,7 @@ Partial Public Class ExpPkStmA
                     VOTP1 = ""
                     Label10.Visible = False
                     TxtPiSeek.Visible = False
-                    For I = 10 To 19
+                    For I = 0 To 5
                         Controls("Cmd1" & I).Visible = True
                     Next
                 End If
