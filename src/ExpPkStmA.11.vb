@@ -322,7 +322,7 @@ Partial Public Class ExpPkStmA
         Else
             ' Batches must stay consecutive: with files 1 and 2 present, asking for 4 is reset to
             ' 2.
-            If CDbl(ExpTableStru.PKTRN) > CDbl(NewPkTrn) + 1 Or ExpTableStru.PKTRN = "" Then
+            If Not IsNumeric(ExpTableStru.PKTRN) OrElse CDbl(ExpTableStru.PKTRN) > CDbl(NewPkTrn) + 1 Or ExpTableStru.PKTRN = "" Then
                 MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                 ExpTableStru.PKTRN = Format(NewPkTrn, "##")
             End If
