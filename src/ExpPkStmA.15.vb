@@ -26,7 +26,7 @@ Partial Public Class ExpPkStmA
 
             ' Every row is visited, so the copy applies to all item lines, not only the selected
             ' one.
-            ProSinMdl01.Rs1.MoveFirst()
+            If Not (ProSinMdl01.Rs1.BOF And ProSinMdl01.Rs1.EOF) Then ProSinMdl01.Rs1.MoveFirst()
             Do While ProSinMdl01.Rs1.EOF = False
                 ' All ten lines are copied as they are, so an empty DES line also clears the
                 ' matching customs line.
@@ -63,7 +63,7 @@ Partial Public Class ExpPkStmA
         Cmd24.Visible = False : DGd3.Visible = False
         If ExpTableStru.PIQT = "DOCA" Or ExpTableStru.PIQT = "INVEDIT" Or ExpTableStru.PIQT = "CMBINV" Then
 
-            ProSinMdl01.Rs1.MoveFirst()
+            If Not (ProSinMdl01.Rs1.BOF And ProSinMdl01.Rs1.EOF) Then ProSinMdl01.Rs1.MoveFirst()
             Do While ProSinMdl01.Rs1.EOF = False
                 ' This is the same copy as above, but into the bank-negotiation fields DESE1 to
                 ' DESE10.
