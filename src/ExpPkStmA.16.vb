@@ -31,7 +31,7 @@ Partial Public Class ExpPkStmA
             Else
                 ' Columns past SeeCol have no text box. They keep their stored value, and only
                 ' nulls become "" or 0.
-                If IsDBNull(Rs1.Fields(i)) = True Then
+                If IsDBNull(Rs1.Fields(i).Value) = True Then
                     If Rs1.Fields(i).Type = 202 Then
                         Rs1.Fields(i).Value = ""
                     Else
@@ -42,7 +42,7 @@ Partial Public Class ExpPkStmA
             End If
             If Rs1.Fields(i).Name = "MEA" Then
                 If Not Trim(Text117.Text) = "" And Not Trim(Text118.Text) = "" Then
-                    If IsDBNull(Rs1.Fields(i)) = True Or Rs1.Fields(i).Value = 0 Then
+                    If IsDBNull(Rs1.Fields(i).Value) = True OrElse Rs1.Fields(i).Value = 0 Then
                         If IsNumeric(Text117.Text) = True AndAlso Text117.Text > 0 Then
                             If IsNumeric(Text118.Text) = True AndAlso Text118.Text > 0 Then
                                 ' MEA is filled only when it is null or zero and both Text118 and
@@ -57,7 +57,7 @@ Partial Public Class ExpPkStmA
             End If
             ' FCTY must not stay null, because its value is copied to MFA and trimmed below.
             If Rs1.Fields(i).Name = "FCTY" Then
-                If IsDBNull(Rs1.Fields(i)) = True Then
+                If IsDBNull(Rs1.Fields(i).Value) = True Then
                     Rs1.Fields(i).Value = ""
                 End If
             End If
