@@ -273,9 +273,9 @@ Partial Public Class ExpPkStmA
                         MsgBox("此張合併 INVOICE 沒有任何一筆資料 !!!!!!")
                         RS1.Close()
                         CONN1.Close()
-                        RS2.Close()
-                        CONN2.Close()
-                        RsOp2 = "N"
+                        RS7.Close()
+                        CONN7.Close()
+                        RsOp7 = "N"
                         FormReNew()
                     Else
                         SeeCol = 46
@@ -320,8 +320,8 @@ Partial Public Class ExpPkStmA
                         RS1.MoveFirst()
                         While RS1.EOF = False
                             If IsDBNull(RS1.Fields("UPBRANCH").Value) OrElse RS1.Fields("UPBRANCH").Value = 0 Then
-                                If Trim(RS1.Fields("PIODNB").Value) <> "" And RS1.Fields("RCN").Value <> 0 Then
-                                    DEPTCODE = Trim(RS1.Fields("OTR5").Value)
+                                If Trim(Convert.ToString(RS1.Fields("PIODNB").Value)) <> "" AndAlso Not IsDBNull(RS1.Fields("RCN").Value) AndAlso RS1.Fields("RCN").Value <> 0 Then
+                                    DEPTCODE = Trim(Convert.ToString(RS1.Fields("OTR5").Value))
                                     CMPI = Trim(RS1.Fields("PIODNB").Value)
                                     MPIN = RS1.Fields("RCN").Value
                                     If Trim(DEPTCODE) = "2" Then
