@@ -120,7 +120,7 @@ Partial Public Class ExpPkStmA
         For j = 0 To Rs12.Fields.Count - 1
             ' Only the current record is cleaned here. Type 202 is adVarWChar in ADODB's
             ' DataTypeEnum, so text fields get an empty string and every other type gets 0.
-            If IsDBNull(Rs12(j)) Then
+            If IsDBNull(Rs12(j).Value) Then
                 If Rs12(j).Type = 202 Then
                     Rs12(j).Value = ""
                 Else
@@ -133,7 +133,7 @@ Partial Public Class ExpPkStmA
         Rs12.Update()
         Rs12.Requery()
 
-        Rs12.Index = ""
+        Rs12.Index = "PINO"
         Rs12.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
         If Not Rs12.EOF Then
             GG = "1"
