@@ -137,7 +137,7 @@ Partial Public Class ExpPkStmA
 
         Dim Jj As Integer
         For Jj = 0 To Rs12.Fields.Count - 1
-            If IsDBNull(Rs12.Fields(Jj)) Then
+            If IsDBNull(Rs12.Fields(Jj).Value) Then
                 If (Rs12.Fields(Jj).Type = 202) Then Rs12.Fields(Jj).Value = "" Else Rs12.Fields(Jj).Value = 0
             End If
         Next Jj
