@@ -172,7 +172,7 @@ Partial Public Class ExpPkStmA
         ' adVarWChar and 0 for other types, and Update writes them back before the page is read.
         Dim iiy As Integer
         For iiy = 0 To Rs7.Fields.Count - 1
-            If IsDBNull(Rs7.Fields(iiy)) Then
+            If IsDBNull(Rs7.Fields(iiy).Value) Then
                 If Rs7.Fields(iiy).Type = ADODB.DataTypeEnum.adVarWChar Then
                     Rs7.Fields(iiy).Value = ""
                 Else
