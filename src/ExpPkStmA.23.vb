@@ -62,8 +62,7 @@ Partial Public Class ExpPkStmA
                     QuareTecMdl01.Rs7.Close()
                     QuareTecMdl01.Conn7.Close()
                     QuareTecMdl01.RsOp7 = "N"
-                    Me.Close()
-                    Me.Show()
+                    FormReNew()
                 Else
                     ' Tells the user the merged-record file has no matching entry and a merged
                     ' list must be added first. The form then goes back to EXPALL.
@@ -91,8 +90,7 @@ Partial Public Class ExpPkStmA
                     QuareTecMdl01.Rs7.Close()
                     QuareTecMdl01.Conn7.Close()
                     QuareTecMdl01.RsOp7 = "N"
-                    Me.Close()
-                    Me.Show()
+                    FormReNew()
                 Else
                     MsgBox("合併記錄檔沒有任何一筆資料, 請先加一筆合併清單 !!")
                     QuareTecMdl01.Rs7.Close()
