@@ -237,9 +237,9 @@ Partial Public Class ExpPkStmA
                 If Rs1.RecordCount > 0 Then
                     Rs1.MoveFirst()
                     ' Unlike the plain branch, nulls are not replaced here before the Trim and <>
-                    ' 0 tests.
+                    ' 0 tests; a null SASO number skips the row like a blank one.
                     Do While Not Rs1.EOF
-                        If Trim(Rs1.Fields("SASONBR").Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields("SASONBR").Value) AndAlso Trim(Rs1.Fields("SASONBR").Value) <> "" Then
                             Text10.Text = Trim(Rs1.Fields("SASONBR").Value)
                             Text11.Text = Trim(Rs1.Fields("PIODNB").Value)
 
