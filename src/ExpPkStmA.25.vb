@@ -16,8 +16,10 @@ Partial Public Class ExpPkStmA
                 Rs1.Update()
             End If
             ' Runs whether or not the user confirmed. The previous record's PINUMBER and FCTY
-            ' become the start of the redisplayed list.
+            ' (or the first record's, when there is no previous one) become the start of the
+            ' redisplayed list.
             Rs1.MovePrevious()
+            If Rs1.BOF Then Rs1.MoveFirst()
             PageBeginItem = CStr(Rs1.Fields("PINUMBER").Value)
             PageBeginItem2 = CStr(Rs1.Fields("FCTY").Value)
             BeginShow = "N"
