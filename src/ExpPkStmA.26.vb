@@ -24,11 +24,11 @@ Partial Public Class ExpPkStmA
 			Controls("Cmd0" & I).Font = New Font("細明體", CSng(ScrRate * 8))
 			Controls("Cmd0" & I).Visible = True
 			Controls("Cmd0" & I).Top = CInt(ScrRate * (0))
-			' Each button is 9600/9, about 1067 units wide. Cmd010 starts at 0 and Cmd018 ends at
+			' Each button is 9600/10, 960 units wide. Cmd09 starts at 0 and Cmd018 ends at
 			' 9600.
-			Controls("Cmd0" & I).Left = CInt(ScrRate2 * (I - 10) * 9600 / 9)
+			Controls("Cmd0" & I).Left = CInt(ScrRate2 * (I - 9) * 9600 / 10)
 			Controls("Cmd0" & I).Height = CInt(ScrRate * (300))
-			Controls("Cmd0" & I).Width = CInt(ScrRate2 * 9600 / 9)
+			Controls("Cmd0" & I).Width = CInt(ScrRate2 * 9600 / 10)
 		Next 
 		
 		
