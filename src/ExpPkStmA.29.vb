@@ -18,7 +18,7 @@ Partial Public Class ExpPkStmA
                 ' found. Otherwise a duplicate record could be appended.
                 Rs12.Requery()
                 Rs12.Index = "PINO"
-                Call Rs12.Seek(Text10.Text, SeekEnum.adSeekFirstEQ)
+                Call Rs12.Seek(Trim(Text10.Text), SeekEnum.adSeekFirstEQ)
                 ' If the invoice is found, the existing record is overwritten in place instead of
                 ' being added again.
                 If Rs12.EOF Then
