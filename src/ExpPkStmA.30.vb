@@ -14,7 +14,7 @@ Partial Public Class ExpPkStmA
                 ' set first; PINOBTH is keyed on lead invoice plus batch.
                 ProSinMdl01.Rs12.Requery()
                 ProSinMdl01.Rs12.Index = "PINOBTH"
-                ProSinMdl01.Rs12.Seek(New Object() {Text10.Text, Text11.Text}, SeekEnum.adSeekFirstEQ)
+                ProSinMdl01.Rs12.Seek(New Object() {Trim(Text10.Text), Trim(Text11.Text)}, SeekEnum.adSeekFirstEQ)
                 ' EOF after the Seek means no row has this invoice and batch, so a new one is
                 ' added. Otherwise the found row stays current and is overwritten below.
                 If ProSinMdl01.Rs12.EOF Then
