@@ -11,7 +11,7 @@ Partial Class ExpPkStmA
                 Rs7.Index = "PINOBTH"
                 ' The key is slot 1's P/I number plus batch, so a match makes add mode edit that
                 ' row instead of adding a second one.
-                Rs7.Seek(New Object() {Text10.Text, Text11.Text}, ADODB.SeekEnum.adSeekFirstEQ)
+                Rs7.Seek(New Object() {Trim(Text10.Text), Trim(Text11.Text)}, ADODB.SeekEnum.adSeekFirstEQ)
                 If Rs7.EOF = True Then
                     Rs7.AddNew()
                     For i = 0 To (Rs7.Fields.Count - 1)
@@ -32,7 +32,7 @@ Partial Class ExpPkStmA
             ' Modify mode does no seek. It writes to whatever row Rs7 currently sits on.
             If ProSinMdl01.Para2 = "CMBRCAM" Then
                 For i = 0 To (Rs7.Fields.Count - 1)
-                    If IsDBNull(Rs7.Fields.Item(i)) = True Then ' 數值檔 = 0 ; 字串檔 = ""
+                    If IsDBNull(Rs7.Fields.Item(i).Value) = True Then ' 數值檔 = 0 ; 字串檔 = ""
                         If Rs7.Fields.Item(i).Type = 202 Then ' 數值檔 = 0 ; 字串檔 = ""
                             Rs7.Fields.Item(i).Value = ""
                         Else
@@ -153,7 +153,7 @@ Partial Class ExpPkStmA
     ''' </summary>
     Sub PageUpSub()
         If TxtR1Show = "CMBRCRD" Then
-            Rs7.Seek(PageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
+            Rs7.Seek(New Object() {PageBeginItem, PageBeginItem2}, ADODB.SeekEnum.adSeekFirstEQ)
             If Rs7.EOF <> True Then
                 ' DD is a shared module field. Whenever the seek hits, it is left at 16.
                 ProSinMdl01.DD = 1
