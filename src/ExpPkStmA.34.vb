@@ -125,7 +125,7 @@ Partial Public Class ExpPkStmA
         ' every other type. Update then writes that to the stored record, so this changes data,
         ' not just what is shown.
         For MyI = 0 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(MyI)) Then
+            If IsDBNull(Rs1.Fields(MyI).Value) Then
                 If Rs1.Fields(MyI).Type = DataTypeEnum.adVarWChar Then
                     Rs1.Fields(MyI).Value = ""
                 Else
@@ -138,7 +138,7 @@ Partial Public Class ExpPkStmA
         ' Seek after Requery uses a two-part key (PageBeginItem, PageBeginItem2), so the index
         ' chosen here must have two key columns in that order.
         If Rs1.Index = "PINUMBER" Then
-            Rs.Requery()
+            Rs1.Requery()
             Rs1.Index = "PINUMBER"
             Rs1.Seek(New Object() {PageBeginItem, PageBeginItem2}, SeekEnum.adSeekFirstEQ)
         Else
