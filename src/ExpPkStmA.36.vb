@@ -128,9 +128,9 @@ Partial Public Class ExpPkStmA
         Printer.CurrentY = CY
         Printer.FontSize = 12
         Printer.Print(OUREMAIL)
-        ' The telephone's height is used as the height of the whole line.
-        PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
-        CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
+        ' The height of the whole line is measured on the three items together.
+        PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
+        CY = 10 + CY + g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
       Else
         XFont = New Font("TIMES NEW ROMAN", 11)
         Printer.FontSize = 11
@@ -148,8 +148,8 @@ Partial Public Class ExpPkStmA
           Printer.CurrentY = CY
           Printer.FontSize = 11
           Printer.Print(OUREMAIL)
-          PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
-          CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
+          PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
+          CY = 10 + CY + g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
         Else
           ' From 10 points down, Printer.FontSize is set only once the line is known to fit.
           XFont = New Font("TIMES NEW ROMAN", 10)
@@ -166,8 +166,8 @@ Partial Public Class ExpPkStmA
             Printer.CurrentY = CY
             Printer.FontSize = 10
             Printer.Print(OUREMAIL)
-            PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
-            CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
+            PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
+            CY = 10 + CY + g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
           Else
             XFont = New Font("TIMES NEW ROMAN", 9)
             If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
@@ -183,8 +183,8 @@ Partial Public Class ExpPkStmA
               Printer.CurrentY = CY
               Printer.FontSize = 9
               Printer.Print(OUREMAIL)
-              PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
-              CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
+              PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
+              CY = 10 + CY + g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Height * 15
             End If
           End If
         End If
