@@ -25,6 +25,7 @@ L0:
             Else
                 FSTPRT = "N"
             End If
+            On Error GoTo 0
         End If
         If FSTPRT = "STOP" Then
             Call ControlHide()
@@ -70,6 +71,8 @@ L0:
             ' ADO leaves Rs1 at EOF, so a PI without rows prints nothing.
             Rs1.Seek(MPCOD, 1)
 
+            CY = 400
+            PAGEREST = PAGEHIGH
             ExpTableStru.REC = 1
             Do While Not Rs1.EOF
                 SECOD = Rs1.Fields("PINUMBER").Value
