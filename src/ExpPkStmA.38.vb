@@ -14,6 +14,7 @@ Partial Public Class ExpPkStmA
         ' .XLSX, otherwise as .XLS, and the same test picks the name deleted before each save.
         oXL = New Excel.Application
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
 
         FldLen1 = 1600
@@ -425,6 +426,7 @@ Partial Public Class ExpPkStmA
                         oSheet.SaveAs("C:\ADVFILE\" + Trim(MPCOD) + "\" + Trim(ExpTableStru.MFA) + ".XLS")
                     End If
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
                     ' Only a matching row advances here, because the other branch ends the loop.
                     Rs1.MoveNext()
