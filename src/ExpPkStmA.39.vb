@@ -56,7 +56,7 @@ Partial Public Class ExpPkStmA
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "標楷體"
-                        oXL.Range(Range1).Font.Size = 18
+                        oXL.Range(Range1).Font.Size = 16
                         oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                         oXL.Range(Range1).Value = " " & ExpTableStru.OURCO & " "
                         PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
@@ -69,7 +69,7 @@ Partial Public Class ExpPkStmA
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 18
+                            oXL.Range(Range1).Font.Size = 14
                             oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                             oXL.Range(Range1).Value = " " & ExpTableStru.OURCO & " "
                             PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
@@ -123,7 +123,7 @@ Partial Public Class ExpPkStmA
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 11
                             oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                             oXL.Range(Range1).Value = " " & ExpTableStru.OURADD1 & " "
                             PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
@@ -161,7 +161,7 @@ Partial Public Class ExpPkStmA
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                     oXL.Range(Range1).Value = ExpTableStru.OURTEL & "  " & ExpTableStru.OURFAX & "  " & ExpTableStru.OUREMAIL
                     PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
@@ -171,7 +171,7 @@ Partial Public Class ExpPkStmA
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                         oXL.Range(Range1).Value = ExpTableStru.OURTEL & "  " & ExpTableStru.OURFAX & "  " & ExpTableStru.OUREMAIL
                         PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
@@ -181,7 +181,7 @@ Partial Public Class ExpPkStmA
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 9
                             oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                             oXL.Range(Range1).Value = ExpTableStru.OURTEL & "  " & ExpTableStru.OURFAX & "  " & ExpTableStru.OUREMAIL
                             PAGEREST -= (g.MeasureString("W", XFont).Height * 15) / 19.627
