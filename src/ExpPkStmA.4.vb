@@ -459,7 +459,7 @@ Partial Public Class ExpPkStmA
         End If
 
         If ProSinMdl01.Para = "PIMEA" Then
-            If ProSinMdl01.Rs1.RecordCount > 0 Then
+            If ProSinMdl01.Rs12.RecordCount > 0 Then
                 BeginShow = "Y"
                 ShowColum = 7
                 TxtR1Show = "MEA"
@@ -472,7 +472,7 @@ Partial Public Class ExpPkStmA
             End If
         End If
         If ProSinMdl01.Para = "PKBTHMEA" Then
-            If ProSinMdl01.Rs1.RecordCount > 0 Then
+            If ProSinMdl01.Rs12.RecordCount > 0 Then
                 BeginShow = "Y"
                 ShowColum = 7
                 TxtR1Show = "BTHMEA"
@@ -514,7 +514,7 @@ Partial Public Class ExpPkStmA
 
         End If
         If ProSinMdl01.Para = "PIMEA" Then
-            If ProSinMdl01.Rs1.RecordCount > 0 Then
+            If ProSinMdl01.Rs12.RecordCount > 0 Then
                 BeginShow = "Y"
                 ShowColum = 7
                 TxtR1Show = "MEA"
@@ -529,7 +529,7 @@ Partial Public Class ExpPkStmA
         End If
 
         If ProSinMdl01.Para = "PKBTHMEA" Then
-            If ProSinMdl01.Rs1.RecordCount > 0 Then
+            If ProSinMdl01.Rs12.RecordCount > 0 Then
                 BeginShow = "Y"
                 ShowColum = 7
                 TxtR1Show = "BTHMEA"
