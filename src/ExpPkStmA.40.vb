@@ -66,7 +66,7 @@ Partial Public Class ExpPkStmA
         ' data.
         CCC = 1
         Rs15.Requery()
-        Rs15.Index = ""
+        Rs15.Index = "FCTYPINO"
         ' "Y" marks the first showing, which starts at the first record. Setting it to "N" makes
         ' later calls resume from PageBeginItem.
         If BeginShow = "Y" Then
@@ -221,7 +221,7 @@ Partial Public Class ExpPkStmA
         ' adVarWChar fields and 0 for every other type. Each Update saves the record, so opening
         ' this screen changes stored data.
         For I = 0 To Rs15.Fields.Count - 1
-            If IsDBNull(Rs15.Fields(I)) Then
+            If IsDBNull(Rs15.Fields(I).Value) Then
                 If Rs15.Fields(I).Type = DataTypeEnum.adVarWChar Then
                     Rs15.Fields(I).Value = ""
                 Else
