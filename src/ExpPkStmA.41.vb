@@ -89,7 +89,7 @@ Partial Public Class ExpPkStmA
         Label10.Top = ScrRate * 100
         Label10.Left = ScrRate2 * 0
         Label10.Height = ScrRate * 300
-        Label10.Width = ScrRate * 7000
+        Label10.Width = ScrRate2 * 7000
         Label10.Text = "系統內定交貨地點如右, 如要改交其他地點, 請修改代碼 !!"
         Text60.Visible = True
         Text60.Top = Label10.Top
@@ -107,14 +107,14 @@ Partial Public Class ExpPkStmA
         FramDes.Text = "箱號明細選項"
         OptDes0.Visible = True
         OptDes0.Top = ScrRate * 100
-        OptDes0.Left = ScrRate * 500
+        OptDes0.Left = ScrRate2 * 500
         OptDes0.Height = ScrRate * 300
         OptDes0.Width = ScrRate2 * 4000
         OptDes0.Text = "要印箱號及裝箱明細"
         OptDes0.Checked = True
         OptDes1.Visible = True
         OptDes1.Top = ScrRate * 100
-        OptDes1.Left = ScrRate * 5300
+        OptDes1.Left = ScrRate2 * 5300
         OptDes1.Height = ScrRate * 300
         OptDes1.Width = ScrRate2 * 4000
         OptDes1.Text = "不要印箱號及裝箱明細"
