@@ -8,6 +8,7 @@ Partial Public Class ExpPkStmA
         ' above 10) and .XLS.
         oXL = New Excel.Application
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
         ' The parent folder is created first because MkDir makes one level at a time.
         If Dir(Trim("C:\ADVPKG"), vbDirectory) = "" Then MkDir("C:\ADVPKG")
@@ -125,13 +126,13 @@ Partial Public Class ExpPkStmA
                     ' warehouse code in Text60. When a code is not found, the fields are cleared
                     ' so a previous factory's contacts do not carry over.
                     If Rs8.EOF = False Then
-                        Text212.Text = Rs8.Fields("SNME").Value
-                        Text211.Text = Rs8.Fields("NAME").Value
-                        Text213.Text = Rs8.Fields("ADD1").Value
-                        Text214.Text = Rs8.Fields("ADD2").Value
-                        Text215.Text = Rs8.Fields("TEL1").Value
-                        Text216.Text = Rs8.Fields("FAX1").Value
-                        Text217.Text = Rs8.Fields("EMAIL1").Value
+                        Text212.Text = Rs8.Fields("SNME").Value & ""
+                        Text211.Text = Rs8.Fields("NAME").Value & ""
+                        Text213.Text = Rs8.Fields("ADD1").Value & ""
+                        Text214.Text = Rs8.Fields("ADD2").Value & ""
+                        Text215.Text = Rs8.Fields("TEL1").Value & ""
+                        Text216.Text = Rs8.Fields("FAX1").Value & ""
+                        Text217.Text = Rs8.Fields("EMAIL1").Value & ""
                     Else
                         Text212.Text = ""
                         Text211.Text = ""
@@ -145,16 +146,16 @@ Partial Public Class ExpPkStmA
                     Rs8.Index = "CODE"
                     Rs8.Seek(Text60.Text)
                     If Rs8.EOF = False Then
-                        Text21.Text = Rs8.Fields("CODE").Value
-                        Text22.Text = Rs8.Fields("NAME").Value
+                        Text21.Text = Rs8.Fields("CODE").Value & ""
+                        Text22.Text = Rs8.Fields("NAME").Value & ""
                         HH1 = Text22.Text
-                        Text23.Text = Rs8.Fields("SNME").Value
-                        Text24.Text = Rs8.Fields("ADD1").Value
-                        Text25.Text = Rs8.Fields("ADD2").Value
-                        Text26.Text = Rs8.Fields("OPER").Value
-                        Text27.Text = Rs8.Fields("TEL1").Value
-                        Text28.Text = Rs8.Fields("FAX1").Value
-                        Text29.Text = Rs8.Fields("EMAIL1").Value
+                        Text23.Text = Rs8.Fields("SNME").Value & ""
+                        Text24.Text = Rs8.Fields("ADD1").Value & ""
+                        Text25.Text = Rs8.Fields("ADD2").Value & ""
+                        Text26.Text = Rs8.Fields("OPER").Value & ""
+                        Text27.Text = Rs8.Fields("TEL1").Value & ""
+                        Text28.Text = Rs8.Fields("FAX1").Value & ""
+                        Text29.Text = Rs8.Fields("EMAIL1").Value & ""
                     Else
                         Text21.Text = ""
                         Text22.Text = ""
@@ -305,6 +306,7 @@ Partial Public Class ExpPkStmA
                     ' The file is named after the factory code OMFA inside the batch folder.
                     If CDbl(ExcelVer) > 10 Then oSheet.SaveAs("C:\ADVPKG\" & PKNO1ST & "\" & OMFA & ".XLSX") Else oSheet.SaveAs("C:\ADVPKG\" & PKNO1ST & "\" & OMFA & ".XLS")
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
                     ' The loop ends only here, after the last record's notice is saved. Every
                     ' other pass either advances Rs15 or starts a new factory.
@@ -352,6 +354,7 @@ Partial Public Class ExpPkStmA
                 End If
                 If CDbl(ExcelVer) > 10 Then oSheet.SaveAs("C:\ADVPKG\" & PKNO1ST & "\" & OMFA & ".XLSX") Else oSheet.SaveAs("C:\ADVPKG\" & PKNO1ST & "\" & OMFA & ".XLS")
                 oBook.Close()
+                oXL.Quit()
                 oXL = Nothing
                 ' OMFA and the flags are reset from the unconsumed record, which belongs to the
                 ' next factory.
