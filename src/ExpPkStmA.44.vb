@@ -22,6 +22,9 @@ Partial Public Class ExpPkStmA
         ' while the computed leftover is under 25.
         Do While DifLen < (60 - 35)
 
+            If XFont IsNot Nothing Then
+                XFont.Dispose()
+            End If
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
 
             ' All maxima restart at zero each pass, since widths from a larger font would
@@ -71,7 +74,9 @@ Partial Public Class ExpPkStmA
             Rs19.Requery(-1)                      ' 執行查詢産生記錄集
             Rs19.Index = "ITMREC"
 
-            Rs19.MoveFirst()
+            If Not Rs19.EOF Then
+                Rs19.MoveFirst()
+            End If
 
             Do While Not Rs19.EOF
 
@@ -307,7 +312,7 @@ Partial Public Class ExpPkStmA
             ' gives 12000 - 11500 - 24 = 476.
             DifLen = 12000 - TtlWidth - 24
 
-            If DifLen >= 26 Then
+            If DifLen >= 25 Then
                 If PRTFORM <> "ADVFA" Then
                     If OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False And OptNbr4.Checked = False Then
                         ' With 476 left, this branch gives Int(476 / 10) = 47 per share, and the
