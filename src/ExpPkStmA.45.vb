@@ -119,9 +119,10 @@ Partial Public Class ExpPkStmA
                 Rect = Rect + 1
                 Rs19.MoveNext()
             Else        '第二張以後的資料輸出
-                ' Each pass moves Rs19 forward one record at the end, so this loop reads TtlLin
-                ' records for the current carton.
+                ' Each written line moves Rs19 forward one record at the end, so this loop reads TtlLin
+                ' records for the current carton, or stops at the end of the recordset.
                 For t = 1 To TtlLin
+                    If Rs19.EOF Then Exit For
                     ' A new line is written only while at least one and a half line heights (about
                     ' 22.93) are left on the page; otherwise the page is closed first.
                     If PAGEREST >= LINH * 1.5 Then
@@ -159,6 +160,7 @@ Partial Public Class ExpPkStmA
                         ExcelTitle()
                         PAGTRN = "Y"
                         ExcelPkClmTleHks()
+                        Continue For
                     End If
                     ' The underline style depends on the record kind. When NMK is "Y", column A
                     ' and D onward are underlined. When PK2, NW and GW are 0, the underline runs
