@@ -153,7 +153,7 @@ Partial Public Class ExpPkStmA
                     Conn7.Close()
                     RsOp7 = "N"
                     Me.Close()
-                    MyBase.Show()
+                    ExpPkInvP.Show()
                 Else
                     MsgBox("合併記錄檔沒有任何一筆資料, 請先加一筆合併清單 !!")
                 End If
@@ -180,7 +180,7 @@ Partial Public Class ExpPkStmA
                     Conn7.Close()
                     RsOp7 = "N"
                     Me.Close()
-                    MyBase.Show()
+                    ExpPkInvP.Show()
                 Else
                     MsgBox("合併記錄檔沒有任何一筆資料, 請先加一筆合併清單 !!")
                 End If
