@@ -91,8 +91,8 @@ Partial Public Class ExpPkStmA
             NBRATLE1 = "原廠編號" : NBRATLE2 = "REF. NUMBER" : NBRATLE3 = "Ref. No."
             NBRBTLE1 = "客戶編號" : NBRBTLE2 = "Maker Number" : NBRBTLE3 = "Maker No."
         ElseIf OptNbr9.Checked Then
-            NBRATLE1 = "客戶編號" : NBRATLE2 = "REF. NUMBER" : NBRATLE3 = "Ref. No."
-            NBRBTLE1 = "工廠編號" : NBRBTLE2 = "Customer Number" : NBRBTLE3 = "Custm No."
+            NBRATLE1 = "客戶編號" : NBRATLE2 = "Maker Number" : NBRATLE3 = "Maker No."
+            NBRBTLE1 = "工廠編號" : NBRBTLE2 = "Our Number" : NBRBTLE3 = "Our No."
         ElseIf OptNbr14.Checked Then
             NBRATLE1 = "OEM NUMBER" : NBRATLE2 = "OEM Number" : NBRATLE3 = "Oem No."
             NBRBTLE1 = "OUR NUMBER" : NBRBTLE2 = "Our Number" : NBRBTLE3 = "Our No."
@@ -216,7 +216,7 @@ Partial Public Class ExpPkStmA
             oXL.Range(Range1).Value = "數 量"
         ElseIf (FldChr6 + FldChr7) >= g.MeasureString("數量", XFont).Width Then
             oXL.Range(Range1).RowHeight = g.MeasureString("數量", XFont).Height * 1.2
-            oXL.Range(Range1).Value = "QT'Y"                                    '-----不須空字
+            oXL.Range(Range1).Value = "數量"                                    '-----不須空字
         Else
             oXL.Range(Range1).RowHeight = g.MeasureString("Qty", XFont).Height * 1.2
             oXL.Range(Range1).Value = "Qty"
