@@ -5,7 +5,7 @@ Partial Public Class ExpPkStmA
     Sub ChkPkgSasoNbrDes()
         OpenRs1()
         ' One row whose Q is zero counts as an empty packing list.
-        If Rs1.RecordCount = 1 And Rs1!Q = 0 Then
+        If Rs1.RecordCount = 1 AndAlso Rs1!Q = 0 Then
             MsgBox("此批裝箱單沒有任何資料 !!!!!!!")
             Me.Close()
             EXPALL.Show()
