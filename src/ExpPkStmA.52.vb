@@ -188,7 +188,7 @@ Partial Public Class ExpPkStmA
                             OTEXPN = "PK" & Format(PkIdx, "00")
                             BB = "BQ" & Format(PkIdx, "00")
                             If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
-                                If Rs3.Fields(OTEXPN).Value = PKNO Then
+                                If Rs3.Fields(OTEXPN).Value = PKNO And PIQT <> "CMB" Then
                                     ' Only the slot holding this packing-list number is cleared.
                                     ' Slots of other packing lists keep their quantities.
                                     Rs3.Fields(BB).Value = 0
@@ -199,6 +199,13 @@ Partial Public Class ExpPkStmA
                             End If
                         Next PkIdx
                         Rs3.Update()
+                        Rs4.Requery()
+                        Rs4.Index = "PINOSRCN"
+                        Rs4.Seek(New Object() {Trim(PINO), PiRec})
+                        If Not Rs4.EOF Then
+                            Rs4.Fields("PSHQTY").Value = 0
+                            Rs4.Update()
+                        End If
                         MU = Rs3.Fields("UNIT").Value
                         Rs6.Requery()
                         Rs6.Index = "UNIT"
