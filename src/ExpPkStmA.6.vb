@@ -170,7 +170,7 @@ Partial Public Class ExpPkStmA
         ' the package ranges.
         Rs19.Requery()
         Rs19.Index = "ITMREC"
-        Rs19.MoveFirst()
+        If Not Rs19.EOF Then Rs19.MoveFirst()
         Do While Not Rs19.EOF
             MPKTL = Rs19.Fields("PKTL").Value
             ' CTN1 is PK2 - PK1 + 1. For example, PK1 = 11 and PK2 = 20 gives 10 cartons. With
