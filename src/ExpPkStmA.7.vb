@@ -134,7 +134,9 @@ Partial Public Class ExpPkStmA
                 OpenCmpiFile()
                 Rs17.Requery()
                 Rs17.Index = "FCTY"
-                Rs17.MoveFirst()
+                If Rs17.EOF = False Then
+                    Rs17.MoveFirst()
+                End If
                 Do Until Rs17.EOF = True
                     CMFA = Rs17.Fields("FCTY").Value
                     If Trim(CMFA) <> "" Then
@@ -184,12 +186,14 @@ Partial Public Class ExpPkStmA
         BGN = "Y"
         Rs15.Requery()
         Rs15.Index = "PINOFCTY"
-        Rs15.MoveFirst()
-        ' Seeding OCMPI from the first row makes that row fall into the summing branch on the
-        ' first pass.
-        OCMPI = Rs15.Fields("PIODNB").Value
-        OCMFA = Rs15.Fields("FCTY").Value
-        DEPTCODE = Rs15.Fields("DEPT").Value
+        If Rs15.EOF = False Then
+            Rs15.MoveFirst()
+            ' Seeding OCMPI from the first row makes that row fall into the summing branch on the
+            ' first pass.
+            OCMPI = Rs15.Fields("PIODNB").Value
+            OCMFA = Rs15.Fields("FCTY").Value
+            DEPTCODE = Rs15.Fields("DEPT").Value
+        End If
         Do Until Rs15.EOF = True
             CMPI = Rs15.Fields("PIODNB").Value
             CMFA = Rs15.Fields("FCTY").Value
@@ -217,6 +221,13 @@ Partial Public Class ExpPkStmA
                         CMPISHPAMT = CMPISHPAMT + (Rs17.Fields("TSHQTY").Value * Rs17.Fields("QUP").Value)
                         CMPISHPMEA = CMPISHPMEA + (Rs17.Fields("TSHQTY").Value * Rs17.Fields("MEA").Value)
                         Rs17.MoveNext()
+                        If Rs17.EOF = True Then
+                            Rs15.Fields("RESAMT").Value = CMPIAMT
+                            Rs15.Fields("RESMEA").Value = CMPIMEA
+                            Rs15.Fields("SUBAMT").Value = CMPISHPAMT
+                            Rs15.Fields("SUBMEA").Value = CMPISHPMEA
+                            Rs15.Update()
+                        End If
                     Else
                         ' Requery resets the Rs15 cursor. Seeking back to (CMPI, CMFA) puts it on
                         ' the row being totalled again, so the MoveNext below continues from that
