@@ -190,7 +190,7 @@ Partial Public Class ExpPkStmA
                                 Do While Not Rs11.EOF
                                     ' Lines with a blank factory code are skipped and produce no
                                     ' shipping-notice row.
-                                    If Trim(Rs11.Fields("FCTY").Value) <> "" Then
+                                    If Not IsDBNull(Rs11.Fields("FCTY").Value) AndAlso Trim(Rs11.Fields("FCTY").Value) <> "" Then
                                         MFA = Rs11.Fields("FCTY").Value
                                         Rs8.Requery()
                                         Rs8.Index = "CODE"
@@ -339,7 +339,7 @@ Partial Public Class ExpPkStmA
                 If Trim(Text20.Text) <> "" Then
                     Rs1.Requery()
                     Rs1.Index = "PINUMBER"
-                    Rs1.Seek(Text20.Text, ADODB.SeekEnum.adSeekFirstEQ)
+                    Rs1.Seek(Trim(Text20.Text), ADODB.SeekEnum.adSeekFirstEQ)
                     If Rs1.EOF Then
                         MsgBox("出貨通知檔中沒有此張 P/I, 你沒將 P/I 灌進來或輸錯號碼 !")
                     Else
