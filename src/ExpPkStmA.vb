@@ -565,9 +565,11 @@ Partial Public Class ExpPkStmA
         End If
 
         If Para = "PIR" Or Para = "QTR" Then
-            Rs2.Close()
-            Conn2.Close()
-            RsOp2 = "N"
+            If RsOp2 = "Y" Then
+                Rs2.Close()
+                Conn2.Close()
+                RsOp2 = "N"
+            End If
             Me.Close()
             EXPALL.Show()
         End If
