@@ -131,8 +131,8 @@ Partial Public Class ExpPkStmA
             Text170.Text = Rs12.Fields("DPT18").Value
             Text171.Text = Rs12.Fields("DT18").Value
             Text172.Text = Rs12.Fields("PI19").Value
-            Text173.Text = Rs12.Fields("DPT19").Value
-            Text174.Text = Rs12.Fields("BTH19").Value
+            Text173.Text = Rs12.Fields("BTH19").Value
+            Text174.Text = Rs12.Fields("DPT19").Value
             Text175.Text = Rs12.Fields("DT19").Value
             Text176.Text = Rs12.Fields("PI20").Value
             Text177.Text = Rs12.Fields("BTH20").Value
