@@ -110,9 +110,9 @@ Partial Public Class ExpPkTutor
                             Me.Controls("Text1" & d).Visible = False
                             Me.Controls("Label1" & d).Visible = False
                         Else
-                            ' This handler only hides fields or enables them and never sets
-                            ' Visible back to True, so a field hidden by an earlier choice stays
-                            ' hidden when another packing type is picked here.
+                            ' Only the several-cartons type sets Visible back to True, so a
+                            ' field hidden by an earlier choice stays hidden when this packing
+                            ' type is picked here.
                             Me.Controls("Text1" & d).Enabled = True
                             Me.Controls("Label1" & d).Enabled = True
                         End If
@@ -183,6 +183,8 @@ Partial Public Class ExpPkTutor
                     End If
                     ' Several cartons of one item need every field from start carton to remark.
                     For d As Integer = 0 To 7
+                        Me.Controls("Text1" & d).Visible = True
+                        Me.Controls("Label1" & d).Visible = True
                         Me.Controls("Text1" & d).Enabled = True
                         Me.Controls("Label1" & d).Enabled = True
                     Next
