@@ -70,8 +70,8 @@ Partial Public Class ExpPkTutor
                         Text12.Text = 0
                     End If
                     ' Only OptItem4 needs a full carton range with start > 0, end > 0 and start <=
-                    ' end. OptItem0 and OptItem1 need only a start carton. The other options check
-                    ' only the quantity.
+                    ' end. OptItem0 and OptItem1 need a start carton. OptItem0 to OptItem3 check the
+                    ' end carton only when one is given. The other options check only the quantity.
                     If OptItem4.Checked Then
                         If CDbl(Text10.Text) > 0 Then
                             If CDbl(Text11.Text) > 0 Then
@@ -93,7 +93,9 @@ Partial Public Class ExpPkTutor
                     Else
                         If OptItem0.Checked Then
                             If CDbl(Text10.Text) > 0 Then
-                                If CDbl(Text12.Text) >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf CDbl(Text12.Text) >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -104,7 +106,9 @@ Partial Public Class ExpPkTutor
                         End If
                         If OptItem1.Checked Then
                             If CDbl(Text10.Text) > 0 Then
-                                If CDbl(Text12.Text) >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf CDbl(Text12.Text) >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -114,14 +118,18 @@ Partial Public Class ExpPkTutor
                             End If
                         End If
                         If OptItem2.Checked Then
-                            If CDbl(Text12.Text) >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf CDbl(Text12.Text) >= 0 Then
                                 ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
                             End If
                         End If
                         If OptItem3.Checked Then
-                            If CDbl(Text12.Text) >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf CDbl(Text12.Text) >= 0 Then
                                 ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
@@ -139,7 +147,7 @@ Partial Public Class ExpPkTutor
             End If
         End If
         If Para = "PKAM" Then                               '如果是訂單更改數量 . 入庫更改數量(入庫的話沒有退貨) .添加出貨單項目
-            If InsertType = "Y" Then
+            If InsertType = "Y" And Not (Para2 = "IN" Or Para2 = "AD") Then
                 If TXT1SHOW = "2" Then
                     If Opt8True = "Y" Then
                         ' 如果不需要配件, 其他欄位又沒有值, OK, 照常pkitemAdd
