@@ -19,42 +19,42 @@ Partial Public Class ExpPkTutor
         Rs5.Seek(CDbl(RECN))
         Text1147.Text = Rs5.Fields("ITMREC").Value
         ' A null CSREC falls back to the item's own ITMREC.
-        If IsDBNull(Rs5.Fields("CSREC")) Then
+        If IsDBNull(Rs5.Fields("CSREC").Value) Then
             Text118.Text = Rs5.Fields("ITMREC").Value
         Else
             Text118.Text = Rs5.Fields("CSREC").Value
         End If
         Text119.Text = Rs5.Fields("NBR").Value
         Text120.Text = Rs5.Fields("OURNBR").Value
-        If IsDBNull(Rs5.Fields("PINBR")) Then
+        If IsDBNull(Rs5.Fields("PINBR").Value) Then
             Text121.Text = ""
         Else
             Text121.Text = Rs5.Fields("PINBR").Value
         End If
-        If IsDBNull(Rs5.Fields("FCTYNBR")) Then
+        If IsDBNull(Rs5.Fields("FCTYNBR").Value) Then
             Text122.Text = ""
         Else
             Text122.Text = Rs5.Fields("FCTYNBR").Value
         End If
         Text123.Text = ""
         Text124.Text = ""
-        If IsDBNull(Rs5.Fields("BRAND")) Then
+        If IsDBNull(Rs5.Fields("BRAND").Value) Then
             Text125.Text = ""
         Else
             Text125.Text = Rs5.Fields("BRAND").Value
         End If
-        If IsDBNull(Rs5.Fields("MODELA")) Then
+        If IsDBNull(Rs5.Fields("MODELA").Value) Then
             Text126.Text = ""
         Else
             Text126.Text = Rs5.Fields("MODELA").Value
         End If
-        If IsDBNull(Rs5.Fields("MODELB")) Then
+        If IsDBNull(Rs5.Fields("MODELB").Value) Then
             Text127.Text = ""
         Else
             Text127.Text = Rs5.Fields("MODELB").Value
         End If
         Text128.Text = ""
-        If IsDBNull(Rs5.Fields("YEA")) Then
+        If IsDBNull(Rs5.Fields("YEA").Value) Then
             Text129.Text = ""
         Else
             Text129.Text = Rs5.Fields("YEA").Value
@@ -106,7 +106,7 @@ Partial Public Class ExpPkTutor
         Text170.Text = Rs5.Fields("UNIT").Value
         Text171.Text = ""
 
-        If Not IsDBNull(Rs5.Fields("FCTY")) Then
+        If Not IsDBNull(Rs5.Fields("FCTY").Value) Then
             Text172.Text = Rs5.Fields("FCTY").Value
         Else
             Text172.Text = ""
@@ -279,6 +279,7 @@ Partial Public Class ExpPkTutor
                 Rs1.Fields("A1").Value = "@"
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
 
                 ' The number of cartons in the range is PK2 - PK1 + 1, and every total on the row
@@ -533,7 +534,7 @@ Partial Public Class ExpPkTutor
             For fd = 1 To 10
                 OTEXPN = "PK" & Format(fd, "00")
                 BB = "BQ" & Format(fd, "00")
-                If Not IsDBNull(Rs5.Fields(OTEXPN)) And Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
+                If Not IsDBNull(Rs5.Fields(OTEXPN).Value) AndAlso Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
                     If Rs5.Fields(OTEXPN).Value = ExpTableStru.PKNO Then
                         VOTP1 = "Y"
                         Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
@@ -641,7 +642,7 @@ Partial Public Class ExpPkTutor
                     Rs1.MoveLast()
                     Do While Rs1.Fields("ITMREC").Value > PKREC
                         Rs1.Fields("ITMREC").Value = Rs1.Fields("ITMREC").Value + 1
-                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value + 1
+                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     Loop
