@@ -158,7 +158,7 @@ Partial Public Class ExpPkTutor
                     ' row. The walk stops at the first row at or below PKREC.
                     Do While Rs1.Fields("ITMREC").Value > PKREC
                         Rs1.Fields("ITMREC").Value = Rs1.Fields("ITMREC").Value + 1
-                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value + 1
+                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     Loop
@@ -195,6 +195,7 @@ Partial Public Class ExpPkTutor
                     If CDbl(Text10.Text) = 0 Then
                         ' With only an end number, that number is stored as the start carton too.
                         Rs1.Fields("PK1").Value = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     ' The carton count is inclusive: cartons 11 to 20 give 20 - 11 + 1 = 10, and
                     ' the same 10 is added to TTPKG.
