@@ -48,7 +48,7 @@ Partial Public Class ExpPkTutor
                                                 If Trim(DEPTCODE) = "10" Then
                                                     DEPTDIR = ProSinMdl01.DistDir10
                                                 Else
-                                                    If DEPTCODE = "1" Then
+                                                    If Trim(DEPTCODE) = "1" Then
                                                         DEPTDIR = ProSinMdl01.DistDir1
                                                     Else
                                                         DEPTDIR = ProSinMdl01.DistDir
@@ -298,9 +298,9 @@ Partial Public Class ExpPkTutor
             Label216.Text = "總出貨量: "
             Label217.Text = "本批出貨: "
             Label218.Text = "一箱數量: "
-            Label219.Text = "一箱材積: "
-            Label220.Text = "一箱淨重: "
-            Label221.Text = "一箱毛重: "
+            Label219.Text = "一箱淨重: "
+            Label220.Text = "一箱毛重: "
+            Label221.Text = "一箱材積: "
             If FRTCAC = "2" Then
                 Label222.Text = "總材積: " & Format(TTMEA, "##,##0.00") & " CBM"
             Else
@@ -543,7 +543,7 @@ Partial Public Class ExpPkTutor
         Cmd21.Top = CmdReturn3.Top + CmdReturn3.Height + ScrRate * 50
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
-        Cmd21.Width = CmdReturn3.Top
+        Cmd21.Width = CmdReturn3.Width
         ' The font size scales with FontRate the same way the positions scale with ScrRate.
         Cmd21.Font = New System.Drawing.Font("細明體", CSng(FontRate * 10), System.Drawing.FontStyle.Bold)
         Cmd21.ForeColor = System.Drawing.Color.Red
