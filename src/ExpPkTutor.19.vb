@@ -66,7 +66,7 @@ Partial Public Class ExpPkTutor
         For E = 15 To 17
             Me.Controls("Label2" & E).Visible = True
             Me.Controls("Label2" & E).Top = ScrRate * 300 + ScrRate * (E - 15) * 300
-            Me.Controls("Label2" & E).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Me.Controls("Label2" & E).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Me.Controls("Label2" & E).Height = ScrRate * 300
             Me.Controls("Label2" & E).Width = ScrRate2 * 1500
         Next
@@ -76,7 +76,7 @@ Partial Public Class ExpPkTutor
             Me.Controls("Label2" & E).Top = ScrRate * 300 + ScrRate * (E - 18) * 300
             ' This column depends on Label215's Left and Width, which the previous loop sets, so
             ' the loops must keep this order.
-            Me.Controls("Label2" & E).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Me.Controls("Label2" & E).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Me.Controls("Label2" & E).Height = ScrRate * 300
             Me.Controls("Label2" & E).Width = ScrRate2 * 1500
         Next
