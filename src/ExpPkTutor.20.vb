@@ -90,7 +90,7 @@ Partial Public Class ExpPkTutor
                         ' CTN1 is left unchanged when neither a start nor an end carton is given.
                         .Fields("CTN1").Value = 1
                     End If
-                    If Para2 = "AM" Then TTPKG = TTPKG + 1 - (OCTN1)
+                    If Para2 = "AM" Then TTPKG = TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0) - (OCTN1)
                 End If
                 If CDbl(Text12.Text) <> 0 Then
                     .Fields("SQ").Value = (Text12.Text)
@@ -262,7 +262,7 @@ Partial Public Class ExpPkTutor
                         If Rs5.Fields(OTEXPN).Value = PKNO Then
                             VOTP1 = "Y"
                             Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
-                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value + QTYCHK
+                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value
                             ' Setting the loop variable past 10 ends the For loop, because Next
                             ' raises it to 12.
                             KK = 11
@@ -316,6 +316,7 @@ Partial Public Class ExpPkTutor
             End With
         Else
             If Para2 = "AM" Then
+                If Trim(text10.Text) = "" Then text10.Text = 0
                 With Rs1
                     If CDbl(text10.Text) <> 0 Then
                         .Fields("PK1").Value = Text10.Text
@@ -340,7 +341,7 @@ Partial Public Class ExpPkTutor
                         If CDbl(Text10.Text) <> 0 Then
                             .Fields("CTN1").Value = 1
                         End If
-                        If Para2 = "AM" Then TTPKG = TTPKG + 1 - (OCTN1)
+                        If Para2 = "AM" Then TTPKG = TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0) - (OCTN1)
                     End If
                     If CDbl(Text13.Text) <> 0 Then
                         .Fields("NW").Value = (Text13.Text)
