@@ -71,7 +71,7 @@ Partial Public Class ExpPkTutor
                         Me.Controls("TxtNbr" & T1 + 1).Focus()
                         T1 = T1 + 1
                     Else
-                        If T1 = 1 Then
+                        If T1 = 3 Then
                             TxtNbr0.Focus()
                             T1 = 0
                         End If
@@ -247,7 +247,6 @@ Partial Public Class ExpPkTutor
                         RsOp2 = "N"
                         Rs3.Close()
                         If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn3.Close()  '關閉資料庫
-                        Conn3.Close()
                         RsOp3 = "N"
                         Rs4.Close()
                         If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn4.Close()  '關閉資料庫
