@@ -99,6 +99,7 @@ Partial Class ExpPkTutor
                 ' InputBox returns an empty string when cancelled, which leads to the form closing
                 ' below.
                 PKTRN = Trim(Myvalue)
+                If PKTRN <> "" And Not IsNumeric(PKTRN) Then PKTRN = DefaultValue
             End If
         Else
             ' With no batch file at all, the first batch is opened without asking.
@@ -188,6 +189,7 @@ Partial Class ExpPkTutor
                     Call CheckDbConnecting()
                     Rs1 = New ADODB.Recordset
                     Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
+                    Rs1.Index = "ITMREC"
                     Rs1.Open(TempsqlStr, TempConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                     RsOp1 = "Y"
                 End If
@@ -345,8 +347,8 @@ Partial Class ExpPkTutor
                             Rs18.Update()
                             Rs18.Fields("PIODNB").Value = Rs1.Fields("PIODNB").Value
                             Rs18.Fields("DEPT").Value = Rs1.Fields("OTR5").Value
-                            Rs18.Fields("ODRDTE").Value = MODDT
-                            Rs18.Fields("DELDTE").Value = MDLDT
+                            Rs18.Fields("ODRDTE").Value = ODDTE
+                            Rs18.Fields("DELDTE").Value = DLDTE
                             Rs18.Update()
                         End If
                     End If
