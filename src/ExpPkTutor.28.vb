@@ -99,7 +99,7 @@ Partial Public Class ExpPkTutor
 
                             ' OTR5 gives the department. When it is null or blank, the default
                             ' from ProSinMdl01.DptChoose is used.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = ProSinMdl01.DptChoose
                             Else
                                 DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
@@ -151,10 +151,10 @@ Partial Public Class ExpPkTutor
                         OCTN1 = Rs1.Fields("CTN1").Value
                         Text17.Text = Rs1.Fields("HSCODE").Value
 
-                        ' A PK2 of zero means the single carton PK1. Otherwise the line covers
-                        ' cartons PK1 to PK2, and each total is the per-carton value times that
-                        ' count. For example, PK1 3, PK2 7 and SQ 12 give 5 cartons and a total
-                        ' quantity of 60.
+                        ' A PK2 of zero means the single carton PK1, or no carton when PK1 is zero
+                        ' too. Otherwise the line covers cartons PK1 to PK2, and each total is the
+                        ' per-carton value times that count. For example, PK1 3, PK2 7 and SQ 12
+                        ' give 5 cartons and a total quantity of 60.
                         If OPK2 <> 0 Then
                             OPKTQ = OPKSQ * (OPK2 - OPK1 + 1)
                             OTGW = OGW * (OPK2 - OPK1 + 1)
@@ -164,7 +164,7 @@ Partial Public Class ExpPkTutor
                             OPKTQ = OPKSQ * 1
                             OTGW = OGW * 1
                             OTMEA = OMEA * 1
-                            OCTN1 = 1
+                            OCTN1 = If(OPK1 <> 0, 1, 0)
                         End If
 
                         ControlHide()
