@@ -176,17 +176,7 @@ Partial Public Class ExpPkTutor
                             Rs17.MoveNext()
 
                         Else
-                            ' Reaching another factory ends this factory's run; its totals are
-                            ' written to the packing row for this factory and P/I before leaving.
-                            Rs15.Requery()
-                            Rs15.Index = "PINOFCTY"
-                            Rs15.Seek(New Object() {CMFA, CMPI}, ADODB.SeekEnum.adSeekFirstEQ)
-                            If Rs15.EOF Then
-                            Else
-                                Rs15.Fields("RESAMT").Value = CMPIAMT
-                                Rs15.Fields("RESMEA").Value = CMPIMEA
-                                Rs15.Update()
-                            End If
+                            ' Reaching another factory ends this factory's run.
                             ' MoveLast then MoveNext forces Rs17 to EOF, which is the only way out
                             ' of this inner loop.
                             Rs17.MoveLast()
@@ -195,6 +185,18 @@ Partial Public Class ExpPkTutor
                         End If  '''End If Rs17.Fields("FCTY").Value = CMFA Then
 
                     Loop '''End Loop Do While Not (Rs17.EOF)
+
+                    ' Once the run ends, at another factory or at the end of the table, its totals
+                    ' are written to the packing row for this factory and P/I.
+                    Rs15.Requery()
+                    Rs15.Index = "PINOFCTY"
+                    Rs15.Seek(New Object() {CMPI, CMFA}, ADODB.SeekEnum.adSeekFirstEQ)
+                    If Rs15.EOF Then
+                    Else
+                        Rs15.Fields("RESAMT").Value = CMPIAMT
+                        Rs15.Fields("RESMEA").Value = CMPIMEA
+                        Rs15.Update()
+                    End If
 
                     Rs15.MoveNext()
 
