@@ -172,7 +172,7 @@ Partial Public Class ExpPkTutor
                 FramDept.Height = ScrRate * 2000
                 FramDept.Text = "那個部門的訂單"
                 '|第一選項
-                If Trim(ProSinMdl01.DistDir) <> "" Then
+                If Trim(ProSinMdl01.DistDir1) <> "" Then
                     OptDpt0.Visible = True
                     OptDpt0.Top = ScrRate * 200
                     OptDpt0.Left = ScrRate2 * 200
@@ -353,7 +353,7 @@ Partial Public Class ExpPkTutor
                     ElseIf ProSinMdl01.DptChoose = "9" Then
                         OptDpt8.Checked = True
                     ElseIf ProSinMdl01.DptChoose = "10" Then
-                        OptDpt9.Checked = True
+                        OptDpt10.Checked = True
                     Else
                         OptDpt0.Checked = True
                     End If
