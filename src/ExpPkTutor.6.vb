@@ -798,7 +798,7 @@ Partial Public Class ExpPkTutor
                 ' packing: if two rows shared an ITMREC, this seek could not tell them apart.
                 Rs5.Seek(CDbl(RECN))
                 For JJ As Integer = 0 To Rs5.Fields.Count - 1
-                    If IsDBNull(Rs5.Fields(JJ)) Then
+                    If IsDBNull(Rs5.Fields(JJ).Value) Then
                         If Rs5.Fields(JJ).Type = DataTypeEnum.adVarWChar Then
                             Rs5.Fields(JJ).Value = ""
                         Else
