@@ -27,11 +27,12 @@ Partial Public Class ExpPkTutor
             OPIDIR = DEPTDIR & "OPERATE\PI-FILE\"
             Call CallPiFileOnly()
         End If
-        ' An empty order shows a message and calls PiNbrChs, but the method does not return here.
-        ' The searches below still run afterwards.
+        ' An empty order shows a message, calls PiNbrChs and returns here, so the searches below
+        ' do not run.
         If Rs5.RecordCount = 0 Then
             MsgBox("訂單 " & PINO & " 沒有任何一筆資料 !!")
             Call PiNbrChs()
+            Exit Sub
         End If
         ' The search order is fixed: the number in Text21, then NBR (Text22), OURNBR (Text23),
         ' PINBR (Text24) and FCTYNBR (Text25). A box is tried only when it is non-blank. A later
@@ -39,7 +40,7 @@ Partial Public Class ExpPkTutor
         ' wins even if a later box names another line. CHK records which key matched: RC, CS, PN,
         ' ON, CN or FN. TWO means a duplicate key, HAVE a single hit, and NOHAVE that nothing
         ' matched.
-        If Trim(Text21.Text) <> "" Then  '有客戶原始序號 
+        If Trim(Text21.Text) <> "" And IsNumeric(Text21.Text) Then  '有客戶原始序號 
             Rs5.Requery()
             ' ItmOrCsRec decides whether Text21 is read as the customer's own sequence (CSREC) or
             ' the order line number (ITMREC).
@@ -48,8 +49,6 @@ Partial Public Class ExpPkTutor
             Else    '以訂單序號找
                 Rs5.Index = "ITMREC"
             End If
-            ' CDbl raises an exception when Text21 is not a number, so this box must hold a number
-            ' whenever it is non-blank.
             Rs5.Seek(CDbl(Text21.Text), SeekEnum.adSeekFirstEQ)
             If Rs5.EOF = False Then
                 If ItmOrCsRec = "CSREC" Then   '是以客序查 
@@ -435,7 +434,7 @@ Partial Public Class ExpPkTutor
                 End If
             End If
         Else    '客戶原始序號沒有輸入
-            ' With Text21 blank, the chain starts at NBR.
+            ' With Text21 blank or not a number, the chain starts at NBR.
             If Trim(Text22.Text) <> "" Then
                 Rs5.Requery()
                 Rs5.Index = "NBR"
@@ -800,7 +799,7 @@ Partial Public Class ExpPkTutor
                 ' Update at once, so this alters the stored order line and not just what the
                 ' screen shows. The Trim, Format and arithmetic further down read these fields.
                 For ic As Integer = 0 To Rs5.Fields.Count - 1
-                    If IsDBNull(Rs5.Fields(ic)) Then
+                    If IsDBNull(Rs5.Fields(ic).Value) Then
                         If Rs5.Fields(ic).Type = 202 Then
                             Rs5.Fields(ic).Value = ""
                         Else
@@ -1063,13 +1062,12 @@ Partial Public Class ExpPkTutor
                 Label216.Text = "總出貨量: " & Format(Rs5.Fields("TSHQTY").Value, "######0")
                 Label217.Text = "此裝箱出: " & Format(Rs5.Fields("PSHQTY").Value, "######0")
                 Label218.Text = "一箱數量: " & Format(Rs5.Fields("QNTY").Value, "####0")
-                ' With a CBM list, the per-carton volume label reads Text115. The CFT branch reads
-                ' Text15, the box filled above.
+                ' Both the CBM and the CFT branch read Text15, the box filled above.
                 If FRTCAC = "2" Then
                     If MainItemMea = "2" Then
-                        Label219.Text = "一箱CBM: " & Text115.Text
+                        Label219.Text = "一箱CBM: " & Text15.Text
                     Else
-                        Label219.Text = "一箱CBM: " & Text115.Text  'CBM 2法(1) CFT  2(2) CBM
+                        Label219.Text = "一箱CBM: " & Text15.Text  'CBM 2法(1) CFT  2(2) CBM
                     End If
                 Else
                     If MainItemMea = "2" Then
