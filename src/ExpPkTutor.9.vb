@@ -109,7 +109,7 @@ Partial Public Class ExpPkTutor
             Me.Controls("Label2" & CStr(i)).Visible = True
             Me.Controls("Label2" & CStr(i)).Top = ScrRate * 100 + Label221.Top + ScrRate * 500
             Label222.Left = Label210.Left
-            Label223.Left = Label210.Left + ScrRate * 2300
+            Label223.Left = Label210.Left + ScrRate2 * 2300
             Label224.Left = Label210.Left + ScrRate2 * 4600
             Me.Controls("Label2" & CStr(i)).Height = ScrRate * 280
             Me.Controls("Label2" & CStr(i)).Width = ScrRate2 * 2300
@@ -245,8 +245,9 @@ Partial Public Class ExpPkTutor
         Text116.MaxLength = 30
         Text117.MaxLength = 30
         CmdReturn3.Visible = True
-        ' The button is placed from Text116, so moving the description lines moves it too.
-        CmdReturn3.Top = Text116.Top + ScrRate * 400
+        ' The button sits below Text117 and lines up with Text116, so moving the description
+        ' lines moves it too.
+        CmdReturn3.Top = Text117.Top + ScrRate * 400
         CmdReturn3.Left = Text116.Left
         CmdReturn3.Width = Text116.Width
         CmdReturn3.Height = ScrRate * 600
