@@ -80,6 +80,7 @@ Partial Public Class ExpPkinvPB
             Rs15.MoveNext()
             NowTfrRec = NowTfrRec + 1
         Loop
+QuitTfr:
         Rs15.Close()
         Rs15 = Nothing
         RsOp15 = "N"
@@ -90,7 +91,6 @@ Partial Public Class ExpPkinvPB
         RsOp18 = "N"
         Conn18.Close()
         Conn18 = Nothing
-QuitTfr:
     End Sub
 
     ''' <summary>
@@ -158,6 +158,7 @@ QuitTfr:
             Rs15.MoveNext()
             NowTfrRec = NowTfrRec + 1
         Loop
+QuitTfr:
         Rs15.Close()
         Rs15 = Nothing
         RsOp15 = "N"
@@ -168,7 +169,6 @@ QuitTfr:
         RsOp18 = "N"
         Conn18.Close()
         Conn18 = Nothing
-QuitTfr:
     End Sub
 
 End Class
