@@ -454,7 +454,7 @@ Partial Public Class ExpPkinvPB
             OpenRs1()
             ' A batch whose only packing row has Q = 0 counts as empty. Connections are closed and
             ' the form is left before any check or print.
-            If Rs1.RecordCount = 1 And Rs1.Fields("Q").Value = 0 Then
+            If Rs1.RecordCount = 1 AndAlso Rs1.Fields("Q").Value = 0 Then
                 CloseRsConn()
                 MsgBox("此批裝箱單沒有任何資料 !!!!!!!")
                 Me.Close()
