@@ -21,7 +21,7 @@ Partial Public Class ExpPkinvPB
         OpenRs3()
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Rs4 is opened only for these forms.
-        If PRTFORM = "PRCADJ" Or PRTFORM = "INPRNT" Or PRTFORM = "NCMINV" Or PRTFORM = "INMAIL" Or PRTFORM = "INEXCEL" Or PRTFORM = "PIPRT" Or PRTFORM = "PIMAIL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "QTPRT" Or PRTFORM = "QTMAIL" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PRCPRT" Or PRTFORM = "PRCMAIL" Or PRTFORM = "PRCEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "HKSINV" Or PRTFORM = "SASOINV" Or PRTFORM = "NTURMK" Or PRTFORM = "RTMEXICO" Or PRTFORM = "NCMPI" Or PRTFORM = "MEXICOPI" Then
+        If PRTFORM = "PIPFT" Or PRTFORM = "PRCADJ" Or PRTFORM = "INPRNT" Or PRTFORM = "NCMINV" Or PRTFORM = "INMAIL" Or PRTFORM = "INEXCEL" Or PRTFORM = "PIPRT" Or PRTFORM = "PIMAIL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "QTPRT" Or PRTFORM = "QTMAIL" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PRCPRT" Or PRTFORM = "PRCMAIL" Or PRTFORM = "PRCEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "HKSINV" Or PRTFORM = "SASOINV" Or PRTFORM = "NTURMK" Or PRTFORM = "RTMEXICO" Or PRTFORM = "NCMPI" Or PRTFORM = "MEXICOPI" Then
             MTN = "Y"
             Me.Text = " *********  系統開啟檔案 [4] ************"
             OpenRs4()
@@ -46,7 +46,7 @@ Partial Public Class ExpPkinvPB
                     Else
                         ' A line without a department takes DptChoose and has it saved, so the
                         ' second pass and later runs reuse the same department.
-                        If IsDBNull(Rs1.Fields("OTR5")) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                        If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                             DEPTCODE = DptChoose
                             Rs1.Fields("OTR5").Value = DEPTCODE
                             Rs1.Update()
@@ -393,7 +393,7 @@ Partial Public Class ExpPkinvPB
                             If GoVer = "SIN" Then
                                 DEPTCODE = "0"
                             Else
-                                If IsDBNull(Rs1.Fields("OTR5")) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                     DEPTCODE = DptChoose
                                     Rs1.Fields("OTR5").Value = DEPTCODE
                                     Rs1.Update()
