@@ -24,7 +24,7 @@ Partial Public Class ExpPkinvPB
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Rs4 is opened and MTN is set to "Y" only for the invoice, PI, quote and price forms that
         ' build invoice items below.
-        If ExpTableStru.PRTFORM = "PRCADJ" Or ExpTableStru.PRTFORM = "INPRNT" _
+        If ExpTableStru.PRTFORM = "PIPFT" Or ExpTableStru.PRTFORM = "PRCADJ" Or ExpTableStru.PRTFORM = "INPRNT" _
             Or ExpTableStru.PRTFORM = "NCMINV" Or ExpTableStru.PRTFORM = "INMAIL" _
             Or ExpTableStru.PRTFORM = "INEXCEL" Or ExpTableStru.PRTFORM = "PIPRT" _
             Or ExpTableStru.PRTFORM = "PIMAIL" Or ExpTableStru.PRTFORM = "PIEXCEL" _
