@@ -25,7 +25,7 @@ Partial Public Class ExpPkinvPB
         TTMEA = 0
         TTPKG = 0
         ' Rewinding first means every call totals the whole recordset from the first row.
-        Rs1.MoveFirst()
+        If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
         Do Until Rs1.EOF
             Text = " ***********************************  系統開啟檔案 [1] ************"
             ' Rows whose OTR1 is "*" add nothing to any total or unit field.
