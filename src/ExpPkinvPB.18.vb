@@ -15,7 +15,7 @@ Partial Public Class ExpPkinvPB
         Next j
 
         '**********重整  墨西哥*********
-        Rs4.MoveFirst()
+        If Not (Rs4.BOF And Rs4.EOF) Then Rs4.MoveFirst()
         Do Until Rs4.EOF
             Text = " ***********************************  重整墨西哥數量  ************"
             ' Matches are exact, so a unit with trailing spaces is not counted. Only the BOT and
