@@ -14,8 +14,10 @@ Partial Public Class ExpPkinvPB
             Me.Controls("Text4" & MexicoQtypL).Text = "0"
         Next
         ' Rewinds first, since the recordset may already have been read to the end. ADO raises an
-        ' error on MoveFirst when the recordset has no rows.
-        Call ProSinMdl01.Rs1.MoveFirst()
+        ' error on MoveFirst when the recordset has no rows, so the rewind is skipped then.
+        If Not (ProSinMdl01.Rs1.BOF AndAlso ProSinMdl01.Rs1.EOF) Then
+            Call ProSinMdl01.Rs1.MoveFirst()
+        End If
         Do While ProSinMdl01.Rs1.EOF <> True
             Me.Text = " ***********************************  重整墨西哥數量 ************"
             '-------------------------------------------計算Q值=====================
