@@ -48,7 +48,7 @@ Partial Public Class ExpPkinvPB
                 ' ("CARTON" is 6) and the weight unit exactly 3 ("KGS").
                 Text50.MaxLength = 8
                 Label51.Visible = True
-                Label51.Top = Label50.Top + 350
+                Label51.Top = Label50.Top + ScrRate * 350
                 Label51.Left = ScrRate2 * 550
                 Label51.Width = ScrRate2 * 3900
                 Label51.Height = ScrRate * 275
@@ -106,7 +106,7 @@ Partial Public Class ExpPkinvPB
 
                 Text55.Visible = True
                 Text55.Top = Label54.Top
-                Text55.Left = Label54.Left + Label54.Width + Text54.Width + ScrRate * 50
+                Text55.Left = Label54.Left + Label54.Width + Text54.Width + ScrRate2 * 50
                 Text55.Height = Label54.Height
                 Text55.Width = ScrRate2 * 1500
                 Text55.MaxLength = 14
@@ -230,7 +230,7 @@ Partial Public Class ExpPkinvPB
                 ' The brand frame at 1000, plus this gap of 100, plus the 1300-high volume frame
                 ' makes 2400. The right-hand column therefore ends level with FramNbr and FramDes,
                 ' which are both 2400 high.
-                FramKind.Top = FramBnd.Top + FramBnd.Height + 100
+                FramKind.Top = FramBnd.Top + FramBnd.Height + 100 * ScrRate
                 FramKind.Left = FramBnd.Left
                 FramKind.Height = ScrRate * 1300
                 FramKind.Width = ScrRate2 * 1800
@@ -556,7 +556,7 @@ Partial Public Class ExpPkinvPB
                     ' Here the spacing is 450, so the last option ends at 300 + 1350 + 300 = 1950,
                     ' inside the 2400-high frame.
                     FramDes.Controls.Item("OptDes" & I).Top = ScrRate * 300 + I * 450 * ScrRate
-                    FramDes.Controls.Item("OptDes" & I).Width = 1200
+                    FramDes.Controls.Item("OptDes" & I).Width = ScrRate2 * 1200
                     FramDes.Controls.Item("OptDes" & I).Height = ScrRate * 300
                 Next
                 OptDes0.Text = "P/I 品名"
@@ -719,7 +719,7 @@ Partial Public Class ExpPkinvPB
                 For I = 0 To 1
                     FramPaper.Controls.Item("OptPaper" & I).Visible = True
                     FramPaper.Controls.Item("OptPaper" & I).Top = ScrRate * 50
-                    FramPaper.Controls.Item("OptPaper" & I).Width = (FramPaper.Width - ScrRate * 150) / 2
+                    FramPaper.Controls.Item("OptPaper" & I).Width = (FramPaper.Width - ScrRate2 * 150) / 2
                     OptPaper0.Top = ScrRate * 150
                     OptPaper0.Left = FramPaper.Left + ScrRate2 * 100
                     OptPaper1.Top = ScrRate * 150
@@ -855,7 +855,7 @@ Partial Public Class ExpPkinvPB
                     If I <= 6 Then
                         FramNbr.Controls.Item("OptNbr" & I).Visible = True
                         FramNbr.Controls.Item("OptNbr" & I).Top = ScrRate * I * 275 + ScrRate * 300
-                        FramNbr.Controls.Item("OptNbr" & I).Left = FramNbr.Left + ScrRate * 50
+                        FramNbr.Controls.Item("OptNbr" & I).Left = FramNbr.Left + ScrRate2 * 50
                         FramNbr.Controls.Item("OptNbr" & I).Width = ScrRate2 * 1200
                         FramNbr.Controls.Item("OptNbr" & I).Height = ScrRate * 275
                     ElseIf (I > 6 And I <= 14) Then
