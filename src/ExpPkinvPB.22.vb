@@ -75,7 +75,7 @@ Partial Public Class ExpPkinvPB
             ' This list omits HKSPK and SASOPK, which the non-RT list below includes. Those forms
             ' get no arrow-key movement for RT cases.
             If (ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "MEXICOPK") Then
-                If T1 < 5 Then
+                If T1 <= 5 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         If T1 < 5 Then
                             ' & binds looser than +, so T1 + 1 is added before it is joined to the
@@ -107,9 +107,9 @@ Partial Public Class ExpPkinvPB
                     End If
                 End If
             Else
-                ' These If blocks are not exclusive. Each one tests T1 after an earlier block may
-                ' have changed it, so a single key press can pass through several blocks. Turning
-                ' them into ElseIf or reordering them changes where focus lands.
+                ' These blocks are exclusive. Only the block matching T1 at the key press runs, so
+                ' a single key press moves focus one step. Splitting them into separate If blocks
+                ' would let one key press pass through several of them.
                 If T1 = 0 Or T1 = 1 Or T1 = 2 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         Text53.Focus()
@@ -123,8 +123,7 @@ Partial Public Class ExpPkinvPB
                         Text54.Focus()
                         T1 = 4
                     End If
-                End If
-                If T1 = 3 Then
+                ElseIf T1 = 3 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         Text54.Focus()
                         T1 = 4
@@ -137,8 +136,7 @@ Partial Public Class ExpPkinvPB
                         Text50.Focus()
                         T1 = 0
                     End If
-                End If
-                If T1 = 4 Then
+                ElseIf T1 = 4 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         Text55.Focus()
                         T1 = 5
@@ -152,9 +150,8 @@ Partial Public Class ExpPkinvPB
                         T1 = 3
 
                     End If
-                End If
 
-                If T1 = 5 Then
+                ElseIf T1 = 5 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         Text50.Focus()
                         T1 = 0
@@ -176,7 +173,7 @@ Partial Public Class ExpPkinvPB
             ' Text52. Forms not listed get no key handling.
             If (ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "HKSPK" Or ExpTableStru.PRTFORM = "SASOPK" _
             Or ExpTableStru.PRTFORM = "MEXICOPK") Then
-                If T1 < 2 Then
+                If T1 <= 2 Then
                     If (eventArgs.KeyCode = System.Windows.Forms.Keys.Return) Then
                         If T1 < 2 Then
                             Me.Controls("Text5" & T1 + 1).Focus()
@@ -388,7 +385,7 @@ Partial Public Class ExpPkinvPB
         Label58.Text = "如果要印多次, 請於此輸入要印幾次 !"
         Text58.Visible = True
         Text58.Top = Label58.Top
-        Text58.Left = Label58.Left + Label58.Width + 50 * ScrRate
+        Text58.Left = Label58.Left + Label58.Width + 50 * ScrRate2
         Text58.Height = Label58.Height
         Text58.Width = ScrRate2 * 400
 
