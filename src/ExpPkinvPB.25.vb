@@ -257,10 +257,9 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTPI1").Value = ""
             End If
 
-            ' The box must convert to a number. An empty or non-numeric entry raises an error in
-            ' this comparison, so Rs2.Update is never reached on this click. The same holds for
-            ' every amount box through Text8100.
-            If Text878.Text <> 0 Then
+            ' The box should hold a number. An empty or non-numeric entry is stored as 0. The
+            ' same holds for every amount box through Text8100.
+            If IsNumeric(Text878.Text) Then
                 Rs2.Fields("OTPIA1").Value = CDbl(Text878.Text)
             Else
                 Rs2.Fields("OTPIA1").Value = 0
@@ -271,7 +270,7 @@ Partial Public Class ExpPkinvPB
             Else
                 Rs2.Fields("OTPI2").Value = ""
             End If
-            If Text880.Text <> 0 Then
+            If IsNumeric(Text880.Text) Then
                 Rs2.Fields("OTPIA2").Value = CDbl(Text880.Text)
             Else
                 Rs2.Fields("OTPIA2").Value = 0
@@ -282,7 +281,7 @@ Partial Public Class ExpPkinvPB
             Else
                 Rs2.Fields("OTPI3").Value = ""
             End If
-            If Text882.Text <> 0 Then
+            If IsNumeric(Text882.Text) Then
                 Rs2.Fields("OTPIA3").Value = CDbl(Text882.Text)
             Else
                 Rs2.Fields("OTPIA3").Value = 0
@@ -293,7 +292,7 @@ Partial Public Class ExpPkinvPB
             Else
                 Rs2.Fields("OTPI4").Value = ""
             End If
-            If Text884.Text <> 0 Then
+            If IsNumeric(Text884.Text) Then
                 Rs2.Fields("OTPIA4").Value = CDbl(Text884.Text)
             Else
                 Rs2.Fields("OTPIA4").Value = 0
@@ -304,7 +303,7 @@ Partial Public Class ExpPkinvPB
             Else
                 Rs2.Fields("OTPI5").Value = ""
             End If
-            If Text886.Text <> 0 Then
+            If IsNumeric(Text886.Text) Then
                 Rs2.Fields("OTPIA5").Value = CDbl(Text886.Text)
             Else
                 Rs2.Fields("OTPIA5").Value = 0
@@ -315,7 +314,7 @@ Partial Public Class ExpPkinvPB
             Else
                 Rs2.Fields("OTPI6").Value = ""
             End If
-            If Text888.Text <> 0 Then
+            If IsNumeric(Text888.Text) Then
                 Rs2.Fields("OTPIA6").Value = CDbl(Text888.Text)
             Else
                 Rs2.Fields("OTPIA6").Value = 0
@@ -327,7 +326,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI1").Value = ""
             End If
 
-            If Text890.Text <> 0 Then
+            If IsNumeric(Text890.Text) Then
                 Rs2.Fields("OTDIA1").Value = CDbl(Text890.Text)
             Else
                 Rs2.Fields("OTDIA1").Value = 0
@@ -339,7 +338,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI2").Value = ""
             End If
 
-            If Text892.Text <> 0 Then
+            If IsNumeric(Text892.Text) Then
                 Rs2.Fields("OTDIA2").Value = CDbl(Text892.Text)
             Else
                 Rs2.Fields("OTDIA2").Value = 0
@@ -351,7 +350,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI3").Value = ""
             End If
 
-            If Text894.Text <> 0 Then
+            If IsNumeric(Text894.Text) Then
                 Rs2.Fields("OTDIA3").Value = CDbl(Text894.Text)
             Else
                 Rs2.Fields("OTDIA3").Value = 0
@@ -363,7 +362,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI4").Value = ""
             End If
 
-            If Text896.Text <> 0 Then
+            If IsNumeric(Text896.Text) Then
                 Rs2.Fields("OTDIA4").Value = CDbl(Text896.Text)
             Else
                 Rs2.Fields("OTDIA4").Value = 0
@@ -375,7 +374,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI5").Value = ""
             End If
 
-            If Text898.Text <> 0 Then
+            If IsNumeric(Text898.Text) Then
                 Rs2.Fields("OTDIA5").Value = CDbl(Text898.Text)
             Else
                 Rs2.Fields("OTDIA5").Value = 0
@@ -387,7 +386,7 @@ Partial Public Class ExpPkinvPB
                 Rs2.Fields("OTDI6").Value = ""
             End If
 
-            If Text8100.Text <> 0 Then
+            If IsNumeric(Text8100.Text) Then
                 Rs2.Fields("OTDIA6").Value = CDbl(Text8100.Text)
             Else
                 Rs2.Fields("OTDIA6").Value = 0
