@@ -175,7 +175,7 @@ Partial Public Class ExpPkinvPB
                             Else
                                 SHMRK = "OTMK" & Format(I - 32, "##")
                             End If
-                            If Not IsDBNull(Rs9.Fields(SHMRK)) And Trim(Rs9.Fields(SHMRK).Value) <> "" Then
+                            If Not IsDBNull(Rs9.Fields(SHMRK).Value) AndAlso Trim(Rs9.Fields(SHMRK).Value) <> "" Then
                                 ' Box names are "Text8" followed by the index, so index 10 is
                                 ' Text810, not Text81.
                                 Me.Controls("Text8" & I).Text = Rs9.Fields(SHMRK).Value
