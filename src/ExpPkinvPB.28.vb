@@ -114,7 +114,7 @@ Partial Public Class ExpPkinvPB
                         End If
                     End If
                 End If
-                If T1 = 31 Or T1 = 42 Then
+                If T1 = 31 Or T1 = 32 Then
                     If e.KeyCode <> System.Windows.Forms.Keys.Back And e.KeyCode <> System.Windows.Forms.Keys.Delete Then
                         ExpOdrToHistory.CHRTYPE = Trim(Me.Controls("Text8" & T1).Text)
                         ExpOdrToHistory.ChrChk()
