@@ -124,6 +124,7 @@ Partial Public Class ExpPkinvPB
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -175,6 +176,7 @@ Partial Public Class ExpPkinvPB
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -418,11 +420,11 @@ Partial Public Class ExpPkinvPB
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "HKSPK" Or ExpTableStru.PRTFORM = "SASOPK" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
-                If ExpTableStru.PRTFORM = "HKSPK" Then
+                If ExpTableStru.PRTFORM = "HKSPK" And CaseType <> "RT" Then
                     Range2 = "M" & RowTrn
                 Else
                     ' With CaseType "RT" the customer cell stops early so a REF NO. cell fits on
-                    ' the same row. For PKPRNT, PKMAIL, PKEXCEL, SASOPK and MEXICOPK it ends at H.
+                    ' the same row. For PKPRNT, PKMAIL, PKEXCEL, HKSPK, SASOPK and MEXICOPK it ends at H.
                     ' For forms outside the packing list it ends at F.
                     If CaseType = "RT" Then
                         Range2 = "H" & RowTrn
@@ -456,11 +458,11 @@ Partial Public Class ExpPkinvPB
                 oXL.Range(Range1).Text = "MESSRS, " & (Text827.Text)
             End If
             If CaseType = "RT" Then
-                ' The REF NO. cell sits in J..K for PKPRNT, PKMAIL, PKEXCEL and MEXICOPK, and in
-                ' G..K for every other form.
-                If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
+                ' The REF NO. cell sits in J..K for PKPRNT, PKMAIL, PKEXCEL, SASOPK and MEXICOPK,
+                ' in J..M for HKSPK, and in G..K for every other form.
+                If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "HKSPK" Or ExpTableStru.PRTFORM = "SASOPK" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
                     Range1 = "J" & RowTrn
-                    Range2 = "K" & RowTrn
+                    Range2 = If(ExpTableStru.PRTFORM = "HKSPK", "M", "K") & RowTrn
                 Else
                     Range1 = "G" & RowTrn
                     Range2 = "K" & RowTrn
@@ -978,6 +980,8 @@ Partial Public Class ExpPkinvPB
         ' than from the name. For CaseType other than "RT", the number/date row is kept at 1.5
         ' times the normal height.
         If MTIT = "2" Then
+            XFont = New Font("TIMES NEW ROMAN", 20)
+            Xsz = g.MeasureString(OURCO, XFont)
             If Xsz.Width <= 718.2 Then
                 XFont = New Font("TIMES NEW ROMAN", 20)
                 Xsz = g.MeasureString("W", XFont)
