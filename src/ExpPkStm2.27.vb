@@ -201,7 +201,7 @@ Partial Public Class ExpPkStm2
                             Else
                                 Rs1.Requery()
                                 Rs1.Index = "FCTY"
-                                Rs1.Seek(New Object() {Trim(TxtNbr4.Text), TxtNbr5.Text}, SeekEnum.adSeekAfterEQ)
+                                Rs1.Seek(New Object() {Trim(TxtNbr4.Text), CDate(TxtNbr5.Text)}, SeekEnum.adSeekAfterEQ)
                                 If Not Rs1.EOF Then
                                     Rs1.MovePrevious()
                                     If Not Rs1.BOF Then
