@@ -79,11 +79,12 @@ Partial Public Class ExpPkStmA
                             Rs2.Requery()
                             Rs2.Index = "PINUMBER"
                             ' Fallback for when no key sorts at or before the text. It finds the
-                            ' first key at or after it, then steps back one. Reaching BOF counts
-                            ' as not found.
+                            ' first key at or after it, then steps back one; stepping back past
+                            ' the first key returns to it.
                             Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                             If Not Rs2.EOF Then
                                 Rs2.MovePrevious()
+                                If Rs2.BOF Then Rs2.MoveFirst()
                                 If Not Rs2.BOF Then
                                     PageBeginItem = Rs2.Fields("PINUMBER").Value
                                 Else
@@ -127,6 +128,7 @@ Partial Public Class ExpPkStmA
                             Rs12.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                             If Not Rs12.EOF Then
                                 Rs12.MovePrevious()
+                                If Rs12.BOF Then Rs12.MoveFirst()
                                 If Not Rs12.BOF Then
                                     PageBeginItem = Rs12.Fields("PI01").Value
                                     PageBeginItem2 = Rs12.Fields("BTH01").Value
