@@ -12,7 +12,7 @@ Partial Public Class ExpPkStm1
         Cmd21.Top = (CmdReturn3.Top + CmdReturn3.Height + 50 * ScrRate)
         Cmd21.Left = CmdReturn3.Left
         Cmd21.Height = CmdReturn3.Height
-        Cmd21.Width = CmdReturn3.Top
+        Cmd21.Width = CmdReturn3.Width
         Cmd21.Font = New Font("細明體", CSng(10 * FontRate), FontStyle.Bold)
         Cmd21.ForeColor = Color.Red
         Cmd21.Text = "或點此或點此存檔"

@@ -253,9 +253,9 @@ Partial Public Class ExpOdrP
                 End If
                 Rs15.MoveNext() : NowTfrRec += 1
             Loop
-            Rs15.Close() : Rs15 = Nothing : Conn15.Close() : Conn15 = Nothing : RsOp15 = "N"
-            Rs18.Close() : Rs18 = Nothing : Conn18.Close() : Conn18 = Nothing : RsOp18 = "N"
         End If
+        Rs15.Close() : Rs15 = Nothing : Conn15.Close() : Conn15 = Nothing : RsOp15 = "N"
+        Rs18.Close() : Rs18 = Nothing : Conn18.Close() : Conn18 = Nothing : RsOp18 = "N"
 
     End Sub
 End Class

@@ -195,17 +195,17 @@ Partial Public Class ExpOdrPrt
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            Conn15.Close()
-            Conn15 = Nothing
-            RsOp15 = "N"
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        Conn15.Close()
+        Conn15 = Nothing
+        RsOp15 = "N"
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
 
     End Sub
     Public Sub CallPiQtRcdFile()

@@ -47,7 +47,7 @@ Partial Public Class ExpPiQtStm
         Rs15.Open(SqlString15, Conn15, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp15 = "Y"
         TfrTrec = Rs15.RecordCount
-        ' With an empty old table nothing is copied and the closes below are skipped.
+        ' With an empty old table nothing is copied; the files are closed either way.
         If TfrTrec > 0 Then
             Rs15.Requery()
             Rs15.Index = "PINUMBER"
@@ -85,15 +85,15 @@ Partial Public Class ExpPiQtStm
                 Rs15.MoveNext()
                 NowTfrRec += 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            Conn15.Close()
-            Conn15 = Nothing
-            Rs18.Close()
-            Rs18 = Nothing
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        Conn15.Close()
+        Conn15 = Nothing
+        Rs18.Close()
+        Rs18 = Nothing
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub
     Public Sub PiRcOldToNew()
         ' Same rotation as for the quotation files: PIRECORDOLD2 is deleted, PIRECORDOLD moves
@@ -158,15 +158,15 @@ Partial Public Class ExpPiQtStm
                 Rs15.MoveNext()
                 NowTfrRec += 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            Conn15.Close()
-            Conn15 = Nothing
-            Rs18.Close()
-            Rs18 = Nothing
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        Conn15.Close()
+        Conn15 = Nothing
+        Rs18.Close()
+        Rs18 = Nothing
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub
 
     Private Sub Text20_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _

@@ -321,8 +321,7 @@ Partial Public Class ExpPkInvPrt
         RsOp15 = "Y"
         
         ExpTableStru.TfrTrec = Rs15.RecordCount
-        ' With an empty old file, the loop and the closing steps are both skipped. Both recordsets
-        ' and connections stay open, and RsOp15 and RsOp18 stay "Y".
+        ' With an empty old file only the copying is skipped; both files are closed either way.
         If ExpTableStru.TfrTrec > 0 Then
             Rs15.Requery()
             Rs15.Index = "PINUMBER"
@@ -368,20 +367,20 @@ Partial Public Class ExpPkInvPrt
                 ExpTableStru.NowTfrRec = ExpTableStru.NowTfrRec + 1
                 
             Loop
-            
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-            
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
-            
         End If
+        
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+        
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
+        
         
     End Sub
     

@@ -20,6 +20,7 @@ Partial Public Class ExpPkStm2
         ' .XLS file name.
         oXL = New Excel.Application
         ProSinMdl01.ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
         FldLen1 = 1600
         FldLen2 = 1000
@@ -160,6 +161,7 @@ Partial Public Class ExpPkStm2
 
                         RowTrn = RowTrn + 1
                         Range1 = "A" & RowTrn
+                        Range2 = "F" & RowTrn
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "標楷體"
                         oXL.Range(Range1).Font.Size = 11
@@ -246,6 +248,7 @@ Partial Public Class ExpPkStm2
                     ' headings.
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
+                    Range2 = "F" & RowTrn
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體"
                     oXL.Range(Range1).Font.Size = 11
@@ -393,6 +396,7 @@ Partial Public Class ExpPkStm2
                     ' The workbook is closed after saving, and the next group creates a new Excel
                     ' instance instead of reusing this one.
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
 
                     ' The new group key is read from the record that ended the previous group; BGN

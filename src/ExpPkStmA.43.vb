@@ -16,6 +16,7 @@ Partial Public Class ExpPkStmA
         ' Excel is started here only to read its version, which decides between .XLSX and .XLS
         ' when saving.
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
 
         ' The batch folder must exist before SaveAs; Dir returns "" when it is missing.
@@ -144,13 +145,13 @@ Partial Public Class ExpPkStmA
                     Rs8.Index = "CODE"
                     Rs8.Seek(MFA, SeekEnum.adSeekFirstEQ)
                     If Rs8.EOF = False Then
-                        Text212.Text = Rs8.Fields("SNME").Value
-                        Text211.Text = Rs8.Fields("NAME").Value
-                        Text213.Text = Rs8.Fields("ADD1").Value
-                        Text214.Text = Rs8.Fields("ADD2").Value
-                        Text215.Text = Rs8.Fields("TEL1").Value
-                        Text216.Text = Rs8.Fields("FAX1").Value
-                        Text217.Text = Rs8.Fields("EMAIL1").Value
+                        Text212.Text = Rs8.Fields("SNME").Value & ""
+                        Text211.Text = Rs8.Fields("NAME").Value & ""
+                        Text213.Text = Rs8.Fields("ADD1").Value & ""
+                        Text214.Text = Rs8.Fields("ADD2").Value & ""
+                        Text215.Text = Rs8.Fields("TEL1").Value & ""
+                        Text216.Text = Rs8.Fields("FAX1").Value & ""
+                        Text217.Text = Rs8.Fields("EMAIL1").Value & ""
                     Else
                         Text212.Text = ""
                         Text211.Text = ""
@@ -167,15 +168,15 @@ Partial Public Class ExpPkStmA
                     Rs8.Index = "CODE"
                     Rs8.Seek(Text60.Text, SeekEnum.adSeekFirstEQ)
                     If Rs8.EOF = False Then
-                        Text21.Text = Rs8.Fields("CODE").Value
-                        Text22.Text = Rs8.Fields("NAME").Value : HH1 = Text22.Text
-                        Text23.Text = Rs8.Fields("SNME").Value
-                        Text24.Text = Rs8.Fields("ADD1").Value
-                        Text25.Text = Rs8.Fields("ADD2").Value
-                        Text26.Text = Rs8.Fields("OPER").Value
-                        Text27.Text = Rs8.Fields("TEL1").Value
-                        Text28.Text = Rs8.Fields("FAX1").Value
-                        Text29.Text = Rs8.Fields("EMAIL1").Value
+                        Text21.Text = Rs8.Fields("CODE").Value & ""
+                        Text22.Text = Rs8.Fields("NAME").Value & "" : HH1 = Text22.Text
+                        Text23.Text = Rs8.Fields("SNME").Value & ""
+                        Text24.Text = Rs8.Fields("ADD1").Value & ""
+                        Text25.Text = Rs8.Fields("ADD2").Value & ""
+                        Text26.Text = Rs8.Fields("OPER").Value & ""
+                        Text27.Text = Rs8.Fields("TEL1").Value & ""
+                        Text28.Text = Rs8.Fields("FAX1").Value & ""
+                        Text29.Text = Rs8.Fields("EMAIL1").Value & ""
                     Else
                         Text21.Text = ""
                         Text22.Text = ""
@@ -475,6 +476,7 @@ Partial Public Class ExpPkStmA
                     End If
 
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
                     ' Rs15 is exhausted here, so the outer loop ends once the last workbook is
                     ' saved.
@@ -537,6 +539,7 @@ Partial Public Class ExpPkStmA
                 End If
 
                 oBook.Close()
+                oXL.Quit()
                 oXL = Nothing
                 ' Rs15 still points at the first row of the new factory, so these start the next
                 ' workbook from that row.

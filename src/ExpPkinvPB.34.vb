@@ -99,15 +99,15 @@ Partial Public Class ExpPkinvPB
         For I = 1 To 6
             ' Charge labels and amounts sit in control pairs found by name. For I = 1 the label is
             ' Text877 and the amount Text878; for I = 6 they are Text887 and Text888. A blank
-            ' label skips the row. A filled label whose amount is blank or not numeric makes CDbl
-            ' throw.
+            ' label skips the row. A filled label whose amount is blank or not numeric shows 0,
+            ' the amount CmdAray0 saved for it.
             If Trim(Me.Controls("Text8" & I * 2 - 1 + 76).Text) = "" Then Continue For
             ' For STA, STB and STM the amount is printed without a sign. Other case types show "+"
             ' for charges and "-" for deductions.
             If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Then
-                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 76).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & I * 2 - 1 + 77).Text), "##,###,##0.00"))
+                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 76).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & I * 2 - 1 + 77).Text), CDbl(Me.Controls("Text8" & I * 2 - 1 + 77).Text), 0), "##,###,##0.00"))
             Else
-                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 76).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & I * 2 - 1 + 77).Text), "##,###,##0.00"))
+                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 76).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & I * 2 - 1 + 77).Text), CDbl(Me.Controls("Text8" & I * 2 - 1 + 77).Text), 0), "##,###,##0.00"))
             End If
 
             If (g.MeasureString((VOTP1), XFont).Width * 15) > lencompare Then lencompare = g.MeasureString((VOTP1), XFont).Width * 15
@@ -164,9 +164,9 @@ Partial Public Class ExpPkinvPB
             ' and Text8100 (I = 6).
             If Trim(Me.Controls("Text8" & I * 2 - 1 + 88).Text) = "" Then Continue For
             If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Then
-                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 88).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & I * 2 - 1 + 89).Text), "##,###,##0.00"))
+                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 88).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & I * 2 - 1 + 89).Text), CDbl(Me.Controls("Text8" & I * 2 - 1 + 89).Text), 0), "##,###,##0.00"))
             Else
-                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 88).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & I * 2 - 1 + 89).Text), "##,###,##0.00"))
+                VOTP1 = Trim(Me.Controls("Text8" & I * 2 - 1 + 88).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & I * 2 - 1 + 89).Text), CDbl(Me.Controls("Text8" & I * 2 - 1 + 89).Text), 0), "##,###,##0.00"))
             End If
             If (g.MeasureString((VOTP1), XFont).Width * 15) > lencompare Then lencompare = g.MeasureString((VOTP1), XFont).Width * 15
 

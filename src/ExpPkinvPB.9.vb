@@ -295,8 +295,7 @@ Partial Public Class ExpPkinvPB
         ProSinMdl01.RsOp15 = "Y"
 
         ExpTableStru.TfrTrec = ProSinMdl01.Rs15.RecordCount
-        ' When the old table has no rows, the loop and the closing block are both skipped. Rs15
-        ' and Rs18 then stay open with RsOp15 and RsOp18 at "Y".
+        ' When the old table has no rows, the loop is skipped; both recordsets are closed either way.
         If ExpTableStru.TfrTrec > 0 Then
             ' Index is set again after each Requery, before MoveFirst or Seek.
             ProSinMdl01.Rs15.Requery()
@@ -340,17 +339,17 @@ Partial Public Class ExpPkinvPB
                 ' NowTfrRec counts every old row read, including skipped ones.
                 ExpTableStru.NowTfrRec = ExpTableStru.NowTfrRec + 1
             Loop
-            ProSinMdl01.Rs15.Close()
-            ProSinMdl01.Rs15 = Nothing
-            ProSinMdl01.RsOp15 = "N"
-            ProSinMdl01.Conn15.Close()
-            ProSinMdl01.Conn15 = Nothing
-            ProSinMdl01.Rs18.Close()
-            ProSinMdl01.Rs18 = Nothing
-            ProSinMdl01.RsOp18 = "N"
-            ProSinMdl01.Conn18.Close()
-            ProSinMdl01.Conn18 = Nothing
         End If
+        ProSinMdl01.Rs15.Close()
+        ProSinMdl01.Rs15 = Nothing
+        ProSinMdl01.RsOp15 = "N"
+        ProSinMdl01.Conn15.Close()
+        ProSinMdl01.Conn15 = Nothing
+        ProSinMdl01.Rs18.Close()
+        ProSinMdl01.Rs18 = Nothing
+        ProSinMdl01.RsOp18 = "N"
+        ProSinMdl01.Conn18.Close()
+        ProSinMdl01.Conn18 = Nothing
     End Sub
 
 End Class
