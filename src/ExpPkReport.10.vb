@@ -69,7 +69,7 @@ Partial Public Class ExpPkReport
             Controls("Label2" & T2).Top = ScrRate * 100 + ScrRate * (T2 - 15) * 280
             ' This column is placed to the right of Label210, so the loop above must run first.
             ' The next loop relies on Label215 being placed here in the same way.
-            Controls("Label2" & T2).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Controls("Label2" & T2).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Controls("Label2" & T2).Height = ScrRate * 280
             Controls("Label2" & T2).Width = ScrRate2 * 1500
         Next
@@ -77,7 +77,7 @@ Partial Public Class ExpPkReport
         For T2 = 18 To 21
             Controls("Label2" & T2).Visible = True
             Controls("Label2" & T2).Top = ScrRate * 100 + ScrRate * (T2 - 18) * 280
-            Controls("Label2" & T2).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Controls("Label2" & T2).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Controls("Label2" & T2).Height = ScrRate * 280
             Controls("Label2" & T2).Width = ScrRate2 * 2000
         Next

@@ -148,9 +148,11 @@ Partial Public Class ExpPkReport
                     Text15.Text = Rs5.Fields("PACK").Value
                 End If
             End If
-            ' This is the only item type that enables all eight fields, from start case through
-            ' volume.
+            ' This is the only item type that shows and enables all eight fields, from start case
+            ' through volume.
             For T1 As Integer = 0 To 7
+                Me.Controls.Item("Text1" & T1).Visible = True
+                Me.Controls.Item("Label1" & T1).Visible = True
                 Me.Controls.Item("Text1" & T1).Enabled = True
                 Me.Controls.Item("Label1" & T1).Enabled = True
             Next T1

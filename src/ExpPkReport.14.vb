@@ -524,11 +524,14 @@ Partial Public Class ExpPkReport
                                 MsgBox("起始箱數為負數或0", MsgBoxStyle.OkOnly)
                             End If
                         Else
-                            ' OptItem0 and OptItem1 check only the start carton (above 0) and the
-                            ' quantity. The end carton is not compared.
+                            ' OptItem0 and OptItem1 check the start carton (above 0) and the
+                            ' quantity. OptItem0 to OptItem3 check the end carton only when one
+                            ' is given.
                             If OptItem0.Checked = True Then
                                 If CDbl(Text10.Text) > 0 Then
-                                    If CDbl(Text12.Text) >= 0 Then
+                                    If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                        MsgBox("起始箱數沒有小等於於結束箱數", MsgBoxStyle.OkOnly)
+                                    ElseIf CDbl(Text12.Text) >= 0 Then
                                         ChkQty()
                                     Else
                                         MsgBox("數量不能小於0", MsgBoxStyle.OkOnly)
@@ -541,7 +544,9 @@ Partial Public Class ExpPkReport
 
                             If OptItem1.Checked = True Then
                                 If CDbl(Text10.Text) > 0 Then
-                                    If CDbl(Text12.Text) >= 0 Then
+                                    If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                        MsgBox("起始箱數沒有小等於於結束箱數", MsgBoxStyle.OkOnly)
+                                    ElseIf CDbl(Text12.Text) >= 0 Then
                                         ChkQty()
                                     Else
                                         MsgBox("數量不能小於0", MsgBoxStyle.OkOnly)
@@ -551,10 +556,12 @@ Partial Public Class ExpPkReport
                                 End If
                             End If
 
-                            ' The remaining options check only the quantity (0 or more). A
-                            ' quantity of 0 is accepted.
+                            ' The remaining options check the quantity (0 or more). A quantity
+                            ' of 0 is accepted.
                             If OptItem2.Checked = True Then
-                                If CDbl(Text12.Text) >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數", MsgBoxStyle.OkOnly)
+                                ElseIf CDbl(Text12.Text) >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0", MsgBoxStyle.OkOnly)
@@ -562,7 +569,9 @@ Partial Public Class ExpPkReport
                             End If
 
                             If OptItem3.Checked = True Then
-                                If CDbl(Text12.Text) >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數", MsgBoxStyle.OkOnly)
+                                ElseIf CDbl(Text12.Text) >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0", MsgBoxStyle.OkOnly)
@@ -583,9 +592,9 @@ Partial Public Class ExpPkReport
         End If
 
         ' Amend mode ("PKAM"). It is evaluated even when the first block above has already handled
-        ' this key.
+        ' this key; the parts entry is left to that block when Para2 is "AD" or "IN".
         If ProSinMdl01.Para = "PKAM" Then
-            If InsertType = "Y" Then
+            If InsertType = "Y" And Not (ProSinMdl01.Para2 = "IN" Or ProSinMdl01.Para2 = "AD") Then
 
                 If TXT1SHOW = "2" Then
                     ' Same eighteen-box navigation and PageDown save as the add-mode Opt8True

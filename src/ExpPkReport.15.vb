@@ -11,7 +11,7 @@ Partial Public Class ExpPkReport
 
     Private Sub Cmd21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd21.Click
         ' With Para "PKAM" and Para2 "AD" or "IN", this block runs and the PKAM block further down
-        ' also runs on the same click.
+        ' also runs on the same click, leaving the parts add to this block.
         If Para = "PKAD" Or Para2 = "IN" Or Para2 = "AD" Then
             If InsertType = "Y" Then
                 '按子項
@@ -63,8 +63,8 @@ Partial Public Class ExpPkReport
                     If Not IsNumeric(Text11.Text) Then Text11.Text = 0
                     If Not IsNumeric(Text12.Text) Then Text12.Text = 0
                     ' Only OptItem4 checks a full carton range (start > 0, end > 0, start <= end).
-                    ' OptItem0 and OptItem1 check only the start carton. The other options check
-                    ' only the quantity.
+                    ' OptItem0 and OptItem1 check the start carton. OptItem0 to OptItem3 check the
+                    ' end carton only when one is given. The other options check only the quantity.
                     If OptItem4.Checked Then
                         If Text10.Text > 0 Then
                             If Text11.Text > 0 Then
@@ -89,7 +89,9 @@ Partial Public Class ExpPkReport
                     Else
                         If OptItem0.Checked Then
                             If Text10.Text > 0 Then
-                                If Text12.Text >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf Text12.Text >= 0 Then
                                     Call ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -100,7 +102,9 @@ Partial Public Class ExpPkReport
                         End If
                         If OptItem1.Checked Then
                             If Text10.Text > 0 Then
-                                If Text12.Text >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf Text12.Text >= 0 Then
                                     Call ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -110,14 +114,18 @@ Partial Public Class ExpPkReport
                             End If
                         End If
                         If OptItem2.Checked Then
-                            If Text12.Text >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf Text12.Text >= 0 Then
                                 Call ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
                             End If
                         End If
                         If OptItem3.Checked Then
-                            If Text12.Text >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf Text12.Text >= 0 Then
                                 Call ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
@@ -135,7 +143,7 @@ Partial Public Class ExpPkReport
             End If
         End If
         If Para = "PKAM" Then
-            If InsertType = "Y" Then
+            If InsertType = "Y" And Not (Para2 = "IN" Or Para2 = "AD") Then
                 '按子項
                 If TXT1SHOW = "2" Then
                     If Opt8True = "Y" Then

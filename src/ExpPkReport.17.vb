@@ -259,9 +259,9 @@ Partial Public Class ExpPkReport
                 Rs1.Fields("PK2").Value = Text11.Text
                 Rs1.Fields("S2").Value = "-"
                 Rs1.Fields("A1").Value = "@"
-                ' With only an end number, PK1 takes the same value. CTN1 and the totals below
-                ' still use Text10 as 0.
-                If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                ' With only an end number, PK1 and Text10 take the same value, so CTN1 and the
+                ' totals below count one carton.
+                If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                 ' Q is the carton count times the per-carton quantity in Text12. Cartons 5 to 12
                 ' with 24 each give 8 × 24 = 192.
                 Rs1.Fields("Q").Value = ((Text11.Text - Text10.Text) + 1) * Text12.Text
@@ -616,7 +616,7 @@ Partial Public Class ExpPkReport
                     Rs1.Fields("PK2").Value = Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                    If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                     Rs1.Fields("CTN1").Value = (Text11.Text - Text10.Text) + 1
                     TTPKG = TTPKG + ((Text11.Text - Text10.Text) + 1)
                     If Para2 <> "IN" Then

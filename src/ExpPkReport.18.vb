@@ -207,6 +207,7 @@ Partial Public Class ExpPkReport
                     Rs1("A1").Value = "@"
                     If Text10.Text = 0 Then
                         Rs1("PK1").Value = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     ' This is an inclusive count. Cartons 5 to 8 give 4.
                     Rs1("CTN1").Value = Text11.Text - Text10.Text + 1

@@ -250,9 +250,9 @@ Partial Public Class ExpPkReport
             Label216.Text = "總出貨量: "
             Label217.Text = "本批出貨: "
             Label218.Text = "一箱數量: "
-            Label219.Text = "一箱材積: "
-            Label220.Text = "一箱淨重: "
-            Label221.Text = "一箱毛重: "
+            Label219.Text = "一箱淨重: "
+            Label220.Text = "一箱毛重: "
+            Label221.Text = "一箱材積: "
             If FRTCAC = "2" Then
                 Label222.Text = "總材積: " & Format(TTMEA, "##,##0.00") & " CBM"
             Else
@@ -289,14 +289,14 @@ Partial Public Class ExpPkReport
         For e = 15 To 17
             Me.Controls("Label2" & e).Visible = True
             Me.Controls("Label2" & e).Top = ScrRate * 300 + ScrRate * (e - 15) * 300
-            Me.Controls("Label2" & e).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Me.Controls("Label2" & e).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Me.Controls("Label2" & e).Height = ScrRate * 300
             Me.Controls("Label2" & e).Width = ScrRate2 * 1500
         Next
         For e = 18 To 21
             Me.Controls("Label2" & e).Visible = True
             Me.Controls("Label2" & e).Top = ScrRate * 300 + ScrRate * (e - 18) * 300
-            Me.Controls("Label2" & e).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Me.Controls("Label2" & e).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Me.Controls("Label2" & e).Height = ScrRate * 300
             Me.Controls("Label2" & e).Width = ScrRate2 * 1500
         Next

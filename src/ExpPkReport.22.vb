@@ -104,7 +104,7 @@ Partial Public Class ExpPkReport
                     Rs1!CTN1 = 1
                 End If
                 If Para2 = "AM" Then
-                    TTPKG = (TTPKG + 1) - OCTN1
+                    TTPKG = (TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0)) - OCTN1
                 End If
             End If
 
@@ -380,6 +380,7 @@ Partial Public Class ExpPkReport
 
                     If Text10.Text = 0 Then
                         Rs1!PK1 = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     Rs1!CTN1 = ((Text11.Text - Text10.Text) + 1)
                     If Para2 = "AM" Then
@@ -395,7 +396,7 @@ Partial Public Class ExpPkReport
                         Rs1!CTN1 = 1
                     End If
                     If Para2 = "AM" Then
-                        TTPKG = (TTPKG + 1) - OCTN1
+                        TTPKG = (TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0)) - OCTN1
                     End If
                 End If
 

@@ -132,7 +132,7 @@ Partial Public Class ExpPkReport
                         Text17.Text = Rs1.Fields("HSCODE").Value
                         ' Totals cover the carton range PK1..PK2. Example: PK1 3, PK2 7, SQ 10, GW
                         ' 12.5 gives 5 cartons, total quantity 50 and total GW 62.5. A PK2 of 0
-                        ' means a single carton.
+                        ' means a single carton, or no carton when PK1 is 0 too.
                         If OPK2 <> 0 Then
                             OPKTQ = OPKSQ * (OPK2 - OPK1 + 1)
                             OTGW = OGW * (OPK2 - OPK1 + 1)
@@ -142,7 +142,7 @@ Partial Public Class ExpPkReport
                             OPKTQ = OPKSQ * 1
                             OTGW = OGW * 1
                             OTMEA = OMEA * 1
-                            OCTN1 = 1
+                            OCTN1 = If(OPK1 <> 0, 1, 0)
                         End If
                         ControlHide()
                         ControlHide2()

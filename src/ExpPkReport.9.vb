@@ -36,7 +36,7 @@ Partial Public Class ExpPkReport
         ' Text25 (FCTYNBR). A filled field that finds nothing falls through to the next one. Every
         ' path sets CHK to an xxHAVE code (one match), an xxTWO code (duplicates) or NOHAVE, so no
         ' value from an earlier call survives.
-        If Trim(Text21.Text) <> "" Then
+        If Trim(Text21.Text) <> "" AndAlso IsNumeric(Text21.Text) Then
             ' Requery rereads the order file before each Seek, so rows changed since it was opened
             ' are seen. The Index has to be set before Seek.
             Rs5.Requery()
@@ -45,8 +45,7 @@ Partial Public Class ExpPkReport
             Else
                 Rs5.Index = "ITMREC"
             End If
-            ' Text21 must be numeric here. CDbl throws InvalidCastException on text that is not a
-            ' number, before any other field is tried.
+            ' Text21 is numeric here; a non-numeric entry is passed over like a blank one.
             Rs5.Seek(CDbl(Text21.Text))
             If Not Rs5.EOF Then
                 If ItmOrCsRec = "CSREC" Then
@@ -425,7 +424,7 @@ Partial Public Class ExpPkReport
                 End If
             End If
         Else
-            ' Text21 is empty, so the same cascade starts at Text22.
+            ' Text21 is empty or not numeric, so the same cascade starts at Text22.
             If Trim(Text22.Text) <> "" Then
                 Rs5.Requery()
                 Rs5.Index = "NBR"
