@@ -212,6 +212,27 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' K01 with letters typed into the record-number box: the box is read as not filled (old: CDbl threw on Enter,
+    ' ExpPkStm1.8 PiItemFind1st/PiItemFind); the number typed next adds the line as usual.
+    <Fact>
+    Public Sub K01_LettersInTheRecordNumberBoxAreNotANumber()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA0)
+            Dim f = t.Forms.ExpPkStm1
+            ClickRow(f.DGd1, 0)
+            t.Click(f.Text21) : f.Text21.Text = "A1" : t.Key(f.Text21, Keys.Enter)
+            t.Click(f.Text21) : f.Text21.Text = "1" : t.Key(f.Text21, Keys.Enter)
+            t.Click(f.Cmd20)
+            t.Click(f.CmdItemType)
+            f.Text10.Text = "1" : f.Text11.Text = "10" : f.Text12.Text = "10"
+            t.Key(f.Text10, Keys.PageDown)
+            f.Text21.Text = ""
+            t.Click(f.Cmd20)
+            Assert.Equal({"1: 1-10 A100 100 80 90 12"}, PkLines(t))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K02_ModifyPackingList_InsertEditDeleteLines()
         Using t As New TestSupport(PkData)
@@ -264,6 +285,25 @@ Partial Public Class Ship1Tests
             t.Click(t.Forms.ExpPkInvPrt.CmdEnd)
             Assert.True(t.Forms.ExpPkStm1.Visible)
             Assert.True(t.Forms.ExpPkStm1.Cmd04.Visible)
+        End Using
+    End Sub
+
+    ' A new batch with no packing line yet, printed: the program says the batch is empty and prints nothing.
+    <Fact>
+    Public Sub K03_PrintingAnEmptyBatchIsRefused()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA1)
+            Dim f = t.Forms.ExpPkStm1
+            t.Answers.Enqueue("2")
+            ClickRow(f.DGd1, 0)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPkInvPrt
+            p.OptDocKind0.Checked = True
+            t.Answers.Enqueue("2")
+            t.Click(p.CmdDocKind)
+            Assert.Equal("此批裝箱單沒有任何資料 !!!!!!!", t.Messages.Last())
+            Assert.Empty(Directory.GetFiles(t.DataDir, "PRINT*.txt"))
         End Using
     End Sub
 
@@ -549,6 +589,23 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A batch typed as text is refused like a skipped one, and the last batch on file is opened instead.
+    <Fact>
+    Public Sub K19_ABatchTypedAsTextFallsBackToTheLastBatch()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            t.Click(ExcelDoc(t, exp, 5).CmdEnd)
+            t.Click(t.Forms.ExpPkStm1.CmdReturn0)
+            t.Click(exp.CmdPkgA10)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd01)
+            t.Answers.Enqueue("A")
+            ClickRow(f.DGd1, 0)
+            Assert.Contains("做裝箱單必須一批一批的做, 不要跳過去 ! ", t.Messages)
+            Assert.Equal("目前在改  PI001  的 INVOICE  ", f.Text)
+        End Using
+    End Sub
+
     ' ---- K20-K23: the ST family ----
 
     ' The invoice is made first (to Excel, K10's way): the negotiation data are edited on it.
@@ -612,6 +669,30 @@ Partial Public Class Ship1Tests
             Dim sheet = SheetText(f)
             Assert.Contains("19: A=REC. | B=oem number | D=DESCRIPTION | E=DESCRIPTION2 | F=QUANTITY | H=UNIT PRICE | J=SUB TOTAL", sheet)
             Assert.Contains("A=1. | B=A100 | D=WIDGET A100 | E=WIDGET A100 | F=100 | G=PCS | H=US$ | I=2.50 | J=US$ | K=250.00", sheet)
+            Assert.Contains("A=FINAL TOTAL:  ........  US$325.00", sheet)
+        End Using
+    End Sub
+
+    ' A charge whose amount box the user emptied is saved as 0 and the invoice is still made.
+    <Fact>
+    Public Sub K22_ChargeWithEmptyAmountIsSavedAsZero_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "ST"
+            t.Click(exp.CmdPkgA5)
+            Dim f = t.Forms.ExpPkinvPB
+            ClickRow(f.DGd1, 0)
+            t.Answers.Enqueue("1")
+            f.OptDocKind5.Checked = True
+            t.Click(f.CmdDocKind)
+            t.Click(f.CmdPrtSend)
+            f.Text877.Text = "FREIGHT" : f.Text878.Text = ""
+            t.Click(f.CmdAray0)
+            Dim rec = t.Query(t.FilePath("C:\TOPEXP\OPERATE\PIMORE.MDB"), "SELECT OTPI1, OTPIA1 FROM PIRECORD WHERE PINUMBER = 'PI001'")
+            Assert.Equal("FREIGHT", Trim(CStr(rec.Rows(0)("OTPI1"))))
+            Assert.Equal(0.0, CDbl(rec.Rows(0)("OTPIA1")))
+            Dim sheet = SheetText(f)
+            Assert.Contains("A=FREIGHT..... + US$0.00", sheet)
             Assert.Contains("A=FINAL TOTAL:  ........  US$325.00", sheet)
         End Using
     End Sub

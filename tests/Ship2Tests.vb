@@ -484,6 +484,42 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' L16 (有裝箱明細的出貨通知, ExpPkStmA PKBTHMEA) on a record whose order has no packing list for the batch named:
+    ' the batch table stays empty, and the count ends with the program's own "nothing to count" message and the menu
+    ' (ExpPkStmA.6.vb: MoveFirst on the empty batch table raised error 3021 before that branch was reached).
+    <Fact>
+    Public Sub L16_AdviceWithoutAnyPackingListHasNothingToCount()
+        Using t = Start(Base())
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdPkg2A10)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd00)
+            f.Text10.Text = "P001" : f.Text11.Text = "2" : f.Text12.Text = "0"
+            t.Key(f.Text10, Keys.PageDown)
+            t.Click(f.Cmd011)
+            Assert.Contains("沒有可統計的資料 !!!!!", t.Messages)
+            Assert.True(t.Forms.EXPALL.Visible)
+        End Using
+    End Sub
+
+    ' L16 with the lead P/I typed again with a trailing space: the save finds the record stored trimmed and updates it
+    ' (ExpPkStmA.30 BthMeaRcrdSave appended a second record for the same P/I and batch).
+    <Fact>
+    Public Sub L16_SavingTheSameLeadPiAgainWithASpaceKeepsOneRecord()
+        Using t = Start(Base())
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdPkg2A10)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd00)
+            f.Text10.Text = "P001" : f.Text11.Text = "1" : f.Text12.Text = "0"
+            t.Key(f.Text10, Keys.PageDown)
+            f.Text10.Text = "P001 "
+            t.Key(f.Text10, Keys.PageDown)
+            Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\PKMEA\BTHODR\MEARCRD.MDB", "TABLE1")
+            Assert.Equal({"P001"}, rc.Select(Function(r) CStr(r("PI01"))).ToArray())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L11_RecalculatesTheNegotiationPricesOfTheStCombination()
         Using t = Start(Combined())
@@ -578,6 +614,26 @@ Public Class Ship2Tests
             Dim pk = Rows(t, "C:\TOPEXP\SHIPPING\MOREPK\1P003.MDB", "TABLE1")
             Assert.Equal({"WIDGET A", "GADGET B"}, pk.Select(Function(r) CStr(r("DES1"))).ToArray())
             Assert.All(pk, Sub(r) Assert.Equal("SASO LAMP", CStr(r("SDES1"))))
+            Assert.True(t.Forms.EXPALL.Visible)
+        End Using
+    End Sub
+
+    ' L15 (SASO 船務作業[合併], ExpPkStmA CMB): SASO裝箱單轉EXCEL[合併] on the saved combination returns to the
+    ' screen's own menu, and 結束 then goes back to EXPALL (ExpPkStmA.23.vb: the form was closed, so disposed, and
+    ' then shown again, which throws).
+    <Fact>
+    Public Sub L15_SasoPackingListToExcelOfTheCombinationReturnsToTheMenu_Hks()
+        Using t = Start(Combined())
+            Dim exp = t.LoginExp()
+            CaseType = "HKS"
+            t.Click(exp.CmdPkg2A8)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd02)
+            ClickRow(t, f.DGd1, "P001")
+            Assert.False(f.IsDisposed)
+            Assert.True(f.Cmd02.Visible)
+            Assert.Equal("SASO裝箱單轉EXCEL[合併]", f.Cmd02.Text)
+            t.Click(f.Cmd07)
             Assert.True(t.Forms.EXPALL.Visible)
         End Using
     End Sub
