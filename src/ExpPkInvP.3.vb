@@ -242,7 +242,7 @@ Partial Public Class ExpPkInvP
             ExpTableStru.FALST = "Y"
             ExpTableStru.FADATA = "Y"
         Else
-            If Dir(Trim(ExpInvDir + ExpTableStru.PINO + ".MDB;")) <> "" Then
+            If Dir(Trim(ExpInvDir + ExpTableStru.PINO + ".MDB")) <> "" Then
                 ExpTableStru.FALST = "N"
             Else
                 ExpTableStru.FALST = "Y"

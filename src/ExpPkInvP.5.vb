@@ -111,19 +111,19 @@ Partial Public Class ExpPkInvP
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            ' Each recordset is closed before its connection.
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        ' Each recordset is closed before its connection.
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
 
     End Sub
     ' 檢查CM檔換檔(部分原有欄位先搬到新檔) (盤.電估算)(CmbMore.Mdb) 
@@ -207,18 +207,18 @@ Partial Public Class ExpPkInvP
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
 
     End Sub
     ' 檢查PI檔換檔(部分原有欄位先搬到新檔) (ADOT)(PIMOREMdb)
@@ -304,18 +304,18 @@ Partial Public Class ExpPkInvP
                 NowTfrRec = NowTfrRec + 1
 
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
 
     End Sub
 

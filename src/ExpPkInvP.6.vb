@@ -20,9 +20,9 @@ Partial Public Class ExpPkInvP
             ' With "B", the existing PKNO is kept and no prompt is shown.
             If FromAorB = "B" Then ' 用舊的 I/F 檔, 不必選
                 PKNO = PKNO
-                ' Only the first character of PKNO is taken as the batch, so this round-trips only
-                ' for single-character batch numbers.
-                PKTRN = Mid(PKNO, 1, 1)
+                ' The batch is the part of PKNO before the PI number. For example, PKNO "12A100"
+                ' with PINO "A100" gives PKTRN "12".
+                PKTRN = Mid(PKNO, 1, Len(PKNO) - Len(Trim(PINO)))
             Else
                 PkBthChoose()
                 ' Batch files that are missing are built for every earlier batch before the user
@@ -40,6 +40,7 @@ Partial Public Class ExpPkInvP
                     Next I
                     ' Each output kind shows its own prompt, offering the current PKTRN as the
                     ' default batch.
+                    Myvalue = PKTRN
                     If PRTFORM = "PKMAIL" Then
                         Message = "系統內定是傳送第 " & PKTRN & " 批, 可於此修改 !!"
                         DefaultValue = PKTRN
@@ -115,9 +116,8 @@ Partial Public Class ExpPkInvP
                         Title = "列印工廠箱號及送貨...."
                         Myvalue = InputBox(Message, Title, DefaultValue, ScrRate * 2500, ScrRate2 * 2500)
                     End If
-                    ' Myvalue is assigned only by the prompts above. A cancelled prompt returns an
-                    ' empty string, which becomes the batch.
-                    PKTRN = Trim(Myvalue)
+                    ' A cancelled prompt returns an empty string, and the current PKTRN is then kept.
+                    If Trim(Myvalue) <> "" Then PKTRN = Trim(Myvalue)
                 Else
                     ' When PK1ST is "Y", batch 1 is used without asking.
                     PKTRN = "1"

@@ -527,10 +527,10 @@ Partial Public Class ExpPkInvP
             ' The caption shows which file is being opened while the form waits.
             Me.Text = " *********  系統開啟檔案 [1] ************"
             Call OpenRs1()
-            ' A batch whose only Rs1 row has Q = 0 is treated as empty. In the CMB flow the form
-            ' just closes without reopening EXPALL. Otherwise Cmd0Trn is set to "2" and EXPALL is
-            ' shown again.
-            If Rs1.RecordCount = 1 And Rs1.Fields("Q").Value = 0 Then
+            ' A batch with no Rs1 row, or whose only Rs1 row has Q = 0, is treated as empty. In the
+            ' CMB flow the form just closes without reopening EXPALL. Otherwise Cmd0Trn is set to
+            ' "2" and EXPALL is shown again.
+            If Rs1.RecordCount = 0 OrElse (Rs1.RecordCount = 1 AndAlso Rs1.Fields("Q").Value = 0) Then
                 Call CloseRsConn()
                 MsgBox("此批裝箱單沒有任何資料 !!!!!!!")
                 Me.Close()

@@ -8,6 +8,9 @@ Partial Public Class ExpStJalrinexInv
     ''' written.
     ''' </summary>
     Public Sub DoShpDocCopy()
+        ' HH, II, GG and FF are cleared first, so each flag is set only when its record is found
+        ' in this run.
+        HH = "" : II = "" : GG = "" : FF = ""
         If PIQT = "CMB" Then
             Call AdoCmbRcFile()
             Mdb7 = PkDir & "CMBRCRD.MDB;"
@@ -50,8 +53,6 @@ Partial Public Class ExpStJalrinexInv
                 ' only the first row is read or overwritten. With no match the recordset is at
                 ' EOF.
                 .Seek(New Object() {OPINO, OPKTRN}, ADODB.SeekEnum.adSeekFirstEQ)
-                ' HH is only ever set here, never cleared. The check below depends on HH not
-                ' already holding "OLDCMBHAVE" on entry.
                 If Not .EOF Then HH = "OLDCMBHAVE"
             End With
             With Rs2
