@@ -69,7 +69,7 @@ Partial Public Class ExpPkStm1
                     Me.Controls("Label1" & X).Enabled = True
                 Else
                     ' The item-number field is hidden rather than disabled for a single item in
-                    ' one carton. This handler never makes Text10 to Text17 visible again.
+                    ' one carton. Only the several-cartons type makes Text10 to Text17 visible again.
                     Me.Controls("Text1" & X).Visible = False
                     Me.Controls("Label1" & X).Visible = False
                 End If
@@ -127,8 +127,8 @@ Partial Public Class ExpPkStm1
         End If
         If OptItem4.Checked = True Then
             ' Several of the same kind of item in cartons forces standard packing on before the
-            ' weights are copied. All eight fields are then enabled because start carton, end
-            ' carton, quantity, weights and volume are all required.
+            ' weights are copied. All eight fields are then shown and enabled because start carton,
+            ' end carton, quantity, weights and volume are all required.
             OptStdPk.Checked = True
             Text13.Text = Rs5("NW").Value
             Text14.Text = Rs5("GW").Value
@@ -148,6 +148,8 @@ Partial Public Class ExpPkStm1
                 End If
             End If
             For X As Integer = 0 To 7
+                Me.Controls("Text1" & X).Visible = True
+                Me.Controls("Label1" & X).Visible = True
                 Me.Controls("Text1" & X).Enabled = True
                 Me.Controls("Label1" & X).Enabled = True
             Next X

@@ -136,13 +136,15 @@ Partial Public Class ExpPkStm1
 				Else
 
 					' The user may pick another batch. Cancel or an empty entry returns "", which
-					' closes the form at the check below.
+					' closes the form at the check below; an entry that is not a number keeps the
+					' default batch.
 					Message = "系統內定是調第 " & PKTRN & " 批, 可於此改別批 !!"
 
 					DefaultValue = PKTRN
 					Title = "修改 PACKING LIST 資料表項目"
 					Myvalue = InputBox(Message, Title, DefaultValue, CInt(ScrRate * 2500), CInt(ScrRate2 * 2500))
 					PKTRN = Trim(Myvalue)
+					If PKTRN <> "" And Not IsNumeric(PKTRN) Then PKTRN = DefaultValue
 				End If
 			Else
 				PKTRN = "1"
@@ -495,8 +497,8 @@ Partial Public Class ExpPkStm1
                                 Rs18.Update()
                                 Rs18.Fields("PIODNB").Value = Rs1.Fields("PIODNB").Value
                                 Rs18.Fields("DEPT").Value = Rs1.Fields("OTR5").Value
-                                Rs18.Fields("ODRDTE").Value = MODDT
-                                Rs18.Fields("DELDTE").Value = MDLDT
+                                Rs18.Fields("ODRDTE").Value = ODDTE
+                                Rs18.Fields("DELDTE").Value = DLDTE
                                 Rs18.Update()
                             End If
                         End If

@@ -671,11 +671,13 @@ Partial Public Class ExpPkStm1
                             ' '單號
                             If OptItem0.Checked Then
 
-                                ' Single-number and packed-box entries check only the start
-                                ' carton. Text11 is not read here, and their Enter order skips it.
+                                ' Single-number and packed-box entries need a start carton; their
+                                ' Enter order skips Text11, which is checked only when one is given.
                                 If CDbl(Text10.Text) > 0 Then
                                     '此忽略  因為少量就是 少箱少量 有0筆
-                                    If CDbl(Text12.Text) >= 0 Then
+                                    If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                        MsgBox("起始箱數沒有小等於於結束箱數")
+                                    ElseIf CDbl(Text12.Text) >= 0 Then
                                         ChkQty()
                                     Else
                                         MsgBox("數量不能小於0")
@@ -689,7 +691,9 @@ Partial Public Class ExpPkStm1
 
                                 If CDbl(Text10.Text) > 0 Then
                                     '此忽略  因為少量就是 少箱少量 有0筆
-                                    If CDbl(Text12.Text) >= 0 Then
+                                    If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                        MsgBox("起始箱數沒有小等於於結束箱數")
+                                    ElseIf CDbl(Text12.Text) >= 0 Then
                                         ChkQty()
                                     Else
                                         MsgBox("數量不能小於0")
@@ -703,10 +707,12 @@ Partial Public Class ExpPkStm1
 
                                 '此忽略  因為少量就是 少箱少量 有0筆
 
-                                If CDbl(Text12.Text) >= 0 Then
-                                    ' These options check only that the quantity is not negative;
-                                    ' carton numbers are not validated. ChkQty runs only once the
-                                    ' check passes.
+                                If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf CDbl(Text12.Text) >= 0 Then
+                                    ' These options check that the quantity is not negative, and
+                                    ' the carton numbers only when an end carton is given. ChkQty
+                                    ' runs only once the checks pass.
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -716,7 +722,9 @@ Partial Public Class ExpPkStm1
                             If OptItem3.Checked Then
                                 '此忽略  因為少量就是 少箱少量 有0筆
 
-                                If CDbl(Text12.Text) >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf CDbl(Text12.Text) >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -744,9 +752,10 @@ Partial Public Class ExpPkStm1
             End If
 
         End If
-        ' This is the amending path, taken when Para is "PKAM".
+        ' This is the amending path, taken when Para is "PKAM". Its parts entry is left to the
+        ' block above when Para2 is "IN" or "AD".
         If ProSinMdl01.Para = "PKAM" Then
-            If InsertType = "Y" Then
+            If InsertType = "Y" And Not (ProSinMdl01.Para2 = "IN" Or ProSinMdl01.Para2 = "AD") Then
                 If TXT1SHOW = "2" Then
                     ' Multi-carton detail is handled the same way as on the add path and saved
                     ' through PkItemAddForParts.

@@ -61,8 +61,8 @@ Partial Public Class ExpPkStm1
                         Text12.Text = 0
                     End If
                     ' Only OptItem4 needs both a start and an end carton, with start <= end.
-                    ' OptItem0 and OptItem1 need only a start carton. The other options check only
-                    ' the quantity.
+                    ' OptItem0 and OptItem1 need a start carton. OptItem0 to OptItem3 check the end
+                    ' carton only when one is given. The other options check only the quantity.
                     If OptItem4.Checked = True Then
                         If Text10.Text > 0 Then
                             If Text11.Text > 0 Then
@@ -90,7 +90,9 @@ Partial Public Class ExpPkStm1
                         ' among these runs its own check and ChkQty call.
                         If OptItem0.Checked = True Then
                             If Text10.Text > 0 Then
-                                If Text12.Text >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf Text12.Text >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -101,7 +103,9 @@ Partial Public Class ExpPkStm1
                         End If
                         If OptItem1.Checked = True Then
                             If Text10.Text > 0 Then
-                                If Text12.Text >= 0 Then
+                                If CDbl(Text11.Text) <> 0 And CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                                    MsgBox("起始箱數沒有小等於於結束箱數")
+                                ElseIf Text12.Text >= 0 Then
                                     ChkQty()
                                 Else
                                     MsgBox("數量不能小於0")
@@ -111,14 +115,18 @@ Partial Public Class ExpPkStm1
                             End If
                         End If
                         If OptItem2.Checked = True Then
-                            If Text12.Text >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf Text12.Text >= 0 Then
                                 ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
                             End If
                         End If
                         If OptItem3.Checked = True Then
-                            If Text12.Text >= 0 Then
+                            If CDbl(Text11.Text) <> 0 And (CDbl(Text10.Text) <= 0 Or CDbl(Text11.Text) < CDbl(Text10.Text)) Then
+                                MsgBox("起始箱數沒有小等於於結束箱數")
+                            ElseIf Text12.Text >= 0 Then
                                 ChkQty()
                             Else
                                 MsgBox("數量不能小於0")
@@ -136,10 +144,10 @@ Partial Public Class ExpPkStm1
             End If
         End If
 
-        ' This block is tested separately from the add block above, so when Para is "PKAM" and
-        ' Para2 is "IN" or "AD", both blocks run on the same click.
+        ' This block is tested separately from the add block above; the parts add is skipped
+        ' here when Para2 is "IN" or "AD", as the add block has already made it.
         If ProSinMdl01.Para = "PKAM" Then
-            If InsertType = "Y" Then
+            If InsertType = "Y" And Not (ProSinMdl01.Para2 = "IN" Or ProSinMdl01.Para2 = "AD") Then
                 If TXT1SHOW = "2" Then
                     If Opt8True = "Y" Then
                         If Trim(Text18.Text) = "" And Trim(Text19.Text) = "" And Trim(Text110.Text) = "" And Trim(Text111.Text) = "" And Trim(Text112.Text) = "" And Trim(Text113.Text) = "" And Trim(Text114.Text) = "" And Trim(Text115.Text) = "" And Trim(Text116.Text) = "" And Trim(Text117.Text) = "" Then

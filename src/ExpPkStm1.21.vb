@@ -86,7 +86,7 @@ Partial Public Class ExpPkStm1
                 Rs1.Fields("A1").Value = ""
                 Rs1.Fields("Q").Value = Text12.Text
                 If CDbl(Text10.Text) <> 0 Then Rs1.Fields("CTN1").Value = 1
-                If ProSinMdl01.Para2 = "AM" Then TTPKG = TTPKG + 1 - OCTN1
+                If ProSinMdl01.Para2 = "AM" Then TTPKG = TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0) - OCTN1
             End If
             If Text12.Text <> 0 Then
                 Rs1.Fields("SQ").Value = Text12.Text
@@ -335,6 +335,11 @@ Partial Public Class ExpPkStm1
         Else  '04/11/03
             '20061016
             If ProSinMdl01.Para2 = "AM" Then
+                If Trim(Text10.Text) = "" Then Text10.Text = 0
+                If Trim(Text11.Text) = "" Then Text11.Text = 0
+                If Trim(Text13.Text) = "" Then Text13.Text = 0
+                If Trim(Text14.Text) = "" Then Text14.Text = 0
+                If Trim(Text15.Text) = "" Then Text15.Text = 0
                 ' Without a PI number, an AM save writes carton numbers, weights, measures and
                 ' descriptions but no quantities, and leaves the order item untouched.
                 If CDbl(Text10.Text) <> 0 Then
@@ -359,7 +364,7 @@ Partial Public Class ExpPkStm1
                     Rs1.Fields("A1").Value = ""
                     If CDbl(Text10.Text) <> 0 Then Rs1.Fields("CTN1").Value = 1
                     If ProSinMdl01.Para2 = "AM" Then
-                        TTPKG = TTPKG + 1 - OCTN1
+                        TTPKG = TTPKG + If(CDbl(Text10.Text) <> 0, 1, 0) - OCTN1
                     End If
                 End If
                 If CDbl(Text13.Text) <> 0 Then
@@ -510,10 +515,13 @@ Partial Public Class ExpPkStm1
             Rs1.Seek(CDbl(PKREC))
             ' After the delete, every line is renumbered from 1 in recordset order. TTNW, TTGW,
             ' TTMEA and TTPKG are rebuilt from the stored line totals, which replaces any running
-            ' adjustments made above.
+            ' adjustments made above. The requery drops the deleted line, so with no line left BOF
+            ' and EOF are both set and the loop below does not run.
             Rs1.Delete(AffectEnum.adAffectCurrent)
             Rs1.Update()
-            Rs1.MoveFirst()
+            Rs1.Requery()
+            Rs1.Index = "ITMREC"
+            If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
             TTNW = 0
             TTGW = 0
             TTMEA = 0

@@ -224,7 +224,7 @@ Partial Public Class ExpPkStm1
         RsOp15 = "Y"
 
         TfrTrec = Rs15.RecordCount      ' 總共需要搬的筆數有單子數 !!
-        ' With no source rows nothing is copied and both recordsets stay open.
+        ' With no source rows nothing is copied; both files are closed either way.
         If TfrTrec > 0 Then     ' 有資料才要做 !!!
 
             ' 再來，一筆一筆的搬 !!
@@ -277,19 +277,19 @@ Partial Public Class ExpPkStm1
                 NowTfrRec = NowTfrRec + 1
 
             Loop
-
-            Rs15.Close()
-            Rs15 = Nothing
-            RsOp15 = "N"
-            Conn15.Close()
-            Conn15 = Nothing
-
-            Rs18.Close()
-            Rs18 = Nothing
-            RsOp18 = "N"
-            Conn18.Close()
-            Conn18 = Nothing
         End If
+
+        Rs15.Close()
+        Rs15 = Nothing
+        RsOp15 = "N"
+        Conn15.Close()
+        Conn15 = Nothing
+
+        Rs18.Close()
+        Rs18 = Nothing
+        RsOp18 = "N"
+        Conn18.Close()
+        Conn18 = Nothing
     End Sub    ' // END OF PiRcOldToNew()
 
     Sub CallPiQtRcdFile()

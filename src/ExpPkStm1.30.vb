@@ -131,8 +131,9 @@ Partial Public Class ExpPkStm1
                         OCTN1 = Rs1.Fields("CTN1").Value
                         Text17.Text = Rs1.Fields("HSCODE").Value
 
-                        ' PK1..PK2 is a carton range and PK2 = 0 means a single carton. With PK1 =
-                        ' 3, PK2 = 7 and SQ = 10 there are 5 cartons and the total quantity is 50.
+                        ' PK1..PK2 is a carton range and PK2 = 0 means a single carton, or none when
+                        ' PK1 is 0 too. With PK1 = 3, PK2 = 7 and SQ = 10 there are 5 cartons and the
+                        ' total quantity is 50.
                         If OPK2 <> 0 Then
                             OPKTQ = OPKSQ * (OPK2 - OPK1 + 1)
                             OTGW = OGW * (OPK2 - OPK1 + 1)
@@ -142,7 +143,7 @@ Partial Public Class ExpPkStm1
                             OPKTQ = OPKSQ * 1
                             OTGW = OGW * 1
                             OTMEA = OMEA * 1
-                            OCTN1 = 1
+                            OCTN1 = If(OPK1 <> 0, 1, 0)
                         End If
                         ControlHide()
                         ControlHide2()
