@@ -131,10 +131,10 @@ Partial Public Class Ship1Tests
     ' ---- the screens' ways in and the documents' ways out ----
 
     ' K02's way in: EXPALL CmdPkgA1 (PKAM), the P/I chosen, batch 1 accepted.
-    Private Shared Function OpenPk(ByVal t As TestSupport, ByVal exp As EXPALL) As ExpPkStm1
+    Private Shared Function OpenPk(ByVal t As TestSupport, ByVal exp As EXPALL, Optional ByVal batch As String = "1") As ExpPkStm1
         t.Click(exp.CmdPkgA1)
         Dim f = t.Forms.ExpPkStm1
-        t.Answers.Enqueue("1")
+        t.Answers.Enqueue(batch)
         ClickRow(f.DGd1, 0)
         Return f
     End Function
@@ -271,6 +271,23 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' Deleting every line: the last delete leaves no line, and the screen ends with the program's own notice
+    ' (old: ExpPkStm1.21 PkItemAmd called MoveFirst on the empty lines and threw).
+    <Fact>
+    Public Sub K02_DeletingTheLastLineEndsWithNoLinesLeft()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            Dim f = OpenPk(t, exp)
+            t.Click(f.Cmd02)
+            ClickRow(f.DGd1, GridRow(f.DGd1, 3, "11"))
+            t.Click(f.Cmd21)
+            ClickRow(f.DGd1, GridRow(f.DGd1, 3, "1"))
+            t.Click(f.Cmd21)
+            Assert.Equal({"此項已經被刪除了 !!!", "此張裝箱單已經沒有資料了 !"}, t.Messages.Skip(t.Messages.Count - 2).ToArray())
+            Assert.Empty(PkLines(t))
+        End Using
+    End Sub
+
     ' ---- K03-K08: ExpPkInvPrt ----
 
     <Fact>
@@ -293,10 +310,7 @@ Partial Public Class Ship1Tests
     Public Sub K03_PrintingAnEmptyBatchIsRefused()
         Using t As New TestSupport(PkData)
             Dim exp = Login(t)
-            t.Click(exp.CmdPkgA1)
-            Dim f = t.Forms.ExpPkStm1
-            t.Answers.Enqueue("2")
-            ClickRow(f.DGd1, 0)
+            Dim f = OpenPk(t, exp, "2")
             t.Click(f.Cmd04)
             Dim p = t.Forms.ExpPkInvPrt
             p.OptDocKind0.Checked = True
@@ -376,6 +390,22 @@ Partial Public Class Ship1Tests
             Assert.Contains("A=TOTAL:      13CARTON                    N.W.:      104.00KGS          G.W.:      117.00KGS          MEA:      15.60CFT", sheet)
             t.Click(p.CmdEnd)
             Assert.True(t.Forms.ExpPkStm1.Visible)
+        End Using
+    End Sub
+
+    ' A new batch with no packing line yet, sent to Excel: the program says the batch is empty and goes back to the main menu.
+    <Fact>
+    Public Sub K09_AnEmptyBatchToExcelIsRefused()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            Dim f = OpenPk(t, exp, "2")
+            t.Click(f.Cmd05)
+            Dim p = t.Forms.ExpPkInvP
+            p.OptDocKind4.Checked = True
+            t.Answers.Enqueue("2")
+            t.Click(p.CmdDocKind)
+            Assert.Equal("此批裝箱單沒有任何資料 !!!!!!!", t.Messages.Last())
+            Assert.True(exp.Visible)
         End Using
     End Sub
 
