@@ -20,6 +20,7 @@ Partial Public Class ExpPkinvPB
         ' lowered FONTSZ because EaMLen was under 20. FONTSZ can then end one point below the size
         ' that was measured.
         While DifLen < 15
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             BTL1WIDTH = 0
             FldLen1 = 0
@@ -31,6 +32,7 @@ Partial Public Class ExpPkinvPB
             FldLen7 = 0
             FldLen8 = 0
             FldLen9 = 0
+            FldLen10 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
@@ -83,7 +85,7 @@ Partial Public Class ExpPkinvPB
             PIRECNO = 1
             Do Until ProSinMdl01.Rs4.EOF = True
                 InvUnit()
-                If Not IsDBNull(ProSinMdl01.Rs4.Fields("BTL1").Value) And Trim(ProSinMdl01.Rs4.Fields("BTL1").Value) <> "" Then
+                If Not IsDBNull(ProSinMdl01.Rs4.Fields("BTL1").Value) AndAlso Trim(ProSinMdl01.Rs4.Fields("BTL1").Value) <> "" Then
                     ' The widest BTL1 is tracked apart from the column widths and only used to
                     ' size FONTSZ2 after the loop.
                     BTLLEN = CDbl(g.MeasureString(ProSinMdl01.Rs4.Fields("BTL1").Value, XFont).Width * 15)
@@ -367,9 +369,9 @@ Partial Public Class ExpPkinvPB
                 Else
                     If OptBnd1.Checked = True Then
                         If Not IsDBNull(ProSinMdl01.Rs4.Fields("BRAND").Value) Then
-                            Text64.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("BRAND").Value) & Trim(ProSinMdl01.Rs4.Fields("MODELA").Value) & Trim(ProSinMdl01.Rs4.Fields("MODELB").Value) & Trim(ProSinMdl01.Rs4.Fields("YEA").Value), XFont).Width * 15
-                            Text610.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("BRAND").Value) & Trim(ProSinMdl01.Rs4.Fields("MODELA").Value), XFont).Width * 15
-                            Text611.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("MODELB").Value) & Trim(ProSinMdl01.Rs4.Fields("YEA").Value), XFont).Width * 15
+                            Text64.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("BRAND").Value & "") & Trim(ProSinMdl01.Rs4.Fields("MODELA").Value & "") & Trim(ProSinMdl01.Rs4.Fields("MODELB").Value & "") & Trim(ProSinMdl01.Rs4.Fields("YEA").Value & ""), XFont).Width * 15
+                            Text610.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("BRAND").Value & "") & Trim(ProSinMdl01.Rs4.Fields("MODELA").Value & ""), XFont).Width * 15
+                            Text611.Text = g.MeasureString(Trim(ProSinMdl01.Rs4.Fields("MODELB").Value & "") & Trim(ProSinMdl01.Rs4.Fields("YEA").Value & ""), XFont).Width * 15
                         Else
                             Text64.Text = 0
                             Text610.Text = 0
@@ -415,7 +417,7 @@ Partial Public Class ExpPkinvPB
                 If OptKind1.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPCBC").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPCBC").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(ProSinMdl01.Rs4.Fields("UPCBC").Value, "##########"))
                     ElseIf OptDci1.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -432,7 +434,7 @@ Partial Public Class ExpPkinvPB
                 ElseIf OptKind3.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("QUP").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(ProSinMdl01.Rs4.Fields("QUP").Value, "##########"))
                     ElseIf OptDci1.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("QUP").Value, "#######0.0"))
@@ -449,7 +451,7 @@ Partial Public Class ExpPkinvPB
                 ElseIf Optkind4.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPUDR").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPUDR").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(ProSinMdl01.Rs4.Fields("UPUDR").Value, "##########"))
                     ElseIf OptDci1.Checked = True Then
                         Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -469,7 +471,7 @@ Partial Public Class ExpPkinvPB
                     If ExpTableStru.PRTFORM = "SASOINV" Then
                         If OptDci0.Checked = True Then
                             Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPBRANCH").Value, "##########"), XFont).Width * 15
-                            ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPBRANCH").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(ProSinMdl01.Rs4.Fields("UPBRANCH").Value, "##########"))
                         ElseIf OptDci1.Checked = True Then
                             Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPBRANCH").Value, "#######0.0"), XFont).Width * 15
                             ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPBRANCH").Value, "#######0.0"))
@@ -486,7 +488,7 @@ Partial Public Class ExpPkinvPB
                     Else
                         If OptDci0.Checked = True Then
                             Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                            ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPINV").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(ProSinMdl01.Rs4.Fields("UPINV").Value, "##########"))
                         ElseIf OptDci1.Checked = True Then
                             Text68.Text = g.MeasureString(Format(ProSinMdl01.Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
                             ExpTableStru.MQUP = CDbl(Format(ProSinMdl01.Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -581,8 +583,8 @@ Partial Public Class ExpPkinvPB
                 End If
             Loop
 
-            ' FldLen10 is counted twice. It is also not cleared with the other widths, so it keeps
-            ' the largest value from any earlier pass or call.
+            ' FldLen10 is counted twice. It is cleared with the other widths at the start of each
+            ' pass.
             TtlWidth = FldLen1 + FldLen2 + FldLen3 + FldLen4 + FldLen5 + FldLen6 + FldLen7 + FldLen8 + FldLen9 + FldLen10 * 2
             CacalWidth = 11400
             ' Leftover width on the 11400 budget after an 18 margin. Example: columns summing to
@@ -623,6 +625,7 @@ Partial Public Class ExpPkinvPB
                 ' Steps down by 0.5 point from 10.5 and remeasures every BTL1 in bold, with no
                 ' lower limit, until the widest one is at most 11700.
                 Do While BTLOK <= 0
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New Font("TIMES NEW ROMAN", FONTSZ2, FontStyle.Bold)
                     BTL1WIDTH = 0
                     BTLLEN = 0
@@ -630,7 +633,7 @@ Partial Public Class ExpPkinvPB
                     ' pass.
                     ProSinMdl01.Rs4.MoveFirst()
                     Do Until ProSinMdl01.Rs4.EOF = True
-                        If Not IsDBNull(ProSinMdl01.Rs4.Fields("BTL1").Value) And Trim(ProSinMdl01.Rs4.Fields("BTL1").Value) <> "" Then
+                        If Not IsDBNull(ProSinMdl01.Rs4.Fields("BTL1").Value) AndAlso Trim(ProSinMdl01.Rs4.Fields("BTL1").Value) <> "" Then
                             BTLLEN = CDbl(g.MeasureString(ProSinMdl01.Rs4.Fields("BTL1").Value, XFont).Width * 15)
                         Else
                             BTLLEN = 0
