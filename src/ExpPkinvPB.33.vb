@@ -239,6 +239,8 @@ Partial Public Class ExpPkinvPB
                         Else
                             BndLin = 2
                         End If
+                    Else
+                        BndLin = 0
                     End If
                 Else
                     BndLin = 0
