@@ -218,7 +218,7 @@ Partial Public Class ExpPkinvPB
         Next I
 
         If OTEXPN = "Y" Then OMK2 = ""
-        If PAGEREST > LINH * 1.5 Then
+        If PAGEREST > LINH * 1.5 + If(OTEXPN = "Y", Xsz.Height, 0) Then
             ' The dashed separator is written only when OTEXPN is "Y".
             If OTEXPN = "Y" Then
                 RowTrn = RowTrn + 1
