@@ -330,7 +330,7 @@ Partial Public Class ExpPkinvPB
                         ' 1.2345 with the two-decimal default gives FLD9 "1.23" and MQUP 1.23.
                         ' With PSHQTY 100, FLD11 becomes "123.00" rather than 123.45. Every price
                         ' block below keeps this pairing of FLD9 and MQUP.
-                        FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked = True Then
                             FLD9 = Format(Rs4.Fields("UPCBC").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -349,7 +349,7 @@ Partial Public Class ExpPkinvPB
                 Else
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
-                            FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                            FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD9 = Format(Rs4.Fields("QUP").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -368,7 +368,7 @@ Partial Public Class ExpPkinvPB
                     Else
                         If Optkind4.Checked = True Then
                             If OptDci0.Checked = True Then
-                                FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD9 = Format(Rs4.Fields("UPUDR").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -387,7 +387,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If PRTFORM = "SASOINV" Then
                                 If OptDci0.Checked = True Then
-                                    FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                    FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "#######0.0"))
@@ -405,7 +405,7 @@ Partial Public Class ExpPkinvPB
                                 End If
                             Else
                                 If OptDci0.Checked = True Then
-                                    FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                    FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD9 = Format(Rs4.Fields("UPINV").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -479,7 +479,7 @@ Partial Public Class ExpPkinvPB
                 End If
                 ' Only a non-blank description field fills D onward. Otherwise D to K keep the
                 ' values from the previous call, while A to C were just cleared.
-                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     ' Middle lines blank the priced columns, with six spaces in H and J. The line
                     ' equal to TtlLin closes the item and carries quantity, unit, price and
                     ' amount.
@@ -518,7 +518,7 @@ Partial Public Class ExpPkinvPB
                         End If
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
-                                FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD9 = Format(Rs4.Fields("UPCBC").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -537,7 +537,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
-                                    FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD9 = Format(Rs4.Fields("QUP").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -556,7 +556,7 @@ Partial Public Class ExpPkinvPB
                             Else
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
-                                        FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD9 = Format(Rs4.Fields("UPUDR").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -575,7 +575,7 @@ Partial Public Class ExpPkinvPB
                                 Else
                                     If PRTFORM = "SASOINV" Then
                                         If OptDci0.Checked = True Then
-                                            FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                            FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "#######0.0"))
@@ -593,7 +593,7 @@ Partial Public Class ExpPkinvPB
                                         End If
                                     Else
                                         If OptDci0.Checked = True Then
-                                            FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                            FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD9 = Format(Rs4.Fields("UPINV").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -668,7 +668,7 @@ Partial Public Class ExpPkinvPB
                         End If
                     End If
                 End If
-                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD4 = Rs4.Fields(DESVAR1).Value
                     If Trim(Mid(FLD4, 1, 1)) = "=" Then
                         FLD4 = "-" & Mid(FLD4, 2, 29)
@@ -716,7 +716,7 @@ Partial Public Class ExpPkinvPB
                         FLD8 = MDLR : PrintDlr = "Y"
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
-                                FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD9 = Format(Rs4.Fields("UPCBC").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -735,7 +735,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
-                                    FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD9 = Format(Rs4.Fields("QUP").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -754,7 +754,7 @@ Partial Public Class ExpPkinvPB
                             Else
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
-                                        FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD9 = Format(Rs4.Fields("UPUDR").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -773,7 +773,7 @@ Partial Public Class ExpPkinvPB
                                 Else
                                     If PRTFORM = "SASOINV" Then
                                         If OptDci0.Checked = True Then
-                                            FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                            FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "#######0.0"))
@@ -791,7 +791,7 @@ Partial Public Class ExpPkinvPB
                                         End If
                                     Else
                                         If OptDci0.Checked = True Then
-                                            FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                            FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD9 = Format(Rs4.Fields("UPINV").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -861,7 +861,7 @@ Partial Public Class ExpPkinvPB
                     FLD8 = MDLR : PrintDlr = "Y"
                     If OptKind1.Checked = True Then
                         If OptDci0.Checked = True Then
-                            FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                            FLD9 = Format(Rs4.Fields("UPCBC").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD9 = Format(Rs4.Fields("UPCBC").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -880,7 +880,7 @@ Partial Public Class ExpPkinvPB
                     Else
                         If OptKind3.Checked = True Then
                             If OptDci0.Checked = True Then
-                                FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                FLD9 = Format(Rs4.Fields("QUP").Value, "##########") : MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD9 = Format(Rs4.Fields("QUP").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -899,7 +899,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If Optkind4.Checked = True Then
                                 If OptDci0.Checked = True Then
-                                    FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                    FLD9 = Format(Rs4.Fields("UPUDR").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD9 = Format(Rs4.Fields("UPUDR").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -918,7 +918,7 @@ Partial Public Class ExpPkinvPB
                             Else
                                 If PRTFORM = "SASOINV" Then
                                     If OptDci0.Checked = True Then
-                                        FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                        FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD9 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "#######0.0"))
@@ -936,7 +936,7 @@ Partial Public Class ExpPkinvPB
                                     End If
                                 Else
                                     If OptDci0.Checked = True Then
-                                        FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                        FLD9 = Format(Rs4.Fields("UPINV").Value, "##########") : MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD9 = Format(Rs4.Fields("UPINV").Value, "#######0.0") : MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
