@@ -13,6 +13,7 @@ Partial Public Class ExpPkinvPB
         ' XFont is only used to measure the titles, so it must match the font set on each cell
         ' below (bold 10 for "RT", plain FONTSZ otherwise). If the two differ, the fit tests are
         ' wrong.
+        If XFont IsNot Nothing Then XFont.Dispose()
         If CaseType = "RT" Then
             XFont = New Font("TIMES NEW ROMAN", 10, FontStyle.Bold)
         Else
@@ -275,6 +276,8 @@ Partial Public Class ExpPkinvPB
                 ' This path always uses bold size 10, whatever CaseType is.
                 oXL.Range(Range1).Font.Size = 10
                 oXL.Range(Range1).Font.Bold = True
+                Dim RowFont As Font = XFont
+                XFont = New Font("TIMES NEW ROMAN", 10, FontStyle.Bold)
                 oXL.Range(Range1).VerticalAlignment = 3
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
@@ -291,6 +294,8 @@ Partial Public Class ExpPkinvPB
                         oXL.Range(Range1).Value = NBRBTLE3
                     End If
                 End If
+                XFont.Dispose()
+                XFont = RowFont
             End If
         End If
         Range1 = "D" & RowTrn
