@@ -31,6 +31,7 @@ Partial Public Class ExpPkinvPB
         End If
         PicHeight = oneImage.Height * 0.75
         PicWidth = oneImage.Width * 0.75
+        oneImage.Dispose()
         ' LinhTwip * 8 / 20 is about 120, so a 200-pixel-high image gives 150 / 120 = 1.25.
         PicrateH = PicHeight / (LinhTwip * 8 / 20)
         PicRateW = PicWidth / (CacalWidth / 2 / 20)
@@ -49,7 +50,7 @@ Partial Public Class ExpPkinvPB
             PicRateW = (1 / PicRateW) * 0.95
         ElseIf PicrateH > 1 And PicRateW < 1 Then
             PicRateW = 1 / PicrateH
-            PicrateH = (1 / PicrateH)
+            PicrateH = (1 / PicrateH) * 0.95
         ElseIf PicRateW > PicrateH Then
             PicrateH = 1 / PicRateW
             PicRateW = (1 / PicRateW) * 0.95
@@ -78,6 +79,7 @@ Partial Public Class ExpPkinvPB
             Dim oneImage As New Bitmap(PicFileName)
             PicHeight = oneImage.Height
             PicWidth = oneImage.Width
+            oneImage.Dispose()
             Exit Sub
         End If
         ' A negative remainder would make the continuation row shorter than one line.
@@ -98,6 +100,7 @@ Partial Public Class ExpPkinvPB
         PAGEREST = PAGEHIGH
         MTIT = "2"
         ExcelTitle()
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", 11)
         Xsz = g.MeasureString("附註條款:", XFont)
 
