@@ -16,9 +16,9 @@ Partial Public Class ExpPkinvPB
 
         FONTSZ = 11
         DifLen = 0
-        ' The loop repeats while the slack is under 25, and DifLen = 0 above forces at least one
+        ' The loop repeats while the slack is under 26, and DifLen = 0 above forces at least one
         ' pass. The sizes tried are 11, 10, 9, 8, 7 and 6.
-        Do While DifLen < 25
+        Do While DifLen < 26
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             ' The widths depend on the font, so every maximum starts again at 0 on each pass.
             ' Columns the chosen options never fill stay 0 and add nothing to the total.
