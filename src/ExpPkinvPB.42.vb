@@ -140,7 +140,7 @@ Partial Public Class ExpPkinvPB
                         DESVAR1 = "DES" & Format(gg, "##")
                     End If
                     If gg > 1 Then
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If
@@ -159,7 +159,7 @@ Partial Public Class ExpPkinvPB
                         DESVAR1 = "DES" & Format(gg, "##")
                     End If
                     If gg > 1 Then
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If
@@ -176,9 +176,9 @@ Partial Public Class ExpPkinvPB
                     '12345678901234567890123456789012
                     '"Q-CODE BA.123222 320"
 
-                    Text69.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 * LENPCNT
-                    Text620.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value), XFont).Width * 15 * LENPCNT
-                    Text621.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 * LENPCNT
+                    Text69.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & " " & Trim(Rs1.Fields("MODELA").Value & "") & " " & Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 * LENPCNT
+                    Text620.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & " " & Trim(Rs1.Fields("MODELA").Value & ""), XFont).Width * 15 * LENPCNT
+                    Text621.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 * LENPCNT
                 Else
                     Text69.Text = 0
                     Text620.Text = 0
@@ -190,6 +190,8 @@ Partial Public Class ExpPkinvPB
                     Else
                         BndLin = 2
                     End If
+                Else
+                    BndLin = 0
                 End If
             Else
                 BndLin = 0
@@ -310,7 +312,7 @@ Partial Public Class ExpPkinvPB
             ' The bottom border on the record's last row depends on the record. NMK "Y" underlines
             ' A and D onward. Rows with PK2, NW and GW all zero underline from B. All other rows
             ' underline from A. ADVFA stops at column G instead of K.
-            If Not IsDBNull(Rs1.Fields("NMK").Value) And Rs1.Fields("NMK").Value = "Y" Then
+            If Not IsDBNull(Rs1.Fields("NMK").Value) AndAlso Rs1.Fields("NMK").Value = "Y" Then
                 Range1 = "A" & RowTrn
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                 If PRTFORM <> "ADVFA" Then
