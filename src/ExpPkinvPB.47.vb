@@ -84,7 +84,7 @@ Partial Public Class ExpPkinvPB
         oXL.Range(Range1).Cells.Borders(xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(xlEdgeTop).LineStyle = 9
         ' Column B drops from "Odr Rec." to "Rec" and "rec", and ends at "#" whatever the width.
-        If FldChr2 >= g.MeasureString("Odr Rec", XFont).Width * 15 / 129.17118 Then
+        If FldChr2 >= g.MeasureString("Odr Rec.", XFont).Width * 15 / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("Odr Rec.", XFont).Height * 1.6
             oXL.Range(Range1).Value = "Odr Rec."
         Else
@@ -402,7 +402,7 @@ Partial Public Class ExpPkinvPB
             ' With CaseType "RT" and OptRmk0 checked, column J becomes a remarks column. Every
             ' other case shows the measurement unit there.
             If CaseType = "RT" And OptRmk0.Checked = True Then
-                If FldChr10 >= g.MeasureString("REMARK", XFont).Width * 15 / 129.17118 Then
+                If FldChr10 >= g.MeasureString("REMARKS", XFont).Width * 15 / 129.17118 Then
                     oXL.Range(Range1).RowHeight = g.MeasureString("REMARKS", XFont).Height * 1.6
                     oXL.Range(Range1).Value = "REMARKS"
                 Else
