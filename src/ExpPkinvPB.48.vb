@@ -504,9 +504,9 @@ Partial Public Class ExpPkinvPB
         Else
             MEY1 = VB.Space(0)
         End If
-        CEN = VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT1).Value)
+        CEN = VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT6).Value)
         If CEN <> "" Then
-            CEN = "AND " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT1).Value) & " CENTS"
+            CEN = "AND " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT6).Value) & " CENTS"
         Else
             CEN = VB.Space(0)
         End If
