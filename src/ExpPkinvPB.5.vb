@@ -19,8 +19,8 @@ Partial Public Class ExpPkinvPB
 
 #Region "CloseRSOpen"
     Sub CloseRsConn()
-        ' In LOCAL and AZURE modes only the recordsets are closed and the shared connection stays
-        ' open. Each flag is cleared after its close, so a second call does nothing.
+        ' In LOCAL and AZURE modes the recordsets are closed, plus Conn2 if still open, and the
+        ' shared connection stays open. Each flag is cleared after its close, so a second call does nothing.
         If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
             If RsOp1 = "Y" Then
                 Rs1.Close()
@@ -79,6 +79,7 @@ Partial Public Class ExpPkinvPB
             End If
             If RsOp2 = "Y" Then
                 Rs2.Close()
+                If Conn2 IsNot Nothing AndAlso Conn2.State = ADODB.ObjectStateEnum.adStateOpen Then Conn2.Close()
                 RsOp2 = ""
             End If
             If RsOp3 = "Y" Then
@@ -140,7 +141,7 @@ Partial Public Class ExpPkinvPB
                 TempMdb = OperDir & "PIRECORD.MDB"
                 TempsqlStr = "PIRECORD"
                 ' In LOCAL and AZURE modes the shared TempConn is used, so no connection of its
-                ' own is opened here and none is closed below.
+                ' own is opened here and only a Conn2 left open is closed below.
                 CheckDbConnecting()
                 Rs2 = New ADODB.Recordset
                 Rs2.CursorLocation = ADODB.CursorLocationEnum.adUseServer
@@ -156,7 +157,7 @@ Partial Public Class ExpPkinvPB
                 ExpTableStru.PINO = ExpTableStru.PINO
                 ExpTableStru.PKNO = ExpTableStru.PKNO
                 Rs2.Close()
-                If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn2.Close()
+                If Conn2 IsNot Nothing AndAlso Conn2.State = ADODB.ObjectStateEnum.adStateOpen Then Conn2.Close()
                 ' CloseRsConn acts only on "Y", so "N" marks the recordset as closed just as ""
                 ' does.
                 RsOp2 = "N"
@@ -175,7 +176,7 @@ Partial Public Class ExpPkinvPB
                 End If
             Else
                 Rs2.Close()
-                If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn2.Close()
+                If Conn2 IsNot Nothing AndAlso Conn2.State = ADODB.ObjectStateEnum.adStateOpen Then Conn2.Close()
                 RsOp2 = "N"
                 Me.Close()
                 ' With no matching PI record, control goes back to the main screen.
