@@ -7,8 +7,8 @@ Partial Public Class ExpPkinvPB
         OpenFalist()
         FONTSZ = 11
         DifLen = 0
-        ' DifLen starts at 0 so at least one measuring pass runs. The loop ends only once the
-        ' spare width reaches 25, or through Exit Do when the font drops below 8.
+        ' DifLen starts at 0 so at least one measuring pass runs. The loop ends once the
+        ' spare width gives each column a share of at least 1, or through Exit Do when the font drops below 8.
         Do While DifLen < 25
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0
@@ -274,7 +274,7 @@ Partial Public Class ExpPkinvPB
                     If CDbl(Text616.Text) > FldLen16 Then FldLen16 = CDbl(Text616.Text)
                     Text617.Text = g.MeasureString(Rs1.Fields("A1").Value, XFont).Width * 15 * LENPCNT
                     If CDbl(Text617.Text) > FldLen17 Then FldLen17 = CDbl(Text617.Text)
-                    Text618.Text = g.MeasureString(Format(Rs1.Fields("TMEA").Value, "####0.00"), XFont).Width * LENPCNT
+                    Text618.Text = g.MeasureString(Format(Rs1.Fields("TMEA").Value, "####0.00"), XFont).Width * 15 * LENPCNT
                     If CDbl(Text618.Text) > FldLen18 Then FldLen18 = CDbl(Text618.Text)
                     ' The price field follows the description language choice: UPINV for OptDes1,
                     ' UPCBC for OptDes2, QUP otherwise.
@@ -341,6 +341,7 @@ Partial Public Class ExpPkinvPB
                         FONTSZ = FONTSZ - 0.5
                     Else
                         EaMLen = EaMLen
+                        Exit Do
                     End If
                 Else
                     If Not OptNbr20.Checked And Not OptNbr0.Checked And Not OptNbr1.Checked And Not OptNbr2.Checked And Not OptNbr3.Checked And Not OptNbr4.Checked And Not OptNbr5.Checked Then
@@ -352,6 +353,7 @@ Partial Public Class ExpPkinvPB
                         FONTSZ = FONTSZ - 0.5
                     Else
                         EaMLen = EaMLen
+                        Exit Do
                     End If
                 End If
             Else
