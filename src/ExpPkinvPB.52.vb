@@ -20,7 +20,7 @@ Partial Public Class ExpPkinvPB
             Next
             ' For NMK "Y", the border goes under column A and from D onward, so B and C stay
             ' unbordered.
-            If Not IsDBNull(Rs1.Fields("NMK").Value) And Rs1.Fields("NMK").Value = "Y" Then
+            If Not IsDBNull(Rs1.Fields("NMK").Value) AndAlso Rs1.Fields("NMK").Value = "Y" Then
                 Range1 = "A" & RowTrn
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
                 ' The ADVFA layout ends at column G; other layouts end at M.
