@@ -7,6 +7,7 @@ Partial Public Class ExpPkinvPB
     ''' </summary>
     Sub ExcelPkFldKindAHks()
         If MTIT = "1" Or MTIT = "2" Then ExcelPkFldKind2Hks()
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         ' RowTrn is advanced before anything is written, so when this returns it points at the row
         ' just filled.
