@@ -305,7 +305,7 @@ Partial Public Class ExpPkinvPB
                 ' When the numbered description field is null or blank, FLD9 to FLD21 are not
                 ' assigned here. They keep what the previous call left in them, while FLD1 to FLD8
                 ' are still cleared.
-                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     ' Only the last row, TtlLin, carries quantity, weights, volume, price and
                     ' amount. Earlier continuation rows blank them.
                     If xxi < TtlLin Then
@@ -415,7 +415,7 @@ Partial Public Class ExpPkinvPB
                 End If
                 ' The same empty-description rule holds here: FLD9 to FLD21 keep their earlier
                 ' values when the column is null or blank.
-                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     FLD9 = Mid(Rs1.Fields(DESVAR1).Value, 1, 22)
                     FLD5 = ""
                     FLD6 = ""
