@@ -15,6 +15,7 @@ Partial Public Class ExpPkinvPB
     Sub ExcelPkClmTleHks()
         ' XFont uses the same face and FONTSZ that the cells are given. GDI+ widths from g are
         ' therefore taken in the font the captions are written in.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         ' RowTrn moves to a new row before anything is written, and it is left pointing at the
         ' header row.
