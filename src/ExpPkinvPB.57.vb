@@ -469,6 +469,8 @@ Partial Public Class ExpPkinvPB
         CCOTHH2 = Trim(UpLtrRs.Fields(CCOTH2).Value)
         If CCOTHH2 <> "" Then
             CCOTHH2 = Space(1) & Trim(UpLtrRs.Fields(CCOTH2).Value) & " THOUSAND"
+        ElseIf CCOTHH1 <> "" Then
+            CCOTHH2 = " THOUSAND"
         Else
             CCOTHH2 = Space(0)
         End If
@@ -636,6 +638,23 @@ Partial Public Class ExpPkinvPB
                     oXL.Range(Range1).Value = Controls("Text8" & Trim(Str(I))).Text
                     PAGEREST = PAGEREST - LINH
                 Else
+                    If PAGEREST < 0 Then
+                        PAGEREST = 0
+                    End If
+                    RowTrn = RowTrn + 1
+                    Range1 = "A" & RowTrn
+                    Range2 = "M" & RowTrn
+                    XFont = New Font("TIMES NEW ROMAN", 10)
+                    oXL.Range(Range1, Range2).Merge()
+                    oXL.Range(Range1).HorizontalAlignment = 4
+                    oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
+                    oXL.Range(Range1).Font.Size = 10
+                    oXL.Range(Range1, Range2).Cells.Borders(8).LineStyle = 9
+                    oXL.Range(Range1).RowHeight = LINH + PAGEREST
+                    oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
+                    Pag = Pag + 1
+                    SignHeight = SignHeight + PAGEHIGH
+                    PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
                     XFont = New Font("TIMES NEW ROMAN", 10)
