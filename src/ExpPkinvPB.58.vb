@@ -436,7 +436,7 @@ Partial Public Class ExpPkinvPB
         FldChr5 = (FldLen5 + EaMLen / 2) / 129.17118
         FldChr6 = (FldLen6 + EaMLen / 2) / 129.17118
         FldChr7 = (FldLen9 + EaMLen / 2) / 129.17118
-        FldChr8 = (FldLen8 + EaMLen / 2) / 129.17118
+        FldChr8 = (FldLen7 + EaMLen / 2) / 129.17118
         FldChr9 = (FldLen9 + EaMLen / 2) / 129.17118
         FldChr10 = (FldLen8 + EaMLen / 2) / 129.17118
 
@@ -516,6 +516,8 @@ Partial Public Class ExpPkinvPB
                     Else
                         BndLin = 2
                     End If
+                Else
+                    BndLin = 0
                 End If
             Else
                 BndLin = 0
