@@ -56,6 +56,7 @@ Partial Public Class ExpPkinvPB
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             Range2 = "K" & RowTrn
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 4
@@ -77,6 +78,7 @@ Partial Public Class ExpPkinvPB
             ExcelTitle()
             ' XFont is set again after ExcelTitle, so the MeasureString calls below use Times New
             ' Roman 10 on the new page.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
             If OTEXPN = "N" Then
                 OMK = "TOTAL:  " & ExpTableStru.MTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
@@ -129,6 +131,7 @@ Partial Public Class ExpPkinvPB
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
                     Range2 = "K" & RowTrn
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
 
                     oXL.Range(Range1, Range2).Merge()
@@ -143,6 +146,7 @@ Partial Public Class ExpPkinvPB
                     PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -189,6 +193,7 @@ Partial Public Class ExpPkinvPB
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
                     Range2 = "K" & RowTrn
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 4
@@ -202,6 +207,7 @@ Partial Public Class ExpPkinvPB
                     PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -245,6 +251,7 @@ Partial Public Class ExpPkinvPB
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
                 Range2 = "K" & RowTrn
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 4
@@ -258,6 +265,7 @@ Partial Public Class ExpPkinvPB
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -296,6 +304,7 @@ Partial Public Class ExpPkinvPB
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
                 Range2 = "K" & RowTrn
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 4
@@ -309,6 +318,7 @@ Partial Public Class ExpPkinvPB
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -350,6 +360,7 @@ Partial Public Class ExpPkinvPB
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             Range2 = "K" & RowTrn
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 4
@@ -363,6 +374,7 @@ Partial Public Class ExpPkinvPB
             PAGEREST = PAGEHIGH
             MTIT = "2"
             ExcelTitle()
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
