@@ -151,7 +151,7 @@ Partial Public Class ExpPkinvPB
             ' A single-row item carries quantity, unit and price on row 1. Longer items leave
             ' those columns blank here and fill them on their last row.
             If TtlLin <= 1 Then
-                If PRTFORM = "QTEXCEL" Then
+                If PRTFORM = "QTPRT" Then
                     FLD5 = ""
                 Else
                     ' The "#######" mask prints nothing for a quantity of 0.
@@ -176,7 +176,7 @@ Partial Public Class ExpPkinvPB
                         ' two decimals prints "1.23" and gives MQUP 1.23, so 100 pieces give an
                         ' amount of "123.00". With no decimals, a price of 12.6 becomes 13, and 10
                         ' pieces give "130.00".
-                        MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked = True Then
                             FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -318,7 +318,7 @@ Partial Public Class ExpPkinvPB
                 End If
                 ' The code columns are cleared first, but on a null or blank field the other FLD
                 ' values keep what the previous row left.
-                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     ' Rows before the last carry text only. The last description row also carries
                     ' quantity, unit, price and amount, so the figures sit at the foot of the
                     ' item.
@@ -474,7 +474,7 @@ Partial Public Class ExpPkinvPB
                 End If
                 ' Same rule as above: on a null or blank field, FLD4 to FLD10 keep the previous
                 ' row's values.
-                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD4 = Rs4.Fields(DESVAR1).Value
                     FLD5 = ""
                     FLD6 = ""
