@@ -99,7 +99,7 @@ Partial Public Class ExpPkinvPB
         If FldChr2 >= CDbl(g.MeasureString(NBRATLE1, XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE1, XFont).Height * 1.2
             oXL.Range(Range1).Value = NBRATLE1
-        ElseIf FldChr2 + EaMLen >= CDbl(g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118) Then
+        ElseIf FldChr2 >= CDbl(g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE2, XFont).Height * 1.2
             oXL.Range(Range1).Value = NBRATLE2
         Else
