@@ -253,9 +253,9 @@ Partial Public Class ExpPkinvPB
   	T1 = 4
   End Sub 
     ''' <summary>
-    ''' Shared by all six search boxes, but only TxtNbr4 runs a search on Enter. T1 changes only on
+    ''' Shared by all six search boxes, but only TxtNbr4 runs a search on Enter. T1 changes on
     ''' a click, so Enter searches only if TxtNbr4 was the last box clicked. Focus given by
-    ''' RcrdItemSeek leaves T1 unchanged.
+    ''' RcrdItemSeek also sets T1 to 4.
     ''' </summary>
     Private Sub TxtNbr0_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles TxtNbr5.KeyDown, TxtNbr4.KeyDown, TxtNbr3.KeyDown, TxtNbr2.KeyDown, TxtNbr1.KeyDown, TxtNbr0.KeyDown
         T1 = T1
@@ -292,6 +292,9 @@ Partial Public Class ExpPkinvPB
                             Rs2.Seek(Trim(TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                             If Rs2.EOF = False Then
                                 Rs2.MovePrevious()
+                                If Rs2.BOF = True Then
+                                    Rs2.MoveNext()
+                                End If
                                 If Rs2.BOF = False Then
                                     PageBeginItem = Rs2.Fields("PINUMBER").Value
                                 Else
@@ -332,6 +335,7 @@ Partial Public Class ExpPkinvPB
 		' Entry is capped at 14 characters.
 		TxtNbr4.MaxLength = 14
 		TxtNbr4.Focus()
+		T1 = 4
     End Sub
 ''' <summary>
 ''' Pages backwards by up to 15 records from the current page start. For example, a page starting at
