@@ -104,6 +104,24 @@ Partial Public Class ExpPkinvPB
             If Rs2.EOF Then
                 MsgBox("NOT FOUND !!")
             Else
+                ' Every null field in the current record is replaced by a typed default and saved
+                ' by Update: ADO type 202 (adVarWChar) gets an empty string, type 7 (adDate) gets
+                ' today, and every other type gets 0. The values below are copied after this step,
+                ' so they are no longer null.
+                For I = 0 To Rs2.Fields.Count - 1
+                    If IsDBNull(Rs2(I).Value) Then
+                        If Rs2(I).Type = 202 Then
+                            Rs2(I).Value = ""
+                        Else
+                            If Rs2(I).Type = 7 Then
+                                Rs2(I).Value = Today
+                            Else
+                                Rs2(I).Value = 0
+                            End If
+                        End If
+                    End If
+                Next
+                Rs2.Update()
 #Disable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
                 ExpTableStru.PINO = Rs2("PINUMBER").Value
 #Enable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
@@ -128,24 +146,6 @@ Partial Public Class ExpPkinvPB
                 ExpTableStru.MDCI = Rs2("AM").Value 'ORD DEICAL
                 ExpTableStru.MCAC = Rs2("QCAC").Value
                 ExpTableStru.MFRT = Rs2("FREIGHT").Value
-                ' Every null field in the current record is replaced by a typed default and saved
-                ' by Update: ADO type 202 (adVarWChar) gets an empty string, type 7 (adDate) gets
-                ' today, and every other type gets 0. The values copied above were read before
-                ' this step, so they can still be null.
-                For I = 0 To Rs2.Fields.Count - 1
-                    If IsDBNull(Rs2(I).Value) Then
-                        If Rs2(I).Type = 202 Then
-                            Rs2(I).Value = ""
-                        Else
-                            If Rs2(I).Type = 7 Then
-                                Rs2(I).Value = Today
-                            Else
-                                Rs2(I).Value = 0
-                            End If
-                        End If
-                    End If
-                Next
-                Rs2.Update()
                 ' PUMRK is read again after the null step, so MPUMK holds a string rather than a
                 ' null.
                 If IsDBNull(Rs2.Fields("PUMRK").Value) = False Then
@@ -257,7 +257,7 @@ Partial Public Class ExpPkinvPB
             ExpTableStru.FALST = "Y"
             ExpTableStru.FADATA = "Y"
         Else
-            If Dir(Trim(ExpInvDir + ExpTableStru.PINO + ".MDB;")) <> "" Then
+            If Dir(Trim(ExpInvDir + ExpTableStru.PINO + ".MDB")) <> "" Then
                 ExpTableStru.FALST = "N"
             Else
                 ExpTableStru.FALST = "Y"
