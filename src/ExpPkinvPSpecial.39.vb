@@ -204,7 +204,7 @@ Partial Public Class ExpPkInvPSpecial
                                 End If
                             Next
 
-                            If Not IsDBNull(Rs1.Fields("NMK").Value) And Rs1.Fields("NMK").Value = "Y" Then
+                            If Not IsDBNull(Rs1.Fields("NMK").Value) AndAlso Rs1.Fields("NMK").Value = "Y" Then
                                 Range1 = "A" & RowTrn
                                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
 
