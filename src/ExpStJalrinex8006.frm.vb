@@ -193,10 +193,14 @@ Partial Public Class ExpStJalrinexInv
                     Call AdoInFile()
 
                     TblName = "TABLE1"
-                    ' RT, ST, STB and STM all open the PKTRN-prefixed file. Only other case types
-                    ' open PINO.MDB.
+                    ' ST, STB and STM open the PKTRN-prefixed file. RT opens it when it exists and
+                    ' PINO.MDB otherwise. Other case types open PINO.MDB.
                     If CaseType = "RT" Then
-                        Mdb1 = ExpInvDir & PKTRN & PINO & ".MDB;"
+                        If Trim(Dir(ExpInvDir & PKTRN & PINO & ".MDB")) = "" Then
+                            Mdb1 = ExpInvDir & PINO & ".MDB;"
+                        Else
+                            Mdb1 = ExpInvDir & PKTRN & PINO & ".MDB;"
+                        End If
                     Else
                         If CaseType = "ST" Or CaseType = "STB" Or CaseType = "STM" Then
                             Mdb1 = ExpInvDir & PKTRN & PINO & ".MDB;"
