@@ -23,7 +23,7 @@ Partial Public Class ExpStJalrinexInv
                 ' Seek only works after Index is set. Without a match the recordset is at EOF and
                 ' a new row is added. With a match the found row is overwritten below, so a
                 ' repeated P/I and batch edits that row rather than adding a second one.
-                Rs7.Seek(New Object() {Text10.Text, Text11.Text}, SeekEnum.adSeekFirstEQ)
+                Rs7.Seek(New Object() {Trim(Text10.Text), Trim(Text11.Text)}, SeekEnum.adSeekFirstEQ)
                 If Rs7.EOF Then
                     ' A new row gets "" in every adVarWChar column and 0 in every other column,
                     ' and is committed at once, so none of the thirty entries' columns stay Null.
