@@ -132,7 +132,7 @@ Partial Public Class ExpStJalrinexInv
                             For NNM As Integer = 0 To ProSinMdl01.Rs1.Fields.Count - 1
 
                                 If ProSinMdl01.Rs1.Fields(NNM).Name = ProSinMdl01.Rs6.Fields(NNM).Name Then
-                                    ProSinMdl01.Rs1.Fields(NNM).Value = ProSinMdl01.Rs6.Fields(NNM)
+                                    ProSinMdl01.Rs1.Fields(NNM).Value = ProSinMdl01.Rs6.Fields(NNM).Value
                                 Else
                                     If ProSinMdl01.Rs1.Fields(NNM).Type = 202 Then
                                         ProSinMdl01.Rs1.Fields(NNM).Value = ""
@@ -149,7 +149,7 @@ Partial Public Class ExpStJalrinexInv
                             If Trim(ProSinMdl01.Rs6.Fields("PIODNB").Value) <> "" Then
                                 ' The slot's batch is filled in only when PIODNB is set and OTR4
                                 ' is null or blank.
-                                If IsDBNull(ProSinMdl01.Rs6.Fields("OTR4").Value) Or Trim(ProSinMdl01.Rs6.Fields("OTR4").Value) = "" Then
+                                If IsDBNull(ProSinMdl01.Rs6.Fields("OTR4").Value) OrElse Trim(ProSinMdl01.Rs6.Fields("OTR4").Value) = "" Then
                                     ProSinMdl01.Rs1.Fields("OTR4").Value = Trim(ProSinMdl01.Rs7.Fields(ProSinMdl01.DD).Value)
 
                                 End If
