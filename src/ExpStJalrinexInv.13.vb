@@ -128,7 +128,7 @@ Partial Public Class ExpStJalrinexInv
         ' becomes "" when its type is 202 (adVarWChar) and 0 otherwise. Update then writes these
         ' values back to the database, not just to the display.
         For I = 0 To Rs7.Fields.Count - 1
-            If IsDBNull(Rs7.Fields(I)) Then
+            If IsDBNull(Rs7.Fields(I).Value) Then
                 If Rs7.Fields(I).Type = 202 Then
                     Rs7.Fields(I).Value = ""
                 Else
