@@ -65,7 +65,7 @@ Partial Public Class ExpStJalrinexInv
                 Else
                     ' The highest allowed target batch is one past OPKTRN. With OPKTRN 3, entering
                     ' 5 is refused and 4 is accepted.
-                    If CDbl(NewPkTrn) > OPKTRN + 1 Then
+                    If Not IsNumeric(NewPkTrn) OrElse CDbl(NewPkTrn) > OPKTRN + 1 Then
                         MsgBox("最多只能移到第 " & OPKTRN + 1 & " 批 !!!")
                     Else
                         PkToPk()
