@@ -160,20 +160,24 @@ Partial Public Class ExpStJalrinexInv
                             ' every change.
                             If Trim(CMPI) <> Trim(OCMPI) Then
                                 OCMPI = Trim(CMPI)
-                                Rs11.Close()
-                                Conn11.Close()
+                                If RsOp11 = "Y" Then
+                                    Rs11.Close()
+                                    Conn11.Close()
+                                End If
                                 ' Reset so the flag matches the closed state before reopening.
                                 RsOp11 = "N"
                                 Call OpenInvEachPi()
                             End If
                             ' Requery first. The ITMREC index must be set before Seek, which looks
                             ' up the line by SRCN.
-                            Rs11.Requery()
-                            Rs11.Index = "ITMREC"
-                            Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                            If RsOp11 = "Y" Then
+                                Rs11.Requery()
+                                Rs11.Index = "ITMREC"
+                                Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                            End If
                             ' When no record matches SRCN, that P/I record stays unchanged and no
                             ' message is shown.
-                            If Rs11.EOF = False Then
+                            If RsOp11 = "Y" AndAlso Rs11.EOF = False Then
                                 If VOTP1 = "INVPCNT" Then
                                     Rs11.Fields("UPINV").Value = Rs1.Fields("UPINV").Value
                                 Else
