@@ -101,21 +101,25 @@ Partial Public Class ExpStJalrinexInv
                     OCMPI = Trim(CMPI)
                     ' The previous proforma's recordset and connection are closed before the next
                     ' is opened, and RsOp11 is set to "N" to mark them closed.
-                    Rs11.Close()
-                    Conn11.Close()
-                    RsOp11 = "N"
+                    If RsOp11 = "Y" Then
+                        Rs11.Close()
+                        Conn11.Close()
+                        RsOp11 = "N"
+                    End If
                     OpenInvEachPi()
                 End If
                 ' ADO's Seek needs an index to be set, so ITMREC is applied on each row after the
                 ' requery.
-                Rs11.Requery()
-                Rs11.Index = "ITMREC"
-                ' Finds the first item record whose key equals this line's SRCN.
-                Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                If RsOp11 = "Y" Then
+                    Rs11.Requery()
+                    Rs11.Index = "ITMREC"
+                    ' Finds the first item record whose key equals this line's SRCN.
+                    Rs11.Seek(MPIN, SeekEnum.adSeekFirstEQ)
+                End If
 
                 ' When no record matches, Seek leaves EOF true and the line is skipped without any
                 ' message.
-                If Rs11.EOF = False Then
+                If RsOp11 = "Y" AndAlso Rs11.EOF = False Then
                     If PCHK = "8" Then
                         Rs11.Fields("DESE1").Value = Rs1.Fields("DESP1").Value
                         Rs11.Fields("DESE2").Value = Rs1.Fields("DESP2").Value
