@@ -78,8 +78,8 @@ Partial Public Class ExpStJalrinexInv
                     ' A factory code can cover many rows, so the walk goes on until both the key
                     ' and ITMREC match the remembered first row. Paging then starts from that
                     ' exact row rather than from the first row with the same code.
-                    If Rs1.Fields(IndexField).Value = PageBeginItem And _
-                        Rs1.Fields("ITMREC").Value = BeginRecNo Then
+                    If Not Rs1.EOF AndAlso (Rs1.Fields(IndexField).Value = PageBeginItem And _
+                        Rs1.Fields("ITMREC").Value = BeginRecNo) Then
 
                         DD = 1
 
@@ -100,7 +100,7 @@ Partial Public Class ExpStJalrinexInv
                         BeginRecNo = Rs1.Fields("ITMREC").Value
                         YBY1 = False
                         Exit Do
-                    ElseIf Rs1.Fields(IndexField).Value <> PageBeginItem Then
+                    ElseIf Rs1.EOF OrElse Rs1.Fields(IndexField).Value <> PageBeginItem Then
                         Rs1.Seek(PageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
 
                         DD = 1
@@ -201,9 +201,8 @@ Partial Public Class ExpStJalrinexInv
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             BeginRecNo = Rs1.Fields("ITMREC").Value
                         Else
-                            Rs1.MovePrevious()
-                            Rs1.MovePrevious()
-                            Rs1.MovePrevious()
+                            Rs1.Move(-3)
+                            If Rs1.BOF Then Rs1.MoveFirst()
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             BeginRecNo = Rs1.Fields("ITMREC").Value
                         End If
