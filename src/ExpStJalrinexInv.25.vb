@@ -146,7 +146,7 @@ Partial Public Class ExpStJalrinexInv
                 LblNbr1.Text = "請輸入 PI 序號後, 按 ENTER 鍵 !  "
             End If
         End If
-        If PRTFORM = "PKGA" Then
+        If PRTFORM = "PKAM" Then
             LblNbr1.Text = "請輸入 裝箱單 序號後, 按 ENTER 鍵 !  "
         End If
         TxtNbr5.Visible = True
