@@ -64,14 +64,19 @@ Partial Public Class ExpStJalrinexInv
                 If Not .EOF Then II = "NEWCMBHAVE"
             End With
 
-            ' Nothing is copied unless the source PI and batch exist. Only the CMBMORE connection
-            ' is closed on this path.
+            ' Nothing is copied unless the source PI and batch exist. Both the CMBMORE and the
+            ' CMBRCRD connections are closed on this path.
             If HH <> "OLDCMBHAVE" Then
                 MsgBox("系統中沒有 " & OPINO & " 第 " & OPKTRN & " 的裝船文件記錄 !! 無法 COPY ")
                 With Rs2
                     .Close()
                     Conn2.Close()
                     RsOp2 = "N"
+                End With
+                With Rs7
+                    .Close()
+                    Conn7.Close()
+                    RsOp7 = "N"
                 End With
                 Call FormReNew()
             Else
@@ -230,6 +235,18 @@ Partial Public Class ExpStJalrinexInv
                             Kill("C:\TOPEXP\CMBMORE.MDB")
                         End If
 
+                        Call FormReNew()
+                    Else
+                        With Rs2
+                            .Close()
+                            Conn2.Close()
+                            RsOp2 = "N"
+                        End With
+                        With Rs7
+                            .Close()
+                            Conn7.Close()
+                            RsOp7 = "N"
+                        End With
                         Call FormReNew()
                     End If
                 Else
