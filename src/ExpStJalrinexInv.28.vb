@@ -68,7 +68,7 @@ Partial Public Class ExpStJalrinexInv
                         'Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value + 1 " '" & ("*") 前面 會 Show 一個 " - " 
                         'by what things 20121203
                         'Modify
-                        If IsDBNull(Rs1.Fields("OTR5").Value) Or (Trim(Rs1.Fields("OTR5").Value) = "") Then
+                        If IsDBNull(Rs1.Fields("OTR5").Value) OrElse (Trim(Rs1.Fields("OTR5").Value) = "") Then
                             ' A blank OTR5 gets the department from DptChoose and is written back.
                             ' Later runs and the second pass then read the same code from the row.
                             DEPTCODE = DptChoose 'Back to U.D. NO. DEPTCODE = "2" uD.DepartmentCode
@@ -81,7 +81,7 @@ Partial Public Class ExpStJalrinexInv
                         ' package count times the per-package quantity SQ. For example, PK1 = 3,
                         ' PK2 = 7 and SQ = 12 give (7 - 3 + 1) * 12 = 60. S2 gets "-" to mark the
                         ' range. A null or zero PK2 means one package, so Q is just SQ.
-                        If Not IsDBNull(Rs1.Fields("PK2").Value) And Rs1.Fields("PK2").Value > 0 Then
+                        If Not IsDBNull(Rs1.Fields("PK2").Value) AndAlso Rs1.Fields("PK2").Value > 0 Then
                             Rs1.Fields("S2").Value = "-"
                             Rs1.Fields("Q").Value = (Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value + 1) * Rs1.Fields("SQ").Value
                             Rs1.Update()
@@ -172,7 +172,7 @@ Partial Public Class ExpStJalrinexInv
                             For R As Integer = 1 To 10
                                 OTEXPN = "PK" & Format(R, "00")
                                 BB = "BQ" & Format(R, "00")
-                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                     If Rs3.Fields(OTEXPN).Value = PKNO Then
                                         VOTP1 = "Y"
                                         Rs3.Fields(BB).Value = 0
@@ -337,7 +337,7 @@ Partial Public Class ExpStJalrinexInv
                             For R As Integer = 1 To 10
                                 OTEXPN = "PK" & Format(R, "00")
                                 BB = "BQ" & Format(R, "00")
-                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                     'PK1 OR PK2  OR PK3 ..... = PKNO
                                     If Rs3.Fields(OTEXPN).Value = PKNO Then
                                         'Change 0801 4 "> 5 "
@@ -494,7 +494,7 @@ Partial Public Class ExpStJalrinexInv
                                     Rs4.Fields("OTRC").Value = Rs3.Fields("OTRC").Value
                                     Rs4.Fields("OTR5").Value = DEPTCODE
                                     For XX As Integer = 0 To Rs4.Fields.Count - 1
-                                        If IsDBNull(Rs4.Fields(XX)) Then
+                                        If IsDBNull(Rs4.Fields(XX).Value) Then
                                             If Rs4.Fields(XX).Type = ADODB.DataTypeEnum.adVarWChar Then
                                                 Rs4.Fields(XX).Value = ""
                                             Else
