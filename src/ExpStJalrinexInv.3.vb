@@ -405,9 +405,9 @@ Partial Public Class ExpStJalrinexInv
                 ProSinMdl01.RsOp1 = "N"
             End If
             If ProSinMdl01.Rs7.RecordCount > 0 Then
-                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value) & Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value)
+                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "") & Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "")
                 ExpTableStru.PIQT = "CMB"
                 ExpTableStru.PRTFORM = "PKPRNT"
                 ' The fields are copied into ExpTableStru before Rs7 is closed, because a closed
@@ -432,9 +432,9 @@ Partial Public Class ExpStJalrinexInv
                 ProSinMdl01.RsOp1 = "N"
             End If
             If ProSinMdl01.Rs7.RecordCount > 0 Then
-                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value) & Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value)
+                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "") & Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "")
                 ExpTableStru.PIQT = "CMB"
                 ExpTableStru.PRTFORM = "INPRNT"
                 ' The values are read before the close, as in Cmd012; only PRTFORM differs.
@@ -457,9 +457,9 @@ Partial Public Class ExpStJalrinexInv
                 ProSinMdl01.RsOp1 = "N"
             End If
             If ProSinMdl01.Rs7.RecordCount > 0 Then
-                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value) & Trim(ProSinMdl01.Rs7.Fields("PI01").Value)
-                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value)
+                ExpTableStru.PINO = Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKNO = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "") & Trim(ProSinMdl01.Rs7.Fields("PI01").Value & "")
+                ExpTableStru.PKTRN = Trim(ProSinMdl01.Rs7.Fields("BTH01").Value & "")
                 ExpTableStru.PIQT = "CMB"
                 ExpTableStru.PRTFORM = "JALRINEX"
                 ' This closes like the print buttons, clears KillMdb and shows the JALRINEX print form.
