@@ -94,8 +94,8 @@ Partial Public Class ExpStJalrinexInv
                 EXPALL.Show()
             Else
                 ' Batches cannot be skipped. With NewPkTrn = 3, entering 4 is accepted, but
-                ' entering 5 falls back to 3. Non-numeric input makes CDbl throw.
-                If CDbl(PKTRN) > CDbl(NewPkTrn) + 1 Or PKTRN = "" Then
+                ' entering 5 falls back to 3. Non-numeric input also falls back to 3.
+                If Not IsNumeric(PKTRN) OrElse CDbl(PKTRN) > CDbl(NewPkTrn) + 1 Or PKTRN = "" Then
                     MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                     PKTRN = Format(NewPkTrn, "##")
                 End If
@@ -193,7 +193,7 @@ Partial Public Class ExpStJalrinexInv
             PiQtRcdShow()
         End If
         If TxtR1Show = "CMBRCRD" Then
-            Rs7.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
+            Rs7.Seek(New Object() {PageBeginItem, PageBeginItem2}, SeekEnum.adSeekFirstEQ)
             If Rs7.EOF = False Then
                 DD = 1
                 While DD <= 15
