@@ -337,7 +337,7 @@ Partial Public Class ExpStJalrinexInv
                     DGd1.Refresh()
                 End If
             End If
-        ElseIf TxtR1Show = "PKMEA" Then
+        ElseIf TxtR1Show = "PKMEA" AndAlso DGd1.CurrentRow IsNot Nothing Then
             TxtNbr0.Text = DGd1(0, DGd1.CurrentRow.Index).Value
             If Trim(TxtNbr0.Text) <> "" Then
                 DGd1.Rows.Clear()
