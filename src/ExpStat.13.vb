@@ -185,7 +185,7 @@ Partial Public Class ExpStat
                 PageBeginItem2 = PageEndItem2 '商品序號
             Else
                 PageBeginItem = PageBeginItem
-                PageBeginItem2 = PageEndItem2 '商品序號
+                PageBeginItem2 = PageBeginItem2 '商品序號
             End If
         Else
             ' Amount and quantity modes seek on one value only.
@@ -295,12 +295,14 @@ Partial Public Class ExpStat
             ' and the reference is dropped right after.
             oXL = New Excel.Application
             ExcelVer = oXL.Version
+            oXL.Quit()
             oXL = Nothing
             StatEachItemDetailToExcel()
         End If
         If CaseType = "VELNETRO" Then
             oXL = New Excel.Application
             ExcelVer = oXL.Version
+            oXL.Quit()
             oXL = Nothing
             StatItemToExcelVelnetro()
         End If
@@ -309,6 +311,7 @@ Partial Public Class ExpStat
     Private Sub Cmd19_Click(sender As Object, e As System.EventArgs) Handles Cmd19.Click
     oXL = New Excel.Application
     ExcelVer = oXL.Version
+    oXL.Quit()
     oXL = Nothing
     If OptKind1.Checked = True Then
         StatEachItemToExcel()
