@@ -151,7 +151,7 @@ Partial Public Class ExpStat
                                 Rs1.Requery()
                                 Rs1.Index = "TBUYAMT"
 
-                                Rs1.Seek(CDbl(TxtNbr0.Text), SeekEnum.adSeekFirstEQ)
+                                Rs1.Seek(CDbl(TxtNbr0.Text), SeekEnum.adSeekAfterEQ)
 
                                 If Rs1.EOF = False Then
                                     Rs1.MovePrevious()
