@@ -98,7 +98,7 @@ Partial Public Class ExpStat
             ' total.
             TtlWidth = FldLen1 + FldLen2 + FldLen3 + FldLen4 + FldLen5 + FldLen6 + FldLen7 + FldLen8 + FldLen9 + FldLen10 + FldLen11 + FldLen12 + FldLen13
             DifLen = 10773 - TtlWidth - 30
-            If DifLen >= 24 Then
+            If DifLen >= 15 Then
                 ' For example, TtlWidth 9943 gives DifLen 800 and EaMLen 100, which is added to
                 ' each column width below.
                 EaMLen = Int(DifLen / 8)
@@ -202,7 +202,7 @@ Partial Public Class ExpStat
         ' The total row is written once, after the last record.
         RowTrn = RowTrn + 1
         Range1 = "A" & RowTrn
-        Range2 = "J" & RowTrn
+        Range2 = "G" & RowTrn
         oXL.Range(Range1, Range2).Merge()
         oXL.Range(Range1).HorizontalAlignment = 3
         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
@@ -225,6 +225,7 @@ Partial Public Class ExpStat
             oSheet.SaveAs("C:\EXCEL-STAT\" & ExpTableStru.MCSTM & ExpOdrToHistory.CacPeriods & "Amt.XLS")
         End If
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
         CmdEnd.Visible = True
         If ProSinMdl01.ExcelVer > 10 Then
