@@ -109,9 +109,10 @@ Partial Public Class ExpStat
             ' 30 units are kept back as margin. Example: a total of 10000 gives DifLen 743, so
             ' each of the 8 columns gains Int(743 / 8) = 92.
             DifLen = (10773 - TtlWidth) - 30
-            If DifLen >= 24 Then
+            If DifLen >= 15 Then
                 EaMLen = Int(DifLen / 8)
             Else
+                XFont.Dispose()
                 FONTSZ = FONTSZ - 1
             End If
         Loop
@@ -263,6 +264,7 @@ Partial Public Class ExpStat
         End If
 
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
 
         CmdEnd.Visible = True
