@@ -21,6 +21,7 @@ Partial Public Class ExpStat
         oXL.Range(Range1).HorizontalAlignment = 3
         ' XFont is used only for measuring and must match the Excel font name and size set below,
         ' or the computed row heights will not fit the text.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = FONTSZ
