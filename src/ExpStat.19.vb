@@ -26,6 +26,7 @@ Partial Public Class ExpStat
         oXL.Range(Range1).HorizontalAlignment = 3
         ' Built from the current FONTSZ; columns C to G reuse the font from column B for
         ' measuring.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = FONTSZ
@@ -42,6 +43,7 @@ Partial Public Class ExpStat
 
         Range1 = "B" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = 3
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = FONTSZ
