@@ -64,7 +64,7 @@ Partial Class ExpStat
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
                 If Row = TtlLin Then oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
                 oXL.Range(Range1).RowHeight = 15.2851
-                oXL.Range(Range1).Text = FLD2
+                oXL.Range(Range1).Value = FLD2
 
                 Range1 = "C" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 4
@@ -75,7 +75,7 @@ Partial Class ExpStat
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
                 If Row = TtlLin Then oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
                 oXL.Range(Range1).RowHeight = 15.2851
-                oXL.Range(Range1).Text = FLD3
+                oXL.Range(Range1).Value = FLD3
 
                 Range1 = "D" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
