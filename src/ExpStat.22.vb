@@ -44,7 +44,7 @@ Partial Public Class ExpStat
         DifLen = 0
         ' Shrinks the font one point per pass until the measured columns leave at least 24 units
         ' of the 10773 budget, keeping 30 units back as a margin.
-        Do While DifLen < 15
+        Do While DifLen < 24
             XFont = New System.Drawing.Font(FONTNME, FONTSZ)
             FldLen1 = 0
             FldLen2 = 0
@@ -254,6 +254,7 @@ Partial Public Class ExpStat
         End If
 
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
         CmdEnd.Visible = True
         If ExcelVer > 10 Then
