@@ -35,12 +35,12 @@ Partial Public Class ExpStat
                 Range1 = "B" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
-                oXL.Range(Range1).Text = FLD2
+                oXL.Range(Range1).Value = FLD2
 
                 Range1 = "C" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 4
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
-                oXL.Range(Range1).Text = FLD3
+                oXL.Range(Range1).Value = FLD3
 
                 Range1 = "D" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
