@@ -13,6 +13,7 @@ Partial Public Class ExpStat
         ' XFont is used only for measuring heights through g. The cells themselves are set to
         ' Times New Roman, so each row height follows this font's line height, not the font Excel
         ' draws with.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ)
         '把標題一口氣出完....
         RowTrn = RowTrn + 1
