@@ -49,13 +49,13 @@ Partial Public Class ExpStat
                 RowTrn = RowTrn + 1
                 oXL.Range("A" & RowTrn, "R" & RowTrn).RowHeight = 15.2851
 
-                oXL.Range("A" & RowTrn, "R" & RowTrn).Font.Name = FONTNME
-                oXL.Range("A" & RowTrn, "R" & RowTrn).Font.Size = FONTSZ
-                oXL.Range("A" & RowTrn, "R" & RowTrn).VerticalAlignment = 3
+                oXL.Range("A" & RowTrn, "S" & RowTrn).Font.Name = FONTNME
+                oXL.Range("A" & RowTrn, "S" & RowTrn).Font.Size = FONTSZ
+                oXL.Range("A" & RowTrn, "S" & RowTrn).VerticalAlignment = 3
                 ' Only the final row gets a bottom edge, so a block of several rows is closed just
                 ' once.
                 If V = TtlLin Then
-                    oXL.Range("A" & RowTrn, "R" & RowTrn).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
+                    oXL.Range("A" & RowTrn, "S" & RowTrn).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
                 End If
 
                 Range1 = "A" & RowTrn
@@ -67,12 +67,12 @@ Partial Public Class ExpStat
                 Range1 = "B" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
-                oXL.Range(Range1).Text = FLD2
+                oXL.Range(Range1).Value = FLD2
 
                 Range1 = "C" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
-                oXL.Range(Range1).Text = FLD3
+                oXL.Range(Range1).Value = FLD3
 
                 Range1 = "D" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
@@ -98,9 +98,9 @@ Partial Public Class ExpStat
                 Range1 = "H" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 4
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
-                ' FLD8 already holds two decimals and is reformatted here with grouping and one
-                ' decimal, so "1234.56" shows as "1,234.6".
-                oXL.Range(Range1).Value = Format(FLD8, "###,###,##0.0")
+                ' FLD8 already holds two decimals and is reformatted here with grouping and two
+                ' decimals, so "1234.56" shows as "1,234.56".
+                oXL.Range(Range1).Value = Format(FLD8, "###,###,##0.00")
 
                 Range1 = "I" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
@@ -163,7 +163,7 @@ Partial Public Class ExpStat
                 oXL.Range(Range1).HorizontalAlignment = 2
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 9
                 oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 3
-                oXL.Range(Range1).Text = FLD19
+                oXL.Range(Range1).Value = FLD19
 
                 ' Rect goes up once for each row written, keeping it in step with RowTrn.
                 Rect = Rect + 1
