@@ -206,6 +206,7 @@ Partial Public Class ExpStat
 
 
     Private Sub CmdEnd_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEnd.Click
+        CloseRsConn()
         Me.Close()
         EXPALL.Show()
     End Sub
