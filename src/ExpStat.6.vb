@@ -98,7 +98,7 @@ Partial Public Class ExpStat
         If Para3 = "TFRALL" Or Para3 = "CHKALL" Then
             ' The second pass repeats the same path rules for the companion file, whose name ends
             ' in Amt.MDB instead of .MDB.
-            MCSTM = TxtCstm.Text
+            MCSTM = Trim(TxtCstm.Text)
             OdrYear = "ALL"
             If Para3 = "TFRALL" Then
                 If Para = "CSBUY" Then
@@ -116,7 +116,7 @@ Partial Public Class ExpStat
                 End If
             End If
         Else
-            MCSTM = TxtCstm.Text
+            MCSTM = Trim(TxtCstm.Text)
             OdrYear = TxtYear.Text
             OdrYear2 = TxtYear2.Text
             CacPeriods = Mid(OdrYear, 1, 4) & Mid(OdrYear, 6, 2) & Mid(OdrYear, 9, 2) & "-" & Mid(OdrYear2, 1, 4) & Mid(OdrYear2, 6, 2) & Mid(OdrYear2, 9, 2)
