@@ -89,10 +89,10 @@ Partial Public Class ExpStat
                         Rs11.MoveNext()
                         REC = REC + 1
                     Loop
-                    Rs11.Close()
-                    Conn11.Close()
-                    RsOp11 = "N"
                 End If
+                Rs11.Close()
+                Conn11.Close()
+                RsOp11 = "N"
             End If
             Rs2.MoveNext()
         Loop
@@ -174,10 +174,10 @@ Partial Public Class ExpStat
                             Rs11.MoveNext()
                             REC = REC + 1
                         Loop
-                        Rs11.Close()
-                        Conn11.Close()
-                        RsOp11 = "N"
                     End If
+                    Rs11.Close()
+                    Conn11.Close()
+                    RsOp11 = "N"
                 End If
             End If
             Rs2.MoveNext()
@@ -267,10 +267,10 @@ Partial Public Class ExpStat
                             Rs11.MoveNext()
                             REC = REC + 1
                         Loop
-                        Rs11.Close()
-                        Conn11.Close()
-                        RsOp11 = "N"
                     End If
+                    Rs11.Close()
+                    Conn11.Close()
+                    RsOp11 = "N"
                 End If
                 ' MoveNext runs only for matching rows; a non-matching row ends the loop through
                 ' Exit Do.
