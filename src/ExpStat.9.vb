@@ -97,7 +97,7 @@ Partial Public Class ExpStat
             Rs1!TPFTAMT = Rs1!TPFTAMT + (((((MQUP * (1 - MINS)) - ((MNOW / MQRAT) + (MFRT * MMEA))) / MQUP) * 100) * (Rs11!QTY * Rs11!QUP))
             Rs1!ITMSHIPAMT = Rs11!QUP * Rs11!TSHQTY : Rs1!TSHIPAMT = Rs1!TSHIPAMT + (Rs11!QUP * Rs11!TSHQTY)
             Rs1!ITMSHIPCOST = Rs11!CST * Rs11!TSHQTY
-            Rs1!TSHIPCOST = Rs11!CST * Rs11!TSHQTY
+            Rs1!TSHIPCOST = Rs1!TSHIPCOST + (Rs11!CST * Rs11!TSHQTY)
             Rs1!CRUSD = Rs11!CRUSD : Rs1!CSTDLR = Rs11!CSTDLR : Rs1!CFTCBM = Rs11!CFTCBM
             Rs1.Update()
         End If
