@@ -122,7 +122,7 @@ Partial Public Class ExpStat
                             LblExp4.Text = ""
                         End If
                     Else
-                        LblExp2.Text = "你目前選的是查詢從頭到尾全部的成交項目 !!"
+                        LblExp2.Text = "你目前選的是查詢一段期間的成交項目 !!"
                         LblExp3.Text = ""
                         LblExp4.Text = ""
                     End If
@@ -254,7 +254,7 @@ Partial Public Class ExpStat
             ' The input sits right after Label50, at 0 + 4100 = 4100 units.
             TxtCstm.Left = Label50.Left + Label50.Width
             TxtCstm.Height = ScrRate * 300
-            TxtCstm.Width = ScrRate * 1500
+            TxtCstm.Width = ScrRate2 * 1500
             ' This is cleared on every call, so the user has to type a customer short name or
             ' factory code before CmdDo will run.
             TxtCstm.Text = ""
@@ -297,8 +297,8 @@ Partial Public Class ExpStat
 
                 LblExp0.Text = "輸好以後請將滑鼠點在上面客戶, 工廠或年份的空格內, 點下面的按鈕開始做 !!!"
                 LblExp1.Text = ""
-                If GoVer = "LOCAL" Then LblExp2.Text = " 需要很久的時間, 請在離峰時間來做 !!"
                 LblExp2.Text = ""
+                If GoVer = "LOCAL" Then LblExp2.Text = " 需要很久的時間, 請在離峰時間來做 !!"
                 LblExp3.Text = ""
                 LblExp4.Text = ""
             Else
