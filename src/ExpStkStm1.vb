@@ -650,6 +650,7 @@ Public Class ExpStkStm1
     ''' and leaves the grid as it is.
     ''' </summary>
     Private Sub DGd1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGd1.MouseClick
+        If DGd1.CurrentRow Is Nothing Then Exit Sub
         If TxtR1Show = "ODQTRCD" Then
             TxtNbr0.Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
             If Trim(TxtNbr0.Text) <> "" Then
@@ -728,7 +729,7 @@ Public Class ExpStkStm1
                 MsgBox("NOT FOUND, NOT CHANGE !")
                 If Rs1.Index = "FCTY" Then
                     PageBeginItem = PageBeginItem
-                    PageBgnRec = Rs1.Fields("ITMREC").Value
+                    PageBgnRec = PageBgnRec
                 Else
                     PageBeginItem = PageBeginItem
                 End If
@@ -1077,8 +1078,8 @@ Public Class ExpStkStm1
             Text3(TT.TabIndex - 1).Width = 350
             Label3(TT.TabIndex).Visible = True
             If TT.TabIndex <= 23 Then
-                Label3(TT.TabIndex + 24).Visible = False
-                Label3(TT.TabIndex + 23).Visible = True
+                Label3(TT.TabIndex + 25).Visible = False
+                Label3(TT.TabIndex + 24).Visible = True
             End If
             If TT.TabIndex > 23 Then
                 Label3(18).Visible = True
@@ -1114,10 +1115,10 @@ Public Class ExpStkStm1
             End If
         End If
         ' Boxes 6 and 7 write DSCNT, DSCNTAMT and NETAMT straight to the current Rs6 record and
-        ' call Update on every key press. These values are therefore stored even if the save
-        ' button is never clicked. KeyDown runs before the pressed key changes Text, so each
-        ' calculation uses the text as it stood before that key.
-        If TT.TabIndex = 6 Or TT.TabIndex = 7 Then
+        ' call Update when Enter, Down or Up is pressed. These values are therefore stored even if
+        ' the save button is never clicked. Those keys do not change Text, so each calculation
+        ' uses the text as typed.
+        If (TT.TabIndex = 6 Or TT.TabIndex = 7) And (e.KeyCode = 13 Or e.KeyCode = 40 Or e.KeyCode = 38) Then
             '計算折扣金額
             If IsNumeric(Text3(6).Text) = True Then
                 If CDbl(Text3(6).Text) > 0 Then
@@ -1237,13 +1238,31 @@ Public Class ExpStkStm1
                     Rs6.Update()
                 End If
             Next
-            ' CODE, SNME and ODRAMT (boxes 0, 1 and 5) are not written back. NETAMT keeps the
-            ' value last computed in Text3_KeyDown.
+            ' CODE, SNME and ODRAMT (boxes 0, 1 and 5) are not written back. NETAMT is computed
+            ' here from ODRAMT and the discount.
             Rs6.Fields("ODRNBR").Value = Text3(2).Text
-            Rs6.Fields("ODRDTE").Value = Text3(3).Text
-            Rs6.Fields("DELDTE").Value = Text3(4).Text
-            Rs6.Fields("DSCNT").Value = Text3(6).Text
-            Rs6.Fields("DSCNTAMT").Value = Text3(7).Text
+            If Trim(Text3(3).Text) <> "" Then
+                Rs6.Fields("ODRDTE").Value = Text3(3).Text
+            Else
+                Rs6.Fields("ODRDTE").Value = #12/30/1899#
+            End If
+            If Trim(Text3(4).Text) <> "" Then
+                Rs6.Fields("DELDTE").Value = Text3(4).Text
+            Else
+                Rs6.Fields("DELDTE").Value = #12/30/1899#
+            End If
+            If IsNumeric(Text3(6).Text) AndAlso CDbl(Text3(6).Text) > 0 Then
+                Rs6.Fields("DSCNT").Value = CDbl(Text3(6).Text)
+                Rs6.Fields("DSCNTAMT").Value = Int(CDbl(Text3(6).Text) * Rs6.Fields("ODRAMT").Value / 100)
+            Else
+                Rs6.Fields("DSCNT").Value = 0
+                If IsNumeric(Text3(7).Text) Then
+                    Rs6.Fields("DSCNTAMT").Value = CDbl(Text3(7).Text)
+                Else
+                    Rs6.Fields("DSCNTAMT").Value = 0
+                End If
+            End If
+            Rs6.Fields("NETAMT").Value = Rs6.Fields("ODRAMT").Value - Rs6.Fields("DSCNTAMT").Value
             Rs6.Fields("ADVAMT").Value = Text3(8).Text
             Rs6.Fields("UNPCNT").Value = Text3(9).Text
             Rs6.Fields("TAXPCNT").Value = Text3(10).Text
