@@ -25,6 +25,7 @@ Partial Module ExpTableStru
             ProSinMdl01.strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";"
             ProSinMdl01.Cat = New ADOX.CatalogClass
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)    '製作資料檔
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ' The create catalog is released here. Both a new and an existing file are then opened
             ' the same way below.
             ProSinMdl01.Cat = Nothing
@@ -36,8 +37,8 @@ Partial Module ExpTableStru
         ' still raises an error to the caller.
         ProSinMdl01.CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsName & ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";")
         ProSinMdl01.Cat.ActiveConnection = ProSinMdl01.CatConn
-        ' From here to the end of the sub, errors do not stop execution. Err is checked only after
-        ' the table append, so a failed column append or delete further down passes silently.
+        ' From here until the table append below is checked, errors do not stop execution. Err is
+        ' checked only after the table append.
         On Error Resume Next
         ProSinMdl01.tbl = New ADOX.TableClass
         Dim i As Double                                             '宣告游標變數
@@ -281,9 +282,11 @@ Partial Module ExpTableStru
         ' If the file already has a PIRECORD table, this append fails. The table built above is
         ' then discarded and the error code chosen below decides what happens next.
         ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
-        ' Only this error code is handled as "table already exists". Any other result, including
-        ' no error, takes the new-table branch.
+        ' Only this error code is handled as "table already exists". Any other error is raised to
+        ' the caller, and no error takes the new-table branch.
         If Err.Number = -2147217857 Then '表格已存在
+            Err.Clear()
+            On Error GoTo 0
             ProSinMdl01.tbl = Nothing
             Dim j As Double
             ' FF1 is reused as a found flag. It must be cleared before each search, or an earlier
@@ -332,10 +335,14 @@ Partial Module ExpTableStru
                 ' The widths match the CMISPCNT and CMISAMT definitions in the full table above,
                 ' so new and upgraded files carry the same columns.
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("CMISPCNT", ADOX.DataTypeEnum.adDouble, 5)
+                On Error Resume Next
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("CMISPCNT").Properties("Jet OLEDB:allow zero length").Value = -1
+                On Error GoTo 0
 
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("CMISAMT", ADOX.DataTypeEnum.adDouble, 10)
+                On Error Resume Next
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("CMISAMT").Properties("Jet OLEDB:allow zero length").Value = -1
+                On Error GoTo 0
 
             End If
             ProSinMdl01.FF1 = ""
@@ -354,7 +361,9 @@ Partial Module ExpTableStru
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("SHIPPING", ADOX.DataTypeEnum.adVarWChar, 15)
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("SHIPPING").Properties("Jet OLEDB:allow zero length").Value = -1
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("SHIPOUTDATE", ADOX.DataTypeEnum.adDate, 10)
+                On Error Resume Next
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("SHIPOUTDATE").Properties("Jet OLEDB:allow zero length").Value = -1
+                On Error GoTo 0
             End If
             ProSinMdl01.FF1 = ""
 
@@ -402,6 +411,11 @@ Partial Module ExpTableStru
             ProSinMdl01.CatConn.Close() '關閉資料庫
             ProSinMdl01.CatConn = Nothing
             ProSinMdl01.Cat = Nothing
+        ElseIf Err.Number <> 0 Then
+            Dim ex As Exception = Err.GetException()
+            On Error GoTo 0
+            ProSinMdl01.CatConn.Close()
+            Throw ex
         Else '沒有問題則是新增加的表'
             ' The append succeeded, so the table was just created and has no rows yet.
             ProSinMdl01.tbl = Nothing
