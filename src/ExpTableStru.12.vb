@@ -20,6 +20,7 @@ Partial Module ExpTableStru
             Cat = New ADOX.Catalog()
             ' The file is created with PSWD. Every later open must use the same password.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             HaveMdb = "N"
         Else
