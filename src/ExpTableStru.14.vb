@@ -369,25 +369,25 @@ Partial Module ExpTableStru
                 If Cat.Tables("CSTMLIST").Columns(J).Name = "SDMK1" Then FF1 = "HAVE"
             Next J
             If FF1 <> "HAVE" Then
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK1", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK1", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK1").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK2", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK2", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK2").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK3", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK3", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK3").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK4", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK4", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK4").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK5", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK5", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK5").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK6", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK6", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK6").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK7", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK7", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK7").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK8", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK8", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK8").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK9", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK9", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK9").Properties("Jet OLEDB:allow zero length").Value = True
-                Cat.Tables("CSTMLIST").Columns.Append("SDMK10", ADOX.DataTypeEnum.adVarWChar, 15)
+                Cat.Tables("CSTMLIST").Columns.Append("SDMK10", ADOX.DataTypeEnum.adVarWChar, 20)
                 Cat.Tables("CSTMLIST").Columns("SDMK10").Properties("Jet OLEDB:allow zero length").Value = True
                 Cat.Tables("CSTMLIST").Columns.Append("OLN11", ADOX.DataTypeEnum.adVarWChar, 80)
                 Cat.Tables("CSTMLIST").Columns("OLN11").Properties("Jet OLEDB:allow zero length").Value = True
@@ -508,6 +508,17 @@ Partial Module ExpTableStru
                 Cat.Tables("CSTMLIST").Columns("QDLR").Properties("Jet OLEDB:allow zero length").Value = True
                 Cat.Tables("CSTMLIST").Columns.Append("CFTCBM", ADOX.DataTypeEnum.adVarWChar, 1)
                 Cat.Tables("CSTMLIST").Columns("CFTCBM").Properties("Jet OLEDB:allow zero length").Value = True
+            End If
+
+            FF1 = ""
+            For J = 0 To Cat.Tables("CSTMLIST").Columns.Count - 1
+                If Cat.Tables("CSTMLIST").Columns(J).Name = "ADDE" Then FF1 = "HAVE"
+            Next J
+            If FF1 <> "HAVE" Then
+                Cat.Tables("CSTMLIST").Columns.Append("ADDE", ADOX.DataTypeEnum.adVarWChar, 30)
+                Cat.Tables("CSTMLIST").Columns("ADDE").Properties("Jet OLEDB:allow zero length").Value = True
+                Cat.Tables("CSTMLIST").Columns.Append("ADDF", ADOX.DataTypeEnum.adVarWChar, 30)
+                Cat.Tables("CSTMLIST").Columns("ADDF").Properties("Jet OLEDB:allow zero length").Value = True
             End If
 
 
