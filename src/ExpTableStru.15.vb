@@ -21,6 +21,7 @@ Partial Module ExpTableStru
             Cat.Create(strConn)
             ' The creating catalog is released before a new catalog and connection are built for
             ' the same file.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
         End If
@@ -275,10 +276,14 @@ Partial Module ExpTableStru
             Exit Sub
         Else
             ' This branch is reached whenever the append did not report the existing-table error.
-            ' That includes a newly created table and any other error code. CslistChange is left
+            ' That includes a newly created table and any other error code; another error is
+            ' raised to the caller after the connection is closed. CslistChange is left
             ' at its previous value here.
+            Dim appendErr As Exception = Err.GetException()
             tbl = Nothing
             CatConn.Close() : CatConn = Nothing : Cat = Nothing
+            On Error GoTo 0
+            If appendErr IsNot Nothing Then Throw appendErr
             FirstOPenFile()
         End If
     End Sub
