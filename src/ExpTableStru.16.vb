@@ -17,6 +17,7 @@ Partial Module ExpTableStru
             ' The file is created with password PSWD. The catalog is released here and reopened
             ' below through its own connection, so both paths continue the same way.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             ' "N" marks a file created on this call and "Y" a file that was already there.
             HaveMdb = "N"
@@ -28,8 +29,8 @@ Partial Module ExpTableStru
         ' The password must match the one used when the file was created, or the open fails.
         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" & "data source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
-        ' Stays in force for the rest of the Sub, so failures in the column appends, the index
-        ' appends and the upgrade appends below are all passed over silently.
+        ' Stays in force for the rest of the Sub, so failures while building the table below are
+        ' passed over; failures of the table append and the upgrade appends go to AppendFailed.
         On Error Resume Next
         tbl = New ADOX.Table
         With tbl
@@ -164,10 +165,11 @@ Partial Module ExpTableStru
             .Indexes.Append("OURNBR", "OURNBR")
             .Indexes.Append("PINBR", "PINBR")
         End With
+        Err.Clear()
         Cat.Tables.Append(tbl)
-        ' Only this error number leads to the upgrade path for an existing table. Because On Error
-        ' Resume Next is active, Err.Number holds the last error raised since then, and any other
-        ' error skips the upgrade and goes on to FirstOPenFile.
+        ' Only this error number leads to the upgrade path for an existing table. Any other error
+        ' from the table append goes to AppendFailed, which releases the connection and raises it.
+        If Err.Number <> 0 And Err.Number <> -2147217857 Then GoTo AppendFailed
         If Err.Number = -2147217857 Then
             tbl = Nothing
             FF1 = ""
@@ -180,7 +182,9 @@ Partial Module ExpTableStru
                 End If
             Next
             If FF1 <> "HAVE" Then
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("BARCODENBR", ADOX.DataTypeEnum.adVarWChar, 22)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 ' -1 is True, letting the new text column store empty strings as well as Null.
                 Cat.Tables("TABLE1").Columns("BARCODENBR").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
@@ -192,7 +196,9 @@ Partial Module ExpTableStru
                 End If
             Next
             If FF1 <> "HAVE" Then
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("NCMNBR", ADOX.DataTypeEnum.adVarWChar, 22)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("NCMNBR").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
@@ -203,7 +209,9 @@ Partial Module ExpTableStru
                 End If
             Next
             If FF1 <> "HAVE" Then
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("SPMARKCSTM", ADOX.DataTypeEnum.adVarWChar, 30)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("SPMARKCSTM").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
 
@@ -217,17 +225,29 @@ Partial Module ExpTableStru
             ' HFRAT stands for the whole group of six rate and currency columns. If HFRAT exists,
             ' none of the other five are checked or added.
             If FF1 <> "HAVE" Then
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("HFRAT", ADOX.DataTypeEnum.adInteger, 7)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("HFRAT").Properties("Jet OLEDB:allow zero length").Value = -1
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("HFCRY", ADOX.DataTypeEnum.adVarWChar, 3)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("HFCRY").Properties("Jet OLEDB:allow zero length").Value = -1
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("LFRAT", ADOX.DataTypeEnum.adInteger, 7)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("LFRAT").Properties("Jet OLEDB:allow zero length").Value = -1
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("LFCRY", ADOX.DataTypeEnum.adVarWChar, 3)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("LFCRY").Properties("Jet OLEDB:allow zero length").Value = -1
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("PFRAT", ADOX.DataTypeEnum.adInteger, 7)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("PFRAT").Properties("Jet OLEDB:allow zero length").Value = -1
+                Err.Clear()
                 Cat.Tables("TABLE1").Columns.Append("PFCRY", ADOX.DataTypeEnum.adVarWChar, 3)
+                If Err.Number <> 0 Then GoTo AppendFailed
                 Cat.Tables("TABLE1").Columns("PFCRY").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
@@ -243,9 +263,18 @@ Partial Module ExpTableStru
         CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
-        ' Reached only when TABLE1 was just appended to the catalog or failed with an error other
-        ' than the upgrade one.
+        ' Reached only when TABLE1 was just appended to the catalog.
         Call FirstOPenFile()
+        Exit Sub
+AppendFailed:
+        Dim failNumber As Integer = Err.Number
+        Dim failText As String = Err.Description
+        On Error GoTo 0
+        tbl = Nothing
+        CatConn.Close()
+        CatConn = Nothing
+        Cat = Nothing
+        Err.Raise(failNumber, , failText)
     End Sub
     Sub Cs2ToCs2()
     End Sub
