@@ -4,8 +4,9 @@ Partial Module ExpTableStru
 
     ''' <summary>
     ''' Builds the country's database path from OCntyDir and MCNTY, creates the file if absent, adds
-    ''' TABLE1 to it, and then calls FirstOPenFile unless the table append fails with the one error
-    ''' code checked below. MCNTY, OCntyDir and PSWD must be set before calling.
+    ''' TABLE1 to it, and then calls FirstOPenFile. It returns quietly if the table append fails with
+    ''' the one error code checked below, and raises any other failure to the caller. MCNTY, OCntyDir
+    ''' and PSWD must be set before calling.
     ''' </summary>
     Public Sub AdoCntyFile()
         ' No separator is added, so OCntyDir must end with one; for example "C:\DATA\" and "US"
@@ -20,6 +21,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             ' HaveMdb records whether this call created the file ("N") or found it already there
             ' ("Y").
@@ -163,8 +165,8 @@ Partial Module ExpTableStru
         ' The table is only written to the file here; any failure is left in Err rather than
         ' raised.
         Cat.Tables.Append(tbl)
-        ' Only this exact error number skips FirstOPenFile. Any other failure, including one from
-        ' the column or index setup, still reaches FirstOPenFile.
+        ' Only this exact error number skips FirstOPenFile quietly. Any other failure, including one
+        ' from the column or index setup, is raised to the caller instead of reaching FirstOPenFile.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             CatConn.Close()
@@ -172,12 +174,18 @@ Partial Module ExpTableStru
             Cat = Nothing
             Exit Sub
         Else
+            Dim ex As Exception = Nothing
+            If Err.Number <> 0 Then ex = Err.GetException()
             tbl = Nothing
             ' The catalog connection is closed before FirstOPenFile runs, so this routine no
             ' longer holds its own connection to the file at that point.
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If ex IsNot Nothing Then
+                On Error GoTo 0
+                Throw ex
+            End If
             FirstOPenFile()
         End If
 
