@@ -22,6 +22,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog
@@ -219,7 +220,7 @@ Partial Module ExpTableStru
                 Cat.Tables("FCTYLIST").Columns("NAME2").Properties("Jet OLEDB:allow zero length").Value = -1
                 Cat.Tables("FCTYLIST").Columns.Append("ADD3", ADOX.DataTypeEnum.adVarWChar, 30)
                 Cat.Tables("FCTYLIST").Columns("ADD3").Properties("Jet OLEDB:allow zero length").Value = -1
-                Cat.Tables("FCTYLIST").Columns.Append("ADD4", ADOX.DataTypeEnum.adVarWChar, 3)
+                Cat.Tables("FCTYLIST").Columns.Append("ADD4", ADOX.DataTypeEnum.adVarWChar, 30)
                 Cat.Tables("FCTYLIST").Columns("ADD4").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
@@ -250,12 +251,13 @@ Partial Module ExpTableStru
             FF1 = ""
             BB1 = Cat.Tables("FCTYLIST").Columns.Count
             BB1 = ""
-            ' The upgrade path closes the connection it opened. The other path only releases it.
+            ' Both paths close the connection before releasing it.
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
         Else
             tbl = Nothing
+            CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
             ' FirstOPenFile is reached only when the append did not report an existing table. The
