@@ -23,6 +23,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             ' HaveMdb is "N" when this call created the file and "Y" when the file was already on
             ' disk.
