@@ -21,6 +21,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' Catalog.Create cannot create over an existing file, so the old one is deleted first.
@@ -29,6 +30,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         '==============================
@@ -275,10 +277,12 @@ Partial Module ExpTableStru
         If Err.Number = -2147217857 Then
             'Table已存在TABLE已存在
             tbl = Nothing
+            CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
         Else
             tbl = Nothing
+            CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
             ' The catalog objects are released before the next screen is opened.
