@@ -25,6 +25,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         ' This runs whether the file is new or old. The catalog needs an active connection before
@@ -322,7 +323,7 @@ Partial Module ExpTableStru
                 ' write of "" to a text column.
                 Cat.Tables("ODSTATU").Columns("CSTDLR").Properties("Jet OLEDB:allow zero length").Value = True
                 Cat.Tables("ODSTATU").Columns.Append("CFTCBM", ADOX.DataTypeEnum.adVarWChar, 1) 'Text /20160529
-                Cat.Tables("ODSTATU").Columns("CSTDLR").Properties("Jet OLEDB:allow zero length").Value = True
+                Cat.Tables("ODSTATU").Columns("CFTCBM").Properties("Jet OLEDB:allow zero length").Value = True
                 Cat.Tables("ODSTATU").Columns.Append("PQRAT", ADOX.DataTypeEnum.adDouble, 7)       'Number Int 2  /20160922
                 Cat.Tables("ODSTATU").Columns("PQRAT").Properties("Jet OLEDB:allow zero length").Value = True
             End If
