@@ -26,6 +26,7 @@ Partial Module ExpTableStru
             ' open it below. Setting Cat to Nothing afterwards releases the catalog before it is
             ' reopened through CatConn.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -323,7 +324,7 @@ Partial Module ExpTableStru
                 ' well as Null.
                 Cat.Tables("QTSTATU").Columns("CSTDLR").Properties("Jet OLEDB:allow zero length").Value = -1
                 Cat.Tables("QTSTATU").Columns.Append("CFTCBM", adVarWChar, 1)
-                Cat.Tables("QTSTATU").Columns("CSTDLR").Properties("Jet OLEDB:allow zero length").Value = -1
+                Cat.Tables("QTSTATU").Columns("CFTCBM").Properties("Jet OLEDB:allow zero length").Value = -1
                 Cat.Tables("QTSTATU").Columns.Append("PQRAT", adDouble, 7)
                 Cat.Tables("QTSTATU").Columns("PQRAT").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
