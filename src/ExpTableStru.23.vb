@@ -19,6 +19,7 @@ Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' Release the creating catalog before opening a fresh connection to the new file.
             Cat = Nothing
         End If
