@@ -32,6 +32,7 @@ Partial Module ExpTableStru
             ' The new file is created with PSWD as its database password, so the connection opened
             ' below must use the same PSWD or it will fail.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             HaveMdb = "N"
         Else
