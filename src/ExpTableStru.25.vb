@@ -20,6 +20,7 @@ Partial Module ExpTableStru
             'Create database
             ProSinMdl01.Cat = New ADOX.Catalog
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ProSinMdl01.Cat = Nothing
         Else
             ' An existing file is deleted and rebuilt, so this database always starts empty. This
@@ -29,6 +30,7 @@ Partial Module ExpTableStru
             'Create database
             ProSinMdl01.Cat = New ADOX.Catalog
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ProSinMdl01.Cat = Nothing
         End If
 
@@ -118,10 +120,13 @@ Partial Module ExpTableStru
         End With
         ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
         If Err.Number = -2147217857 Then
+            Dim RebuildErr As Integer = 0
+            Dim RebuildDesc As String = ""
             'PKG letter is DELE: recreate the table
             If PKG = "DELE" Then
                 ' The rebuilt table has the same five nullable columns and no index, and this path
                 ' never calls FirstOPenFile.
+                Err.Clear()
                 ProSinMdl01.Cat.Tables.Delete("TABLE1")
                 ProSinMdl01.tbl = New ADOX.Table
                 With ProSinMdl01.tbl
@@ -138,11 +143,17 @@ Partial Module ExpTableStru
                     Next
                 End With
                 ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
+                RebuildErr = Err.Number
+                RebuildDesc = Err.Description
             End If
             ProSinMdl01.tbl = Nothing
             ProSinMdl01.CatConn.Close()
             ProSinMdl01.CatConn = Nothing
             ProSinMdl01.Cat = Nothing
+            If RebuildErr <> 0 Then
+                On Error GoTo 0
+                Err.Raise(RebuildErr, , RebuildDesc)
+            End If
         Else
             ProSinMdl01.tbl = Nothing
             ProSinMdl01.CatConn.Close()
@@ -173,6 +184,7 @@ Partial Module ExpTableStru
             'Create database
             ProSinMdl01.Cat = New ADOX.Catalog
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ProSinMdl01.Cat = Nothing
         Else
         End If
