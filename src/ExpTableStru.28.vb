@@ -33,6 +33,7 @@ Partial Module ExpTableStru
                       ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used for creation is dropped here. The file is then reopened through an
             ' explicit connection so the same Cat and CatConn pair can be closed in both branches
             ' at the end.
