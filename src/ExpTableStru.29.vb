@@ -206,10 +206,14 @@ Module ExpTableStru
             Cat = Nothing
             Exit Sub
         Else
+            Dim appendErr As Exception = Nothing
+            If Err.Number <> 0 Then appendErr = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If appendErr IsNot Nothing Then Throw appendErr
             ' Called after the connection is closed, so FirstOPenFile does not share this catalog.
             FirstOPenFile()
         End If
@@ -255,6 +259,11 @@ Module ExpTableStru
             Exit Sub
         Else
             Cat = Nothing
+            If Err.Number <> 0 Then
+                Dim appendErr As Exception = Err.GetException()
+                On Error GoTo 0
+                Throw appendErr
+            End If
         End If
     End Sub
     Public Sub AdoFtpPiQtMdb()
