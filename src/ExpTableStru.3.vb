@@ -73,10 +73,16 @@ Partial Module ExpTableStru
         ' As in AdoOdrRmk, this error number is taken to mean the table already exists, but here
         ' the index is not checked.
         If Err.Number = -2147217857 Then
-            tbl = Nothing
+            tbl = Nothing : Err.Clear()
+            CatConn.Close() : CatConn = Nothing : Cat = Nothing
         Else
             tbl = Nothing
-            CatConn = Nothing : Cat = Nothing
+            CatConn.Close() : CatConn = Nothing : Cat = Nothing
+        End If
+        If Err.Number <> 0 Then
+            Dim ErrNo As Integer = Err.Number, ErrSrc As String = Err.Source, ErrDsc As String = Err.Description
+            On Error GoTo 0
+            Err.Raise(ErrNo, ErrSrc, ErrDsc)
         End If
         Exit Sub
     End Sub
@@ -102,8 +108,8 @@ Partial Module ExpTableStru
         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & _
             DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
-        ' From here on, errors do not stop the sub. Only Err.Number after Tables.Append decides
-        ' the branch, so a failed column or index append is not reported.
+        ' From here on, errors do not stop the sub at once. Err.Number after Tables.Append decides
+        ' the branch, and any other error is raised again at the end.
         On Error Resume Next
         tbl = New Table
         Dim I As Double
@@ -159,7 +165,7 @@ Partial Module ExpTableStru
         ' This error number is taken to mean the table already exists. The table is left as it is,
         ' and only the FCTY index is checked and added if it is absent.
         If Err.Number = -2147217857 Then
-            tbl = Nothing : FF1 = ""
+            tbl = Nothing : FF1 = "" : Err.Clear()
             ' The check matches by index name only, so an index on FCTY under another name does
             ' not count.
             For I = 0 To Cat.Tables("ODRRMK").Indexes.Count - 1
@@ -180,6 +186,11 @@ Partial Module ExpTableStru
             End If : FF1 = ""
         Else
             tbl = Nothing : CatConn.Close() : CatConn = Nothing : Cat = Nothing
+        End If
+        If Err.Number <> 0 Then
+            Dim ErrNo As Integer = Err.Number, ErrSrc As String = Err.Source, ErrDsc As String = Err.Description
+            On Error GoTo 0
+            Err.Raise(ErrNo, ErrSrc, ErrDsc)
         End If
         Exit Sub
     End Sub
