@@ -17,6 +17,7 @@ Partial Module ExpTableStru
             Cat.Create(strConn)
             ' The creating catalog is released and the file is reopened through an ADO connection,
             ' so new and existing files follow the same path below.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog
@@ -152,10 +153,11 @@ Partial Module ExpTableStru
         tbl.Indexes.Append(indx1)
 
         With Cat
+            Err.Clear()
             .Tables.Append(tbl)
             ' Error code -2147217857 is taken as "table already exists": the table is kept as it
-            ' is and only a missing index is added. Any other value, including 0, counts as a new
-            ' table and leads to FirstOPenFile.
+            ' is and only a missing index is added. Any other error closes the connection without
+            ' opening files; only 0 counts as a new table and leads to FirstOPenFile.
             If Err.Number = -2147217857 Then
                 tbl = Nothing
                 FF1 = ""
@@ -198,7 +200,7 @@ Partial Module ExpTableStru
                 CatConn = Nothing
                 Cat = Nothing
                 ' 開啟各類資料表，並設定索引的綁定；
-                FirstOPenFile()
+                If Err.Number = 0 Then FirstOPenFile()
             End If
         End With
     End Sub
@@ -292,10 +294,11 @@ Partial Module ExpTableStru
         ' Single-column, non-unique index named after its column, CSTMFCTY.
         tbl.Indexes.Append("CSTMFCTY", "CSTMFCTY")
         With Cat
+            Err.Clear()
             .Tables.Append(tbl)
             ' Unlike CMBRCRD, an existing CSXLSRCD table gets no missing-index check. The CSTMFCTY
             ' index is added only when the table is first created.
-            If Err.Number = -2147217857 Then
+            If Err.Number <> 0 Then
                 tbl = Nothing
                 CatConn.Close()
                 CatConn = Nothing
