@@ -182,7 +182,7 @@ Partial Module ExpTableStru
             .Columns.Append("PI27", ADOX.DataTypeEnum.adVarWChar, 14)
             .Columns.Append("BTH27", ADOX.DataTypeEnum.adVarWChar, 2)
             .Columns.Append("DPT27", ADOX.DataTypeEnum.adVarWChar, 2)
-            .Columns.Append("DT27", ADOX.DataTypeEnum.adVarWChar, 2)
+            .Columns.Append("DT27", ADOX.DataTypeEnum.adDate, 10)
 
             .Columns.Append("PI28", ADOX.DataTypeEnum.adVarWChar, 14)
             .Columns.Append("BTH28", ADOX.DataTypeEnum.adVarWChar, 2)
