@@ -68,7 +68,7 @@ Partial Module ExpTableStru
                 .Append("PI24", DataTypeEnum.adVarWChar, 14) : .Append("BTH24", DataTypeEnum.adVarWChar, 2) : .Append("DPT24", DataTypeEnum.adVarWChar, 2) : .Append("DT24", DataTypeEnum.adDate, 10)
                 .Append("PI25", DataTypeEnum.adVarWChar, 14) : .Append("BTH25", DataTypeEnum.adVarWChar, 2) : .Append("DPT25", DataTypeEnum.adVarWChar, 2) : .Append("DT25", DataTypeEnum.adDate, 10)
                 .Append("PI26", DataTypeEnum.adVarWChar, 14) : .Append("BTH26", DataTypeEnum.adVarWChar, 2) : .Append("DPT26", DataTypeEnum.adVarWChar, 2) : .Append("DT26", DataTypeEnum.adDate, 10)
-                .Append("PI27", DataTypeEnum.adVarWChar, 14) : .Append("BTH27", DataTypeEnum.adVarWChar, 2) : .Append("DPT27", DataTypeEnum.adVarWChar, 2) : .Append("DT27", DataTypeEnum.adVarWChar, 2)
+                .Append("PI27", DataTypeEnum.adVarWChar, 14) : .Append("BTH27", DataTypeEnum.adVarWChar, 2) : .Append("DPT27", DataTypeEnum.adVarWChar, 2) : .Append("DT27", DataTypeEnum.adDate, 10)
                 .Append("PI28", DataTypeEnum.adVarWChar, 14) : .Append("BTH28", DataTypeEnum.adVarWChar, 2) : .Append("DPT28", DataTypeEnum.adVarWChar, 2) : .Append("DT28", DataTypeEnum.adDate, 10)
                 .Append("PI29", DataTypeEnum.adVarWChar, 14) : .Append("BTH29", DataTypeEnum.adVarWChar, 2) : .Append("DPT29", DataTypeEnum.adVarWChar, 2) : .Append("DT29", DataTypeEnum.adDate, 10)
                 .Append("PI30", DataTypeEnum.adVarWChar, 14) : .Append("BTH30", DataTypeEnum.adVarWChar, 2) : .Append("DPT30", DataTypeEnum.adVarWChar, 2) : .Append("DT30", DataTypeEnum.adDate, 10)
