@@ -19,6 +19,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' Only the exact string "BGN" replaces an existing file. Any other value, such as OLD,
@@ -30,6 +31,7 @@ Partial Module ExpTableStru
                 strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
                 Cat = New ADOX.CatalogClass
                 Cat.Create(strConn)
+                CType(Cat.ActiveConnection, ADODB.Connection).Close()
                 Cat = Nothing
             End If
         End If
