@@ -322,6 +322,9 @@ Partial Module ExpTableStru
 
         ' The existing comment marks this code as "table already exists"; any other result,
         ' including success (0), goes to the Else branch.
+        Dim AppendErrNo As Integer = Err.Number
+        Dim AppendErrSrc As String = Err.Source
+        Dim AppendErrDesc As String = Err.Description
         If Err.Number = -2147217857 Then                        '資料表已存在
             tbl = Nothing
             ' The connection is closed in both branches, so it is released before FirstOPenFile
@@ -334,7 +337,11 @@ Partial Module ExpTableStru
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
-            ' Also runs when Append failed for a reason other than the table already existing.
+            ' Any other error from building or appending the table is raised to the caller.
+            If AppendErrNo <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErrNo, AppendErrSrc, AppendErrDesc)
+            End If
             Call FirstOPenFile()
 
         End If
