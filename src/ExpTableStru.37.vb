@@ -27,6 +27,7 @@ Partial Module ExpTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsNameA & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog()
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
 
