@@ -23,7 +23,7 @@ CkWild2:
             ' Keeps only 14 characters after each replaced one, so the name shrinks with every
             ' replacement. Example: "AB~CDEFGHIJKLMNOPQRS" (20 characters) becomes
             ' "AB-CDEFGHIJKLMNOP" (17 characters), and "QRS" is lost.
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             ' Repeats until this character is gone. The loop ends because each pass removes one
@@ -33,7 +33,7 @@ CkWild2:
 CkWild21:
         If InStr(1, Trim(WCStr2), "_") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "_")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild21
@@ -41,7 +41,7 @@ CkWild21:
 CkWild22:
         If InStr(1, Trim(WCStr2), "`") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "`")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild22
@@ -49,7 +49,7 @@ CkWild22:
 CkWild23:
         If InStr(1, Trim(WCStr2), "!") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "!")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild23
@@ -57,7 +57,7 @@ CkWild23:
 CkWild24:
         If InStr(1, Trim(WCStr2), "@") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "@")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild24
@@ -65,7 +65,7 @@ CkWild24:
 CkWild25:
         If InStr(1, Trim(WCStr2), "#") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "#")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             ' Set only for a "#" that survives the earlier passes. In "A~BCDEFGHIJKLMNOP#" the "~"
@@ -77,7 +77,7 @@ CkWild25:
 CkWild26:
         If InStr(1, Trim(WCStr2), "$") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "$")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild26
@@ -85,7 +85,7 @@ CkWild26:
 CkWild27:
         If InStr(1, Trim(WCStr2), "%") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "%")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild27
@@ -94,7 +94,7 @@ CkWild27:
 CkWild28:
         If InStr(1, Trim(WCStr2), "^") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "^")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild28
@@ -102,7 +102,7 @@ CkWild28:
 CkWild29:
         If InStr(1, Trim(WCStr2), "&") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "&")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild29
@@ -110,7 +110,7 @@ CkWild29:
 CkWild30:
         If InStr(1, Trim(WCStr2), "*") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "*")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild30
@@ -118,7 +118,7 @@ CkWild30:
 CkWild31:
         If InStr(1, Trim(WCStr2), "(") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "(")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild31
@@ -126,7 +126,7 @@ CkWild31:
 CkWild32:
         If InStr(1, Trim(WCStr2), ")") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ")")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild32
@@ -135,7 +135,7 @@ CkWild32:
 CkWild33:
         If InStr(1, Trim(WCStr2), "+") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "+")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild33
@@ -143,7 +143,7 @@ CkWild33:
 CkWild34:
         If InStr(1, Trim(WCStr2), "=") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "=")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild34
@@ -151,7 +151,7 @@ CkWild34:
 CkWild35:
         If InStr(1, Trim(WCStr2), "|") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "|")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild35
@@ -159,7 +159,7 @@ CkWild35:
 CkWild36:
         If InStr(1, Trim(WCStr2), "[") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "[")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild36
@@ -167,7 +167,7 @@ CkWild36:
 CkWild37:
         If InStr(1, Trim(WCStr2), "]") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "]")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild37
@@ -175,7 +175,7 @@ CkWild37:
 CkWild38:
         If InStr(1, Trim(WCStr2), "{") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "{")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild38
@@ -183,7 +183,7 @@ CkWild38:
 CkWild39:
         If InStr(1, Trim(WCStr2), "}") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "}")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild39
@@ -191,7 +191,7 @@ CkWild39:
 CkWild40:
         If InStr(1, Trim(WCStr2), ";") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ";")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild40
@@ -199,7 +199,7 @@ CkWild40:
 CkWild41:
         If InStr(1, Trim(WCStr2), ":") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ":")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild41
@@ -207,7 +207,7 @@ CkWild41:
 CkWild42:
         If InStr(1, Trim(WCStr2), "'") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "'")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild42
@@ -215,7 +215,7 @@ CkWild42:
 CkWild43:
         If InStr(1, Trim(WCStr2), "/") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "/")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild43
@@ -223,7 +223,7 @@ CkWild43:
 CkWild44:
         If InStr(1, Trim(WCStr2), "?") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "?")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild44
@@ -231,7 +231,7 @@ CkWild44:
 CkWild45:
         If InStr(1, Trim(WCStr2), ".") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ".")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild45
@@ -239,7 +239,7 @@ CkWild45:
 CkWild46:
         If InStr(1, Trim(WCStr2), ">") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ">")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild46
@@ -247,7 +247,7 @@ CkWild46:
 CkWild47:
         If InStr(1, Trim(WCStr2), ",") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), ",")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild47
@@ -255,7 +255,7 @@ CkWild47:
 CkWild48:
         If InStr(1, Trim(WCStr2), "<") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), "<")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild48
@@ -266,7 +266,7 @@ CkWild49:
         ' replacement drops leading and trailing spaces.
         If InStr(1, Trim(WCStr2), " ") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), " ")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild49
@@ -274,7 +274,7 @@ CkWild49:
 CkWild50:
         If InStr(1, Trim(WCStr2), """") <> 0 Then
             WCPos2 = InStr(1, Trim(WCStr2), """")
-            NewStr2 = Trim(Mid(WCStr2, 1, WCPos2 - 1) & "-" & Mid(WCStr2, WCPos2 + 1, 14))
+            NewStr2 = Trim(Mid(Trim(WCStr2), 1, WCPos2 - 1) & "-" & Mid(Trim(WCStr2), WCPos2 + 1, 14))
             WCChk2 = "R"
             WCStr2 = NewStr2
             GoTo CkWild50
