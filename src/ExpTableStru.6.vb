@@ -23,6 +23,8 @@ Partial Module ExpTableStru
         ' stay "N" and the name is left as it is.
         NeedCopy = "N"
         WCChk3 = "N"
+        Dim WCOrig3 As String = WCStr3
+        WCStr3 = Trim(WCStr3)
 Found_Tilde:
         ' The GoTo repeats this block until no "~" remains. Each pass turns one mark into "_",
         ' which no block searches for, and the string never grows, so the loop always ends.
@@ -316,5 +318,6 @@ Found_double_quote:
             GoTo Found_double_quote
         End If
 
+        If WCChk3 = "N" Then WCStr3 = WCOrig3
     End Sub
 End Module
