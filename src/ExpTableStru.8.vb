@@ -103,7 +103,8 @@ Partial Module ExpTableStru
         End With
         Cat.Tables.Append(tbl)
         ' Only this error code from the table Append leads to the upgrade checks on the existing
-        ' table; success or any other error takes the Else branch, which ends in FirstOPenFile.
+        ' table; success takes the Else branch, which ends in FirstOPenFile, and any other error
+        ' is raised to the caller there.
         If Err.Number = -2147217857 Then
             Conn10 = CreateObject("ADODB.Connection")
             Rs10 = CreateObject("ADODB.Recordset")
@@ -137,11 +138,17 @@ Partial Module ExpTableStru
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim AppendErr As Exception = Nothing
+            If Err.Number <> 0 Then AppendErr = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
-            ' Runs whenever the Append did not raise the error code checked above.
+            If AppendErr IsNot Nothing Then
+                On Error GoTo 0
+                Throw AppendErr
+            End If
+            ' Runs only when the Append succeeded.
             Call FirstOPenFile()
         End If
     End Sub
