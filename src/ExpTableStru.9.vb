@@ -8,7 +8,7 @@ Partial Module ExpTableStru
         ' created, using the same password that the connection below must supply.
         If Trim(Dir(DbsName)) = "" Then
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
-            Cat = New ADOX.Catalog() : Cat.Create(strConn) : Cat = Nothing
+            Cat = New ADOX.Catalog() : Cat.Create(strConn) : CType(Cat.ActiveConnection, ADODB.Connection).Close() : Cat = Nothing
         End If
         Cat = New ADOX.Catalog() : CatConn = New ADODB.Connection
         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
