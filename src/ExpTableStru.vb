@@ -448,6 +448,7 @@ Module ExpTableStru
         RsX = New ADODB.Recordset
 
         ConnX.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & DbsName & "; Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         RsX.CursorLocation = CursorLocationEnum.adUseServer
         ' adCmdTableDirect treats TblName as a table name rather than SQL, and the keyset cursor
         ' gives a real RecordCount rather than -1, which the empty-table test below needs.
@@ -480,6 +481,12 @@ Module ExpTableStru
         ConnX.Close()
         RsX = Nothing
         ConnX = Nothing
+        Catch
+            If ConnX.State <> ObjectStateEnum.adStateClosed Then ConnX.Close()
+            RsX = Nothing
+            ConnX = Nothing
+            Throw
+        End Try
 
     End Sub
 
@@ -491,6 +498,7 @@ Module ExpTableStru
         RsX = New ADODB.Recordset
 
         ConnX.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & DbsNameA & "; Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         RsX.CursorLocation = CursorLocationEnum.adUseServer
         ' As in FirstOPenFile, a table-direct keyset open so RecordCount reports the real count.
         RsX.Open(TblNameA, ConnX, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
@@ -518,6 +526,12 @@ Module ExpTableStru
 
         ConnX.Close()
         ConnX = Nothing
+        Catch
+            If ConnX.State <> ObjectStateEnum.adStateClosed Then ConnX.Close()
+            RsX = Nothing
+            ConnX = Nothing
+            Throw
+        End Try
 
     End Sub
 
