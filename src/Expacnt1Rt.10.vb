@@ -22,28 +22,30 @@ Partial Public Class ExpAcnt1Rt
         Rs4.Requery()
         Rs4.Index = "FCTYPINO"
         ' LASTMFA keeps the factory of the last row in index order.
-        Rs4.MoveLast()
-        LASTMFA = Rs4.Fields("FCTY").Value
-        Rs4.MoveFirst()
+        If Not Rs4.EOF Then
+            Rs4.MoveLast()
+            LASTMFA = Rs4.Fields("FCTY").Value & ""
+            Rs4.MoveFirst()
+        End If
 
         SAMT = 0
         SINSTKAMT = 0
         SOUTSTKAMT = 0
 
-        If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
             OFA = Rs4.Fields("FCTY").Value
         Else
             OFA = ""
         End If
 
 
-        If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
             OPKPI = Rs4.Fields("PINO").Value
         Else
             OPKPI = ""
         End If
 
-        If Not IsDBNull(Rs4.Fields("PKNO").Value) And Trim(Rs4.Fields("PKNO").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
             OPKBT = Rs4.Fields("PKNO").Value
         Else
             OPKBT = ""
@@ -52,7 +54,7 @@ Partial Public Class ExpAcnt1Rt
         RsOp6 = "N"
         Do While Not Rs4.EOF
 
-            If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                 MFA = Rs4.Fields("FCTY").Value
             Else
                 MFA = ""
@@ -67,7 +69,7 @@ Partial Public Class ExpAcnt1Rt
             End If
 
 
-            If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                 PKPI = Rs4.Fields("PINO").Value
             Else
                 PKPI = ""
@@ -241,8 +243,8 @@ Partial Public Class ExpAcnt1Rt
 
                 ' Only SAMT is reset per group.
                 SAMT = 0
-                OFA = Rs4.Fields("FCTY").Value
-                OPKPI = Rs4.Fields("PINO").Value
+                OFA = MFA
+                OPKPI = PKPI
             End If
         Loop
 
