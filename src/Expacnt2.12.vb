@@ -102,6 +102,7 @@ Partial Public Class ExpAcnt2
         ' "10PCS,5SETS,".
         Text2(14).Text = VB.Trim(Text2(0).Text) & VB.Trim(Text2(1).Text) & _
             VB.Trim(Text2(2).Text) & VB.Trim(Text2(3).Text) & VB.Trim(Text2(4).Text) & _
+            If(QtyGross > 0, QtyGross & "GROSS,", "") & _
             VB.Trim(Text2(5).Text) & VB.Trim(Text2(6).Text)
 
     End Sub
