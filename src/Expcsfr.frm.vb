@@ -314,10 +314,10 @@ Partial Public Class ExpCsFaListNew
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -352,10 +352,10 @@ Partial Public Class ExpCsFaListNew
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -390,10 +390,10 @@ Partial Public Class ExpCsFaListNew
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
@@ -428,10 +428,10 @@ Partial Public Class ExpCsFaListNew
                 Rs8.Index = "NBR"
                 Rs8.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
                 If Rs8.EOF Then
-                    ExpOdrToHistory.OnbrNoHave = "Y"
+                    ExpOdrToHistory.NewNbrNoHave = "Y"
                     AddNewNbrNoHave()
                 Else
-                    ExpOdrToHistory.OnbrNoHave = "N"
+                    ExpOdrToHistory.NewNbrNoHave = "N"
                 End If
                 Rs8.Requery()
                 Rs8.Index = "NBR"
