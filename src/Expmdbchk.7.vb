@@ -77,7 +77,7 @@ Partial Public Class ExpMdbChk
             CheckDbConnecting()
             Rs6 = New ADODB.Recordset
             Rs6.CursorLocation = CursorLocationEnum.adUseServer
-            Rs6.Open(SqlString6, Conn6, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, 512)
+            Rs6.Open(TempsqlStr, TempConn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, 512)
         End If
     End Sub
 
@@ -97,7 +97,7 @@ Partial Public Class ExpMdbChk
             CheckDbConnecting()
             Rs7 = New ADODB.Recordset
             Rs7.CursorLocation = CursorLocationEnum.adUseServer
-            Rs7.Open(SqlString7, Conn7, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, 512)
+            Rs7.Open(TempsqlStr, TempConn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, 512)
         End If
     End Sub
 
