@@ -82,7 +82,7 @@ Partial Public Class ExpStat
 
                 oXL.Range(Range1).RowHeight = 15.2851
 
-                oXL.Range(Range1).Text = FLD2
+                oXL.Range(Range1).Value = FLD2
 
                 Range1 = "C" & RowTrn
 
@@ -99,7 +99,7 @@ Partial Public Class ExpStat
 
                 oXL.Range(Range1).RowHeight = 15.2851
 
-                oXL.Range(Range1).Text = FLD3
+                oXL.Range(Range1).Value = FLD3
 
                 Range1 = "D" & RowTrn
 
