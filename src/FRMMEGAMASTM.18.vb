@@ -253,7 +253,7 @@ Partial Public Class FrmMegaMaStm
                 Else
                     ' A zero MRPTIME is replaced and saved, so later calls read the same stored
                     ' time.
-                    Rs12.Fields("MRPTIME").Value = Format(TimeOfDay, "HHMMSS") - 1440 : Rs12.Update() : MrpCloseTime = Rs12.Fields("MRPTIME").Value
+                    Rs12.Fields("MRPTIME").Value = Format(TimeOfDay, "HHmmss") - 1440 : Rs12.Update() : MrpCloseTime = Rs12.Fields("MRPTIME").Value
                 End If
                 MfaBom.MAODR = Trim(Rs12.Fields("MRPNBR").Value)
                 ' Each run has its own database file in MrpDir, named by its run number.
@@ -283,6 +283,8 @@ Partial Public Class FrmMegaMaStm
                                 ExpModule1.Text4(13).Text = MrpCloseTime
                             End If
                             ExitOrNo = "Y"
+                        Else
+                            ExitOrNo = "N"
                         End If
                     Else
                         ExitOrNo = "N"
@@ -294,12 +296,12 @@ Partial Public Class FrmMegaMaStm
                 ExitOrNo = "N"
             End If
             If ExitOrNo = "Y" Then
-                If RsOp11 = "Y" Then
+                If RsOp25 = "Y" Then
                     Rs25.Close() : Conn25.Close() : RsOp25 = "N"
                 End If
                 Rs12.MoveLast() : Rs12.MoveNext() '按下END,強迫跳出迴圈
             Else
-                If RsOp11 = "Y" Then
+                If RsOp25 = "Y" Then
                     Rs25.Close() : Conn25.Close() : RsOp25 = "N"
                 End If
                 Rs12.MoveNext()
