@@ -188,6 +188,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                                 Rs6.Fields("SNME").Value = FASNME
                                 Rs6.Fields("ODRAMT").Value = USEORD
                                 Rs6.Fields("PINUMBER").Value = PINO
+                                Rs6.Fields("SCSTDLR").Value = SFADLR
                                 ' ODRNBR gets PPINO only when CaseType is "NTU". Otherwise it
                                 ' keeps its preset value on a new row and stays unchanged on an
                                 ' existing one.
