@@ -173,8 +173,11 @@ Public Class Form2
         Next
 
         ' Send data directly to printer
-        RawPrinterHelper.SendStringToPrinter(printerName, allPrintData)
-        lblStatus.Text = "列印完成"
+        If Not RawPrinterHelper.SendStringToPrinter(printerName, allPrintData) Then
+            lblStatus.Text = "列印失敗"
+        ElseIf Not cancelPrinta Then
+            lblStatus.Text = "列印完成"
+        End If
     End Sub
     Private Sub CancelPrt(sender As Object, e As EventArgs)
         cancelPrinta = True
@@ -238,20 +241,23 @@ Public Class RawPrinterHelper
         ' RAW makes the spooler pass the bytes to the printer unchanged.
         di.pDataType = "RAW"
 
-        ' The result is False only when the printer cannot be opened.
+        ' The result is False when the printer cannot be opened or the data is not fully written.
         If OpenPrinter(printerName, hPrinter, IntPtr.Zero) Then
+            Dim ok As Boolean = False
             ' Level 1 tells the spooler to read di as DOC_INFO_1.
-            StartDocPrinter(hPrinter, 1, di)
-            StartPagePrinter(hPrinter)
-            ' Convert string to IntPtr and send
-            pBytes = System.Runtime.InteropServices.Marshal.StringToCoTaskMemAnsi(text)
-            WritePrinter(hPrinter, pBytes, dwCount, dwWritten)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pBytes)
-            ' Page, document and handle are closed in reverse order of opening.
-            EndPagePrinter(hPrinter)
-            EndDocPrinter(hPrinter)
+            If StartDocPrinter(hPrinter, 1, di) Then
+                If StartPagePrinter(hPrinter) Then
+                    ' Convert string to IntPtr and send
+                    pBytes = System.Runtime.InteropServices.Marshal.StringToCoTaskMemAnsi(text)
+                    ok = WritePrinter(hPrinter, pBytes, dwCount, dwWritten) AndAlso dwWritten = dwCount
+                    System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pBytes)
+                    ' Page, document and handle are closed in reverse order of opening.
+                    EndPagePrinter(hPrinter)
+                End If
+                EndDocPrinter(hPrinter)
+            End If
             ClosePrinter(hPrinter)
-            SendStringToPrinter = True
+            SendStringToPrinter = ok
         Else
             SendStringToPrinter = False
         End If
