@@ -63,6 +63,7 @@ Public Class Form3
         ' offset too.
         m.Scale(target.Width / CW, target.Height / CH)
         g.Transform = m
+        m.Dispose()
 
         ' Drawn back to front: later calls paint over earlier ones, so particles sit on top.
         DrawSky(g)
@@ -82,10 +83,10 @@ Public Class Form3
 
     Private Sub DrawSky(ByVal g As Graphics)
         ' Light blue sky gradient
-        Using skyBrush As New LinearGradientBrush(New Rectangle(0, 0, CW, 389),
+        Using skyBrush As New LinearGradientBrush(New Rectangle(0, 0, CW, 432),
             Color.FromArgb(210, 235, 255), Color.FromArgb(145, 200, 255),
             LinearGradientMode.Vertical)
-            g.FillRectangle(skyBrush, 0, 0, CW, 389)
+            g.FillRectangle(skyBrush, 0, 0, CW, 432)
         End Using
         ' Soft white clouds
         Dim sunColor As Color = Color.FromArgb(200, 255, 255, 255)
@@ -177,6 +178,7 @@ Public Class Form3
         Using penBody As New Pen(Color.FromArgb(20, 30, 60), 2.2F)
             g.DrawPath(penBody, pathBody)
         End Using
+        pathBody.Dispose()
 
         ' Dorsal fin (sail)
         Dim finStart As New PointF(-100, -5)
@@ -208,6 +210,7 @@ Public Class Form3
         Using penFin As New Pen(Color.FromArgb(14, 24, 60), 2.0F)
             g.DrawPath(penFin, pathFin)
         End Using
+        pathFin.Dispose()
         ' Draw vertical bone-like lines for detail
         Using fineck As New Pen(Color.FromArgb(22, 42, 96), 1.6F)
             ' Uses the same formula as the outline so each spoke ends on the fin edge; change both
