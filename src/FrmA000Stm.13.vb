@@ -783,7 +783,6 @@ Partial Public Class FrmA000Stm
                 MTMEA = Rs1.Fields("MEA").Value
                 MTPQ = Rs1.Fields("QNTY").Value
                 TCFT = Rs1.Fields("PACK").Value
-                TCFT = 0
                 TNW = Rs1.Fields("NW").Value
                 TGW = Rs1.Fields("GW").Value
                 MTNOW = Rs1.Fields("NOWPRC").Value
@@ -870,7 +869,7 @@ Partial Public Class FrmA000Stm
 
 
                 Rs1.Requery()
-                Rs1.Index = "OURNBR"
+                Rs1.Index = "NBR"
                 Rs1.Seek(Text1(0).Text)
                 If Rs1.EOF = False Then
 
