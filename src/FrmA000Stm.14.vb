@@ -871,7 +871,6 @@ Partial Public Class FrmA000Stm
                     MTMEA = Rs1.Fields("MEA").Value
                     MTPQ = Rs1.Fields("QNTY").Value
                     TCFT = Rs1.Fields("PACK").Value
-                    TCFT = 0
                     TNW = Rs1.Fields("NW").Value
                     TGW = Rs1.Fields("GW").Value
                     MTNOW = Rs1.Fields("NOWPRC").Value
@@ -1145,7 +1144,6 @@ Partial Public Class FrmA000Stm
                     MTMEA = Rs1.Fields("MEA").Value
                     MTPQ = Rs1.Fields("QNTY").Value
                     TCFT = Rs1.Fields("PACK").Value
-                    TCFT = 0
                     TNW = Rs1.Fields("NW").Value
                     TGW = Rs1.Fields("GW").Value
                     MTNOW = Rs1.Fields("NOWPRC").Value
@@ -1191,6 +1189,15 @@ Partial Public Class FrmA000Stm
                             Rs1.Fields("MODELb").Value = MTDLB
                             Rs1.Fields("YEA").Value = MTYE
                             Rs1.Fields("DES1").Value = MTDS1
+                            Rs1.Fields("DES2").Value = MTDS2
+                            Rs1.Fields("DES3").Value = MTDS3
+                            Rs1.Fields("DES4").Value = MTDS4
+                            Rs1.Fields("DES5").Value = MTDS5
+                            Rs1.Fields("DES6").Value = MTDS6
+                            Rs1.Fields("DES7").Value = MTDS7
+                            Rs1.Fields("DES8").Value = MTDS8
+                            Rs1.Fields("DES9").Value = MTDS9
+                            Rs1.Fields("DES10").Value = MTDS10
                             Rs1.Fields("UNIT").Value = MTU
                             Rs1.Fields("PROMDL").Value = MTPDL
                             Rs1.Fields("PRODES").Value = MTPDES
@@ -1354,7 +1361,7 @@ Partial Public Class FrmA000Stm
                             IndexField = "PRONBR"
                             Rs1.Requery()
                             Rs1.Index = "PRONBR"
-                            Rs1.Seek(Text1(1).Text, SeekEnum.adSeekFirstEQ)
+                            Rs1.Seek(Text1(4).Text, SeekEnum.adSeekFirstEQ)
 
                             If Rs1.EOF <> True Then
                                 PageBeginItem = Rs1.Fields("PRONBR").Value
