@@ -112,7 +112,7 @@ Partial Public Class FrmA000Stm
         oSheet.Range("C1").ColumnWidth = FldChr3
         oSheet.Range("D1").ColumnWidth = FldChr4
         '***自動AA end
-        If Trim(Dir("C:\JALMETRO\PICTURE\MA-2221SK.JPG")) <> "" Then
+        If Trim(Dir(PictDir + Trim(ExpTableStru.MON) + ".JPG")) <> "" Then
             Dim FomBuff As System.Drawing.Bitmap
             FomBuff = New System.Drawing.Bitmap(PictDir + Trim(ExpTableStru.MON) + ".JPG")
             PicHeight = FomBuff.Height '取得相片本身的高度
@@ -120,12 +120,15 @@ Partial Public Class FrmA000Stm
             ' The picture is scaled to about TtlLin + 1.5 lines high. With TtlLin = 10 and a
             ' 500-pixel-high picture, the rate is 15.2851 × 11.5 / 500 × 15 / 19.627 ≈ 0.2687.
             PicRate = (LINH * (TtlLin + 1.5) / FomBuff.Height) * 15 / 19.627
+            FomBuff.Dispose()
             ' Width and height use the same rate, so the picture keeps its proportions.
             oSheet.Shapes.AddPicture(PictDir + Trim(ExpTableStru.MON) + ".JPG", Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, R.Left, R.Top, PicWidth * PicRate, PicHeight * PicRate)
         End If
 
+        If Trim(Dir("C:\EXCEL-PIC\MA-2221SK.XLSX")) <> "" Then Kill("C:\EXCEL-PIC\MA-2221SK.XLSX")
         oSheet.SaveAs("C:\EXCEL-PIC\MA-2221SK.XLSX")
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
 
     End Sub
