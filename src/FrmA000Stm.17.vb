@@ -105,6 +105,7 @@ Partial Public Class FrmA000Stm
         ' resume at the saved PageBeginItem2. If that key is no longer found, the page starts over
         ' from the first record.
         If BeginShow2 = "Y" Then
+            If Rs10.BOF And Rs10.EOF Then Exit Sub
             Rs10.MoveFirst()
             PageBeginItem2 = Rs10.Fields("ITMREC").Value
             BeginShow2 = "N"
