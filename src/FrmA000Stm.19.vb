@@ -45,9 +45,11 @@ Partial Public Class FrmA000Stm
             Rs1.Requery()
             Rs1.Index = "NBR"
             If Trim(TxtNbr(0).Text) = "" Then
-                ' With a blank number this deletes the first record in NBR index order, then
+                ' With a blank number this deletes the record whose number is blank, then
                 ' requeries and redraws the list from the top.
-                Rs1.MoveFirst() : Rs1.Delete() : Rs1.Update()
+                Rs1.Seek("")
+                If Rs1.EOF Then : MsgBox("NOT FOUND !!") : FormRenew() : Exit Sub : End If
+                Rs1.Delete() : Rs1.Update()
                 MsgBox("原廠編號空白者一律刪除 !!") : Rs1.Requery() : Rs1.Index = "NBR"
                 BeginShow = "Y"
                 A000ItemShow()
@@ -70,7 +72,9 @@ Partial Public Class FrmA000Stm
         End If
         If Para = "CSDATA" Then
             If Trim(TxtNbr(0).Text) = "" Then
-                Rs1.MoveFirst() : Rs1.Delete() : Rs1.Update() : MsgBox("物料編號空白者一律刪除 !!") : FormRenew()
+                Rs1.Seek("")
+                If Rs1.EOF Then : MsgBox("NOT FOUND !!") : FormRenew() : Exit Sub : End If
+                Rs1.Delete() : Rs1.Update() : MsgBox("物料編號空白者一律刪除 !!") : FormRenew()
             Else
                 Rs1.Seek(TxtNbr(0).Text)
                 ' Exit Sub stops any later step from touching the recordset while it sits at EOF.
