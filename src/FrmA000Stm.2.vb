@@ -211,6 +211,8 @@ Partial Public Class FrmA000Stm
             CmdDo = New Button()
             Controls.Add(CmdDo)
             CmdDo.Text = ""
+
+            AddHandler CmdDo.Click, AddressOf CmdDo_Click
         End If
 
         CmdDo.Font = New Font("細明體", CSng(FontRate * 9))
@@ -222,6 +224,8 @@ Partial Public Class FrmA000Stm
             CmdEnd = New Button()
             Controls.Add(CmdEnd)
             CmdEnd.Text = ""
+
+            AddHandler CmdEnd.Click, AddressOf CmdEnd_Click
         End If
 
         CmdEnd.Font = New Font("細明體", CSng(FontRate * 9))
