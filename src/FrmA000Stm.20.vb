@@ -25,8 +25,8 @@ Partial Public Class FrmA000Stm
             CmdPict.Text = "查看圖片"
             LblExp(0).Visible = True
             LblExp(0).Top = 0
-            LblExp(0).Left = 1000
-            LblExp(0).Width = ProSinMdl01.ScrRate2 * 9600
+            LblExp(0).Left = ProSinMdl01.ScrRate2 * 100
+            LblExp(0).Width = ProSinMdl01.ScrRate2 * 8000
             LblExp(0).Height = ProSinMdl01.ScrRate * 300
             ' The banner text depends on Para2. No branch sets it for values other than "AM", "CK"
             ' or "DL".
