@@ -66,6 +66,7 @@ Partial Public Class FrmA000Stm
                     PicItem.AutoSize = True
                     PicItem.SizeMode = PictureBoxSizeMode.Zoom
                     PicItem.Image = Temp1
+                    PICTOPON = "Y"
                 Else
                     ' No file under any extension, so everything hidden above is shown again, the
                     ' same way PicItem_Click does it.
@@ -94,9 +95,11 @@ Partial Public Class FrmA000Stm
                         Next
                     End If
                     ExpModule1.Text1(0).Focus()
+                    PICTOPON = "N"
                 End If
-                PICTOPON = "N"
             End If
+        Else
+            PicItem_Click(sender, e)
         End If
     End Sub
 
@@ -105,6 +108,11 @@ Partial Public Class FrmA000Stm
     ''' </summary>
     Private Sub PicItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem.Click
         PicItem.Visible = False
+        If PicItem.Image IsNot Nothing Then
+            Dim OldImage As Image = PicItem.Image
+            PicItem.Image = Nothing
+            OldImage.Dispose()
+        End If
         CmdPict.Visible = True
         ExpModule1.CmdReturn(0).Visible = True
         ExpModule1.LblExp(0).Visible = True
