@@ -24,7 +24,7 @@ Partial Public Class FrmA000Stm
                 ' The PrintUIEntry /y /n command sets the chosen printer as the Windows default.
                 ' The compatibility Printer prints to the default printer, so the Printer object
                 ' is created only after this command.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), Microsoft.VisualBasic.AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If
