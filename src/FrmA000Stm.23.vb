@@ -7,6 +7,7 @@ Partial Public Class FrmA000Stm
         ' Keys are tried in the fixed order NBR, OURNBR, FCTYNBR, OURNB2, PRONBR. The first box
         ' that is filled and found wins, and a blank box is skipped rather than matched. Whichever
         ' key matched, MON always receives that record's OURNBR.
+        CHK = "NOHAVE"
         If Trim(TxtNbr(0).Text) <> "" Then
             ' Each Seek follows Requery and a fresh Index, because Seek works only on the current
             ' index of a table-direct server-side recordset and must see rows added since it was
@@ -228,6 +229,26 @@ Partial Public Class FrmA000Stm
                 End If
             End If
         End If
+        ' A box left blank or a key not found above leaves CHK "NOHAVE"; OURNB2 and PRONBR are
+        ' then tried in that order before an item counts as new.
+        If CHK = "NOHAVE" And Trim(TxtNbr(3).Text) <> "" Then
+            Rs1.Requery()
+            Rs1.Index = "OURNB2"
+            Rs1.Seek(TxtNbr(3).Text, SeekEnum.adSeekFirstEQ)
+            If Rs1.EOF = False Then
+                CHK = "O2HAVE"
+                MON = Rs1.Fields("OURNBR").Value
+            End If
+        End If
+        If CHK = "NOHAVE" And Trim(TxtNbr(4).Text) <> "" Then
+            Rs1.Requery()
+            Rs1.Index = "PRONBR"
+            Rs1.Seek(TxtNbr(4).Text, SeekEnum.adSeekFirstEQ)
+            If Rs1.EOF = False Then
+                CHK = "PRHAVE"
+                MON = Rs1.Fields("OURNBR").Value
+            End If
+        End If
         '1001228
         If CHK <> "NOHAVE" Then
             ' In add mode a match still goes to A000ItemAdd with AddTrn "2", and TxtNbr(1) is
@@ -302,7 +323,7 @@ Partial Public Class FrmA000Stm
         GG = 1
 
         PINO = ""
-        Rs2.MoveFirst()
+        If Rs2.EOF = False Then Rs2.MoveFirst()
         Do Until Rs2.EOF
             PINO = Trim(Rs2.Fields("PROODR").Value)
             Text = "訂單記錄檔共有 " & FF & " 筆資料 !!  目前做到 " & GG & " 筆 !! 訂單 " & PINO
