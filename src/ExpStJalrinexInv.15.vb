@@ -92,14 +92,13 @@ Partial Public Class ExpStJalrinexInv
                                         PageBeginItem = PageBeginItem
                                     End If
                                 Else
-                                    ' This runs when BeforeEQ finds no lower key. AfterEQ followed
-                                    ' by MovePrevious tries the other side of the text. If that
-                                    ' step reaches BOF, message [3] appears.
+                                    ' This runs when BeforeEQ finds no lower key. AfterEQ then
+                                    ' takes the next higher key on the other side of the text. If
+                                    ' no such key exists, message [1] appears.
                                     Rs2.Requery()
                                     Rs2.Index = "PINUMBER"
                                     Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
-                                        Rs2.MovePrevious()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
@@ -173,7 +172,6 @@ Partial Public Class ExpStJalrinexInv
                                         End If
                                         Rs1.Seek(Trim(TxtNbr5.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                         If Not Rs1.EOF Then
-                                            Rs1.MovePrevious()
                                             If Not Rs1.BOF Then
                                                 If ItmOrCsRec = "BRCN" Then
                                                     PageBeginItem = Rs1.Fields("BRCN").Value
@@ -220,7 +218,7 @@ Partial Public Class ExpStJalrinexInv
                                 Else
                                     Rs1.Requery()
                                     If ItmOrCsRec = "FCTYITMREC" Or ItmOrCsRec = "FCTY" Then
-                                        PageBeginItem = Rs1.Fields("FCTY").Value
+                                        Rs1.Index = ItmOrCsRec
                                     Else
                                         Rs1.Index = "ITMREC"
                                     End If
@@ -240,13 +238,12 @@ Partial Public Class ExpStJalrinexInv
                                     Else
                                         Rs1.Requery()
                                         If ItmOrCsRec = "FCTYITMREC" Or ItmOrCsRec = "FCTY" Then
-                                            PageBeginItem = Rs1.Fields("FCTY").Value
+                                            Rs1.Index = ItmOrCsRec
                                         Else
                                             Rs1.Index = "ITMREC"
                                         End If
                                         Rs1.Seek(Trim(TxtNbr5.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                         If Not Rs1.EOF Then
-                                            Rs1.MovePrevious()
                                             If Not Rs1.BOF Then
                                                 If ItmOrCsRec = "FCTYITMREC" Or ItmOrCsRec = "FCTY" Then
                                                     PageBeginItem = Rs1.Fields("FCTY").Value
