@@ -6,8 +6,8 @@ Partial Public Class ExpPkInvP
 		FONTSZ = 11
 		' Starting at 0 forces at least one measuring pass.
 		DifLen = 0
-		' Each pass measures every line item at the current FONTSZ. The loop ends once at least 25
-		' units are spare, or when the font would drop below 8.
+		' Each pass measures every line item at the current FONTSZ. The loop ends once the spare
+		' units give each column a share of at least 1, or when the font would drop below 8.
 		While DifLen < 25
 			XFont = New Font("TIMES NEW ROMAN", FONTSZ)
 			FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0
@@ -246,7 +246,7 @@ Partial Public Class ExpPkInvP
 					If CDbl(Text616.Text) > FldLen16 Then FldLen16 = CDbl(Text616.Text)
 					Text617.Text = g.MeasureString(Rs1.Fields("A1").Value, XFont).Width * 15 * LENPCNT
 					If CDbl(Text617.Text) > FldLen17 Then FldLen17 = CDbl(Text617.Text)
-					Text618.Text = g.MeasureString(Format(Rs1.Fields("TMEA").Value, "####0.00"), XFont).Width * LENPCNT
+					Text618.Text = g.MeasureString(Format(Rs1.Fields("TMEA").Value, "####0.00"), XFont).Width * 15 * LENPCNT
 					If CDbl(Text618.Text) > FldLen18 Then FldLen18 = CDbl(Text618.Text)
 					' The unit price comes from the field that matches the chosen description
 					' language.
@@ -318,6 +318,7 @@ Partial Public Class ExpPkInvP
 						FONTSZ = FONTSZ - 0.5
 					Else
 						EaMLen = EaMLen
+						Exit While
 					End If
 				Else
 					If OptNbr20.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False And OptNbr4.Checked = False And OptNbr5.Checked = False Then
@@ -331,6 +332,7 @@ Partial Public Class ExpPkInvP
 						FONTSZ = FONTSZ - 0.5
 					Else
 						EaMLen = EaMLen
+						Exit While
 					End If
 				End If
 			Else

@@ -18,6 +18,7 @@ Partial Public Class ExpPkInvP
         If MTIT = "1" Or MTIT = "2" Then
             ExcelPkFldKind2Hks()
         End If
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", CSng(FONTSZ))
         ' Every cell below is addressed by this new row number, so it must be advanced before any
         ' cell is written.

@@ -301,7 +301,7 @@ Partial Public Class ExpPkInvP
                 End If
                 ' An empty or null description skips the whole block. FLD9 to FLD21 then keep
                 ' their earlier values, and on the last line the figures are not filled.
-                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     ' Lines before the last show text only. The last line (xxi = TtlLin) adds the
                     ' figures.
                     If (xxi < TtlLin) Then
@@ -427,7 +427,7 @@ Partial Public Class ExpPkInvP
                     End If
 
                 End If
-                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
 
                     FLD9 = Mid(Rs1.Fields(DESVAR1).Value, 1, 22)
 

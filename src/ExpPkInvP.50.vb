@@ -11,6 +11,7 @@ Partial Public Class ExpPkInvP
     Public Sub ExcelPkClmTleHks()
         ' Labels are measured with the same face and size the cells are given below, so a fit test
         ' holds only while both use 標楷體 at FONTSZ.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", FONTSZ)
         ' RowTrn is advanced before any write, so after this call it points at the header row
         ' itself.

@@ -447,6 +447,8 @@ SRPPK010:
         VN1 = Trim(UpLtrRs.Fields(Trim(T3)).Value)
         If VN1 <> "" Then
             VN1 = " " & Trim(UpLtrRs.Fields(Trim(T3)).Value) & " THOUSAND"
+        ElseIf T9 <> "" Then
+            VN1 = " THOUSAND"
         Else
             VN1 = Space(0)
         End If
@@ -462,9 +464,9 @@ SRPPK010:
         Else
             VN3 = Space(0)
         End If
-        VN4 = Trim(UpLtrRs.Fields(Trim(T1)).Value)
+        VN4 = Trim(UpLtrRs.Fields(Trim(T7)).Value)
         If VN4 <> "" Then
-            VN4 = "AND " & Trim(UpLtrRs.Fields(Trim(T1)).Value) & " CENTS"
+            VN4 = "AND " & Trim(UpLtrRs.Fields(Trim(T7)).Value) & " CENTS"
         Else
             VN4 = Space(0)
         End If
@@ -599,6 +601,25 @@ SRPPK010:
                     oXL.Range(Range1).Value = Me.Controls("Text8" & IJ49).Text
                     PAGEREST = PAGEREST - LINH
                 Else
+                    If PAGEREST < 0 Then
+                        PAGEREST = 0
+                    End If
+                    RowTrn = RowTrn + 1
+                    Range1 = "A" & RowTrn
+                    Range2 = "M" & RowTrn
+                    XFont = New Font("TIMES NEW ROMAN", 10)
+                    oXL.Range(Range1, Range2).Merge()
+                    oXL.Range(Range1).HorizontalAlignment = 4
+                    oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
+                    oXL.Range(Range1).Font.Size = 10
+                    With oXL.Range(Range1, Range2)
+                        .Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = 9
+                    End With
+                    oXL.Range(Range1).RowHeight = LINH + PAGEREST
+                    oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & Space(5)
+                    Pag = Pag + 1
+                    SignHeight = SignHeight + PAGEHIGH
+                    PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
                     XFont = New Font("TIMES NEW ROMAN", 10)

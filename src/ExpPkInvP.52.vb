@@ -201,7 +201,7 @@ Partial Public Class ExpPkInvP
                         ' MQUP is the price rounded to the chosen decimals (OptDci0 none, 1 one, 3
                         ' three, 4 four, otherwise two), so amounts are worked from the price as
                         ' printed. Example: 1.236 with OptDci1 gives "1.2" and MQUP 1.2.
-                        MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                     ElseIf OptDci1.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
                         MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -218,7 +218,7 @@ Partial Public Class ExpPkInvP
                 ElseIf OptKind3.Checked Then
                     If OptDci0.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                     ElseIf OptDci1.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
                         MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -235,7 +235,7 @@ Partial Public Class ExpPkInvP
                 ElseIf OptKind4.Checked Then
                     If OptDci0.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "##########"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                     ElseIf OptDci1.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width * 15
                         MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "#######0.0"))
@@ -252,7 +252,7 @@ Partial Public Class ExpPkInvP
                 Else
                     If OptDci0.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                     ElseIf OptDci1.Checked Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
                         MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -335,7 +335,7 @@ Partial Public Class ExpPkInvP
         FldChr5 = (FldLen5 + (EaMLen / 2)) / 129.17118
         FldChr6 = (FldLen6 + (EaMLen / 2)) / 129.17118
         FldChr7 = (FldLen9 + (EaMLen / 2)) / 129.17118
-        FldChr8 = (FldLen8 + (EaMLen / 2)) / 129.17118
+        FldChr8 = (FldLen7 + (EaMLen / 2)) / 129.17118
         FldChr9 = (FldLen9 + (EaMLen / 2)) / 129.17118
         FldChr10 = (FldLen8 + (EaMLen / 2)) / 129.17118
         ' PAGEHIGH is the usable height per page in the same units as RowHeight. It is paired with
@@ -400,14 +400,16 @@ Partial Public Class ExpPkInvP
                 Else
                     Text64.Text = 0 : Text610.Text = 0 : Text611.Text = 0
                 End If
-                ' The brand takes one line only if it is narrower than the description column.
-                ' BndLin keeps its previous value when the brand measures 0.
+                ' The brand takes one line only if it is narrower than the description column, and
+                ' none when the brand measures 0.
                 If CDbl(Text64.Text) > 0 Then
                     If CDbl(Text64.Text) < FldLen4 Then
                         BndLin = 1
                     Else
                         BndLin = 2
                     End If
+                Else
+                    BndLin = 0
                 End If
             Else
                 BndLin = 0

@@ -48,6 +48,7 @@ Partial Public Class ExpPkInvP
             Range1 = "A" & RowTrn
             Range2 = "J" & RowTrn
             ' The page-number row uses a fixed 10-point font, not FONTSZ.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 10)
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 4
@@ -69,6 +70,7 @@ Partial Public Class ExpPkInvP
             PAGEREST = PAGEHIGH
             MTIT = "2"
             ExcelTitle()
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 10)
             If OTEXPN = "N" Then
                 OMK = "TOTAL:  " & ExpTableStru.MTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
@@ -122,6 +124,7 @@ Partial Public Class ExpPkInvP
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
                     Range2 = "J" & RowTrn
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New Font("TIMES NEW ROMAN", 10)
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 4
@@ -136,6 +139,7 @@ Partial Public Class ExpPkInvP
                     ExcelTitle()
                     ' XFont is set again after ExcelTitle, so later measurements use 10-point
                     ' Times New Roman whatever the heading left in it.
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New Font("TIMES NEW ROMAN", 10)
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -183,6 +187,7 @@ Partial Public Class ExpPkInvP
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
                     Range2 = "J" & RowTrn
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New Font("TIMES NEW ROMAN", 10)
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 4
@@ -195,6 +200,7 @@ Partial Public Class ExpPkInvP
                     PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
+                    If XFont IsNot Nothing Then XFont.Dispose()
                     XFont = New Font("TIMES NEW ROMAN", 10)
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -232,6 +238,7 @@ Partial Public Class ExpPkInvP
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
                 Range2 = "J" & RowTrn
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 4
@@ -244,6 +251,7 @@ Partial Public Class ExpPkInvP
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -281,6 +289,7 @@ Partial Public Class ExpPkInvP
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
                 Range2 = "J" & RowTrn
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 4
@@ -293,6 +302,7 @@ Partial Public Class ExpPkInvP
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -330,6 +340,7 @@ Partial Public Class ExpPkInvP
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             Range2 = "J" & RowTrn
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 10)
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 4
@@ -342,6 +353,7 @@ Partial Public Class ExpPkInvP
             PAGEREST = PAGEHIGH
             MTIT = "2"
             ExcelTitle()
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 10)
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn

@@ -165,7 +165,7 @@ Partial Public Class ExpPkInvP
                     ' options, so the two chains must stay matched.
                     If OptDci0.Checked Then
                         FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked Then
                             FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -194,7 +194,7 @@ Partial Public Class ExpPkInvP
                     If OptKind3.Checked Then
                         If OptDci0.Checked Then
                             FLD8 = Format(Rs4("QUP").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked Then
                                 FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -218,7 +218,7 @@ Partial Public Class ExpPkInvP
                         If OptKind4.Checked Then
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked Then
                                     FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -241,7 +241,7 @@ Partial Public Class ExpPkInvP
                         Else
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                             Else
                                 If OptDci1.Checked Then
                                     FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -304,7 +304,7 @@ Partial Public Class ExpPkInvP
                     End If
                 End If
                 ' This line's fields are set only when its description field holds text.
-                If Not IsDBNull(Rs4.Fields(DESVAR1).Value.Value) And Trim$(Rs4.Fields(DESVAR1).Value.Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
                     ' Lines before the last one show description only.
                     If xxi < TtlLin Then
                         FLD4 = Rs4.Fields(DESVAR1).Value
@@ -330,7 +330,7 @@ Partial Public Class ExpPkInvP
                         If OptKind1.Checked Then
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked Then
                                     FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -354,7 +354,7 @@ Partial Public Class ExpPkInvP
                             If OptKind3.Checked Then
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs4("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked Then
                                         FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -378,7 +378,7 @@ Partial Public Class ExpPkInvP
                                 If OptKind4.Checked Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked Then
                                             FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -401,7 +401,7 @@ Partial Public Class ExpPkInvP
                                 Else
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked Then
                                             FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -452,8 +452,8 @@ Partial Public Class ExpPkInvP
                         End If
                     End If
                 End If
-                If Not IsDBNull(Rs4.Fields(DESVAR1).Value.Value) And Trim$(Rs4.Fields(DESVAR1).Value.Value) <> "" Then
-                    FLD4 = Rs4.Fields(DESVAR1).Value.Value
+                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim$(Rs4.Fields(DESVAR1).Value) <> "" Then
+                    FLD4 = Rs4.Fields(DESVAR1).Value
                     FLD5 = ""
                     FLD6 = ""
                     FLD7 = ""
@@ -486,7 +486,7 @@ Partial Public Class ExpPkInvP
                         If OptKind1.Checked Then
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked Then
                                     FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -510,7 +510,7 @@ Partial Public Class ExpPkInvP
                             If OptKind3.Checked Then
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs4("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked Then
                                         FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -534,7 +534,7 @@ Partial Public Class ExpPkInvP
                                 If OptKind4.Checked Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked Then
                                             FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -557,7 +557,7 @@ Partial Public Class ExpPkInvP
                                 Else
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked Then
                                             FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -610,7 +610,7 @@ Partial Public Class ExpPkInvP
                     If OptKind1.Checked Then
                         If OptDci0.Checked Then
                             FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                         Else
                             If OptDci1.Checked Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -634,7 +634,7 @@ Partial Public Class ExpPkInvP
                         If OptKind3.Checked Then
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs4("QUP").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                             Else
                                 If OptDci1.Checked Then
                                     FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -658,7 +658,7 @@ Partial Public Class ExpPkInvP
                             If OptKind4.Checked Then
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                 Else
                                     If OptDci1.Checked Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -681,7 +681,7 @@ Partial Public Class ExpPkInvP
                             Else
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                 Else
                                     If OptDci1.Checked Then
                                         FLD8 = Format(Rs4("UPINV").Value, "#######0.0")

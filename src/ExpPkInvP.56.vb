@@ -107,9 +107,7 @@ Partial Public Class ExpPkInvP
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE1, XFont).Height * CDbl(1.2)
             oXL.Range(Range1).Value = NBRATLE1
         Else
-            ' The second-choice label is tested against FldChr2 plus EaMLen. The first choice is
-            ' tested against FldChr2 alone.
-            If FldChr2 + EaMLen >= g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118 Then
+            If FldChr2 >= g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE2, XFont).Height * CDbl(1.2)
                 oXL.Range(Range1).Value = NBRATLE2
             Else

@@ -656,12 +656,12 @@ Partial Public Class ExpPkInvPrt
         Else
             e2 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(d2).Value)
         End If
-        a4 = Trim(ExpOdrToHistory.UpLtrRs.Fields(b1).Value)
+        a4 = Trim(ExpOdrToHistory.UpLtrRs.Fields(c1).Value)
 
         If a4 = "" Then
             a4 = Space(0)
         Else
-            a4 = "AND " & Trim(ExpOdrToHistory.UpLtrRs.Fields(b1).Value) & " CENTS"
+            a4 = "AND " & Trim(ExpOdrToHistory.UpLtrRs.Fields(c1).Value) & " CENTS"
         End If
         ' The recordset and its connection are both closed here, so no word lookups can come after
         ' this point in the method.
