@@ -15,6 +15,7 @@ Partial Public Class ExpStat
     Public Sub PftClmTleExcelB()
         ' RowTrn is advanced first, so the header never overwrites the last row written. XFont is
         ' rebuilt from the current FONTSZ so measured heights match the cell font.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", FONTSZ) : RowTrn += 1
         Range1 = "A" & CStr(RowTrn)
         ' Range on the Application object addresses the active sheet, so the intended sheet must

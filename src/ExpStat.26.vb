@@ -136,9 +136,7 @@ Partial Public Class ExpStat
             ' Only the first 13 columns count toward the 17000 budget, less 30. For example, a
             ' total of 15000 leaves 1970, so EaMLen = Int(1970 / 8) = 246 is added to each column.
             DifLen = 17000 - TtlWidth - 30
-            ' A spare width from 15 to 23 ends the loop with EaMLen left as it was before this
-            ' pass.
-            If DifLen >= 24 Then
+            If DifLen >= 15 Then
                 EaMLen = Int(DifLen / 8)
             Else
                 FONTSZ = FONTSZ - 1
@@ -232,7 +230,7 @@ Partial Public Class ExpStat
         oSheet.DisplayPageBreaks = True : oSheet.PageSetup.LeftMargin = 40 : oSheet.PageSetup.RightMargin = 1 : oSheet.PageSetup.TopMargin = 28.8 : oSheet.PageSetup.BottomMargin = 23.2
         oSheet.PageSetup.CenterHorizontally = True
         If ExcelVer > 10 Then oSheet.SaveAs("C:\EXCEL-STAT\" & MCSTM & CacPeriods & "Detail.XLSX") Else oSheet.SaveAs("C:\EXCEL-STAT\" & MCSTM & CacPeriods & "Detail.XLS")
-        oBook.Close() : oXL = Nothing
+        oBook.Close() : oXL.Quit() : oXL = Nothing
         CmdEnd.Visible = True
         If ExcelVer > 10 Then
             CmdEnd.Text = "處理好了, 請點一下這裏 !! 統計表已被儲存到 C:\EXCEL-STAT 的資料夾中了 !!! 檔名: " & MCSTM & CacPeriods & "Detail.XLSX"

@@ -99,10 +99,10 @@ Partial Public Class ExpStat
                                 Rs11.MoveNext()
                                 REC += 1
                             Loop
-                            Rs11.Close()
-                            Conn11.Close()
-                            RsOp11 = "N"
                         End If
+                        Rs11.Close()
+                        Conn11.Close()
+                        RsOp11 = "N"
                     End If
                 End If
                 Rs2.MoveNext()
