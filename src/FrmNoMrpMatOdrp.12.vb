@@ -211,6 +211,7 @@ Partial Public Class FrmNoMrpMatOdrp
                                 Rs6("SNME").Value = FASNME
                                 Rs6("ODRAMT").Value = SAMT
                                 Rs6("PINUMBER").Value = ExpTableStru.PINO
+                                Rs6("SCSTDLR").Value = SFADLR
                                 ' ODRNBR is only written for NTU orders.
                                 If CaseType = "NTU" Then    '***多增加一個PPINO
                                     Rs6("ODRNBR").Value = PPINO
