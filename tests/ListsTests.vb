@@ -248,6 +248,32 @@ Public Class ListsTests
         End Using
     End Sub
 
+    ' An older factory file without NAME2, ADD3 and ADD4 is upgraded to hold the whole fourth address line (ExpTableStru.18
+    ' made ADD4 3 characters wide, so the save failed).
+    <Fact>
+    Public Sub F06_OlderFactoryFile_IsUpgradedToHoldTheWholeFourthAddressLine()
+        Using t As New TestSupport()
+            t.LoginExp()
+            Dim mdb = OFctyDir & "FCTYLIST.MDB"
+            t.Restart()
+            ' a factory file from before NAME2, ADD3 and ADD4 were added
+            Dim cat As New ADOX.Catalog
+            cat.ActiveConnection = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";"
+            For Each c In {"NAME2", "ADD3", "ADD4"}
+                cat.Tables("FCTYLIST").Columns.Delete(c)
+            Next
+            CType(cat.ActiveConnection, ADODB.Connection).Close()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdFaA2)
+            Dim f = t.Forms.ExpCsFaListNew
+            t.Click(f.Cmd01)
+            GridClick(f.DGd1, GridRow(f.DGd1, "AMPLE"), 0)
+            f.Text121.Text = "NO. 8 INDUSTRIAL RD"
+            t.Click(f.Cmd20)
+            Assert.Equal("NO. 8 INDUSTRIAL RD", TestSupport.Rows(mdb, "SELECT * FROM FCTYLIST WHERE CODE='AMPLE'")(0)("ADD4"))
+        End Using
+    End Sub
+
     ' F07's steps: a factory code, its currency screen, then the command bar of its product file.
     Private Shared Function OpenFcty(ByVal t As TestSupport, ByVal button As Control, ByVal code As String) As ExpCsFaListNew
         t.Click(button)
@@ -974,6 +1000,24 @@ Public Class ListsTests
             Dim exp = t.LoginExp()
             Dim s = Statistics(t, exp.CmdStatA2, "")
             Assert.Equal({"A-100|338|140", "B-200|200|20"}, GridLines(s.DGd1, 3).ToArray())
+        End Using
+    End Sub
+
+    ' 10 of A-100 shipped on each P/I (cost 50 and 45): the shipped cost adds up to 950.
+    <Fact>
+    Public Sub T01_ShippedCost_IsSummedOverThePis()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            For Each pino In {"P001", "P002"}
+                Dim rs = t.OpenTable(OPIDIR & pino & ".MDB", "TABLE1")
+                Do Until rs.EOF
+                    If rs.Fields("NBR").Value = "A-100" Then rs.Fields("BQ01").Value = 10 : rs.Update()
+                    rs.MoveNext()
+                Loop
+                rs.Close()
+            Next
+            Dim s = Statistics(t, exp.CmdStatA0, "ACME")
+            Assert.Contains("SHIP COST NT$ 950", s.Text)
         End Using
     End Sub
 

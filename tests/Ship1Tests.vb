@@ -664,6 +664,45 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' K20's JALRINEX screen of a two-line invoice: the next page at its end starts at the first line again
+    ' (ExpStJalrinexInv.22 stepped three lines back from the end, past the first, and read no line).
+    <Fact>
+    Public Sub K20_NextPageAtTheEndOfATwoLineInvoice_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "STB"
+            t.Answers.Enqueue("1") : t.Answers.Enqueue("Y")
+            t.Click(ExcelDoc(t, exp, 5).CmdEnd)
+            t.Click(t.Forms.ExpPkStm1.CmdReturn0)
+            t.Click(exp.CmdPkgA3)
+            Dim f = t.Forms.ExpStJalrinexInv
+            t.Click(f.Cmd01)
+            t.Answers.Enqueue("1")
+            ClickRow(f.DGd1, 0)
+            t.Click(f.Cmd20)
+            Dim first = {f.DGd1(1, 0).Value, f.DGd1(1, 1).Value}
+            t.Click(f.Cmd11)
+            Assert.Equal(first, {f.DGd1(1, 0).Value, f.DGd1(1, 1).Value})
+        End Using
+    End Sub
+
+    ' K20's packing-list batch typed as text is refused like a skipped one (ExpStJalrinexInv.5: CDbl threw).
+    <Fact>
+    Public Sub K20_ABatchTypedAsTextFallsBackToTheLastBatch_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "STB"
+            t.Click(exp.CmdPkgA3)
+            Dim f = t.Forms.ExpStJalrinexInv
+            t.Click(f.Cmd03)
+            ClickRow(f.DGd1, 0)
+            t.Answers.Enqueue("A")
+            t.Click(f.Cmd20)
+            Assert.Contains("做裝箱單必須一批一批的做, 不要跳過去 ! ", t.Messages)
+            Assert.Equal("1PI001", ExpTableStru.PKNO)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K21_CopyPiWithItsPackingList_StBuild()
         Using t As New TestSupport(PkData)
@@ -703,6 +742,24 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A P/I whose customer order number was never filled is chosen: its empty fields are filled before they are read.
+    <Fact>
+    Public Sub K22_PiWithNoCustomerOrderNumberIsChosen_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "ST"
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PIRECORD.MDB"), "PIRECORD")
+            rs.Fields("CSODR").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdPkgA5)
+            Dim f = t.Forms.ExpPkinvPB
+            ClickRow(f.DGd1, 0)
+            Assert.Equal("INVOICE 轉(雙品名) EXCEL", f.OptDocKind5.Text)
+            Assert.Equal("", ExpTableStru.MCSODR)
+        End Using
+    End Sub
+
     ' A charge whose amount box the user emptied is saved as 0 and the invoice is still made.
     <Fact>
     Public Sub K22_ChargeWithEmptyAmountIsSavedAsZero_StBuild()
@@ -724,6 +781,29 @@ Partial Public Class Ship1Tests
             Dim sheet = SheetText(f)
             Assert.Contains("A=FREIGHT..... + US$0.00", sheet)
             Assert.Contains("A=FINAL TOTAL:  ........  US$325.00", sheet)
+        End Using
+    End Sub
+
+    ' A free item (price 0) on an invoice whose prices are printed without decimals: the invoice is still made.
+    <Fact>
+    Public Sub K22_FreeItemWithNoDecimals_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            rs.Fields("QUP").Value = 0 : rs.Fields("UPCBC").Value = 0 : rs.Fields("UPINV").Value = 0 : rs.Update() : rs.Close()
+            Dim exp = Login(t)
+            CaseType = "ST"
+            t.Click(exp.CmdPkgA5)
+            Dim f = t.Forms.ExpPkinvPB
+            ClickRow(f.DGd1, 0)
+            t.Answers.Enqueue("1")
+            f.OptDocKind5.Checked = True
+            t.Click(f.CmdDocKind)
+            t.Click(f.CmdPrtSend)
+            f.OptDci0.Checked = True
+            t.Click(f.CmdAray0)
+            Dim sheet = SheetText(f)
+            Assert.Contains("A=1. | B=A100 | D=WIDGET A100 | E=WIDGET A100 | F=100 | G=PCS | H=US$ | J=US$ | K=0.00", sheet)
+            Assert.Contains("A=FINAL TOTAL:  ........  US$90.00", sheet)
         End Using
     End Sub
 
@@ -764,10 +844,34 @@ Partial Public Class Ship1Tests
             t.Click(p.CmdPrtSend)
             t.Click(p.CmdAray0)
             Dim sheet = SheetText(p)
-            Assert.Contains("19: A=Pk No. | C=No. | E=DESCRIPTION | F=QUANTITY | H=NW/KGS | I=GW/KGS | J=Cft | K=U/Price | L=S/Total | M=MAKER", sheet)
+            Assert.Contains("19: A=Pk No. | C=No. | E=DESCRIPTION | F=QUANTITY | H=NW/KGS | I=GW/KGS | J=MEA/CFT | K=U/Price | L=S/Total | M=MAKER", sheet)
             Assert.Contains("| C=A100 | E=WIDGET A100 | F=@10 | G=PCS | H=@8.00 | I=@9.00 | J=@1.20 | K=2.50 | L=250.00 | M=FA1", sheet)
             Assert.Contains("| C=B200 | E=WIDGET B200 | F=@10 | G=PCS | H=@8.00 | I=@9.00 | J=@1.20 | K=2.50 | L=75.00 | M=FA1", sheet)
             Assert.Contains("MEA:      15.60CFT          US$325.00", sheet)
+        End Using
+    End Sub
+
+    ' Remarks that run past the page end close the page with its number and start the next one.
+    <Fact>
+    Public Sub K24_RemarksPastThePageEndStartANewPage_HksBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "HKS"
+            t.Click(exp.CmdPkgA11)
+            Dim f = t.Forms.ExpPkStm1
+            t.Answers.Enqueue("1")
+            ClickRow(f.DGd1, 0)
+            t.Click(f.Cmd05)
+            Dim p = t.Forms.ExpPkInvP
+            p.OptDocKind8.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.CmdPrtSend)
+            For i = 33 To 72
+                p.Controls("Text8" & i).Text = "REMARK " & i
+            Next
+            t.Click(p.CmdAray0)
+            Dim sheet = SheetText(p)
+            Assert.Contains("A=PAGE   1", sheet)
         End Using
     End Sub
 End Class

@@ -520,6 +520,23 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' L16 with the lead P/I also in slot 27: the save fills slot 27's date from the P/I as it fills slot 1's
+    ' (ExpTableStru.34 made DT27 a 2-character text column, so the save failed on the slot's date).
+    <Fact>
+    Public Sub L16_SlotTwentySevenGetsThePiDateAsSlotOneDoes()
+        Using t = Start(Base())
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdPkg2A10)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd00)
+            f.Text10.Text = "P001" : f.Text11.Text = "1" : f.Text12.Text = "0"
+            f.Text1104.Text = "P001" : f.Text1105.Text = "1" : f.Text1106.Text = "0"
+            t.Key(f.Text10, Keys.PageDown)
+            Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\PKMEA\BTHODR\MEARCRD.MDB", "TABLE1").Single()
+            Assert.Equal(CDate(rc("DT01")), CDate(rc("DT27")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L11_RecalculatesTheNegotiationPricesOfTheStCombination()
         Using t = Start(Combined())

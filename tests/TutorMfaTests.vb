@@ -128,6 +128,31 @@ Public Class TutorMfaTests
         End Using
     End Sub
 
+    ' 修改資料 of a finished good with a pack of 12: the price changed, with No to "take the edited values for the
+    ' whole 本廠編號 group", keeps the group's stored values, the pack among them.
+    <Fact>
+    Public Sub FinishedGoods_PriceChangedKeepingTheGroupsValues_KeepsThePack()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            MouseClick(ExpModule1.Cmd0(0))
+            ExpModule1.TxtNbr(0).Text = "P100"
+            t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+            ExpModule1.Text1(21).Text = "WIDGET"
+            ExpModule1.Text1(25).Text = "12"
+            ExpModule1.Text1(32).Text = "99"
+            t.Key(ExpModule1.Text1(21), Keys.PageDown)
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(t.Forms.FrmA000Stm.DGd1, 0)
+            ExpModule1.Text1(32).Text = "150"
+            t.Answers.Enqueue("N")
+            t.Key(ExpModule1.Text1(32), Keys.PageDown)
+            Dim got = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT PACK, RPRC FROM A000").Single()
+            Assert.Equal(12.0, CDbl(got("PACK")))
+            Assert.Equal(150.0, CDbl(got("RPRC")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Bom_PartsAddedToAFinishedGood_AreWrittenToTheBomAndTheMaterialMaster()
         Using t As New TestSupport()
