@@ -86,7 +86,7 @@ Partial Public Class FrmA000Stm
                                             ' characters of the key must equal the input. A
                                             ' shorter key, or one that differs in those
                                             ' characters, falls through to the not-found message.
-                                            If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
+                                            If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
 
                                                 HaveFind = "Y"
@@ -106,9 +106,14 @@ Partial Public Class FrmA000Stm
 
                                         End If
                                     Else
-                                        MsgBox("沒有此系列的 [原廠編號] !!")
                                         Rs1.MoveFirst()
-                                        PageBeginItem = Rs1.Fields("NBR").Value
+                                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
+                                            PageBeginItem = Rs1.Fields(IndexField).Value
+                                            HaveFind = "Y"
+                                        Else
+                                            MsgBox("沒有此系列的 [原廠編號] !!")
+                                            PageBeginItem = Rs1.Fields("NBR").Value
+                                        End If
                                     End If
                                 End If
                                 A000ItemShow()
@@ -127,7 +132,7 @@ Partial Public Class FrmA000Stm
                                         Rs1.MoveNext()
                                         If Rs1.EOF = False Then
 
-                                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
+                                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
 
                                                 HaveFind = "Y"
@@ -144,9 +149,14 @@ Partial Public Class FrmA000Stm
 
                                         End If
                                     Else
-                                        MsgBox("沒有此系列的 [本廠編號] !!")
                                         Rs1.MoveFirst()
-                                        PageBeginItem = Rs1.Fields("OURNBR").Value
+                                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
+                                            PageBeginItem = Rs1.Fields(IndexField).Value
+                                            HaveFind = "Y"
+                                        Else
+                                            MsgBox("沒有此系列的 [本廠編號] !!")
+                                            PageBeginItem = Rs1.Fields("OURNBR").Value
+                                        End If
 
                                     End If
 
@@ -168,7 +178,7 @@ Partial Public Class FrmA000Stm
 
                                         Rs1.MoveNext()
                                         If Rs1.EOF = False Then
-                                            If Mid(Rs1.Fields("PRONBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
+                                            If Mid(Rs1.Fields("PRONBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                                 HaveFind = "Y"
                                             Else
@@ -184,9 +194,14 @@ Partial Public Class FrmA000Stm
 
                                         End If
                                     Else
-                                        MsgBox("沒有此系列的 [生產編號] !!")
                                         Rs1.MoveFirst()
-                                        PageBeginItem = Rs1.Fields("PRONBR").Value
+                                        If Mid(Rs1.Fields("PRONBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
+                                            PageBeginItem = Rs1.Fields(IndexField).Value
+                                            HaveFind = "Y"
+                                        Else
+                                            MsgBox("沒有此系列的 [生產編號] !!")
+                                            PageBeginItem = Rs1.Fields("PRONBR").Value
+                                        End If
                                     End If
                                 End If
                                 A000ItemShow()
@@ -205,7 +220,7 @@ Partial Public Class FrmA000Stm
 
                                         Rs1.MoveNext()
                                         If Rs1.EOF = False Then
-                                            If Mid(Rs1.Fields("OURNB2").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
+                                            If Mid(Rs1.Fields("OURNB2").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                                 HaveFind = "Y"
                                             Else
@@ -231,13 +246,18 @@ Partial Public Class FrmA000Stm
 
                                         End If
                                     Else
-                                        If CaseType = "MEGA" Then
-                                            MsgBox("沒有此系列的 [美佳編號] !!")
-                                        Else
-                                            MsgBox("沒有此系列的 [它廠編號] !!")
-                                        End If
                                         Rs1.MoveFirst()
-                                        PageBeginItem = Rs1.Fields("OURNB2").Value
+                                        If Mid(Rs1.Fields("OURNB2").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
+                                            PageBeginItem = Rs1.Fields(IndexField).Value
+                                            HaveFind = "Y"
+                                        Else
+                                            If CaseType = "MEGA" Then
+                                                MsgBox("沒有此系列的 [美佳編號] !!")
+                                            Else
+                                                MsgBox("沒有此系列的 [它廠編號] !!")
+                                            End If
+                                            PageBeginItem = Rs1.Fields("OURNB2").Value
+                                        End If
                                     End If
                                 End If
                                 A000ItemShow()
@@ -257,7 +277,7 @@ Partial Public Class FrmA000Stm
                                         Rs1.MoveNext()
 
                                         If Rs1.EOF = False Then
-                                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
+                                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                                 HaveFind = "Y"
                                             Else
@@ -273,9 +293,14 @@ Partial Public Class FrmA000Stm
 
                                         End If
                                     Else
-                                        MsgBox("沒有此系列的 [工廠編號] !!")
                                         Rs1.MoveFirst()
-                                        PageBeginItem = Rs1.Fields("FCTYNBR").Value
+                                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = Trim(TxtNbr(1).Text) Then
+                                            PageBeginItem = Rs1.Fields(IndexField).Value
+                                            HaveFind = "Y"
+                                        Else
+                                            MsgBox("沒有此系列的 [工廠編號] !!")
+                                            PageBeginItem = Rs1.Fields("FCTYNBR").Value
+                                        End If
                                     End If
                                 End If
                                 A000ItemShow()
@@ -361,11 +386,11 @@ Partial Public Class FrmA000Stm
                             Else
                                 ' This branch is reached only when no key sorts at or before the
                                 ' input. AfterEQ lands on the first key at or after it, and
-                                ' MovePrevious steps back one row before the prefix test.
+                                ' the prefix test is made on that first key.
                                 Rs1.Seek(Trim(TxtNbr(1).Text), SeekEnum.adSeekAfterEQ)
 
                                 If Rs1.EOF = False Then '大一筆找到
-                                    Rs1.MovePrevious() '換回比原來小一筆滿足條件的值才看是否一樣
+                                    Rs1.MoveFirst()
                                     If Rs1.BOF = False Then
                                         If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr(1).Text))) = TxtNbr(1).Text Then
                                             PageBeginItem = Rs1.Fields(IndexField).Value
@@ -669,12 +694,12 @@ Partial Public Class FrmA000Stm
                                 Else
 
                                     ' This branch is reached only when no key sorts at or before
-                                    ' the input. MovePrevious steps back from the first key after
-                                    ' it, and a BOF result counts as not found.
+                                    ' the input. The first key after it is taken, and a BOF
+                                    ' result counts as not found.
                                     Rs1.Seek(Trim(TxtNbr(1).Text), SeekEnum.adSeekAfterEQ)
 
                                     If Rs1.EOF = False Then '大一筆找到
-                                        Rs1.MovePrevious()
+                                        Rs1.MoveFirst()
                                         If Rs1.BOF = False Then
                                             PageBeginItem = Rs1.Fields("MATNBR").Value
 
