@@ -64,6 +64,7 @@ Partial Public Class FrmA000Stm
                     Dim de As Object = True
                     While de
                         Rs1.MoveNext()
+                        If Rs1.EOF Then Exit While
                         If Rs1.Fields(IndexField).Value <> PageEndItem Then
                             PageEndItem = Rs1.Fields(IndexField).Value
                             de = False
@@ -218,6 +219,7 @@ Partial Public Class FrmA000Stm
                 Dim by As Object = True
                 While by
                     Rs10.MoveNext()
+                    If Rs10.EOF Then Exit While
                     If Rs10.Fields("ITMREC").Value <> PageEndItem2 Then
                         PageEndItem2 = Rs10.Fields("ITMREC").Value
                         by = False
