@@ -175,6 +175,7 @@ Partial Public Class FrmA000Stm
                     If Trim(Text1(0).Text) = "" Or Trim(Text1(0).Text) = "Text1" Then Text1(0).Text = Trim(TxtNbr(0).Text) Else Text1(0).Text = Text1(0).Text
                     If Trim(Text1(1).Text) = "" Or Trim(Text1(1).Text) = "Text1" Then Text1(1).Text = Trim(TxtNbr(0).Text) Else Text1(1).Text = Text1(1).Text
                     If Trim(Text1(2).Text) = "" Or Trim(Text1(2).Text) = "Text1" Then
+                        Text1(2).Text = ""
                     Else
                         Text1(2).Text = Text1(2).Text
                     End If
@@ -387,8 +388,8 @@ Partial Public Class FrmA000Stm
                 Label1(0).Text = "原廠編號"
                 Label1(1).Text = "本廠編號"
                 Label1(2).Text = "工廠編號"
-                Label1(3).Text = "美佳編號"
                 Label1(3).Text = "它廠編號"
+                Label1(3).Text = "美佳編號"
                 Label1(4).Text = "生產編號"
                 Label1(5).Text = "廠    牌"
                 Label1(6).Text = "車    型"
