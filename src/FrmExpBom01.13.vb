@@ -9,9 +9,9 @@ Partial Public Class FrmExpBom01
         ' Height scale by ScrRate and Left and Width scale by ScrRate2, so keep that pairing when
         ' adding controls.
         ControlHide()
-        ' ADODB Seek needs an index already chosen on Rs4. The key is passed exactly as typed,
-        ' without Trim, while the new-record path below stores the trimmed text.
-        Rs4.Seek(ExpModule1.TxtNbr(1).Text, ADODB.SeekEnum.adSeekFirstEQ)
+        ' ADODB Seek needs an index already chosen on Rs4. The key is passed trimmed, the same
+        ' way the new-record path below stores it.
+        Rs4.Seek(Trim(ExpModule1.TxtNbr(1).Text), ADODB.SeekEnum.adSeekFirstEQ)
         If Rs4.EOF Then 'no record
             ExpModule1.LblExp(0).Visible = True
             ExpModule1.LblExp(0).Top = 0
@@ -431,13 +431,13 @@ Partial Public Class FrmExpBom01
             ExpModule1.Text1(36).MaxLength = 10
             ExpModule1.Label1(34).Visible = True
             ExpModule1.Label1(34).Top = ExpModule1.Label1(33).Top
-            ExpModule1.Label1(34).Left = ExpModule1.Label1(33).Left + ExpModule1.Label1(33).Width + ExpModule1.Text1(35).Width
+            ExpModule1.Label1(34).Left = ExpModule1.Label1(33).Left + ExpModule1.Label1(33).Width + ExpModule1.Text1(36).Width
             ExpModule1.Label1(34).Height = 300 * ScrRate
             ExpModule1.Label1(34).Width = 800 * ScrRate2
             ExpModule1.Label1(34).Text = "  毛重 g"
             ExpModule1.Text1(37).Visible = True
             ExpModule1.Text1(37).Top = ExpModule1.Label1(33).Top
-            ExpModule1.Text1(37).Left = ExpModule1.Label1(33).Left + ExpModule1.Label1(33).Width + ExpModule1.Text1(35).Width + ExpModule1.Label1(34).Width
+            ExpModule1.Text1(37).Left = ExpModule1.Label1(33).Left + ExpModule1.Label1(33).Width + ExpModule1.Text1(36).Width + ExpModule1.Label1(34).Width
             ExpModule1.Text1(37).Height = 300 * ScrRate
             ExpModule1.Text1(37).Width = 1400 * ScrRate2
             ExpModule1.Text1(37).MaxLength = 10
