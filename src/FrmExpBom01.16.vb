@@ -31,7 +31,7 @@ Partial Public Class FrmExpBom01
         For CmdI = 0 To 2
             Cmd1(CmdI).Visible = True
             Cmd1(CmdI).Top = ScrRate * 700
-            Cmd1(CmdI).Left = ScrRate2 * 0 + ScrRate * CmdI * 3200
+            Cmd1(CmdI).Left = ScrRate2 * 0 + ScrRate2 * CmdI * 3200
             Cmd1(CmdI).Height = ScrRate * 500
             Cmd1(CmdI).Width = ScrRate2 * 3200
         Next
