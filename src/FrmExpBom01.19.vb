@@ -74,7 +74,7 @@ MSeek9:
 
             ' Only a currency that is neither NT$ nor blank is looked up. NT$ and blank both get
             ' NT$ at rate 1.
-            If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True Then
+            If IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                 ' Exchange rates come from the first row of Rs8 only. That row holds up to five
                 ' currency codes, DLR1 to DLR5, each with its rate in NTD1 to NTD5.
                 Rs8.MoveFirst()
@@ -222,7 +222,7 @@ MSeek9OUT81:
 
                     BomPartName = Rs4.Fields("MATNME01").Value
 
-                    If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True Then
+                    If IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                         Rs8.MoveFirst()
                         If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                             MDLR = Rs8.Fields("DLR1").Value
@@ -358,7 +358,7 @@ MSeek9OUT121:
 
                     BomPartName = Rs4.Fields("MATNME01").Value
 
-                    If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True Then
+                    If IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                         Rs8.MoveFirst()
                         If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                             MDLR = Rs8.Fields("DLR1").Value
@@ -494,7 +494,7 @@ MSeek9OUT161:
 
                     BomPartName = Rs4.Fields("MATNME01").Value
 
-                    If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True Then
+                    If IsDBNull(Rs4.Fields("SCSTDLR").Value) <> True AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                         Rs8.MoveFirst()
                         If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                             MDLR = Rs8.Fields("DLR1").Value
