@@ -394,8 +394,8 @@ Partial Public Class FrmExpBom01
                     Next
                     Rs10.Update()
                     Rs10.Fields("PRONBR").Value = MfaBom.MPRN
-                    Rs10.Fields("NBR").Value = MfaBom.MPRN
-                    Rs10.Fields("OURNBR").Value = MfaBom.MPRN
+                    Rs10.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                    Rs10.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                     Rs10.Update()
                     Rs5.MoveFirst()
                     Do While Rs5.EOF <> True
@@ -459,8 +459,8 @@ Partial Public Class FrmExpBom01
                     Next
                     Rs11.Update()
                     Rs11.Fields("PRONBR").Value = MfaBom.MPRN
-                    Rs11.Fields("NBR").Value = MfaBom.MPRN
-                    Rs11.Fields("OURNBR").Value = MfaBom.MPRN
+                    Rs11.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                    Rs11.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                     Rs11.Update()
                     Rs5.MoveFirst()
                     Do While Rs5.EOF <> True
@@ -524,8 +524,8 @@ Partial Public Class FrmExpBom01
                     Next
                     Rs12.Update()
                     Rs12.Fields("PRONBR").Value = MfaBom.MPRN
-                    Rs12.Fields("NBR").Value = MfaBom.MPRN
-                    Rs12.Fields("OURNBR").Value = MfaBom.MPRN
+                    Rs12.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                    Rs12.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                     Rs12.Update()
                     Rs5.MoveFirst()
                     Do While Rs5.EOF <> True
