@@ -90,21 +90,23 @@ Partial Public Class FrmExpBom01
                                 ' Its PNO is read before renumbering.
                                 Rs5.Delete()
                                 Rs5.Update()
-                                Rs5.MovePrevious()
-                                If Rs5.BOF = False Then
-                                    PageBeginItem = Rs5.Fields("PNO").Value
-                                Else
+                                If Rs5.RecordCount > 0 Then
+                                    Rs5.MovePrevious()
+                                    If Rs5.BOF = False Then
+                                        PageBeginItem = Rs5.Fields("PNO").Value
+                                    Else
+                                        Rs5.MoveFirst()
+                                        PageBeginItem = Rs5.Fields("PNO").Value
+                                    End If
+                                    Lti = 1
                                     Rs5.MoveFirst()
-                                    PageBeginItem = Rs5.Fields("PNO").Value
+                                    Do While Not Rs5.EOF
+                                        Rs5.Fields("PNO").Value = Lti
+                                        Rs5.Update()
+                                        Lti = Lti + 1
+                                        Rs5.MoveNext()
+                                    Loop
                                 End If
-                                Lti = 1
-                                Rs5.MoveFirst()
-                                Do While Not Rs5.EOF
-                                    Rs5.Fields("PNO").Value = Lti
-                                    Rs5.Update()
-                                    Lti = Lti + 1
-                                    Rs5.MoveNext()
-                                Loop
                                 TxtR1Show = "PARTS"
                                 BeginShow = "N"
                                 Para3 = "DL"
@@ -133,14 +135,14 @@ Partial Public Class FrmExpBom01
                         If MSGREPLY = MsgBoxResult.Yes Then
                             Rs5.Delete()
                             Rs5.Update()
-                            Rs5.MovePrevious()
-                            If Rs5.BOF = False Then
-                                PageBeginItem = Rs5.Fields("PNO").Value
-                            Else
-                                Rs5.MoveFirst()
-                                PageBeginItem = Rs5.Fields("PNO").Value
-                            End If
                             If Rs5.RecordCount > 0 Then
+                                Rs5.MovePrevious()
+                                If Rs5.BOF = False Then
+                                    PageBeginItem = Rs5.Fields("PNO").Value
+                                Else
+                                    Rs5.MoveFirst()
+                                    PageBeginItem = Rs5.Fields("PNO").Value
+                                End If
                                 Lti = 1
                                 Rs5.MoveFirst()
                                 Do While Not Rs5.EOF
