@@ -24,9 +24,9 @@ Partial Public Class FrmExpBom01
                 '
                 If Trim(TxtNbr(0).Text) = "" Then          '新增的筆數, 但沒有輸入任何資料
                     ' A blank number means the entry was left empty, and the first Rs2 record is
-                    ' deleted, as the message says.
+                    ' deleted when its company number is blank, as the message says.
                     Rs2.MoveFirst()
-                    Rs2.Delete()
+                    If Trim(Rs2("OURNBR").Value) = "" Then Rs2.Delete()
                     MsgBox("公司編號空白者一律刪除 !!")
                     ControlHide2()
                     FormRenew()
@@ -177,9 +177,9 @@ Partial Public Class FrmExpBom01
                 If Para2 <> "PR" And Para2 <> "EXCEL" Then
                     If Trim(TxtNbr(0).Text) = "" Then          '新增的筆數, 但沒有輸入任何資料
                         ' Same rule as for A000: with a blank number the first Rs1 record is
-                        ' deleted.
+                        ' deleted when its product number is blank.
                         Rs1.MoveFirst()
-                        Rs1.Delete()
+                        If Trim(Rs1("PRONBR").Value) = "" Then Rs1.Delete()
                         MsgBox("公司編號空白者一律刪除 !!")
                         ControlHide2()
                         FormRenew()
