@@ -27,7 +27,7 @@ Partial Public Class FrmExpBom01
 
                 ' Makes the chosen printer the Windows default, so the Printer object created
                 ' below prints to it.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, False, -1)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True, -1)
 
                 Printer = New Printer()
             End If
@@ -77,7 +77,7 @@ Partial Public Class FrmExpBom01
         While Rs1.EOF = False                '成品,在資料庫《產品主檔》
 
             MPRN = Rs1.Fields("PRONBR").Value
-            If Rs1.Fields("MEMK").Value = "*" Then
+            If Not IsDBNull(Rs1.Fields("MEMK").Value) AndAlso Rs1.Fields("MEMK").Value = "*" Then
                 ' Null fields are filled before Update: type 202 (ADO adVarWChar) gets an empty
                 ' string, and every other type gets 0.
                 For i1 As Integer = 0 To Rs1.Fields.Count - 1
