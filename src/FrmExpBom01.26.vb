@@ -13,6 +13,7 @@ Partial Public Class FrmExpBom01
         ' showing them again.
         Call ControlHide()
         CmdPrtA.Visible = False
+        Dim HdrFont As Font = Nothing
         ' Dir returns an empty string when the folder is missing, and the SaveAs below needs the
         ' folder to exist.
         If Trim(Dir("C:\EXCEL-PIC", FileAttribute.Directory)) = "" Then MkDir("C:\EXCEL-PIC")
@@ -23,7 +24,7 @@ Partial Public Class FrmExpBom01
         Do While Not Rs1.EOF
             MPRN = Rs1.Fields("PRONBR").Value
             ' Only rows flagged with "*" are exported; all other rows are passed over.
-            If Rs1.Fields("MEMK").Value = "*" Then
+            If Not IsDBNull(Rs1.Fields("MEMK").Value) AndAlso Rs1.Fields("MEMK").Value = "*" Then
 CAID_COST_GO:
                 ' Every null field is filled before Update. adVarWChar fields get an empty string,
                 ' and every other type, including other text types, gets 0.
@@ -89,7 +90,9 @@ CAID_COST_GO:
                         Range2 = "D" & RowTrn
                         ' All header heights below are measured with this 16-point font, even for
                         ' the rows set to 12 and 11 points.
-                        XFont = New Font("標楷體", 16)
+                        If HdrFont IsNot Nothing Then HdrFont.Dispose()
+                        HdrFont = New Font("標楷體", 16)
+                        XFont = HdrFont
                         ' The merge covers A to D, but alignment, font, height and value are set
                         ' through the first cell only.
                         oXL.Range(Range1, Range2).Merge()
@@ -225,6 +228,7 @@ CAID_COST_GO:
                             ' ratio is kept. With TtlLin of 5 the height is 15.2851 × 6.5 × 15 /
                             ' 19.627, about 75.9.
                             PicRate = ((15.2851 * (TtlLin + 1.5)) / imD6.Height) * 15 / 19.627
+                            imD6.Dispose()
                             ' The picture is both linked to the file and saved with the workbook.
                             oSheet.Shapes.AddPicture(PictDir & Trim(Rs5.Fields("MATNBR").Value) & ".JPG", Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, (R.Left), (R.Top), (PicWidth * PicRate), (PicHeight * PicRate))
 
@@ -233,6 +237,7 @@ CAID_COST_GO:
                             PicHeight = imD6.Height '圖片高度
                             PicWidth = imD6.Width '圖片寬度
                             PicRate = ((15.2851 * (TtlLin + 1.5)) / imD6.Height) * 15 / 19.627
+                            imD6.Dispose()
                             oSheet.Shapes.AddPicture(PictDir & Trim(Rs5.Fields("MATNBR").Value) & ".PNG", Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, (R.Left), (R.Top), (PicWidth * PicRate), (PicHeight * PicRate))
                         ElseIf Trim(Dir(PictDir & Trim(Rs5.Fields("MATNBR").Value) & ".BMP")) <> "" Then
                         End If
@@ -727,6 +732,7 @@ CAID_COST_GO:
                 ' same number write to the same path.
                 oSheet.SaveAs("C:\EXCEL-PIC\" & Trim(Rs1.Fields("PRONBR").Value) & ".XLSX")
                 oBook.Close()
+                oXL.Quit()
                 oXL = Nothing
 ' Both the normal path and the no-component jump land here, so Rs5 and Conn5 are closed once per
 ' flagged product either way.
