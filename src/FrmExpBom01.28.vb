@@ -29,7 +29,7 @@ Partial Public Class FrmExpBom01
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' VB6.Printer prints to the Windows default printer, so the chosen printer is made
                 ' the default before the Printer object is created on the next line.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)           '改變Window 內定的印表機
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)           '改變Window 內定的印表機
                 Printer = New VB6.Printer   '可以印報表
             End If
         End If
@@ -76,7 +76,7 @@ Partial Public Class FrmExpBom01
             '準備打通品號
             MPRN = Rs1.Fields("PRONBR").Value
             'Rs1剛好讀完, 寫回Rs1 SET MEMK ="" 表示已讀過
-            If Rs1.Fields("MEMK").Value = "*" Then        '表示要寫 SQL TABLE 的東西.(只有在選項2才會出現)
+            If Not IsDBNull(Rs1.Fields("MEMK").Value) AndAlso Rs1.Fields("MEMK").Value = "*" Then        '表示要寫 SQL TABLE 的東西.(只有在選項2才會出現)
                 ' Null fields are filled before Update. Type 202 (adVarWChar) gets "", every other
                 ' type gets 0, so later string and arithmetic use does not meet DBNull.
                 For i = 0 To Rs1.Fields.Count - 1
@@ -107,9 +107,9 @@ Partial Public Class FrmExpBom01
                     Rs5.MoveFirst()
                     Do Until Rs5.EOF = True
                         ' Subtotal is SCST * AQ * DLRRATE, already in local currency. For example,
-                        ' 2.5 * 4 * 30 = 300. It is added on every pass through the loop, before
-                        ' the page-fit check.
-                        MC = MC + Rs5.Fields("SCST").Value * Rs5.Fields("AQ").Value * Rs5.Fields("DLRRATE").Value     ' 12/22 NOW Change all to 台幣 成本
+                        ' 2.5 * 4 * 30 = 300. It is added only on a pass that prints the row, so a
+                        ' row moved to the next page is counted once.
+                        If Rect = 1 Or PAGEREST >= LINH Then MC = MC + Rs5.Fields("SCST").Value * Rs5.Fields("AQ").Value * Rs5.Fields("DLRRATE").Value     ' 12/22 NOW Change all to 台幣 成本
                         If Rect = 1 Then      ' RECT= NEW PAGE 時
                             Printer.CurrentX = FldPnt1     '日期跟 PAGE 放在每一頁的最上方
                             Printer.CurrentY = CY
