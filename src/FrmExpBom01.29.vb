@@ -70,7 +70,7 @@ Partial Public Class FrmExpBom01
                         BomPartName = Rs4.Fields("MATNME01").Value
                         ' A part with no currency, or with NT$, keeps rate 1. Any other currency
                         ' is looked up in Rs8.
-                        If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                        If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                             ' Only the first row of Rs8 is read. It holds five currency codes,
                             ' DLR1 to DLR5, each paired with the rate in the NTD column of the
                             ' same number. For example, a part whose SCSTDLR matches DLR2 gets
@@ -198,7 +198,7 @@ Partial Public Class FrmExpBom01
                                 MNOW = Rs4.Fields("SCST").Value
                                 MMFA = Rs4.Fields("SFCTY").Value
                                 BomPartName = Rs4.Fields("MATNME01").Value
-                                If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                     Rs8.MoveFirst()
                                     If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                         MDLR = Rs8.Fields("DLR1").Value
@@ -309,7 +309,7 @@ Partial Public Class FrmExpBom01
                                 MNOW = Rs4.Fields("SCST").Value
                                 MMFA = Rs4.Fields("SFCTY").Value
                                 BomPartName = Rs4.Fields("MATNME01").Value
-                                If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                     Rs8.MoveFirst()
                                     If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                         MDLR = Rs8.Fields("DLR1").Value
@@ -419,7 +419,7 @@ Partial Public Class FrmExpBom01
                                 MNOW = Rs4.Fields("SCST").Value
                                 MMFA = Rs4.Fields("SFCTY").Value
                                 BomPartName = Rs4.Fields("MATNME01").Value
-                                If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                     Rs8.MoveFirst()
                                     If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                         MDLR = Rs8.Fields("DLR1").Value
@@ -540,7 +540,7 @@ Partial Public Class FrmExpBom01
                                 MNOW = Rs4.Fields("SCST").Value
                                 MMFA = Rs4.Fields("SFCTY").Value
                                 BomPartName = Rs4.Fields("MATNME01").Value
-                                If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                     Rs8.MoveFirst()
                                     If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                         MDLR = Rs8.Fields("DLR1").Value
@@ -659,7 +659,7 @@ Partial Public Class FrmExpBom01
                                         MNOW = Rs4.Fields("SCST").Value
                                         MMFA = Rs4.Fields("SFCTY").Value
                                         BomPartName = Rs4.Fields("MATNME01").Value
-                                        If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                        If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                             Rs8.MoveFirst()
                                             If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                                 MDLR = Rs8.Fields("DLR1").Value
@@ -774,7 +774,7 @@ Partial Public Class FrmExpBom01
                                         MNOW = Rs4.Fields("SCST").Value
                                         MMFA = Rs4.Fields("SFCTY").Value
                                         BomPartName = Rs4.Fields("MATNME01").Value
-                                        If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                        If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                             Rs8.MoveFirst()
                                             If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                                 MDLR = Rs8.Fields("DLR1").Value
@@ -890,7 +890,7 @@ Partial Public Class FrmExpBom01
                                         MNOW = Rs4.Fields("SCST").Value
                                         MMFA = Rs4.Fields("SFCTY").Value
                                         BomPartName = Rs4.Fields("MATNME01").Value
-                                        If Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" And Trim(Rs4.Fields("SCSTDLR").Value) <> "" And Not IsDBNull(Rs4.Fields("SCSTDLR").Value) Then
+                                        If Not IsDBNull(Rs4.Fields("SCSTDLR").Value) AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "NT$" AndAlso Trim(Rs4.Fields("SCSTDLR").Value) <> "" Then
                                             Rs8.MoveFirst()
                                             If Trim(Rs8.Fields("DLR1").Value) = Trim(Rs4.Fields("SCSTDLR").Value) Then
                                                 MDLR = Rs8.Fields("DLR1").Value
