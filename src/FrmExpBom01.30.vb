@@ -431,8 +431,8 @@ Partial Public Class FrmExpBom01
                         Next
                         Rs10.Update()
                         Rs10.Fields("PRONBR").Value = TxtBomCopy(1).Text
-                        Rs10.Fields("NBR").Value = TxtBomCopy(1).Text
-                        Rs10.Fields("OURNBR").Value = TxtBomCopy(1).Text
+                        Rs10.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                        Rs10.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                         Rs10.Update()
                         Rs5.MoveFirst()
                         Do While Not Rs5.EOF
@@ -502,8 +502,8 @@ Partial Public Class FrmExpBom01
                         Next
                         Rs11.Update()
                         Rs11.Fields("PRONBR").Value = TxtBomCopy(1).Text
-                        Rs11.Fields("NBR").Value = TxtBomCopy(1).Text
-                        Rs11.Fields("OURNBR").Value = TxtBomCopy(1).Text
+                        Rs11.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                        Rs11.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                         Rs11.Update()
                         Rs5.MoveFirst()
                         Do While Not Rs5.EOF
@@ -573,8 +573,8 @@ Partial Public Class FrmExpBom01
                         Next
                         Rs12.Update()
                         Rs12.Fields("PRONBR").Value = TxtBomCopy(1).Text
-                        Rs12.Fields("NBR").Value = TxtBomCopy(1).Text
-                        Rs12.Fields("OURNBR").Value = TxtBomCopy(1).Text
+                        Rs12.Fields("NBR").Value = Rs1.Fields("NBR").Value
+                        Rs12.Fields("OURNBR").Value = Rs1.Fields("OURNBR").Value
                         Rs12.Update()
                         Rs5.MoveFirst()
                         Do While Not Rs5.EOF
