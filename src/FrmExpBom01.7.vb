@@ -453,19 +453,17 @@ Partial Public Class FrmExpBom01
                 MSGREPLY = MsgBox("成品編號  " & TxtBomCopy(1).Text & "已經有了 !! " _
                                  & "如果你確定是要將物料加在這個編號裏面才點 [YES], " _
                                         & "否則請點 [NO] !!", MsgBoxStyle.YesNo)
-                ' 6 is the Yes result of MsgBox. Choosing No falls back to method 1, which only
-                ' adds rows to files where the new number is still missing, so existing rows are
-                ' left as they are.
+                ' 6 is the Yes result of MsgBox. Choosing No leaves BomCopyMethod empty, so
+                ' nothing is copied under the existing number.
                 If MSGREPLY = 6 Then
                     BomCopyMethod = "2"
                 Else
-                    BomCopyMethod = "1"
+                    BomCopyMethod = ""
                 End If
             End If
         End If
 
-        ' Method 1 means either the new number is absent in the first target file, or the user
-        ' declined to merge into it.
+        ' Method 1 means the new number is absent in the first target file.
         If BomCopyMethod = "1" Then
 
             Rs1.Seek(MfaBom.MPRN)
@@ -544,9 +542,11 @@ Partial Public Class FrmExpBom01
             Call Rs5ToRs1ForCopyAddAfter()
         End If
 
-        MsgBox("A 級 BOM 編號  " & MfaBom.MPRN & "  已經 COPY 到  " & _
-               TxtBomCopy(0).Text & "級的 ---  " & _
-                TxtBomCopy(1).Text & "   !!! ")
+        If BomCopyMethod <> "" Then
+            MsgBox("A 級 BOM 編號  " & MfaBom.MPRN & "  已經 COPY 到  " & _
+                   TxtBomCopy(0).Text & "級的 ---  " & _
+                    TxtBomCopy(1).Text & "   !!! ")
+        End If
 
         ' closeRsConn runs only after the user dismisses the message above. The form then closes
         ' and the main menu CMBALL is shown.
