@@ -22,7 +22,7 @@ Partial Public Class FrmExpBom01
                         If Trim(TxtNbr(1).Text) <> "" Then
                             ' An exact match starts the list at that key. Otherwise the code seeks
                             ' the key at or before the text and steps forward, or the key at or
-                            ' after it and steps back.
+                            ' after it and steps back, staying on it when it is the first key.
                             Rs2.Seek(Trim(TxtNbr(1).Text), ADODB.SeekEnum.adSeekFirstEQ)
                             If Rs2.EOF Then
                                 Rs2.Seek(Trim(TxtNbr(1).Text), ADODB.SeekEnum.adSeekBeforeEQ)
@@ -40,6 +40,7 @@ Partial Public Class FrmExpBom01
                                     Rs2.Seek(Trim(TxtNbr(1).Text), ADODB.SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
                                         Rs2.MovePrevious()
+                                        If Rs2.BOF Then Rs2.MoveNext()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("OURNBR").Value
                                         Else
@@ -81,6 +82,7 @@ Partial Public Class FrmExpBom01
                                     Rs1.Seek(Trim(TxtNbr(1).Text), ADODB.SeekEnum.adSeekAfterEQ)
                                     If Not Rs1.EOF Then
                                         Rs1.MovePrevious()
+                                        If Rs1.BOF Then Rs1.MoveNext()
                                         If Not Rs1.BOF Then
                                             PageBeginItem = Rs1.Fields("PRONBR").Value
                                         Else
@@ -134,8 +136,10 @@ Partial Public Class FrmExpBom01
                         ' record. A filled one is checked for duplicates before it is added.
                         If CaseType = "SELRELIA" Then
                             If Trim(TxtNbr(1).Text) = "" Then
-                                Rs5.MoveLast()
-                                PageBeginItem = Rs5.Fields("PNO").Value
+                                If Not (Rs5.BOF And Rs5.EOF) Then
+                                    Rs5.MoveLast()
+                                    PageBeginItem = Rs5.Fields("PNO").Value
+                                End If
                                 BeginShow = "N"
                                 BomPartsItemShow()
                             Else
@@ -230,12 +234,12 @@ Partial Public Class FrmExpBom01
                                 Rs5.Update()
                                 MatListAdd1()
                             Else
-                                ' The material is looked up in Rs4 using the field 1 text without
-                                ' Trim. If it is not found, nothing is written and the list is
-                                ' only redrawn.
+                                ' The material is looked up in Rs4 using the trimmed field 1 text.
+                                ' If it is not found, nothing is written and the list is only
+                                ' redrawn.
                                 Rs4.Requery()
                                 Rs4.Index = "MATNBR"
-                                Rs4.Seek(TxtNbr(1).Text, ADODB.SeekEnum.adSeekFirstEQ)
+                                Rs4.Seek(Trim(TxtNbr(1).Text), ADODB.SeekEnum.adSeekFirstEQ)
                                 If Not Rs4.EOF Then
                                     ' The description is copied from Rs4's MATNME01, so it follows
                                     ' the material table rather than typed text.
@@ -285,7 +289,7 @@ Partial Public Class FrmExpBom01
     ''' </summary>
     Private Sub TxtR1_Click(ByVal Index As Integer)
         If Index = 0 Or Index = 1 Or Index = 2 Or Index = 3 Or Index = 4 Or Index = 5 Or Index = 6 Or Index = 7 Or Index = 8 Or Index = 9 Then
-            TxtNbr(0).Text = TxtR1(0).Text
+            TxtNbr(0).Text = TxtR1(Index).Text
             If TxtR1Show = "PARTS" Then
                 BomPartsItemSeek()
             Else
