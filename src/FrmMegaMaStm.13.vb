@@ -83,9 +83,9 @@ Partial Public Class FrmMegaMaStm
         End If
         TxtR1(0).Text = Rs1.Fields("DESCODE").Value
         TxtR1(1).Text = Rs1.Fields("MATNME01").Value
-        TxtR1(2).Text = Rs1.Fields("MATNME02").Value
+        TxtR1(2).Text = Convert.ToString(Rs1.Fields("MATNME02").Value)
         ' Print mode shows the CHO1 selection flag, and every other mode shows CHOK.
-        If Para2 = "PR" Then TxtR1(3).Text = Rs1.Fields("CHO1").Value Else TxtR1(3).Text = Rs1.Fields("CHOK").Value
+        If Para2 = "PR" Then TxtR1(3).Text = Convert.ToString(Rs1.Fields("CHO1").Value) Else TxtR1(3).Text = Convert.ToString(Rs1.Fields("CHOK").Value)
         Rs1.MoveNext()
         ' At the last record, step back to read its code as PageEndItem, then move forward again
         ' so Rs1 is left at EOF.
