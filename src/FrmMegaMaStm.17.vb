@@ -60,11 +60,13 @@ Partial Public Class FrmMegaMaStm
 
         If Para = "MATLIST" Then
             If Trim(TxtNbr(0).Text) = "" Then
-                ' With a blank number, the record at the start of the current index order is the
-                ' one removed.
+                ' With a blank number, the record at the start of the current index order is
+                ' removed only when its own number is blank.
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
+                If Trim(Rs1.Fields("MATNBR").Value & "") = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
                 MsgBox("分件編號空白者一律刪除 !!")
                 ControlHide2()
                 FormRenew()
@@ -117,8 +119,10 @@ Partial Public Class FrmMegaMaStm
         If Para = "SFLPQSET" Then
             If Trim(TxtNbr(0).Text) = "" Then
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
+                If Trim(Rs1.Fields("MATNBR").Value & "") = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
                 MsgBox("分件編號空白者一律刪除 !!")
                 BeginShow = "Y"
                 MatListItemShow()
@@ -149,8 +153,10 @@ Partial Public Class FrmMegaMaStm
         If Para = "STKSCRAP" Then
             If Trim(TxtNbr(0).Text) = "" Then
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
+                If Trim(Rs1.Fields("MATNBR").Value & "") = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
                 MsgBox("分件編號空白者一律刪除 !!")
                 BeginShow = "Y"
                 MatListItemShow()
@@ -197,8 +203,10 @@ Partial Public Class FrmMegaMaStm
         If Para = "REALSTK" Then
             If Trim(TxtNbr(0).Text) = "" Then
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
+                If Trim(Rs1.Fields("MATNBR").Value & "") = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
                 MsgBox("分件編號空白者一律刪除 !!")
                 BeginShow = "Y"
                 MatListItemShow()
@@ -225,15 +233,19 @@ Partial Public Class FrmMegaMaStm
 
         If Para = "LPHQCHK" Then
             Rs1.Seek(TxtNbr(0).Text, ADODB.SeekEnum.adSeekFirstEQ)
-            MatN = Rs1.Fields("MATNBR").Value
-            ' Old LPHQ, ODRQ and ACQ are kept before the check counters are zeroed and saved.
-            OLPHQ = Rs1.Fields("LPHQ").Value
-            OODRQ = Rs1.Fields("ODRQ").Value
-            OACQ = Rs1.Fields("ACQ").Value
-            'MFG
-            Rs1.Fields("CHKACQ").Value = 0 : Rs1.Fields("CHKODRQ").Value = 0 : Rs1.Fields("CHKSTKQ").Value = 0 : Rs1.Update()
-            'MFG
-            Call ChkNoMrpMrpMatodrChkq()
+            If Rs1.EOF Then
+                MsgBox("NOT FOUND !!")
+            Else
+                MatN = Rs1.Fields("MATNBR").Value
+                ' Old LPHQ, ODRQ and ACQ are kept before the check counters are zeroed and saved.
+                OLPHQ = Rs1.Fields("LPHQ").Value
+                OODRQ = Rs1.Fields("ODRQ").Value
+                OACQ = Rs1.Fields("ACQ").Value
+                'MFG
+                Rs1.Fields("CHKACQ").Value = 0 : Rs1.Fields("CHKODRQ").Value = 0 : Rs1.Fields("CHKSTKQ").Value = 0 : Rs1.Update()
+                'MFG
+                Call ChkNoMrpMrpMatodrChkq()
+            End If
         End If
 
         If Para = "OPENMODE" Then
