@@ -18,7 +18,7 @@ Partial Public Class FrmMegaMaStm
                 Else
                     ' A zero MRPTIME is replaced by a value from the current time and saved, so
                     ' later runs reuse it.
-                    Rs12.Fields("MRPTIME").Value = CDbl(VB.Format(TimeOfDay, "HHMMSS")) - 1440
+                    Rs12.Fields("MRPTIME").Value = CDbl(VB.Format(TimeOfDay, "HHmmss")) - 1440
                     Rs12.Update()
                     MrpCloseTime = Rs12.Fields("MRPTIME").Value
                 End If
