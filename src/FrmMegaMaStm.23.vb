@@ -52,7 +52,7 @@ Partial Public Class FrmMegaMaStm
             End If
             '開始帶首筆資料至控制項上
 
-            Text1(iIx1).Text = Rs1.Fields(iIx1 + 1).Value
+            Text1(iIx1).Text = Convert.ToString(Rs1.Fields(iIx1 + 1).Value)
 
 
             ' The group headings use indexes 66 to 70 so they stay clear of the row labels 0 to
