@@ -97,8 +97,9 @@ L0:
             ' LinCntR is the number of table rows this record will take: six fixed rows plus one
             ' per optional row that has text, so it ranges from 6 to 10. For example, a record
             ' with only MATNME09 and MATNME21 filled gives 8 rows, and the fit test then needs
-            ' PAGEREST of at least 8 × 300 = 2400. These conditions must stay the same as the ones
-            ' that decide printing below, or the page-break test will reserve the wrong height.
+            ' PAGEREST of at least 8 × 300 + 325 = 2725, the 325 being the gap above the box.
+            ' These conditions must stay the same as the ones that decide printing below, or the
+            ' page-break test will reserve the wrong height.
             Dim LinCntR As Integer = 2
             LinCntR = LinCntR + 1
             LinCntR = LinCntR + 1
@@ -309,10 +310,10 @@ L0:
             Else
 
                 ' The record is drawn on the current page only when the free height covers its
-                ' counted rows. Otherwise the else branch ends the page and draws the whole record
-                ' on a new one, so a record is never started on one page and continued on the
-                ' next.
-                If PAGEREST >= LinCntR * LINH Then
+                ' counted rows and the gap before its box. Otherwise the else branch ends the page
+                ' and draws the whole record on a new one, so a record is never started on one page
+                ' and continued on the next.
+                If PAGEREST >= LinCntR * LINH + LINH + 25 Then
 
                     ' These empty prints do not advance the layout. The gap between boxes comes
                     ' from the CY step that follows.
