@@ -21,9 +21,9 @@ Partial Public Class FrmMegaMaStm
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName()
                 ' Makes the chosen printer the Windows default. Quotes are stripped from the name
                 ' because it sits inside the quoted /n argument.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus)
-                ' The Printer is only created after the switch of the default printer has been
-                ' started. It is made once per "Y" run, and later calls with "N" reuse it.
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus, True)
+                ' The Printer is only created after the switch of the default printer has
+                ' finished. It is made once per "Y" run, and later calls with "N" reuse it.
                 Printer = New VB6.Printer
             End If
         End If
@@ -257,7 +257,7 @@ Partial Public Class FrmMegaMaStm
                     FLD4 = "高: " & Format(Rs1.Fields("MHIG").Value, "####.####")
                     MatListPrtDetail()
                 End If
-                If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 Or Rs1.Fields("THIG").Value <> 0 Then
+                If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 Or Rs1.Fields("GHIG").Value <> 0 Then
                     FLD1 = "取料尺寸"
                     FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                     FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
@@ -318,9 +318,9 @@ Partial Public Class FrmMegaMaStm
             Else
                 ' The whole block goes on the current page only when the estimate fits, so a
                 ' record is never split across pages. Example: with PAGEREST at 3200 and Rowcnt at
-                ' 10, it needs 3000 units, so it stays on this page. This branch and the two other
-                ' copies of the block must be kept in step.
-                If PAGEREST >= Rowcnt * LINH Then
+                ' 10, it needs 3000 units plus the 325-unit gap, so it starts a new page. This
+                ' branch and the two other copies of the block must be kept in step.
+                If PAGEREST >= Rowcnt * LINH + LINH + 25 Then
                     Printer.CurrentX = FldPnt1
                     Printer.CurrentY = CY
                     Printer.FontName = "標楷體"
@@ -439,7 +439,7 @@ Partial Public Class FrmMegaMaStm
                         FLD4 = "高: " & Format(Rs1.Fields("MHIG").Value, "####.####")
                         MatListPrtDetail()
                     End If
-                    If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 Or Rs1.Fields("THIG").Value <> 0 Then
+                    If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 Or Rs1.Fields("GHIG").Value <> 0 Then
                         FLD1 = "取料尺寸"
                         FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                         FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
@@ -615,7 +615,7 @@ Partial Public Class FrmMegaMaStm
                         FLD4 = "高: " & Format(Rs1.Fields("MHIG").Value, "####.####")
                         MatListPrtDetail()
                     End If
-                    If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 Or Rs1.Fields("THIG").Value <> 0 Then
+                    If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 Or Rs1.Fields("GHIG").Value <> 0 Then
                         FLD1 = "取料尺寸"
                         FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                         FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
