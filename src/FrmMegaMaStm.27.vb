@@ -32,7 +32,7 @@ Partial Public Class FrmMegaMaStm
                 ' the printer) before a new Printer object is created. The change stays in Windows
                 ' after this program ends.
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
-                Call Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), 2)
+                Call Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), 2, True)
                 Printer = New Printer()
 
             End If
@@ -455,10 +455,10 @@ Partial Public Class FrmMegaMaStm
                     Rect = Rect + 1
                 Else
                     '若NOT 1
-                    If PAGEREST >= (FPAGREST * LINH) Then
+                    If PAGEREST >= (FPAGREST * LINH) + LINH + 25 Then
 
-                        ' Reached when PAGEREST still holds FPAGREST full rows. For example, 8
-                        ' rows need 8 * 300 = 2400.
+                        ' Reached when PAGEREST still holds the 325 gap and FPAGREST full rows. For
+                        ' example, 8 rows need 325 + 8 * 300 = 2725.
                         Printer.CurrentX = FldPnt1
                         Printer.CurrentY = CY
                         Printer.FontName = "標楷體"
