@@ -21,9 +21,9 @@ Partial Public Class FrmMegaMaStm
                 ' around the name keep a name with spaces as one argument.
                 Dim strPrinterSet As String = _
                  String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter)
-                ' Style 2 runs rundll32 minimized with focus. No Wait argument is passed, so Shell
-                ' returns without waiting for rundll32 to finish.
-                Shell(strPrinterSet, 2)
+                ' Style 2 runs rundll32 minimized with focus. Wait is True, so Shell returns only
+                ' after rundll32 has finished.
+                Shell(strPrinterSet, 2, True)
                 ' The new Printer object is created after the default change and replaces the one
                 ' the form held before.
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
@@ -293,8 +293,8 @@ Partial Public Class FrmMegaMaStm
                             MatListPrtDetail()
                         End If
 
-                        If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 _
-                             Or Rs1.Fields("THIG").Value <> 0 Then
+                        If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 _
+                             Or Rs1.Fields("GHIG").Value <> 0 Then
                             FLD1 = "取料尺寸"
                             FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                             FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
@@ -365,10 +365,10 @@ Partial Public Class FrmMegaMaStm
                         g = 2
                         Rect += 1
                     Else
-                        ' A later block goes on the current page only if PAGEREST covers g rows of
-                        ' LINH. For example, with PAGEREST 4000, g = 12 needs 3600 and fits, but g
-                        ' = 14 needs 4200 and moves to a new page.
-                        If PAGEREST >= (g * LINH) Then
+                        ' A later block goes on the current page only if PAGEREST covers the 325
+                        ' gap above it and g rows of LINH. For example, with PAGEREST 4000, g = 12
+                        ' needs 3925 and fits, but g = 13 needs 4225 and moves to a new page.
+                        If PAGEREST >= (g * LINH) + LINH + 25 Then
                             Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY
                             Printer.FontName = "標楷體"
                             Printer.FontSize = 16
@@ -499,8 +499,8 @@ Partial Public Class FrmMegaMaStm
                                 MatListPrtDetail()
                             End If
 
-                            If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 _
-                                Or Rs1.Fields("THIG").Value <> 0 Then
+                            If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 _
+                                Or Rs1.Fields("GHIG").Value <> 0 Then
                                 FLD1 = "取料尺寸"
                                 FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                                 FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
@@ -701,8 +701,8 @@ Partial Public Class FrmMegaMaStm
                                 MatListPrtDetail()
                             End If
 
-                            If Rs1.Fields("TLEN").Value <> 0 Or Rs1.Fields("TWID").Value <> 0 _
-                                Or Rs1.Fields("THIG").Value <> 0 Then
+                            If Rs1.Fields("GLEN").Value <> 0 Or Rs1.Fields("GWID").Value <> 0 _
+                                Or Rs1.Fields("GHIG").Value <> 0 Then
                                 FLD1 = "取料尺寸"
                                 FLD2 = "長: " & Format(Rs1.Fields("GLEN").Value, "####.####")
                                 FLD3 = "寬: " & Format(Rs1.Fields("GWID").Value, "####.####")
