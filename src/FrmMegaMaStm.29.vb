@@ -28,6 +28,7 @@ Partial Public Class FrmMegaMaStm
                 ' other sizes use 1.02.
                 If FONTSZ < 11 And FONTSZ > 9 Then LENPCNT = (FONTSZ / 9) * 1.1 Else LENPCNT = 1.02
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
+                Rs1.MoveFirst()
                 While Not Rs1.EOF
                     Me.Text = "計算列印寬度  !!!   請稍待  !!!! "
                     Text6(1).Text = g.MeasureString(Rs1.Fields("MATNBR").Value, XFont).Width * LENPCNT
@@ -91,7 +92,7 @@ Partial Public Class FrmMegaMaStm
                     ChoPrinter = PDialog1.PrinterSettings.PrinterName
                     ' The chosen printer is set as the Windows default before the Printer object
                     ' is created, because that object prints to the default printer.
-                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                     Printer = New Printer
                 End If
             End If
@@ -162,8 +163,8 @@ Partial Public Class FrmMegaMaStm
                                     Printer.FontBold = False : Printer.DrawWidth = 2 : Pag = Pag + 1 : Rect = 1
                                     CX = 300 : CY = 400 : PAGEREST = PAGEHIGH : Printer.NewPage() : PAGTRN = "Y"
                                     XFont = New Font("標楷體", FONTSZ) : Printer.FontName = "標楷體" : Printer.FontBold = False
-                                    PIQTTLE = "物料庫存明細表"
-                                    XFont = New Font("標楷體", FONTSZ) : Printer.FontName = "標楷體" : Printer.CurrentX = 400 : Printer.CurrentY = CY
+                                    If OptKind1.Checked Then PIQTTLE = "物料庫存明細表" Else PIQTTLE = "物料庫存明細表" & "[預置庫存]"
+                                    XFont = New Font("標楷體", 18) : Printer.FontName = "標楷體" : Printer.CurrentX = 400 : Printer.CurrentY = CY
                                     Printer.FontSize = 18 : Printer.Print(PIQTTLE)
                                     PAGEREST = PAGEREST - 10 - g.MeasureString(PIQTTLE, XFont).Height
                                     CY = 10 + CY + g.MeasureString("物料", XFont).Height
