@@ -5,6 +5,7 @@ Partial Public Class FrmMegaMaStm
 
     Sub MAodrFldKind()
         ' Rebuilt on each call so MeasureString widths follow the current FONTSZ.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("TIMES NEW ROMAN", CSng(FONTSZ))
         Printer.FontName = "TIMES NEW ROMAN"
         ' Other MTIT values print nothing and leave CY, PAGEREST and Rect unchanged.
