@@ -278,11 +278,6 @@ Partial Public Class FrmMegaMaStm
             FSTPRT = "Y"
             Call MatListPrintA()
         End If
-        If Para = "MATLIST" Then '書印出的種類
-            '---------------不呼叫印表機當預視窗來印-------------------
-            FSTPRT = "Y"
-            Call MatListPrintA()
-        End If
         If Para = "CHKMASTK" Then
             '---------------不呼叫印表機當預視窗來印-------------------
             FSTPRT = "Y"
