@@ -143,6 +143,8 @@ Partial Public Class FrmMegaMaStm
                     PageBeginItem = PageBeginItem
                 End If
 
+                Call MatListItemShow()
+
             End If
 
             If SenderObj.TabIndex = 1 Then      'First 15 Page down
@@ -153,6 +155,7 @@ Partial Public Class FrmMegaMaStm
                     PageBeginItem = PageBeginItem
                 End If
 
+                Call MatListItemShow()
             End If
 
             If SenderObj.TabIndex = 2 Then Call MatNbrSeek()
