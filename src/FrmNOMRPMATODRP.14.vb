@@ -81,6 +81,7 @@ Partial Public Class FrmNoMrpMatOdrp
                     LENPCNT = 1
                 End If
 
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font(FONTNME, FONTSZ)
 
                 ' TAMT restarts on every fitting pass, so only the last pass's total remains.
@@ -368,6 +369,7 @@ Partial Public Class FrmNoMrpMatOdrp
                         FONTNME = "SMALL FONTS"
                     End If
                     FONTSZ = FONTSZ - 1
+                    DifLen = 14
                 End If
             Loop
 
