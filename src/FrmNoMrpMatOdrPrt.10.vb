@@ -21,7 +21,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' PrintUIEntry /y makes the chosen printer the Windows default. The VB6-style
                 ' Printer is created after this so that it starts on that default.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
             Else
                 FSTPRT = "STOP"
@@ -53,8 +53,8 @@ Partial Public Class FrmNoMrpMatOdrPrt
                             ' Right-aligns the discount in 5 characters and adds "%". For example,
                             ' 12.5 formats as "12.5" (4 characters), giving " 12.5%". Null or zero
                             ' gives 6 spaces, so the width stays the same.
-                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) And Rs6.Fields("DSCNT").Value <> 0 Then Text7(0).Text = Space(5 - Len(Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")))) & Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%" Else Text7(0).Text = Space(6)
-                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) And Rs6.Fields("DSCNTAMT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) AndAlso Rs6.Fields("DSCNT").Value <> 0 Then Text7(0).Text = Space(5 - Len(Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")))) & Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%" Else Text7(0).Text = Space(6)
+                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) AndAlso Rs6.Fields("DSCNTAMT").Value <> 0 Then
                                 ' Right-aligns in 13 characters. For example, 1234.5 becomes
                                 ' "1,234.50" (8 characters) with 5 leading spaces.
                                 Text7(1).Text = Space(13 - Len(Trim$(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00")))) & Trim$(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00"))
@@ -64,7 +64,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                                 OTAMT = 0
                             End If
                             ' A blank row order number falls back to the main order number PINO.
-                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) And Rs6.Fields("ODRNBR").Value <> "" Then
+                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) AndAlso Rs6.Fields("ODRNBR").Value <> "" Then
                                 PPINO = Rs6.Fields("ODRNBR").Value
                             Else
                                 PPINO = PINO
@@ -152,7 +152,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             If AA = 1 Then
                 FSTPRT = "N"
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer()
             Else
                 FSTPRT = "STOP"
@@ -186,15 +186,15 @@ Partial Public Class FrmNoMrpMatOdrPrt
                                 OMK = "RMK" & Format(J - 2, "00")
                                 If Not IsDBNull(Rs6.Fields(OMK).Value) Then Text7(J).Text = Rs6.Fields(OMK).Value Else Text7(J).Text = ""
                             Next J
-                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) And Rs6.Fields("DSCNT").Value <> 0 Then Text7(0).Text = Space(5 - Len(Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")))) & Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%" Else Text7(0).Text = Space(6)
-                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) And Rs6.Fields("DSCNTAMT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) AndAlso Rs6.Fields("DSCNT").Value <> 0 Then Text7(0).Text = Space(5 - Len(Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")))) & Trim$(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%" Else Text7(0).Text = Space(6)
+                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) AndAlso Rs6.Fields("DSCNTAMT").Value <> 0 Then
                                 Text7(1).Text = Space(13 - Len(Trim$(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00")))) & Trim$(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00"))
                                 OTAMT = Rs6.Fields("DSCNTAMT").Value
                             Else
                                 Text7(1).Text = Space(13)
                                 OTAMT = 0
                             End If
-                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) And Rs6.Fields("ODRNBR").Value <> "" Then
+                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) AndAlso Rs6.Fields("ODRNBR").Value <> "" Then
                                 PPINO = Rs6.Fields("ODRNBR").Value
                             Else
                                 PPINO = PINO
