@@ -53,6 +53,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     LENPCNT = 1
                 End If
                 ' The font is rebuilt every pass so that each measurement uses the current FONTSZ.
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                 ' TAMT restarts each pass, so only the last pass's total remains.
                 TAMT = 0
@@ -212,7 +213,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         EaMLen = Int(DifLen / 6 / 2)
                     End If
                     ' Padding narrower than 20 twips causes the font to shrink by half a point.
-                    If EaMLen < 20 Then FONTSZ = FONTSZ - 0.5 Else EaMLen = EaMLen
+                    If EaMLen < 20 Then FONTSZ = FONTSZ - 0.5 : DifLen = 0 Else EaMLen = EaMLen
                 Else
                     ' A table wider than the available width also shrinks the font by half a point
                     ' before measuring again.
@@ -354,7 +355,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                                         Printer.FontBold = True
                                         ' The page number is right-aligned 300 twips inside the
                                         ' table's right edge, measured with the final font.
-                                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15 - 300
+                                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15 - 300
                                         Printer.Print("PAGE   " & Format(Pag, "####"))
                                         Printer.FontBold = False
                                         Printer.DrawWidth = 2
