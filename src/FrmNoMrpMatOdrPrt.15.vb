@@ -303,7 +303,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
         End If
         ' This leaves one more empty row after the double rule, before the terms.
         PAGEREST = PAGEREST - LINH : CY = CY + LINH
-        Dim FTNmX As Object, I As Integer
+        Dim FTNmX As Object, I As Integer, TrmHd As Boolean
 
         ' FTNmX is the widest side-mark text among Text8(12) to Text8(21), measured in whichever
         ' XFont was set last. The side-mark column starts FTNmX + 2 × FLDT before FldPnt8, so the
@@ -319,7 +319,8 @@ Partial Public Class FrmNoMrpMatOdrPrt
             If Trim(ExpModule1.Text7(I + 1).Text) <> "" Or Trim(ExpModule1.Text8(I + 10).Text) <> "" Then
                 ' The 附註條款 and 側嘜 headings are printed with the first row. They use LINH + 100,
                 ' which leaves a gap under the 2000-wide underline.
-                If I = 2 Then
+                If Not TrmHd Then
+                    TrmHd = True
                     If PAGEREST > LINH Then
                         XFont = New System.Drawing.Font("標楷體", 11)
                         Printer.CurrentX = FldPnt1
