@@ -50,7 +50,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 ElseIf OptDci0.Checked = True Then
                     ' With zero decimals, Format rounds the price to a whole number. For example,
                     ' 12.6 becomes "13".
-                    SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
+                    SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "#########0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
                 ElseIf OptDci1.Checked = True Then
                     SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "#######0.0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
                 ElseIf OptDci3.Checked = True Then
@@ -180,7 +180,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         ' The description columns use two-digit suffixes. For example, I = 3 reads
                         ' MATNME03.
                         DESVAR1 = "MATNME" & Format(I, "0#")
-                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                             ' With no trailing lines, the last description line also carries
                             ' quantity, unit, price and amount.
                             If I < TtlLin Then
@@ -231,7 +231,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         FLD2 = ""
                         FLD3 = ""
                         DESVAR1 = "MATNME" & Format(I, "0#")
-                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                             FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
                             FLD6 = ""
@@ -408,7 +408,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             If ProSinMdl01.CaseType = "MEGA" Then
                 SAMT = ""
             ElseIf OptDci0.Checked = True Then
-                SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
+                SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "#########0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
             ElseIf OptDci1.Checked = True Then
                 SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("SCST").Value, "#######0.0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
             ElseIf OptDci3.Checked = True Then
@@ -522,7 +522,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     FLD3 = ""
                     ' For example, xxi = 4 reads MATNME04.
                     DESVAR1 = "MATNME" & Format(xxi, "0#")
-                    If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                         If xxi < TtlLin Then
                             FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
@@ -571,7 +571,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     DESVAR1 = "MATNME" & Format(xxi, "0#")
                     ' As in the loop version, description lines before the trailing lines never
                     ' carry the price.
-                    If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                         FLD5 = ""
                         FLD6 = ""
