@@ -19,7 +19,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             ' A heading is centred in its column: Int((column width plus a margin of EaMLen on
             ' each side minus text width) / 2). With FldLen1 = 600, EaMLen = 60 and a text width
             ' of 600, the offset is (720 - 600) / 2 = 60 past FldPnt1.
-            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("REC.", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("序號", XFont).Width * 15)) / 2)
             Printer.Print("序號")
         Else
             If FldLen1 + (EaMLen * 2) >= g.MeasureString("Rec.", XFont).Width * 15 Then
@@ -133,7 +133,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
 
         Printer.CurrentY = CY + 30
         If FldLen4 + (EaMLen * 2) >= g.MeasureString("產品說明", XFont).Width * 15 Then
-            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("DESCRIPTION", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("產品說明", XFont).Width * 15)) / 2)
             Printer.Print("產品說明")
         Else
             If FldLen4 + (EaMLen * 2) >= g.MeasureString("DESCRIPTION", XFont).Width * 15 Then
