@@ -296,7 +296,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             DGd3.Columns(35).HeaderText = "附註第 30 行 "
         Catch ex As Exception
             ' On failure, the grid keeps whatever it held before and headers may be partly set.
-            MsgBox("WRONG")
+            MsgBox("WRONG" & vbCrLf & ex.Message)
         End Try
         DGd3.Focus()
     End Sub
