@@ -321,6 +321,7 @@ Partial Class FrmNoMrpMatOdrPrt
         End If
         CmdPrtSend.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9)) '20180426
         CmdPrtSend.Font = New System.Drawing.Font("細明體", CSng(FontRate * 9)) '20180426
+        CmdPrtSend.Visible = False '20180426
 
         If FormBgn = "Y" Then
             CmdToWord = New System.Windows.Forms.Button
