@@ -31,7 +31,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 .Text = "修改完您要改的資料後請點此存檔"
                 .Font = New System.Drawing.Font("細明體", FontRate * 9)
                 .Top = 0
-                .Left = ScrRate * 1500
+                .Left = ScrRate2 * 1500
                 .Width = ScrRate2 * 7000
                 .ForeColor = Color.Blue
                 '將Button加入Panel.Controls集合中
@@ -312,22 +312,22 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 Label3(txt.TabIndex + 25).Visible = False
                 Label3(txt.TabIndex + 24).Visible = True
             End If
-            ' For a right-column remark, this shows the labels of slots 18 to 24 and sets their
-            ' boxes back to width 350.
+            ' For a right-column remark, this shows the right-column labels on the rows of slots
+            ' 18 to 24 again and sets those boxes back to width 350.
             If txt.TabIndex > 24 Then
-                Label3(18).Visible = True
+                Label3(18 + 25).Visible = True
                 Text3(18).Width = 350
-                Label3(19).Visible = True
+                Label3(19 + 25).Visible = True
                 Text3(19).Width = 350
-                Label3(20).Visible = True
+                Label3(20 + 25).Visible = True
                 Text3(20).Width = 350
-                Label3(21).Visible = True
+                Label3(21 + 25).Visible = True
                 Text3(21).Width = 350
-                Label3(22).Visible = True
+                Label3(22 + 25).Visible = True
                 Text3(22).Width = 350
-                Label3(23).Visible = True
+                Label3(23 + 25).Visible = True
                 Text3(23).Width = 350
-                Label3(24).Visible = True
+                Label3(24 + 25).Visible = True
                 Text3(24).Width = 350
             End If
         End If
