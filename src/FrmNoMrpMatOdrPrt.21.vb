@@ -42,8 +42,9 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 End If
             Else
                 Rs6.Fields("DSCNT").Value = 0
-                ' A non-numeric percent is reset to 0 on screen and in the record.
-                Text3(7).Text = 0
+                ' A non-numeric percent is reset to 0 in the record, and on screen unless it is
+                ' still being typed.
+                If Kindex.TabIndex <> 7 Or e.KeyCode = Keys.Enter Then Text3(7).Text = 0
                 If IsNumeric(Text3(8).Text) Then
                     Rs6.Fields("DSCNTAMT").Value = CDbl(Text3(8).Text)
                     Rs6.Fields("NETAMT").Value = Rs6.Fields("ODRAMT").Value - Rs6.Fields("DSCNTAMT").Value
@@ -54,9 +55,10 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     Rs6.Update()
                 End If
             End If
-            ' Writes the stored values back so both boxes show what was saved.
-            Text3(7).Text = Rs6.Fields("DSCNT").Value
-            Text3(8).Text = Rs6.Fields("DSCNTAMT").Value
+            ' Writes the stored values back so both boxes show what was saved, except into the
+            ' box still being typed in.
+            If Kindex.TabIndex <> 7 Or e.KeyCode = Keys.Enter Then Text3(7).Text = Rs6.Fields("DSCNT").Value
+            If Kindex.TabIndex <> 8 Or e.KeyCode = Keys.Enter Then Text3(8).Text = Rs6.Fields("DSCNTAMT").Value
         End If
 
         If e.KeyCode = Keys.Enter Then
