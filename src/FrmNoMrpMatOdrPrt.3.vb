@@ -173,9 +173,9 @@ Partial Public Class FrmNoMrpMatOdrPrt
         Dim i As Integer
         Rs1.Requery()
         Rs1.Index = "ITMREC"
-        ' Rs1 must hold at least one order line here, because MoveFirst on an empty recordset
-        ' raises an error.
-        Rs1.MoveFirst()
+        ' MoveFirst is skipped when Rs1 holds no order lines, because MoveFirst on an empty
+        ' recordset raises an error.
+        If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
         Do While Not Rs1.EOF
             Text1(0).Text = Rs1.Fields("ITMREC").Value
             Text1(1).Text = Rs1.Fields("MATNBR").Value
