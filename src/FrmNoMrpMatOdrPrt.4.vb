@@ -115,9 +115,9 @@ Partial Public Class FrmNoMrpMatOdrPrt
                             If Rs2.EOF = False Then
                                 PageBeginItem = Rs2.Fields("MAODNBR").Value
                             Else
-                                ' The bracketed number shows which search step failed.
-                                ' PageBeginItem then keeps its previous value.
-                                MsgBox("找不到此種系列的編號 [2] ! 請再試別的 !!")
+                                ' No key lies after the text, so the nearest key before it is used.
+                                Rs2.MovePrevious()
+                                PageBeginItem = Rs2.Fields("MAODNBR").Value
                             End If
                         Else
                             Rs2.Requery()
@@ -128,9 +128,13 @@ Partial Public Class FrmNoMrpMatOdrPrt
                                 If Rs2.BOF = False Then
                                     PageBeginItem = Rs2.Fields("MAODNBR").Value
                                 Else
-                                    MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !!")
+                                    ' No key lies at or before the text, so the first key after it is used.
+                                    Rs2.MoveNext()
+                                    PageBeginItem = Rs2.Fields("MAODNBR").Value
                                 End If
                             Else
+                                ' The bracketed number shows which search step failed.
+                                ' PageBeginItem then keeps its previous value.
                                 MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !!")
                             End If
                         End If
