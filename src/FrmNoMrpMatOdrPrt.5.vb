@@ -82,7 +82,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         Rs10.Update()
                     Else
                         For x = 0 To Rs10.Fields.Count - 1
-                            If IsDBNull(Rs10.Fields(x)) = True Then
+                            If IsDBNull(Rs10.Fields(x).Value) = True Then
                                 If Rs10.Fields(x).Type = 202 Then
                                     Rs10.Fields(x).Value = ""
                                 Else
@@ -118,7 +118,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         Rs9.Update()
                     Else
                         For x = 0 To Rs9.Fields.Count - 1
-                            If IsDBNull(Rs9.Fields(x)) = True Then
+                            If IsDBNull(Rs9.Fields(x).Value) = True Then
                                 If Rs9.Fields(x).Type = 202 Then
                                     Rs9.Fields(x).Value = ""
                                 Else
