@@ -34,7 +34,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
         For II = 0 To 2
             Cmd1(II).Visible = True
             Cmd1(II).Top = (ScrRate * 700)
-            Cmd1(II).Left = (ScrRate2 * 0) + (ScrRate * II * 3200)
+            Cmd1(II).Left = (ScrRate2 * 0) + (ScrRate2 * II * 3200)
             Cmd1(II).Height = (ScrRate * 500)
             Cmd1(II).Width = (ScrRate2 * 3200)
         Next
