@@ -77,7 +77,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 OptKind2.Text = "選出某些工廠來傳"
             End If
             FramDci.Visible = True : FramDci.Top = FramNbr.Top + FramNbr.Height + 50 * ScrRate : FramDci.Left = FramNbr.Left
-            FramDci.Height = ScrRate * 400 : FramDci.Width = FramNbr.Width + ScrRate * 50 + FramBnd.Width : FramDci.Text = "小數點位數"
+            FramDci.Height = ScrRate * 400 : FramDci.Width = FramNbr.Width + ScrRate2 * 50 + FramBnd.Width : FramDci.Text = "小數點位數"
             Lti = 0
             Do While Lti <= 5
                 ' The loop reaches 5, but only OptDci0 to OptDci4 are placed.
@@ -107,7 +107,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             FramOmk.Visible = True : FramOmk.Top = FrameAcnt.Top + 450 * ScrRate : FramOmk.Height = FrameAcnt.Height
             FramOmk.Width = FrameAcnt.Width : FramOmk.Left = FrameAcnt.Left : FramOmk.Text = "附註條件"
             FramOmk.Controls("OptOmk1").Visible = True : FramOmk.Controls("OptOmk1").Top = ScrRate * 100
-            FramOmk.Controls("OptOmk1").Left = FramOmk.Left + ScrRate2 * 1000 : FramOmk.Controls("OptOmk1").Height = ScrRate * 290
+            FramOmk.Controls("OptOmk1").Left = ScrRate2 * 1000 : FramOmk.Controls("OptOmk1").Height = ScrRate * 290
             FramOmk.Controls("OptOmk1").Width = ScrRate2 * 2000 : FramOmk.Controls("OptOmk1").Text = "附註條件不要重調"
             FramOmk.Controls("OptOmk2").Visible = True : FramOmk.Controls("OptOmk2").Top = ScrRate * 100
             FramOmk.Controls("OptOmk2").Left = ScrRate2 * 3000 : FramOmk.Controls("OptOmk2").Height = ScrRate * 290
