@@ -65,12 +65,12 @@ Partial Public Class FrmNoMrpMatOdrStm
                         ' Shifts every row at or after InsertRec up by one before adding, so the
                         ' new row is not shifted. Example: InsertRec 3 turns rows 3,4,5 into 4,5,6
                         ' and the new row takes 3.
-                        Rs1.MoveFirst()
-                        Do While Rs1.EOF = False
+                        Rs1.MoveLast()
+                        Do While Rs1.BOF = False
                             If Rs1("ITMREC").Value >= InsertRec Then
                                 Rs1("ITMREC").Value = Rs1("ITMREC").Value + 1
                             End If
-                            Rs1.MoveNext()
+                            Rs1.MovePrevious()
                         Loop
                         Rs1.AddNew()
                         Dim i As Integer
