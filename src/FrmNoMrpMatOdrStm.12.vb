@@ -76,7 +76,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         For Li As Integer = 0 To 2
             Cmd1(Li).Visible = True
             Cmd1(Li).Top = ScrRate * 700
-            Cmd1(Li).Left = ScrRate2 * 0 + ScrRate * Li * 3200
+            Cmd1(Li).Left = ScrRate2 * 0 + ScrRate2 * Li * 3200
             Cmd1(Li).Height = ScrRate * 500
             Cmd1(Li).Width = ScrRate2 * 3200
         Next
