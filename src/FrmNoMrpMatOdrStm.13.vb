@@ -8,7 +8,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     ''' </summary>
     Sub LodrQtItemShow()
         ControlHide()
-        If Para = "ODAM" Then TxtR1Show = "QTAM"
+        If Para = "QTAM" Then TxtR1Show = "QTAM"
         If Para = "ODAM" Then TxtR1Show = "ODAM"
         REM Label5
         LblExp(5).Visible = True
@@ -57,7 +57,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         For I As Integer = 0 To 2
             Cmd1(I).Visible = True
             Cmd1(I).Top = ScrRate * 700
-            Cmd1(I).Left = ScrRate2 * 0 + ScrRate * I * 3200
+            Cmd1(I).Left = ScrRate2 * 0 + ScrRate2 * I * 3200
             Cmd1(I).Height = ScrRate * 500
             Cmd1(I).Width = ScrRate2 * 3200
         Next
@@ -423,7 +423,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             If TxtR1Show = "ODAM" Or TxtR1Show = "QTAM" Then
                 REM Item No Seek
                 If Index = 0 Or Index = 1 Or Index = 2 Or Index = 3 Or Index = 4 Or Index = 5 Or Index = 6 Or Index = 7 Or Index = 8 Or Index = 9 Or Index = 10 Or Index = 11 Then
-                    TxtShowItem.Text = TxtR1(0).Text
+                    TxtShowItem.Text = TxtR1(Index).Text
                     Call LodQtItemSeek()
                 End If
             End If
@@ -440,7 +440,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             If TxtR1Show = "ODAM" Or TxtR1Show = "QTAM" Then
                 REM Item No Seek
                 If Index = 0 Or Index = 1 Or Index = 2 Or Index = 3 Or Index = 4 Or Index = 5 Or Index = 6 Or Index = 7 Or Index = 8 Or Index = 9 Or Index = 10 Or Index = 11 Then
-                    TxtShowItem.Text = TxtR2(0).Text
+                    TxtShowItem.Text = TxtR2(Index).Text
                     Call LodQtItemSeek()
                 End If
             End If
