@@ -50,7 +50,7 @@ Partial Public Class FrmNoMrpMatOdrStm
 
                 If Cmd0_Button.Tabindex = 2 Then
                     VOTP1 = ""
-                    Rs1.MoveFirst()
+                    If Rs1.RecordCount > 0 Then Rs1.MoveFirst()
                     Do While Not Rs1.EOF
                         ' A row with BQ01 or BQ02 above zero counts as shipped, and the scan stops
                         ' at the first such row.
@@ -81,7 +81,7 @@ Partial Public Class FrmNoMrpMatOdrStm
 
                 If Cmd0_Button.Tabindex = 3 Then
                     VOTP1 = ""
-                    Rs1.MoveFirst()
+                    If Rs1.RecordCount > 0 Then Rs1.MoveFirst()
                     Do While Not Rs1.EOF
                         If Rs1.Fields("BQ01").Value > 0 Or Rs1.Fields("BQ02").Value > 0 Then
                             VOTP1 = "NOTZERO"
