@@ -27,7 +27,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                             ' The index key can repeat, so a row is matched on both the key and
                             ' ITMREC. The scan walks forward through rows sharing the key until it
                             ' finds the saved row.
-                            If RsQtst.Fields(IndexField).Value = StatuPageBeginItem And RsQtst.Fields("ITMREC").Value = StatuBeginRecNo Then
+                            If Not RsQtst.EOF AndAlso (RsQtst.Fields(IndexField).Value = StatuPageBeginItem And RsQtst.Fields("ITMREC").Value = StatuBeginRecNo) Then
                                 DD = 1
                                 ' This steps back up to 15 rows. If the page began at row 40, the
                                 ' new page begins at row 25. If it began at row 6, BOF is hit
@@ -52,7 +52,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                 YBY1 = False
                                 Exit Do
-                            ElseIf RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
+                            ElseIf RsQtst.EOF OrElse RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
                                 RsQtst.Seek(StatuPageBeginItem)
                                 DD = 1
                                 Do While DD <= 15
