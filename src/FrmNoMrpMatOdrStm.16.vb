@@ -16,7 +16,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 CloseCase = #12/30/1899#
                 CloseA = "N"
             Else
-                If IsDate(Rs2.Fields("MRPCLOSE").Value) And Rs2.Fields("MRPCLOSE").Value <> #12/30/1899# Then
+                If IsDate(Rs2.Fields("MRPCLOSE").Value) AndAlso Rs2.Fields("MRPCLOSE").Value <> #12/30/1899# Then
                     CloseCase = Rs2.Fields("MRPCLOSE").Value
                     CloseA = "Y"
                 Else
@@ -166,7 +166,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Text8(0).Top = ScrRate * 50
                 Text8(0).Height = ScrRate * 300
                 Text8(0).Width = ScrRate2 * 1500
-                Text8(0).Text = Rs2.Fields("MRPCLOSE").Value
+                Text8(0).Text = If(IsDBNull(Rs2.Fields("MRPCLOSE").Value), "", Rs2.Fields("MRPCLOSE").Value)
                 Text8(0).Focus()
                 ' Rs2 and Conn2 stay open here, so that Text8_KeyDown can update the record.
                 Exit Sub
@@ -275,6 +275,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     ' Rs2 is still on the record found by the Seek in LodQtRcdSeek, because the
                     ' RCDAMD branch exits without closing it. This writes the typed text to that
                     ' order's MRPCLOSE.
+                    If Not IsDate(Text8(0).Text) Then MsgBox("日期輸入格式不符") : Exit Sub
                     Rs2.Fields("MRPCLOSE").Value = Text8(0).Text
                     Rs2.Update()
                     MsgBox("結案日已改成 " & Text8(0).Text & " 了 !!")
