@@ -6,9 +6,9 @@ Partial Public Class FrmNoMrpMatOdrStm
         If (TxtR1Show = "ODAM") Or (TxtR1Show = "QTAM") Then
             Rs1.Requery()
             Rs1.Index = "ITMREC"
-            ' CDbl throws on non-numeric item text. On no match, Seek leaves EOF set.
-            Rs1.Seek(CDbl(TxtShowItem.Text), SeekEnum.adSeekFirstEQ)
-            If Rs1.EOF = True Then
+            ' Non-numeric item text is reported as not found. On no match, Seek leaves EOF set.
+            If IsNumeric(TxtShowItem.Text) Then Rs1.Seek(CDbl(TxtShowItem.Text), SeekEnum.adSeekFirstEQ)
+            If Not IsNumeric(TxtShowItem.Text) OrElse Rs1.EOF = True Then
                 MsgBox("NOT FOUND !!")
             Else
                 If Para2 = "AM" Then
@@ -67,8 +67,8 @@ Partial Public Class FrmNoMrpMatOdrStm
             Rs1.Requery()
             Rs1.Index = "ITMREC"
             ' The check mode looks up by TxtNbr(0), not TxtShowItem.
-            Rs1.Seek(CDbl(TxtNbr(0).Text), SeekEnum.adSeekFirstEQ)
-            If Rs1.EOF = True Then
+            If IsNumeric(TxtNbr(0).Text) Then Rs1.Seek(CDbl(TxtNbr(0).Text), SeekEnum.adSeekFirstEQ)
+            If Not IsNumeric(TxtNbr(0).Text) OrElse Rs1.EOF = True Then
                 MsgBox("NOT FOUND !!")
             Else
                 PageBeginItem = CStr(Rs1.Fields("ITMREC").Value)
