@@ -204,13 +204,13 @@ Partial Public Class FrmNoMrpMatOdrStm
                 ' The order-line paths below keep a non-null SFTMRK and use "M1" only when SFTMRK
                 ' is null.
                 If IsDBNull(Rs4.Fields("SFTMRK").Value) = False Then
-                    If Trim(Rs4.Fields("MSTEP1").Value) = "S" Then
+                    If Trim(Convert.ToString(Rs4.Fields("MSTEP1").Value)) = "S" Then
                         Text1(31).Text = "M1"
                     Else
                         Text1(31).Text = Rs4.Fields("SFTMRK").Value
                     End If
                 Else
-                    If Trim(Rs4.Fields("MSTEP1").Value) = "S" Then
+                    If Trim(Convert.ToString(Rs4.Fields("MSTEP1").Value)) = "S" Then
                         Text1(31).Text = "M1"
                     Else
                         Text1(31).Text = ""
@@ -372,7 +372,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If IsDBNull(Rs1.Fields("SFTMRK").Value) = False Then
                     Text1(31).Text = Rs1.Fields("SFTMRK").Value
                 Else
-                    If Trim(Rs1.Fields("MSTEP1").Value) = "S" Then
+                    If Trim(Convert.ToString(Rs1.Fields("MSTEP1").Value)) = "S" Then
                         Text1(31).Text = "M1"
                     Else
                         Text1(31).Text = ""
@@ -531,7 +531,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Text1(31).Text = Rs1.Fields("SFTMRK").Value
             Else
                 ' "M1" is shown only when SFTMRK is null and the trimmed MSTEP1 equals "S".
-                If Trim(Rs1.Fields("MSTEP1").Value) = "S" Then
+                If Trim(Convert.ToString(Rs1.Fields("MSTEP1").Value)) = "S" Then
                     Text1(31).Text = "M1"
                 Else
                     Text1(31).Text = ""
