@@ -187,9 +187,9 @@ Partial Public Class FrmNoMrpMatOdrStm
                     CmdOdQtSt(I).Text = ""
                     AddHandler CmdOdQtSt(I).Click, AddressOf CmdOdQtSt_Click
                 End If
-                CmdOdQtSt(0).Font = New System.Drawing.Font("細明體", FontRate * 9)
-                CmdOdQtSt(0).Font = New System.Drawing.Font("細明體", FontRate * 9)
-                CmdOdQtSt(0).Visible = False
+                CmdOdQtSt(I).Font = New System.Drawing.Font("細明體", FontRate * 9)
+                CmdOdQtSt(I).Font = New System.Drawing.Font("細明體", FontRate * 9)
+                CmdOdQtSt(I).Visible = False
             End If
 
         Next I
