@@ -90,7 +90,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             Text4(13).MaxLength = 20
             LblExp(4).Visible = True
             LblExp(4).TextAlign = ContentAlignment.TopCenter
-            LblExp(4).Top = Label3(11).Top + Label3(11).Height
+            LblExp(4).Top = Label3(13).Top + Label3(13).Height
             LblExp(4).Left = ScrRate2 * 0
             LblExp(4).Height = ScrRate * 290
             LblExp(4).Width = ScrRate2 * 9500
@@ -98,9 +98,9 @@ Partial Public Class FrmNoMrpMatOdrStm
             Lti = 14
             Do While Lti <= 18
                 Label3(Lti).Visible = True
-                ' Note rows 14 to 18 start 300 units below row 11's bottom; for example Lti = 16
+                ' Note rows 14 to 18 start 300 units below row 13's bottom; for example Lti = 16
                 ' gives ScrRate * (300 + 580) below it.
-                Label3(Lti).Top = ScrRate * 300 + Label3(11).Top + Label3(11).Height + ScrRate * (Lti - 14) * 290
+                Label3(Lti).Top = ScrRate * 300 + Label3(13).Top + Label3(13).Height + ScrRate * (Lti - 14) * 290
                 Label3(Lti).Left = ScrRate2 * 50
                 Label3(Lti).Height = ScrRate * 290
                 Label3(Lti).Width = ScrRate2 * 450
