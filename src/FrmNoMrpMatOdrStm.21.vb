@@ -176,7 +176,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Printer.FontName = "標楷體"
                 Printer.FontBold = False
                 PIQTTLE = "間接外銷理貨參考表"
-                XFont = New Font("標楷體", 11)
+                XFont = New Font("標楷體", 18)
                 Printer.FontName = "標楷體"
                 Printer.CurrentX = 400
                 Printer.CurrentY = CY
@@ -437,7 +437,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Printer.FontName = "標楷體"
                 Printer.FontBold = False
                 PIQTTLE = "間接外銷理貨參考表"
-                XFont = New Font("標楷體", 11)
+                XFont = New Font("標楷體", 18)
                 Printer.FontName = "標楷體"
                 Printer.CurrentX = 400
                 Printer.CurrentY = CY
