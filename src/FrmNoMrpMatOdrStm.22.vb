@@ -41,9 +41,10 @@ Partial Public Class FrmNoMrpMatOdrStm
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 TAMT = 0
                 MDLR = MQDLR
+                Rs1.MoveFirst()
                 While Not Rs1.EOF
                     For Lti = 0 To Rs1.Fields.Count - 1
-                        If IsDBNull(Rs1.Fields(Lti)) Then
+                        If IsDBNull(Rs1.Fields(Lti).Value) Then
                             ' Type 202 is the ADO wide varchar type: null text becomes "" and any
                             ' other null becomes 0. Update writes this back so the measuring,
                             ' concatenation and multiplication below never see DBNull.
@@ -117,6 +118,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     ' A gap under 20 twips counts as too tight and triggers a smaller font.
                     If EaMLen < 20 Then
                         FONTSZ = FONTSZ - 0.5
+                        DifLen = 0
                     Else
                         EaMLen = EaMLen
                     End If
@@ -160,7 +162,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     ' Makes the chosen printer the Windows default, since the VB6-compatible
                     ' Printer object prints to the default printer. Quotes are stripped so the
                     ' name cannot end the quoted argument.
-                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter.Replace("""", "")), AppWinStyle.MinimizedFocus)
+                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter.Replace("""", "")), AppWinStyle.MinimizedFocus, True)
                     Printer = New PowerPacks.Printing.Compatibility.VB6.Printer
                 End If
             End If
@@ -289,7 +291,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 Printer.FontBold = True
                                 ' The page number is right-aligned 300 twips inside the right
                                 ' border.
-                                Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE " + VB.Format(Pag, "####"), XFont).Width * 15 - 300
+                                Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE   " + VB.Format(Pag, "####"), XFont).Width * 15 - 300
                                 Printer.Print("PAGE   " + VB.Format(Pag, "####"))
                                 Printer.FontBold = False
                                 Printer.DrawWidth = 2
