@@ -31,7 +31,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 XFont = New Font("標楷體", 11)
                 XX = g.MeasureString("總金額", XFont).Width * 15
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
-                XX1 = g.MeasureString(" :............... " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"), XFont).Width * 15
+                XX1 = g.MeasureString(" : ............... " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"), XFont).Width * 15
                 FT11 = "總金額"
                 FT22 = " : ............... " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
             End If
@@ -62,7 +62,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 XFont = New Font("標楷體", 11)
                 XX = g.MeasureString("折扣前", XFont).Width * 15
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
-                XX1 = g.MeasureString(":..............." & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"), XFont).Width * 15
+                XX1 = g.MeasureString(": ..............." & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"), XFont).Width * 15
                 FT11 = "折扣前"
                 FT22 = ": ..............." & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
             Else
@@ -114,7 +114,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Printer.NewPage() : Pag = Pag + 1 : CX = 300 : CY = 400 : PAGEREST = PAGEHIGH
                 MTIT = "2" : EngTitle()
                 XFont = New Font("標楷體", 11)
-                XX = g.MeasureString("折扣  ", XFont).Width * 15
+                XX = g.MeasureString("折扣 : ", XFont).Width * 15
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 XX1 = g.MeasureString(Format(ZZD, "#0.##") & "%  -  " & ExpTableStru.MDLR & Format(SSA, "###,##0.00"), XFont).Width * 15
                 FT11 = "折扣 : "
@@ -139,7 +139,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 XX = g.MeasureString("總金額", XFont).Width * 15
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 ' Net total is TAMT - SSA. For example, 10,000.00 - 500.00 prints 9,500.00.
-                XX1 = g.MeasureString(" :............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00"), XFont).Width * 15
+                XX1 = g.MeasureString(" : ............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00"), XFont).Width * 15
                 FT11 = "總金額"
                 FT22 = " : ............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00")
                 Printer.CurrentX = FldPnt8 - EaMLen - XX - XX1 : Printer.CurrentY = CY + 10
@@ -161,7 +161,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 XFont = New Font("標楷體", 11)
                 XX = g.MeasureString("總金額", XFont).Width * 15
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
-                XX1 = g.MeasureString(" :............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00"), XFont).Width * 15
+                XX1 = g.MeasureString(" : ............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00"), XFont).Width * 15
                 FT11 = "總金額"
                 FT22 = " : ............... " & ExpTableStru.MDLR & Format(TAMT - SSA, "##,###,##0.00")
                 Printer.CurrentX = FldPnt8 - EaMLen - XX - XX1 : Printer.CurrentY = CY + 10
