@@ -12,6 +12,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     Public Sub FldKind()
         ' XFont is only used to measure text widths. It must use the same face and size as the
         ' printer font, or the right-aligned columns shift.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
         Printer.FontName = "TIMES NEW ROMAN"
         Dim i
