@@ -17,7 +17,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' 15 = 600, and 600 + 300 = 900 is at least 600, so CurrentX = FldPnt1 + Int((900 - 600) /
         ' 2) = FldPnt1 + 150.
         If (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("序號", XFont).Width * 15) Then
-            Printer.CurrentX = (FldPnt1 + Int(((FldLen1 + (2 * EaMLen)) - (g.MeasureString("REC.", XFont).Width * 15)) / 2))
+            Printer.CurrentX = (FldPnt1 + Int(((FldLen1 + (2 * EaMLen)) - (g.MeasureString("序號", XFont).Width * 15)) / 2))
             Printer.Print("序號")
         ElseIf (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("Rec.", XFont).Width * 15) Then
             Printer.CurrentX = (FldPnt1 + Int(((FldLen1 + (2 * EaMLen)) - (g.MeasureString("Rec.", XFont).Width * 15)) / 2))
@@ -46,7 +46,7 @@ Partial Public Class FrmNoMrpMatOdrStm
 
         Printer.CurrentY = CY + 30
         If (FldLen4 + (EaMLen * 2)) >= (g.MeasureString("產品說明", XFont).Width * 15) Then
-            Printer.CurrentX = (FldPnt4 + Int(((FldLen4 + (2 * EaMLen)) - (g.MeasureString("DESCRIPTION", XFont).Width * 15)) / 2))
+            Printer.CurrentX = (FldPnt4 + Int(((FldLen4 + (2 * EaMLen)) - (g.MeasureString("產品說明", XFont).Width * 15)) / 2))
             Printer.Print("產品說明")
         ElseIf (FldLen4 + (EaMLen * 2)) >= (g.MeasureString("Description", XFont).Width * 15) Then
             Printer.CurrentX = (FldPnt4 + Int(((FldLen4 + (2 * EaMLen)) - (g.MeasureString("Description", XFont).Width * 15)) / 2))
