@@ -67,6 +67,11 @@ Partial Public Class FrmNoMrpMatOdrStm
                             Exit Do
                         End If
                         RsQtst.MoveNext()
+                        If RsQtst.EOF = True Then
+                            RsQtst.Seek(StatuPageBeginItem)
+                            YBY = False
+                            Exit Do
+                        End If
                     Loop
                 End If
             Else
