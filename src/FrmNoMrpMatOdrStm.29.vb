@@ -22,19 +22,18 @@ Partial Public Class FrmNoMrpMatOdrStm
             If Not RsQtst.EOF Then
                 RsQtst.MoveNext()
                 If Not RsQtst.EOF Then
-                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                         StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
                 End If
             Else
-                ' Reached only when the before-or-equal seek found nothing. The row before the
-                ' first higher key is then given the same prefix test.
+                ' Reached only when the before-or-equal seek found nothing. The first higher
+                ' key is then given the same prefix test.
                 RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                 If Not RsQtst.EOF Then
-                    RsQtst.MovePrevious()
                     If Not RsQtst.BOF Then
-                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -58,7 +57,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             HaveFind = "Y"
@@ -67,9 +66,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -92,7 +90,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -100,9 +98,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -123,7 +120,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -131,9 +128,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -157,7 +153,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -165,9 +161,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                 HaveFind = "Y"
@@ -191,8 +186,8 @@ Partial Public Class FrmNoMrpMatOdrStm
         For e = 0 To 3
             Cmd1(e).Visible = True
             Cmd1(e).Top = ScrRate * 0
-            ' Buttons sit side by side 2400 units apart, e.g. button 2 starts at ScrRate * 4800.
-            Cmd1(e).Left = ScrRate2 * 0 + ScrRate * e * 2400
+            ' Buttons sit side by side 2400 units apart, e.g. button 2 starts at ScrRate2 * 4800.
+            Cmd1(e).Left = ScrRate2 * 0 + ScrRate2 * e * 2400
             Cmd1(e).Height = ScrRate * 400
             Cmd1(e).Width = ScrRate2 * 2400
         Next e
@@ -236,11 +231,17 @@ Partial Public Class FrmNoMrpMatOdrStm
                             YBY = False
                             Exit Do
                         ElseIf RsOdst.Fields(IndexField).Value <> StatuPageBeginItem Then
-                            YBY = False
                             Exit Do
                         End If
                         RsOdst.MoveNext()
+                        If RsOdst.EOF Then Exit Do
                     Loop
+                    ' If the saved ITMREC is gone, the page starts at the first row with the saved key.
+                    If YBY Then
+                        RsOdst.Seek(StatuPageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
+                        StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
+                        YBY = False
+                    End If
                 End If
             Else
                 ' When the saved key is no longer found, the page restarts at the first row.
