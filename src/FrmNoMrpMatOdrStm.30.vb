@@ -37,7 +37,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 ' Records sharing the key lie together in index order, so the scan
                                 ' stops at the first record with another key. On a match, the
                                 ' cursor and page start stay on that record.
-                                While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                     ' Both sides are trimmed so padding in stored or typed values
                                     ' does not block a match.
                                     If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
@@ -63,7 +63,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     ' the item's first order.
                                     StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                     StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
-                                    While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                    While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                             '廠內有滿足國家(客戶不對)
                                             FindCnty = "Y"
@@ -76,7 +76,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 End If
                             Else
                                 If Trim(TxtCnty.Text) <> "" Then
-                                    While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                    While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                             '廠內有滿足國家(客戶不對)
                                             FindCnty = "Y"
@@ -105,7 +105,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
-                                While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                     If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                         FindCstm = "Y"
                                         FindCnty = "Y"
@@ -125,7 +125,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     RsOdst.Seek(StatuPageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
                                     StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                     StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
-                                    While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                    While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                             '廠內有滿足客戶(國家不對)
                                             FindCstm = "Y"
@@ -138,7 +138,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 End If
                             Else
                                 If Trim(TxtCstm.Text) <> "" Then
-                                    While RsOdst.Fields(IndexField).Value = StatuPageBeginItem
+                                    While RsOdst.EOF = False AndAlso RsOdst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                             '廠內有滿足客戶(國家不對)
                                             FindCstm = "Y"
