@@ -31,19 +31,18 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     ' Prefix test: only the first Len(Trim(MNBR)) characters of the field are
                     ' compared, so a longer reference number is accepted.
-                    If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                    If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                         StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
                 End If
             Else
                 ' Reached when no key sorts before MNBR; seeks the first key at or after it and
-                ' steps back one row, guarded by BOF.
+                ' tests that row.
                 RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                 If Not RsOdst.EOF Then
-                    RsOdst.MovePrevious()
                     If Not RsOdst.BOF Then
-                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -64,7 +63,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             ' Only this branch, the FCTYNBR exact match and the PINBR after-seek
                             ' branch also record ITMREC; other matches leave StatuBeginRecNo as it
@@ -76,9 +75,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -101,7 +99,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -109,9 +107,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -133,7 +130,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -141,9 +138,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -168,7 +164,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -176,9 +172,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                                 HaveFind = "Y"
@@ -214,33 +209,33 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' Exact match only; a partial code finds nothing and clears all fields.
         Rs8.Seek(Text5(0).Text, SeekEnum.adSeekFirstEQ)
         If Not Rs8.EOF Then
-            If Trim(Rs8.Fields("NAME").Value) <> "" Then
-                ExpTableStru.OURCO = Trim(Rs8.Fields("NAME").Value)
+            If Trim(Rs8.Fields("NAME").Value & "") <> "" Then
+                ExpTableStru.OURCO = Trim(Rs8.Fields("NAME").Value & "")
             Else
                 ExpTableStru.OURCO = ""
             End If
-            If Trim(Rs8.Fields("ADD1").Value) <> "" Then
+            If Trim(Rs8.Fields("ADD1").Value & "") <> "" Then
                 ' ADD2 is appended directly, with no separator, and only when ADD1 is non-empty.
-                ExpTableStru.OURADD1 = Trim(Rs8.Fields("ADD1").Value) & Trim(Rs8.Fields("ADD2").Value)
+                ExpTableStru.OURADD1 = Trim(Rs8.Fields("ADD1").Value & "") & Trim(Rs8.Fields("ADD2").Value & "")
             Else
                 ExpTableStru.OURADD1 = ""
             End If
 
-            If Trim(Rs8.Fields("TEL1").Value) <> "" Then
+            If Trim(Rs8.Fields("TEL1").Value & "") <> "" Then
                 ' The label is added only when a number exists, so printed documents never show a
                 ' bare "TEL: ".
-                ExpTableStru.OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value)
+                ExpTableStru.OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value & "")
             Else
                 ExpTableStru.OURTEL = ""
 
             End If
-            If Trim(Rs8.Fields("FAX1").Value) <> "" Then
-                ExpTableStru.OURFAX = "FAX: " & Trim(Rs8.Fields("FAX1").Value)
+            If Trim(Rs8.Fields("FAX1").Value & "") <> "" Then
+                ExpTableStru.OURFAX = "FAX: " & Trim(Rs8.Fields("FAX1").Value & "")
             Else
                 ExpTableStru.OURFAX = ""
             End If
-            If Trim(Rs8.Fields("EMAIL1").Value) <> "" Then
-                ExpTableStru.OUREMAIL = "E-MAIL: " & Trim(Rs8.Fields("EMAIL1").Value)
+            If Trim(Rs8.Fields("EMAIL1").Value & "") <> "" Then
+                ExpTableStru.OUREMAIL = "E-MAIL: " & Trim(Rs8.Fields("EMAIL1").Value & "")
             Else
                 ExpTableStru.OUREMAIL = ""
             End If
