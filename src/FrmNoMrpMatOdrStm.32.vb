@@ -15,7 +15,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Range1 = "A" & RowTrn
         Range2 = "J" & RowTrn
         If MTIT = "0" Then
-            XFont = New Font("標楷體", 11)
+            XFont = New Font("標楷體", 20)
             ' The measured width is scaled by 15 and must be at most 10773 for the row to be
             ' written. For example, 700 × 15 = 10500 passes, but 720 × 15 = 10800 does not. In
             ' that case the row is left empty, RowTrn has still advanced, and PAGEREST is not
@@ -25,7 +25,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "標楷體"
                 oXL.Range(Range1).Font.Size = 20
-                ' Row height is taken from the 11-point measuring font, not from the size set in
+                ' Row height is taken from the 20-point measuring font, the same size set in
                 ' the cell. For example, a measured height of 20 gives 20 × 15 / 19.627 ≈ 15.29.
                 oXL.Range(Range1).RowHeight = (g.MeasureString("W", XFont).Height * 15) / 19.627
                 oXL.Range(Range1).Value = " " & ExpTableStru.OURCO & " "
@@ -33,6 +33,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 ' what is on the sheet.
                 PAGEREST = PAGEREST - (g.MeasureString("W", XFont).Height * 15) / 19.627
             Else
+                XFont = New Font("標楷體", 18)
                 If g.MeasureString(ExpTableStru.OURCO, XFont).Width * 15 <= 10773 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
@@ -66,8 +67,9 @@ Partial Public Class FrmNoMrpMatOdrStm
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             Range2 = "J" & RowTrn
-            ' The address is still measured with the 11-point font set for the company row,
-            ' because XFont is not changed before this check.
+            ' The address is measured with the 11-point font set here, not the 12-point size
+            ' set in the cell.
+            XFont = New Font("標楷體", 11)
             If g.MeasureString(ExpTableStru.OURADD1, XFont).Width * 15 <= 10773 Then
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
@@ -283,6 +285,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 oXL.Range(Range1).Value = " " & ExpTableStru.OURCO & " "
                 PAGEREST = PAGEREST - (g.MeasureString("W", XFont).Height * 15) / 19.627
             Else
+                XFont = New Font("標楷體", 18)
                 If g.MeasureString(ExpTableStru.OURCO, XFont).Width * 15 <= 10773 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
