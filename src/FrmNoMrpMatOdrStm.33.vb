@@ -33,12 +33,13 @@ Partial Public Class FrmNoMrpMatOdrStm
 
                 TAMT = 0
                 MDLR = MQDLR
+                Rs1.MoveFirst()
                 Do Until Rs1.EOF
                     ' DBNull fields are written back as "" for type 202 (adVarWChar) and as 0 for
                     ' other types. This lets the later Format, MeasureString and arithmetic calls
                     ' handle every row.
                     For Lti = 0 To Rs1.Fields.Count - 1
-                        If IsDBNull(Rs1.Fields(Lti)) Then
+                        If IsDBNull(Rs1.Fields(Lti).Value) Then
                             If Rs1.Fields(Lti).Type = 202 Then
                                 Rs1.Fields(Lti).Value = ""
                             Else
@@ -269,6 +270,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             End If
             oSheet.SaveAs("C:\EXCEL-QT\" & MCSTM & "\" & PINO & ".XLSX")
             oBook.Close()
+            oXL.Quit()
             oXL = Nothing
             MsgBox("轉好了 !!! 系統已將此報價單存到 C:\EXCEL-QT\" & MCSTM & " 的資料夾 !! 檔名: " & PINO & ".XLSX !!! 請按任一鍵 !!!")
             Para2 = "AM" : OperMode = "AM" : LodrQtItemShow()
