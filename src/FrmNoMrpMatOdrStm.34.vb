@@ -9,6 +9,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     Public Sub ExcelFldKind()
         ' The font is set on both XFont and Printer before any row is filled, so every row of this
         ' item uses the same face and FONTSZ.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
         Printer.FontName = "TIMES NEW ROMAN"
         Printer.FontSize = FONTSZ
@@ -135,7 +136,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                         Else
                             DESVAR1 = "DES" & Format$(i, "##")
                         End If
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             ' Only the final row, where i equals TtlLin, gets the quantity and
                             ' price values.
                             If i < TtlLin Then
@@ -144,7 +145,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                 FLD6 = ""
                                 FLD7 = Space$(6)
                                 FLD8 = ""
-                                FLD9 = Space$(6)
+                                FLD9 = ""
                                 FLD10 = ""
 
                             Else
@@ -181,11 +182,11 @@ Partial Public Class FrmNoMrpMatOdrStm
                         Else
                             DESVAR1 = "DES" & Format$(i, "##")
                         End If
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             FLD4 = Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
                             FLD6 = ""
-                            FLD7 = ""
+                            FLD7 = Space$(6)
                             FLD8 = ""
                             FLD9 = ""
                             FLD10 = ""
@@ -349,7 +350,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     Else
                         DESVAR1 = "DES" & Format$(xxi, "##")
                     End If
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         If xxi < TtlLin Then
                             FLD4 = Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
@@ -390,7 +391,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     Else
                         DESVAR1 = "DES" & Format$(xxi, "##")
                     End If
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD4 = Rs1.Fields(DESVAR1).Value
                         FLD5 = ""
                         FLD6 = ""
