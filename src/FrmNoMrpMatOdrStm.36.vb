@@ -12,6 +12,7 @@ Partial Public Class FrmNoMrpMatOdrStm
     Sub ExcelClmTle()
         ' This font must match the cell font set below, or the measured widths will not match what
         ' Excel draws.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", FONTSZ)
         ' The header goes on the row after the last one written, and RowTrn is left pointing at
         ' it.
@@ -32,7 +33,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         If FldChr1 >= g.MeasureString("序號", XFont).Width * 15.0F / 129.17118 Then
             ' The row height is the measured height times 15/19.627 times 1.6. A height of 19.627
             ' gives 15 × 1.6 = 24 points.
-            oXL.Range(Range1).RowHeight = g.MeasureString("序號", XFont).Width * 15.0F / 19.627 * 1.6
+            oXL.Range(Range1).RowHeight = g.MeasureString("序號", XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = "序號"
         ElseIf FldChr1 >= g.MeasureString("Rec.", XFont).Width * 15.0F / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("Rec", XFont).Height * 15.0F / 19.627 * 1.6
@@ -124,9 +125,9 @@ Partial Public Class FrmNoMrpMatOdrStm
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE3, XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = NBRATLE3
         End If
-        ' Column C is written only when none of OptNbr0 to OptNbr3 or OptNbr10 is checked.
+        ' Column C is written only when none of OptNbr0 to OptNbr4 or OptNbr10 is checked.
         ' Otherwise column C is left untouched on this row.
-        If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False Then
+        If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False And OptNbr4.Checked = False Then
             Range1 = "C" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3
             oXL.Range(Range1).Font.Name = "標楷體" '設定字型
@@ -156,7 +157,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
-        If FldChr4 >= g.MeasureString("DESCRIPTION", XFont).Height * 15.0F / 129.17118 Then
+        If FldChr4 >= g.MeasureString("產品說明", XFont).Width * 15.0F / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("產品說明", XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = "產品說明"
         ElseIf FldChr4 >= g.MeasureString("Description", XFont).Width * 15.0F / 129.17118 Then
@@ -189,7 +190,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             oXL.Range(Range1).RowHeight = g.MeasureString("數  量", XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = "數  量"
         Else
-            oXL.Range(Range1).RowHeight = g.MeasureString("數量", XFont).Width * 15.0F / 19.627 * 1.6
+            oXL.Range(Range1).RowHeight = g.MeasureString("數量", XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = "數量"
         End If
         Range1 = "G" & RowTrn
@@ -251,7 +252,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             oXL.Range(Range1).Value = "材積"
         ElseIf FldChr9 + FldChr10 >= g.MeasureString("TOTAL", XFont).Width * 15.0F / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("MEA", XFont).Height * 15.0F / 19.627 * 1.6
-            oXL.Range(Range1).Value = "MEA>"
+            oXL.Range(Range1).Value = "MEA"
         Else
             oXL.Range(Range1).RowHeight = g.MeasureString("mea", XFont).Height * 15.0F / 19.627 * 1.6
             oXL.Range(Range1).Value = "mea"
@@ -259,7 +260,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' This charges the header row against PAGEREST, the space left on the page, using the same
         ' 15/19.627 × 1.6 scale as the row heights. Callers rely on PAGEREST shrinking once per
         ' header row written.
-        PAGEREST = PAGEREST - g.MeasureString("RECDESCRIPTIONSUBTOTAL", XFont).Width * 15.0F / 19.627 * 1.6
+        PAGEREST = PAGEREST - g.MeasureString("RECDESCRIPTIONSUBTOTAL", XFont).Height * 15.0F / 19.627 * 1.6
     End Sub
 #End Region
 
