@@ -25,7 +25,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         SqlString8 = "LCSTMLST"
         ' Seek on CODE depends on this index and on the table-direct open below.
         Rs8.Index = "CODE"
-        Rs8.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs8.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs8.Open(SqlString8, Conn8, ADODB.CursorTypeEnum.adOpenKeyset, _
             ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp8 = "Y"
@@ -128,7 +128,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Rs2 = New ADODB.Recordset
         Conn2.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb2 _
                    & " Jet OLEDB:Database Password=" & PSWD & ";")
-        Rs2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs2.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs2.Index = "MAODNBR"
         Rs2.Open(SqlString2, Conn2, ADODB.CursorTypeEnum.adOpenKeyset, _
             ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
