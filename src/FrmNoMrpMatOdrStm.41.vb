@@ -80,6 +80,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         DD1 = Rs1.Fields.Count
         HH1 = Rs11.Fields.Count
 
+        Try
         ' An empty backup table raises an error here, as in the first loop.
         Rs11.MoveFirst()
         Do Until Rs11.EOF
@@ -275,11 +276,13 @@ Partial Public Class FrmNoMrpMatOdrStm
             End If
             Rs11.MoveNext()
         Loop
+        Finally
         ' The backup is only closed, never deleted, so the OLD file stays on disk for the next run
         ' to remove.
         Rs11.Close()
         Conn11.Close()
         RsOp11 = "N"
+        End Try
         ' Rs1 is still open on the new file here (RsOp1 is "Y") when the made-part stock check
         ' runs.
         DoNomRPMatodrChkMakeStockA()
