@@ -213,23 +213,23 @@ step2:
                 OPRN1 = Rs29.Fields("MAKENBR01").Value
                 BGN1 = "Y"
             End If
-            If Rs29.Fields("MAKENBR02").Value <> OPRN2 Then
+            If Rs29.Fields("MAKENBR02").Value <> OPRN2 Or BGN1 = "Y" Then
                 OPRN2 = Rs29.Fields("MAKENBR02").Value
                 BGN2 = "Y"
             End If
-            If Rs29.Fields("MAKENBR03").Value <> OPRN3 Then
+            If Rs29.Fields("MAKENBR03").Value <> OPRN3 Or BGN2 = "Y" Then
                 OPRN3 = Rs29.Fields("MAKENBR03").Value
                 BGN3 = "Y"
             End If
-            If Rs29.Fields("MAKENBR04").Value <> OPRN4 Then
+            If Rs29.Fields("MAKENBR04").Value <> OPRN4 Or BGN3 = "Y" Then
                 OPRN4 = Rs29.Fields("MAKENBR04").Value
                 BGN4 = "Y"
             End If
-            If Rs29.Fields("MAKENBR05").Value <> OPRN5 Then
+            If Rs29.Fields("MAKENBR05").Value <> OPRN5 Or BGN4 = "Y" Then
                 OPRN5 = Rs29.Fields("MAKENBR05").Value
                 BGN5 = "Y"
             End If
-            If Rs29.Fields("MAKENBR06").Value <> OPRN6 Then
+            If Rs29.Fields("MAKENBR06").Value <> OPRN6 Or BGN5 = "Y" Then
                 OPRN6 = Rs29.Fields("MAKENBR06").Value
                 BGN6 = "Y"
             End If
