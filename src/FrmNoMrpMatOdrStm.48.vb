@@ -38,7 +38,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Rs22.Index = "MAODNBR"
         Rs22.MoveFirst()
         Do While Not Rs22.EOF
-            If Trim(Rs22.Fields("JOINMSTK").Value) <> "N" And Trim(Rs22.Fields("JOINMSTK").Value) <> "S" Then
+            If Trim(Rs22.Fields("JOINMSTK").Value) <> "N" Then
                 If Trim(Rs22.Fields("JOINMSTK").Value) = "Y" And Rs22.Fields("MRPCLOSE").Value <> #12/30/1899# Then
                     PINO = Trim(Rs22.Fields("MAODNBR").Value)
                     MAODR = Trim(Rs22.Fields("MAODNBR").Value)
