@@ -52,6 +52,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             End If
             Rs1.MoveNext()
         Loop
+        If Rs11.EOF = True Then Exit Sub
         Dim B As Double
         ' Uses the record Rs11 was left on by the last Seek. The same closing rule applies, and B
         ' is 0 when neither quantity is positive.
