@@ -73,7 +73,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Rs2.Fields("CHKDEL").Value = System.DateTime.Now.AddDays(30)
                 Rs2.Fields("SCHDEL").Value = System.DateTime.Now.AddDays(30)
             Else
-                Rs2.Fields("CHKDEL").Value = Text3(8).Text
+                Rs2.Fields("CHKDEL").Value = Rs2.Fields("DELDTE").Value
                 Rs2.Fields("SCHDEL").Value = Text3(9).Text
             End If
             Rs2.Fields("MAKER").Value = Text3(10).Text
