@@ -99,7 +99,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                         Txt4.Text = "尚未結案, 不入物料庫"
                     Else
                         If Trim(Rs2.Fields("JOINMSTK").Value) = "S" Then
-                            Txt4.Text = Rs2.Fields("MRPCLOSE").Value & "庫存訂單"
+                            Txt4.Text = "尚未結案, 庫存訂單"
                         Else
                             Txt4.Text = "尚未結案"
                         End If
