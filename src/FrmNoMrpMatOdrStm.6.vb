@@ -31,7 +31,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' Each table is opened whole with adCmdTableDirect, a keyset cursor and optimistic
         ' locking. Rows can then be changed in place, and each Update writes its own row. Index is
         ' set before Open and reset after each Requery, before the Seek calls that rely on it.
-        Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         Rs1.Index = "ITMREC"
         Rs1.Open(SqlString1, Conn1, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         ' The RsOp flags mark which recordsets are open. Where this method closes a recordset by
@@ -45,7 +45,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         ' MAT1 is the material totals file, keyed by MATNBR. CLOSE adds each item's quantity to
         ' its ODRQ.
         Conn4.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb4 & "Jet OLEDB:Database Password=" & PSWD & ";")
-        Rs4.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs4.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         SqlString4 = "MAT1"
         Rs4.Index = "MATNBR"
         Rs4.Open(SqlString4, Conn4, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -58,7 +58,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         Conn15 = New ADODB.Connection
         Rs15 = New ADODB.Recordset
         Conn15.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb15 & "Jet OLEDB:Database Password=" & PSWD & ";")
-        Rs15.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs15.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         SqlString15 = "TABLE1"
         Rs15.Index = "PINOITEM"
         Rs15.Open(SqlString15, Conn15, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -75,7 +75,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             Conn6 = New ADODB.Connection
             Rs6 = New ADODB.Recordset
             Conn6.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb6 & "Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs6.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs6.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs6.Index = "CSTM"
             SqlString6 = "TABLE1"
             Rs6.Open(SqlString6, Conn6, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -88,7 +88,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             Conn7 = New ADODB.Connection
             Rs7 = New ADODB.Recordset
             Conn7.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb7 & "Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs7.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs7.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs7.Index = "PROODR"
             SqlString7 = "TABLE1"
             Rs7.Open(SqlString7, Conn7, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -98,7 +98,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             Conn9 = New ADODB.Connection
             Rs9 = New ADODB.Recordset
             Conn9.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb9 & "Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs9.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs9.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs9.Index = "PROODRPKNO"
             SqlString9 = "TABLE1"
             Rs9.Open(SqlString9, Conn9, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -137,7 +137,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     BeginShow = "Y"
                     ShowColum = 10
                 End If
-                If Para = "ODAM" Then
+                If Para = "QTAM" Then
                     TxtR1Show = "QTAM"
                     BeginShow = "Y"
                     ShowColum = 10
@@ -149,7 +149,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 ' With no items, amend falls back to adding a first item, but only while CloseA is
                 ' "N". Any other CloseA value blocks adding, as the comment below says.
                 If CloseA = "N" Then
-                    If Para = "ODAM" Then
+                    If Para = "QTAM" Then
                         Para = "QTAD"
                         Para2 = "AD"
                     End If
@@ -591,7 +591,7 @@ Partial Public Class FrmNoMrpMatOdrStm
             CanDoOrNo = "Y"
             Rs1.Requery()
             Rs1.Index = "MATNBR"
-            Rs1.MoveFirst()
+            If Rs1.EOF = False Then Rs1.MoveFirst()
             Do Until Rs1.EOF
                 If Rs1.Fields("BQ01").Value <> 0 Or Rs1.Fields("BQ02").Value <> 0 Or Rs1.Fields("BQ03").Value <> 0 Or Rs1.Fields("BQ04").Value <> 0 Or Rs1.Fields("BQ05").Value <> 0 Then
                     CanDoOrNo = "N"
@@ -960,7 +960,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                         End If
                         ' MRPTIME is filled in only when MRPCLOSE differs from 1 Jan 1900 and no
                         ' time has been stored yet. A time already present is kept.
-                        If Rs2.Fields("MRPCLOSE").Value <> #1/1/1900# Then
+                        If Rs2.EOF = False AndAlso Rs2.Fields("MRPCLOSE").Value <> #1/1/1900# Then
                             If IsDBNull(Rs2.Fields("MRPTIME").Value) Or Trim(Rs2.Fields("MRPTIME").Value) = "" Then
                                 Rs2.Fields("MRPTIME").Value = Format(TimeOfDay.ToString("HHmmss"), "")
                                 Rs2.Update()
@@ -1001,7 +1001,7 @@ Partial Public Class FrmNoMrpMatOdrStm
         End If
         ' AFTER0SET0 zeroes every item's quantities and dates 01 to 05 (BQ, BADQ, RTNQ, DT). It
         ' then turns the order back into an open order that joins material stock. With no items,
-        ' nothing is changed and no message is shown.
+        ' nothing is changed, no message is shown and the form closes back to CMBALL.
         If Para = "AFTER0SET0" Then
             If Rs1.RecordCount > 0 Then
                 '把所有 items 的 BQxx 改為 0
@@ -1054,6 +1054,10 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Conn15.Close()
                 RsOp15 = "N"
                 Call LodrQtRcdShow()
+            Else
+                Call CloseRsConn()
+                Me.Close()
+                CMBALL.Show()
             End If
         End If
         ' The shipping quantity entry opens only when the order has items, with ShowColum 9.
