@@ -73,7 +73,7 @@ Partial Public Class FrmNoMrpMatOdrp
             Rs8.Index = "CODE"
             Rs8.Seek(Trim(ExpModule1.Text5(0).Text), SeekEnum.adSeekFirstEQ)
             If Not Rs8.EOF Then
-                If Trim(Rs8.Fields("NAME").Value) <> "" Then
+                If Not IsDBNull(Rs8.Fields("NAME").Value) AndAlso Trim(Rs8.Fields("NAME").Value) <> "" Then
                     OURCO = Trim(Rs8.Fields("NAME").Value)
                 Else
                     OURCO = ""
