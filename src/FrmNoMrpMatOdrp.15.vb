@@ -16,7 +16,7 @@ Partial Public Class FrmNoMrpMatOdrp
     ''' </summary>
     Sub OdrP2() 'SALES
         Dim LININ As Object
-        Dim LINH As Double
+        Dim LINH As Double, TrmHd As Boolean
 
         ' Row height in points: 60 * 0.254 = 15.24 for font size 11, and 45 * 0.254 = 11.43 for
         ' any other size. Every fixed row below is given LINH and charges the same amount to
@@ -436,10 +436,10 @@ Partial Public Class FrmNoMrpMatOdrp
             If Trim(Text7(dr + 1).Text) <> "" Or _
                Trim(Text8(dr + 10).Text) <> "" Then
 
-                ' The 附註條款: / 側嘜: heading row is written only on the pass where dr = 2 has
-                ' content. If the first pair is blank, no heading appears even when later pairs
-                ' are filled.
-                If dr = 2 Then
+                ' The 附註條款: / 側嘜: heading row is written with the first pair that has
+                ' content.
+                If Not TrmHd Then
+                    TrmHd = True
                     If PAGEREST > LINH * 1 Then
                         XFont = New System.Drawing.Font("標楷體", FONTSZ)
                         RowTrn = RowTrn + 1
@@ -600,6 +600,7 @@ Partial Public Class FrmNoMrpMatOdrp
                     oXL.Range(Range1).Font.Bold = True
                     oXL.Range(Range1).RowHeight = (g.MeasureString("附註條款:", XFont).Height) / 19.627
                     oXL.Range(Range1).Text = Text7(dw + 1).Text
+                    PAGEREST = PAGEREST - ((g.MeasureString("附註條款:", XFont).Height) / 19.627)
                 Else
                     RowTrn = RowTrn + 1
 
@@ -630,6 +631,7 @@ Partial Public Class FrmNoMrpMatOdrp
                     oXL.Range(Range1).Font.Bold = True
                     oXL.Range(Range1).RowHeight = (g.MeasureString("附註條款:", XFont).Height) / 19.627
                     oXL.Range(Range1).Text = Text7(dw + 1).Text
+                    PAGEREST = PAGEREST - ((g.MeasureString("附註條款:", XFont).Height) / 19.627)
                 End If
             End If
         Next
