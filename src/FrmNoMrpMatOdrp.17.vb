@@ -31,7 +31,7 @@ Partial Public Class FrmNoMrpMatOdrp
                         ' and 12.4 times BEODRQ 10 gives 124, which FLD10 prints as "124.00".
                         ' Decimals by option: OptDci0 none, OptDci1 one, OptDci3 three, OptDci4
                         ' four, anything else two. The first checked option in that order wins.
-                        SAMT = CDbl(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
+                        SAMT = Val(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
                     Else
                         If OptDci1.Checked = True Then
                             SAMT = CDbl(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "#######0.0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
@@ -173,7 +173,7 @@ Partial Public Class FrmNoMrpMatOdrp
                         ' When the description field is blank after trimming, only FLD1 to FLD3
                         ' are cleared. FLD4 to FLD10 keep what the previous row left, so FldExcel2
                         ' writes that row's description and amount columns again.
-                        If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                             ' With BndLin 0 the last description row is also the amount row. If
                             ' its MATNMEnn field is blank, the quantity, unit and prices for this
                             ' item are never filled.
@@ -222,7 +222,7 @@ Partial Public Class FrmNoMrpMatOdrp
                     If i > 1 And i <= (TtlLin - BndLin) Then
                         FLD1 = "" : FLD2 = "" : FLD3 = ""
                         DESVAR1 = "MATNME" & Format((i), "0#")
-                        If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                             FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                             FLD5 = "" : FLD6 = "" : FLD7 = "" : FLD8 = "" : FLD9 = "" : FLD10 = ""
                         End If
@@ -349,7 +349,7 @@ Partial Public Class FrmNoMrpMatOdrp
                 SAMT = ""
             Else
                 If OptDci0.Checked = True Then
-                    SAMT = CDbl(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
+                    SAMT = Val(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "##########")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
                 Else
                     If OptDci1.Checked = True Then
                         SAMT = CDbl(Format((ProSinMdl01.Rs1.Fields("SCST").Value), "#######0.0")) * ProSinMdl01.Rs1.Fields("BEODRQ").Value
@@ -464,7 +464,7 @@ Partial Public Class FrmNoMrpMatOdrp
                 If xxi > 1 And xxi <= (TtlLin - BndLin) Then
                     FLD1 = "" : FLD2 = "" : FLD3 = ""
                     DESVAR1 = "MATNME" & Format((xxi), "0#")
-                    If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                         If xxi < TtlLin Then
                             FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                             FLD5 = "" : FLD6 = "" : FLD7 = Space(6) : FLD8 = "" : FLD9 = Space(6) : FLD10 = ""
@@ -510,7 +510,7 @@ Partial Public Class FrmNoMrpMatOdrp
                 If xxi > 1 And xxi <= (TtlLin - BndLin) Then
                     FLD1 = "" : FLD2 = "" : FLD3 = ""
                     DESVAR1 = "MATNME" & Format((xxi), "0#")
-                    If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD4 = ProSinMdl01.Rs1.Fields(DESVAR1).Value
                         ' In this mode, description rows under a band set FLD7 and FLD9 to six
                         ' spaces.
