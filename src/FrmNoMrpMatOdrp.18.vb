@@ -43,7 +43,7 @@ Partial Public Class FrmNoMrpMatOdrp
             oXL.Range(Range1).Cells.Borders(9).LineStyle = 1
         End If
         oXL.Range(Range1).RowHeight = 15.2851
-        oXL.Range(Range1).Text = FLD2
+        oXL.Range(Range1).Value = FLD2
 
         ' CODIGO
         Range1 = "C" & RowTrn
@@ -57,7 +57,7 @@ Partial Public Class FrmNoMrpMatOdrp
             oXL.Range(Range1).Cells.Borders(9).LineStyle = 1
         End If
         oXL.Range(Range1).RowHeight = 15.2851
-        oXL.Range(Range1).Text = FLD3
+        oXL.Range(Range1).Value = FLD3
 
         ' DENOMINACAO
         Range1 = "D" & RowTrn
@@ -71,7 +71,7 @@ Partial Public Class FrmNoMrpMatOdrp
             oXL.Range(Range1).Cells.Borders(9).LineStyle = 1
         End If
         oXL.Range(Range1).RowHeight = 15.2851
-        oXL.Range(Range1).Text = FLD4
+        oXL.Range(Range1).Value = FLD4
 
         ' UNMensuracao
         Range1 = "E" & RowTrn
