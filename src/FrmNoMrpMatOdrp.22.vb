@@ -35,7 +35,7 @@ Partial Public Class FrmNoMrpMatOdrp
             TempBtn.Text = "修改完您要改的資料後請點此存檔"
             TempBtn.Font = New Font("細明體", FontRate * 9)
             TempBtn.Top = 0
-            TempBtn.Left = ScrRate * 1500
+            TempBtn.Left = ScrRate2 * 1500
             TempBtn.Width = ScrRate2 * 7000
             TempBtn.ForeColor = Color.Blue
             PanText3.Controls.Add(TempBtn)
@@ -312,21 +312,21 @@ Partial Public Class FrmNoMrpMatOdrp
                 Label3(X.TabIndex + 24).Visible = True
             End If
             ' A click in the right column narrows left-column boxes 18 to 24 to 350 and shows
-            ' their labels again, so they no longer cover the right column.
+            ' the right-column labels on their rows again, so they no longer cover the right column.
             If X.TabIndex > 24 Then
-                Label3(18).Visible = True
+                Label3(18 + 25).Visible = True
                 Text3(18).Width = 350
-                Label3(19).Visible = True
+                Label3(19 + 25).Visible = True
                 Text3(19).Width = 350
-                Label3(20).Visible = True
+                Label3(20 + 25).Visible = True
                 Text3(20).Width = 350
-                Label3(21).Visible = True
+                Label3(21 + 25).Visible = True
                 Text3(21).Width = 350
-                Label3(22).Visible = True
+                Label3(22 + 25).Visible = True
                 Text3(22).Width = 350
-                Label3(23).Visible = True
+                Label3(23 + 25).Visible = True
                 Text3(23).Width = 350
-                Label3(24).Visible = True
+                Label3(24 + 25).Visible = True
                 Text3(24).Width = 350
             End If
         End If
