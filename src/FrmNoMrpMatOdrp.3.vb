@@ -180,19 +180,19 @@ Partial Public Class FrmNoMrpMatOdrp
 		Rs1.MoveFirst() '將索引移到第一筆
 		Do While Not Rs1.EOF
 			' Each field passes through a Text1 box, so values are written back to TABLE1 as text.
-			Text1(0).Text = Rs1.Fields("ITMREC").Value
-			Text1(1).Text = Rs1.Fields("MATNBR").Value
-			Text1(2).Text = Rs1.Fields("OURNBR").Value
-			Text1(3).Text = Rs1.Fields("MATNME01").Value
-			Text1(4).Text = Rs1.Fields("MATNME02").Value
-			Text1(5).Text = Rs1.Fields("MATNME03").Value
-			Text1(6).Text = Rs1.Fields("MATNME04").Value
-			Text1(7).Text = Rs1.Fields("MATNME05").Value
-			Text1(8).Text = Rs1.Fields("PUNIT").Value
-			Text1(9).Text = Rs1.Fields("BEODRQ").Value
-			Text1(10).Text = Rs1.Fields("SCST").Value
-			Text1(11).Text = Rs1.Fields("SFCTY").Value
-			Text1(12).Text = Rs1.Fields("SFN").Value
+			Text1(0).Text = Convert.ToString(Rs1.Fields("ITMREC").Value)
+			Text1(1).Text = Convert.ToString(Rs1.Fields("MATNBR").Value)
+			Text1(2).Text = Convert.ToString(Rs1.Fields("OURNBR").Value)
+			Text1(3).Text = Convert.ToString(Rs1.Fields("MATNME01").Value)
+			Text1(4).Text = Convert.ToString(Rs1.Fields("MATNME02").Value)
+			Text1(5).Text = Convert.ToString(Rs1.Fields("MATNME03").Value)
+			Text1(6).Text = Convert.ToString(Rs1.Fields("MATNME04").Value)
+			Text1(7).Text = Convert.ToString(Rs1.Fields("MATNME05").Value)
+			Text1(8).Text = Convert.ToString(Rs1.Fields("PUNIT").Value)
+			Text1(9).Text = Convert.ToString(Rs1.Fields("BEODRQ").Value)
+			Text1(10).Text = Convert.ToString(Rs1.Fields("SCST").Value)
+			Text1(11).Text = Convert.ToString(Rs1.Fields("SFCTY").Value)
+			Text1(12).Text = Convert.ToString(Rs1.Fields("SFN").Value)
 			
 			' Index is set again after Requery because Seek needs it.
 			Rs6.Requery()
