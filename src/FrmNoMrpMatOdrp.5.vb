@@ -46,7 +46,7 @@ Partial Public Class FrmNoMrpMatOdrp
         Rs10.Open(SqlString10, Conn10, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp10 = "Y"
 
-        Rs1.MoveFirst()
+        If Rs1.EOF = False Then Rs1.MoveFirst()
         While Rs1.EOF = False
             ' Rows with a blank SFCTY or with "A000" are never copied.
             If Trim(Rs1.Fields("SFCTY").Value) <> "" And Trim(Rs1.Fields("SFCTY").Value) <> "A000" Then
@@ -81,7 +81,7 @@ Partial Public Class FrmNoMrpMatOdrp
                         ' On an existing row only null fields are blanked or zeroed before the
                         ' source values are copied over it.
                         For I As Integer = 0 To Rs10.Fields.Count - 1
-                            If IsDBNull(Rs10.Fields(I)) Then
+                            If IsDBNull(Rs10.Fields(I).Value) Then
                                 If Rs10.Fields(I).Type = 202 Then
                                     Rs10.Fields(I).Value = "" '=== adVarWChar
                                 Else
@@ -115,7 +115,7 @@ Partial Public Class FrmNoMrpMatOdrp
                         Rs9.Update()
                     Else
                         For I As Integer = 0 To Rs9.Fields.Count - 1
-                            If IsDBNull(Rs9.Fields(I)) Then
+                            If IsDBNull(Rs9.Fields(I).Value) Then
                                 If Rs9.Fields(I).Type = 202 Then
                                     Rs9.Fields(I).Value = "" '=== adVarWChar
                                 Else
