@@ -47,7 +47,7 @@ Partial Public Class FrmNoMrpMatOdrp
             With ExpModule1.Cmd1(Z)
                 .Visible = True
                 .Top = (ScrRate * (700))
-                .Left = (ScrRate2 * (0)) + (ScrRate * Z * (3200))
+                .Left = (ScrRate2 * (0)) + (ScrRate2 * Z * (3200))
                 .Height = (ScrRate * (500))
                 .Width = (ScrRate2 * (3200))
             End With
@@ -302,7 +302,7 @@ Partial Public Class FrmNoMrpMatOdrp
                 Rs1.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
                 If Rs1.EOF = False Then
                     DD = 1
-                    While DD <= 15
+                    While DD <= 1
                         Rs1.MovePrevious()
                         If Rs1.BOF = False Then
                             PageBeginItem = Rs1.Fields("ITMREC").Value
@@ -340,7 +340,7 @@ Partial Public Class FrmNoMrpMatOdrp
                 Rs6.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
                 If Rs6.EOF = False Then
                     DD = 1
-                    While DD <= 15
+                    While DD <= 1
                         Rs6.MovePrevious()
                         If Rs6.BOF = False Then
                             PageBeginItem = Rs6.Fields("ITMREC").Value
