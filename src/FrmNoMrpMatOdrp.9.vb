@@ -124,7 +124,7 @@ Partial Public Class FrmNoMrpMatOdrp
             FramDci.Height = ProSinMdl01.ScrRate * 400
             ' This spans both frames above plus their gap. For example, with ScrRate = ScrRate2 =
             ' 1, the width is 3000 + 50 + 2700 = 5750.
-            FramDci.Width = FramNbr.Width + (ProSinMdl01.ScrRate * 50) + FramBnd.Width
+            FramDci.Width = FramNbr.Width + (ProSinMdl01.ScrRate2 * 50) + FramBnd.Width
             FramDci.Text = "小數點位數"
             Lti = 0
             ' The loop runs to 5, but Lti = 5 jumps straight to LOOPSTEP, so only OptDci0 to
@@ -179,7 +179,7 @@ LOOPSTEP:
             FramOmk.Text = "附註條件"
             FramOmk.Controls("OptOmk1").Visible = True
             FramOmk.Controls("OptOmk1").Top = ProSinMdl01.ScrRate * 100
-            FramOmk.Controls("OptOmk1").Left = FramOmk.Left + ProSinMdl01.ScrRate2 * 1000
+            FramOmk.Controls("OptOmk1").Left = ProSinMdl01.ScrRate2 * 1000
             FramOmk.Controls("OptOmk1").Height = ProSinMdl01.ScrRate * 290
             FramOmk.Controls("OptOmk1").Width = ProSinMdl01.ScrRate2 * 2000
             FramOmk.Controls("OptOmk1").Text = "附註條件不要重調"
