@@ -11,7 +11,7 @@ Partial Public Class FrmSfaLcsList
         If Trim(Text1(0).Text) <> "" Then
             ' Seek looks up the key in the recordset's current index. EOF afterwards means no
             ' record has this factory code yet.
-            Rs1.Seek(Text1(0).Text, SeekEnum.adSeekFirstEQ)
+            Rs1.Seek(Trim(Text1(0).Text), SeekEnum.adSeekFirstEQ)
             If Rs1.EOF Then
                 Rs1.AddNew()
                 '將所欄位設定為0或空白
