@@ -14,7 +14,7 @@ Partial Public Class FrmSfaLcsList
             Text1(i).Font = New Font("標楷體", ScrRate * 8)
         Next i
 
-        If Trim(Rs1.Fields("RMK01").Value) = "" Or Trim(Rs1.Fields("RMK02").Value) = "" Then
+        If Trim(Convert.ToString(Rs1.Fields("RMK01").Value)) = "" And Trim(Convert.ToString(Rs1.Fields("RMK02").Value)) = "" Then
             MSGREPLY = MsgBox("此工廠 " & TxtNbr(0).Text & " 的附註條款是空白的. 是否要調一般條款 !!!", vbYesNo)
             If MSGREPLY = vbYes Then
                 ' The general clauses sit in Text4 at the same indices, so box i copies Text4(i).
