@@ -25,7 +25,7 @@ Partial Public Class FrmSfaLcsList
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' Makes the chosen printer the Windows default before the VB6-compatible Printer
                 ' is created on the next line, because that Printer prints to the default printer.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New PowerPacks.Printing.Compatibility.VB6.Printer
 
             End If
@@ -121,8 +121,8 @@ Partial Public Class FrmSfaLcsList
                         Printer.CurrentX = CX
                         ' The height is measured with g and XFont, so both must be assigned before
                         ' printing starts.
-                        Printer.CurrentY = CY + g.MeasureString("客戶名錄", XFont).Height  '將游標末端定位
-                        LINH = g.MeasureString("客戶名錄", XFont).Height
+                        Printer.CurrentY = CY + g.MeasureString("客戶名錄", XFont).Height * 1440 / g.DpiY  '將游標末端定位
+                        LINH = g.MeasureString("客戶名錄", XFont).Height * 1440 / g.DpiY
                         ' Leaves a 100-twip gap between the title and the heading box.
                         CY = Printer.CurrentY + 100
 
@@ -292,7 +292,6 @@ Partial Public Class FrmSfaLcsList
                             Rect = 1
                             CX = 500   '印完一頁重新定位
                             CY = 500
-                            Rs1.MovePrevious()
                             Printer.NewPage()
 
                         End If
