@@ -17,7 +17,7 @@ Partial Public Class FrmSfaLcsList
                 ' PrintUIEntry /y makes the chosen printer the Windows default. The Printer object
                 ' created next starts on the default printer, so this call comes before New
                 ' Printer.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Printer
             End If
         End If
@@ -81,8 +81,10 @@ Partial Public Class FrmSfaLcsList
             ' Every Null in the current record is replaced before any field is copied into Text1,
             ' because assigning a DBNull value to a Text property throws. Type 202 is adVarWChar
             ' and gets an empty string. Every other field type gets 0.
+            Dim Filled As Boolean = False
             For KX As Integer = 0 To Rs1.Fields.Count - 1  '要去掉nulls
                 If IsDBNull(Rs1.Fields(KX).Value) = True Then
+                    Filled = True
                     If Rs1.Fields(KX).Type = 202 Then
                         Rs1.Fields(KX).Value = ""  '202 for String
                     Else
@@ -90,9 +92,8 @@ Partial Public Class FrmSfaLcsList
                     End If
                 End If
             Next
-            ' Update writes the replaced Nulls back to the database, so printing changes stored
-            ' rows. It has to run on the current record before MoveNext.
-            Rs1.Update()
+            ' The replaced Nulls stay in the edit buffer only. The edit is cancelled on the current
+            ' record before MoveNext, so printing does not change stored rows.
             ' Rect is 1 only for the first record. It then becomes 2 and is never reset, so the
             ' first page is headed here without a page number, and every later page is headed in
             ' the page-break branch.
@@ -517,6 +518,7 @@ Partial Public Class FrmSfaLcsList
                     Printer.Line(CSng(FldPnt1), CSng(CY), CSng(FldPnt5), CSng(CY))
                 End If
             End If
+            If Filled Then Rs1.CancelUpdate()
             Rs1.MoveNext()
         Loop
         ' EndDoc sends the pages to the printer. Only after that is the success message shown and
