@@ -327,6 +327,7 @@ Partial Public Class FrmSfaLcsList
         End If
         CmdPrtSend.Font = New Font("細明體", 9 * FontRate)
         CmdPrtSend.Font = New Font("細明體", 9 * FontRate)
+        CmdPrtSend.Visible = False
 
         If FormBgn = "Y" Then
             CmdToWord = New System.Windows.Forms.Button
