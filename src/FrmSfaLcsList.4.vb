@@ -62,7 +62,7 @@ Partial Public Class FrmSfaLcsList
 
         '----------------------------------------
 
-        If Para = "CHODRMK" Then
+        If (Para = "CHODRMK") Or (Para = "TWODRMK") Then
             Me.Text = "物料[分件]訂單附註條件添加修改刪項印表"
             CallRs1File()
             FormRenew()
