@@ -19,7 +19,7 @@ Partial Public Class FrmSfaLcsList
             ' LmfaDir & "CHPARTFA.MDB;" is followed directly by "Jet OLEDB:Database Password=".
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs1.ActiveConnection = Conn1
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             ' The arguments 1, 3 and 512 are keyset cursor, optimistic locking and table-direct
             ' command. Table-direct opens TABLE1 itself, which the index and Seek on "CODE" work
@@ -34,7 +34,7 @@ Partial Public Class FrmSfaLcsList
             Rs1 = New ADODB.Recordset
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs1.ActiveConnection = Conn1
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             Rs1.Open(SqlString1, Conn1, 1, 3, 512)
         End If
@@ -46,7 +46,7 @@ Partial Public Class FrmSfaLcsList
             Rs1 = New ADODB.Recordset
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs1.ActiveConnection = Conn1
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             Rs1.Open(SqlString1, Conn1, 1, 3, 512)
         End If
@@ -58,7 +58,7 @@ Partial Public Class FrmSfaLcsList
             Rs1 = New ADODB.Recordset
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & "Jet OLEDB:Database Password=" & PSWD & ";")
             Rs1.ActiveConnection = Conn1
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             Rs1.Open(SqlString1, Conn1, 1, 3, 512)
         End If
@@ -70,7 +70,7 @@ Partial Public Class FrmSfaLcsList
             Mdb1 = LmfaDir & "CHPARTFA.MDB;"
             SqlString1 = "TABLE1"
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & " Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             Rs1.Open(SqlString1, Conn1, 1, 3, 512)
         End If
@@ -81,7 +81,7 @@ Partial Public Class FrmSfaLcsList
             Mdb1 = LmfaDir & "TWPARTFA.MDB;"
             SqlString1 = "TABLE1"
             Conn1.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb1 & " Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs1.Index = "CODE"
             Rs1.Open(SqlString1, Conn1, 1, 3, 512)
         End If
