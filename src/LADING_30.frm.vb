@@ -112,7 +112,7 @@ Partial Public Class ExpPiQtPrt
                         FramNbr.Controls("OptNbr" & e).Top = CInt(ScrRate * e * 300 + ScrRate * 250)
                         ' The left column adds an offset to FramNbr.Left, giving 100 at a scale of
                         ' 1.
-                        FramNbr.Controls("OptNbr" & e).Left = CInt(FramNbr.Left + ScrRate * 50)
+                        FramNbr.Controls("OptNbr" & e).Left = CInt(FramNbr.Left + ScrRate2 * 50)
                         FramNbr.Controls("OptNbr" & e).Width = CInt(ScrRate2 * 1650)
                         FramNbr.Controls("OptNbr" & e).Height = CInt(ScrRate * 290)
                     Else
@@ -188,6 +188,7 @@ Partial Public Class ExpPiQtPrt
                 OptBnd2.Text = "不加印廠牌型式"
                 OptBnd2.Checked = True
 
+                OptKind1.Visible = True
                 OptKind1.Top = CInt(ScrRate * 250)
                 OptKind1.Left = CInt(ScrRate2 * 100)
                 OptKind1.Height = CInt(ScrRate * 300)
