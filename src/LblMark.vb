@@ -76,6 +76,7 @@ Public Class LblMark
 
         ' 添加手動調整大小的事件處理
         AddHandler Panel1.SizeChanged, AddressOf UpdateLabel
+        AddHandler trackFontSize.ValueChanged, AddressOf ChangeFontSize
 
         ' 初始化标签
         UpdateLabel(Nothing, Nothing)
@@ -105,7 +106,10 @@ Public Class LblMark
         Dim panelHeight As Integer = Panel1.Height
 
         ' 計算 Panel 的尺寸（以毫米為單位）
-        Dim dpiX As Single = CreateGraphics().DpiX
+        Dim dpiX As Single
+        Using g As Drawing.Graphics = CreateGraphics()
+            dpiX = g.DpiX
+        End Using
         ' Pixels to millimetres is pixels / dpi × 25.4, so 285 px at 96 dpi gives about 75.4 mm.
         Dim widthInMM As Single = (panelWidth / dpiX) * 25.4F
         Dim heightInMM As Single = (panelHeight / dpiX) * 25.4F
