@@ -12,7 +12,7 @@ Partial Module MfaTableStru
         ' Each pass swaps the first "~" for "-", and no loop searches for "-". Each pass therefore
         ' removes one match, so the loop ends.
         While InStr(1, Trim(WCStr), "~") <> 0
-            WCPos = InStr(1, Trim(WCStr), "~")
+            WCPos = InStr(1, WCStr, "~")
             ' Only 14 characters after the match are kept. For example, "AB~CDEFGHIJKLMNOPQR"
             ' becomes "AB-CDEFGHIJKLMNOP", and "QR" is dropped. Marks in the dropped tail are
             ' never seen by later loops, so the loop order decides what survives.
@@ -24,35 +24,35 @@ Partial Module MfaTableStru
         End While
 
         While InStr(1, Trim(WCStr), "_") <> 0
-            WCPos = InStr(1, Trim(WCStr), "_")
+            WCPos = InStr(1, WCStr, "_")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "`") <> 0
-            WCPos = InStr(1, Trim(WCStr), "`")
+            WCPos = InStr(1, WCStr, "`")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "!") <> 0
-            WCPos = InStr(1, Trim(WCStr), "!")
+            WCPos = InStr(1, WCStr, "!")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "@") <> 0
-            WCPos = InStr(1, Trim(WCStr), "@")
+            WCPos = InStr(1, WCStr, "@")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "$") <> 0
-            WCPos = InStr(1, Trim(WCStr), "$")
+            WCPos = InStr(1, WCStr, "$")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
@@ -60,105 +60,105 @@ Partial Module MfaTableStru
 
 
         While InStr(1, Trim(WCStr), "%") <> 0
-            WCPos = InStr(1, Trim(WCStr), "%")
+            WCPos = InStr(1, WCStr, "%")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "^") <> 0
-            WCPos = InStr(1, Trim(WCStr), "^")
+            WCPos = InStr(1, WCStr, "^")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "&") <> 0
-            WCPos = InStr(1, Trim(WCStr), "&")
+            WCPos = InStr(1, WCStr, "&")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "*") <> 0
-            WCPos = InStr(1, Trim(WCStr), "*")
+            WCPos = InStr(1, WCStr, "*")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "(") <> 0
-            WCPos = InStr(1, Trim(WCStr), "(")
+            WCPos = InStr(1, WCStr, "(")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), ")") <> 0
-            WCPos = InStr(1, Trim(WCStr), ")")
+            WCPos = InStr(1, WCStr, ")")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "+") <> 0
-            WCPos = InStr(1, Trim(WCStr), "+")
+            WCPos = InStr(1, WCStr, "+")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "=") <> 0
-            WCPos = InStr(1, Trim(WCStr), "=")
+            WCPos = InStr(1, WCStr, "=")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "|") <> 0
-            WCPos = InStr(1, Trim(WCStr), "|")
+            WCPos = InStr(1, WCStr, "|")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "[") <> 0
-            WCPos = InStr(1, Trim(WCStr), "[")
+            WCPos = InStr(1, WCStr, "[")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "]") <> 0
-            WCPos = InStr(1, Trim(WCStr), "]")
+            WCPos = InStr(1, WCStr, "]")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "{") <> 0
-            WCPos = InStr(1, Trim(WCStr), "{")
+            WCPos = InStr(1, WCStr, "{")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "}") <> 0
-            WCPos = InStr(1, Trim(WCStr), "}")
+            WCPos = InStr(1, WCStr, "}")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), ";") <> 0
-            WCPos = InStr(1, Trim(WCStr), ";")
+            WCPos = InStr(1, WCStr, ";")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), ":") <> 0
-            WCPos = InStr(1, Trim(WCStr), ":")
+            WCPos = InStr(1, WCStr, ":")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
@@ -166,21 +166,21 @@ Partial Module MfaTableStru
 
         ' A single quote is replaced like any other mark.
         While InStr(1, Trim(WCStr), "'") <> 0
-            WCPos = InStr(1, Trim(WCStr), "'")
+            WCPos = InStr(1, WCStr, "'")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "/") <> 0
-            WCPos = InStr(1, Trim(WCStr), "/")
+            WCPos = InStr(1, WCStr, "/")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "?") <> 0
-            WCPos = InStr(1, Trim(WCStr), "?")
+            WCPos = InStr(1, WCStr, "?")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
@@ -188,28 +188,28 @@ Partial Module MfaTableStru
 
 
         While InStr(1, Trim(WCStr), ".") <> 0
-            WCPos = InStr(1, Trim(WCStr), ".")
+            WCPos = InStr(1, WCStr, ".")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), ">") <> 0
-            WCPos = InStr(1, Trim(WCStr), ">")
+            WCPos = InStr(1, WCStr, ">")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), ",") <> 0
-            WCPos = InStr(1, Trim(WCStr), ",")
+            WCPos = InStr(1, WCStr, ",")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
         End While
 
         While InStr(1, Trim(WCStr), "<") <> 0
-            WCPos = InStr(1, Trim(WCStr), "<")
+            WCPos = InStr(1, WCStr, "<")
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
@@ -218,7 +218,7 @@ Partial Module MfaTableStru
         ' Spaces are searched for in the trimmed text, so only spaces between other characters
         ' turn into hyphens. Each rebuilt string is trimmed again.
         While InStr(1, Trim(WCStr), Chr(32)) <> 0
-            WCPos = InStr(1, Trim(WCStr), Chr(32))
+            WCPos = InStr(1, Trim(WCStr), Chr(32)) + Len(WCStr) - Len(LTrim(WCStr))
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
@@ -226,7 +226,7 @@ Partial Module MfaTableStru
 
         ' Chr(34) is the double quote character.
         While InStr(1, Trim(WCStr), Chr(34)) <> 0
-            WCPos = InStr(1, Trim(WCStr), Chr(34))
+            WCPos = InStr(1, WCStr, Chr(34))
             NewStr = Trim(Mid(WCStr, 1, WCPos - 1) + "-" + Mid(WCStr, WCPos + 1, 14))
             WCChk = "R"
             WCStr = NewStr
