@@ -24,6 +24,7 @@ Partial Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & Mdb & ".MDB;Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             ' Drops the catalog that created the file before a second catalog and connection are
             ' opened on it.
             Cat = Nothing
@@ -387,8 +388,8 @@ Partial Module MfaBom
         Cat.Tables.Append(tbl)
 
         ' On this error number the objects are released and the sub returns at once. Any other
-        ' error number is not reported, and execution falls through to the same release steps
-        ' below.
+        ' error number falls through to the same release steps below and is then raised to the
+        ' caller.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             CatConn.Close()
@@ -398,10 +399,16 @@ Partial Module MfaBom
         End If
         ' Closes the connection and releases the catalog so the file is no longer held open by
         ' this sub.
+        Dim errNum As Integer = Err.Number
+        Dim errDesc As String = Err.Description
         tbl = Nothing
         CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
+        If errNum <> 0 Then
+            On Error GoTo 0
+            Err.Raise(errNum, , errDesc)
+        End If
 
     End Sub
 
