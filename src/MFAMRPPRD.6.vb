@@ -356,7 +356,7 @@ Partial Module MfaMrpPrd
             ' columns the upgrade branch adds.
             .Columns.Append("TITEM", adInteger, 4)
             .Columns.Append("TQTY", adInteger, 5)
-            .Columns.Append("RCHKQTY", adInteger, 8)
+            .Columns.Append("RECHKQTY", adInteger, 8)
 
             ' This runs after every column is appended and before the table is saved, so every
             ' column, including the key-like ones, accepts nulls.
