@@ -30,8 +30,14 @@ Partial Public Class ElleVanOdrp
                         ' A note line holding mostly Chinese is cut to a fixed 36 characters (37 -
                         ' CENG + CENG - 1). Strings.Left counts characters, not the doubled width.
                         CCHI = 37 - CENG
+                    Else
+                        Do While CCHI + CENG > 75
+                            CHRTYPE = Strings.Left(CHRTYPE, Len(CHRTYPE) - 1)
+                            ChrChk()
+                        Loop
+                        CCHI = Len(CHRTYPE) - CENG + 1
                     End If
-                    ' Otherwise the line is cut to one character short of the counted length.
+                    ' Otherwise the line is cut back, a character at a time, until its width is 75 or less.
                     Text3(MyText.TabIndex).Text = Trim(Strings.Left(CHRTYPE, CCHI + CENG - 1))
                     Text3(MyText.TabIndex).Refresh()
                     Text3(MyText.TabIndex).Focus()
@@ -39,7 +45,7 @@ Partial Public Class ElleVanOdrp
             End If
         End If
 
-        If MyText.TabIndex = 7 Or MyText.TabIndex = 8 Then
+        If (MyText.TabIndex = 7 Or MyText.TabIndex = 8) And (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up) Then
 
             If IsNumeric(Text3(7).Text) = True Then
                 If CDbl(Text3(7).Text) > 0 Then
@@ -77,7 +83,7 @@ Partial Public Class ElleVanOdrp
             End If
 
             ' Write the stored values back so the boxes show the computed amount. This runs on
-            ' every key press, so each key saves the record.
+            ' Enter, Down or Up, so each of those keys saves the record.
             Text3(7).Text = Rs6.Fields("DSCNT").Value
             Text3(8).Text = Rs6.Fields("DSCNTAMT").Value
 
