@@ -10,6 +10,8 @@ Partial Module MaShipping
         ' Fills TABLE1 in the customer database from the group table named by MCSTM, but only when
         ' TABLE1 has no rows, so running it again does not add the same rows twice. TABLE1 must
         ' already exist in the file.
+        Dim CopyErrNum As Integer = 0
+        Dim CopyErrDesc As String = ""
         ExpTableStru.ConnChang = CreateObject("ADODB.Connection")
         ExpTableStru.RsChang = CreateObject("ADODB.Recordset")
         ' The trailing semicolon ends the Data Source value, so the password key can be joined
@@ -31,14 +33,25 @@ Partial Module MaShipping
                 ExpTableStru.ConnOld.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & ExpTableStru.MdbOld & "Jet OLEDB:Database Password=" & PSWD & ";")
                 ExpTableStru.RsOld.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 ExpTableStru.SqlOld = ExpTableStru.MCSTM
-                ' From here to the end of the sub, every error is skipped. Failures in the copy
-                ' loop and in the Close calls do not stop the run.
+                ' From here to the end of the sub, errors are skipped. A failure in the open or the
+                ' copy loop is kept and raised at the end, after the Close calls.
                 On Error Resume Next
                 ExpTableStru.RsOld.Open(ExpTableStru.SqlOld, ExpTableStru.ConnOld, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
-                ' Only this one error code ends the sub early. Any other open failure carries on
-                ' to the count test.
-                If Err.Number = -2147217865 Then Exit Sub
-                If ExpTableStru.RsOld.RecordCount > 0 Then
+                ' Only this one error code ends the sub early. Any other open failure is kept and
+                ' skips the copy.
+                If Err.Number = -2147217865 Then
+                    ExpTableStru.RsOld = Nothing
+                    ExpTableStru.ConnOld.Close()
+                    ExpTableStru.ConnOld = Nothing
+                    ExpTableStru.RsChang.Close()
+                    ExpTableStru.RsChang = Nothing
+                    ExpTableStru.ConnChang.Close()
+                    ExpTableStru.ConnChang = Nothing
+                    Exit Sub
+                End If
+                CopyErrNum = Err.Number
+                CopyErrDesc = Err.Description
+                If CopyErrNum = 0 AndAlso ExpTableStru.RsOld.RecordCount > 0 Then
                     ExpTableStru.RsOld.MoveFirst()
                     Do While Not ExpTableStru.RsOld.EOF
                         'transfer data into data file
@@ -48,7 +61,13 @@ Partial Module MaShipping
                         For i = 0 To ExpTableStru.RsOld.Fields.Count - 1
                             ExpTableStru.RsChang.Fields(i).Value = ExpTableStru.RsOld.Fields(i).Value
                         Next
-                        ExpTableStru.RsChang.Update()
+                        If Err.Number = 0 Then ExpTableStru.RsChang.Update()
+                        If Err.Number <> 0 Then
+                            CopyErrNum = Err.Number
+                            CopyErrDesc = Err.Description
+                            ExpTableStru.RsChang.CancelUpdate()
+                            Exit Do
+                        End If
                         'Next data record
                         ExpTableStru.RsOld.MoveNext()
                     Loop
@@ -63,6 +82,10 @@ Partial Module MaShipping
         ExpTableStru.RsChang = Nothing
         ExpTableStru.ConnChang.Close()
         ExpTableStru.ConnChang = Nothing
+        If CopyErrNum <> 0 Then
+            On Error GoTo 0
+            Err.Raise(CopyErrNum, , CopyErrDesc)
+        End If
     End Sub
     '===================轉出資料----CNTY資料檔
     Public Sub MaCntyFile()
@@ -243,6 +266,8 @@ Partial Module MaShipping
                 Cat.Tables(Cat.Tables.Count - 1).Name = "TABLE1"
             End If
             ' The catalog is released before MaCn2ToCn2 opens its own connection to the same file.
+            CatConn.Close()
+            CatConn = Nothing
             Cat = Nothing
             MaCn2ToCn2()
         End If
@@ -254,6 +279,8 @@ Partial Module MaShipping
     Public Sub MaCn2ToCn2()
         ' Fills TABLE1 in the country database from the group table named by MCNTY, and only when
         ' TABLE1 is empty. It is called from MaCntyFile after TABLE1 exists.
+        Dim CopyErrNum As Integer = 0
+        Dim CopyErrDesc As String = ""
         ExpTableStru.ConnChang = CreateObject("ADODB.Connection")
         ExpTableStru.RsChang = CreateObject("ADODB.Recordset")
         ExpTableStru.MdbChang = MaCntyDir & ExpTableStru.MCNTY & ".MDB;"
@@ -272,14 +299,25 @@ Partial Module MaShipping
                 ' The source table in the group database is named after the country code, not
                 ' TABLE1.
                 ExpTableStru.SqlOld = ExpTableStru.MCNTY
-                ' Errors are skipped from here on, including inside the row copy and the Close
-                ' calls.
+                ' Errors are skipped from here on. A failure in the open or the row copy is kept
+                ' and raised at the end, after the Close calls.
                 On Error Resume Next
                 ExpTableStru.RsOld.Open(ExpTableStru.SqlOld, ExpTableStru.ConnOld, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
-                ' Only this error code leaves early. Other open failures continue to the
-                ' RecordCount test.
-                If Err.Number = -2147217865 Then Exit Sub
-                If ExpTableStru.RsOld.RecordCount > 0 Then
+                ' Only this error code leaves early. Other open failures are kept and skip the
+                ' copy.
+                If Err.Number = -2147217865 Then
+                    ExpTableStru.RsOld = Nothing
+                    ExpTableStru.ConnOld.Close()
+                    ExpTableStru.ConnOld = Nothing
+                    ExpTableStru.RsChang.Close()
+                    ExpTableStru.RsChang = Nothing
+                    ExpTableStru.ConnChang.Close()
+                    ExpTableStru.ConnChang = Nothing
+                    Exit Sub
+                End If
+                CopyErrNum = Err.Number
+                CopyErrDesc = Err.Description
+                If CopyErrNum = 0 AndAlso ExpTableStru.RsOld.RecordCount > 0 Then
                     ExpTableStru.RsOld.MoveFirst()
                     Do While Not ExpTableStru.RsOld.EOF
                         'transfer data into data file
@@ -291,7 +329,13 @@ Partial Module MaShipping
                         Next
                         ' Each row is saved by its own Update, so rows written before a failure
                         ' stay in the table.
-                        ExpTableStru.RsChang.Update()
+                        If Err.Number = 0 Then ExpTableStru.RsChang.Update()
+                        If Err.Number <> 0 Then
+                            CopyErrNum = Err.Number
+                            CopyErrDesc = Err.Description
+                            ExpTableStru.RsChang.CancelUpdate()
+                            Exit Do
+                        End If
                         'Next data record
                         ExpTableStru.RsOld.MoveNext()
                     Loop
@@ -308,6 +352,10 @@ Partial Module MaShipping
         ExpTableStru.RsChang = Nothing
         ExpTableStru.ConnChang.Close()
         ExpTableStru.ConnChang = Nothing
+        If CopyErrNum <> 0 Then
+            On Error GoTo 0
+            Err.Raise(CopyErrNum, , CopyErrDesc)
+        End If
     End Sub
     '===================轉出資料CNTY資料檔
 
