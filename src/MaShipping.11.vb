@@ -161,12 +161,13 @@ Partial Module MaShipping
             .Indexes.Append("PIODNB", "PIODNB")
         End With
         Cat.Tables.Append(tbl)
-        ' For combined packings the file name is fixed, so each run deletes the PKNO table and
+        ' For combined packings the file name is fixed, so each run deletes the TblName table and
         ' builds the table again on a fresh catalog and connection. Errors here are ignored as
         ' well.
         If CC = "CMB" Then
-            Cat.Tables.Delete(PKNO)
+            Cat.Tables.Delete(TblName)
             tbl = Nothing
+            CatConn.Close()
             Cat = Nothing
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsNameA & ";"
             Cat = New Catalog
