@@ -112,7 +112,7 @@ Partial Module MaShipping
             ' renamed to TABLE1 so the copy step can open it by that name.
             AA = Cat.Tables(Cat.Tables.Count - 1).Name
             If Trim(AA) = Trim(MFA) Then Cat.Tables(Cat.Tables.Count - 1).Name = "TABLE1"
-            Cat = Nothing
+            Cat = Nothing : CatConn.Close() : CatConn = Nothing
             Call MaFa2ToFa2()
         End If
     End Sub
@@ -146,7 +146,7 @@ Partial Module MaShipping
                 On Error Resume Next
                 RsOld.Open(SqlOld, ConnOld, 1, 3, 512)
                 ' With this error on opening the factory's table, the copy is abandoned.
-                If Err.Number = -2147217865 Then Exit Sub
+                If Err.Number = -2147217865 Then RsOld = Nothing : ConnOld.Close() : ConnOld = Nothing : RsChang.Close() : RsChang = Nothing : ConnChang.Close() : ConnChang = Nothing : Exit Sub
                 If RsOld.RecordCount > 0 Then
                     RsOld.MoveFirst()
                     While RsOld.EOF <> True
