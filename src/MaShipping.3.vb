@@ -23,7 +23,7 @@ Partial Module MaShipping
             ' this file has to pass the same PSWD.
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.CatalogClass()
-            Cat.Create(strConn)
+            CType(Cat.Create(strConn), ADODB.Connection).Close()
             ' The catalog that created the file is released before a fresh catalog and connection
             ' are opened on it below.
             Cat = Nothing
