@@ -321,16 +321,26 @@ Partial Module MaShipping
 
             ElseIf ProSinMdl01.DD = 215 Then
                 ' A 215-field table is taken to hold ACODR and INSUR but no BATCH. Both are
-                ' dropped and appended again after BATCH, so the column order matches a newly
-                ' created table. Any values already stored in these two columns are lost.
-                ProSinMdl01.Cat.Tables("PIRECORD").Columns.Delete("ACODR")
-                ProSinMdl01.Cat.Tables("PIRECORD").Columns.Delete("INSUR")
+                ' renamed and appended again after BATCH, so the column order matches a newly
+                ' created table. Their values are copied back before the renamed columns are dropped.
+                ProSinMdl01.Cat.Tables("PIRECORD").Columns("ACODR").Name = "ACODRX"
+                ProSinMdl01.Cat.Tables("PIRECORD").Columns("INSUR").Name = "INSURX"
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("BATCH", ADOX.DataTypeEnum.adVarWChar, 2)
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("BATCH").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("ACODR", ADOX.DataTypeEnum.adVarWChar, 14)
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("ACODR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("INSUR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                ProSinMdl01.Rs10.Open(ProSinMdl01.SqlString10, ProSinMdl01.CatConn, 1, 3, 512)
+                Do While ProSinMdl01.Rs10.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not ProSinMdl01.Rs10.EOF
+                    ProSinMdl01.Rs10.Fields("ACODR").Value = ProSinMdl01.Rs10.Fields("ACODRX").Value
+                    ProSinMdl01.Rs10.Fields("INSUR").Value = ProSinMdl01.Rs10.Fields("INSURX").Value
+                    ProSinMdl01.Rs10.Update()
+                    ProSinMdl01.Rs10.MoveNext()
+                Loop
+                ProSinMdl01.Rs10.Close()
+                ProSinMdl01.Cat.Tables("PIRECORD").Columns.Delete("ACODRX")
+                ProSinMdl01.Cat.Tables("PIRECORD").Columns.Delete("INSURX")
             End If
             ' Cleanup matches the Else branch. CatConn is closed here because the catalog holds it
             ' as its active connection.
