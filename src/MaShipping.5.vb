@@ -315,24 +315,36 @@ Module MaShipping
                 Cat.Tables("PIRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
                 Cat.Tables("PIRECORD").Columns("INSUR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
             ElseIf DD = 215 Then
-                Cat.Tables("PIRECORD").Columns.Delete("ACODR")
-                Cat.Tables("PIRECORD").Columns.Delete("INSUR")
+                ' ACODR and INSUR keep their stored values under temporary names until they are
+                ' copied into the re-added columns.
+                Cat.Tables("PIRECORD").Columns("ACODR").Name = "ACODR0"
+                Cat.Tables("PIRECORD").Columns("INSUR").Name = "INSUR0"
                 Cat.Tables("PIRECORD").Columns.Append("BATCH", ADOX.DataTypeEnum.adVarWChar, 2)
                 Cat.Tables("PIRECORD").Columns("BATCH").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 Cat.Tables("PIRECORD").Columns.Append("ACODR", ADOX.DataTypeEnum.adVarWChar, 14)
                 Cat.Tables("PIRECORD").Columns("ACODR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 Cat.Tables("PIRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
                 Cat.Tables("PIRECORD").Columns("INSUR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                Rs10.Open(SqlString10, Cat.ActiveConnection, 1, 3, 512)
+                Do While Rs10.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not Rs10.EOF
+                    Rs10.Fields("ACODR").Value = Rs10.Fields("ACODR0").Value
+                    Rs10.Fields("INSUR").Value = Rs10.Fields("INSUR0").Value
+                    Rs10.Update()
+                    Rs10.MoveNext()
+                Loop
+                Rs10.Close()
+                Cat.Tables("PIRECORD").Columns.Delete("ACODR0")
+                Cat.Tables("PIRECORD").Columns.Delete("INSUR0")
             End If
             ' Both branches release the same objects. A failure while upgrading is not reported
             ' anywhere, so a table can be left partly changed.
             tbl = Nothing
-            CatConn.Close()
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             CatConn = Nothing
             Cat = Nothing
         Else
             tbl = Nothing
-            CatConn.Close()
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             CatConn = Nothing
             Cat = Nothing
         End If
