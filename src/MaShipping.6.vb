@@ -21,7 +21,7 @@ Partial Module MaShipping
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
         Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection
-        Cat.ActiveConnection = "Provider=Microsoft.Jet.Oledb.4.0;data source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
+        CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
         ' From here on, any failing statement is skipped silently. Err is not cleared by later
         ' statements that succeed, so the check after the table append sees the most recent error
