@@ -18,6 +18,7 @@ Partial Module MaShipping
             Cat.Create(strConn)
             ' The creating catalog is released before a new catalog and connection are opened on
             ' the same file.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ExpTableStru.DbsName + ";"
