@@ -289,7 +289,7 @@ Module MaShipping
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";"
             Cat = New ADOX.Catalog
             CatConn = New ADODB.Connection
-            Cat.ActiveConnection = "Provider=Microsoft.Jet.Oledb.4.0;data source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
+            CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & ExpTableStru.DbsNameA & ";" & "Jet OLEDB:Database Password=" & PSWD & ";")
             Cat.ActiveConnection = CatConn
 
             ' Only the last entry of the Tables collection is checked. A per-order table still
@@ -310,6 +310,8 @@ Module MaShipping
                 Cat.Tables("TABLE1").Indexes.Append("CSREC", "CSREC")
                 Cat.Tables("TABLE1").Indexes.Append("FCTY", "FCTY")
             End If
+            CatConn.Close()
+            CatConn = Nothing
             Cat = Nothing
             MaPi2ToPi2()
 
@@ -342,7 +344,7 @@ Module MaShipping
                 ExpTableStru.ConnOld = CreateObject("ADODB.Connection")
                 ExpTableStru.RsOld = CreateObject("ADODB.Recordset")
                 ' Same trailing semicolon as the order file path, needed for the same reason.
-                ExpTableStru.MdbOld = OperDir & "PIGROUP.MDB;"
+                ExpTableStru.MdbOld = ExpTableStru.DbsName & ";"
                 ExpTableStru.ConnOld.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & ExpTableStru.MdbOld & "Jet OLEDB:Database Password=" & PSWD & ";")
                 ExpTableStru.RsOld.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 ExpTableStru.SqlOld = ExpTableStru.PINO
@@ -352,7 +354,16 @@ Module MaShipping
                 ExpTableStru.RsOld.Open(ExpTableStru.SqlOld, ExpTableStru.ConnOld, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 ' On this error code the sub returns without copying anything. TABLE1 stays empty,
                 ' so a later call tries the copy again.
-                If Err.Number = (-2147217865) Then Exit Sub
+                If Err.Number = (-2147217865) Then
+                    ExpTableStru.RsOld = Nothing
+                    ExpTableStru.ConnOld.Close()
+                    ExpTableStru.ConnOld = Nothing
+                    ExpTableStru.RsChang.Close()
+                    ExpTableStru.RsChang = Nothing
+                    ExpTableStru.ConnChang.Close()
+                    ExpTableStru.ConnChang = Nothing
+                    Exit Sub
+                End If
                 If ExpTableStru.RsOld.RecordCount > 0 Then
                     ExpTableStru.RsOld.MoveFirst()
                     Do While ExpTableStru.RsOld.EOF = False
