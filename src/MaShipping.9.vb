@@ -130,6 +130,7 @@ Partial Module MaShipping
         ' string below.
         MdbChang = MaCstmDir & "CSTMLIST.MDB" & ";"
         ConnChang.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbChang & "Jet OLEDB:Database Password=" & PSWD & ";")
+        On Error GoTo ChangFail
         RsChang.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         SqlChang = "CSTMLIST"
         ' Keyset cursor with optimistic locking, opened directly on the table; a keyset cursor
@@ -145,18 +146,26 @@ Partial Module MaShipping
                 Case Else
                     ConnOld = CreateObject("ADODB.Connection")
                     RsOld = CreateObject("ADODB.Recordset")
-                    MdbOld = OperDir & "FCSGROUP.MDB" & ";"
+                    MdbOld = DbsName & ";"
                     ConnOld.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbOld & "Jet OLEDB:Database Password=" & PSWD & ";")
                     RsOld.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                     SqlOld = "CSTMLIST"
-                    ' From here to the end of the sub errors no longer stop execution, including
-                    ' failures inside the copy loop.
+                    ' Errors from opening the old table are checked below; after that check,
+                    ' errors go to the handler at the end of the sub.
                     On Error Resume Next
                     RsOld.Open(SqlOld, ConnOld, 1, 3, 512)
                     ' On this error code the sub ends without copying any rows.
                     If Err.Number = -2147217865 Then
+                        RsOld = Nothing
+                        ConnOld.Close()
+                        ConnOld = Nothing
+                        RsChang.Close()
+                        RsChang = Nothing
+                        ConnChang.Close()
+                        ConnChang = Nothing
                         Exit Sub
                     End If
+                    On Error GoTo ChangFail
                     If RsOld.RecordCount > 0 Then
                         RsOld.MoveFirst()
                         Do Until RsOld.EOF
@@ -182,6 +191,19 @@ Partial Module MaShipping
         RsChang = Nothing
         ConnChang.Close()
         ConnChang = Nothing
+        Exit Sub
+ChangFail:
+        ' Closes what this sub opened, then passes the error on to the caller.
+        Dim ChangErr As Exception = Err.GetException()
+        ConnChang.Close()
+        ConnChang = Nothing
+        RsChang = Nothing
+        If ConnOld IsNot Nothing AndAlso ConnOld.State = ADODB.ObjectStateEnum.adStateOpen Then
+            ConnOld.Close()
+        End If
+        ConnOld = Nothing
+        RsOld = Nothing
+        Throw ChangErr
     End Sub
 
 
@@ -376,6 +398,8 @@ Partial Module MaShipping
             If Trim(AA) = Trim(MCSTM) Then
                 Cat.Tables(Cat.Tables.Count - 1).Name = "TABLE1"
             End If
+            CatConn.Close()
+            CatConn = Nothing
             Cat = Nothing
             ' Called on the existing-file path whether or not the rename happened.
             Call MaCs2ToCs2()
