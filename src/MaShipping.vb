@@ -224,8 +224,17 @@ Partial Module MaShipping
                 SqlOld = "FCTYLIST"
                 On Error Resume Next
                 RsOld.Open(SqlOld, ConnOld, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, 512)
-                ' On this error code the copy is dropped and the routine returns at once.
-                If Err.Number = -2147217865 Then Exit Sub
+                ' On an error here the copy is dropped, the open files are closed and the routine returns.
+                If Err.Number <> 0 Then
+                    RsOld = Nothing
+                    ConnOld.Close()
+                    ConnOld = Nothing
+                    RsChang.Close()
+                    RsChang = Nothing
+                    ConnChang.Close()
+                    ConnChang = Nothing
+                    Exit Sub
+                End If
                 If RsOld.RecordCount > 0 Then
                     RsOld.MoveFirst()
                     Do While Not RsOld.EOF
