@@ -16,6 +16,7 @@ Partial Module MfaBom
 			' This runs before On Error Resume Next, so a failure to create the file is raised to
 			' the caller instead of being skipped.
 			Cat.Create(strConn)
+			CType(Cat.ActiveConnection, ADODB.Connection).Close()
 			Cat = Nothing
 		End If
 		strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MproDir & "PARTSLST.MDB;"
