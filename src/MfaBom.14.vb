@@ -22,6 +22,7 @@ Partial Module MfaBom
             ' Create makes an empty database with no tables; the table itself is added through the
             ' separate connection opened below.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & Mdb & ".MDB;"
@@ -952,9 +953,9 @@ Partial Module MfaBom
             BB1 = ""
             ' The presence of GMKNOLOW1 stands for both combined indexes that include MKLOW1. If
             ' it is found, neither is rebuilt.
-            BB = Cat.Tables("MAT1").Indexes.Count
+            BB = Cat.Tables(Mdb).Indexes.Count
             For bbb = 0 To BB - 1
-                If Cat.Tables("MAT1").Indexes(bbb).Name = "GMKNOLOW1" Then BB1 = "HAVE"
+                If Cat.Tables(Mdb).Indexes(bbb).Name = "GMKNOLOW1" Then BB1 = "HAVE"
             Next
             If BB1 = "" Then
                 ' The catalog connection is closed and released before the row pass, so only the
@@ -964,8 +965,8 @@ Partial Module MfaBom
                 Cat = Nothing
                 '
                 '
-                Mdb4 = ProdDir & "MAT1.MDB;"
-                SqlString4 = "MAT1"
+                Mdb4 = ProdDir & Mdb & ".MDB;"
+                SqlString4 = Mdb
                 Conn4 = New ADODB.Connection
                 Rs4 = New ADODB.Recordset
                 Conn4.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb4 & "Jet OLEDB:Database Password=" & PSWD & ";")
@@ -986,7 +987,7 @@ Partial Module MfaBom
                 Rs4.MoveFirst()
                 Do While Not Rs4.EOF
                     For p = 0 To Rs4.Fields.Count - 1
-                        If IsDBNull(Rs4.Fields(p)) Then
+                        If IsDBNull(Rs4.Fields(p).Value) Then
                             ' 202 is adVarWChar, the type of every text column in this table.
                             ' Every other column here is Double or Date and takes 0 in this
                             ' branch.
@@ -1025,7 +1026,7 @@ Partial Module MfaBom
                 End With
                 ' Appending to a table that already exists builds the index over all its current
                 ' rows at once.
-                Cat.Tables("MAT1").Indexes.Append(indx5)
+                Cat.Tables(Mdb).Indexes.Append(indx5)
                 '
                 indx6 = New Index
                 With indx6
@@ -1033,16 +1034,16 @@ Partial Module MfaBom
                     .Columns.Append("GMAKENBR", ADOX.DataTypeEnum.adVarWChar)
                     .Columns.Append("MKLOW1", ADOX.DataTypeEnum.adVarWChar)
                 End With
-                Cat.Tables("MAT1").Indexes.Append(indx6)
+                Cat.Tables(Mdb).Indexes.Append(indx6)
             End If
             '
             BB1 = ""
             BB1 = ""
             ' MATGMKNO is checked apart from the other two indexes, so it is added even when
             ' GMKNOLOW1 was already present and the row pass was skipped.
-            BB = Cat.Tables("MAT1").Indexes.Count
+            BB = Cat.Tables(Mdb).Indexes.Count
             For bbb = 0 To BB - 1
-                If Cat.Tables("MAT1").Indexes(bbb).Name = "MATGMKNO" Then BB1 = "HAVE"
+                If Cat.Tables(Mdb).Indexes(bbb).Name = "MATGMKNO" Then BB1 = "HAVE"
             Next
             If BB1 = "" Then
                 '
@@ -1052,7 +1053,7 @@ Partial Module MfaBom
                     .Columns.Append("MATNBR", ADOX.DataTypeEnum.adVarWChar)
                     .Columns.Append("GMAKENBR", ADOX.DataTypeEnum.adVarWChar)
                 End With
-                Cat.Tables("MAT1").Indexes.Append(indx7)
+                Cat.Tables(Mdb).Indexes.Append(indx7)
                 '
             End If
             '
