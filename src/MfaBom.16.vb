@@ -21,8 +21,9 @@ Partial Module MfaBom
                  "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
-            ' Releases the creating catalog before the file is opened again below with its own
-            ' connection.
+            ' Closes the creating catalog's connection and releases the catalog before the file is
+            ' opened again below with its own connection.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" &
