@@ -33,6 +33,7 @@ Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\TOPEXP\PROD\" & Mdb & ".MDB" & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' Kill runs before On Error Resume Next, so a locked or read-only file raises to the
@@ -41,6 +42,7 @@ Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\TOPEXP\PROD\" & Mdb & ".MDB" & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\TOPEXP\PROD\" & Mdb & ".MDB" & ";"
@@ -217,7 +219,7 @@ Module MfaBom
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & "WOODDES.MDB" & ";"
         Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection
-        CatConn.Open("Provider = Microsoft.Jet.Oledb.4.0;data source=" & ProdDir & "WOODDES.MDB" & ";Jet OLEDB: Database Password = " & PSWD & ";")
+        CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & ProdDir & "WOODDES.MDB" & ";Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
         ' error Handling
         On Error Resume Next
