@@ -23,6 +23,7 @@ Partial Module MfaBom
             ' A new file is created with PSWD as its password only when Dir finds no file. An
             ' existing file is never recreated, so its password and data are kept as they are.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             ' The creating catalog is dropped here. The schema work below goes through a second
             ' catalog bound to an explicitly opened connection.
             Cat = Nothing
@@ -241,6 +242,7 @@ Partial Module MfaBom
             ' A new file is created with PSWD as its password only when Dir finds no file, so an
             ' existing parts file and its data are left alone.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
 
