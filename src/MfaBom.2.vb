@@ -313,5 +313,7 @@ Partial Module MfaBom
         Else
 
         End If
+        Rs.Close()
+        Conn.Close()
     End Sub
 End Module
