@@ -13,6 +13,7 @@ Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & "MATDES.MDB;Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 

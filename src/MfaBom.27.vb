@@ -18,6 +18,7 @@ Partial Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & "MAKEBOM\" & Mdb & ".MDB;" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProdDir & "MAKEBOM\" & Mdb & ".MDB;"

@@ -12,6 +12,7 @@ Partial Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ProdDir + Mdb + ".MDB;Jet OLEDB:Database Password=" + PSWD + ";"
             Cat = New ADOX.CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ProdDir + Mdb + ".MDB;"

@@ -18,6 +18,7 @@ Partial Module MfaBom
             ' Create writes the empty .MDB file. The catalog is dropped right after, and the file
             ' is reopened below through its own connection.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DbsNameA + ";"

@@ -21,6 +21,7 @@ Partial Module MfaBom
             ' The password in this connection string becomes the database password. Every later
             ' open must pass the same PSWD.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsNameA & ";"

@@ -19,7 +19,7 @@ Partial Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsNameA & ";Jet OLEDB:Database Password=" & PSWD & ";"
             ' Passing the password to Create makes it the database password, so every later
             ' connection to this file must supply PSWD.
-            Cat = New ADOX.Catalog : Cat.Create(strConn) : Cat = Nothing
+            Cat = New ADOX.Catalog : Cat.Create(strConn) : CType(Cat.ActiveConnection, ADODB.Connection).Close() : Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsNameA & ";" : Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection : CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & DbsNameA & ";Jet OLEDB:Database Password=" & PSWD & ";")
