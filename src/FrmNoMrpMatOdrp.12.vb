@@ -459,9 +459,8 @@ Partial Public Class FrmNoMrpMatOdrp
                     If Rs6.EOF = False Then
                         Rs8.Requery()
                         Rs8.Index = "CODE"
-                        ' Here the fallback remarks in Text7 come from the current MFA's supplier
-                        ' row, not from GENERAL.
-                        Rs8.Seek(ExpTableStru.MFA, SeekEnum.adSeekFirstEQ)
+                        ' Here the fallback remarks in Text7 come from the GENERAL row.
+                        Rs8.Seek("GENERAL", SeekEnum.adSeekFirstEQ)
                         If Rs8.EOF = False Then
                             For II = 1 To 21
                                 OMK = "RMK" & Format(II, "00")
