@@ -23,7 +23,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
     Friend WithEvents OptDes0 As System.Windows.Forms.RadioButton
     Friend WithEvents FramDes As System.Windows.Forms.GroupBox
 
-    Dim bindingSource1 As BindingSource
+    Dim bindingSource1 As New BindingSource
 
     ''' <summary>
     ''' These are declared without WithEvents, so no Handles clause can bind to their events and

@@ -31,7 +31,7 @@ Partial Public Class FrmNoMrpMatOdrp
     Friend WithEvents OptIndex0 As System.Windows.Forms.RadioButton
     Friend WithEvents FramOmk As System.Windows.Forms.GroupBox
 
-    Dim bindingSource1 As System.Windows.Forms.BindingSource
+    Dim bindingSource1 As New System.Windows.Forms.BindingSource
     ''' <summary>
     ''' In a VB declaration list the As clause applies to every name before it, so all of Txt0 to
     ''' Txt49 are TextBox. They are not WithEvents, so a Handles clause cannot attach to them, and
