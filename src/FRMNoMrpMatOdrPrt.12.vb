@@ -412,8 +412,8 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     If Rs6.EOF = False Then
                         Rs8.Requery()
                         Rs8.Index = "CODE"
-                        Rs8.Seek(MFA)
-                        ' Text7 is loaded from MFA's supplier row and serves as the fallback for
+                        Rs8.Seek("GENERAL")
+                        ' Text7 is loaded from the GENERAL row and serves as the fallback for
                         ' summary rows whose supplier has no row.
                         If Rs8.EOF = False Then
                             For I As Integer = 1 To 21

@@ -66,7 +66,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             Rs8.Index = "CODE"       '這行是設定索引用
             Rs8.Seek(Trim(Text5(0).Text), ADODB.SeekEnum.adSeekFirstEQ)
             If Rs8.EOF = False Then
-                If Trim(Rs8.Fields("NAME").Value) <> "" Then OURCO = Trim(Rs8.Fields("NAME").Value) Else OURCO = ""
+                If Not IsDBNull(Rs8.Fields("NAME").Value) AndAlso Trim(Rs8.Fields("NAME").Value) <> "" Then OURCO = Trim(Rs8.Fields("NAME").Value) Else OURCO = ""
                 ' ADD2 is added only when ADD1 is not blank.
                 If Trim(Rs8.Fields("ADD1").Value) <> "" Then OURADD1 = Trim(Rs8.Fields("ADD1").Value) & Trim(Rs8.Fields("ADD2").Value) Else OURADD1 = ""
                 If Trim(Rs8.Fields("TEL1").Value) <> "" Then OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value) Else OURTEL = ""

@@ -37,7 +37,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
         For I = 0 To 2
             Cmd1(I).Visible = True
             Cmd1(I).Top = ScrRate * 700
-            Cmd1(I).Left = ScrRate2 * 0 + ScrRate * I * 3200
+            Cmd1(I).Left = ScrRate2 * 0 + ScrRate2 * I * 3200
             Cmd1(I).Height = ScrRate * 500
             Cmd1(I).Width = ScrRate2 * 3200
         Next
@@ -122,7 +122,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
         For I = 0 To 2
             Cmd1(I).Visible = True
             Cmd1(I).Top = ScrRate * 700
-            Cmd1(I).Left = ScrRate2 * 0 + ScrRate * I * 3200
+            Cmd1(I).Left = ScrRate2 * 0 + ScrRate2 * I * 3200
             Cmd1(I).Height = ScrRate * 500
             Cmd1(I).Width = ScrRate2 * 3200
         Next

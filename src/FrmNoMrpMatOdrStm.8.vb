@@ -194,8 +194,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     If Rs2.EOF = False Then
                                         PageBeginItem = Rs2.Fields("MAODNBR").Value
                                     Else
-                                        MsgBox("找不到此種系列的編號 [2] ! 請再試別的 !!")
-                                        PageBeginItem = PageBeginItem
+                                        Rs2.MovePrevious()
+                                        PageBeginItem = Rs2.Fields("MAODNBR").Value
                                     End If
                                 Else
                                     Rs2.Requery()
@@ -206,8 +206,8 @@ Partial Public Class FrmNoMrpMatOdrStm
                                         If Rs2.BOF = False Then
                                             PageBeginItem = Rs2.Fields("MAODNBR").Value
                                         Else
-                                            MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !!")
-                                            PageBeginItem = PageBeginItem
+                                            Rs2.MoveNext()
+                                            PageBeginItem = Rs2.Fields("MAODNBR").Value
                                         End If
                                     Else
                                         ' When every lookup fails, PageBeginItem keeps its earlier

@@ -362,8 +362,6 @@ Partial Public Class FrmNoMrpMatOdrp
         CmdEnd.Font = New System.Drawing.Font("細明體", FontRate * 9)
         CmdEnd.Visible = False
 
-        ' Unlike the other buttons, CmdPrtSend is restyled but its Visible property is left as it
-        ' is.
         If FormBgn = "Y" Then
             CmdPrtSend = New System.Windows.Forms.Button
             Me.Controls.Add(CmdPrtSend)
@@ -373,6 +371,7 @@ Partial Public Class FrmNoMrpMatOdrp
 
         CmdPrtSend.Font = New System.Drawing.Font("細明體", FontRate * 9)
         CmdPrtSend.Font = New System.Drawing.Font("細明體", FontRate * 9)
+        CmdPrtSend.Visible = False
 
         If FormBgn = "Y" Then
             CmdToWord = New System.Windows.Forms.Button

@@ -290,7 +290,7 @@ Partial Public Class FrmNoMrpMatOdrp
             DGd3.Columns(34).HeaderText = "附註第 29 行 "
             DGd3.Columns(35).HeaderText = "附註第 30 行 "
         Catch ex As Exception
-            MsgBox("WRONG")
+            MsgBox("WRONG" & vbCrLf & ex.Message)
         End Try
 
         DGd3.Focus()

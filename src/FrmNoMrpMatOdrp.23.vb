@@ -51,8 +51,9 @@ Partial Public Class FrmNoMrpMatOdrp
                 End If
             Else
                 Rs6.Fields("DSCNT").Value = 0
-                ' A non-numeric percentage is reset to 0 in the box as well as in the record.
-                Text3(7).Text = 0
+                ' A non-numeric percentage is reset to 0 in the record, and in the box unless it is
+                ' still being typed.
+                If tb.TabIndex <> 7 Or e.KeyCode = Keys.Enter Then Text3(7).Text = 0
                 If IsNumeric(Text3(8).Text) Then
                     Rs6.Fields("DSCNTAMT").Value = CDbl(Text3(8).Text)
                     Rs6.Fields("NETAMT").Value = Rs6.Fields("ODRAMT").Value - Rs6.Fields("DSCNTAMT").Value
@@ -63,9 +64,10 @@ Partial Public Class FrmNoMrpMatOdrp
                     Rs6.Update()
                 End If
             End If
-            ' Copy the stored values back so both boxes show what was written to the record.
-            Text3(7).Text = Rs6.Fields("DSCNT").Value
-            Text3(8).Text = Rs6.Fields("DSCNTAMT").Value
+            ' Copy the stored values back so both boxes show what was written to the record,
+            ' except into the box still being typed in.
+            If tb.TabIndex <> 7 Or e.KeyCode = Keys.Enter Then Text3(7).Text = Rs6.Fields("DSCNT").Value
+            If tb.TabIndex <> 8 Or e.KeyCode = Keys.Enter Then Text3(8).Text = Rs6.Fields("DSCNTAMT").Value
         End If
         If e.KeyCode = Keys.Enter Then
             If tb.TabIndex < 49 Then

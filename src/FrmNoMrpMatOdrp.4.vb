@@ -128,25 +128,26 @@ Partial Public Class FrmNoMrpMatOdrp
                                         If Not Rs2.EOF Then
                                             PageBeginItem = Rs2.Fields("MAODNBR").Value
                                         Else
-                                            MsgBox("找不到此種系列的編號 [2] ! 請再試別的 !!")
-                                            ' If nothing is found, PageBeginItem keeps its
-                                            ' previous value.
-                                            PageBeginItem = PageBeginItem
+                                            ' No order number lies after the typed one, so the
+                                            ' nearest one before it is used.
+                                            Rs2.MovePrevious()
+                                            PageBeginItem = Rs2.Fields("MAODNBR").Value
                                         End If
                                     Else
                                         Rs2.Requery()
                                         Rs2.Index = "MAODNBR"
                                         ' As a last resort, use the After position and step back
-                                        ' one record. Each message number shows which lookup path
-                                        ' failed.
+                                        ' one record.
                                         Rs2.Seek(Trim(TxtNbr(4).Text), SeekEnum.adSeekAfterEQ)
                                         If Not Rs2.EOF Then
                                             Rs2.MovePrevious()
                                             If Not Rs2.BOF Then
                                                 PageBeginItem = Rs2.Fields("MAODNBR").Value
                                             Else
-                                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !!")
-                                                PageBeginItem = PageBeginItem
+                                                ' No order number lies at or before the typed one, so
+                                                ' the first one after it is used.
+                                                Rs2.MoveNext()
+                                                PageBeginItem = Rs2.Fields("MAODNBR").Value
                                             End If
                                         Else
                                             MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !!")
