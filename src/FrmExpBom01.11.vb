@@ -17,7 +17,7 @@ Partial Public Class FrmExpBom01
         ' match, EOF is true.
         Rs4.Requery()
         Rs4.Index = "MATNBR"
-        Rs4.Seek(TxtNbr(1).Text)
+        Rs4.Seek(Trim(TxtNbr(1).Text))
         If Rs4.EOF Then
             NewItem = "Y"
             LblExp(0).Visible = True
