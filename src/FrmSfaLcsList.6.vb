@@ -42,8 +42,8 @@ Partial Public Class FrmSfaLcsList
                 If e.KeyCode = Keys.Enter Then
                     If Trim(TxtNbr(1).Text) <> "" Then
                         ' Jump search on the current index: an exact key first, then the next key
-                        ' after the typed text, then the key just before it. If all fail, the
-                        ' start key is kept and the same page is redrawn.
+                        ' after the typed text, then the first key when the text sorts before every
+                        ' key. If all fail, the start key is kept and the same page is redrawn.
                         Rs1.Seek(Trim(TxtNbr(1).Text), SeekEnum.adSeekFirstEQ)
                         If Not Rs1.EOF Then
                             PageBeginItem = Rs1.Fields("SNME").Value
@@ -69,8 +69,8 @@ Partial Public Class FrmSfaLcsList
                                     If Not Rs1.BOF Then
                                         PageBeginItem = Rs1.Fields("SNME").Value
                                     Else
-                                        MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !!")
-                                        PageBeginItem = PageBeginItem
+                                        Rs1.MoveNext()
+                                        PageBeginItem = Rs1.Fields("SNME").Value
                                     End If
                                 Else
                                     MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !!")
@@ -180,8 +180,12 @@ Partial Public Class FrmSfaLcsList
                                             PageBeginItem = Rs1.Fields("CODE").Value
                                         End If
                                     Else
-                                        MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !!")
-                                        PageBeginItem = PageBeginItem
+                                        Rs1.MoveNext()
+                                        If Rs1.Index = "SNME" Then
+                                            PageBeginItem = Rs1.Fields("SNME").Value
+                                        Else
+                                            PageBeginItem = Rs1.Fields("CODE").Value
+                                        End If
                                     End If
                                 Else
                                     MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !!")
@@ -207,9 +211,9 @@ Partial Public Class FrmSfaLcsList
                             If Not Rs1.EOF Then
                                 Rs1.MoveNext()
                                 If Not Rs1.EOF Then
-                                    ' This prefix test always reads the CODE field, even when the
-                                    ' active index is SNME.
-                                    If Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr(4).Text))) = Trim(TxtNbr(4).Text) Then
+                                    ' This prefix test reads the SNME field when the active index
+                                    ' is SNME, otherwise the CODE field.
+                                    If Mid(Rs1.Fields(IIf(Rs1.Index = "SNME", "SNME", "CODE")).Value, 1, Len(Trim(TxtNbr(4).Text))) = Trim(TxtNbr(4).Text) Then
                                         If Rs1.Index = "SNME" Then
                                             PageBeginItem = Rs1.Fields("SNME").Value
                                         Else
