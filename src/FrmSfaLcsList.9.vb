@@ -10,7 +10,7 @@ Partial Public Class FrmSfaLcsList
         Call ControlHide()
         ' Seek needs an index on Rs1. EOF after an adSeekFirstEQ seek means no record matched the
         ' code, so that case is treated as a new entry.
-        Rs1.Seek(ExpModule1.TxtNbr(0).Text, ADODB.SeekEnum.adSeekFirstEQ)
+        Rs1.Seek(Trim(ExpModule1.TxtNbr(0).Text), ADODB.SeekEnum.adSeekFirstEQ)
         If Rs1.EOF Then
             ' NewItem records which branch ran: "Y" when no record matched and "N" when one was
             ' found.
