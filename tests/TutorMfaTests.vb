@@ -153,6 +153,19 @@ Public Class TutorMfaTests
         End Using
     End Sub
 
+    ' 修改資料 with a single finished good: 下一頁 stays on it (the page's first and last keys are the same).
+    <Fact>
+    Public Sub FinishedGoods_NextPageWithOneItem_StaysOnIt()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            MouseClick(ExpModule1.Cmd0(1))
+            MouseClick(ExpModule1.Cmd1(1))
+            Assert.Equal("P100", t.Forms.FrmA000Stm.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Bom_PartsAddedToAFinishedGood_AreWrittenToTheBomAndTheMaterialMaster()
         Using t As New TestSupport()
@@ -189,6 +202,56 @@ Public Class TutorMfaTests
         End Using
     End Sub
 
+    ' A click on an empty row of the finished-goods list (新增) or of the BOM list (修改) deletes nothing.
+    <Fact>
+    Public Sub Bom_ClickOnAnEmptyListRow_DeletesNothing()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            AddFinishedGood(t, "P200", "GADGET", "120")
+            MouseClick(ExpModule1.Cmd0(7))
+            t.Click(cmb.CmdMaStmA1)
+            Dim frm = t.Forms.FrmExpBom01
+            MouseClick(ExpModule1.Cmd0(0))
+            GridClick(frm.DGd1, 5)
+            MouseClick(ExpModule1.Cmd0(0))
+            GridClick(frm.DGd1, 0)
+            MouseClick(ExpModule1.CmdReturn(4))
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(frm.DGd1, 3)
+            Dim goods = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT NBR FROM A000 ORDER BY NBR")
+            Assert.Equal({"P100", "P200"}, goods.Select(Function(r) CStr(r("NBR"))).ToArray())
+            Assert.Equal("P100", TestSupport.Rows(ProdDir & "ABOM01.MDB", "SELECT PRONBR FROM ABOM01").Single()("PRONBR"))
+        End Using
+    End Sub
+
+    ' 刪除 of a BOM's only part, confirmed: the part goes and the list is shown again.
+    <Fact>
+    Public Sub Bom_OnlyPartDeleted_LeavesTheBomEmpty()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            MouseClick(ExpModule1.Cmd0(7))
+            t.Click(cmb.CmdMaStmA1)
+            Dim frm = t.Forms.FrmExpBom01
+            MouseClick(ExpModule1.Cmd0(0))
+            GridClick(frm.DGd1, 0)
+            MouseClick(ExpModule1.Cmd1(2))
+            ExpModule1.TxtNbr(1).Text = "M001"
+            ExpModule1.TxtNbr(3).Text = "4"
+            t.Key(ExpModule1.TxtNbr(1), Keys.PageDown)
+            t.Key(ExpModule1.Text1(8), Keys.PageDown)
+            t.Key(ExpModule1.Text1(41), Keys.PageDown)
+            MouseClick(ExpModule1.Cmd1(4))
+            t.Answers.Enqueue("Y")
+            GridClick(frm.DGd1, 0)
+            MouseClick(ExpModule1.CmdReturn(4))
+            Assert.Equal("", TestSupport.Rows(ProdDir & "ABOM01.MDB", "SELECT P01NBR FROM ABOM01").Single()("P01NBR"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MaterialMaster_TwoMaterialsAdded_AreStoredAndListed()
         Using t As New TestSupport()
@@ -210,6 +273,24 @@ Public Class TutorMfaTests
             MouseClick(ExpModule1.Cmd0(5))
             Assert.False(frm.Visible)
             Assert.True(cmb.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MaterialMaster_BlankRowClickedInModify_DeletesNoMaterial()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            Dim frm = t.Forms.FrmMegaMaStm
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            AddMaterial(t, "M002", "NUT M3", "3")
+
+            ' 修改: the list has two materials, row 2 is an empty padding row of the page.
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(frm.DGd1, 2)
+
+            Dim got = TestSupport.Rows(ProdDir & "MAT1.MDB", "SELECT MATNBR FROM MAT1 ORDER BY MATNBR")
+            Assert.Equal({"M001", "M002"}, got.Select(Function(r) CStr(r("MATNBR"))).ToArray())
         End Using
     End Sub
 
@@ -240,6 +321,29 @@ Public Class TutorMfaTests
             MouseClick(ExpModule1.CmdReturn(0))
             MouseClick(ExpModule1.Cmd0(5))
             Assert.True(cmb.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Suppliers_ExistingCodeTypedWithATrailingSpace_ShowsAndKeepsTheStoredSupplier()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaPuA0)
+            MouseClick(ExpModule1.Cmd0(0))
+            ExpModule1.TxtNbr(0).Text = "F001"
+            t.Key(ExpModule1.TxtNbr(0), Keys.Enter)
+            ExpModule1.Text1(1).Text = "ACME"
+            t.Key(ExpModule1.Text1(1), Keys.PageDown)
+            ExpModule1.TxtNbr(0).Text = "F001 "
+            t.Key(ExpModule1.TxtNbr(0), Keys.Enter)
+            Assert.Equal("ACME", ExpModule1.Text1(1).Text)
+            ExpModule1.Text1(6).Text = "02-1234"
+            t.Key(ExpModule1.Text1(6), Keys.PageDown)
+
+            Dim got = TestSupport.Rows(LmfaDir & "CHPARTFA.MDB", "SELECT CODE, SNME, TEL1 FROM TABLE1")
+            Assert.Equal(1, got.Count)
+            Assert.Equal("ACME", got(0)("SNME"))
+            Assert.Equal("02-1234", got(0)("TEL1"))
         End Using
     End Sub
 
@@ -307,6 +411,98 @@ Public Class TutorMfaTests
     End Sub
 
     <Fact>
+    Public Sub NonMrpOrder_ZeroPriceWithNoDecimals_IsPrintedAndExported()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            AddMaterial(t, "M001", "SCREW M3", "0")
+            MouseClick(ExpModule1.Cmd0(5))
+            AddOrder(t, cmb, "MO001", {({"M001", "100"})})
+            MouseClick(ExpModule1.CmdReturn(0))
+
+            ' 小數點位數 不要 with a price of 0: the formatted price is empty, the amount still 0.
+            t.Click(cmb.CmdMaPuA6)
+            Dim prt = t.Forms.FrmNoMrpMatOdrPrt
+            GridClick(prt.DGd1, 0)
+            prt.OptDci0.Checked = True
+            MouseClick(FormControl(prt, "CmdPrtSend"))
+            MouseClick(FormControl(prt, "CmdToWord"))
+            t.Answers.Enqueue("OK")
+            MouseClick(ExpModule1.CmdDo)
+            Assert.Contains("SCREW M3", File.ReadAllText(Directory.GetFiles(t.DataDir, "PRINT*.txt").Single()))
+            prt.Close()
+
+            t.Click(cmb.CmdMaPuA7)
+            Dim xl = t.Forms.FrmNoMrpMatOdrp
+            GridClick(xl.DGd1, 0)
+            xl.OptDci0.Checked = True
+            MouseClick(FormControl(xl, "CmdPrtSend"))
+            MouseClick(FormControl(xl, "CmdToWord"))
+            MouseClick(ExpModule1.CmdDo)
+            Assert.True(File.Exists(t.FilePath("C:\EXCEL-ODR\MO001\F001.XLSX")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NonMrpOrder_DiscountTypedIntoEmptyBox_IsStoredAsTyped()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            MouseClick(ExpModule1.Cmd0(5))
+            AddOrder(t, cmb, "MO001", {({"M001", "100"})})
+            MouseClick(ExpModule1.CmdReturn(0))
+
+            ' 印表: the factory picked on the discount page, 5 typed into the emptied 折扣% box.
+            t.Click(cmb.CmdMaPuA6)
+            Dim prt = t.Forms.FrmNoMrpMatOdrPrt
+            GridClick(prt.DGd1, 0)
+            MouseClick(FormControl(prt, "CmdPrtSend"))
+            MouseClick(FormControl(prt, "CmdToWord"))
+            prt.DGd3.CurrentCell = prt.DGd3.Rows(0).Cells(0)
+            prt.GetType().GetMethod("DGd3_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(prt, {prt.DGd3, New DataGridViewCellEventArgs(0, 0)})
+            Dim box = ExpModule1.Text3(7)
+            box.Text = ""
+            t.Key(box, Keys.D5)
+            box.SelectedText = "5"
+            t.Key(box, Keys.Enter)
+            Assert.Equal("5", box.Text)
+            Assert.Equal(5.0, CDbl(TestSupport.Rows(NoMrpAcntDir & "MO001.MDB", "SELECT DSCNT FROM TABLE1 WHERE CODE='F001'").Single()("DSCNT")))
+        End Using
+    End Sub
+
+    ' 修刪 插項: a line inserted in front of the first takes number 1, and each line after it moves
+    ' down by one.
+    <Fact>
+    Public Sub NonMrpOrder_LineInsertedBeforeTheFirst_RenumbersTheOthersByOne()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA3)
+            AddMaterial(t, "M001", "SCREW M3", "12.5")
+            AddMaterial(t, "M002", "NUT M3", "3")
+            AddMaterial(t, "M003", "WASHER M3", "1")
+            MouseClick(ExpModule1.Cmd0(5))
+            AddOrder(t, cmb, "MO001", {({"M001", "100"}), ({"M002", "40"})})
+            MouseClick(ExpModule1.CmdReturn(0))
+
+            t.Click(cmb.CmdMaPuA4)
+            Dim stm = t.Forms.FrmNoMrpMatOdrStm
+            GridClick(stm.DGd1, 0)
+            MouseClick(ExpModule1.Cmd0(3))
+            GridClick(stm.DGd1, 0)
+            ExpModule1.TxtNbr(0).Text = "M003"
+            ExpModule1.TxtNbr(2).Text = "N"
+            t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+            ExpModule1.Text1(0).Text = "7"
+            t.Key(ExpModule1.Text1(0), Keys.PageDown)
+            stm.Close()
+            Dim lines = TestSupport.Rows(MatStkOdrDir & "MO001.MDB", "SELECT MATNBR, ITMREC FROM TABLE1 ORDER BY ITMREC")
+            Assert.Equal({"M003", "M001", "M002"}, lines.Select(Function(r) CStr(r("MATNBR"))).ToArray())
+            Assert.Equal({1.0, 2.0, 3.0}, lines.Select(Function(r) CDbl(r("ITMREC"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NonMrpOrder_NumberAlreadyUsed_IsRefusedAndBackToCmball()
         Using t As New TestSupport()
             Dim cmb = t.LoginCmb()
@@ -317,6 +513,24 @@ Public Class TutorMfaTests
             Assert.False(t.Forms.FrmNoMrpMatOdrStm.Visible)
             Assert.True(cmb.Visible)
             Assert.Single(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT MAODNBR FROM TABLE1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NonMrpOrder_StockOrderNotYetClosed_IsListedAsNotClosed()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            ' 庫存訂單: the header's stock mark (Text3(9)) is S.
+            t.Click(cmb.CmdMaPuA3)
+            ExpModule1.Text3(0).Text = "MO001"
+            ExpModule1.Text3(9).Text = "S"
+            t.Key(ExpModule1.Text3(0), Keys.PageDown)
+            MouseClick(ExpModule1.CmdReturn(0))
+            Assert.Equal("S", CStr(TestSupport.Rows(StkDir & "PMAODRCD.MDB", "SELECT JOINMSTK FROM TABLE1").Single()("JOINMSTK")))
+
+            ' The order list shows it as not closed, not the blank date 12/30/1899 as a closing date.
+            t.Click(cmb.CmdMaPuA4)
+            Assert.Equal("尚未結案, 庫存訂單", CStr(t.Forms.FrmNoMrpMatOdrStm.DGd1(4, 0).Value))
         End Using
     End Sub
 
