@@ -61,7 +61,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     RsQtst.Seek(StatuPageBeginItem, SeekEnum.adSeekFirstEQ)
                                     StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                     StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
-                                    Do While Not RsQtst.EOF AndAlso RsQtst.Fields(IndexField).Value = StatuPageBeginItem
+                                    Do While RsQtst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                             FindCnty = "Y"
                                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -72,7 +72,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     Loop
                                 End If
                             ElseIf Trim(TxtCnty.Text) <> "" Then
-                                Do While Not RsQtst.EOF AndAlso RsQtst.Fields(IndexField).Value = StatuPageBeginItem
+                                Do While RsQtst.Fields(IndexField).Value = StatuPageBeginItem
                                     If Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                         FindCnty = "Y"
                                         StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -102,7 +102,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
-                                Do While Not RsQtst.EOF AndAlso RsQtst.Fields(IndexField).Value = StatuPageBeginItem
+                                Do While RsQtst.Fields(IndexField).Value = StatuPageBeginItem
                                     If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                         FindCstm = "Y"
                                         FindCnty = "Y"
@@ -120,7 +120,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     RsQtst.Seek(StatuPageBeginItem, SeekEnum.adSeekFirstEQ)
                                     StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                     StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
-                                    Do While Not RsQtst.EOF AndAlso RsQtst.Fields(IndexField).Value = StatuPageBeginItem
+                                    Do While RsQtst.Fields(IndexField).Value = StatuPageBeginItem
                                         If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                             FindCstm = "Y"
                                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -131,7 +131,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                                     Loop
                                 End If
                             ElseIf Trim(TxtCstm.Text) <> "" Then
-                                Do While Not RsQtst.EOF AndAlso RsQtst.Fields(IndexField).Value = StatuPageBeginItem
+                                Do While RsQtst.Fields(IndexField).Value = StatuPageBeginItem
                                     If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                         FindCstm = "Y"
                                         StatuPageBeginItem = RsQtst.Fields(IndexField).Value

@@ -22,18 +22,19 @@ Partial Public Class FrmNoMrpMatOdrStm
             If Not RsQtst.EOF Then
                 RsQtst.MoveNext()
                 If Not RsQtst.EOF Then
-                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                         StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
                 End If
             Else
-                ' Reached only when the before-or-equal seek found nothing. The first higher
-                ' key is then given the same prefix test.
+                ' Reached only when the before-or-equal seek found nothing. The row before the
+                ' first higher key is then given the same prefix test.
                 RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                 If Not RsQtst.EOF Then
+                    RsQtst.MovePrevious()
                     If Not RsQtst.BOF Then
-                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -57,7 +58,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             HaveFind = "Y"
@@ -66,8 +67,9 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
+                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -90,7 +92,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -98,8 +100,9 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
+                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -120,7 +123,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -128,8 +131,9 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
+                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsQtst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -153,7 +157,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -161,8 +165,9 @@ Partial Public Class FrmNoMrpMatOdrStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
+                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                 HaveFind = "Y"

@@ -42,7 +42,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                 If Not RsOdst.EOF Then
                     If Not RsOdst.BOF Then
-                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -63,7 +63,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             ' Only this branch, the FCTYNBR exact match and the PINBR after-seek
                             ' branch also record ITMREC; other matches leave StatuBeginRecNo as it
@@ -76,7 +76,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -99,7 +99,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -108,7 +108,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -130,7 +130,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -139,7 +139,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsOdst.Fields("OURNB2").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -164,7 +164,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -173,7 +173,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     RsOdst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
+                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                                 HaveFind = "Y"

@@ -182,7 +182,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                         Else
                             DESVAR1 = "DES" & Format$(i, "##")
                         End If
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             FLD4 = Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
                             FLD6 = ""
@@ -391,7 +391,7 @@ Partial Public Class FrmNoMrpMatOdrStm
                     Else
                         DESVAR1 = "DES" & Format$(xxi, "##")
                     End If
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD4 = Rs1.Fields(DESVAR1).Value
                         FLD5 = ""
                         FLD6 = ""
