@@ -124,18 +124,25 @@ Partial Module MfaBom
         End With
         ' The table is written to the file only here; if WOODA000 already exists this append fails
         ' and the error is ignored.
+        Err.Clear()
         Cat.Tables.Append(tbl)
-        ' Both branches release the same objects, so this error code does not change the outcome.
+        ' Both branches release the same objects; any other append error is raised after release.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim appendErrNum As Integer = Err.Number
+            Dim appendErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If appendErrNum <> 0 Then
+                On Error GoTo 0
+                Err.Raise(appendErrNum, , appendErrDesc)
+            End If
         End If
     End Sub
 
