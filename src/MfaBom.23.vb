@@ -16,6 +16,7 @@ Partial Module MfaBom
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ProdDir + Mdb + ".MDB;Jet OLEDB:Database Password=" + PSWD + ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" _
@@ -128,10 +129,15 @@ Partial Module MfaBom
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim ErrEx As Exception = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If ErrEx IsNot Nothing Then
+                On Error GoTo 0
+                Throw ErrEx
+            End If
         End If
     End Sub
 
