@@ -367,6 +367,7 @@ Partial Module MfaBom
                 Cat.Tables("MAODSTATU").Indexes.Delete("OURNB2DATE")
                 Cat.Tables("MAODSTATU").Indexes.Delete("ITMREC")
                 AA = Cat.Tables("MAODSTATU").Indexes.Count
+                Err.Clear()
 
                 'This is the index for the tab PINUMBER
                 indx0 = New ADOX.Index
@@ -545,6 +546,9 @@ Partial Module MfaBom
                 '-------
 
                 '------
+                Dim ErrNum As Integer = Err.Number
+                Dim ErrSrc As String = Err.Source
+                Dim ErrDsc As String = Err.Description
                 tbl = Nothing
                 '----- 10-DEC-2014
                 CatConn.Close()
@@ -552,6 +556,8 @@ Partial Module MfaBom
                 ' of the three paths ends this way.
                 CatConn = Nothing
                 Cat = Nothing
+                On Error GoTo 0
+                If ErrNum <> 0 Then Err.Raise(ErrNum, ErrSrc, ErrDsc)
             Else
                 '----- 10-DEC-2014
                 tbl = Nothing
@@ -561,12 +567,17 @@ Partial Module MfaBom
             End If
         Else
             '----- 10-DEC-2014
+            Dim ErrNum As Integer = Err.Number
+            Dim ErrSrc As String = Err.Source
+            Dim ErrDsc As String = Err.Description
             tbl = Nothing
             ' The table either was just created or failed with some other error, and in both cases
-            ' nothing more is done. Any such error is not raised to the caller.
+            ' nothing more is done. Any such error is raised to the caller once the file is closed.
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If ErrNum <> 0 Then Err.Raise(ErrNum, ErrSrc, ErrDsc)
         End If
     End Sub
     '----- 25-NOV-2014
