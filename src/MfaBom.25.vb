@@ -324,6 +324,7 @@ Partial Module MfaBom
                 Cat.Tables("MAQTSTATU").Indexes.Delete("OURNB2DATE")
                 Cat.Tables("MAQTSTATU").Indexes.Delete("ITMREC")
                 AA = Cat.Tables("MAQTSTATU").Indexes.Count
+                Err.Clear()
                 ' These definitions must be kept identical to the ones used for a new table.
                 ' Otherwise a rebuilt file ends up with different indexes from a freshly created
                 ' one.
@@ -460,12 +461,18 @@ Partial Module MfaBom
                 End With
                 Cat.Tables("MAQTSTATU").Indexes.Append(ExpTableStru.indx14)
                 AA = Cat.Tables("MAQTSTATU").Indexes.Count
+                Dim IdxErrNum As Integer = Err.Number
+                Dim IdxErrDesc As String = Err.Description
                 tbl = Nothing
                 ' All three branches release the same objects and close the catalog connection.
                 ' This means the database file is not left open after the method returns.
                 CatConn.Close()
                 CatConn = Nothing
                 Cat = Nothing
+                If IdxErrNum <> 0 Then
+                    On Error GoTo 0
+                    Err.Raise(IdxErrNum, , IdxErrDesc)
+                End If
             Else
                 ' The table already exists but maintenance was not requested. Its data and indexes
                 ' are left as they are.
@@ -476,11 +483,17 @@ Partial Module MfaBom
             End If
         Else
             ' Reached when the table was created just now, or when Append raised a different
-            ' error. In either case only cleanup is done.
+            ' error. Cleanup is done, and a different error is then raised to the caller.
+            Dim TblErrNum As Integer = Err.Number
+            Dim TblErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If TblErrNum <> 0 Then
+                On Error GoTo 0
+                Err.Raise(TblErrNum, , TblErrDesc)
+            End If
         End If
     End Sub
 End Module
