@@ -17,6 +17,7 @@ Partial Module MfaBom
             Cat.Create(strConn)
             ' The catalog that created the file is dropped. A new one is bound to an explicit
             ' connection below, which this method can close.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -251,9 +252,10 @@ Partial Module MfaBom
         End With
         ' The table, its columns and its indexes are written in this one call. If the call fails,
         ' none of them are created.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Only this error code leads to the early exit. Any other error falls through to the same
-        ' cleanup below.
+        ' cleanup below and is then raised.
         If Err.Number = -2147217857 Then
             tbl = Nothing
             CatConn.Close()
@@ -263,9 +265,15 @@ Partial Module MfaBom
         End If
         tbl = Nothing
         ' The connection is closed on every path, so the file is not left open by this method.
+        Dim AppendErr As Integer = Err.Number
+        Dim AppendDesc As String = Err.Description
         CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
+        If AppendErr <> 0 Then
+            On Error GoTo 0
+            Err.Raise(AppendErr, , AppendDesc)
+        End If
 
     End Sub
 
