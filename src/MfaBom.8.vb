@@ -112,7 +112,7 @@ Partial Module MfaBom
         With tbl
             .ParentCatalog = Cat
             .Name = "A000"
-            ' A new table already gets PRODES2 to PRODES10 and CHO1 is not among them. The upgrade
+            ' A new table already gets PRODES2 to PRODES10 and CHO1. The upgrade
             ' checks below look for their marker columns only in an existing table.
             .Columns.Append("NBR", 202, 22)
             .Columns.Append("OURNBR", 202, 22)
@@ -182,6 +182,7 @@ Partial Module MfaBom
             .Columns.Append("PRODES8", 202, 30)
             .Columns.Append("PRODES9", 202, 30)
             .Columns.Append("PRODES10", 202, 30)
+            .Columns.Append("CHO1", 202, 1)
             Dim Ai As Integer
             For Ai = 0 To .Columns.Count - 1
                 .Columns(Ai).Attributes = ADOX.ColumnAttributesEnum.adColNullable
