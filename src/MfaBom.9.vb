@@ -27,8 +27,8 @@ Partial Module MfaBom
         CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & OFctyDir & "GSINTNO.MDB;Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
         ' From here on no error stops the routine. The append below relies on this, because it
-        ' fails when the table already exists and that code is then read from Err.Number. Every
-        ' other failure after this point is also passed over silently.
+        ' fails when the table already exists and that code is then read from Err.Number. Any
+        ' other failure of the append is raised again once the connection has been closed.
         On Error Resume Next
         tbl = New Table
         With tbl
@@ -227,11 +227,12 @@ Partial Module MfaBom
             .Indexes.Append("INTN4", "INTN4")
             .Indexes.Append("INTN5", "INTN5")
             .Indexes.Append("GASPRD", "PR")
-            .Indexes.Append("GASDSC", "DES")
+            .Indexes.Append("GASDSC", "DES1")
         End With
         ' This writes the whole table definition, its columns and its indexes, to the file in one
         ' step. If GSINTNO already exists, nothing in it is altered: no new columns or indexes are
         ' added to it.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         If Err.Number = -2147217857 Then 'TABLE 已經存在
             tbl = Nothing
@@ -240,10 +241,16 @@ Partial Module MfaBom
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim appendErr As Integer = Err.Number
+            Dim appendDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If appendErr <> 0 Then
+                On Error GoTo 0
+                Err.Raise(appendErr, , appendDesc)
+            End If
         End If
     End Sub
 
