@@ -17,6 +17,7 @@ Partial Module MfaBrarorexA
             ProSinMdl01.strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";"
             ProSinMdl01.Cat = New ADOX.Catalog()
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ' Releases the catalog used for creation before a new one is bound to an open
             ' connection below.
             ProSinMdl01.Cat = Nothing
