@@ -189,6 +189,9 @@ Partial Module MfaBrarorexA
         With tbl
             .ParentCatalog = Cat
             .Name = TblName
+            .Columns.Append("CODE", ADOX.DataTypeEnum.adVarWChar, 12)
+            .Columns.Append("NAME", ADOX.DataTypeEnum.adVarWChar, 10)
+            .Columns.Append("DEPT", ADOX.DataTypeEnum.adVarWChar, 8)
             ' One single-character mark per day of the month, for up to 31 days, each in its own
             ' column.
             .Columns.Append("01B", ADOX.DataTypeEnum.adVarWChar, 1)
@@ -219,7 +222,7 @@ Partial Module MfaBrarorexA
             .Columns.Append("26B", ADOX.DataTypeEnum.adVarWChar, 1)
             .Columns.Append("27B", ADOX.DataTypeEnum.adVarWChar, 1)
             .Columns.Append("28B", ADOX.DataTypeEnum.adVarWChar, 1)
-            .Columns.Append("29L", ADOX.DataTypeEnum.adVarWChar, 1)
+            .Columns.Append("29B", ADOX.DataTypeEnum.adVarWChar, 1)
             .Columns.Append("30B", ADOX.DataTypeEnum.adVarWChar, 1)
             .Columns.Append("31B", ADOX.DataTypeEnum.adVarWChar, 1)
             ' Month totals kept beside the daily marks.
@@ -263,6 +266,7 @@ Partial Module MfaBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OAlldtaDir & "ALEXOPEN.MDB;Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OFctyDir & "A000.MDB;"
