@@ -87,6 +87,7 @@ Partial Module MfaBrarorexA
             ' The new database is created with PSWD as its password. Every later open of this file
             ' passes the same password.
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ' Releasing the catalog here means the open below starts from a new Catalog bound to
             ' its own Connection.
             ProSinMdl01.Cat = Nothing
