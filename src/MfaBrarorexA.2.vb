@@ -34,6 +34,7 @@ Partial Module MfaBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
 
@@ -284,10 +285,11 @@ Partial Module MfaBrarorexA
 
         ' The whole table, with its columns and indexes, is created in this one call. If a table
         ' of that name already exists, nothing in tbl is applied.
+        Err.Clear()
         Cat.Tables.Append(tbl)
-        ' Err.Number holds the last error raised by any statement since On Error Resume Next, not
-        ' only by Tables.Append. This one error number is taken to mean the table already exists,
-        ' and only then is the existing table upgraded in place.
+        ' Err is cleared just before Tables.Append, so Err.Number holds only its error. This one
+        ' error number is taken to mean the table already exists, and only then is the existing
+        ' table upgraded in place.
         If Err.Number = -2147217857 Then '중복 칼럼 존재시
             ' The unused table definition is discarded. From here on, all work is done on the
             ' table already in the file.
@@ -380,12 +382,16 @@ Partial Module MfaBrarorexA
 
         Else
             ' This branch runs when the append worked, leaving a fresh table with the full column
-            ' list and indexes. It also runs when any other error occurred. That error is dropped
-            ' without a message and the table may not exist.
+            ' list and indexes. It also runs when any other error occurred. That error is passed
+            ' to the caller once the connection is closed.
             tbl = Nothing
+            Dim AppendErr As Exception = Nothing
+            If Err.Number <> 0 Then AppendErr = Err.GetException()
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If AppendErr IsNot Nothing Then Throw AppendErr
         End If
     End Sub
 End Module
