@@ -33,12 +33,12 @@ Partial Module MfaBrarorexA
                 ' its connection once the table is written.
                 Kill(DbsName)
 
-                ' Clearing OLDNEW here makes later calls in the same run reuse the new file
-                ' instead of deleting it again. OLDNEW is cleared only when a file was actually
-                ' deleted.
-                OLDNEW = ""
-
             End If
+
+            ' Clearing OLDNEW here makes later calls in the same run reuse the new file
+            ' instead of deleting it again. OLDNEW is cleared whether or not a file was
+            ' there to delete.
+            OLDNEW = ""
 
         End If
 
@@ -55,6 +55,8 @@ Partial Module MfaBrarorexA
             ' Create writes an empty Jet 4 database. The Jet OLEDB:Database Password property in
             ' strConn protects it with PSWD, so the open further down must pass the same password.
             Cat.Create(strConn)
+
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             Cat = Nothing
 
@@ -84,6 +86,7 @@ Partial Module MfaBrarorexA
         ' appends the table to the catalog and closes the connection. If a reused file already
         ' holds a table of the chosen name, Cat.Tables.Append raises an error and the steps after
         ' it in this method do not run.
+        Try
         If CreTwTable = "MATALL" Then
 
             ' The materials table is named after the order itself, the same text as the file name.
@@ -1003,6 +1006,11 @@ Partial Module MfaBrarorexA
 
             End If
         End If
+        Catch
+            If CatConn IsNot Nothing Then CatConn.Close()
+            CatConn = Nothing
+            Throw
+        End Try
 
 
     End Sub
