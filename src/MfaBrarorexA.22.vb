@@ -49,6 +49,7 @@ Partial Module MfaBrarorexA
             ProSinMdl01.Cat.Create(ProSinMdl01.strConn)
             ' The create-only catalog is released before the file is reopened through a separate
             ' connection.
+            CType(ProSinMdl01.Cat.ActiveConnection, ADODB.Connection).Close()
             ProSinMdl01.Cat = Nothing
         End If
         ProSinMdl01.strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";"
