@@ -236,9 +236,9 @@ Partial Module MfaBrarorexA
             indx3 = New ADOX.Index
             With indx3
                 .Name = "PRD1DTE"
-                .Columns.Append("CLOSE1") 'forecast date
+                .Columns.Append("CLOSE01") 'forecast date
                 .Columns.Append("MRPNBR")
-                .Columns("CLOSE1").SortOrder = ADOX.SortOrderEnum.adSortDescending
+                .Columns("CLOSE01").SortOrder = ADOX.SortOrderEnum.adSortDescending
             End With
             tbl.Indexes.Append(indx3)
             indx4 = New ADOX.Index
