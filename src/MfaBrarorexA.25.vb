@@ -40,7 +40,8 @@ Partial Module MfaBrarorexA
 
         ' From here on, any runtime error is ignored and execution moves to the next statement. A
         ' rejected column or index is skipped silently, and the table can still be appended
-        ' without it. Only Err.Number is looked at, and only after the append.
+        ' without it. Only the append's own error is looked at; any but an existing table is raised
+        ' to the caller once the objects are released.
         On Error Resume Next
 
         tbl = New ADOX.Table
@@ -226,9 +227,9 @@ Partial Module MfaBrarorexA
             indx3 = New ADOX.Index
             With indx3
                 .Name = "PRD1DTE"
-                .Columns.Append("CLOSE1", ADOX.DataTypeEnum.adVarWChar, 0)
+                .Columns.Append("CLOSE01", ADOX.DataTypeEnum.adVarWChar, 0)
                 .Columns.Append("MRPNBR", ADOX.DataTypeEnum.adVarWChar, 0)
-                .Columns.Item("CLOSE1").SortOrder = ADOX.SortOrderEnum.adSortDescending
+                .Columns.Item("CLOSE01").SortOrder = ADOX.SortOrderEnum.adSortDescending
             End With
             tbl.Indexes.Append(indx3)
 
@@ -243,7 +244,10 @@ Partial Module MfaBrarorexA
 
         End With
         ' The table, its columns and its indexes are written to the file in this single append.
+        Err.Clear()
         Cat.Tables.Append(tbl)
+        Dim AppendErrNum As Integer = Err.Number
+        Dim AppendErrDesc As String = Err.Description
         ' Both branches release the same objects, so the connection is closed whatever the append
         ' result.
         If Err.Number = -2147217857 Then
@@ -256,6 +260,10 @@ Partial Module MfaBrarorexA
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+        End If
+        If AppendErrNum <> 0 And AppendErrNum <> -2147217857 Then
+            On Error GoTo 0
+            Err.Raise(AppendErrNum, , AppendErrDesc)
         End If
     End Sub
 
