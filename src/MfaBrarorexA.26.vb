@@ -323,11 +323,13 @@ Partial Module MfaBrarorexA
 
         End With
         '先檢查有沒有存在此檔,有存在時表加入尚未建立的欄位
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' This path runs when the append fails with this error. The existing TABLE1 is then
         ' updated by adding HAPPENTIME if it lacks it, so older date logs gain that column.
         If Err.Number = -2147217857 Then
             tbl = Nothing
+            Err.Clear()
             ' AA1 is module-level, so it is cleared before the search and again afterward, and no
             ' stale "HAVE" leaks into other code.
             AA1 = ""
@@ -342,14 +344,26 @@ Partial Module MfaBrarorexA
                 Cat.Tables("TABLE1").Columns.Item("HAPPENTIME").Properties("Jet OLEDB:Allow Zero Length").Value = -1
             End If
             AA1 = ""
+            Dim AppendErr As Exception = Nothing
+            If Err.Number <> 0 Then AppendErr = Err.GetException()
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErr IsNot Nothing Then
+                On Error GoTo 0
+                Throw AppendErr
+            End If
         Else
+            Dim AppendErr As Exception = Nothing
+            If Err.Number <> 0 Then AppendErr = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErr IsNot Nothing Then
+                On Error GoTo 0
+                Throw AppendErr
+            End If
         End If
     End Sub
 
