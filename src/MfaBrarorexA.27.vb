@@ -37,7 +37,8 @@ Partial Module MfaBrarorexA
 		CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
 		Cat.ActiveConnection = CatConn
 		' From here on, errors do not stop the method. This includes appending TABLE1 into a kept
-		' file that already holds it, and any failing column or index call.
+		' file that already holds it, and any failing column or index call. Any other append
+		' failure is raised to the caller once the objects are released.
 		On Error Resume Next
 		tbl = New Table
 		' Column order here is the field order of TABLE1. Text sizes are character limits; for
@@ -235,7 +236,8 @@ Partial Module MfaBrarorexA
 			.Indexes.Append("CHO1", "CHO1") '宣告一索引
 		End With
 		' Nothing is written to the file until this append. If it fails, the file stays without
-		' TABLE1, and the only trace is in Err.
+		' TABLE1.
+		Err.Clear()
 		Cat.Tables.Append(tbl)
 		' Both branches release the same objects, so the connection is closed whatever error
 		' number the append left behind.
@@ -245,10 +247,17 @@ Partial Module MfaBrarorexA
 			CatConn = Nothing
 			Cat = Nothing
 		Else
+			Dim appendErrNum As Integer = Err.Number
+			Dim appendErrSrc As String = Err.Source
+			Dim appendErrDesc As String = Err.Description
 			tbl = Nothing
 			CatConn.Close()
 			CatConn = Nothing
 			Cat = Nothing
+			If appendErrNum <> 0 Then
+				On Error GoTo 0
+				Err.Raise(appendErrNum, appendErrSrc, appendErrDesc)
+			End If
 		End If
 	End Sub
 End Module
