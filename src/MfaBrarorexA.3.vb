@@ -18,6 +18,7 @@ Partial Module MfaBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
             ExpTableStru.HaveMdb = "N"
         Else
