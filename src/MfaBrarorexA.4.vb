@@ -23,6 +23,7 @@ Partial Module MfaBrarorexA
             ' own connection below.
             Cat = New ADOX.Catalog
             Cat.Create(strConn)   'DB File Create 
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
         Cat = New ADOX.Catalog
@@ -100,6 +101,7 @@ Partial Module MfaBrarorexA
                          "Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)   'DB File Create
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         Else
             ' An existing file is deleted and created again, so each call starts with an empty
@@ -109,6 +111,7 @@ Partial Module MfaBrarorexA
                          "Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)   'DB File Create
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
 
