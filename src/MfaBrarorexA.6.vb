@@ -16,6 +16,7 @@ Module MfaBrarorexA
             DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.CatalogClass
             Cat.Create(strConn)  'Creating database 
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The creating catalog is released before a separate connection is opened on the new
             ' file.
             Cat = Nothing
