@@ -29,6 +29,7 @@ Partial Module MfaBrarorexA
             ' the end.
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             ' HaveMdb records whether the file existed before this call. For CMB and MORE it is
             ' always N, because their file was deleted above.
