@@ -12,6 +12,7 @@ Partial Module MfaBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";"
@@ -19,8 +20,8 @@ Partial Module MfaBrarorexA
         CatConn = New ADODB.ConnectionClass
         CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
-        ' From here to the end, any failure, including a failed append, is skipped and execution
-        ' falls through to the cleanup.
+        ' From here to the end, any failure is skipped and execution falls through to the cleanup;
+        ' an append failure other than an existing table is raised after the cleanup.
         On Error Resume Next
         tbl = New ADOX.TableClass
         With tbl
@@ -126,6 +127,7 @@ Partial Module MfaBrarorexA
         End With
         ' Appending fails if TABLE1 already exists, and On Error Resume Next swallows that
         ' failure.
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Both branches release the same objects, so the connection is always closed whatever
         ' error occurred.
@@ -135,10 +137,14 @@ Partial Module MfaBrarorexA
             CatConn = Nothing
             Cat = Nothing
         Else
+            Dim ErrNum As Integer = Err.Number
+            Dim ErrDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If ErrNum <> 0 Then Err.Raise(ErrNum, , ErrDesc)
         End If
     End Sub
 End Module
