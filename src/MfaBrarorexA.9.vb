@@ -31,6 +31,7 @@ Partial Module MfaBrarorexA
             ' The file is created with PSWD as its password, so every later open must pass the
             ' same PSWD.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             '作成後は1度閉じる
         End If
