@@ -15,6 +15,7 @@ Partial Module MfaMrpPrd
                 "Data Source=" & ProdDir & "MRPRCRD.MDB;Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
