@@ -27,6 +27,7 @@ Partial Module MfaMrpPrd
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog()
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
 
