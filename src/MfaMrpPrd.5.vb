@@ -21,6 +21,7 @@ Partial Module MfaMrpPrd
             ' Create writes an empty .MDB protected by PSWD. The password used when opening below
             ' must match it, or the open fails.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
@@ -296,11 +297,17 @@ Partial Module MfaMrpPrd
 
         Else
             ' This branch runs both after a successful create and after any error number other
-            ' than the one checked above. In both cases it only releases the objects.
+            ' than the one checked above. It releases the objects, then passes any such error on.
+            Dim wErr As Exception = Nothing
+            If Err.Number <> 0 Then wErr = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If wErr IsNot Nothing Then
+                Throw wErr
+            End If
 
         End If
 
