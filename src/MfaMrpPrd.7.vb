@@ -306,9 +306,11 @@ Partial Module MfaMrpPrd
 			'
 		End With
 		'
+		On Error Resume Next
 		Cat.Tables.Append(tbl)
 		'
 		If Err.Number = -2147217857 Then  'Already exists
+			On Error GoTo 0
 			' The half-built table object is released. The existing table is not checked for any
 			' other column or index, so only RECHKQTY is brought up to date.
 			tbl = Nothing
@@ -334,9 +336,12 @@ Partial Module MfaMrpPrd
 			' it.
 			AA1 = ""
 		Else
+			Dim appendErr As Exception = Err.GetException()
+			On Error GoTo 0
 			' The table object is released in both branches. After this method, tbl never points
 			' to the table just built.
 			tbl = Nothing
+			If appendErr IsNot Nothing Then Throw appendErr
 		End If
 		'
 	End Sub
