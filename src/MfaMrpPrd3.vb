@@ -307,6 +307,7 @@ Partial Module MfaMrpPrd
         End With
         ' The columns and the four indexes are created together only when this Append succeeds. In
         ' the upgrade branch none of the column or index definitions above are applied.
+        On Error Resume Next
         Cat.Tables.Append(tbl)
         ' This branch runs only when Cat.Tables.Append left this exact code in Err. The code then
         ' treats TABLE2 as already present and only brings its columns up to date. Any other error
