@@ -55,6 +55,7 @@ Label1:
             ' For example, if the last row has ITMREC 57, a new item is stored as 58.
             TRecOdst = RsOdst.Fields("ITMREC").Value
         End If
+        On Error GoTo 0
 
         '--------------
 
@@ -144,7 +145,7 @@ Label1:
             RsOdst.Fields("PROTYPE").Value = Rs1.Fields("PROTYPE").Value
 
             For i As Integer = 0 To RsOdst.Fields.Count - 1
-                If IsDBNull(RsOdst.Fields(i)) Then
+                If IsDBNull(RsOdst.Fields(i).Value) Then
                     If RsOdst.Fields(i).Type = 202 Then
                         RsOdst.Fields(i).Value = ""
                     Else
@@ -216,7 +217,7 @@ Label1:
             RsOdst.Fields("PROTYPE").Value = Rs1.Fields("PROTYPE").Value
 
             For i As Integer = 0 To RsOdst.Fields.Count - 1
-                If IsDBNull(RsOdst.Fields(i)) Then
+                If IsDBNull(RsOdst.Fields(i).Value) Then
                     If RsOdst.Fields(i).Type = 202 Then
                         RsOdst.Fields(i).Value = ""
                     Else
