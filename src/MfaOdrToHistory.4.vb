@@ -42,6 +42,7 @@ L0:
         Else
             TRecQtst = RsQtst.Fields("ITMREC").Value
         End If
+        On Error GoTo 0
         RsQtst.Requery()
 
         ' Seek always searches the active index, so PINUMBER must be set before the Seek below.
