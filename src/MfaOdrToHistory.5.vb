@@ -15,7 +15,7 @@ Partial Module MfaOdrToHistory
             RsOdst = New ADODB.Recordset
             MdbOdst = LoperDir & "MAODSTATU.MDB;"
             ConnOdst.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbOdst & "Jet OLEDB:Database Password=" & PSWD & ";")
-            RsOdst.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            RsOdst.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             RsOdst.Index = "PINUMBER"
             SqlOdst = "MAODSTATU"
             RsOdst.Open(SqlOdst, ConnOdst, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
@@ -35,6 +35,7 @@ Lee1:
         Else
             TtlRecQty = RsOdst!ITMREC
         End If
+        On Error GoTo 0
         RsOdst.Requery()
         RsOdst.Index = "PINUMBER"
         RsOdst.Requery()
@@ -106,7 +107,7 @@ Lee1:
             ' Any field still null after the copy is filled in. Type 202 (adVarWChar) gets "" and
             ' every other type gets 0, so no field is saved as null.
             For Iduan = 0 To RsOdst.Fields.Count - 1
-                If IsDBNull(RsOdst.Fields(Iduan)) Then
+                If IsDBNull(RsOdst.Fields(Iduan).Value) Then
                     If RsOdst.Fields(Iduan).Type = 202 Then '202是character
                         RsOdst.Fields(Iduan).Value = ""
                     Else
@@ -176,7 +177,7 @@ Lee1:
             '20130923 多个相同字段的先复制进去,以后只要有值复制过来的就不用特别复制 200701----
             Dim Iduan As Integer
             For Iduan = 0 To RsOdst.Fields.Count - 1
-                If IsDBNull(RsOdst.Fields(Iduan)) Then
+                If IsDBNull(RsOdst.Fields(Iduan).Value) Then
                     If RsOdst.Fields(Iduan).Type = 202 Then '202是character
                         RsOdst.Fields(Iduan).Value = ""
                     Else
