@@ -38,6 +38,7 @@ L0:
             ' last ITMREC of 57 gives the next new row 58.
             TRecOdst = RsOdst.Fields("ITMREC").Value
         End If
+        On Error GoTo 0
         RsOdst.Requery()
         RsOdst.Index = "PINUMBER"
         RsOdst.Requery()
