@@ -60,6 +60,7 @@ Partial Module MfaOdrToHistory
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & pswd & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' Releases the creating catalog before the file is reopened through a separate
             ' connection.
             Cat = Nothing
