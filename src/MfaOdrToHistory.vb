@@ -43,9 +43,8 @@ Partial Module MfaOdrToHistory
                                  ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";")
         Cat.ActiveConnection = CatConn
 
-        ' From here on no error stops the sub. Err keeps the most recent error raised by any
-        ' statement after this line, not only by Tables.Append, and that is the value tested after
-        ' the append.
+        ' Until the append below no error stops the sub. Err is cleared just before Tables.Append,
+        ' so the value tested after the append comes from the append alone.
         On Error Resume Next
         ProSinMdl01.tbl = New ADOX.Table
         With tbl
@@ -160,11 +159,15 @@ Partial Module MfaOdrToHistory
             Next
         End With
 
+        VB.Err.Clear()
         ProSinMdl01.Cat.Tables.Append(ProSinMdl01.tbl)
+        Dim AppendErrNo As Integer = VB.Err.Number
+        Dim AppendErrDesc As String = VB.Err.Description
+        On Error GoTo 0
         ' This number is the error Tables.Append raises when the table already exists. In that
         ' case the number row is not written again, so a row is added only on the run that creates
         ' the table.
-        If VB.Err.Number = -2147217857 Then
+        If AppendErrNo = -2147217857 Then
             'table already there do nothing
             ProSinMdl01.tbl = Nothing
             ' Both branches release the table and close the catalog connection before anything
@@ -178,6 +181,7 @@ Partial Module MfaOdrToHistory
             ProSinMdl01.CatConn.Close()
             ProSinMdl01.CatConn = Nothing
             ProSinMdl01.Cat = Nothing
+            If AppendErrNo <> 0 Then VB.Err.Raise(AppendErrNo, , AppendErrDesc)
 
 
             ' SqlString holds a bare table name, not a query, because the recordset is opened with
