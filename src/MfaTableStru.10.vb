@@ -23,6 +23,7 @@ Partial Module MfaTableStru
             Cat = New ADOX.Catalog()
 
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
 
             ' The catalog used for creation is released before the file is opened again below
