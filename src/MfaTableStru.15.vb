@@ -22,8 +22,9 @@ Partial Module MfaTableStru
                      "Jet OLEDB:Database Password=" & PSWD & ";")
         Cat.ActiveConnection = CatConn
 
-        ' Stays active for the rest of the method, so failures in Delete or either Append do not
-        ' raise.
+        ' Stays active until the end of the method; failures other than an existing table are kept
+        ' and raised after the connection is closed.
+        Dim failure As Exception = Nothing
         On Error Resume Next
         tbl = New ADOX.Table
         With tbl
@@ -40,12 +41,15 @@ Partial Module MfaTableStru
                 .Columns(i).Attributes = ADOX.ColumnAttributesEnum.adColNullable
             Next
         End With
+        Err.Clear()
         Cat.Tables.Append(tbl)
         ' Only this error code leads to the rebuild; the next line also requires PKG to be "DELE".
         If Err.Number = -2147217857 Then
+            Err.Clear()
             If PKG = "DELE" Then
                 ' Must match TblName, which is set to "TABLE1" above.
                 Cat.Tables.Delete("TABLE1")
+                failure = Err.GetException()
                 ' Keep these columns identical to the first definition.
                 tbl = New ADOX.Table
                 With tbl
@@ -62,16 +66,20 @@ Partial Module MfaTableStru
                     Next
                 End With
                 Cat.Tables.Append(tbl)
+                If failure Is Nothing Then failure = Err.GetException()
             End If
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
         Else
+            failure = Err.GetException()
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
         End If
+        On Error GoTo 0
+        If failure IsNot Nothing Then Throw failure
     End Sub
 End Module
