@@ -20,7 +20,9 @@ Partial Module MfaTableStru
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";"
         Cat = New ADOX.Catalog
-        Cat.ActiveConnection = "Provider=Microsoft.Jet.Oledb.4.0;data source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
+        CatConn = New ADODB.Connection
+        CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";")
+        Cat.ActiveConnection = CatConn
         ' From here on every failing step is skipped without a message. Column, index and table
         ' errors stay silent, and the only error inspected is the one left after Tables.Append.
         On Error Resume Next
@@ -109,6 +111,8 @@ Partial Module MfaTableStru
         Else
             Cat = Nothing
         End If
+        CatConn.Close()
+        CatConn = Nothing
     End Sub
     ''' <summary>
     ''' Creates LQTRCRD.MDB and its order table when missing. When Tables.Append returns the error
