@@ -145,9 +145,11 @@ Partial Module MfaTableStru
         Cat.Tables.Append(tbl)
 
         ' Only this error code from the append leads to the column checks. Every other result,
-        ' success included, goes to the Else branch, which only closes the connection.
+        ' success included, goes to the Else branch, which closes the connection and raises any
+        ' error left by the append.
         If Err.Number = -2147217857 Then
             tbl = Nothing
+            Err.Clear()
 
             Dim ColumnNbr As Integer
             BB = ""
@@ -201,6 +203,9 @@ Partial Module MfaTableStru
             AA1 = ""
 
 
+            Dim ChgErr As Integer = Err.Number
+            Dim ChgDesc As String = Err.Description
+
             ' When MTN is "Y", the seven indexes are dropped and re-created. If a Delete finds no
             ' index, it is skipped because errors resume, and the Append still runs.
             If MTN = "Y" Then
@@ -213,6 +218,7 @@ Partial Module MfaTableStru
                 Cat.Tables("LODRCRD").Indexes.Delete("CHKDEL")
                 Cat.Tables("LODRCRD").Indexes.Delete("SCHDEL")
                 Cat.Tables("LODRCRD").Indexes.Delete("ITMREC")
+                Err.Clear()
 
                 Cat.Tables("LODRCRD").Indexes.Append("PROODR", "PROODR")
                 Cat.Tables("LODRCRD").Indexes.Append("ODRNBR", "ODRNBR")
@@ -221,6 +227,7 @@ Partial Module MfaTableStru
                 Cat.Tables("LODRCRD").Indexes.Append("CHKDEL", "CHKDEL")
                 Cat.Tables("LODRCRD").Indexes.Append("SCHDEL", "SCHDEL")
                 Cat.Tables("LODRCRD").Indexes.Append("ITMREC", "ITMREC")
+                If ChgErr = 0 Then ChgErr = Err.Number : ChgDesc = Err.Description
 
                 ' MTN is reset so the rebuild runs again only when it is requested again.
                 MTN = "N"
@@ -228,12 +235,22 @@ Partial Module MfaTableStru
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If ChgErr <> 0 Then
+                On Error GoTo 0
+                Err.Raise(ChgErr, , ChgDesc)
+            End If
 
         Else
+            Dim AppendErr As Integer = Err.Number
+            Dim AppendDesc As String = Err.Description
             tbl = Nothing
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            If AppendErr <> 0 Then
+                On Error GoTo 0
+                Err.Raise(AppendErr, , AppendDesc)
+            End If
         End If
 
     End Sub
