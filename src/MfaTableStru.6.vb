@@ -22,6 +22,7 @@ Partial Module MfaTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -310,12 +311,30 @@ Partial Module MfaTableStru
             End If
             BB1 = ""
 
-            ' The column is dropped and added again at width 2, so every PSTA value in the file is
-            ' lost. The new PSTA also moves to the end of the column order.
+            ' The column is dropped and added again at width 2. Its values are kept in PSTAOLD
+            ' meanwhile and copied back. The new PSTA moves to the end of the column order.
             If CC1 = "CHANGE" Then
+                Cat.Tables.Item("TABLE1").Columns.Append("PSTAOLD", ADOX.DataTypeEnum.adVarWChar, 1)
+                Cat.Tables.Item("TABLE1").Columns.Item("PSTAOLD").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                Dim RsPsta As New ADODB.Recordset
+                RsPsta.Open("TABLE1", CatConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+                While Not RsPsta.EOF
+                    RsPsta.Fields("PSTAOLD").Value = RsPsta.Fields("PSTA").Value
+                    RsPsta.Update()
+                    RsPsta.MoveNext()
+                End While
+                RsPsta.Close()
                 Cat.Tables.Item("TABLE1").Columns.Delete("PSTA")
                 Cat.Tables.Item("TABLE1").Columns.Append("PSTA", ADOX.DataTypeEnum.adVarWChar, 2)
                 Cat.Tables.Item("TABLE1").Columns.Item("PSTA").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                RsPsta.Open("TABLE1", CatConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+                While Not RsPsta.EOF
+                    RsPsta.Fields("PSTA").Value = RsPsta.Fields("PSTAOLD").Value
+                    RsPsta.Update()
+                    RsPsta.MoveNext()
+                End While
+                RsPsta.Close()
+                Cat.Tables.Item("TABLE1").Columns.Delete("PSTAOLD")
             End If
             CC1 = ""
 
