@@ -19,6 +19,7 @@ Partial Module MfaTableStru
             ' Creates the file with PSWD as its database password. The catalog is then dropped and
             ' the file is reopened through a connection that carries the same password.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         Else
             ' Any earlier file for this PINO is deleted, so all its earlier line items are lost.
@@ -29,6 +30,7 @@ Partial Module MfaTableStru
            ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
@@ -228,6 +230,7 @@ Partial Module MfaTableStru
            ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
