@@ -21,6 +21,7 @@ Partial Module MfaTableStru
             ' attached below through an open connection.
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
@@ -135,6 +136,7 @@ Partial Module MfaTableStru
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
