@@ -25,6 +25,7 @@ Partial Module MfaTableStru
             ' Create writes an empty Jet database; the table is added through the connection
             ' opened below.
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
