@@ -38,7 +38,7 @@ Partial Public Class NetPath
             Me.Text = "網路伺服器路徑設定"
             ' A blank value leaves the box empty. The save step then stores the chosen folder
             ' without asking for confirmation.
-            If Not IsDBNull(Rs101.Fields("NTDIR1")) And Rs101.Fields("NTDIR1").Value <> "" Then
+            If Not IsDBNull(Rs101.Fields("NTDIR1").Value) AndAlso Rs101.Fields("NTDIR1").Value <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("NTDIR1").Value)
             Else
                 Text1(0).Text = ""
@@ -78,7 +78,7 @@ Partial Public Class NetPath
         End If
         If Para = "SETPICPATH" Then
             Me.Text = "圖片存放資料夾路徑設定"
-            If Not IsDBNull(Rs101.Fields("NOVDIR2")) And Rs101.Fields("NOVDIR2").Value <> "" Then
+            If Not IsDBNull(Rs101.Fields("NOVDIR2").Value) AndAlso Rs101.Fields("NOVDIR2").Value <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("NOVDIR2").Value)
             Else
                 Text1(0).Text = ""
@@ -114,7 +114,7 @@ Partial Public Class NetPath
         End If
         If Para = "SETAZUREPATH" Then
             Me.Text = "AZURE雲端存放資料夾路徑設定"
-            If Not IsDBNull(Rs101.Fields("NOTDIR1")) And Rs101.Fields("NOTDIR1").Value <> "" Then
+            If Not IsDBNull(Rs101.Fields("NOTDIR1").Value) AndAlso Rs101.Fields("NOTDIR1").Value <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("NOTDIR1").Value)
             Else
                 Text1(0).Text = ""
@@ -192,7 +192,7 @@ Partial Public Class NetPath
     Private Sub CmdSetNetold_Clickold(sender As Object, e As EventArgs)
 
         If Para = "SETPATH" Then
-            FolderBrowserDialog1.ShowDialog()
+            If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             CHOFILE = FolderBrowserDialog1.SelectedPath
             ' An empty selection only shows a message. Nothing is written.
             If Trim(CHOFILE) = "" Then
@@ -251,7 +251,7 @@ Partial Public Class NetPath
         End If
 
         If Para = "SETPICPATH" Then
-            FolderBrowserDialog1.ShowDialog()
+            If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             CHOFILE = FolderBrowserDialog1.SelectedPath
             If Trim(CHOFILE) = "" Then
                 MsgBox("你沒有選存放圖片路徑的資料夾 !!!!")
@@ -303,7 +303,7 @@ Partial Public Class NetPath
         End If
 
         If Para = "SETAZUREPATH" Then
-            FolderBrowserDialog1.ShowDialog()
+            If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             CHOFILE = FolderBrowserDialog1.SelectedPath
             If Trim(CHOFILE) = "" Then
                 MsgBox("你沒有選路徑的資料夾 !!!!")
