@@ -41,6 +41,7 @@ Partial Public Class NetPath
                             Text1(0).Text = CHODIR
                             Text1(0).Refresh()
                         Else
+                            Exit Sub
                         End If
                     Else
                         CHODIR = CHODIR
@@ -91,6 +92,7 @@ Partial Public Class NetPath
                             Text1(0).Text = CHODIR
                             Text1(0).Refresh()
                         Else
+                            Exit Sub
                         End If
                     Else
                         CHODIR = CHODIR
@@ -141,6 +143,7 @@ Partial Public Class NetPath
                             Text1(0).Text = CHODIR
                             Text1(0).Refresh()
                         Else
+                            Exit Sub
                         End If
                     Else
                         CHODIR = CHODIR
@@ -221,14 +224,14 @@ Partial Public Class NetPath
         ' away.
         CallDistFile()
         If Para = "SETPATH" Then
-            If Not IsDBNull(Rs101.Fields("NTDIR1").Value) And Trim(Rs101.Fields("NTDIR1").Value) <> "" Then
+            If Not IsDBNull(Rs101.Fields("NTDIR1").Value) AndAlso Trim(Rs101.Fields("NTDIR1").Value) <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("NTDIR1").Value)
             Else
                 Text1(0).Text = ""
             End If
             ' The department box appears only for the server path. The picture and cloud paths
             ' have no department field.
-            If Not IsDBNull(Rs101.Fields("NTDPT1").Value) And Trim(Rs101.Fields("NTDPT1").Value) <> "" Then
+            If Not IsDBNull(Rs101.Fields("NTDPT1").Value) AndAlso Trim(Rs101.Fields("NTDPT1").Value) <> "" Then
                 Text1(1).Text = Trim(Rs101.Fields("NTDPT1").Value)
             Else
                 Text1(1).Text = ""
@@ -254,13 +257,13 @@ Partial Public Class NetPath
             Label1(1).Text = "何部門要使用請輸在右邊:"
             Text1(1).Visible = True
             Text1(1).Top = ScrRate * 1800
-            Text1(1).Left = ScrRate * 3000
+            Text1(1).Left = ScrRate2 * 3000
             Text1(1).Height = ScrRate * 300
             Text1(1).Width = ScrRate2 * 6000
         End If
         ' -----------SET PICTURE---------------------------
         If Para = "SETPICPATH" Then
-            If Not IsDBNull(Rs101.Fields("PICDIR1").Value) And Trim(Rs101.Fields("PICDIR1").Value) <> "" Then
+            If Not IsDBNull(Rs101.Fields("PICDIR1").Value) AndAlso Trim(Rs101.Fields("PICDIR1").Value) <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("PICDIR1").Value)
             Else
                 Text1(0).Text = ""
@@ -280,7 +283,7 @@ Partial Public Class NetPath
         ' -----------SET AZURE----------------------------
         If Para = "SETAZUREPATH" Then
             'NOTDIR1
-            If Not IsDBNull(Rs101.Fields("NOTDIR1").Value) And Trim(Rs101.Fields("NOTDIR1").Value) <> "" Then
+            If Not IsDBNull(Rs101.Fields("NOTDIR1").Value) AndAlso Trim(Rs101.Fields("NOTDIR1").Value) <> "" Then
                 Text1(0).Text = Trim(Rs101.Fields("NOTDIR1").Value)
             Else
                 Text1(0).Text = ""
