@@ -68,9 +68,9 @@ Partial Public Class NetPath
             Label1(1).Text = "何部門要使用請輸在右邊:"
             Text1(1).Visible = True
             Text1(1).Top = ScrRate * 1800
-            ' This left edge uses ScrRate, while Text1(0) above uses ScrRate2. The two boxes line
-            ' up only when the factors are equal.
-            Text1(1).Left = ScrRate * 3000
+            ' This left edge uses ScrRate2, the same factor as Text1(0) above, so the two boxes
+            ' line up.
+            Text1(1).Left = ScrRate2 * 3000
             Text1(1).Height = ScrRate * 300
             Text1(1).Width = ScrRate2 * 6000
         End If
@@ -215,9 +215,12 @@ Partial Public Class NetPath
                     End If
                 End If
             End If
-            ' The dialog result is not read. Only a blank SelectedPath counts as no choice below.
-            FolderBrowserDialog1.ShowDialog()  '呼叫選擇資料夾的對話方塊
-            CHOFILE = FolderBrowserDialog1.SelectedPath
+            ' A dialog closed without OK leaves CHOFILE blank, which counts as no choice below.
+            If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then  '呼叫選擇資料夾的對話方塊
+                CHOFILE = FolderBrowserDialog1.SelectedPath
+            Else
+                CHOFILE = ""
+            End If
 
             ' Trim makes a path of only spaces count as blank. Then only the reminder message is
             ' shown and no MakePath routine runs.
@@ -345,9 +348,12 @@ Partial Public Class NetPath
                     End If
                 End If
             End If
-            FolderBrowserDialog1.ShowDialog()  '呼叫選擇資料夾的對話方塊
             ' The picture pick goes into the same CHOFILE field as the network and cloud picks.
-            CHOFILE = FolderBrowserDialog1.SelectedPath
+            If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then  '呼叫選擇資料夾的對話方塊
+                CHOFILE = FolderBrowserDialog1.SelectedPath
+            Else
+                CHOFILE = ""
+            End If
             If Trim(CHOFILE) = "" Then
                 If SetTrn = "2" Then
                     MsgBox("資料夾名稱處請保留 PICTURE2 不要更改 !!!")
