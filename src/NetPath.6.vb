@@ -59,6 +59,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -144,6 +145,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -225,6 +227,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -302,6 +305,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
