@@ -58,6 +58,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -134,6 +135,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -210,6 +212,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -281,6 +284,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
