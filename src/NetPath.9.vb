@@ -67,6 +67,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -145,6 +146,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -225,6 +227,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -296,6 +299,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Me.Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
