@@ -8,16 +8,16 @@ Partial Public Class OldOrigin
         If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Then
         Else
             Dim i As Integer
-            ' The RT and non-RT layouts differ in form height, in which numbering options are
-            ' visible, and in the default number, description and price choices.
+            ' The RT and non-RT layouts differ in which numbering options are visible, and in the
+            ' default number, description and price choices.
             If CaseType = "RT" Then
                 ' In this method ScrRate scales Top and Height, and ScrRate2 scales Left and
                 ' Width.
                 Top = ScrRate * 100
                 Left = ScrRate2 * 0
-                ' This height is 1000 less than the non-RT layout, while the totals lines below
-                ' are placed at the same Top values in both layouts.
-                Height = ScrRate * 4800
+                ' This height matches the non-RT layout, so the totals lines below, placed at the
+                ' same Top values in both layouts, fit inside the form.
+                Height = ScrRate * 5800
                 Width = ScrRate2 * 9600
                 ' Only these five PRTFORM values set a title; any other value leaves Me.Text as it
                 ' was.
@@ -48,7 +48,7 @@ Partial Public Class OldOrigin
                 FramNbr.Text = "編號選項"
                 FramDes.Visible = True
                 FramDes.Top = FramNbr.Top
-                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate * 50
+                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate2 * 50
                 FramDes.Height = ScrRate * 2400
                 FramDes.Width = ScrRate2 * 1400
                 FramDes.Text = "品名選項"
@@ -263,7 +263,7 @@ Partial Public Class OldOrigin
                 FramNbr.Text = "編號選項"
                 FramDes.Visible = True
                 FramDes.Top = FramNbr.Top
-                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate * 50
+                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate2 * 50
                 FramDes.Height = ScrRate * 2400
                 FramDes.Width = ScrRate2 * 1400
                 FramDes.Text = "品名選項"
