@@ -2,8 +2,8 @@ Partial Public Class OldOrigin
     Inherits Form
 
     ''' <summary>
-    ''' Index (0 to 2) of the current entry field. It is set only by the field click handlers and by
-    ''' the key navigation below.
+    ''' Index (0 to 2) of the current entry field. It is set by the field click handlers, by
+    ''' the key navigation below and by OptBnd1_Click when it returns focus to Text50.
     ''' </summary>
     Dim T1 As Integer
 
@@ -112,6 +112,7 @@ Partial Public Class OldOrigin
         OptBnd1.Checked = True
         OptBnd2.Checked = False
         Text50.Focus()
+        T1 = 0
     End Sub
     Private Sub OptBnd2_Click(sender As Object, e As EventArgs) Handles OptBnd2.Click
         OptBnd2.Checked = True
