@@ -24,6 +24,7 @@ Partial Public Class OldOrigin
                     Rs8 = New ADODB.Recordset
                     Conn8.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" + Mdb8 + "Jet OLEDB:Database Password=" + PSWD + ";")
                     Rs8.Open(SqlString8, Conn8, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
+                    Rs8.Close()
                     Rs8.ActiveConnection = Conn8
                     ' Each single quote is doubled so a code containing an apostrophe stays inside
                     ' the SQL literal. For example, O'K becomes 'O''K'.
@@ -263,21 +264,21 @@ Partial Public Class OldOrigin
                     If Not Trim(Text52.Text) = "" Then
                         Rs20.Requery()
                         Rs20.Index = "PINUMBER"
-                        Rs20.Seek(Text52.Text)
+                        Rs20.Seek(Trim(Text52.Text))
                         If Not Rs20.EOF Then
                             ' ITRM0 to ITRM9 fill Text832 to Text841 in order. If the invoice is
                             ' not found, these fields keep their earlier text and PDetail stays
                             ' empty.
-                            Text832.Text = Rs20.Fields("ITRM0").Value
-                            Text833.Text = Rs20.Fields("ITRM1").Value
-                            Text834.Text = Rs20.Fields("ITRM2").Value
-                            Text835.Text = Rs20.Fields("ITRM3").Value
-                            Text836.Text = Rs20.Fields("ITRM4").Value
-                            Text837.Text = Rs20.Fields("ITRM5").Value
-                            Text838.Text = Rs20.Fields("ITRM6").Value
-                            Text839.Text = Rs20.Fields("ITRM7").Value
-                            Text840.Text = Rs20.Fields("ITRM8").Value
-                            Text841.Text = Rs20.Fields("ITRM9").Value
+                            Text832.Text = Convert.ToString(Rs20.Fields("ITRM0").Value)
+                            Text833.Text = Convert.ToString(Rs20.Fields("ITRM1").Value)
+                            Text834.Text = Convert.ToString(Rs20.Fields("ITRM2").Value)
+                            Text835.Text = Convert.ToString(Rs20.Fields("ITRM3").Value)
+                            Text836.Text = Convert.ToString(Rs20.Fields("ITRM4").Value)
+                            Text837.Text = Convert.ToString(Rs20.Fields("ITRM5").Value)
+                            Text838.Text = Convert.ToString(Rs20.Fields("ITRM6").Value)
+                            Text839.Text = Convert.ToString(Rs20.Fields("ITRM7").Value)
+                            Text840.Text = Convert.ToString(Rs20.Fields("ITRM8").Value)
+                            Text841.Text = Convert.ToString(Rs20.Fields("ITRM9").Value)
                             PDetail = "Y"
                         End If
                     End If
