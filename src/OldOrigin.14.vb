@@ -1091,7 +1091,7 @@ Partial Public Class OldOrigin
             Rs20.Fields("AFFROM1").Value = Trim(Text827.Text)
             Rs20.Fields("AFFROM2").Value = Trim(Text828.Text)
             Rs20.Fields("AFTO1").Value = Trim(Text829.Text)
-            Rs20.Fields("B4TO2").Value = Trim(Text830.Text)
+            Rs20.Fields("AFTO2").Value = Trim(Text830.Text)
             Rs20.Fields("AFBY").Value = Trim(Text831.Text)
             ' ITRM0 to ITRM9 take Text832 to Text841 in order. Boxes past Text841 are not saved
             ' for INSU forms.
