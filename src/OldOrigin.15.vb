@@ -147,6 +147,7 @@ Partial Public Class OldOrigin
                     Else
                         OURADD1 = ""
                     End If
+                    OURADD2 = ""
                     If Not Trim(Rs8.Fields("TEL1").Value) = "" Then
                         ' The label is added only to a non-blank value, so a missing phone leaves
                         ' "" rather than a bare "TEL: ".
@@ -188,6 +189,7 @@ Partial Public Class OldOrigin
                 Conn9 = New Connection
                 Rs9 = New Recordset
                 Conn9.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb9 & "Jet OLEDB:Database Password=" & PSWD & ";")
+                Try
                 ' Seek matches Text50 against whatever index is current, so SNME must be in place
                 ' when Seek runs.
                 Rs9.Index = "SNME"
@@ -195,7 +197,7 @@ Partial Public Class OldOrigin
                 Rs9.Open(SqlString9, Conn9, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
                 Rs9.Requery()
                 Rs9.Index = "SNME"
-                Rs9.Seek(Text50.Text, SeekEnum.adSeekFirstEQ)
+                Rs9.Seek(Trim(Text50.Text), SeekEnum.adSeekFirstEQ)
                 If Rs9.EOF = False Then
                     If Not Trim(Rs9.Fields("NAMEA").Value) = "" Then
                         ' NAMEB is joined only when NAMEA is non-blank. For example "AB" and "CD"
@@ -240,8 +242,10 @@ Partial Public Class OldOrigin
                     OURFAX = ""
                     OUREMAIL = ""
                 End If
-                Rs9.Close()
-                Conn9.Close()
+                Finally
+                    If Rs9.State <> ObjectStateEnum.adStateClosed Then Rs9.Close()
+                    Conn9.Close()
+                End Try
             End If
         Else
             ' A blank code clears all six fields, so no value from an earlier lookup remains in
