@@ -74,7 +74,7 @@ Partial Public Class OldOrigin
                             T1 = T1 + 1
                         Else
                             Text832.Focus()
-                            T1 = 0
+                            T1 = 32
                         End If
                     End If
                 Else
@@ -85,7 +85,7 @@ Partial Public Class OldOrigin
                             T1 = T1 + 1
                         Else
                             Text836.Focus()
-                            T1 = 0
+                            T1 = 36
                         End If
                     End If
 
@@ -105,7 +105,7 @@ Partial Public Class OldOrigin
                             T1 = T1 + 1
                         Else
                             Text836.Focus()
-                            T1 = 0
+                            T1 = 36
                         End If
                     End If
                 End If
@@ -369,15 +369,19 @@ Partial Public Class OldOrigin
                 If e.KeyCode = Keys.Up Then
                     If T1 > 0 Then
                         Me.Controls("Text8" & T1 - 1).Focus()
+                        T1 = T1 - 1
                     Else
                         Text80.Focus()
+                        T1 = 0
                     End If
                 End If
                 If e.KeyCode = Keys.Down Then
                     If T1 < 21 Then
                         Me.Controls("Text8" & T1 + 1).Focus()
+                        T1 = T1 + 1
                     Else
                         Text821.Focus()
+                        T1 = 21
                     End If
                 End If
             End If
