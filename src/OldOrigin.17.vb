@@ -20,7 +20,7 @@ Partial Public Class OldOrigin
             Printer.FontName = "TIMES NEW ROMAN"
             Printer.FontSize = 20
             Printer.FontBold = False
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 20, FontStyle.Regular)
+            XFont = SizedXFont(20)
             ' Every measured width and height is multiplied by 15 before it is compared with, or
             ' added to, Printer positions. 10773 is the width of the band that starts at X = 300.
             ' The name is tried at 20, 18, 14 and then 12 point until it fits that band.
@@ -38,7 +38,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 18, FontStyle.Regular)
+                XFont = SizedXFont(18)
                 If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                     Printer.CurrentY = CY
@@ -47,7 +47,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 14, FontStyle.Regular)
+                    XFont = SizedXFont(14)
                     If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                         Printer.CurrentY = CY
@@ -59,7 +59,7 @@ Partial Public Class OldOrigin
                         ' If the name is still wider than the band at 12 point, nothing is printed
                         ' and neither CY nor PAGEREST moves. The address then takes the name's
                         ' place at the start position.
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+                        XFont = SizedXFont(12)
                         If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                             Printer.CurrentY = CY
@@ -76,7 +76,7 @@ Partial Public Class OldOrigin
             ' when that line was not printed. Layouts 1 and 2 read this total when Text50 is
             ' blank, but only layout 0 adds to it in this method.
             NoTitleHigh = NoTitleHigh + (g.MeasureString(OURCO, XFont).Height * 15)
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+            XFont = SizedXFont(12)
             ' Address lines start at 12 point and drop to 11, 10 and 9 to fit, the same way as the
             ' name. A line that fits none of these is left out and takes no space.
             If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
@@ -87,7 +87,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11, FontStyle.Regular)
+                XFont = SizedXFont(11)
                 If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
                     Printer.CurrentY = CY
@@ -96,7 +96,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10, FontStyle.Regular)
+                    XFont = SizedXFont(10)
                     If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
                         Printer.CurrentY = CY
@@ -105,7 +105,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
                     Else
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 9, FontStyle.Regular)
+                        XFont = SizedXFont(9)
                         If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
                             Printer.CurrentY = CY
@@ -119,7 +119,7 @@ Partial Public Class OldOrigin
                 End If
             End If
             NoTitleHigh = NoTitleHigh + (g.MeasureString(OURADD1, XFont).Height * 15)
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+            XFont = SizedXFont(12)
             If g.MeasureString(OURADD2, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD2, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -128,7 +128,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD2, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURADD2, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11, FontStyle.Regular)
+                XFont = SizedXFont(11)
                 If g.MeasureString(OURADD2, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD2, XFont).Width * 15)) / 2
                     Printer.CurrentY = CY
@@ -137,7 +137,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD2, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURADD2, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10, FontStyle.Regular)
+                    XFont = SizedXFont(10)
                     If g.MeasureString(OURADD2, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD2, XFont).Width * 15)) / 2
                         Printer.CurrentY = CY
@@ -146,7 +146,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD2, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURADD2, XFont).Height * 15)
                     Else
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 9, FontStyle.Regular)
+                        XFont = SizedXFont(9)
                         If g.MeasureString(OURADD2, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURADD2, XFont).Width * 15)) / 2
                             Printer.CurrentY = CY
@@ -159,7 +159,7 @@ Partial Public Class OldOrigin
                 End If
             End If
             NoTitleHigh = NoTitleHigh + (g.MeasureString(OURADD2, XFont).Height * 15)
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+            XFont = SizedXFont(12)
             ' Tel, fax and email share one line, and the width left after all three is split into
             ' three equal gaps. If the three take 7773, each gap is (10773 - 7773) / 3 = 1000. Fax
             ' then starts 1000 after the tel text, and email 2000 after tel plus fax.
@@ -181,7 +181,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURTEL, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURTEL, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11, FontStyle.Regular)
+                XFont = SizedXFont(11)
                 If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300
                     Printer.CurrentY = CY
@@ -198,7 +198,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURTEL, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURTEL, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10, FontStyle.Regular)
+                    XFont = SizedXFont(10)
                     If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300
                         Printer.CurrentY = CY
@@ -215,7 +215,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURTEL, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURTEL, XFont).Height * 15)
                     Else
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 9, FontStyle.Regular)
+                        XFont = SizedXFont(9)
                         If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300
                             Printer.CurrentY = CY
@@ -262,7 +262,7 @@ Partial Public Class OldOrigin
             End If
             ' The title is tried only at 15 point. If it is wider than the band, nothing is
             ' printed, CY does not move, and the box starts right below the contact line.
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 15, FontStyle.Regular)
+            XFont = SizedXFont(15)
             If g.MeasureString(PIQTTLE, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(PIQTTLE, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -311,7 +311,7 @@ Partial Public Class OldOrigin
             Printer.Line(FldPnt3, CY, FldPnt6, CY, -1, False, False)
             Printer.CurrentX = FldPnt1 + 80
             Printer.CurrentY = CY + 30
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11, FontStyle.Regular)
+            XFont = SizedXFont(11)
             Printer.FontSize = 11
             ' A buyer name that fits the left column prints in full. Otherwise characters 1 to 50
             ' go on this row and 51 to 60 on the next, so nothing past the 60th character reaches
@@ -745,7 +745,7 @@ Partial Public Class OldOrigin
             Printer.FontName = "TIMES NEW ROMAN"
             Printer.FontSize = 20
             Printer.FontBold = False
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 20, FontStyle.Regular)
+            XFont = SizedXFont(20)
             If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -754,7 +754,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 18, FontStyle.Regular)
+                XFont = SizedXFont(18)
                 If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                     Printer.CurrentY = CY
@@ -763,7 +763,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 14, FontStyle.Regular)
+                    XFont = SizedXFont(14)
                     If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                         Printer.CurrentY = CY
@@ -772,7 +772,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                     Else
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+                        XFont = SizedXFont(12)
                         If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                             Printer.CurrentY = CY
@@ -794,7 +794,7 @@ Partial Public Class OldOrigin
             CY = CY + 100
             PAGEREST = PAGEREST - 100
 
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 15, FontStyle.Regular)
+            XFont = SizedXFont(15)
             If g.MeasureString(PIQTTLE, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(PIQTTLE, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -812,7 +812,7 @@ Partial Public Class OldOrigin
             Printer.FontName = "TIMES NEW ROMAN"
             Printer.FontSize = 20
             Printer.FontBold = False
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 20, FontStyle.Regular)
+            XFont = SizedXFont(20)
             If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -821,7 +821,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
             Else
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 18, FontStyle.Regular)
+                XFont = SizedXFont(18)
                 If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                     Printer.CurrentY = CY
@@ -830,7 +830,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                 Else
-                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", 14, FontStyle.Regular)
+                    XFont = SizedXFont(14)
                     If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                         Printer.CurrentY = CY
@@ -839,7 +839,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                     Else
-                        XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12, FontStyle.Regular)
+                        XFont = SizedXFont(12)
                         If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
                             Printer.CurrentY = CY
@@ -859,7 +859,7 @@ Partial Public Class OldOrigin
             CY = CY + 100
             PAGEREST = PAGEREST - 100
 
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 15, FontStyle.Regular)
+            XFont = SizedXFont(15)
             If g.MeasureString(PIQTTLE, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - (g.MeasureString(PIQTTLE, XFont).Width * 15)) / 2
                 Printer.CurrentY = CY
@@ -879,7 +879,7 @@ Partial Public Class OldOrigin
                 CY = 8 + CY
             End If
 
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10, FontStyle.Regular)
+            XFont = SizedXFont(10)
             Printer.FontBold = False
             Printer.FontSize = 10
             Printer.CurrentX = 400
@@ -923,10 +923,15 @@ Partial Public Class OldOrigin
             PAGEREST = PAGEREST - 600
             CY = CY + 600
             ' Leaves the printer at 11 point regular, with XFont matching it.
-            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11, FontStyle.Regular)
+            XFont = SizedXFont(11)
             Printer.FontSize = 11
             Printer.FontBold = False
         End If
     End Sub
+
+    Private Function SizedXFont(ByVal size As Single) As System.Drawing.Font
+        If XFont IsNot Nothing Then XFont.Dispose()
+        Return New System.Drawing.Font("TIMES NEW ROMAN", size, FontStyle.Regular)
+    End Function
 
 End Class
