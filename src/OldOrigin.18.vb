@@ -75,7 +75,7 @@ Partial Public Class OldOrigin
                 ' The first record carries the header of the first order. A BATCH that is null or
                 ' 0 leaves out the bracket, e.g. PINO A12 with BATCH 3 gives ">>>>> ORDER [PEDIDO]
                 ' NO. A12[3] <<<<<".
-                If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                 Else
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -175,7 +175,7 @@ Partial Public Class OldOrigin
                 If OptKind1.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = Format(Rs4.Fields("UPCBC").Value, "##########")
+                        ExpTableStru.MQUP = Format(Rs4.Fields("UPCBC").Value, "#########0")
                     ElseIf OptDci1.Checked Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -192,7 +192,7 @@ Partial Public Class OldOrigin
                 ElseIf OptKind3.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = Format(Rs4.Fields("QUP").Value, "##########")
+                        ExpTableStru.MQUP = Format(Rs4.Fields("QUP").Value, "#########0")
                     ElseIf OptDci1.Checked Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -209,7 +209,7 @@ Partial Public Class OldOrigin
                 Else
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = Format(Rs4.Fields("UPINV").Value, "##########")
+                        ExpTableStru.MQUP = Format(Rs4.Fields("UPINV").Value, "#########0")
                     ElseIf OptDci1.Checked Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -255,7 +255,7 @@ Partial Public Class OldOrigin
                     If Rs4.Fields("PINO").Value <> OPINO Then
                         OPINO = Rs4.Fields("PINO").Value
                         ExpTableStru.PINO = Rs4.Fields("PINO").Value
-                        If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                        If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                         Else
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -437,7 +437,7 @@ Partial Public Class OldOrigin
                                 Printer.Line(FldPnt1, CY, FldPnt1, CY + LINH, -1, False, False)
                                 Printer.Line(FldPnt6, CY, FldPnt6, CY + LINH, -1, False, False)
                             End If
-                            Printer.CurrentX = (FldPnt6 - FldPnt1 - 10 - g.MeasureString(Text820.Text, XFont).Width * 15) / 2
+                            Printer.CurrentX = (FldPnt6 - FldPnt1 - 10 - g.MeasureString(Text821.Text, XFont).Width * 15) / 2
                             Printer.CurrentY = CY + 30
                             If TOPRINT = "Y" Then Printer.Print(Text821.Text)
                             Printer.DrawWidth = 2
