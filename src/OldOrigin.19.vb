@@ -63,7 +63,7 @@ Partial Class OldOrigin
             Else
                 OMK = "TOTAL:  " & MPTERM & ".......  " & MDLR & Format(TAMT, "##,###,##0.00")
                 Printer.CurrentX = FldPnt6 - EaMLen - (g.MeasureString(OMK, XFont).Width * 15)
-                Printer.CurrentY = CY + 30
+                Printer.CurrentY = CY + 50
                 If TOPRINT = "Y" Then Printer.Print("TOTAL:  " & MPTERM & ".......  " & MDLR & Format(TAMT, "##,###,##0.00"))
             End If
             PAGEREST = PAGEREST - LINH
