@@ -156,6 +156,7 @@ Partial Class OldOrigin
                 Printer.Line(Me.FldPnt5, CY, Me.FldPnt5, CY + Me.LINH)
             End If
 
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             Printer.FontSize = FONTSZ
             Printer.FontBold = False
