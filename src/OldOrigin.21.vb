@@ -183,7 +183,7 @@ Partial Public Class OldOrigin
                     FLD8 = MDLR
 
                     'FLD9
-                    FLD9 = Format(MQUP * Rs4.Fields("PSHQTY").Value, "######0.00")
+                    FLD9 = Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "######0.00")
                 End If
                  
             Else
@@ -206,7 +206,6 @@ Partial Public Class OldOrigin
                     If IsDBNull(Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                         FLD3 = Rs4.Fields(DESVAR1)
 
-                        FLD3 = ""
                         FLD4 = ""
                         FLD5 = ""
                         FLD6 = ""
