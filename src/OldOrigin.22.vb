@@ -45,11 +45,11 @@ Partial Public Class OldOrigin
             ' against a 40-pixel word (600) passes, and the text starts at FldPnt1 + Int((720 -
             ' 600) / 2) = FldPnt1 + 60.
             If (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("ITEM", XFont).Width * 15) Then
-                Printer.CurrentX = (FldPnt1 + Int(((((FldLen1 + (2 * EaMLen)) - (g.MeasureString("REC.", XFont).Width * 15)) / 2))))
+                Printer.CurrentX = (FldPnt1 + Int(((((FldLen1 + (2 * EaMLen)) - (g.MeasureString("ITEM", XFont).Width * 15)) / 2))))
                 Printer.Print("ITEM")
             Else
                 If (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("item", XFont).Width * 15) Then
-                    Printer.CurrentX = (FldPnt1 + Int(((((FldLen1 + (2 * EaMLen)) - (g.MeasureString("Rec.", XFont).Width * 15)) / 2))))
+                    Printer.CurrentX = (FldPnt1 + Int(((((FldLen1 + (2 * EaMLen)) - (g.MeasureString("Item", XFont).Width * 15)) / 2))))
                     Printer.Print("Item")
                 Else
                     ' The last fallback goes at the column's left edge with no width test.
