@@ -208,7 +208,7 @@ Partial Public Class OldOrigin
 		OpenUpLtrFile()
 		ExpOdrToHistory.UpLtrRs.MoveFirst()
 		' Each key names a field of the first UpLtrRs record. A blank word drops that group
-		' together with its scale word.
+		' together with its scale word, except that THOUSAND stays after a hundred-thousands word.
 		FCH11 = Trim(ExpOdrToHistory.UpLtrRs.Fields(FCH1).Value)
 		If FCH11 <> "" Then
 			FCH11 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(FCH1).Value) & " MILLION"
@@ -225,7 +225,7 @@ Partial Public Class OldOrigin
 		If FCH31 <> "" Then
 			FCH31 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(FCH3).Value) & " THOUSAND"
 		Else
-			FCH31 = Space(0)
+			If FCH21 <> "" Then FCH31 = " THOUSAND" Else FCH31 = Space(0)
 		End If
 		FCH41 = Trim(ExpOdrToHistory.UpLtrRs.Fields(FCH4).Value)
 		If FCH41 <> "" Then
