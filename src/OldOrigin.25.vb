@@ -18,9 +18,8 @@ Partial Public Class OldOrigin
         oXL.Range(Range1).Font.Size = FONTSZ
         oXL.Range(Range1).Font.Bold = False
         oXL.Range(Range1).VerticalAlignment = 3
-        ' Range2 is not set in this method until after this line, so this edge goes to whatever
-        ' cell Range2 held on entry.
-        oXL.Range(Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
+        ' Column A is a single cell, so its right edge is set on Range1 itself.
+        oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
         ' LineStyle 9 is used only on the outer edges of the header block: top of the first row,
         ' bottom of the second, left of column A and right of column I. LineStyle 1 draws the
         ' dividers inside the block.
