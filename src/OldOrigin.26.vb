@@ -87,7 +87,7 @@ Partial Public Class OldOrigin
 
                 ' If the description column is null or blank, no field from FLD3 on is set, so the
                 ' row keeps the previous call's values in those fields.
-                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) And _
+                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) AndAlso _
                    Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     '........Si vous n'etes pas a la derniere ligne de la page prendre seulement la desc
                     '........Si derniere ligne de la page + next line <> trans
@@ -210,7 +210,7 @@ Partial Public Class OldOrigin
                 ' decimals, not from the raw field. So a price of 1.2345 at 2 decimals gives MQUP
                 ' "1.23", and a quantity of 10 gives "12.30", not "12.35". The total always has 2
                 ' decimals.
-                FLD9 = Format(MQUP * Rs4.Fields("PSHQTY").Value, "######0.00")
+                FLD9 = Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "######0.00")
             End If
         Else
             '*********FOR AN ORDINARY BS WITH BND LINES
@@ -233,7 +233,7 @@ Partial Public Class OldOrigin
                     End If
                 End If
 
-                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) And _
+                If Not (IsDBNull(Rs4.Fields(DESVAR1).Value)) AndAlso _
                    Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD3 = Rs4.Fields(DESVAR1).Value
                     FLD4 = ""
