@@ -347,6 +347,7 @@ Partial Public Class OldOrigin
                 EaMLen = Int((DifLen / 5) / 2)
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If
@@ -391,7 +392,9 @@ Partial Public Class OldOrigin
 
         Rect = 1
         Pag = 1
-        Rs4.MoveFirst()
+        If Not (Rs4.BOF And Rs4.EOF) Then
+            Rs4.MoveFirst()
+        End If
         Do While Rs4.EOF = False
             Me.Text = " 資料庫共有 " & CStr(Rs4.RecordCount) & " 筆資料,  目前轉到第  " & CStr(Rs4.AbsolutePosition) & " 筆 !!      " & PAGTRN
             ' Two lines are the base for every row. Each non-blank description line from 2 to 10
