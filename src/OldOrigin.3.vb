@@ -56,6 +56,9 @@ Public Sub CloseRsConn()
         RsOp3 = ""
     End If
     If RsOp4 = "Y" Then
+        Rs4.Close()
+        Conn4.Close()
+        RsOp4 = ""
     End If
     If RsOp5 = "Y" Then
         Rs5.Close()
