@@ -57,14 +57,14 @@ Partial Public Class OldOrigin
             Rs8.MoveNext()
         Loop
 
-        VOTP1 = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+        VOTP1 = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
         ' Over 110 characters, the joined quantities are split: Text430 to Text438 go on the first
-        ' line and Text439 to Text446 on the second. Each piece keeps its trailing comma.
+        ' line and Text439 to Text447 on the second. Each piece keeps its trailing comma.
         If Len(VOTP1) > 110 Then
             FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text)
-            OMK = Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+            OMK = Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
         Else
-            FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+            FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
             OMK = ""
         End If
 
@@ -248,7 +248,7 @@ Partial Public Class OldOrigin
         OpenUpLtrFile()
         ExpOdrToHistory.UpLtrRs.MoveFirst()
         ' A group whose field holds only blanks adds nothing, and its scale word is dropped with
-        ' it.
+        ' it, except that THOUSAND stays when the hundred-thousands group is set.
         YYY = Trim(CStr(ExpOdrToHistory.UpLtrRs.Fields.Item(XX0).Value))
         If YYY <> "" Then
             YYY = " " & Trim(CStr(ExpOdrToHistory.UpLtrRs.Fields.Item(XX0).Value)) & " MILLON"
@@ -267,7 +267,11 @@ Partial Public Class OldOrigin
         If YYY2 <> "" Then
             YYY2 = " " & Trim(CStr(ExpOdrToHistory.UpLtrRs.Fields.Item(XX2).Value)) & " THOUSAND"
         Else
-            YYY2 = Space(0)
+            If YYY1 <> "" Then
+                YYY2 = " THOUSAND"
+            Else
+                YYY2 = Space(0)
+            End If
         End If
 
         YYY3 = Trim(CStr(ExpOdrToHistory.UpLtrRs.Fields.Item(XX3).Value))
