@@ -12,7 +12,7 @@ Partial Public Class OldOrigin
         ' Tries sizes 20, 18, 16 and 14 in turn and uses the first one whose width fits. If the
         ' name is too wide even at 14, it is not printed and CY does not move.
         If MTIT = "0" Then
-            XFont = New Font("TIMES NEW ROMAN", 20, FontStyle.Regular Or FontStyle.Bold)
+            XFont = New Font("標楷體", 20)
             Printer.FontName = "標楷體"
             Printer.FontSize = 20
             Printer.FontBold = False
@@ -29,7 +29,7 @@ Partial Public Class OldOrigin
                 PAGEREST = PAGEREST - 10 - g.MeasureString(OURCO, XFont).Height * 15
                 CY = 10 + CY + g.MeasureString(OURCO, XFont).Height * 15
             Else
-                XFont = New Font("TIMES NEW ROMAN", 18)
+                XFont = New Font("標楷體", 18)
                 Printer.FontSize = 18
                 If ((g.MeasureString(OURCO, XFont).Width) * 15) <= 10773 Then
                     Printer.CurrentX = 567 + ((10773 - ((g.MeasureString(OURCO, XFont).Width) * 15)) / 2)
@@ -39,7 +39,7 @@ Partial Public Class OldOrigin
                     PAGEREST = PAGEREST - 10 - g.MeasureString(OURCO, XFont).Height * 15
                     CY = 10 + CY + g.MeasureString(OURCO, XFont).Height * 15
                 Else
-                    XFont = New Font("TIMES NEW ROMAN", 16)
+                    XFont = New Font("標楷體", 16)
                     Printer.FontSize = 16
                     If ((g.MeasureString(OURCO, XFont).Width) * 15) <= 10773 Then
                         Printer.CurrentX = 567 + ((10773 - ((g.MeasureString(OURCO, XFont).Width) * 15)) / 2)
@@ -49,7 +49,7 @@ Partial Public Class OldOrigin
                         PAGEREST = PAGEREST - 10 - g.MeasureString(OURCO, XFont).Height * 15
                         CY = 10 + CY + g.MeasureString(OURCO, XFont).Height * 15
                     Else
-                        XFont = New Font("TIMES NEW ROMAN", 14)
+                        XFont = New Font("標楷體", 14)
                         Printer.FontSize = 14
                         If ((g.MeasureString(OURCO, XFont).Width) * 15) <= 10773 Then
                             Printer.CurrentX = 567 + ((10773 - ((g.MeasureString(OURCO, XFont).Width) * 15)) / 2)
