@@ -283,9 +283,9 @@ Partial Public Class OldOrigin
 			Printer.CurrentY = CY + 35
 			Printer.Print(VB.Trim(Text813.Text))
 			CY = CY + LINH: PAGEREST = PAGEREST - LINH
-			Printer.DrawWidth = 1
-			Printer.Line(FldPnt1, CY, FldPnt5, CY)
 		End If
+		Printer.DrawWidth = 1
+		Printer.Line(FldPnt1, CY, FldPnt5, CY)
 		'*****************************************************************************
 		XFont = New Font("標楷體", 11)
 		' XFont was switched to 標楷體 just before this, so the measured width matches the Chinese
@@ -373,6 +373,7 @@ Partial Public Class OldOrigin
 		
 		Printer.FontName = "標楷體"
 		Printer.FontSize = 11
+		XFont = New Font("標楷體", 11)
 		Printer.CurrentX = FldPnt2 - (g.MeasureString("貨品明細: ", XFont).Width * 15)
 		Printer.CurrentY = CY + 35
 		Printer.Print("貨品明細:")
