@@ -156,7 +156,7 @@ Partial Public Class OldOrigin
 
             ' The contact line joins phone, fax and e-mail with two spaces between each. It steps
             ' through 12, 11, 10 and 9 pt, and is left out if none of these fits.
-            XFont = New Drawing.Font("TIMES NEW ROMAN", 12)
+            XFont = New Drawing.Font("標楷體", 12)
             If g.MeasureString(OURTEL & "  " & OURFAX & "  " & OUREMAIL, XFont).Width <= 718.2 Then
                 XFont = New Drawing.Font("標楷體", 12)
                 RowTrn += 1
