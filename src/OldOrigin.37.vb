@@ -40,31 +40,32 @@ Partial Public Class OldOrigin
                     OURFAX = ""
                     OUREMAIL = ""
                 Else
-                    If Trim(Rs8.Fields("NAME").Value) <> "" Then
-                        OURCO = Trim(Rs8.Fields("NAME").Value)
+                    OURADD2 = ""
+                    If Trim(FieldText(Rs8.Fields("NAME").Value)) <> "" Then
+                        OURCO = Trim(FieldText(Rs8.Fields("NAME").Value))
                     Else
                         OURCO = ""
                     End If
-                    If Trim(Rs8.Fields("ADD1").Value) <> "" Then
+                    If Trim(FieldText(Rs8.Fields("ADD1").Value)) <> "" Then
                         ' ADD2 is joined to ADD1 with no space, and only when ADD1 is not blank.
-                        OURADD1 = Trim(Rs8.Fields("ADD1").Value) & Trim(Rs8.Fields("ADD2").Value)
+                        OURADD1 = Trim(FieldText(Rs8.Fields("ADD1").Value)) & Trim(FieldText(Rs8.Fields("ADD2").Value))
                     Else
                         OURADD1 = ""
                     End If
-                    If Trim(Rs8.Fields("TEL1").Value) <> "" Then
+                    If Trim(FieldText(Rs8.Fields("TEL1").Value)) <> "" Then
                         ' The label is added only when there is a value, so a blank field never
                         ' prints as a bare "TEL: ".
-                        OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value)
+                        OURTEL = "TEL: " & Trim(FieldText(Rs8.Fields("TEL1").Value))
                     Else
                         OURTEL = ""
                     End If
-                    If Trim(Rs8.Fields("FAX1").Value) <> "" Then
-                        OURFAX = "FAX: " & Trim(Rs8.Fields("FAX1").Value)
+                    If Trim(FieldText(Rs8.Fields("FAX1").Value)) <> "" Then
+                        OURFAX = "FAX: " & Trim(FieldText(Rs8.Fields("FAX1").Value))
                     Else
                         OURFAX = ""
                     End If
-                    If Trim(Rs8.Fields("EMAIL1").Value) <> "" Then
-                        OUREMAIL = "E-MAIL: " & Trim(Rs8.Fields("EMAIL1").Value)
+                    If Trim(FieldText(Rs8.Fields("EMAIL1").Value)) <> "" Then
+                        OUREMAIL = "E-MAIL: " & Trim(FieldText(Rs8.Fields("EMAIL1").Value))
                     Else
                         OUREMAIL = ""
                     End If
@@ -78,6 +79,7 @@ Partial Public Class OldOrigin
                 Mdb9 = OCstmDir & "CSTMLIST.MDB;"
                 Conn9 = CreateObject("ADODB.Connection")
                 Rs9 = CreateObject("ADODB.Recordset")
+                Try
                 Conn9.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb9 & "Jet OLEDB:Database Password=" & PSWD & ";")
                 Rs9.CursorLocation = 2
                 Rs9.ActiveConnection = Conn9
@@ -86,7 +88,7 @@ Partial Public Class OldOrigin
                 Rs9.Source = "SELECT * FROM CSTMLIST WHERE SNME = '" & Replace(Text5(0).Text, "'", "''") & "' ORDER BY SNME "
                 Rs9.Open()
                 ' Only the first matching row is read.
-                If Rs9.RecordCount > 0 Then
+                If Not Rs9.EOF Then
                     If Trim(Rs9.Fields("NAMEA").Value) <> "" Then
                         ' NAMEB is added only when NAMEA is not blank.
                         OURCO = Trim(Rs9.Fields("NAMEA").Value) & " " & Trim(Rs9.Fields("NAMEB").Value)
@@ -128,8 +130,10 @@ Partial Public Class OldOrigin
                     OURFAX = ""
                     OUREMAIL = ""
                 End If
-                Rs9.Close()
-                Conn9.Close()
+                Finally
+                    If Rs9.State <> 0 Then Rs9.Close()
+                    If Conn9.State <> 0 Then Conn9.Close()
+                End Try
 
             End If
         Else
@@ -162,5 +166,10 @@ Partial Public Class OldOrigin
             SoDataPtoEXCEL()
         End If
 End Sub
+
+    Private Function FieldText(ByVal Value As Object) As String
+        If Value Is Nothing OrElse IsDBNull(Value) Then Return ""
+        Return CStr(Value)
+    End Function
 
 End Class
