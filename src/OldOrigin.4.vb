@@ -24,6 +24,7 @@ Partial Public Class OldOrigin
                     End If
                 Next
                 '-----
+                Myvalue = ExpTableStru.PKTRN
                 If ExpTableStru.PRTFORM = "ORIGEN" Or ExpTableStru.PRTFORM = "ORIGEB" Or ExpTableStru.PRTFORM = "ORIGEC" Then
                     Message = "系統內定是列印第 " & ExpTableStru.PKTRN & " 批, 可於此改別批 !!"
                     DefaultValue = ExpTableStru.PKTRN
@@ -62,10 +63,10 @@ Partial Public Class OldOrigin
                     End If
                     Myvalue = InputBox(Message, Title, DefaultValue, ScrRate * 2500, ScrRate2 * 2500)
                 End If
-                ' Myvalue is a form field. If PRTFORM matches none of the forms above, it still
-                ' holds an earlier answer. A cancelled InputBox returns "", which leaves PKTRN
-                ' empty.
-                ExpTableStru.PKTRN = Trim(Myvalue)
+                ' Myvalue starts as the default batch, so it is kept when PRTFORM matches none of
+                ' the forms above. A cancelled InputBox returns "", and then the default batch is
+                ' kept.
+                If Trim(Myvalue) <> "" Then ExpTableStru.PKTRN = Trim(Myvalue)
             Else
 				ExpTableStru.PKTRN = "1"
             End If
@@ -97,7 +98,7 @@ Partial Public Class OldOrigin
                 SqlString8 = "PIRECORD"
                 Rs8.Open(SqlString8, Conn8, adOpenKeyset, adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 RsOp8 = "Y"
-                Rs8.Seek(New Object() {ExpTableStru.PINO, ExpTableStru.PKTRN})
+                Rs8.Seek(ExpTableStru.PINO)
                 If Rs8.EOF = True Then
                     ExpTableStru.AdoPiRcFile()
                     Mdb9 = OperDir & "PIRECORD.MDB;"
