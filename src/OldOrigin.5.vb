@@ -147,13 +147,13 @@ Partial Public Class OldOrigin
             FramBnd.Controls("OptBnd1").Top = ProSinMdl01.ScrRate * 250
             FramBnd.Controls("OptBnd1").Left = ProSinMdl01.ScrRate2 * 500
             FramBnd.Controls("OptBnd1").Height = ProSinMdl01.ScrRate * 300
-            FramBnd.Controls("OptBnd1").Width = ProSinMdl01.ScrRate * 4300
+            FramBnd.Controls("OptBnd1").Width = ProSinMdl01.ScrRate2 * 4300
             FramBnd.Controls("OptBnd1").Text = "要重調港口,金額, 品名, ..等."
             FramBnd.Controls("OptBnd2").Visible = True
             FramBnd.Controls("OptBnd2").Top = ProSinMdl01.ScrRate * 250
             FramBnd.Controls("OptBnd2").Left = ProSinMdl01.ScrRate2 * 4900
             FramBnd.Controls("OptBnd2").Height = ProSinMdl01.ScrRate * 300
-            FramBnd.Controls("OptBnd2").Width = ProSinMdl01.ScrRate * 1500
+            FramBnd.Controls("OptBnd2").Width = ProSinMdl01.ScrRate2 * 1500
             FramBnd.Controls("OptBnd2").Text = "不要重調"
             ' Re-pulling ports, amounts and item names is the default; the user must pick OptBnd2
             ' to skip it.
