@@ -69,7 +69,7 @@ Partial Public Class OldOrigin
                     Else
                         ' A blank department is filled from DptChoose and saved on the line, so
                         ' the second pass reads the same department without choosing again.
-                        If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                        If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                             DEPTCODE = DptChoose
                             Rs1.Fields("OTR5").Value = DEPTCODE
                             Rs1.Update()
@@ -85,7 +85,7 @@ Partial Public Class OldOrigin
                     ' A carton range PK1..PK2 holds PK2 - PK1 + 1 identical cartons. For example,
                     ' PK1 = 3 and PK2 = 7 gives 5 cartons; with SQ = 12, NW = 2.5 and GW = 3.1
                     ' that gives Q = 60, TNW = 12.5 and TGW = 15.5.
-                    If IsDBNull(Rs1.Fields("PK2").Value) = False And Rs1.Fields("PK2").Value > 0 Then
+                    If IsDBNull(Rs1.Fields("PK2").Value) = False AndAlso Rs1.Fields("PK2").Value > 0 Then
                         Rs1.Fields("S2").Value = "-"
 
                         Rs1.Fields("Q").Value = (Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value + 1) * Rs1.Fields("SQ").Value                               '20091001
@@ -117,7 +117,7 @@ Partial Public Class OldOrigin
                         '#1060830  Replace PMEA WITH TMEA
                         Rs1.Fields("TMEA").Value = Rs1.Fields("MEA").Value
 
-                        If Not IsDBNull(Rs1.Fields("PK1").Value) And Rs1.Fields("PK1").Value > 0 Then        '-----------' 1020620 ' 
+                        If Not IsDBNull(Rs1.Fields("PK1").Value) AndAlso Rs1.Fields("PK1").Value > 0 Then        '-----------' 1020620 ' 
                             Rs1.Fields("CTN1").Value = 1
                         Else
                             Rs1.Fields("CTN1").Value = 0
@@ -206,7 +206,7 @@ Partial Public Class OldOrigin
                             OTEXPN = "PK" + Format(S1, "00")
                             BB = "BQ" + Format(S1, "00")
 
-                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                 If Rs3.Fields(OTEXPN).Value = PKNO Then
 
                                     Rs3.Fields(BB).Value = 0
@@ -326,7 +326,7 @@ Partial Public Class OldOrigin
                         ' is taken from the order's quoted price; lines that already have one keep
                         ' it.
                         If CaseType = "HKS" Then
-                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) = True Or Rs1.Fields("UPBRANCH").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) = True OrElse Rs1.Fields("UPBRANCH").Value = 0 Then
 
                                 Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                             End If
@@ -475,7 +475,7 @@ Partial Public Class OldOrigin
 
                             ' OTR4 is the shipment batch; blank becomes 0, and the value is stored
                             ' as BATCH on new Rs4 rows.
-                            If IsDBNull(Rs1.Fields("OTR4").Value) = True Or Trim(Rs1.Fields("OTR4").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR4").Value) = True OrElse Trim(Rs1.Fields("OTR4").Value) = "" Then
                                 SHPBTH = 0
                             Else
                                 SHPBTH = Rs1.Fields("OTR4").Value
@@ -559,7 +559,7 @@ Partial Public Class OldOrigin
                                         ' matches before an empty slot, the first empty slot takes
                                         ' PKNO and the quantity. With all 15 slots holding other
                                         ' numbers, the quantity goes into no slot.
-                                        If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                        If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                             If Rs3.Fields(OTEXPN).Value = PKNO Then
                                                 Rs3.Fields(BB).Value = Rs3.Fields(BB).Value + TEMPQ
                                                 S = 16
@@ -835,7 +835,7 @@ Partial Public Class OldOrigin
                             Rs1.Fields("UPCBC").Value = Rs3.Fields("UPCBC").Value
                             Rs1.Fields("UPINV").Value = Rs3.Fields("UPINV").Value
 
-                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) = True Or Rs1.Fields("UPBRANCH").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) = True OrElse Rs1.Fields("UPBRANCH").Value = 0 Then
 
                                 Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                             End If
