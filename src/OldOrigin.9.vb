@@ -23,8 +23,8 @@ Partial Public Class OldOrigin
         TTMEA = 0   '材積
         TTPKG = 0   '箱數
         ' Start from the first row so the totals cover the whole recordset, wherever the cursor
-        ' was left. On an empty recordset, ADO raises an error on MoveFirst.
-        Rs1.MoveFirst() '從ADO表的第一筆開始取資料
+        ' was left. On an empty recordset MoveFirst is skipped, since ADO raises an error on it.
+        If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst() '從ADO表的第一筆開始取資料
         Do While Rs1.EOF() <> True
             Text = " ***********************************  系統開啟檔案 [1] ************"
             ' Rows marked "*" are order remarks. They add nothing to any total, but they still
