@@ -17,6 +17,7 @@ Partial Public Class OldOrigin
                 ' This call runs before each row is written, so whatever it leaves in the fields
                 ' and flags is what that row uses.
                 ExcelFldKind2()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 ' RowTrn must hold the last row already used on entry. It is advanced before
                 ' writing, so each call continues directly below the previous one.
@@ -197,6 +198,7 @@ Partial Public Class OldOrigin
         ' column C test read whatever value xxi already holds.
         If MTIT = "2" Then
             Call ExcelFldKind2()
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
