@@ -63,8 +63,8 @@ Public Class OperExplain
         ' Hides the grid and CmdReturn first, so only the page and CmdBack remain on screen.
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         ' The browser is kept 100 units shorter than the form so CmdBack, placed 5 below it, still
         ' fits on the form.
         web1.Height = Me.Height - 100
@@ -91,8 +91,8 @@ Public Class OperExplain
     Private Sub Cmd01_Click(sender As System.Object, e As System.EventArgs) Handles Cmd01.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -113,8 +113,8 @@ Public Class OperExplain
     Private Sub Cmd02_Click(sender As System.Object, e As System.EventArgs) Handles Cmd02.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -135,8 +135,8 @@ Public Class OperExplain
     Private Sub Cmd03_Click(sender As System.Object, e As System.EventArgs) Handles Cmd03.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -157,8 +157,8 @@ Public Class OperExplain
     Private Sub Cmd04_Click(sender As System.Object, e As System.EventArgs) Handles Cmd04.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -179,8 +179,8 @@ Public Class OperExplain
     Private Sub Cmd05_Click(sender As System.Object, e As System.EventArgs) Handles Cmd05.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
 
@@ -202,8 +202,8 @@ Public Class OperExplain
     Private Sub Cmd06_Click(sender As System.Object, e As System.EventArgs) Handles Cmd06.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -224,8 +224,8 @@ Public Class OperExplain
     Private Sub Cmd07_Click(sender As System.Object, e As System.EventArgs) Handles Cmd07.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -247,8 +247,8 @@ Public Class OperExplain
 
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -270,8 +270,8 @@ Public Class OperExplain
     Private Sub Cmd09_Click(sender As System.Object, e As System.EventArgs) Handles Cmd09.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -293,8 +293,8 @@ Public Class OperExplain
 
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         MsgBox("建置中 !!!!")
@@ -309,8 +309,8 @@ Public Class OperExplain
     Private Sub Cmd011_Click(sender As System.Object, e As System.EventArgs) Handles Cmd011.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         MsgBox("建置中 !!!!")
@@ -325,8 +325,8 @@ Public Class OperExplain
     Private Sub Cmd012_Click(sender As System.Object, e As System.EventArgs) Handles Cmd012.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -347,8 +347,8 @@ Public Class OperExplain
     Private Sub Cmd013_Click(sender As System.Object, e As System.EventArgs) Handles Cmd013.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         MsgBox("建置中 !!!!")
@@ -363,8 +363,8 @@ Public Class OperExplain
     Private Sub Cmd212_Click(sender As System.Object, e As System.EventArgs) Handles Cmd212.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -385,8 +385,8 @@ Public Class OperExplain
     Private Sub Cmd213_Click(sender As System.Object, e As System.EventArgs) Handles Cmd213.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
@@ -407,11 +407,12 @@ Public Class OperExplain
     Private Sub Cmd214_Click(sender As System.Object, e As System.EventArgs) Handles Cmd214.Click
         ControlHide()
         web1.Visible = True
-        Web1.Top = Me.Top
-        web1.Left = Me.Left
+        Web1.Top = 0
+        web1.Left = 0
         web1.Height = Me.Height - 100
         web1.Width = Me.Width - 30
         If Version = "EN" Then
+            web1.Navigate("C:\EXPENG\EXPLAIN\EXCELPI.mht", False)
         ElseIf Version = "CN" Then
             web1.Navigate("C:\EXPCHS\EXPLAIN\EXCELPI.mht", False)
         Else
@@ -502,9 +503,9 @@ Public Class OperExplain
         Cmd214.Text = "系統轉的 EXCEL P/I"
 
         CmdReturn.Visible = True
-        ' Me.Bottom is Top plus Height, and Load sets Top to 0, so the button sits 70 units above
+        ' The top is taken from the form's Height alone, so the button sits 70 units above
         ' the form's outer bottom edge.
-        CmdReturn.Top = Me.Bottom - 70
+        CmdReturn.Top = Me.Height - 70
         CmdReturn.Left = 0
         CmdReturn.Height = ScrRate * 400
         CmdReturn.Width = ScrRate * 9600
