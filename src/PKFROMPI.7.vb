@@ -84,6 +84,7 @@ Partial Public Class PkFromPi
                                     End If
                                     Rs1.Update()
                                     Rs1.MovePrevious()
+                                    If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
                             End If
                         Else
