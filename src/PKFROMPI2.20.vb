@@ -60,7 +60,7 @@ Partial Public Class PkFromPi2
                 Else
                     ' A row linked to an order clears description boxes Text18..Text117. A row
                     ' without one loads DESP1..DESP10 into those boxes.
-                    If Trim(Rs1.Fields("PIODNB").Value) <> "" And IsDBNull(Rs1.Fields("PIODNB")) = False Then
+                    If IsDBNull(Rs1.Fields("PIODNB").Value) = False AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
                         ' A null or blank OTR5 falls back to the department from DptChoose.
                         If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                             DEPTCODE = DptChoose
