@@ -416,8 +416,8 @@ Partial Public Class PkStmOneScreen
                         End If
                     Else
                         ' This is reached when no key lies at or below the text. It seeks the
-                        ' first key at or above the text and steps back one. At BOF the start is
-                        ' kept.
+                        ' first key at or above the text and steps back one. At BOF it steps
+                        ' forward again and the page starts at that first key.
                         Rs2.Requery()
                         Rs2.Index = "PINUMBER"
                         Rs2.Seek(Trim(TextRs2Seek.Text), ADODB.SeekEnum.adSeekAfterEQ)
@@ -426,8 +426,8 @@ Partial Public Class PkStmOneScreen
                             If Not Rs2.bof Then
                                 BgnItemRs2 = Rs2.Fields("PINUMBER").value
                             Else
-                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                BgnItemRs2 = BgnItemRs2
+                                Rs2.moveNext()
+                                BgnItemRs2 = Rs2.Fields("PINUMBER").value
                             End If
                         Else
                             ' BgnItemRs2 is left as it was, so the current page is redrawn.
