@@ -231,7 +231,11 @@ Partial Public Class PkFromPi
                 BgnRecNoRs5 = Rs5.Fields("ITMREC").Value
             End If
         End If
-        PiItemShow()
+        If NowOPerType = "PK" Then
+            PiItemShowForPkaddIn()
+        Else
+            PiItemShow()
+        End If
     End Sub
 
     Private Sub DGd5_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DGd5.CellBeginEdit
