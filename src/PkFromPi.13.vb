@@ -12,7 +12,7 @@ Partial Public Class PkFromPi
 
         Select Case NowOPerType
             Case "PK"
-                If DGd5.CurrentCell.ColumnIndex = 0 Then
+                If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                     If NowPkgType = "2TO1" Then
                         ' Column 7 is set to "0" when it is not numeric, so the conversion below
                         ' can't fail. A non-numeric leftover is therefore treated as none.
@@ -162,14 +162,14 @@ Partial Public Class PkFromPi
             ' every click, unmarking included, and moves no counter.
             Case Else
                 'PKPARTIAL 
-                If DGd5.CurrentCell.ColumnIndex = 0 Then
+                If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                     If Not IsNumeric(DGd5.Item(5, DGd5.CurrentRow.Index).Value) Then
                         DGd5.Item(5, DGd5.CurrentRow.Index).Value = "0"
                     End If
                     If CDbl(Str(DGd5.Item(5, DGd5.CurrentRow.Index).Value)) > 0 Then
                         ' All four of columns 8 to 11 must be positive before anything is
                         ' computed. This keeps column 8, the divisor below, from being zero.
-                        If CDbl(Str(DGd5.Item(8, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(9, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(10, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(11, DGd5.CurrentRow.Index).Value)) > 0 Then
+                        If IsNumeric(DGd5.Item(8, DGd5.CurrentRow.Index).Value) AndAlso IsNumeric(DGd5.Item(9, DGd5.CurrentRow.Index).Value) AndAlso IsNumeric(DGd5.Item(10, DGd5.CurrentRow.Index).Value) AndAlso IsNumeric(DGd5.Item(11, DGd5.CurrentRow.Index).Value) AndAlso (CDbl(Str(DGd5.Item(8, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(9, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(10, DGd5.CurrentRow.Index).Value)) > 0 And CDbl(Str(DGd5.Item(11, DGd5.CurrentRow.Index).Value)) > 0) Then
                             ' Full cartons are the quantity over the per-carton count in column 8,
                             ' rounded down: 125 / 20 gives 6.
                             DGd5.Item(6, DGd5.CurrentRow.Index).Value = Int(CDbl(Str(DGd5.Item(5, DGd5.CurrentRow.Index).Value)) / CDbl(Str(DGd5.Item(8, DGd5.CurrentRow.Index).Value)))
