@@ -16,7 +16,7 @@ Partial Public Class PkFromPi
             Rs5.Requery()
             Rs5.Index = "FCTY"
         End If
-        Rs5.MoveFirst()
+        If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
         '先计算包装箱
         Do While Rs5.EOF = False
             If Rs5.Fields("MEMK").Value = "*" Then
