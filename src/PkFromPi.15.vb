@@ -12,17 +12,6 @@ Partial Public Class PkFromPi
         Para2 = "AD"
         TXT1SHOW = "1"
         Dim xxi1 As Integer
-        xxi1 = 1 : If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
-                ' Quantity for a carton range is cartons times quantity per carton. For example,
-                ' cartons 5 to 8 at 12 each gives (8 - 5 + 1) * 12 = 48. This value is later added
-                ' to the item's shipped quantity.
-                QTYCHK = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
-            Else
-                ' With no end carton, the quantity is the per-carton quantity as entered.
-                QTYCHK = Text12.Text
-            End If
-        End If
 
         ' Positions Rs5 on the item's row, either by item record or by factory plus record,
         ' whichever index is current. Seek mode 1 is adSeekFirstEQ.
@@ -277,6 +266,7 @@ Partial Public Class PkFromPi
                 Rs1.Fields("A1").Value = "@"
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
 
                 Rs1.Fields("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
@@ -498,6 +488,18 @@ Partial Public Class PkFromPi
                     PKREC = PKREC + 1
                 End If
 
+            End If
+
+            xxi1 = 1 : If Para2 = "AD" Then
+                If Text11.Text <> 0 Then
+                    ' Quantity for a carton range is cartons times quantity per carton. For example,
+                    ' cartons 5 to 8 at 12 each gives (8 - 5 + 1) * 12 = 48. This value is later added
+                    ' to the item's shipped quantity.
+                    QTYCHK = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
+                Else
+                    ' With no end carton, the quantity is the per-carton quantity as entered.
+                    QTYCHK = Text12.Text
+                End If
             End If
 
             ' Re-finds the item row after the requery, with the same lookup as above, before its
