@@ -87,21 +87,21 @@ Partial Class PkFromPi
                 Else
                     Txt1.Text = ""
                 End If
-                ' Fields from here on are assigned without a null check, unlike PINUMBER and
+                ' Fields from here on also show a null as blank, like PINUMBER and
                 ' ODRNBR above.
-                Txt2.Text = Rs2![DATE].Value
-                Txt3.Text = Rs2!TLE.Value
-                Txt4.Text = Rs2!COUNTRY.Value
-                Txt5.Text = Rs2!TERMS.Value
-                Txt6.Text = Rs2!QDLR.Value
-                Txt7.Text = Rs2!QRAT.Value
-                Txt8.Text = Rs2!QCAC.Value
-                Txt9.Text = Rs2!AM.Value
-                Txt10.Text = Rs2!PUMRK.Value
-                Txt11.Text = Rs2!CUSTOMER.Value
-                Txt12.Text = Rs2!ADDRESS.Value
-                Txt13.Text = Rs2!CITY.Value
-                Txt14.Text = Rs2!ODRDTE.Value
+                Txt2.Text = If(IsDBNull(Rs2![DATE].Value), "", Rs2![DATE].Value)
+                Txt3.Text = If(IsDBNull(Rs2!TLE.Value), "", Rs2!TLE.Value)
+                Txt4.Text = If(IsDBNull(Rs2!COUNTRY.Value), "", Rs2!COUNTRY.Value)
+                Txt5.Text = If(IsDBNull(Rs2!TERMS.Value), "", Rs2!TERMS.Value)
+                Txt6.Text = If(IsDBNull(Rs2!QDLR.Value), "", Rs2!QDLR.Value)
+                Txt7.Text = If(IsDBNull(Rs2!QRAT.Value), "", Rs2!QRAT.Value)
+                Txt8.Text = If(IsDBNull(Rs2!QCAC.Value), "", Rs2!QCAC.Value)
+                Txt9.Text = If(IsDBNull(Rs2!AM.Value), "", Rs2!AM.Value)
+                Txt10.Text = If(IsDBNull(Rs2!PUMRK.Value), "", Rs2!PUMRK.Value)
+                Txt11.Text = If(IsDBNull(Rs2!CUSTOMER.Value), "", Rs2!CUSTOMER.Value)
+                Txt12.Text = If(IsDBNull(Rs2!ADDRESS.Value), "", Rs2!ADDRESS.Value)
+                Txt13.Text = If(IsDBNull(Rs2!CITY.Value), "", Rs2!CITY.Value)
+                Txt14.Text = If(IsDBNull(Rs2!ODRDTE.Value), "", Rs2!ODRDTE.Value)
                 Txt15.Text = ""
                 Txt16.Text = ""
             End If
@@ -206,8 +206,8 @@ Partial Class PkFromPi
                 Txt10.Text = Rs5!GW.Value
                 Txt11.Text = Rs5!PACK.Value
                 Txt12.Text = Rs5!QTY.Value
-                Txt13.Text = Rs5!BQ01.Value - Rs5!BQ02.Value - Rs5!BQ03.Value - Rs5!BQ04.Value - Rs5!BQ05.Value - _
-                                Rs5!BQ06.Value - Rs5!BQ07.Value - Rs5!BQ08.Value - Rs5!BQ09.Value - Rs5!BQ10.Value
+                Txt13.Text = Rs5!BQ01.Value + Rs5!BQ02.Value + Rs5!BQ03.Value + Rs5!BQ04.Value + Rs5!BQ05.Value + _
+                                Rs5!BQ06.Value + Rs5!BQ07.Value + Rs5!BQ08.Value + Rs5!BQ09.Value + Rs5!BQ10.Value
                 ' Each of the first three breakdowns is shown as quantity/packing, for example
                 ' "30/" followed by PK01.
                 Txt14.Text = Rs5!BQ01.Value & "/" & Rs5!PK01.Value
