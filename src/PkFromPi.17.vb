@@ -161,7 +161,7 @@ Partial Public Class PkFromPi
                     If (Para2 = "AM" Or Para2 = "DL") Then
                         ' A line with an order number but RCN 0 is deleted in both modify and
                         ' delete mode. Its fields are never loaded for editing.
-                        If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+                        If IsDBNull(Rs1.Fields("PIODNB").Value) = False AndAlso Rs1.Fields("PIODNB").Value <> "" AndAlso Rs1.Fields("RCN").Value = 0 Then
                             MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                             ' Requery refreshes the rows, and Index is set to ITMREC so that Seek
                             ' finds the clicked line by its sequence number.
@@ -204,12 +204,13 @@ Partial Public Class PkFromPi
                                 PKRECNO = PKRECNO - 1
                                 Rs1.MovePrevious()
                             End While
+                            Exit Sub
                         Else
                             ' A line with an order number takes its department from OTR5, or from
                             ' DptChoose when OTR5 is null or blank. Its description boxes are
                             ' cleared instead of filled.
-                            If Trim(Rs1.Fields("PIODNB").Value) <> "" And (IsDBNull(Rs1.Fields("PIODNB").Value) = False) Then
-                                If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If (IsDBNull(Rs1.Fields("PIODNB").Value) = False) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
+                                If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                     DEPTCODE = DptChoose
                                 Else
                                     DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
