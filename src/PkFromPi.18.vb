@@ -41,7 +41,7 @@ Partial Public Class PkFromPi
                                                 If Trim(DEPTCODE) = "10" Then
                                                     DEPTDIR = ProSinMdl01.DistDir10
                                                 Else
-                                                    If DEPTCODE = "1" Then
+                                                    If Trim(DEPTCODE) = "1" Then
                                                         DEPTDIR = ProSinMdl01.DistDir1
                                                     Else
                                                         DEPTDIR = ProSinMdl01.DistDir
