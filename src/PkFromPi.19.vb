@@ -331,7 +331,7 @@ Partial Public Class PkFromPi
                         Loop
 
                     Else
-                        If Trim(Rs1!PIODNB.Value) <> "" And IsDBNull(Rs1!PIODNB) = False Then
+                        If IsDBNull(Rs1!PIODNB.Value) = False AndAlso Trim(Rs1!PIODNB.Value) <> "" Then
 
                             ' A null or blank OTR5 falls back to ProSinMdl01.DptChoose.
                             If IsDBNull(Rs1!OTR5.Value) = True OrElse Trim(Rs1!OTR5.Value) = "" Then
