@@ -30,33 +30,33 @@ Partial Class PkFromPi
             ' Each box is rewritten as a plain number, zero meaning not entered, so the later "=
             ' 0" tests and the arithmetic see numeric text; for example "012.50" becomes "12.5".
             ' IPK1 is set only when a start carton is given.
-            If (Text10.Text = 0) Or (Trim(Text10.Text) = "") Then
+            If (Trim(Text10.Text) = "") OrElse (Text10.Text = 0) Then
                 Text10.Text = 0
             Else
                 Text10.Text = CDbl(Text10.Text)
                 IPK1 = Text10.Text
             End If
-            If (Text11.Text = 0) Or (Trim(Text11.Text) = "") Then
+            If (Trim(Text11.Text) = "") OrElse (Text11.Text = 0) Then
                 Text11.Text = 0
             Else
                 Text11.Text = CDbl(Text11.Text)
             End If
-            If (Text12.Text = 0) Or (Trim(Text12.Text) = "") Then
+            If (Trim(Text12.Text) = "") OrElse (Text12.Text = 0) Then
                 Text12.Text = 0
             Else
                 Text12.Text = CDbl(Text12.Text)
             End If
-            If (Text13.Text = 0) Or (Trim(Text13.Text) = "") Then
+            If (Trim(Text13.Text) = "") OrElse (Text13.Text = 0) Then
                 Text13.Text = 0
             Else
                 Text13.Text = CDbl(Text13.Text)
             End If
-            If (Text14.Text = 0) Or (Trim(Text14.Text) = "") Then
+            If (Trim(Text14.Text) = "") OrElse (Text14.Text = 0) Then
                 Text14.Text = 0
             Else
                 Text14.Text = CDbl(Text14.Text)
             End If
-            If (Text15.Text = 0) Or (Trim(Text15.Text) = "") Then
+            If (Trim(Text15.Text) = "") OrElse (Text15.Text = 0) Then
                 Text15.Text = 0
             Else
                 Text15.Text = CDbl(Text15.Text)
@@ -78,6 +78,7 @@ Partial Class PkFromPi
                 ' With only an end number, the end number is also stored as the start carton.
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
                 ' Line quantity is cartons times the per-carton quantity in Text12; 8 cartons of
                 ' 24 give Q = 192.
@@ -299,7 +300,7 @@ Partial Class PkFromPi
                             Rs5.Fields("PSHQTY").Value = QTYCHK2
                         Else
                             Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
-                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value + QTYCHK
+                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value
                         End If
                         slotNo = 11
                     End If
@@ -560,7 +561,11 @@ Partial Class PkFromPi
             Rs1.Seek(PKREC)
             Rs1.Delete()
             Rs1.Update()
-            Rs1.MoveFirst()
+            If Rs1.RecordCount > 0 Then
+                Rs1.MoveFirst()
+            Else
+                Rs1.Requery()
+            End If
             TTNW = 0
             TTGW = 0
             TTMEA = 0
