@@ -206,11 +206,11 @@ Partial Public Class PkFromPi
                 MFA = Rs5.Fields("FCTY").Value
                 If Rs5.Fields("BQ18").Value > 0 Then
                     ' Position counts every marked row, including rows with BQ18 = 0. For example,
-                    ' with 3 marked items the first gets carton LASTPKG+1, its letter and
+                    ' with 3 marked items the first gets the entered carton number, its letter and
                     ' OptItem1. The second gets carton 0 and OptItem2. The third gets carton 0,
                     ' the entered weights and volume, and OptItem3.
                     If Twoto1Trn = 1 Then
-                        Text10.Text = LASTPKG + 1
+                        Text10.Text = OldText10
                         Text16.Text = OldText16
                         OptItem1.Checked = True
                     Else
@@ -225,6 +225,7 @@ Partial Public Class PkFromPi
 
                     If Twoto1Trn = Twoto1Qty Then
                         Text10.Text = 0
+                        Text16.Text = ""
                         Text13.Text = OldText13
                         Text14.Text = OldText14
                         Text15.Text = OldText15
@@ -295,6 +296,7 @@ Partial Public Class PkFromPi
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
 
             BgnItemRs1 = Rs1.Fields("ITMREC").Value
             NowRs1Size = "SMALL"
