@@ -28,10 +28,10 @@ Partial Public Class PkFromPi
         Next
 
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 ' QTYCHK is the quantity this entry packs, and it is credited to the source item
                 ' further down. Cartons 5 to 8 with 12 per carton give (8 - 5 + 1) * 12 = 48. With
-                ' no end carton it is the per-carton quantity alone.
+                ' no start or end carton it is the per-carton quantity alone.
                 QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text
             Else
                 QTYCHK = Text12.Text
@@ -276,6 +276,7 @@ Partial Public Class PkFromPi
                 ' With no start carton, PK1 takes the end carton number.
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
 
                 Rs1.Fields("Q").Value = (Text11.Text - Text10.Text + 1) * Text12.Text
