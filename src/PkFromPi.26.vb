@@ -220,6 +220,7 @@ Partial Public Class PkFromPi
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             End While
+            If Rs1.BOF Then Rs1.MoveFirst()
             BgnItemRs1 = Rs1!ITMREC
             NowRs1Size = "SMALL"
             BeginShowRs1 = "N"
