@@ -20,6 +20,8 @@ Partial Public Class PkFromPi
                 PanelRs1Pk.Controls("Text1" & CStr(Z)).Text = 0
             End If
         Next Z
+        ' A line with only an end carton starts and ends at that carton, so it counts as one.
+        If CDbl(Text10.Text) = 0 Then Text10.Text = Text11.Text
         ' Carton count times quantity per carton, because the range is inclusive: cartons 5 to 8
         ' with 12 each gives (8 - 5 + 1) * 12 = 48. The Else belongs to the inner If, so with no
         ' end carton QTYCHK is the single-carton quantity. It must be set here, before the item
