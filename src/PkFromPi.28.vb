@@ -90,6 +90,7 @@ Partial Public Class PkFromPi
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
             BgnItemRs1 = Rs1.Fields("ITMREC").Value  '记住最后一个记录
             NowRs1Size = "SMALL"
             BeginShowRs1 = "N"
