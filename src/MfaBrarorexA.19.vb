@@ -86,6 +86,7 @@ Partial Module MfaBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ExpTableStru.DbsName + ";Jet OLEDB:Database Password=" + PSWD + ";" 'For database 
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 

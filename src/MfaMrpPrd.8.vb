@@ -166,6 +166,7 @@ Partial Module MfaMrpPrd
             Cat = New ADOX.Catalog
                    '建立新的資料庫
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             Cat = Nothing
         End If

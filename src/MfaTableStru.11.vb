@@ -166,6 +166,7 @@ Partial Module MfaTableStru
 
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
 
         End If
