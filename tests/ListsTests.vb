@@ -812,6 +812,25 @@ Public Class ListsTests
     End Sub
 
     <Fact>
+    Public Sub Y09_DecliningAnotherFolder_KeepsTheSavedPath()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdMtnA4)
+            Dim n = t.Forms.NetPath
+            t.Click(n.CmdSet1)
+            t.Answers.Enqueue("D:\SERVER")
+            t.Click(n.CmdSetNet)
+            t.Answers.Enqueue("D:\OTHER")
+            t.Answers.Enqueue("N")
+            t.Click(n.CmdSetNet)
+            Assert.Contains("你所選的伺服器資料夾和存檔中的不是同一資料夾你確定要以現在的取代嗎 ?", t.Messages)
+            Assert.Equal("D:\SERVER\Topexp01\", TestSupport.Rows("C:\TOPEXP\DISTSIN.MDB", "SELECT * FROM DISTLIST")(0)("NTDIR1"))
+            Assert.False(IO.Directory.Exists(t.FilePath("D:\OTHER\Topexp01")))
+            Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Y10_PicturePath_IsSaved()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
