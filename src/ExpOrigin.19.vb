@@ -78,7 +78,7 @@ Partial Public Class ExpOrigin
                 ' The first row always carries an order marker. BATCH that is null or 0 leaves out
                 ' the bracket, for example "...NO. X <<<<<" versus "...NO. X[3] <<<<<".
                 OPINO = Rs4.Fields("PINO").Value
-                If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                 Else
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -170,7 +170,7 @@ Partial Public Class ExpOrigin
                 If OptKind1.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#########0"))
                     ElseIf OptDci1.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "#######0.0"))
@@ -187,7 +187,7 @@ Partial Public Class ExpOrigin
                 ElseIf OptKind3.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#########0"))
                     ElseIf OptDci1.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "#######0.0"))
@@ -204,7 +204,7 @@ Partial Public Class ExpOrigin
                 Else
                     If OptDci0.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#########0"))
                     ElseIf OptDci1.Checked = True Then
                         Text66.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
                         ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "#######0.0"))
@@ -250,7 +250,7 @@ Partial Public Class ExpOrigin
                     If Rs4.Fields("PINO").Value <> OPINO Then
                         OPINO = Rs4.Fields("PINO").Value
                         ExpTableStru.PINO = Rs4.Fields("PINO").Value
-                        If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                        If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                         Else
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -270,7 +270,8 @@ Partial Public Class ExpOrigin
                 TtlWidth = FldLen1 + FldLen2 + FldLen3 + FldLen4 + FldLen5 + FldLen6 + FldLen7 + FldLen8 * 2
             End If
             ' Spare width is 10773 less the table width less 12. The loop ends once this reaches
-            ' 15. A font step taken in the same pass does not cause another measuring pass.
+            ' 15. A font step taken in the same pass sets DifLen to 0, so every column is measured
+            ' again at the new size.
             DifLen = 10773 - TtlWidth - 12
             If DifLen >= 14 Then
                 ' The spare width is split over 10 gaps, two per column. For example, a table
@@ -279,6 +280,7 @@ Partial Public Class ExpOrigin
                 EaMLen = Int(DifLen / 5 / 2)
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If
@@ -420,7 +422,7 @@ Partial Public Class ExpOrigin
                                 Printer.Line(FldPnt1, CY, FldPnt1, CY + LINH)
                                 Printer.Line(FldPnt6, CY, FldPnt6, CY + LINH)
                             End If
-                            Printer.CurrentX = ((FldPnt6 - FldPnt1 - 10 - (g.MeasureString(Text820.Text, XFont).Width * 15)) / 2)
+                            Printer.CurrentX = ((FldPnt6 - FldPnt1 - 10 - (g.MeasureString(Text821.Text, XFont).Width * 15)) / 2)
                             Printer.CurrentY = CY + 30
                             If TOPRINT = "Y" Then Printer.Print(Text821.Text)
                             Printer.DrawWidth = 2

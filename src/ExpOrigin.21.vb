@@ -48,6 +48,7 @@ Partial Public Class ExpOrigin
             LINH = 300
 
             ' XFont is rebuilt from FONTSZ so the measured widths match the printed size.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", CSng(FONTSZ))
             Printer.FontSize = FONTSZ
             Printer.FontBold = False
@@ -155,6 +156,7 @@ Partial Public Class ExpOrigin
                 Printer.Line(FldPnt5, CY, FldPnt5, CY + LINH, -1, False, False)
             End If
 
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", CSng(FONTSZ))
             Printer.FontSize = FONTSZ
             Printer.FontBold = False

@@ -134,7 +134,7 @@ Partial Public Class ExpOrigin
                 FLD8 = MDLR
                 ' The total is the displayed price times the quantity. For example, 1.2345 shown
                 ' with 2 decimals is 1.23, and 1.23 × 100 prints "123.00".
-                FLD9 = Format(MQUP * Rs4.Fields("PSHQTY").Value, "######0.00")
+                FLD9 = Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "######0.00")
             End If
         Else
             ' With brand lines, description lines run from 2 to TtlLin-BndLin. This branch writes
@@ -153,7 +153,6 @@ Partial Public Class ExpOrigin
                 End If
                 If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD3 = Rs4.Fields(DESVAR1)
-                    FLD3 = ""
                     FLD4 = ""
                     FLD5 = ""
                     FLD6 = ""

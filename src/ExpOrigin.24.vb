@@ -53,14 +53,14 @@ Partial Public Class ExpOrigin
             Rs8.MoveNext()
         Loop
         'PROFORMA
-        VOTP1 = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+        VOTP1 = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
         ' A line longer than 100 characters splits after Text438. The other labels go on a second
         ' line.
         If Len(VOTP1) > 100 Then
             FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text)
-            OMK = Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+            OMK = Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
         Else
-            FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text)
+            FASNME = "TOTAL: " & Trim(Text430.Text) & Trim(Text431.Text) & Trim(Text432.Text) & Trim(Text433.Text) & Trim(Text434.Text) & Trim(Text435.Text) & Trim(Text436.Text) & Trim(Text437.Text) & Trim(Text438.Text) & Trim(Text439.Text) & Trim(Text440.Text) & Trim(Text441.Text) & Trim(Text442.Text) & Trim(Text443.Text) & Trim(Text444.Text) & Trim(Text445.Text) & Trim(Text446.Text) & Trim(Text447.Text)
             OMK = ""
         End If
 
@@ -200,7 +200,8 @@ Partial Public Class ExpOrigin
         'Proformer
         Dim B4, B5, B6, B7, B8, B9 As Object
         ' Each slice names a column M00 to M99 in the first UpLtrRs record. An empty word leaves
-        ' out both that group and its scale word.
+        ' out both that group and its scale word, except that THOUSAND stays after a
+        ' hundred-thousands word.
         B4 = Trim(UpLtrRs.Fields(Ch11).Value)
         If B4 <> "" Then
             B4 = " " & Trim(UpLtrRs.Fields(Ch11).Value) & " MILLON"
@@ -217,7 +218,7 @@ Partial Public Class ExpOrigin
         If B6 <> "" Then
             B6 = " " & Trim(UpLtrRs.Fields(Ch13).Value) & " THOUSAND"
         Else
-            B6 = Space(0)
+            If B5 <> "" Then B6 = " THOUSAND" Else B6 = Space(0)
         End If
         B7 = Trim(UpLtrRs.Fields(Ch15).Value)
         If B7 <> "" Then

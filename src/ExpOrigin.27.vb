@@ -13,6 +13,7 @@ Partial Public Class ExpOrigin
                 ' This runs before RowTrn is incremented, so it still sees the number of the
                 ' previous row.
                 ExcelFldKind2()
+                If XFont IsNot Nothing Then XFont.Dispose()
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -151,6 +152,7 @@ Partial Public Class ExpOrigin
         ' column C test use whatever value xxi already holds.
         If MTIT = "2" Then
             ExcelFldKind2()
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn

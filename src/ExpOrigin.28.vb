@@ -134,7 +134,7 @@ Partial Public Class ExpOrigin
                 ' The amount multiplies the formatted price string, not the raw field, so it uses
                 ' the rounded price. For example, UPCBC 1.2345 at two decimals gives "1.23", and
                 ' quantity 100 gives 123.00 rather than 123.45.
-                FLD9 = Format(MQUP * Rs4.Fields("PSHQTY").Value, "######0.00")
+                FLD9 = Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "######0.00")
 
             End If
         Else

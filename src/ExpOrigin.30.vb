@@ -65,7 +65,7 @@ Partial Public Class ExpOrigin
                         Rs4.MoveFirst() : OPINO = Rs4!PINO
                         ' The first record always carries its order's banner. The batch appears in
                         ' brackets only when BATCH is neither null nor 0.
-                        If IsDBNull(Rs4!BATCH) Or Rs4!BATCH = 0 Then
+                        If IsDBNull(Rs4!BATCH) OrElse Rs4!BATCH = 0 Then
                             Rs4!OTL1 = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                         Else
                             Rs4!OTL1 = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4!BATCH & "] <<<<<"
@@ -157,7 +157,7 @@ Partial Public Class ExpOrigin
                             Text66.Text = g.MeasureString(Format(Rs4!UPCBC, "##########"), XFont).Width * 15
                             ' MQUP holds the price as formatted to the chosen decimals, so each
                             ' amount is the quantity times the printed price.
-                            ExpTableStru.MQUP = CDbl(Format(Rs4!UPCBC, "##########"))
+                            ExpTableStru.MQUP = CDbl(Format(Rs4!UPCBC, "#########0"))
                         ElseIf OptDci1.Checked = True Then
                             Text66.Text = g.MeasureString(Format(Rs4!UPCBC, "#######0.0"), XFont).Width * 15
                             ExpTableStru.MQUP = CDbl(Format(Rs4!UPCBC, "#######0.0"))
@@ -174,7 +174,7 @@ Partial Public Class ExpOrigin
                     ElseIf OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             Text66.Text = g.MeasureString(Format(Rs4!QUP, "##########"), XFont).Width * 15
-                            ExpTableStru.MQUP = CDbl(Format(Rs4!QUP, "##########"))
+                            ExpTableStru.MQUP = CDbl(Format(Rs4!QUP, "#########0"))
                         ElseIf OptDci1.Checked = True Then
                             Text66.Text = g.MeasureString(Format(Rs4!QUP, "#######0.0"), XFont).Width * 15
                             ExpTableStru.MQUP = CDbl(Format(Rs4!QUP, "#######0.0"))
@@ -191,7 +191,7 @@ Partial Public Class ExpOrigin
                     Else
                         If OptDci0.Checked = True Then
                             Text66.Text = g.MeasureString(Format(Rs4!UPINV, "##########"), XFont).Width * 15
-                            ExpTableStru.MQUP = CDbl(Format(Rs4!UPINV, "##########"))
+                            ExpTableStru.MQUP = CDbl(Format(Rs4!UPINV, "#########0"))
                         ElseIf OptDci1.Checked = True Then
                             Text66.Text = g.MeasureString(Format(Rs4!UPINV, "#######0.0"), XFont).Width * 15
                             ExpTableStru.MQUP = CDbl(Format(Rs4!UPINV, "#######0.0"))
@@ -235,7 +235,7 @@ Partial Public Class ExpOrigin
                         If Not Rs4.EOF Then
                             If Rs4!PINO <> OPINO Then
                                 OPINO = Rs4!PINO : ExpTableStru.PINO = Rs4!PINO
-                                If IsDBNull(Rs4!BATCH) Or Rs4!BATCH = 0 Then
+                                If IsDBNull(Rs4!BATCH) OrElse Rs4!BATCH = 0 Then
                                     Rs4!OTL1 = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                                 Else
                                     Rs4!OTL1 = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4!BATCH & "] <<<<<"
@@ -278,6 +278,7 @@ Partial Public Class ExpOrigin
                     EaMLen = Int(DifLen / 5 / 2)
                     If EaMLen < 20 Then
                         FONTSZ = FONTSZ - 1
+                        DifLen = 0
                     Else
                         EaMLen = EaMLen
                     End If

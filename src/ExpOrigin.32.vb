@@ -57,14 +57,14 @@ Partial Public Class ExpOrigin
             Rs8.MoveNext()
         Loop
         '============================
-        VOTP1 = "TOTAL: " + Trim(Text430.Text) + Trim(Text431.Text) + Trim(Text432.Text) + Trim(Text433.Text) + Trim(Text434.Text) + Trim(Text435.Text) + Trim(Text436.Text) + Trim(Text437.Text) + Trim(Text438.Text) + Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text)
+        VOTP1 = "TOTAL: " + Trim(Text430.Text) + Trim(Text431.Text) + Trim(Text432.Text) + Trim(Text433.Text) + Trim(Text434.Text) + Trim(Text435.Text) + Trim(Text436.Text) + Trim(Text437.Text) + Trim(Text438.Text) + Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text) + Trim(Text447.Text)
         ' A line longer than 110 characters is split. Slots 430-438 stay on the first line and
-        ' slots 439-446 move to OMK, which is printed only when non-blank.
+        ' slots 439-447 move to OMK, which is printed only when non-blank.
         If Len(VOTP1) > 110 Then
             FASNME = "TOTAL: " + Trim(Text430.Text) + Trim(Text431.Text) + Trim(Text432.Text) + Trim(Text433.Text) + Trim(Text434.Text) + Trim(Text435.Text) + Trim(Text436.Text) + Trim(Text437.Text) + Trim(Text438.Text)
-            OMK = Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text)
+            OMK = Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text) + Trim(Text447.Text)
         Else
-            FASNME = "TOTAL: " + Trim(Text430.Text) + Trim(Text431.Text) + Trim(Text432.Text) + Trim(Text433.Text) + Trim(Text434.Text) + Trim(Text435.Text) + Trim(Text436.Text) + Trim(Text437.Text) + Trim(Text438.Text) + Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text)
+            FASNME = "TOTAL: " + Trim(Text430.Text) + Trim(Text431.Text) + Trim(Text432.Text) + Trim(Text433.Text) + Trim(Text434.Text) + Trim(Text435.Text) + Trim(Text436.Text) + Trim(Text437.Text) + Trim(Text438.Text) + Trim(Text439.Text) + Trim(Text440.Text) + Trim(Text441.Text) + Trim(Text442.Text) + Trim(Text443.Text) + Trim(Text444.Text) + Trim(Text445.Text) + Trim(Text446.Text) + Trim(Text447.Text)
             OMK = ""
         End If
         ' Writing here needs more than 3.5 line heights: a blank line, the total line, and
@@ -244,7 +244,8 @@ Partial Public Class ExpOrigin
         End If
 
         ' Words come from the first record of UpLtrRs. A field that trims to blank drops that
-        ' group and its scale word, so a zero group is left out only when M00 holds nothing.
+        ' group and its scale word, so a zero group is left out only when M00 holds nothing. THOUSAND
+        ' stays after a hundred-thousands word.
         OpenUpLtrFile()
         UpLtrRs.MoveFirst()
         tamli = Trim(UpLtrRs.Fields(tam).Value)
@@ -264,7 +265,7 @@ Partial Public Class ExpOrigin
         If tamli2 <> "" Then
             tamli2 = " " & Trim(UpLtrRs.Fields(tam2).Value) & " THOUSAND"
         Else
-            tamli2 = Space(0)
+            If tamli1 <> "" Then tamli2 = " THOUSAND" Else tamli2 = Space(0)
         End If
         tamli3 = Trim(UpLtrRs.Fields(tam3).Value)
         If tamli3 <> "" Then

@@ -18,7 +18,7 @@ Partial Public Class ExpOrigin
         ' size whose measured width fits within 10773. If no size fits, the line is skipped and CY
         ' and PAGEREST stay unchanged.
         If MTIT = "0" Then
-            XFont = New Font("TIMES NEW ROMAN", 20, FontStyle.Bold)
+            XFont = New Font("標楷體", 20)
             Printer.FontName = "標楷體"
             Printer.FontSize = 20
             Printer.FontBold = False
@@ -35,7 +35,7 @@ Partial Public Class ExpOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
             Else
-                XFont = New Font("TIMES NEW ROMAN", 18)
+                XFont = New Font("標楷體", 18)
                 Printer.FontSize = 18
                 If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
@@ -45,7 +45,7 @@ Partial Public Class ExpOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                 Else
-                    XFont = New Font("TIMES NEW ROMAN", 16)
+                    XFont = New Font("標楷體", 16)
                     Printer.FontSize = 16
                     If g.MeasureString(OURCO, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURCO, XFont).Width * 15)) / 2
@@ -55,7 +55,7 @@ Partial Public Class ExpOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURCO, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURCO, XFont).Height * 15)
                     Else
-                        XFont = New Font("TIMES NEW ROMAN", 14)
+                        XFont = New Font("標楷體", 14)
                         Printer.FontSize = 14
                         ' 14 is the smallest size tried for OURCO here. A longer name is not
                         ' printed at all.
@@ -72,7 +72,7 @@ Partial Public Class ExpOrigin
             End If
             ' The address is measured from 14 down to 11, independently of the size the company
             ' name ended at.
-            XFont = New Font("TIMES NEW ROMAN", 14)
+            XFont = New Font("標楷體", 14)
             Printer.FontSize = 14
             If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
@@ -82,7 +82,7 @@ Partial Public Class ExpOrigin
                 PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                 CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
             Else
-                XFont = New Font("TIMES NEW ROMAN", 13)
+                XFont = New Font("標楷體", 13)
                 Printer.FontSize = 13
                 If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
@@ -92,7 +92,7 @@ Partial Public Class ExpOrigin
                     PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
                 Else
-                    XFont = New Font("TIMES NEW ROMAN", 12)
+                    XFont = New Font("標楷體", 12)
                     Printer.FontSize = 12
                     If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2
@@ -102,7 +102,7 @@ Partial Public Class ExpOrigin
                         PAGEREST = PAGEREST - 10 - (g.MeasureString(OURADD1, XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString(OURADD1, XFont).Height * 15)
                     Else
-                        XFont = New Font("TIMES NEW ROMAN", 11)
+                        XFont = New Font("標楷體", 11)
                         Printer.FontSize = 11
                         If g.MeasureString(OURADD1, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 567 + (10773 - (g.MeasureString(OURADD1, XFont).Width * 15)) / 2

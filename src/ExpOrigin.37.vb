@@ -154,10 +154,9 @@ Partial Public Class ExpOrigin
                 End If
             End If
 
-            ' The first fit test measures the joined line in Times New Roman 12, but the cell is
-            ' written in 標楷體. The smaller sizes are measured in 標楷體. The two spaces between each
-            ' pair of parts count toward the width.
-            XFont = New Font("TIMES NEW ROMAN", 12)
+            ' Every fit test measures the joined line in 標楷體, the font the cell is written in. The
+            ' two spaces between each pair of parts count toward the width.
+            XFont = New Font("標楷體", 12)
             If g.MeasureString(OURTEL & "  " & OURFAX & "  " & OUREMAIL, XFont).Width <= 718.2 Then
                 ' XFont is reset to the written font so that the height taken off PAGEREST below
                 ' is measured in 12-point 標楷體.

@@ -250,53 +250,53 @@ Partial Public Class ExpOrigin
                 Else
                     Text856.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN16").Value) Then
-                    Text857.Text = Rs2.Fields("OLN16").Value
+                If Not IsDBNull(Rs2.Fields("OLN26").Value) Then
+                    Text857.Text = Rs2.Fields("OLN26").Value
                 Else
                     Text857.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN17").Value) Then
-                    Text858.Text = Rs2.Fields("OLN17").Value
+                If Not IsDBNull(Rs2.Fields("OLN27").Value) Then
+                    Text858.Text = Rs2.Fields("OLN27").Value
                 Else
                     Text858.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN18").Value) Then
-                    Text859.Text = Rs2.Fields("OLN18").Value
+                If Not IsDBNull(Rs2.Fields("OLN28").Value) Then
+                    Text859.Text = Rs2.Fields("OLN28").Value
                 Else
                     Text859.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN19").Value) Then
-                    Text860.Text = Rs2.Fields("OLN19").Value
+                If Not IsDBNull(Rs2.Fields("OLN29").Value) Then
+                    Text860.Text = Rs2.Fields("OLN29").Value
                 Else
                     Text860.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN20").Value) Then
-                    Text861.Text = Rs2.Fields("OLN20").Value
+                If Not IsDBNull(Rs2.Fields("OLN30").Value) Then
+                    Text861.Text = Rs2.Fields("OLN30").Value
                 Else
                     Text861.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN21").Value) Then
-                    Text862.Text = Rs2.Fields("OLN21").Value
+                If Not IsDBNull(Rs2.Fields("OLN31").Value) Then
+                    Text862.Text = Rs2.Fields("OLN31").Value
                 Else
                     Text862.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN22").Value) Then
-                    Text863.Text = Rs2.Fields("OLN22").Value
+                If Not IsDBNull(Rs2.Fields("OLN32").Value) Then
+                    Text863.Text = Rs2.Fields("OLN32").Value
                 Else
                     Text863.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN23").Value) Then
-                    Text864.Text = Rs2.Fields("OLN23").Value
+                If Not IsDBNull(Rs2.Fields("OLN33").Value) Then
+                    Text864.Text = Rs2.Fields("OLN33").Value
                 Else
                     Text864.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN24").Value) Then
-                    Text865.Text = Rs2.Fields("OLN24").Value
+                If Not IsDBNull(Rs2.Fields("OLN34").Value) Then
+                    Text865.Text = Rs2.Fields("OLN34").Value
                 Else
                     Text865.Text = ""
                 End If
-                If Not IsDBNull(Rs2.Fields("OLN25").Value) Then
-                    Text866.Text = Rs2.Fields("OLN25").Value
+                If Not IsDBNull(Rs2.Fields("OLN35").Value) Then
+                    Text866.Text = Rs2.Fields("OLN35").Value
                 Else
                     Text866.Text = ""
                 End If

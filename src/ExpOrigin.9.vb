@@ -49,7 +49,7 @@ Partial Public Class ExpOrigin
                         ' A blank OTR5 gets the department from DptChoose, which is written back
                         ' to the line. The second pass, and later runs, then read the stored code
                         ' instead of choosing again.
-                        If IsDBNull(Rs1.Fields("OTR5").Value) = True Or _
+                        If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse _
                            Trim(Rs1.Fields("OTR5").Value) = "" Then
                             DEPTCODE = DptChoose
                             Rs1.Fields("OTR5").Value = DEPTCODE
@@ -58,7 +58,7 @@ Partial Public Class ExpOrigin
                             DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
                         End If
                     End If
-                    If IsDBNull(Rs1.Fields("PK2").Value) = False And _
+                    If IsDBNull(Rs1.Fields("PK2").Value) = False AndAlso _
                        Rs1.Fields("PK2").Value > 0 Then
                         Rs1.Fields("S2").Value = "-"
                         ' The quantity, weights, volume and carton count are recalculated from the
@@ -94,7 +94,7 @@ Partial Public Class ExpOrigin
                         Rs1.Fields("TNW").Value = Rs1.Fields("NW").Value
                         Rs1.Fields("TGW").Value = Rs1.Fields("GW").Value
                         Rs1.Fields("TMEA").Value = Rs1.Fields("MEA").Value
-                        If IsDBNull(Rs1.Fields("PK1").Value) = False And _
+                        If IsDBNull(Rs1.Fields("PK1").Value) = False AndAlso _
                            Rs1.Fields("PK1").Value > 0 Then
                             Rs1.Fields("CTN1").Value = 1
                         Else
@@ -191,7 +191,7 @@ Partial Public Class ExpOrigin
                         For I = 1 To 15
                             OTEXPN = "PK" & Format(I, "00")
                             BB = "BQ" & Format(I, "00")
-                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And _
+                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso _
                                Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                 If Rs3.Fields(OTEXPN).Value = PKNO Then
                                     Rs3.Fields(BB).Value = 0
@@ -291,7 +291,7 @@ Partial Public Class ExpOrigin
                         Rs1.Fields("UPCBC").Value = Rs3.Fields("UPCBC").Value
                         Rs1.Fields("UPINV").Value = Rs3.Fields("UPINV").Value
                         If CaseType = "HKS" Then
-                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) Or _
+                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) OrElse _
                                Rs1.Fields("UPBRANCH").Value = 0 Then
                                 Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                             End If
@@ -377,7 +377,7 @@ Partial Public Class ExpOrigin
                             If GoVer = "SIN" Then
                                 DEPTCODE = "0"
                             Else
-                                If IsDBNull(Rs1.Fields("OTR5").Value) = True Or _
+                                If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse _
                                    Trim(Rs1.Fields("OTR5").Value) = "" Then
                                     DEPTCODE = DptChoose
                                     Rs1.Fields("OTR5").Value = DEPTCODE
@@ -388,7 +388,7 @@ Partial Public Class ExpOrigin
                             End If
                             ' A blank OTR4 gives batch 0. The value is stored as BATCH on new Rs4
                             ' rows.
-                            If IsDBNull(Rs1.Fields("OTR4").Value) = True Or _
+                            If IsDBNull(Rs1.Fields("OTR4").Value) = True OrElse _
                                Trim(Rs1.Fields("OTR4").Value) = "" Then
                                 SHPBTH = 0
                             Else
@@ -467,7 +467,7 @@ Partial Public Class ExpOrigin
                                     For I = 1 To 15
                                         OTEXPN = "PK" & Format(I, "00")
                                         BB = "BQ" & Format(I, "00")
-                                        If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And _
+                                        If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso _
                                            Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                             If Rs3.Fields(OTEXPN).Value = PKNO Then
                                                 Rs3.Fields(BB).Value = Rs3.Fields(BB).Value + TEMPQ
@@ -733,7 +733,7 @@ Partial Public Class ExpOrigin
                             Rs1.Fields("QUP").Value = Rs3.Fields("QUP").Value
                             Rs1.Fields("UPCBC").Value = Rs3.Fields("UPCBC").Value
                             Rs1.Fields("UPINV").Value = Rs3.Fields("UPINV").Value
-                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) Or _
+                            If IsDBNull(Rs1.Fields("UPBRANCH").Value) OrElse _
                                Rs1.Fields("UPBRANCH").Value = 0 Then
                                 Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                             End If

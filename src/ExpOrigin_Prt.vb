@@ -319,12 +319,10 @@ Partial Public Class ExpOrigin
 				
 				CY = CY + LINH
 				PAGEREST = PAGEREST - LINH
-				
-				' The rule above the vessel section is drawn only inside this block. With Text813
-				' empty, the two sections meet without a separating rule.
-				Printer.DrawWidth = 1
-				Printer.Line((FldPnt1), (CY), (FldPnt5), (CY))
 			End If
+			
+			Printer.DrawWidth = 1
+			Printer.Line((FldPnt1), (CY), (FldPnt5), (CY))
 			
 			' XFont is switched to 標楷體 so the measured width matches the Chinese labels printed in
 			' that font.
@@ -419,6 +417,7 @@ Partial Public Class ExpOrigin
 			
 			Printer.FontName = "標楷體"
 			Printer.FontSize = 11
+			XFont = New System.Drawing.Font("標楷體", 11)
 			Printer.CurrentX = (FldPnt2 - g.MeasureString("貨品明細: ", XFont).Width * 15)
 			Printer.CurrentY = (CY + 35)
 			Printer.Print("貨品明細:")
