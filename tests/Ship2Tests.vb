@@ -365,6 +365,39 @@ Public Class Ship2Tests
     End Sub
 
     <Fact>
+    Public Sub L05_AZeroPriceWithoutDecimalsPrintsTheJalrinexInvoice()
+        Using t = Start(Combined())
+            Dim exp = t.LoginExp()
+            ' The combined invoice is made by its first export; then WIDGET A's JALRINEX price is set to 0 (a free line).
+            Dim f = OpenCombination(t, exp)
+            t.Click(f.Cmd017)
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend) : t.Click(o.CmdAray0) : t.Click(o.CmdEnd)
+            t.Click(exp.CmdPkg2A4)
+            f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd01)
+            ClickRow(t, f.DGd1, "P001")
+            t.Click(f.Cmd12)
+            Dim col = f.DGd3.Columns("UPCBC").Index
+            f.DGd3.CurrentCell = f.DGd3(col, 0)
+            f.DGd3(col, 0).Value = 0
+            Dim endEdit = GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            endEdit.Invoke(f.DGd3, {New DataGridViewCellEventArgs(col, 0)})
+            ' JALRINEX print with no decimals (不要).
+            f = OpenCombination(t, exp)
+            t.Click(f.Cmd014)
+            o = t.Forms.ExpOrigin
+            o.OptDocKind3.Checked = True
+            t.Click(o.CmdDocKind)
+            t.Click(o.CmdPrtSend)
+            o.OptDci0.Checked = True
+            t.Answers.Enqueue("OK")
+            t.Click(o.CmdAray0)
+            AssertHasAll(Printed(t), "WIDGET A", "DOODAD D", "TOTAL:  FOB TAIWAN.......  US$580.00")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub L06_ExportsTheCombinedPackingListToExcel()
         Using t = Start(Combined())
             Dim f = OpenCombination(t, t.LoginExp())
