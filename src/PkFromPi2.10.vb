@@ -201,7 +201,11 @@ Partial Public Class PkFromPi2
             End If
         End If
 
-        PiItemShow()
+        If NowOPerType = "PK" Then
+            PiItemShowForPkaddIn()
+        Else
+            PiItemShow()
+        End If
     End Sub
 
     Private Sub DGd5_CellBeginEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DGd5.CellBeginEdit

@@ -8,7 +8,7 @@ Partial Public Class PkFromPi2
         If NowOPerType = "PK" Then
             ' Only clicks in the first column mark or unmark a row; clicks elsewhere do nothing
             ' here.
-            If DGd5.CurrentCell.ColumnIndex = 0 Then
+            If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                 If NowPkgType = "2TO1" Then
                     ' A non-numeric remainder is replaced with "0" so Str, which needs a numeric
                     ' value, doesn't throw; the row is then rejected as having no remainder.
@@ -155,7 +155,7 @@ Partial Public Class PkFromPi2
                 End If
             End If
         Else
-            If DGd5.CurrentCell.ColumnIndex = 0 Then
+            If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                 ' Only rows with something still unshipped in column 13 can be taken; zero or less
                 ' means the row is already fully in the packing list.
                 If Str(DGd5.Item(13, DGd5.CurrentRow.Index).Value) > 0 Then

@@ -25,7 +25,7 @@ Partial Public Class PkFromPi2
                 Rs5.Index = "FCTY"
             End If
             '-------------------------------------------------
-            Rs5.MoveFirst()
+            If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
             ' Only records marked "*" are packed, and each one is unmarked once handled.
             Do Until Rs5.EOF
                 If Rs5.Fields("MEMK").Value = "*" Then
@@ -122,7 +122,7 @@ Partial Public Class PkFromPi2
                     Rs5.Index = "FCTY"
                 End If
                 '-----------------------------------------------------------------------
-                Rs5.MoveFirst()
+                If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
                 Do Until Rs5.EOF
                     If Rs5.Fields("MEMK").Value = "*" Then
                         RECN = Rs5.Fields("ITMREC").Value
@@ -200,7 +200,7 @@ Partial Public Class PkFromPi2
                     Rs5.Index = "FCTY"
                 End If
                 '--------------------------------------------------------------------------
-                Rs5.MoveFirst()
+                If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
                 Do Until Rs5.EOF
                     If Rs5.Fields("MEMK").Value = "*" Then
                         RECN = Rs5.Fields("ITMREC").Value

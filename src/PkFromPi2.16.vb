@@ -14,7 +14,7 @@ Partial Public Class PkFromPi2
 
 
             If Para2 = "AD" Then
-                If Text11.Text <> 0 Then '只有重复件,从第1箱箱号到第2箱箱号进行加库
+                If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then '只有重复件,从第1箱箱号到第2箱箱号进行加库
                     ' This is the quantity credited to the item's packing slot further down. A
                     ' carton range multiplies the carton count by the per-carton quantity.
                     ' Example: cartons 5 to 8 with 12 each give (8 - 5 + 1) * 12 = 48. It runs
@@ -270,6 +270,7 @@ Partial Public Class PkFromPi2
                     Rs1("A1").Value = "@"
                     If Text10.Text = 0 Then
                         Rs1("PK1").Value = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     Rs1("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text) '总加库数量
                     Rs1("CTN1").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) '总箱数

@@ -234,6 +234,7 @@ Partial Public Class PkFromPi2
                     PKRECNO = PKRECNO - 1
                     Rs1.MovePrevious()
                 End While
+                Exit Sub
 
             Else
 

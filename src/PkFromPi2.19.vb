@@ -32,7 +32,7 @@ Partial Public Class PkFromPi2
                 DEPTDIR = ProSinMdl01.DistDir9
             ElseIf Trim(DEPTCODE) = "10" Then
                 DEPTDIR = ProSinMdl01.DistDir10
-            ElseIf DEPTCODE = "1" Then
+            ElseIf Trim(DEPTCODE) = "1" Then
                 DEPTDIR = ProSinMdl01.DistDir1
             Else
                 DEPTDIR = ProSinMdl01.DistDir

@@ -287,7 +287,7 @@ Partial Public Class PkFromPi2
                             Rs5.Fields("PSHQTY").Value = QTYCHK2
                         Else
                             Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
-                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value + QTYCHK
+                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value
                         End If
                         I = 11
                     End If

@@ -169,7 +169,7 @@ Partial Public Class PkFromPi2
                     ' The middle rows get carton 0 and no suffix, so every item after the first
                     ' shares the first row's carton.
                     If Twoto1Trn = 1 Then
-                        Text10.Text = LASTPKG + 1 : Text16.Text = OldText16 : OptItem1.Checked = True
+                        Text10.Text = OldText10 : Text16.Text = OldText16 : OptItem1.Checked = True
                     ElseIf Twoto1Trn > 1 And Twoto1Trn < Twoto1Qty Then
                         Text10.Text = 0 : Text16.Text = "" : OptItem2.Checked = True
                     End If
@@ -177,10 +177,10 @@ Partial Public Class PkFromPi2
 
                     ' Only the last marked row gets the entered weights and volume; earlier rows
                     ' get 0, so the carton's weight is counted once. With 3 items: row 1 has
-                    ' carton LASTPKG+1 and zero weights, row 2 has zeros, row 3 has carton 0 with
+                    ' the entered carton and zero weights, row 2 has zeros, row 3 has carton 0 with
                     ' the weights.
                     If Twoto1Trn = Twoto1Qty Then
-                        Text10.Text = 0 : Text13.Text = OldText13 : Text14.Text = OldText14
+                        Text10.Text = 0 : Text16.Text = "" : Text13.Text = OldText13 : Text14.Text = OldText14
                         Text15.Text = OldText15 : OptItem3.Checked = True
                     Else
                         Text13.Text = 0 : Text14.Text = 0 : Text15.Text = 0
@@ -220,6 +220,7 @@ Partial Public Class PkFromPi2
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
             BgnItemRs1 = Rs1.Fields("ITMREC").Value : NowRs1Size = "SMALL"
             BeginShowRs1 = "N"
 

@@ -211,6 +211,7 @@ Partial Public Class PkFromPi2
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
             ' The item list is shown again starting from the record reached by stepping back.
             BgnItemRs1 = Rs1.Fields("ITMREC").Value
             NowRs1Size = "SMALL"

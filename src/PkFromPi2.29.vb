@@ -77,6 +77,7 @@ Partial Public Class PkFromPi2
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
             BgnItemRs1 = Rs1.Fields("ITMREC").Value
             NowRs1Size = "SMALL"
             BeginShowRs1 = "N"

@@ -67,7 +67,7 @@ TblLoop2:
                                     End If
                                     Rs1.Update()
                                     Rs1.MovePrevious()
-                                    GoTo TblLoop2
+                                    If Rs1.BOF Then Rs1.MoveFirst() Else GoTo TblLoop2
                                 End If
                             End If
                         Else

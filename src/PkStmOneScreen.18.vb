@@ -14,7 +14,7 @@ Partial Public Class PkStmOneScreen
         ' operation goes to the carton check or the merge toggle in the Else part.
         If NowOPerType = "PK" Then
             ' Column 0 holds the mark. Clicks on any other column change nothing.
-            If DGd5.CurrentCell.ColumnIndex = 0 Then
+            If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                 If NowPkgType = "2TO1" Then
                     ' Str and CDbl below need a number. A blank or text cell is set to "0" first,
                     ' so the click falls into the "no remainder" message.
@@ -167,7 +167,7 @@ Partial Public Class PkStmOneScreen
                 End If
             End If
         Else
-            If DGd5.CurrentCell.ColumnIndex = 0 Then
+            If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 AndAlso DGd5.CurrentCell.ColumnIndex = 0 Then
                 ' Column 13 is the quantity not yet shipped. At zero the row is fully shipped and
                 ' can be neither marked nor merged.
                 If CDbl(Str(DGd5.Item(13, DGd5.CurrentRow.Index).Value())) > 0 Then

@@ -29,7 +29,7 @@ Partial Public Class PkStmOneScreen
                 Rs5.Requery()
                 Rs5.Index = "FCTY"
             End If
-            Rs5.MoveFirst()
+            If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
             Do While Not Rs5.EOF
                 If Rs5.Fields("MEMK").Value = "*" Then
                     RECN = Rs5.Fields("ITMREC").Value
@@ -120,7 +120,7 @@ Partial Public Class PkStmOneScreen
                     Rs5.Requery()
                     Rs5.Index = "FCTY"
                 End If
-                Rs5.MoveFirst()
+                If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
                 Do While Not Rs5.EOF
                     If Rs5.Fields("MEMK").Value = "*" Then
                         RECN = Rs5.Fields("ITMREC").Value
@@ -183,7 +183,7 @@ Partial Public Class PkStmOneScreen
                     Rs5.Requery()
                     Rs5.Index = "FCTY"
                 End If
-                Rs5.MoveFirst()
+                If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
                 Do While Not Rs5.EOF
                     If Rs5.Fields("MEMK").Value = "*" Then
                         RECN = Rs5.Fields("ITMREC").Value

@@ -174,10 +174,8 @@ Partial Public Class PkStmOneScreen
                                                 If Trim(DEPTCODE) = "10" Then
                                                     DEPTDIR = DistDir10
                                                 Else
-                                                    ' Codes 2 to 10 are trimmed before comparing, but
-                                                    ' "1" must match exactly. A padded " 1" falls
-                                                    ' through to DistDir.
-                                                    If DEPTCODE = "1" Then
+                                                    ' Codes 1 to 10 are trimmed before comparing.
+                                                    If Trim(DEPTCODE) = "1" Then
                                                         DEPTDIR = DistDir1
                                                     Else
                                                         DEPTDIR = DistDir

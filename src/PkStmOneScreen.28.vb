@@ -365,7 +365,7 @@ Partial Public Class PkStmOneScreen
                             Rs5.Fields("PSHQTY").Value = QTYCHK2
                         Else
                             Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
-                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value + QTYCHK
+                            Rs5.Fields("PSHQTY").Value = Rs5.Fields(BB).Value
                         End If
                         II = 11
                     End If

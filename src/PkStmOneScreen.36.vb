@@ -74,6 +74,7 @@ Partial Public Class PkStmOneScreen
                 Rs1.MovePrevious()
                 PkBackRec = PkBackRec - 1
             Loop
+            If Rs1.BOF Then Rs1.MoveFirst()
             BgnItemRs1 = Rs1("ITMREC").Value
             NowRs1Size = "SMALL"
             BeginShowRs1 = "N"

@@ -71,6 +71,7 @@ SKIPPKTYPENM:
                                     End If
                                     Rs1.Update()
                                     Rs1.MovePrevious()
+                                    If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
                             End If
                         Else

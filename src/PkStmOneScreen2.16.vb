@@ -14,7 +14,7 @@ Partial Public Class PkStmOneScreen2
         If ProSinMdl01.NETORSIN = "SIN" Then
             DEPTDIR = DistDir
         Else
-            ' Codes 2 to 10 are trimmed before comparing. Any code that matches none, blank
+            ' Codes 1 to 10 are trimmed before comparing. Any code that matches none, blank
             ' included, falls back to DistDir.
             If Trim(DEPTCODE) = "2" Then
                 DEPTDIR = DistDir2
@@ -43,7 +43,7 @@ Partial Public Class PkStmOneScreen2
                                             If Trim(DEPTCODE) = "10" Then
                                                 DEPTDIR = DistDir10
                                             Else
-                                                If DEPTCODE = "1" Then
+                                                If Trim(DEPTCODE) = "1" Then
                                                     DEPTDIR = DistDir1
                                                 Else
                                                     DEPTDIR = DistDir

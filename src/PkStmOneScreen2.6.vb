@@ -68,6 +68,7 @@ Partial Public Class PkStmOneScreen2
                                     End If
                                     Rs1.Update()
                                     Rs1.MovePrevious()
+                                    If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
                             End If
                             Exit Do

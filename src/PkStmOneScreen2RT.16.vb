@@ -38,7 +38,7 @@ Partial Public Class PkStmOneScreen2RT
                                                 If Trim$(DEPTCODE) = "10" Then
                                                     DEPTDIR = DistDir10
                                                 Else
-                                                    If DEPTCODE = "1" Then
+                                                    If Trim(DEPTCODE) = "1" Then
                                                         DEPTDIR = DistDir1
                                                     Else
                                                         ' Any code not listed here, including a blank one,

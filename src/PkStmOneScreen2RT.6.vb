@@ -110,6 +110,7 @@ Partial Public Class PkStmOneScreen2RT
                                     End If
                                     Rs1.Update()
                                     Rs1.MovePrevious()
+                                    If Rs1.BOF Then Rs1.MoveFirst() : Exit While
                                 End While
                             End If
                             Exit Do
