@@ -484,6 +484,31 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A new packing list's first carton holds two items' leftovers (多樣一箱) under the carton number the user types.
+    <Fact>
+    Public Sub K14_TwoItemsInOneCartonWithTheTypedCartonNumber()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA2)
+            Dim f = t.Forms.PkFromPi
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            CellType(f.DGd5, 8, 0, "40") : CellType(f.DGd5, 8, 1, "40")
+            t.Click(f.BtnShowPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            t.Click(f.BtnPkAdd)
+            t.Click(f.Btn2to1)
+            CellClick(f.DGd5, 0, 0) : CellClick(f.DGd5, 0, 1)
+            t.Click(f.BtnChoOk)
+            f.Text10.Text = "5" : f.Text13.Text = "8" : f.Text14.Text = "9" : f.Text15.Text = "1.2" : f.Text16.Text = "A"
+            t.Click(f.BtnCfmDo)
+            Assert.Equal({"1: 5-0 A100 20 0 0 0", "2: 0-0 B200 20 8 9 1.2"}, PkLines(t))
+            Assert.Equal({"A", ""}, t.Query(t.FilePath(PkMdb), "SELECT PKTL FROM TABLE1 ORDER BY ITMREC").Rows.Cast(Of DataRow)().Select(Function(r) Trim(CStr(r("PKTL")))).ToArray())
+        End Using
+    End Sub
+
     ' PkFromPi2 with the user's carton numbers; the first try asks for more than the P/I's 100 and is refused.
     <Fact>
     Public Sub K15_PackingListFromPiItems_UserNumbersCartons()
@@ -502,6 +527,23 @@ Partial Public Class Ship1Tests
             CellClick(f.DGd5, 0, 0) : CellClick(f.DGd5, 0, 1)
             t.Click(f.BtnDoToPk)
             Assert.Equal({"1: 1-10 A100 100 80 90 12", "2: 21-26 B200 60 48 54 7.2"}, PkLines(t))
+        End Using
+    End Sub
+
+    ' A line given only its end carton is one carton: PK1 takes the end number, so quantity and weights are one carton's.
+    <Fact>
+    Public Sub K15_OnlyTheEndCartonGivenPacksOneCarton()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA3)
+            Dim f = t.Forms.PkFromPi2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            CellType(f.DGd5, 3, 0, "5")
+            CellClick(f.DGd5, 0, 0)
+            t.Click(f.BtnDoToPk)
+            Assert.Equal({"1: 5-5 A100 10 8 9 1.2"}, PkLines(t))
         End Using
     End Sub
 
