@@ -2,9 +2,8 @@ Partial Class ExpOrigin
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Lays out the print options for the current ExpTableStru.PRTFORM. CaseType "RT" gets a
-    ''' shorter form (4800 high instead of 5800), offers fewer numbering choices and uses different
-    ''' default selections.
+    ''' Lays out the print options for the current ExpTableStru.PRTFORM. CaseType "RT" offers
+    ''' fewer numbering choices and uses different default selections.
     ''' </summary>
     Public Sub PkInvPrtKind()
         ' Runs first so that the controls made visible below are set on top of its result.
@@ -15,14 +14,14 @@ Partial Class ExpOrigin
         Else
             Dim I As Integer
 
-            ' Apart from the form height, the numbering visibility and the default choices, both
+            ' Apart from the numbering visibility and the default choices, both
             ' branches set the same positions and captions. A change to one layout usually needs
             ' the same change in the other.
             If CaseType = "RT" Then
                 Me.Top = ScrRate * 100
                 Me.Left = ScrRate2 * 0
 
-                Me.Height = ScrRate * 4800
+                Me.Height = ScrRate * 5800
                 Me.Width = ScrRate2 * 9600
                 ' A PRTFORM outside these five values leaves the caption as it was.
                 If ExpTableStru.PRTFORM = "JALRINEX" Then
@@ -64,7 +63,7 @@ Partial Class ExpOrigin
                 FramNbr.Text = "編號選項"
                 FramDes.Visible = True
                 FramDes.Top = FramNbr.Top
-                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate * 50
+                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate2 * 50
                 FramDes.Height = ScrRate * 2400
                 FramDes.Width = ScrRate2 * 1400
                 FramDes.Text = "品名選項"
@@ -278,7 +277,7 @@ Partial Class ExpOrigin
                 FramNbr.Text = "編號選項"
                 FramDes.Visible = True
                 FramDes.Top = FramNbr.Top
-                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate * 50
+                FramDes.Left = FramNbr.Left + FramNbr.Width + ScrRate2 * 50
                 FramDes.Height = ScrRate * 2400
                 FramDes.Width = ScrRate2 * 1400
                 FramDes.Text = "品名選項"

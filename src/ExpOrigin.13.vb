@@ -280,7 +280,7 @@ Partial Public Class ExpOrigin
                     ' runs; OpenPimore2File has been called earlier on this path.
                     Rs20.Requery()
                     Rs20.Index = "PINUMBER"
-                    Rs20.Seek(Text52.Text)
+                    Rs20.Seek(Trim(Text52.Text))
                     If Not Rs20.EOF Then
                         ' ITRM0 to ITRM9 go in order to Text832 through Text841. If no PI row
                         ' matches, these boxes keep their earlier contents and PDetail stays "".

@@ -171,7 +171,7 @@ Partial Public Class ExpOrigin
                 Rs9.Open(SqlString9, Conn9, 1, 3, 512)
                 Rs9.Requery()
                 Rs9.Index = "SNME"
-                Rs9.Seek(Text50.Text, SeekEnum.adSeekFirstEQ)
+                Rs9.Seek(Trim$(Text50.Text), SeekEnum.adSeekFirstEQ)
                 If Not Rs9.EOF Then
                     If Trim$(CType(Rs9.Fields("NAMEA").Value, String)) <> "" Then
                         ' NAMEB is appended only when NAMEA is non-blank. A record with only NAMEB

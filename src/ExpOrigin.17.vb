@@ -435,16 +435,20 @@ Partial Public Class ExpOrigin
                 If e.KeyCode = Keys.Up Then
                     If T1 > 0 Then
                         Me.Controls("Text8" & (T1 - 1)).Focus()
+                        T1 = T1 - 1
                     Else
                         Text80.Focus()
+                        T1 = 0
                     End If
                 End If
 
                 If e.KeyCode = Keys.Down Then
                     If T1 < 21 Then
                         Me.Controls("Text8" & (T1 + 1)).Focus()
+                        T1 = T1 + 1
                     Else
                         Text821.Focus()
+                        T1 = 21
                     End If
                 End If
             End If

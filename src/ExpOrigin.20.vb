@@ -72,7 +72,7 @@ Partial Public Class ExpOrigin
             Else
                 OMK = "TOTAL:  " & ExpTableStru.MPTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
                 Printer.CurrentX = FldPnt6 - EaMLen - g.MeasureString(OMK, XFont).Width * 15
-                Printer.CurrentY = CY + 30
+                Printer.CurrentY = CY + 50
                 If TOPRINT = "Y" Then Printer.Print("TOTAL:  " & ExpTableStru.MPTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"))
             End If
 

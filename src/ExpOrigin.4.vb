@@ -37,6 +37,9 @@ Partial Public Class ExpOrigin
             RsOp3 = ""
         End If
         If RsOp4 = "Y" Then
+            Rs4.Close()
+            Conn4.Close()
+            RsOp4 = ""
         End If
         If RsOp5 = "Y" Then
             Rs5.Close()

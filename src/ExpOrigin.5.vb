@@ -2,12 +2,14 @@ Partial Public Class ExpOrigin
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' These are untyped form fields, so Myvalue keeps its value from one call to the next.
+    ''' These are untyped form fields. BatchFIleChoose sets Myvalue to the default batch before
+    ''' its prompts.
     ''' </summary>
     Dim Message, Title, DefaultValue, Myvalue
     ''' <summary>
-    ''' Makes sure a PIRECORD row exists for (PINO, PKTRN), copying it from PIRECORD.MDB when it is
-    ''' missing, and leaves Rs2 open on that row. The amount boxes are then set to 0.
+    ''' Makes sure a PIRECORD row exists for (PINO, PKTRN), copying it from another batch's row or
+    ''' else from PIRECORD.MDB when it is missing, and leaves Rs2 open on that row. The amount
+    ''' boxes are then set to 0.
     ''' </summary>
     Sub BatchFIleChoose()
         If PIQT <> "CMB" Then
@@ -26,6 +28,7 @@ Partial Public Class ExpOrigin
                         Call AdoPkFile()
                     End If
                 Next K2
+                Myvalue = PKTRN
                 If (PRTFORM = "ORIGEN" Or PRTFORM = "ORIGEB" Or PRTFORM = "ORIGEC") Then
                     Message = "系統內定是列印第 " & PKTRN & " 批, 可於此改別批 !!"
                     DefaultValue = PKTRN
@@ -66,10 +69,10 @@ Partial Public Class ExpOrigin
                     End If
                     Myvalue = InputBox(Message, Title, DefaultValue, CInt(ScrRate * 2500), CInt(ScrRate2 * 2500))
                 End If
-                ' Only the prompts above set Myvalue, so for any other PRTFORM it keeps the value
-                ' from its last assignment. A cancelled InputBox returns "", which makes PKTRN
-                ' empty.
-                PKTRN = Trim(Myvalue)
+                ' Myvalue starts as the default batch, so it is kept when PRTFORM matches none of
+                ' the prompts above. A cancelled InputBox returns "", and then the default batch is
+                ' kept.
+                If Trim(Myvalue) <> "" Then PKTRN = Trim(Myvalue)
             Else
                 ' When PK1ST is "Y" there is no prompt and the batch is always 1.
                 PKTRN = "1"
@@ -109,7 +112,7 @@ Partial Public Class ExpOrigin
                 SqlString8 = "PIRECORD"
                 Rs8.Open(SqlString8, Conn8, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, 512)
                 RsOp8 = "Y"
-                Rs8.Seek(New Object() {PINO, PKTRN}, ADODB.SeekEnum.adSeekFirstEQ)
+                Rs8.Seek(PINO, ADODB.SeekEnum.adSeekFirstEQ)
 
                 If Rs8.EOF Then
                     Call AdoPiRcFile()

@@ -242,7 +242,7 @@ Partial Public Class ExpOrigin
             ProSinMdl01.Rs20.Fields("AFFROM1").Value = Trim(Text827.Text)
             ProSinMdl01.Rs20.Fields("AFFROM2").Value = Trim(Text828.Text)
             ProSinMdl01.Rs20.Fields("AFTO1").Value = Trim(Text829.Text)
-            ProSinMdl01.Rs20.Fields("B4TO2").Value = Trim(Text830.Text)
+            ProSinMdl01.Rs20.Fields("AFTO2").Value = Trim(Text830.Text)
             ProSinMdl01.Rs20.Fields("AFBY").Value = Trim(Text831.Text)
             ProSinMdl01.Rs20.Fields("ITRM0").Value = Trim(Text832.Text)
             ProSinMdl01.Rs20.Fields("ITRM1").Value = Trim(Text833.Text)
