@@ -478,6 +478,25 @@ Public Class Ship2Tests
     End Sub
 
     <Fact>
+    Public Sub L10_InsuranceKeepsTheTransitPortsBeforeAndAfter_Rt()
+        Using t = Start(Combined())
+            Dim exp = t.LoginExp()
+            CaseType = "RT"
+            t.Click(exp.CmdPkg2A4)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd05)
+            ClickRow(t, f.DGd1, "P001")
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend)
+            o.Text825.Text = "KAOHSIUNG" : o.Text830.Text = "HONG KONG"
+            t.Answers.Enqueue("OK")
+            t.Click(o.CmdAray0)
+            Dim row = Rows(t, OperDir & "PIMORE2.MDB", "PIRECORD").Single(Function(r) CStr(r("PINUMBER")) = "P001")
+            Assert.Equal({"KAOHSIUNG", "HONG KONG"}, {CStr(row("B4TO2")), CStr(row("AFTO2"))})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub L12_CombinesTheShipmentInTheStScreen()
         Using t = Start(Base())
             Dim exp = t.LoginExp()
