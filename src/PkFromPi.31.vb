@@ -179,9 +179,10 @@ Partial Public Class PkFromPi
                     Rs1.Fields("PK2").Value = Me.Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    ' When only the ending package is entered, PK1 takes that number too.
+                    ' When only the ending package is entered, PK1 and the start take that number too.
                     If CDbl(Me.Text10.Text) = 0 Then
                         Rs1.Fields("PK1").Value = Me.Text11.Text
+                        Me.Text10.Text = Me.Text11.Text
                     End If
                     ' The package count is end minus start plus one, so packages 5 to 12 count as
                     ' 8.

@@ -534,7 +534,8 @@ Partial Public Class PkFromPi
                         Rs2.Requery(-1)
                         Rs2.Index = "PINUMBER"
                         ' This seek runs only when the before-or-equal seek finds nothing. The
-                        ' numbers [1], [2] and [3] in the messages tell which branch failed.
+                        ' numbers [1] and [2] in the messages tell which branch failed. At BOF it
+                        ' steps forward again and the page starts at that first key.
                         Rs2.Seek(Trim(TextRs2Seek.Text), SeekEnum.adSeekAfterEQ)  'AFTEREQ 時, 是指定條件, 或指定條件的下一筆
                         If Not Rs2.EOF Then
                             Rs2.MovePrevious() '再往上一筆
@@ -542,8 +543,8 @@ Partial Public Class PkFromPi
 
                                 BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             Else
-                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                BgnItemRs2 = BgnItemRs2
+                                Rs2.MoveNext()
+                                BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             End If
                         Else
                             MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")

@@ -21,6 +21,8 @@ Partial Public Class PkFromPi2
             Else : PanelRs1Pk.Controls("Text1" & F).Text = 0
             End If
         Next F
+        ' A line with only an end carton starts and ends at that carton, so it counts as one.
+        If CDbl(Text10.Text) = 0 Then Text10.Text = Text11.Text
 
         If Para2 = "AD" Then
             If Text11.Text <> 0 Then

@@ -436,8 +436,8 @@ Partial Public Class PkFromPi2
                             If Rs2.BOF = False Then
                                 BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             Else
-                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                BgnItemRs2 = BgnItemRs2
+                                Rs2.MoveNext()
+                                BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             End If
                         Else
                             ' No key was found on either side of the typed text, so the page is

@@ -144,6 +144,7 @@ Partial Public Class PkFromPi2
                     If CDbl(Text10.Text) = 0 Then
                         ' With only an end carton, the start is set equal to it.
                         Rs1("PK1").Value = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     ' Carton count is end - start + 1. Cartons 11 to 15 give 5.
                     Rs1("CTN1").Value = CDbl(Text11.Text) - CDbl(Text10.Text) + 1

@@ -15,11 +15,11 @@ Partial Public Class PkStmOneScreen
         TXT1SHOW = "1"
         Dim ip As Integer = 1
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 ' QTYCHK is the quantity to post against the PI item's shipment slots. It is the
                 ' carton count times the quantity per carton. For example, cartons 5 to 8 at 12
-                ' each give (8 - 5 + 1) * 12 = 48. With no end carton (Text11 = 0) it is a single
-                ' carton's quantity.
+                ' each give (8 - 5 + 1) * 12 = 48. With no end carton (Text11 = 0), or only an end
+                ' carton, it is a single carton's quantity.
                 QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text
             Else
                 QTYCHK = Text12.Text
@@ -265,6 +265,7 @@ Partial Public Class PkStmOneScreen
                 Rs1.Fields("A1").Value = "@"
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
                 ' Q is the line quantity, cartons times quantity per carton. For example, cartons
                 ' 3 to 6 at 10 each give 4 * 10 = 40. CTN1 holds the carton count and TTPKG

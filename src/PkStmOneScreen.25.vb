@@ -22,7 +22,7 @@ Partial Public Class PkStmOneScreen
             End If
         Next IM
         If Para2 = "AD" Then
-            If Me.Text11.Text <> 0 Then
+            If Me.Text11.Text <> 0 AndAlso Me.Text10.Text <> 0 Then
                 ' With Text10 = 1, Text11 = 5 and Text12 = 20, the quantity is (5 - 1 + 1) * 20 =
                 ' 100. When Text11 is 0, Text12 alone is the quantity.
                 QTYCHK = (Me.Text11.Text - Me.Text10.Text + 1) * Me.Text12.Text
@@ -54,7 +54,7 @@ Partial Public Class PkStmOneScreen
             End If
         End If
         If Para2 = "IN" Then
-            If Me.Text11.Text <> 0 Then
+            If Me.Text11.Text <> 0 AndAlso Me.Text10.Text <> 0 Then
                 QTYCHK = (Me.Text11.Text - Me.Text10.Text + 1) * Me.Text12.Text
                 QTYCHK2 = (Me.Text11.Text - Me.Text10.Text + 1) * Me.Text12.Text
             Else

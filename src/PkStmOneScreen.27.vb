@@ -165,7 +165,7 @@ Partial Public Class PkStmOneScreen
             Rs1("PK2").Value = Text11.Text
             Rs1("S2").Value = "-"
             Rs1("A1").Value = "@"
-            If Text10.Text = 0 Then Rs1("PK1").Value = Text11.Text
+            If Text10.Text = 0 Then Rs1("PK1").Value = Text11.Text : Text10.Text = Text11.Text
             ' A carton range is inclusive. Cartons 5 to 9 at 12 pieces each give CTN1 = 5 and Q =
             ' 60.
             Rs1("Q").Value = ((Text11.Text - Text10.Text) + 1) * Text12.Text

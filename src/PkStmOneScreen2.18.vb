@@ -17,7 +17,7 @@ Partial Public Class PkStmOneScreen2
             End If
         Next
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 ' Cartons Text10 to Text11 inclusive, times Text12 per carton. For example,
                 ' cartons 3 to 7 at 12 each gives (7-3+1)*12 = 60.
                 QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text
@@ -51,7 +51,7 @@ Partial Public Class PkStmOneScreen2
             End If
         End If
         If Para2 = "IN" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text
                 QTYCHK2 = (Text11.Text - Text10.Text + 1) * Text12.Text
             Else

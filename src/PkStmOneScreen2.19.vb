@@ -211,7 +211,7 @@ Partial Public Class PkStmOneScreen2
             Rs1.Fields("PK2").Value = Text11.Text
             Rs1.Fields("S2").Value = "-"
             Rs1.Fields("A1").Value = "@"
-            If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+            If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
             Rs1.Fields("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
             Rs1.Fields("CTN1").Value = CDbl(Text11.Text) - CDbl(Text10.Text) + 1
             PKITMQTY = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)

@@ -403,16 +403,16 @@ Partial Public Class PkStmOneScreen2
                         Rs2.Requery()
                         Rs2.Index = "PINUMBER"
                         ' If that also fails, seek to the key equal to or just after the text,
-                        ' then step back to the nearest preceding invoice. Message [3] means
-                        ' nothing precedes it.
+                        ' then step back to the nearest preceding invoice. If nothing precedes
+                        ' it, step forward again and start the page at that first invoice.
                         Rs2.Seek(Trim(TextRs2Seek.Text), ADODB.SeekEnum.adSeekAfterEQ)
                         If Not Rs2.EOF = True Then
                             Rs2.MovePrevious()
                             If Not Rs2.BOF Then
                                 BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             Else
-                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                BgnItemRs2 = BgnItemRs2
+                                Rs2.MoveNext()
+                                BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             End If
                         Else
                             MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")

@@ -22,7 +22,7 @@ Partial Public Class PkStmOneScreen2RT
             End If
         Next
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 ' Cartons Text10 to Text11 inclusive, times the quantity per carton. For example,
                 ' cartons 3 to 7 at 12 each give (7 - 3 + 1) * 12 = 60. When Text11 is 0, the line
                 ' is taken as Text12 alone.
@@ -55,7 +55,7 @@ Partial Public Class PkStmOneScreen2RT
             End If
         End If
         If Para2 = "IN" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 AndAlso Text10.Text <> 0 Then
                 QTYCHK = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
                 QTYCHK2 = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
             Else

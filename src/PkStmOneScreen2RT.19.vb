@@ -163,7 +163,7 @@ Partial Public Class PkStmOneScreen2RT
             Rs1.Fields("S1").Value = ""
         End If
         If Text11.Text <> 0 Then
-            Rs1.Fields("PK2").Value = Text11.Text : Rs1.Fields("S2").Value = "-" : Rs1.Fields("A1").Value = "@" : If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+            Rs1.Fields("PK2").Value = Text11.Text : Rs1.Fields("S2").Value = "-" : Rs1.Fields("A1").Value = "@" : If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
             ' The carton range is inclusive. Example: cartons 3 to 7 at 12 per carton give CTN1 =
             ' 5 and Q = 60.
             Rs1.Fields("Q").Value = (Text11.Text - Text10.Text + 1) * Text12.Text : Rs1.Fields("CTN1").Value = (Text11.Text - Text10.Text + 1)

@@ -402,8 +402,8 @@ Partial Public Class PkStmOneScreen2RT
                             If Rs2.BOF = False Then
                                 BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             Else
-                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                BgnItemRs2 = BgnItemRs2
+                                Rs2.MoveNext()
+                                BgnItemRs2 = Rs2.Fields("PINUMBER").Value
                             End If
                         Else
                             MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")
