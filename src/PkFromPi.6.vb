@@ -124,6 +124,8 @@ Partial Public Class PkFromPi
             Rs11.Close()
             Conn11.Close()
             RsOp11 = "N"
+        Else
+            ExpTableStru.NowPkNoRec = "Y"
         End If
         ' An empty latest batch is offered again instead of a new one; a batch that already holds
         ' items allows one more batch number.
