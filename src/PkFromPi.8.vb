@@ -18,7 +18,7 @@ Partial Public Class PkFromPi
         RsOp5 = "Y"
         NowIndexRs5 = "FCTY"
         Rs5NoStdPk = ""
-        Rs5.MoveFirst()
+        If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
         Do While Not Rs5.EOF
             For I As Integer = 0 To Rs5.Fields.Count - 1
                 ' Nulls are replaced first, so the arithmetic below never meets DBNull.
