@@ -348,7 +348,7 @@ Partial Public Class PkFromPi
         DGd1.Columns.Item(7).Name = "箱數"
         DGd1.Columns.Item(7).Width = ScrRate2 * Rs1ColmSize * 300
         DGd1.Columns.Item(7).ReadOnly = True
-        DGd1.Columns.Item(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGd1.Columns.Item(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         '-------提供使用自訂NAME ------------
         DGd1.Columns.Item(8).Name = "@"
         DGd1.Columns.Item(8).Width = ScrRate2 * 180
