@@ -194,20 +194,28 @@ Partial Public Class PkFromPi2
                             Dgd5Clm4 = 0
                         End If
                     End If
+                    If NowIndexRs5 = "ITMREC" Then
+                        Rs5.Requery()
+                        Rs5.Index = "ITMREC"
+                        Rs5.Seek(Str(DGd5(1, DGd5.CurrentRow.Index).Value), SeekEnum.adSeekFirstEQ)
+                    Else
+                        Rs5.Requery()
+                        Rs5.Index = "FCTY"
+                        Rs5.Seek((New Object() {CStr(DGd5(12, DGd5.CurrentRow.Index).Value), Str(DGd5(1, DGd5.CurrentRow.Index).Value)}), SeekEnum.adSeekFirstEQ)
+                    End If
                     ' MEMK "*" marks the row for merging. MergeQty is counted whether the check
                     ' passed or failed.
                     If QtyChkOk = "Y" Then
-                        ' No seek is done here, so this writes to whatever record Rs5 is currently
-                        ' positioned on.
-                        Rs5.Fields("MEMK").Value = "*"
+                        ' The record is sought from the edited row before the mark is written.
+                        If Not Rs5.EOF Then Rs5.Fields("MEMK").Value = "*"
                         MergeQty = MergeQty + 1
                         DGd5(0, DGd5.CurrentRow.Index).Value = "*"
                     Else
-                        Rs5.Fields("MEMK").Value = ""
+                        If Not Rs5.EOF Then Rs5.Fields("MEMK").Value = ""
                         MergeQty = MergeQty + 1
                         DGd5(0, DGd5.CurrentRow.Index).Value = ""
                     End If
-                    Rs5.Update()
+                    If Not Rs5.EOF Then Rs5.Update()
                 End If
             End If
         End If
