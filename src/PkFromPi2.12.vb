@@ -13,7 +13,7 @@ Partial Public Class PkFromPi2
             DGd5.Item(4, DGd5.CurrentRow.Index).Value = ODgd5Clm4
             Dgd5Clm4 = ODgd5Clm4
         ElseIf Dgd5Clm2 > 0 Then
-            If Dgd5Clm3 > Dgd5Clm2 Then
+            If Dgd5Clm3 >= Dgd5Clm2 Then
                 ' Carton numbers are inclusive: cartons 3 to 5 at 10 each need (5 - 3 + 1) * 10 =
                 ' 30 units, compared with Dgd5Clm13.
                 If (Dgd5Clm3 - Dgd5Clm2 + 1) * Dgd5Clm4 > Dgd5Clm13 Then
