@@ -215,15 +215,16 @@ Partial Public Class PkFromPi2
                                             QtyChkOk = "N"
                                         End If
                                     Else
-                                        ' A second carton number of 0, or one not above the first,
+                                        ' A second carton number of 0, or one equal to the first,
                                         ' counts as a single carton, so one carton's quantity must
-                                        ' fit within the unshipped amount.
+                                        ' fit within the unshipped amount; one below the first is
+                                        ' rejected.
                                         If Dgd5Clm3 = 0 Then
                                             If ((1) * Dgd5Clm4) > Dgd5Clm13 Then
                                                 QtyChkOk = "N"
                                             End If
                                         Else
-                                            If ((1) * Dgd5Clm4) > Dgd5Clm13 Then
+                                            If Dgd5Clm3 < Dgd5Clm2 Or ((1) * Dgd5Clm4) > Dgd5Clm13 Then
                                                 QtyChkOk = "N"
                                             End If
                                         End If
@@ -231,9 +232,13 @@ Partial Public Class PkFromPi2
                                 Else
                                     ' With no first carton number only the local copy of the
                                     ' second is cleared; the grid and the record keep their
-                                    ' values, and no quantity comparison runs on this path.
+                                    ' values. An end carton alone is one carton, so one
+                                    ' carton's quantity must fit within the unshipped amount.
                                     If Dgd5Clm3 > 0 Then
                                         Dgd5Clm3 = 0
+                                        If ((1) * Dgd5Clm4) > Dgd5Clm13 Then
+                                            QtyChkOk = "N"
+                                        End If
                                     End If
                                 End If
                             End If
