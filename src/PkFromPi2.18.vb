@@ -178,6 +178,7 @@ Partial Public Class PkFromPi2
             MsgBox("請先點 [修改] 或 [刪項] !!!!")
             Exit Sub
         End If
+        If e.RowIndex < 0 Then Exit Sub
         ' Cell 0 holds ITMREC. Rows without a number cannot be looked up, so they are refused.
         PKREC = DGd1.CurrentRow.Cells(0).Value
         If IsNumeric(PKREC) = False Then
@@ -192,7 +193,7 @@ Partial Public Class PkFromPi2
             ' A line that has an order number but an RCN of 0 is deleted as soon as it is clicked,
             ' in both amend and delete mode. It is never loaded for editing, and no confirmation
             ' is asked.
-            If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+            If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Rs1.Fields("PIODNB").Value <> "" AndAlso Rs1.Fields("RCN").Value = 0 Then
                 MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                 ' Seek looks up by the current Index, so ITMREC is set again after every Requery
                 ' before seeking.
@@ -240,7 +241,7 @@ Partial Public Class PkFromPi2
 
                 ' Lines tied to an order take their department from OTR5. When OTR5 is empty, the
                 ' user is asked through DptChoose.
-                If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(Rs1.Fields("PIODNB").Value) Then
+                If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
                     If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                         DEPTCODE = DptChoose
                     Else
