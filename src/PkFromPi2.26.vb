@@ -31,7 +31,7 @@ Partial Public Class PkFromPi2
             End If
         Next
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 And Text10.Text <> 0 Then
                 ' Carton count times quantity per carton; cartons 5 to 8 at 12 each give (8 - 5 +
                 ' 1) * 12 = 48. With no last carton, the quantity of one carton is used.
                 QTYCHK = ((Text11.Text - Text10.Text) + 1) * Text12.Text
@@ -268,6 +268,7 @@ Partial Public Class PkFromPi2
 
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
                 ' Same arithmetic as QTYCHK: cartons 5 to 8 at 12 each give Q = 48 and CTN1 = 4,
                 ' and 4 is added to TTPKG.
