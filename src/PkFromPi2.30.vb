@@ -549,11 +549,11 @@ PKNext13:
                     Rs1.Requery()
                     Rs1.Index = "ITMREC"
                     Rs1.MoveLast()
-                    ' This shift also sets CTNIDX to one above the raised ITMREC. For example, a
-                    ' line at 7 becomes ITMREC 8 with CTNIDX 9.
+                    ' This shift also sets CTNIDX to the raised ITMREC. For example, a
+                    ' line at 7 becomes ITMREC 8 with CTNIDX 8.
                     Do Until Rs1.Fields("ITMREC").Value <= PKREC
                         Rs1.Fields("ITMREC").Value = Rs1.Fields("ITMREC").Value + 1
-                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value + 1
+                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     Loop
