@@ -7,6 +7,7 @@ Partial Public Class PkFromPi2
         '按表格中之P/I 時 
         ' #2 P/GRID RECORDS LOAD TEXTBOX2 AND GO VIA SEEK
         'Grid to Text again so that to press Grid at New day again ok
+        If DGd2.CurrentRow Is Nothing Then Exit Sub
         TextRs2Seek.Text = DGd2.Item(0, DGd2.CurrentRow.Index).Value
         If Trim(TextRs2Seek.Text) <> "" Then
             DGd2.Rows.Clear()
@@ -169,6 +170,8 @@ Partial Public Class PkFromPi2
             Conn11.Close()
             RsOp11 = "N"
 
+        Else
+            ExpTableStru.NowPkNoRec = "Y"
         End If
 
         ' An empty latest batch can be reused, so it is the upper limit. Otherwise one new batch
