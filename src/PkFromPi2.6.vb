@@ -22,7 +22,7 @@ Partial Public Class PkFromPi2
         '512 ADODB.CommandTypeEnum.adCmdTableDirect
         RsOp5 = "Y"
         NowIndexRs5 = "ITMREC" : Rs5NoStdPk = ""
-        Rs5.MoveFirst()
+        If Not (Rs5.BOF And Rs5.EOF) Then Rs5.MoveFirst()
         Do While Not Rs5.EOF
 
             ' Nulls are replaced before any arithmetic below reads them. Type 202 (adVarWChar)
