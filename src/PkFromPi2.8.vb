@@ -100,8 +100,10 @@ Partial Public Class PkFromPi2
             BgnItemRs1 = Rs1.Fields("ITMREC").Value
         Else
             ' If the saved start item is gone, the view restarts at the first record.
-            Rs1.MoveFirst()
-            BgnItemRs1 = Rs1.Fields("ITMREC").Value
+            If Rs1.RecordCount <> 0 Then
+                Rs1.MoveFirst()
+                BgnItemRs1 = Rs1.Fields("ITMREC").Value
+            End If
         End If
         PkItemChoose()
 	End Sub
