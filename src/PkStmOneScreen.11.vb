@@ -24,13 +24,15 @@ Partial Public Class PkStmOneScreen
             CallPiFileOnly()
         End If
         ' If the order has no lines, the user is sent back to input with InputTrn "1".
-        If Rs5.EOF = True Or Rs5.BOF = True Then
+        If Rs5.EOF = True And Rs5.BOF = True Then
             MsgBox("訂單 " & PINO & " 沒有任何一筆資料 !!")
             InputTrn = "1"
             PiodrItemInput()
+            Exit Sub
         End If
         ' A line number in Text21 takes priority over a part number in Text24. If both are empty,
         ' CHK is NOHAVE.
+        CHK = "NOHAVE"
         If Trim(Text21.Text) <> "" Then
             ' Requery refreshes the recordset before the index is switched and the Seek is run.
             Rs5.Requery()
@@ -76,12 +78,12 @@ Partial Public Class PkStmOneScreen
         ElseIf Trim(Text24.Text) <> "" Then
             Rs5.Requery()
             Rs5.Index = "NBR"
-            Rs5.Seek(Text24.Text, SeekEnum.adSeekFirstEQ)
+            Rs5.Seek(Trim(Text24.Text), SeekEnum.adSeekFirstEQ)
             If Rs5.EOF = False Then
                 RECN = Rs5.Fields("ITMREC").Value
                 Rs5.MoveNext()
                 If Rs5.EOF = False Then
-                    If Rs5.Fields("NBR").Value = Text24.Text Then
+                    If Rs5.Fields("NBR").Value = Trim(Text24.Text) Then
                         CHK = "PNTWO"
                     Else
                         CHK = "PNHAVE"
@@ -96,7 +98,7 @@ Partial Public Class PkStmOneScreen
         End If
         ' When a line or part number matches more than one row, the entry stops and returns to
         ' input instead of picking one of the rows.
-        If CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
+        If CHK = "RCTWO" Or CHK = "CSTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
             If CHK = "RCTWO" Or CHK = "CSTWO" Then
                 If CHK = "RCTWO" Then
                     MsgBox("此訂單有兩筆以上的資料訂單筆號相同, 裝箱單作業必須停止 !! 請連絡程式設計人 !!!")
@@ -297,9 +299,11 @@ Partial Public Class PkStmOneScreen
                     ' Without a numeric quantity per carton, only the carton count is used. Text12
                     ' copies Text23 as typed, and the weights are always filled.
                     If Trim(Text22.Text) <> "" And IsNumeric(Text22.Text) = True Then
+                        Dim StartPkg As Double
+                        If Para2 = "IN" Then StartPkg = InsertAfterPkno Else StartPkg = LASTPKG
                         If Text22.Text > 1 Then
-                            Text10.Text = LASTPKG + 1
-                            Text11.Text = LASTPKG + CDbl(Text22.Text)
+                            Text10.Text = StartPkg + 1
+                            Text11.Text = StartPkg + CDbl(Text22.Text)
                             Text12.Text = Text23.Text
                             Text13.Text = Rs5.Fields("NW").Value
                             Text14.Text = Rs5.Fields("GW").Value
@@ -319,7 +323,7 @@ Partial Public Class PkStmOneScreen
                             OptItem4.Checked = True
                         Else
                             If Text22.Text = 1 Then
-                                Text10.Text = LASTPKG + 1
+                                Text10.Text = StartPkg + 1
                                 Text11.Text = ""
                                 Text12.Text = Text23.Text
                                 Text13.Text = Rs5.Fields("NW").Value
