@@ -135,18 +135,18 @@ Partial Public Class PkStmOneScreen
         End If
         ' OptItem0 and OptItem1 both need a start carton. Only Text13 separates them: non-zero
         ' gives OptItem0, zero (with Text14 and Text15 also zero) gives OptItem1.
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text <> 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text <> 0 Then
             OptItem0.Checked = True
         End If
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
             OptItem1.Checked = True
         End If
         ' With no start carton, all of Text13 to Text15 filled gives OptItem3 and all empty gives
         ' OptItem2. Any other mix matches no rule, and the option already checked stays as it was.
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text <> 0 And Text14.Text <> 0 And Text15.Text <> 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text <> 0 And Text14.Text <> 0 And Text15.Text <> 0 Then
             OptItem3.Checked = True
         End If
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text <> 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
             OptItem2.Checked = True
         End If
     End Sub
