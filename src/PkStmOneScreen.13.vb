@@ -602,11 +602,11 @@ Partial Public Class PkStmOneScreen
                     Me.Text12.Enabled = True
                     Me.Text12.Focus()
                 End If
-                ' With a PINO the eight-box layout is used. Return goes up to index 8 before
-                ' wrapping to 0, while Right stops at 7, so Text18 must exist here as well.
+                ' With a PINO the eight-box layout is used. Return goes up to index 7 before
+                ' wrapping to 0, while Right stops at 7.
                 If ExpTableStru.PINO <> "" Then
                     If e.KeyCode = Keys.Return Then
-                        If T1 < 8 Then
+                        If T1 < 7 Then
                             PanelText1.Controls("Text1" & CStr(T1 + 1)).Focus()
                             T1 = T1 + 1
                         Else
