@@ -119,7 +119,7 @@ Partial Public Class PkStmOneScreen
             Rs5.Seek(New Object() {BgnItemRs5, BgnRecNoRs5})
             If Rs5.EOF = False Then BgnItemRs5 = Rs5.Fields("FCTY").Value : BgnRecNoRs5 = Rs5.Fields("ITMREC").Value Else Rs5.MoveFirst() : BgnItemRs5 = Rs5.Fields("FCTY").Value : BgnRecNoRs5 = Rs5.Fields("ITMREC").Value
         End If
-        PiItemShow()
+        If NowOPerType = "PK" Then PiItemShowForPkaddIn() Else PiItemShow()
     End Sub
 
     Private Sub DGd5_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DGd5.CellBeginEdit
