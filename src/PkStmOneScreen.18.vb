@@ -233,14 +233,18 @@ Partial Public Class PkStmOneScreen
                                     QtyChkOk = "N"
                                 End If
                             Else
-                                ' A carton 2 that is equal to or below carton 1 is checked as a
-                                ' single carton here.
+                                ' A carton 2 that is equal to carton 1 is checked as a single
+                                ' carton here. A carton 2 below carton 1 is refused.
+                                If Dgd5Clm3 < Dgd5Clm2 Then Pk1Pk2Ok = "N"
                                 If 1 * Dgd5Clm4 > Dgd5Clm13 Then
                                     QtyChkOk = "N"
                                 End If
                             End If
                         ElseIf Dgd5Clm3 > 0 Then
                             Dgd5Clm3 = 0
+                            If 1 * Dgd5Clm4 > Dgd5Clm13 Then
+                                QtyChkOk = "N"
+                            End If
                         End If
                         '*** 要加入淨重或毛重才可以轉入 ....
                         If Dgd5Clm5 = 0 And Dgd5Clm6 = 0 And Dgd5Clm7 = 0 Then NwGwMeaOk = "N"
