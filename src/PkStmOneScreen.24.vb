@@ -93,7 +93,7 @@ Partial Public Class PkStmOneScreen
 
                 Else
 
-                    If Not Trim(Rs1.Fields("PIODNB").Value) = "" And Not IsDBNull(Rs1.Fields("PIODNB")) Then
+                    If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Not Trim(Rs1.Fields("PIODNB").Value) = "" Then
                         If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                             DEPTCODE = DptChoose
                         Else
@@ -339,7 +339,7 @@ Partial Public Class PkStmOneScreen
 
                         Loop
 
-                        BgnItemRs1 = Rs1.Fields("ITMREC")
+                        BgnItemRs1 = Rs1.Fields("ITMREC").Value
 
                         NowRs1Size = "SMALL"
 
