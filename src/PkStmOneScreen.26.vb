@@ -125,7 +125,7 @@ Partial Public Class PkStmOneScreen
             End If
         End If
 
-        If Para2 = "AD" Or Para2 = "IN" Then
+        If Para2 = "IN" Then
             If Text12.Text = 0 Then
                 MsgBox("您沒有輸入數量或將數量輸成文字了 ! 請重來一次 !!")
                 If Para2 = "IN" Then
