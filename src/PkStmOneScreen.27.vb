@@ -126,7 +126,7 @@ Partial Public Class PkStmOneScreen
             ' In insert mode every row numbered above PKREC moves up by one, walking from the last
             ' row backwards so no two rows share a number mid-shift. This frees PKREC + 1 for the
             ' new row.
-            While (Rs1("ITMREC").Value > PKREC)
+            While (Not Rs1.BOF) AndAlso (Rs1("ITMREC").Value > PKREC)
                 Rs1("ITMREC").Value = Rs1("ITMREC").Value + 1
                 Rs1.Update()
                 Rs1.MovePrevious()
