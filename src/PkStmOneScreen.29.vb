@@ -64,16 +64,16 @@ Partial Public Class PkStmOneScreen
             Or Trim(Rs5!PK09) = Trim(PKNO) Or Trim(Rs5!PK10) = Trim(PKNO) Then
                 ' Slots for this PKNO are cleared first, so the loop below adds its quantities
                 ' back instead of counting them twice.
-                If Trim(Rs5!PK01) = Trim(PKNO) Then Rs5!BQ01 = 0
-                If Trim(Rs5!PK02) = Trim(PKNO) Then Rs5!BQ02 = 0
-                If Trim(Rs5!PK03) = Trim(PKNO) Then Rs5!BQ03 = 0
-                If Trim(Rs5!PK04) = Trim(PKNO) Then Rs5!BQ04 = 0
-                If Trim(Rs5!PK05) = Trim(PKNO) Then Rs5!BQ05 = 0
-                If Trim(Rs5!PK06) = Trim(PKNO) Then Rs5!BQ06 = 0
-                If Trim(Rs5!PK07) = Trim(PKNO) Then Rs5!BQ07 = 0
-                If Trim(Rs5!PK08) = Trim(PKNO) Then Rs5!BQ08 = 0
-                If Trim(Rs5!PK09) = Trim(PKNO) Then Rs5!BQ09 = 0
-                If Trim(Rs5!PK10) = Trim(PKNO) Then Rs5!BQ10 = 0
+                If Trim(Rs5!PK01) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ01 : Rs5!BQ01 = 0
+                If Trim(Rs5!PK02) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ02 : Rs5!BQ02 = 0
+                If Trim(Rs5!PK03) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ03 : Rs5!BQ03 = 0
+                If Trim(Rs5!PK04) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ04 : Rs5!BQ04 = 0
+                If Trim(Rs5!PK05) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ05 : Rs5!BQ05 = 0
+                If Trim(Rs5!PK06) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ06 : Rs5!BQ06 = 0
+                If Trim(Rs5!PK07) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ07 : Rs5!BQ07 = 0
+                If Trim(Rs5!PK08) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ08 : Rs5!BQ08 = 0
+                If Trim(Rs5!PK09) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ09 : Rs5!BQ09 = 0
+                If Trim(Rs5!PK10) = Trim(PKNO) Then Rs5!PSHQTY = Rs5!PSHQTY - Rs5!BQ10 : Rs5!BQ10 = 0
                 Rs5.Update()
                 ' TSHQTY is the sum of the ten slots: 5, 3 and eight zeros give 8.
                 Rs5!TSHQTY = Rs5!BQ01 + Rs5!BQ02 + Rs5!BQ03 + _
