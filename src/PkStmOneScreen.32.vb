@@ -228,7 +228,7 @@ Partial Public Class PkStmOneScreen
                     ' BtnChoOk only calls this path with Twoto1Qty of 2 or more, so the first item
                     ' is never also the last one.
                     If Twoto1Trn = 1 Then
-                        Text10.Text = LASTPKG + 1
+                        Text10.Text = OldText10
                         Text16.Text = OldText16
                         OptItem1.Checked = True
                     Else
@@ -245,7 +245,7 @@ Partial Public Class PkStmOneScreen
 
                     ' Only the last marked item carries the carton's net weight, gross weight and
                     ' volume, saved from the user's entry; earlier items get 0 so the weights are
-                    ' not counted twice. With 3 items: item 1 gets carton LASTPKG+1 and zero
+                    ' not counted twice. With 3 items: item 1 gets the entered carton and zero
                     ' weights, item 2 gets carton 0, item 3 gets carton 0 and the entered weights.
                     If Twoto1Trn = Twoto1Qty Then
                         Text10.Text = 0
