@@ -29,10 +29,10 @@ Partial Public Class PkStmOneScreen
             End If
         Next
         If Para2 = "AD" Then
-            If Not CDbl(Text11.Text) = 0 Then
+            If Not CDbl(Text11.Text) = 0 AndAlso Not CDbl(Text10.Text) = 0 Then
                 ' Quantity is cartons in the range times quantity per carton. For cartons 11 to 20
-                ' at 12 each, that is (20 - 11 + 1) * 12 = 120. With no end carton, it is the
-                ' per-carton quantity alone.
+                ' at 12 each, that is (20 - 11 + 1) * 12 = 120. Without both a start and an end
+                ' carton, it is the per-carton quantity alone.
                 QTYCHK = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
             Else
                 QTYCHK = Text12.Text
@@ -286,6 +286,7 @@ Partial Public Class PkStmOneScreen
                 ' With only an end carton, PK1 takes the end carton too.
                 If CDbl(Text10.Text) = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text
+                    Text10.Text = Text11.Text
                 End If
                 Rs1.Fields("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
                 ' CTN1 is the carton count in the range. For cartons 11 to 20 that is 10.
