@@ -39,7 +39,7 @@ Partial Public Class PkStmOneScreen
 
         Next
         If Para2 = "AD" Then
-            If CDbl(Me.Text11.Text) <> 0 Then
+            If CDbl(Me.Text11.Text) <> 0 And CDbl(Me.Text10.Text) <> 0 Then
                 ' QTYCHK is the item quantity for this line: carton count times quantity per
                 ' carton. For cartons 5 to 8 at 12 each, (8 - 5 + 1) * 12 = 48. With no end carton
                 ' it is a single carton, so it is just Text12. It is posted to the item's package
@@ -292,7 +292,7 @@ Partial Public Class PkStmOneScreen
                 Rs1.Fields("A1").Value = "@"
                 ' When only an end carton is given, PK1 copies it so the row still shows a start
                 ' number.
-                If CDbl(Me.Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Me.Text11.Text
+                If CDbl(Me.Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Me.Text11.Text : Me.Text10.Text = Me.Text11.Text
                 ' A range line: Q is the carton count times quantity per carton, and CTN1 is the
                 ' carton count. For cartons 10 to 14, CTN1 is 5.
                 Rs1.Fields("Q").Value = (CDbl(Me.Text11.Text) - CDbl(Me.Text10.Text) + 1) * CDbl(Me.Text12.Text)
@@ -540,7 +540,7 @@ Partial Public Class PkStmOneScreen
                 BB = "BQ" & Format(CI, "00")
                 ' Once VOTP1 is "Y" the loop has already ended, so an empty slot met before a
                 ' matching one is the one that gets taken.
-                If Not IsDBNull(Rs5.Fields(OTEXPN).Value) And Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
+                If Not IsDBNull(Rs5.Fields(OTEXPN).Value) AndAlso Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
                     If Rs5.Fields(OTEXPN).Value = ExpTableStru.PKNO Then
                         VOTP1 = "Y"
                         Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + QTYCHK
@@ -644,7 +644,7 @@ Partial Public Class PkStmOneScreen
                     Rs1.Fields("PK2").Value = Me.Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    If CDbl(Me.Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Me.Text11.Text
+                    If CDbl(Me.Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Me.Text11.Text : Me.Text10.Text = Me.Text11.Text
                     Rs1.Fields("CTN1").Value = CDbl(Me.Text11.Text) - CDbl(Me.Text10.Text) + 1
 
                     TTPKG = TTPKG + CDbl(Me.Text11.Text) - CDbl(Me.Text10.Text) + 1
