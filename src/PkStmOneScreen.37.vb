@@ -30,7 +30,7 @@ Partial Public Class PkStmOneScreen
             ' times the per-package quantity, for example packages 5 to 8 at 12 each give (8 - 5 +
             ' 1) * 12 = 48. Without an end number it is just the per-package quantity.
             If CDbl(Text11.Text) <> 0 Then
-                QTYCHK = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
+                QTYCHK = PkPkgCount() * CDbl(Text12.Text)
             Else
                 QTYCHK = Text12.Text
             End If
@@ -278,16 +278,16 @@ Partial Public Class PkStmOneScreen
                 If CDbl(Text10.Text) = 0 Then
                     Rs1("PK1").Value = Text11.Text
                 End If
-                Rs1("Q").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
-                Rs1("CTN1").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1)
-                PKITMQTY = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text12.Text)
+                Rs1("Q").Value = PkPkgCount() * CDbl(Text12.Text)
+                Rs1("CTN1").Value = PkPkgCount()
+                PKITMQTY = PkPkgCount() * CDbl(Text12.Text)
                 If Para2 = "IN" Then
                     LASTPKG = LASTPKG
                 Else
                     LASTPKG = CDbl(Text11.Text)
                 End If
                 ' TTPKG adds the package count of this line, for example 4 for packages 5 to 8.
-                TTPKG = TTPKG + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1)
+                TTPKG = TTPKG + PkPkgCount()
             Else
                 Rs1("PK2").Value = 0
                 Rs1("S2").Value = ""
@@ -349,7 +349,7 @@ Partial Public Class PkStmOneScreen
                 If CDbl(Text11.Text) <> 0 Then
                     ' Total net weight is the package count times the per-package weight, for
                     ' example 4 packages at 2.5 give 10.
-                    Rs1("TNW").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text13.Text)
+                    Rs1("TNW").Value = PkPkgCount() * CDbl(Text13.Text)
                 Else
                     Rs1("TNW").Value = Text13.Text
                 End If
@@ -362,9 +362,9 @@ Partial Public Class PkStmOneScreen
             If CDbl(Text14.Text) <> 0 Then
                 Rs1("GW").Value = Text14.Text
                 If CDbl(Text11.Text) <> 0 Then
-                    Rs1("TGW").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text14.Text)
+                    Rs1("TGW").Value = PkPkgCount() * CDbl(Text14.Text)
                     ' TTGW grows by the same total that is written to TGW.
-                    TTGW = TTGW + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * CDbl(Text14.Text)
+                    TTGW = TTGW + PkPkgCount() * CDbl(Text14.Text)
                 Else
                     Rs1("TGW").Value = Text14.Text
                     TTGW = TTGW + CDbl(Text14.Text)
@@ -381,8 +381,8 @@ Partial Public Class PkStmOneScreen
                 If FRTCAC = "2" Then
                     Rs1("MEA").Value = Math.Round(CDbl(Text15.Text), 4)
                     If CDbl(Text11.Text) <> 0 Then
-                        Rs1("TMEA").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 4)
-                        TTMEA = TTMEA + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 4)
+                        Rs1("TMEA").Value = PkPkgCount() * Math.Round(CDbl(Text15.Text), 4)
+                        TTMEA = TTMEA + PkPkgCount() * Math.Round(CDbl(Text15.Text), 4)
                     Else
                         Rs1("TMEA").Value = Math.Round(CDbl(Text15.Text), 4)
                         TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 4)
@@ -390,8 +390,8 @@ Partial Public Class PkStmOneScreen
                 Else
                     Rs1("MEA").Value = Math.Round(CDbl(Text15.Text), 2)
                     If CDbl(Text11.Text) <> 0 Then
-                        Rs1("TMEA").Value = (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 2)
-                        TTMEA = TTMEA + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1) * Math.Round(CDbl(Text15.Text), 2)
+                        Rs1("TMEA").Value = PkPkgCount() * Math.Round(CDbl(Text15.Text), 2)
+                        TTMEA = TTMEA + PkPkgCount() * Math.Round(CDbl(Text15.Text), 2)
                     Else
                         Rs1("TMEA").Value = Math.Round(CDbl(Text15.Text), 2)
                         TTMEA = TTMEA + Math.Round(CDbl(Text15.Text), 2)
@@ -624,8 +624,8 @@ Partial Public Class PkStmOneScreen
                     If CDbl(Text10.Text) = 0 Then
                         Rs1("PK1").Value = Text11.Text
                     End If
-                    Rs1("CTN1").Value = CDbl(Text11.Text) - CDbl(Text10.Text) + 1
-                    TTPKG = TTPKG + (CDbl(Text11.Text) - CDbl(Text10.Text) + 1)
+                    Rs1("CTN1").Value = PkPkgCount()
+                    TTPKG = TTPKG + PkPkgCount()
                     If Para2 = "IN" Then
                         LASTPKG = LASTPKG
                     Else
@@ -794,5 +794,13 @@ Partial Public Class PkStmOneScreen
         End If
 
     End Sub
+
+    ' Package count for a line with an end number; with no start number it is one package.
+    Private Function PkPkgCount() As Double
+        If CDbl(Text10.Text) = 0 Then
+            Return 1
+        End If
+        Return CDbl(Text11.Text) - CDbl(Text10.Text) + 1
+    End Function
 
 End Class
