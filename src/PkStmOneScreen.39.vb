@@ -150,7 +150,7 @@ Partial Public Class PkStmOneScreen
             ' or lower.
             Do While Rs1.Fields("ITMREC").Value > PKREC
                 Rs1.Fields("ITMREC").Value = Rs1.Fields("ITMREC").Value + 1
-                Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value + 1
+                Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value
                 Rs1.Update()
                 Rs1.MovePrevious()
             Loop
@@ -184,6 +184,7 @@ Partial Public Class PkStmOneScreen
 
             If Text10.Text = 0 Then
                 Rs1.Fields("PK1").Value = Text11.Text
+                Text10.Text = Text11.Text
             End If
             ' The carton range is inclusive; cartons 101 to 105 count as 5.
             Rs1.Fields("CTN1").Value = CDbl(Text11.Text - CDbl(Text10.Text)) + 1
@@ -319,8 +320,8 @@ Partial Public Class PkStmOneScreen
         Else      '  MOD  2002/06/25
             Rs1.Fields("NMK").Value = "L"
         End If     '  MOD  2002/06/25
-        Rs1.Fields("ITMREC").Value = Rs1.RecordCount + 1
-        Rs1.Fields("CTNIDX").Value = Rs1.RecordCount + 1
+        Rs1.Fields("ITMREC").Value = IIf(Para3 = "IN", PKREC + 1, Rs1.RecordCount + 1)
+        Rs1.Fields("CTNIDX").Value = IIf(Para3 = "IN", PKREC + 1, Rs1.RecordCount + 1)
         PkItemCol = PkItemCol + 1
 
         Rs1.Update()
