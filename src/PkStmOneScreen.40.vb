@@ -318,7 +318,7 @@ Partial Public Class PkStmOneScreen
                     .Controls("LblExplain" & CStr(G1 + 4)).Top = ScrRate * 1900
                     .Controls("LblExplain" & CStr(G1 + 4)).Left = ScrRate2 * 2200 * (G1 - 4)
                     .Controls("LblExplain" & CStr(G1 + 4)).Width = ScrRate2 * 750
-                    .Controls("LblExplain" & CStr(G1 + 4)).Height = .Controls("LblExplain" & CStr(G1 + 4)).Height
+                    .Controls("LblExplain" & CStr(G1 + 4)).Height = ScrRate * 250
 
                     .Controls("TxtExplain" & CStr(G1 + 4)).Visible = True
                     .Controls("TxtExplain" & CStr(G1 + 4)).Font = New Drawing.Font("細明體", FontRate * 9)
