@@ -14,7 +14,7 @@ Partial Public Class PkStmOneScreen
             End If
             '預防空白欄位有Null值--->
             For I = 0 To Rs2.Fields.Count - 1
-                If IsDBNull(Rs2.Fields(I)) Then
+                If IsDBNull(Rs2.Fields(I).Value) Then
                     ' 202 is ADO's adVarWChar. Text fields get "" and all other types get 0, so
                     ' later comparisons and sums never meet Null.
                     If Rs2.Fields(I).Type = 202 Then
@@ -141,6 +141,8 @@ Partial Public Class PkStmOneScreen
             RsOp11 = "N"
         End If
 
+        ChosePkBth.Minimum = 1
+        ChosePkBth.Maximum = 15
         If (NowPkNoRec = "Y") Then
             ChosePkBth.Maximum = PKTRN
         Else
@@ -148,8 +150,6 @@ Partial Public Class PkStmOneScreen
         End If
 
         BtnVideo1.Visible = True
-        ChosePkBth.Minimum = 1
-        ChosePkBth.Maximum = 15
         ChosePkBth.Value = PKTRN
         PanelRs2Pirc.Visible = False
         ChosePkBth.BackColor = Color.Yellow
