@@ -16,7 +16,7 @@ Partial Public Class PkStmOneScreen
         BtnPkgExp.Top = PanelText1.Top + ScrRate * 600
         BtnPkgExp.Left = PanelText1.Width - ScrRate2 * 2500
         BtnPkgExp.Height = ScrRate * 300
-        BtnPkgExp.Width = ScrRate * 1800
+        BtnPkgExp.Width = ScrRate2 * 1800
         BtnPkgExp.Text = "裝箱單輸入方式說明"
         ' Controls are looked up by building their names, so Label20 to Label24 and Text20 to
         ' Text24 must exist directly in PanelText1 under exactly these names. A missing or renamed
@@ -66,6 +66,8 @@ Partial Public Class PkStmOneScreen
             Else
                 PanelText1.Controls.Item("Label1" & CStr(j)).Top = ScrRate * 570
                 PanelText1.Controls.Item("Label1" & CStr(j)).Left = ScrRate2 * 1800 * (j - 4)
+                PanelText1.Controls.Item("Label1" & CStr(j)).Height = ScrRate * 250
+                PanelText1.Controls.Item("Label1" & CStr(j)).Width = ScrRate2 * 1000
                 PanelText1.Controls.Item("Text1" & CStr(j)).Width = ScrRate2 * 750
                 PanelText1.Controls.Item("Text1" & CStr(j)).Height = PanelText1.Controls.Item("Label1" & CStr(j)).Height
                 PanelText1.Controls.Item("Text1" & CStr(j)).Visible = True
