@@ -147,7 +147,7 @@ Partial Public Class PkStmOneScreen
                             PkItemChoose()
                             Exit Sub
                         Else
-                            If Trim(ProSinMdl01.Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(ProSinMdl01.Rs1.Fields("PIODNB").Value) Then
+                            If Not IsDBNull(ProSinMdl01.Rs1.Fields("PIODNB").Value) AndAlso Trim(ProSinMdl01.Rs1.Fields("PIODNB").Value) <> "" Then
                                 ' The department comes from OTR5. When OTR5 is null or blank,
                                 ' DptChoose is used instead.
                                 If IsDBNull(ProSinMdl01.Rs1.Fields("OTR5").Value) OrElse Trim(ProSinMdl01.Rs1.Fields("OTR5").Value) = "" Then
