@@ -315,16 +315,17 @@ Partial Public Class PkStmOneScreen2
     End Sub
 
     Private Sub Text28_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text28.KeyDown
-        ' This runs on every KeyDown, not only Enter. KeyDown fires before the pressed key reaches
-        ' the box, so the check sees the text as it was before this key.
-        If CaseType = "ELLEVAN" Then
+        ' The check runs only when Enter is pressed, so it sees the whole quantity as typed.
+        If e.KeyCode = Keys.Enter And CaseType = "ELLEVAN" Then
             If IsNumeric(Text28.Text) Then
                 ' Quantity may only rise. With OldPiQty 100, text "120" is written to the current
                 ' Rs5 record and "80" or "100" puts 100 back. The record written is whichever one
                 ' the last seek left current.
                 If CDbl((Text28.Text)) > OldPiQty Then
-                    Rs5.Fields("QTY").Value = CDbl((Text28.Text))
-                    Rs5.Update()
+                    If Not Rs5.EOF Then
+                        Rs5.Fields("QTY").Value = CDbl((Text28.Text))
+                        Rs5.Update()
+                    End If
                 Else
                     Text28.Text = OldPiQty
                 End If
