@@ -36,10 +36,11 @@ Partial Public Class PkStmOneScreen2
             CallPiFileOnly()
         End If
         ' An order with no lines sends the user back to input with InputTrn set to "1".
-        If Rs5.EOF Or Rs5.BOF Then
+        If Rs5.EOF And Rs5.BOF Then
             MsgBox("訂單 " & PINO & " 沒有任何一筆資料 !!")
             InputTrn = "1"
             PiodrItemInput()
+            Exit Sub
         End If
         ' CHK stays NOHAVE when every reference box is blank or the seek finds nothing, which
         ' leads to the not-found message.
