@@ -29,10 +29,11 @@ Partial Public Class PkStmOneScreen2
 
         ' An order with no rows shows a message and sets InputTrn back to "1" before returning to
         ' item input.
-        If Rs5.EOF Or Rs5.BOF Then
+        If Rs5.EOF And Rs5.BOF Then
             MsgBox("訂單 " & PINO & " 沒有任何一筆資料 !!")
             InputTrn = "1"
             PiodrItemInput()
+            Return
         End If
         ' A number in Text21 takes priority over all part-number boxes. ItmOrCsRec decides whether
         ' it is matched as the customer serial (CSREC) or the P/I line number (ITMREC).
@@ -177,7 +178,7 @@ Partial Public Class PkStmOneScreen2
         End If
         ' Each duplicate code shows its own message and sends the user back to item input without
         ' filling any boxes.
-        If CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
+        If CHK = "RCTWO" Or CHK = "CSTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
             If CHK = "RCTWO" Or CHK = "CSTWO" Then
                 If CHK = "RCTWO" Then MsgBox("此訂單有兩筆以上的資料訂單筆號相同, 裝箱單作業必須停止 !! 請連絡程式設計人 !!!")
                 If CHK = "CSTWO" Then MsgBox("此訂單有兩筆以上的資料客戶原始序號相同, 一定要輸入P/I的第幾筆才能正確找到 !!!")
@@ -432,7 +433,7 @@ Partial Public Class PkStmOneScreen2
                             If CDbl(Text26.Text) > 1 Then
                                 Text10.Text = LASTPKG + 1
                                 Text11.Text = LASTPKG + CDbl(Text26.Text)
-                                Text12.Text = CDbl(Text27.Text)
+                                Text12.Text = Text27.Text
                                 Text13.Text = Rs5.Fields("NW").Value
                                 Text14.Text = Rs5.Fields("GW").Value
                                 If FRTCAC = "2" Then
@@ -454,7 +455,7 @@ Partial Public Class PkStmOneScreen2
                                 If CDbl(Text26.Text) = 1 Then
                                     Text10.Text = LASTPKG + 1
                                     Text11.Text = ""
-                                    Text12.Text = CDbl(Text27.Text)
+                                    Text12.Text = Text27.Text
                                     Text13.Text = Rs5.Fields("NW").Value
                                     Text14.Text = Rs5.Fields("GW").Value
                                     If FRTCAC = "2" Then
