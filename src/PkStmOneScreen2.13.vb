@@ -29,19 +29,19 @@ Partial Public Class PkStmOneScreen2
             OptItem4.Checked = True
         End If
         '------------------ 一般包裝 , 或 分隔板旋轉 ------------------
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text <> 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text <> 0 Then
             OptItem0.Checked = True
         End If
         '------------------ 一般包裝 , 或 分隔板旋轉 ------------------
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text <> 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
             OptItem1.Checked = True
         End If
         '------------------ 一般包裝 , 或 分隔板旋轉 ------------------
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text <> 0 And Text14.Text <> 0 And Text15.Text <> 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text <> 0 And Text14.Text <> 0 And Text15.Text <> 0 Then
             OptItem3.Checked = True
         End If
         ' Nothing but the two text fields and possibly a quantity is filled in.
-        If Trim(Text20.Text) <> "" And Trim(Text20.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
+        If Trim(Text20.Text) <> "" And Trim(Text21.Text) <> "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And Text14.Text = 0 And Text15.Text = 0 Then
             OptItem2.Checked = True
         End If
     End Sub
