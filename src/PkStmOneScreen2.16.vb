@@ -95,8 +95,8 @@ Partial Public Class PkStmOneScreen2
             Rs5.Seek(CDbl(RECN), ADODB.SeekEnum.adSeekFirstEQ)
             Text22.Text = Rs5("NBR").Value
             Text23.Text = Rs5("OURNBR").Value
-            Text24.Text = Rs5("PINBR").Value
-            Text25.Text = Rs5("FCTYNBR").Value
+            Text24.Text = If(IsDBNull(Rs5("PINBR").Value), "", Rs5("PINBR").Value)
+            Text25.Text = If(IsDBNull(Rs5("FCTYNBR").Value), "", Rs5("FCTYNBR").Value)
             Text26.Text = ""
             Text27.Text = ""
             Text28.ForeColor = Color.Blue
@@ -149,12 +149,12 @@ Partial Public Class PkStmOneScreen2
             End If
             Text119.Text = Rs5("NBR").Value
             Text120.Text = Rs5("OURNBR").Value
-            If IsDBNull(Rs5("PINBR")) Then
+            If IsDBNull(Rs5("PINBR").Value) Then
                 Text121.Text = ""
             Else
                 Text121.Text = Rs5("PINBR").Value
             End If
-            If IsDBNull(Rs5("FCTYNBR")) Then
+            If IsDBNull(Rs5("FCTYNBR").Value) Then
                 Text122.Text = ""
             Else
                 Text122.Text = Rs5("FCTYNBR").Value
