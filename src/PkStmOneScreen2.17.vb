@@ -13,9 +13,12 @@ Partial Public Class PkStmOneScreen2
         If TxtR1Show = "PKAM" Or TxtR1Show = "PKAD" Then
 
             ' Requery refreshes Rs1 from the table and setting the index again lets the later Seek
-            ' calls work on ITMREC.
+            ' calls work on ITMREC. The chosen item is found again after the requery.
+            Dim hadRec As Boolean = Not (Rs1.BOF Or Rs1.EOF)
+            If hadRec Then PKREC = Rs1.Fields("ITMREC").Value
             Rs1.Requery()
             Rs1.Index = "ITMREC"
+            If hadRec Then Rs1.Seek(CDbl(PKREC), SeekEnum.adSeekFirstEQ)
 
             If Rs1.EOF = True Then
                 MsgBox("Not FOUND !!")
@@ -26,7 +29,7 @@ Partial Public Class PkStmOneScreen2
             ' Seek uses this value to find the record again.
             PKREC = Rs1.Fields("ITMREC").Value
             If Para2 = "AM" Or Para2 = "DL" Then
-                If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+                If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
                     MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                     Rs1.Requery()
                     Rs1.Index = "ITMREC"
