@@ -100,6 +100,9 @@ Partial Public Class PkStmOneScreen2
                 Else
                     Text12.Focus()
                 End If
+            ElseIf Text11.Text <> 0 AndAlso CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                MsgBox("終箱號不能小於起箱號 ! 請重來一次 !!")
+                Text11.Focus()
             Else
                 ' The running shipped total plus this change may not pass the ordered QTY.
                 If Rs5.Fields("TSHQTY").Value + QTYCHK > Rs5.Fields("QTY").Value Then
@@ -143,6 +146,9 @@ Partial Public Class PkStmOneScreen2
                 Else
                     Text12.Focus()
                 End If
+            ElseIf Text11.Text <> 0 AndAlso CDbl(Text11.Text) < CDbl(Text10.Text) Then
+                MsgBox("終箱號不能小於起箱號 ! 請重來一次 !!")
+                Text11.Focus()
             Else
                 If Rs5.Fields("TSHQTY").Value + QTYCHK > Rs5.Fields("QTY").Value Then
                     MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & Rs5.Fields("TSHQTY").Value + QTYCHK)
