@@ -57,34 +57,34 @@ Partial Public Class PkStmOneScreen2
             ' A blank or zero box is normalised to 0 and any other value is rewritten as a number,
             ' so the field tests below compare numbers. IPK1 changes only for a nonzero start
             ' number and keeps its earlier value otherwise.
-            If Text10.Text = 0 Or Trim(Text10.Text) = "" Then
+            If Trim(Text10.Text) = "" OrElse Text10.Text = 0 Then
                 Text10.Text = 0
             Else
                 Text10.Text = CDbl(Text10.Text)
                 IPK1 = CDbl(Text10.Text)
             End If
-            If Text11.Text = 0 Or Trim(Text11.Text) = "" Then
+            If Trim(Text11.Text) = "" OrElse Text11.Text = 0 Then
                 Text11.Text = 0
             Else
                 Text11.Text = CDbl(Text11.Text)
             End If
-            If Text12.Text = 0 Or Trim(Text12.Text) = "" Then
+            If Trim(Text12.Text) = "" OrElse Text12.Text = 0 Then
                 Text12.Text = 0
             Else
                 Text12.Text = CDbl(Text12.Text)
             End If
-            If Text13.Text = 0 Or Trim(Text13.Text) = "" Then
+            If Trim(Text13.Text) = "" OrElse Text13.Text = 0 Then
                 Text13.Text = 0
             Else
                 Text13.Text = CDbl(Text13.Text)
             End If
-            If Text14.Text = 0 Or Trim(Text14.Text) = "" Then
+            If Trim(Text14.Text) = "" OrElse Text14.Text = 0 Then
                 Text14.Text = 0
             Else
                 Text14.Text = CDbl(Text14.Text)
             End If
 
-            If Text15.Text = 0 Or Trim(Text15.Text) = "" Then
+            If Trim(Text15.Text) = "" OrElse Text15.Text = 0 Then
                 Text15.Text = 0
             Else
                 Text15.Text = CDbl(Text15.Text)
@@ -104,6 +104,7 @@ Partial Public Class PkStmOneScreen2
                     ' When only an end carton is given, the start is stored equal to the end.
                     If Text10.Text = 0 Then
                         Rs1.Fields("PK1").Value = Text11.Text
+                        Text10.Text = Text11.Text
                     End If
                     ' Example: cartons 5 to 9 at 12 pieces per carton give Q = 60 and CTN1 = 5.
                     Rs1.Fields("Q").Value = (Text11.Text - Text10.Text + 1) * Text12.Text
@@ -727,6 +728,7 @@ Partial Public Class PkStmOneScreen2
                 Else
                     LabelNwGw.Text = "目前實際計算:" & TTPKG & "箱, 總材積:" & TTMEA & "CFT, 總毛重:" & TTGW & "KGS 尾箱號:" & LASTPKG
                 End If
+            End If
                 ' The list redisplays from three items before the deleted position when more than
                 ' three remain. If that number is not found, it shows from the start.
                 If Rs1.RecordCount > 0 Then
@@ -754,7 +756,6 @@ Partial Public Class PkStmOneScreen2
                     Close()
                     EXPALL.Show()
                 End If
-            End If
         End If
         QTYCHK = 0
         QTYCHK2 = 0
