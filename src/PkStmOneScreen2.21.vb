@@ -44,23 +44,28 @@ Partial Public Class PkStmOneScreen2
         End If
     End Sub
 
+    Private Function PkText(ByVal V As Object) As String
+        If V Is Nothing OrElse IsDBNull(V) Then Return ""
+        Return Trim(CStr(V))
+    End Function
+
     Public Sub Rs5PiBqtyRenew()
         If Rs1.EOF = False And Rs1.BOF = False Then
             Text = (" *********  檢查 " & PINO & "  在  " & PKNO & " 中的數量 ************")
             ChkPknoInPi()
             ' Slots already holding this packing list are cleared and the total is recounted
             ' first, so the loop below rebuilds their quantity instead of adding to it twice.
-            If Trim(Rs5.Fields("PK01").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK02").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK03").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK04").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK05").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK06").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK07").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK08").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK09").Value) = Trim(PKNO) Or Trim(Rs5.Fields("PK10").Value) = Trim(PKNO) Then
-                If Trim(Rs5.Fields("PK01").Value) = Trim(PKNO) Then Rs5.Fields("BQ01").Value = 0
-                If Trim(Rs5.Fields("PK02").Value) = Trim(PKNO) Then Rs5.Fields("BQ02").Value = 0
-                If Trim(Rs5.Fields("PK03").Value) = Trim(PKNO) Then Rs5.Fields("BQ03").Value = 0
-                If Trim(Rs5.Fields("PK04").Value) = Trim(PKNO) Then Rs5.Fields("BQ04").Value = 0
-                If Trim(Rs5.Fields("PK05").Value) = Trim(PKNO) Then Rs5.Fields("BQ05").Value = 0
-                If Trim(Rs5.Fields("PK06").Value) = Trim(PKNO) Then Rs5.Fields("BQ06").Value = 0
-                If Trim(Rs5.Fields("PK07").Value) = Trim(PKNO) Then Rs5.Fields("BQ07").Value = 0
-                If Trim(Rs5.Fields("PK08").Value) = Trim(PKNO) Then Rs5.Fields("BQ08").Value = 0
-                If Trim(Rs5.Fields("PK09").Value) = Trim(PKNO) Then Rs5.Fields("BQ09").Value = 0
-                If Trim(Rs5.Fields("PK10").Value) = Trim(PKNO) Then Rs5.Fields("BQ10").Value = 0
+            If PkText(Rs5.Fields("PK01").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK02").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK03").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK04").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK05").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK06").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK07").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK08").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK09").Value) = Trim(PKNO) Or PkText(Rs5.Fields("PK10").Value) = Trim(PKNO) Then
+                If PkText(Rs5.Fields("PK01").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ01").Value : Rs5.Fields("BQ01").Value = 0
+                If PkText(Rs5.Fields("PK02").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ02").Value : Rs5.Fields("BQ02").Value = 0
+                If PkText(Rs5.Fields("PK03").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ03").Value : Rs5.Fields("BQ03").Value = 0
+                If PkText(Rs5.Fields("PK04").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ04").Value : Rs5.Fields("BQ04").Value = 0
+                If PkText(Rs5.Fields("PK05").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ05").Value : Rs5.Fields("BQ05").Value = 0
+                If PkText(Rs5.Fields("PK06").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ06").Value : Rs5.Fields("BQ06").Value = 0
+                If PkText(Rs5.Fields("PK07").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ07").Value : Rs5.Fields("BQ07").Value = 0
+                If PkText(Rs5.Fields("PK08").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ08").Value : Rs5.Fields("BQ08").Value = 0
+                If PkText(Rs5.Fields("PK09").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ09").Value : Rs5.Fields("BQ09").Value = 0
+                If PkText(Rs5.Fields("PK10").Value) = Trim(PKNO) Then Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("BQ10").Value : Rs5.Fields("BQ10").Value = 0
                 Rs5.Update()
                 Rs5.Fields("TSHQTY").Value = Rs5.Fields("BQ01").Value + Rs5.Fields("BQ02").Value + Rs5.Fields("BQ03").Value + Rs5.Fields("BQ04").Value + Rs5.Fields("BQ05").Value + Rs5.Fields("BQ06").Value + Rs5.Fields("BQ07").Value + Rs5.Fields("BQ08").Value + Rs5.Fields("BQ09").Value + Rs5.Fields("BQ10").Value
                 Rs5.Update()
