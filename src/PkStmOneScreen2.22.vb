@@ -8,6 +8,15 @@ Partial Public Class PkStmOneScreen2
     ''' is never moved to another record here.
     ''' </summary>
     Public Sub ChkPknoInPi()
+        ' Later slots have their marker stripped first, so each slot is compared in its stripped
+        ' form against any key.
+        For i As Integer = 2 To 10
+            Dim pkName As String = "PK" & i.ToString("00")
+            If InStr(1, Trim(Rs5(pkName).Value & ""), "\") <> 0 Then
+                Rs5(pkName).Value = Trim(Mid(Rs5(pkName).Value, 2, 15))
+                Rs5.Update()
+            End If
+        Next
         '若PK是\格式 => 再PKWRK0000[00]
         If Trim(Rs5("PK01").Value) <> "" Then
             ' The marker is stripped before the comparisons below, so later slots are compared
@@ -22,9 +31,9 @@ Partial Public Class PkStmOneScreen2
                 ' The stripped value is written back even when no repeat is found below.
                 Rs5.Update()
             End If
-            ' The ElseIf chain stops at the first later slot that matches. At most one repeat of
-            ' this key is removed in this block. A further copy shifted into a later slot is not
-            ' checked against this key again.
+            ' The ElseIf chain stops at the first later slot that matches. The chain is then run
+            ' again on the shifted row, until no later slot matches this key.
+            Do
             If Rs5("PK02").Value = Rs5("PK01").Value Then       '第一個底線PK與整行第一個PK相等:PK01
                 Rs5("PK02").Value = ""
                 ' Removing the repeat means copying each later slot up by one, both the number and
@@ -152,7 +161,10 @@ Partial Public Class PkStmOneScreen2
                 Rs5("PK10").Value = ""
                 Rs5("BQ10").Value = 0
                 Rs5.Update()
+            Else
+                Exit Do
             End If
+            Loop
         End If
 
         ' This block sees the row after the slot 1 block has run. If a repeat was removed there,
