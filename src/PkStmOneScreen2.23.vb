@@ -209,7 +209,11 @@ Partial Public Class PkStmOneScreen2
     ''' sizes by ScrRate2. Each column starts at 1200 units and moves down 250 units per row, so the
     ''' third row of a column sits at (1200 + 500) * ScrRate.
     ''' </summary>
+    Private ExpFont As Font
+
     Private Sub BtnPkgExp_Click(sender As Object, e As EventArgs) Handles BtnPkgExp.Click
+        Dim OldFont As Font = ExpFont
+        ExpFont = New Font("細明體", FontRate * 8)
         PanelExplain.Visible = True
         PanelExplain.BackColor = Color.Azure
         PanelExplain.Top = PanelText2.Top + PanelText2.Height + 300 * ScrRate
@@ -237,13 +241,13 @@ Partial Public Class PkStmOneScreen2
         ' PanelExplain, or the name lookup returns nothing. Indexes 0 to 3 form the first column.
         For LOP1 = 0 To 3
             PanelExplain.Controls("LblExplain" & LOP1).Visible = True
-            PanelExplain.Controls("LblExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("LblExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("LblExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * LOP1
             PanelExplain.Controls("LblExplain" & LOP1).Left = PanelExplain.Left
             PanelExplain.Controls("LblExplain" & LOP1).Height = 200 * ScrRate
             PanelExplain.Controls("LblExplain" & LOP1).Width = 550 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Visible = True
-            PanelExplain.Controls("TxtExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("TxtExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("TxtExplain" & LOP1).Top = PanelExplain.Controls("LblExplain" & LOP1).Top
             PanelExplain.Controls("TxtExplain" & LOP1).Left = PanelExplain.Left + 550 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Width = 1300 * ScrRate2
@@ -254,13 +258,13 @@ Partial Public Class PkStmOneScreen2
         ' Indexes 4 to 7 form the second column, and the row restarts at 0.
         For LOP1 = 4 To 7
             PanelExplain.Controls("LblExplain" & LOP1).Visible = True
-            PanelExplain.Controls("LblExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("LblExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("LblExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 4)
             PanelExplain.Controls("LblExplain" & LOP1).Left = PanelExplain.Left + 1900 * ScrRate2
             PanelExplain.Controls("LblExplain" & LOP1).Height = 200 * ScrRate
             PanelExplain.Controls("LblExplain" & LOP1).Width = 600 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Visible = True
-            PanelExplain.Controls("TxtExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("TxtExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("TxtExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 4)
             PanelExplain.Controls("TxtExplain" & LOP1).Left = PanelExplain.Left + 2500 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Width = 1300 * ScrRate2
@@ -269,13 +273,13 @@ Partial Public Class PkStmOneScreen2
         ' Indexes 8 to 10 form the third column, with a narrower text box.
         For LOP1 = 8 To 10
             PanelExplain.Controls("LblExplain" & LOP1).Visible = True
-            PanelExplain.Controls("LblExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("LblExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("LblExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 8)
             PanelExplain.Controls("LblExplain" & LOP1).Left = PanelExplain.Left + 3900 * ScrRate2
             PanelExplain.Controls("LblExplain" & LOP1).Height = 200 * ScrRate
             PanelExplain.Controls("LblExplain" & LOP1).Width = 600 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Visible = True
-            PanelExplain.Controls("TxtExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("TxtExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("TxtExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 8)
             PanelExplain.Controls("TxtExplain" & LOP1).Left = PanelExplain.Left + 4500 * ScrRate2
             PanelExplain.Controls("TxtExplain" & LOP1).Width = 600 * ScrRate2
@@ -323,7 +327,7 @@ Partial Public Class PkStmOneScreen2
         TxtExplain7.BackColor = Color.LightGreen
         '-----------------------
         For LOP1 = 11 To 18
-            PanelExplain.Controls("LblExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+            PanelExplain.Controls("LblExplain" & LOP1).Font = ExpFont
             PanelExplain.Controls("LblExplain" & LOP1).Visible = True
             ' Indexes 11 to 14 and 15 to 18 form two more columns. Each one starts again at the
             ' top row.
@@ -333,18 +337,18 @@ Partial Public Class PkStmOneScreen2
                 PanelExplain.Controls("LblExplain" & LOP1).Height = 250 * ScrRate
                 PanelExplain.Controls("LblExplain" & LOP1).Width = 750 * ScrRate2
                 PanelExplain.Controls("TxtExplain" & LOP1).Visible = True
-                PanelExplain.Controls("TxtExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+                PanelExplain.Controls("TxtExplain" & LOP1).Font = ExpFont
                 PanelExplain.Controls("TxtExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 11)
                 PanelExplain.Controls("TxtExplain" & LOP1).Left = 6000 * ScrRate2
                 PanelExplain.Controls("TxtExplain" & LOP1).Width = 800 * ScrRate2
-                PanelExplain.Controls("TxtExplain" & LOP1).Height = 200 * ScrRate2
+                PanelExplain.Controls("TxtExplain" & LOP1).Height = 200 * ScrRate
             Else
                 PanelExplain.Controls("LblExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 15)
                 PanelExplain.Controls("LblExplain" & LOP1).Left = 7000 * ScrRate2
                 PanelExplain.Controls("LblExplain" & LOP1).Width = 750 * ScrRate2
                 PanelExplain.Controls("LblExplain" & LOP1).Height = 200 * ScrRate
                 PanelExplain.Controls("TxtExplain" & LOP1).Visible = True
-                PanelExplain.Controls("TxtExplain" & LOP1).Font = New Font("細明體", FontRate * 8)
+                PanelExplain.Controls("TxtExplain" & LOP1).Font = ExpFont
                 PanelExplain.Controls("TxtExplain" & LOP1).Top = 1200 * ScrRate + 250 * ScrRate * (LOP1 - 15)
                 PanelExplain.Controls("TxtExplain" & LOP1).Left = 7800 * ScrRate2
                 PanelExplain.Controls("TxtExplain" & LOP1).Width = 800 * ScrRate2
@@ -385,6 +389,7 @@ Partial Public Class PkStmOneScreen2
         BtnExp3.Text = "多樣1箱[尾]"
         BtnExp4.Text = "1 樣多箱"
         BtnExp5.Text = "回輸入畫面"
+        If OldFont IsNot Nothing Then OldFont.Dispose()
     End Sub
 
     ''' <summary>
