@@ -335,6 +335,7 @@ Partial Public Class PkStmOneScreen2
             ' Re-reading first makes rows added, amended or deleted since the last page visible
             ' before the seek.
             Rs1.Requery()
+            If Rs1.BOF And Rs1.EOF Then Exit Sub
             ' Seek searches on the index named here, so the index is set again after each Requery
             ' before seeking.
             Rs1.Index = "ITMREC"
