@@ -61,6 +61,10 @@ SsRs1Up2:
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Next Then
             Rs1.Requery()
             Rs1.Index = "ITMREC"
+            If IsNumeric(TextRs1Seek.Text) = False Then
+                MsgBox("沒有此序號 !!!!")
+                Exit Sub
+            End If
             Rs1.Seek(TextRs1Seek.Text, 1)
             If Rs1.EOF <> True Then
                 BgnItemRs1 = Rs1.Fields("ITMREC").Value
@@ -134,7 +138,7 @@ SsRs1Up2:
 
         If Para2 = "AM" Or Para2 = "DL" Then
             ' A row with an order number but RCN 0 is deleted without asking.
-            If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+            If IsDBNull(Rs1.Fields("PIODNB").Value) = False AndAlso Rs1.Fields("PIODNB").Value <> "" AndAlso (IsDBNull(Rs1.Fields("RCN").Value) OrElse Rs1.Fields("RCN").Value = 0) Then
                 MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
@@ -177,7 +181,7 @@ SsRs1Up2:
             ' For an order-linked row, the department comes from OTR5 or else DptChoose. The
             ' description boxes Text18..Text117 are cleared and filled only for rows without an
             ' order.
-            If Trim(Rs1.Fields("PIODNB").Value) <> "" And IsDBNull(Rs1.Fields("PIODNB").Value) = False Then
+            If IsDBNull(Rs1.Fields("PIODNB").Value) = False AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
                 If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                     DEPTCODE = DptChoose
                 Else
