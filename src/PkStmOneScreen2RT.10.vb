@@ -143,7 +143,7 @@ Partial Public Class PkStmOneScreen2RT
         If Para2 <> "AD" And Para2 <> "IN" Then Exit Sub
 
         If e.KeyCode = Keys.Enter Then
-            ' The emptiness check trims the text, but Seek is given the untrimmed text.
+            ' The emptiness check and Seek both use the trimmed text.
             If Trim(Text22.Text) <> "" Then
                 PINO = Trim(Text20.Text)
                 ReCheckPiFileSameOrNot()
@@ -151,7 +151,7 @@ Partial Public Class PkStmOneScreen2RT
                 Rs5.Index = "NBR"
                 ' adSeekFirstEQ lands on the first matching row in index order, so with duplicate
                 ' numbers only that first item is found.
-                Rs5.Seek(Text22.Text, SeekEnum.adSeekFirstEQ)
+                Rs5.Seek(Trim(Text22.Text), SeekEnum.adSeekFirstEQ)
 
                 If Rs5.EOF = False Then
                     '按照所選資料直接塞入
@@ -359,11 +359,10 @@ Partial Public Class PkStmOneScreen2RT
         End If
     End Sub
     Private Sub Text28_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text28.KeyDown
-        If CaseType = "ELLEVAN" Then
+        If CaseType = "ELLEVAN" And e.KeyCode = Keys.Enter Then
             If IsNumeric(Text28.Text) = True Then
-                ' KeyDown runs for every key, Enter included, and fires before the pressed
-                ' character reaches the box, so the check sees the text as it stood before this
-                ' key. Only a quantity above OldPiQty is written back: with OldPiQty 100, a box
+                ' The check runs only when Enter is pressed, so it sees the quantity as typed.
+                ' Only a quantity above OldPiQty is written back: with OldPiQty 100, a box
                 ' holding 120 saves 120, while 80, 100 or non-numeric text puts 100 back.
                 If CDbl(Text28.Text) > OldPiQty Then
                     ' This writes to whichever Rs5 row the last successful Seek left current.
