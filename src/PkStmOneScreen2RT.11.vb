@@ -31,12 +31,14 @@ Partial Public Class PkStmOneScreen2RT
             OPINO = PINO
             CallPiFileOnly()
         End If
-        If Rs5.EOF() Or Rs5.BOF() Then
+        If Rs5.EOF() And Rs5.BOF() Then
             MsgBox("訂單 " & PINO & " 沒有任何一筆資料 !!")
             InputTrn = "1"
             PiodrItemInput()
+            Exit Sub
         End If
         Dim I As Integer
+        CHK = "NOHAVE"
         ' Only the first non-blank box is searched; the later boxes are ignored.
         If Trim(Me.Text21.Text) <> "" Then
             ' Requery before changing the index so the seek sees current rows.
@@ -85,13 +87,13 @@ Partial Public Class PkStmOneScreen2RT
         ElseIf Trim(Me.Text22.Text) <> "" Then
             Rs5.Requery()
             Rs5.Index = "NBR"
-            Rs5.Seek(Me.Text22.Text)
+            Rs5.Seek(Trim(Me.Text22.Text))
             If Not Rs5.EOF() Then
                 RECN = Rs5.Fields("ITMREC").Value
                 CSRECNO = Rs5.Fields("CSREC").Value
                 Rs5.MoveNext()
                 If Not Rs5.EOF() Then
-                    If Rs5.Fields("NBR").Value = Me.Text22.Text Then
+                    If Rs5.Fields("NBR").Value = Trim(Me.Text22.Text) Then
                         CHK = "PNTWO"
                     Else
                         CHK = "PNHAVE"
@@ -162,7 +164,7 @@ Partial Public Class PkStmOneScreen2RT
             CHK = "NOHAVE"
         End If
         ' Any ambiguous match warns, returns to item input and leaves without loading a line.
-        If CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or _
+        If CHK = "RCTWO" Or CHK = "CSTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or _
             CHK = "FNTWO" Then
             If CHK = "RCTWO" Or CHK = "CSTWO" Then
                 If CHK = "RCTWO" Then
@@ -196,7 +198,7 @@ Partial Public Class PkStmOneScreen2RT
         If CHK <> "NOHAVE" Then
             InputTrn = "2"
             Rs5.Requery()
-            If ItmOrCsRec = "CSREC" Then
+            If ItmOrCsRec = "CSREC" And CHK = "CSHAVE" Then
                 Rs5.Index = "CSREC"
                 Rs5.Seek(CDbl(CSRECNO))
             Else
