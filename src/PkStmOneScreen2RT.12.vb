@@ -27,12 +27,14 @@ Partial Public Class PkStmOneScreen2RT
             Call CallPiFileOnly()
         End If
         ' An empty order file sends the user back to item input with InputTrn "1".
-        If Rs5.EOF = True Or Rs5.BOF = True Then
+        If Rs5.EOF = True And Rs5.BOF = True Then
             MsgBox("訂單 " + PINO + " 沒有任何一筆資料 !!")
             InputTrn = "1"
             Call PiodrItemInput()
+            Exit Sub
         End If
 
+        CHK = "NOHAVE"
         '    Real Find P/I Data ....
         If Trim(Text21.Text) <> "" Then
             Rs5.Requery()
@@ -77,13 +79,13 @@ Partial Public Class PkStmOneScreen2RT
         ElseIf Trim(Text22.Text) <> "" Then
             Rs5.Requery()
             Rs5.Index = "NBR"
-            Rs5.Seek(Text22.Text)
+            Rs5.Seek(Trim(Text22.Text))
             If Rs5.EOF = False Then
                 RECN = Rs5.Fields("ITMREC").Value
                 CSRECNO = Rs5.Fields("CSREC").Value
                 Rs5.MoveNext()
                 If Rs5.EOF = False Then
-                    If Rs5.Fields("NBR").Value = Text22.Text Then CHK = "PNTWO" Else CHK = "PNHAVE"
+                    If Rs5.Fields("NBR").Value = Trim(Text22.Text) Then CHK = "PNTWO" Else CHK = "PNHAVE"
                     Rs5.MovePrevious()
                 Else
                     CHK = "PNHAVE"
@@ -136,12 +138,12 @@ Partial Public Class PkStmOneScreen2RT
                 End If
             End If
         Else
-            ' NOHAVE means every search box was blank.
+            ' NOHAVE means no record was found or every search box was blank.
             CHK = "NOHAVE"
         End If
         ' These codes mean the key matched more than one line. The user is sent back to item input
         ' to enter the record number instead.
-        If CHK = "RCTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
+        If CHK = "RCTWO" Or CHK = "CSTWO" Or CHK = "PNTWO" Or CHK = "ONTWO" Or CHK = "CNTWO" Or CHK = "FNTWO" Then
             If CHK = "RCTWO" Or CHK = "CSTWO" Then
                 If CHK = "RCTWO" Then
                     MsgBox("此訂單有兩筆以上的資料訂單筆號相同, 裝箱單作業必須停止 !! 請連絡程式設計人 !!!")
@@ -173,7 +175,7 @@ Partial Public Class PkStmOneScreen2RT
             ' Seek again by the saved key so the shown record doesn't depend on where the
             ' duplicate check left the cursor.
             Rs5.Requery()
-            If ItmOrCsRec = "CSREC" Then
+            If ItmOrCsRec = "CSREC" And CHK = "CSHAVE" Then
                 Rs5.Index = "CSREC"
                 Rs5.Seek(CDbl(CSRECNO))
             Else
@@ -429,7 +431,7 @@ Partial Public Class PkStmOneScreen2RT
                         If Text26.Text > 1 Then
                             Text10.Text = LASTPKG + 1
                             Text11.Text = LASTPKG + CDbl(Text26.Text)
-                            Text12.Text = CDbl(Text27.Text)
+                            If IsNumeric(Text27.Text) Then Text12.Text = CDbl(Text27.Text) Else Text12.Text = Text27.Text
                             Text13.Text = Rs5.Fields("NW").Value
                             Text14.Text = Rs5.Fields("GW").Value
                             If FRTCAC = "2" Then
@@ -449,7 +451,7 @@ Partial Public Class PkStmOneScreen2RT
                         ElseIf Text26.Text = 1 Then
                             Text10.Text = LASTPKG + 1
                             Text11.Text = ""
-                            Text12.Text = CDbl(Text27.Text)
+                            If IsNumeric(Text27.Text) Then Text12.Text = CDbl(Text27.Text) Else Text12.Text = Text27.Text
                             Text13.Text = Rs5.Fields("NW").Value
                             Text14.Text = Rs5.Fields("GW").Value
                             If FRTCAC = "2" Then
@@ -525,8 +527,8 @@ Partial Public Class PkStmOneScreen2RT
                 Text10.Focus()
             End If
         Else
-            ' This branch is reached when no search box was filled. The user goes back to item
-            ' input with InputTrn "1".
+            ' This branch is reached when no search box was filled or no record matched. The user
+            ' goes back to item input with InputTrn "1".
             MsgBox("訂單 " + PINO + " 中沒有這筆資料 !!")
             InputTrn = "1"
             Call PiodrItemInput()
