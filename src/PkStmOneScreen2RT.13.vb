@@ -33,15 +33,15 @@ Partial Public Class PkStmOneScreen2RT
         End If
         '以上在確保中唸空白及數字存在
         If Not Trim(Text20.Text) = "" And Not Trim(Text21.Text) = "" And Not Text10.Text = 0 And Not Text11.Text = 0 And Text12.Text >= 0 Then OptItem4.Checked = True
-        If Not Trim(Text20.Text) = "" And Not Trim(Text20.Text) = "" And Not Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And
+        If Not Trim(Text20.Text) = "" And Not Trim(Text21.Text) = "" And Not Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And
                                  Not Text13.Text = 0 Then OptItem0.Checked = True
         '作業
-        If Not Trim(Text20.Text) = "" And Not Trim(Text20.Text) = "" And Not Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And
+        If Not Trim(Text20.Text) = "" And Not Trim(Text21.Text) = "" And Not Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And
                                  Text14.Text = 0 And Text15.Text = 0 Then OptItem1.Checked = True
         '预查
-        If Not Trim(Text20.Text) = "" And Not Trim(Text20.Text) = "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Not Text13.Text = 0 And
+        If Not Trim(Text20.Text) = "" And Not Trim(Text21.Text) = "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Not Text13.Text = 0 And
                                  Not Text14.Text = 0 And Not Text15.Text = 0 Then OptItem3.Checked = True
-        If Not Trim(Text20.Text) = "" And Not Trim(Text20.Text) = "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And
+        If Not Trim(Text20.Text) = "" And Not Trim(Text21.Text) = "" And Text10.Text = 0 And Text11.Text = 0 And Text12.Text >= 0 And Text13.Text = 0 And
                                  Text14.Text = 0 And Text15.Text = 0 Then OptItem2.Checked = True
     End Sub
 
