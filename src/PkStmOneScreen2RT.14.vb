@@ -187,7 +187,7 @@ Partial Public Class PkStmOneScreen2RT
                     Txt10.Text = Rs5.Fields("GW").Value
                     Txt11.Text = Rs5.Fields("PACK").Value
                     Txt12.Text = Rs5.Fields("QTY").Value
-                    Txt13.Text = Rs5.Fields("BQ01").Value - Rs5.Fields("BQ02").Value - Rs5.Fields("BQ03").Value - Rs5.Fields("BQ04").Value - Rs5.Fields("BQ05").Value - Rs5.Fields("BQ06").Value - Rs5.Fields("BQ07").Value - Rs5.Fields("BQ08").Value - Rs5.Fields("BQ09").Value - Rs5.Fields("BQ10").Value
+                    Txt13.Text = Rs5.Fields("QTY").Value - Rs5.Fields("BQ01").Value - Rs5.Fields("BQ02").Value - Rs5.Fields("BQ03").Value - Rs5.Fields("BQ04").Value - Rs5.Fields("BQ05").Value - Rs5.Fields("BQ06").Value - Rs5.Fields("BQ07").Value - Rs5.Fields("BQ08").Value - Rs5.Fields("BQ09").Value - Rs5.Fields("BQ10").Value
                     ' Each cell reads "quantity/pack", for example BQ01 30 and PK01 5 give "30/5".
                     Txt14.Text = Rs5.Fields("BQ01").Value & "/" & Rs5.Fields("PK01").Value
                     Txt15.Text = Rs5.Fields("BQ02").Value & "/" & Rs5.Fields("PK02").Value
