@@ -57,10 +57,10 @@ Partial Public Class PkStmOneScreen2RT
                             Rs1.MovePrevious()
                         End While
                     Else
-                        If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not (IsDBNull(Rs1.Fields("PIODNB"))) Then
+                        If Not (IsDBNull(Rs1.Fields("PIODNB").Value)) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
                             ' A blank or null OTR5 falls back to the department chosen through
                             ' DptChoose.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = ProSinMdl01.DptChoose
 
                             Else
