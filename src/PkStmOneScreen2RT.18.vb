@@ -98,8 +98,8 @@ Partial Public Class PkStmOneScreen2RT
             End If
         End If
         If Para2 = "AD" Then
-            ' A zero quantity is refused only when adding or inserting.
-            If CDbl(Text12.Text) = 0 Then
+            ' A zero or negative quantity is refused only when adding or inserting.
+            If CDbl(Text12.Text) = 0 Or QTYCHK < 0 Then
                 MsgBox("您沒有輸入數量或將數量輸成文字了 ! 請重來一次 !!")
                 If Para2 = "IN" Then
                     Text12.Focus()
@@ -138,7 +138,7 @@ Partial Public Class PkStmOneScreen2RT
             End If
         End If
         If Para2 = "IN" Then
-            If CDbl(Text12.Text) = 0 Then
+            If CDbl(Text12.Text) = 0 Or QTYCHK < 0 Then
                 MsgBox("您沒有輸入數量或將數量輸成文字了 ! 請重來一次 !!")
                 If Para2 = "IN" Then
                     Text12.Focus()
