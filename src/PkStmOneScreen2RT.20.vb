@@ -849,6 +849,11 @@ Partial Public Class PkStmOneScreen2RT
                     EXPALL.Show()
                 End If
 
+            Else
+                MsgBox("此張裝箱單已經沒有資料了 !")
+                CloseRsConn()
+                Me.Close()
+                EXPALL.Show()
             End If
 
             '*****************************************************************
