@@ -70,6 +70,7 @@ Partial Public Class PkStmOneScreen2RT
                 If Trim(Rs5.Fields("PK10").Value) = Trim(PKNO) Then Rs5.Fields("BQ10").Value = 0
 
                 Rs5.Update()
+                Rs5.Fields("PSHQTY").Value = Rs5.Fields("PSHQTY").Value - Rs5.Fields("TSHQTY").Value + (Rs5.Fields("BQ01").Value + Rs5.Fields("BQ02").Value + Rs5.Fields("BQ03").Value + Rs5.Fields("BQ04").Value + Rs5.Fields("BQ05").Value + Rs5.Fields("BQ06").Value + Rs5.Fields("BQ07").Value + Rs5.Fields("BQ08").Value + Rs5.Fields("BQ09").Value + Rs5.Fields("BQ10").Value)
                 Rs5.Fields("TSHQTY").Value = Rs5.Fields("BQ01").Value + Rs5.Fields("BQ02").Value + Rs5.Fields("BQ03").Value + Rs5.Fields("BQ04").Value + Rs5.Fields("BQ05").Value + Rs5.Fields("BQ06").Value + Rs5.Fields("BQ07").Value + Rs5.Fields("BQ08").Value + Rs5.Fields("BQ09").Value + Rs5.Fields("BQ10").Value
                 Rs5.Update()
             End If
@@ -101,7 +102,7 @@ Partial Public Class PkStmOneScreen2RT
                             ' else to the first empty slot, and setting DK to 11 ends the loop. If
                             ' all ten slots hold other lists, the quantity reaches PSHQTY but no
                             ' BQ slot.
-                            If IsDBNull(Rs5.Fields(OTEXPN).Value) = False And Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
+                            If IsDBNull(Rs5.Fields(OTEXPN).Value) = False AndAlso Trim(Rs5.Fields(OTEXPN).Value) <> "" Then
                                 If Rs5.Fields(OTEXPN).Value = PKNO Then
                                     VOTP1 = "Y"
                                     Rs5.Fields(BB).Value = Rs5.Fields(BB).Value + ADQTY
