@@ -143,7 +143,7 @@ Partial Public Class PkStmOneScreen2RT
         End If
         BtnVideo1.Visible = True
         ChosePkBth.Minimum = 1
-        ChosePkBth.Maximum = 15
+        ChosePkBth.Maximum = Math.Min(ChosePkBth.Maximum, 15)
         ' PKTRN must lie between 1 and 15, or setting Value raises an exception.
         ChosePkBth.Value = PKTRN
         PanelRs2Pirc.Visible = False
