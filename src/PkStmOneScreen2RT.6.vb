@@ -71,6 +71,7 @@ Partial Public Class PkStmOneScreen2RT
             Else
 
                 Dim ChkPkEnd As String = ""
+                Dim ChkPkNowRec As Double = Rs1.Fields!ITMREC.Value
 
                 ' ChkPkEnd is only set just before Exit Do, and the other branches also exit, so
                 ' only the row right after the current one is ever looked at.
@@ -118,9 +119,9 @@ Partial Public Class PkStmOneScreen2RT
                             'single carton
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
-                            ' The code goes on the following row, not the current one, and that
-                            ' row's PKTYPE is cleared.
-                            Rs1.Seek(ChkPkTypeRec, ADODB.SeekEnum.adSeekFirstEQ)
+                            ' The code goes on the current row, found again by its ITMREC, and
+                            ' that row's PKTYPE is cleared.
+                            Rs1.Seek(ChkPkNowRec, ADODB.SeekEnum.adSeekFirstEQ)
                             Rs1.Fields!CTN.Value = "2O2"
                             Rs1.Fields!PKTYPE.Value = ""
                             Rs1.Update()
