@@ -62,6 +62,10 @@ Partial Public Class PkStmOneScreen2RT
             Rs1.Index = "ITMREC"
             ' The typed text is given to Seek as the key; when there is no match, a message is
             ' shown and the page does not change.
+            If Not IsNumeric(TextRs1Seek.Text) Then
+                MsgBox("沒有此序號 !!!!")
+                Exit Sub
+            End If
             Rs1.Seek(TextRs1Seek.Text, SeekEnum.adSeekFirstEQ)
             If Not Rs1.EOF Then
                 BgnItemRs1 = Rs1.Fields("ITMREC").Value
@@ -138,7 +142,7 @@ Partial Public Class PkStmOneScreen2RT
                         Exit Sub
                     Else
                         If Para2 = "AM" Or Para2 = "DL" Then
-                            If Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
+                            If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Rs1.Fields("PIODNB").Value <> "" And Rs1.Fields("RCN").Value = 0 Then
                                 '出貨 PI 鍵入**********************************************************************************************************************************************************
                                 MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
 
@@ -186,8 +190,8 @@ Partial Public Class PkStmOneScreen2RT
                                 PkItemChoose()
                             Else
                                 '刪項 及其他但非從出貨 PI 鍵入*****************************************************************************************************************************************************************
-                                If Trim(Rs1.Fields("PIODNB").Value) <> "" And Not IsDBNull(Rs1.Fields("PIODNB").Value) Then
-                                    If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                If Not IsDBNull(Rs1.Fields("PIODNB").Value) AndAlso Trim(Rs1.Fields("PIODNB").Value) <> "" Then
+                                    If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                         DEPTCODE = DptChoose
                                     Else
                                         DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
