@@ -35,6 +35,7 @@ Partial Module ProSinMdl01
                     "Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=DB_PASSWORD;"
                 Cat = New ADOX.Catalog
                 Cat.Create(strConn)
+                CType(Cat.ActiveConnection, ADODB.Connection).Close()
                 Cat = Nothing
             End If
             ' A fresh catalog is bound to ConnUser on both paths, so tables appended through Cat
