@@ -29,6 +29,7 @@ Partial Module ProSinMdl01
             ' Create writes a new, empty database file at DbsName. No tables exist yet, so the
             ' Append further down will succeed on this path.
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         ' A fresh catalog is bound to the open connection below. Closing ConnUser therefore also
