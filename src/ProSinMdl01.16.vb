@@ -74,10 +74,10 @@ Partial Module ProSinMdl01
         If Len(Trim(DateString)) = 10 And Trim(Mid(DateString, 5, 1)) = "." And Trim(Mid(DateString, 8, 1)) = "." Then
             ' The two-digit parts are compared as numbers after implicit conversion, so "03"
             ' counts as 3.
-            If Mid(DateString, 6, 2) <= 12 And Mid(DateString, 9, 2) <= 31 And Mid(DateString, 6, 2) > 0 And Mid(DateString, 9, 2) > 0 Then
+            If IsNumeric(Mid(DateString, 6, 2)) AndAlso IsNumeric(Mid(DateString, 9, 2)) AndAlso (Mid(DateString, 6, 2) <= 12 And Mid(DateString, 9, 2) <= 31 And Mid(DateString, 6, 2) > 0 And Mid(DateString, 9, 2) > 0) Then
                 If Mid(DateString, 6, 2) = 2 Or Mid(DateString, 9, 2) = 29 Then
                 Else
-                    If CDate(Mid(DateString, 1, 4) & "/" & Mid(DateString, 6, 2) & "/" & Mid(DateString, 9, 2)) < CDate("2003/01/01") Then
+                    If IsDate(Mid(DateString, 1, 4) & "/" & Mid(DateString, 6, 2) & "/" & Mid(DateString, 9, 2)) AndAlso CDate(Mid(DateString, 1, 4) & "/" & Mid(DateString, 6, 2) & "/" & Mid(DateString, 9, 2)) < CDate("2003/01/01") Then
                     End If
                 End If
             End If
@@ -100,6 +100,7 @@ Partial Module ProSinMdl01
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
@@ -181,6 +182,7 @@ Partial Module ProSinMdl01
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
         End If
