@@ -6,6 +6,7 @@ Partial Module ProSinMdl01
     ''' entries added below reach only tables that are still empty.
     ''' </summary>
     Sub UnitCheck()
+        Try
         ' Outside LOCAL this routine opens its own connection in Conn and closes it at the end.
         ' The LOCAL branch borrows TempConn and leaves it open.
         If GoVer <> "LOCAL" Then
@@ -598,6 +599,13 @@ Partial Module ProSinMdl01
             Conn.Close()
             Conn = Nothing
         End If
+        Catch
+            If GoVer <> "LOCAL" AndAlso Conn IsNot Nothing Then
+                If Conn.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn.Close()
+                Conn = Nothing
+            End If
+            Throw
+        End Try
     End Sub
 
 End Module
