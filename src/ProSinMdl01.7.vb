@@ -13,6 +13,7 @@ Partial Module ProSinMdl01
         ' appended directly after Mdb in the connection string.
         Mdb = "C:\TOPEXP\DISTSIN.MDB;"
         Conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         ' A server-side keyset cursor with optimistic locking is used so that the Update calls
         ' below write the defaults straight back to the table.
         Rs.CursorLocation = ADODB.CursorLocationEnum.adUseServer
@@ -1252,12 +1253,16 @@ Partial Module ProSinMdl01
                 PictDir = DistDir & "PICTURE\"
             End If
         End With
+        Finally
         ' The recordset is closed before the connection, and both globals are cleared so the next
         ' call starts with fresh objects.
-        Rs.Close()
+        If (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+            Rs.Close()
+        End If
         Conn.Close()
         Rs = Nothing
         Conn = Nothing
+        End Try
     End Sub
 
 End Module
