@@ -29,8 +29,9 @@ Partial Module ProSinMdl01
 
          Cat.Create(strConn)
 
-         ' Only the catalog object is dropped here. The file stays on disk, and a fresh catalog is
-         ' bound to an opened connection next.
+         ' The connection opened by the create is closed and the catalog object is dropped here. The
+         ' file stays on disk, and a fresh catalog is bound to an opened connection next.
+         CType(Cat.ActiveConnection, ADODB.Connection).Close()
          Cat = Nothing
 
       End If
@@ -523,6 +524,74 @@ Partial Module ProSinMdl01
                .Columns("AZDIR10").Properties("Jet OLEDB:allow zero length").Value = True
                .Columns.Append("AZDPT10", ADOX.DataTypeEnum.adVarWChar, 30)
                .Columns("AZDPT10").Properties("Jet OLEDB:allow zero length").Value = True
+            End With
+         End If
+
+         FF1 = ""
+         For I As Integer = 0 To Cat.Tables("DISTLIST").Columns.Count - 1
+            If Cat.Tables("DISTLIST").Columns(I).Name = "TL0" Then
+               FF1 = "HAVE"
+               Exit For
+            End If
+         Next
+         If FF1 <> "HAVE" Then
+            With Cat.Tables("DISTLIST")
+               .Columns.Append("TL0", ADOX.DataTypeEnum.adVarWChar, 40)
+               .Columns("TL0").Properties("Jet OLEDB:allow zero length").Value = True
+            End With
+         End If
+
+         FF1 = ""
+         For I As Integer = 0 To Cat.Tables("DISTLIST").Columns.Count - 1
+            If Cat.Tables("DISTLIST").Columns(I).Name = "OS" Then
+               FF1 = "HAVE"
+               Exit For
+            End If
+         Next
+         If FF1 <> "HAVE" Then
+            With Cat.Tables("DISTLIST")
+               .Columns.Append("OS", ADOX.DataTypeEnum.adVarWChar, 2)
+               .Columns("OS").Properties("Jet OLEDB:allow zero length").Value = True
+            End With
+         End If
+
+         ' NTDIR1 marks all twenty NTDIR/NTDPT columns, pairs 1 to 10.
+         FF1 = ""
+         For I As Integer = 0 To Cat.Tables("DISTLIST").Columns.Count - 1
+            If Cat.Tables("DISTLIST").Columns(I).Name = "NTDIR1" Then
+               FF1 = "HAVE"
+               Exit For
+            End If
+         Next
+         If FF1 <> "HAVE" Then
+            With Cat.Tables("DISTLIST")
+               For N As Integer = 1 To 10
+                  .Columns.Append("NTDIR" & N, ADOX.DataTypeEnum.adVarWChar, 100)
+                  .Columns("NTDIR" & N).Properties("Jet OLEDB:allow zero length").Value = True
+                  .Columns.Append("NTDPT" & N, ADOX.DataTypeEnum.adVarWChar, 30)
+                  .Columns("NTDPT" & N).Properties("Jet OLEDB:allow zero length").Value = True
+               Next
+            End With
+         End If
+
+         ' NOVDIR1 marks all fifteen NOVDIR/NOVDPT/NOVMK columns, sets 1 to 5.
+         FF1 = ""
+         For I As Integer = 0 To Cat.Tables("DISTLIST").Columns.Count - 1
+            If Cat.Tables("DISTLIST").Columns(I).Name = "NOVDIR1" Then
+               FF1 = "HAVE"
+               Exit For
+            End If
+         Next
+         If FF1 <> "HAVE" Then
+            With Cat.Tables("DISTLIST")
+               For N As Integer = 1 To 5
+                  .Columns.Append("NOVDIR" & N, ADOX.DataTypeEnum.adVarWChar, 100)
+                  .Columns("NOVDIR" & N).Properties("Jet OLEDB:allow zero length").Value = True
+                  .Columns.Append("NOVDPT" & N, ADOX.DataTypeEnum.adVarWChar, 30)
+                  .Columns("NOVDPT" & N).Properties("Jet OLEDB:allow zero length").Value = True
+                  .Columns.Append("NOVMK" & N, ADOX.DataTypeEnum.adVarWChar, 1)
+                  .Columns("NOVMK" & N).Properties("Jet OLEDB:allow zero length").Value = True
+               Next
             End With
          End If
 
