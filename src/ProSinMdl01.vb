@@ -639,44 +639,41 @@ Partial Module ProSinMdl01
             Mfpos = 1
          End If
       End If
-      ' Each test overwrites Mfpos instead of adding to it, so Mfpos ends as the highest position
-      ' that matched. A match at position 3 alone still removes the first three characters,
-      ' whatever positions 1 and 2 hold. Keep the checks in this order, since a later match must
-      ' win.
+      ' Positions 2 and 3 count only when every position before them matched, so Mfpos ends as
+      ' the length of the matching run at the start. Keep the checks in this order, since each
+      ' depends on the one before.
       If Len(Trim(WCStr)) >= 2 Then
          Fpos2 = Asc(Mid(WCStr, 2, 1))
-         If Fpos2 = 10 Or Fpos2 = 13 Or Fpos2 = 27 Then
+         If (Fpos2 = 10 Or Fpos2 = 13 Or Fpos2 = 27) And Mfpos = 1 Then
             Mfpos = 2
          End If
       End If
       If Len(Trim(WCStr)) >= 3 Then
          Fpos3 = Asc(Mid(WCStr, 3, 1))
-         If Fpos3 = 10 Or Fpos3 = 13 Or Fpos3 = 27 Then
+         If (Fpos3 = 10 Or Fpos3 = 13 Or Fpos3 = 27) And Mfpos = 2 Then
             Mfpos = 3
          End If
       End If
-      ' Trailing checks begin only at trimmed length 4, then 5 and 6 for the deeper positions.
-      ' Items of trimmed length 1 to 3 therefore never lose trailing characters. These thresholds
-      ' also keep every Mid length argument below at zero or more. For example, Mapos = 3 requires
-      ' length 6, so Len(WCStr) - 6 >= 0. Mid raises an error on a negative length, so lowering a
-      ' threshold can turn a short item into an exception.
-      If Len(Trim(WCStr)) >= 4 Then
+      ' A trailing position is checked only when it lies after the leading run, so the two runs
+      ' never overlap. This keeps every Mid length argument below at zero or more: Mid raises an
+      ' error on a negative length. For example, "AB" & vbCrLf gives Mfpos = 0 and Mapos = 2.
+      If Len(Trim(WCStr)) - Mfpos >= 1 Then
          Apos1 = Asc(Mid(WCStr, Len(WCStr), 1))
          If Apos1 = 10 Or Apos1 = 13 Or Apos1 = 27 Or Apos1 = 32 Then
             Mapos = 1
          End If
       End If
-      ' As with the leading checks, this overwrites Mapos. The highest matching position from the
-      ' end decides how many trailing characters go.
-      If Len(Trim(WCStr)) >= 5 Then
+      ' As with the leading checks, positions 2 and 3 from the end count only when every position
+      ' after them matched, so Mapos ends as the length of the matching run at the end.
+      If Len(Trim(WCStr)) - Mfpos >= 2 Then
          Apos2 = Asc(Mid(WCStr, Len(WCStr) - 1, 1))
-         If Apos2 = 10 Or Apos2 = 13 Or Apos2 = 27 Then
+         If (Apos2 = 10 Or Apos2 = 13 Or Apos2 = 27) And Mapos = 1 Then
             Mapos = 2
          End If
       End If
-      If Len(Trim(WCStr)) >= 6 Then
+      If Len(Trim(WCStr)) - Mfpos >= 3 Then
          Apos3 = Asc(Mid(WCStr, Len(WCStr) - 2, 1))
-         If Apos3 = 10 Or Apos3 = 13 Or Apos3 = 27 Then
+         If (Apos3 = 10 Or Apos3 = 13 Or Apos3 = 27) And Mapos = 2 Then
             Mapos = 3
          End If
       End If
