@@ -137,7 +137,7 @@ Partial Public Class ReportTutor
                         Else
                             Text40.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("HUP").Value) And Rs3.Fields("HUP").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("HUP").Value) AndAlso Rs3.Fields("HUP").Value <> 0 Then
                             ' "####0.0000" always shows four decimals, e.g. 12.5 becomes
                             ' "12.5000". The value written back from this box is therefore rounded
                             ' to four places.
@@ -155,7 +155,7 @@ Partial Public Class ReportTutor
                         Else
                             Text42.Text = 0
                         End If
-                        If Not IsDBNull(Rs3.Fields("HQRAT").Value) And Rs3.Fields("HQRAT").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("HQRAT").Value) AndAlso Rs3.Fields("HQRAT").Value <> 0 Then
                             Text43.Text = Format(Rs3.Fields("HQRAT").Value, "#0.0000")
                         Else
                             Text43.Text = 0
@@ -165,7 +165,7 @@ Partial Public Class ReportTutor
                         Else
                             Text44.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("HCOST").Value) And Rs3.Fields("HCOST").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("HCOST").Value) AndAlso Rs3.Fields("HCOST").Value <> 0 Then
                             ' The cost is shown with three decimals followed by the HFCRY value,
                             ' e.g. 12.5 with code X shows as "12.500X". The low and last-price
                             ' cost boxes follow the same pattern with LFCRY and PFCRY.
@@ -183,7 +183,7 @@ Partial Public Class ReportTutor
                         Else
                             Text47.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("LUP").Value) And Rs3.Fields("LUP").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("LUP").Value) AndAlso Rs3.Fields("LUP").Value <> 0 Then
                             Text48.Text = Format(Rs3.Fields("LUP").Value, "####0.0000")
                         Else
                             Text48.Text = 0
@@ -193,7 +193,7 @@ Partial Public Class ReportTutor
                         Else
                             Text49.Text = 0
                         End If
-                        If Not IsDBNull(Rs3.Fields("LQRAT").Value) And Rs3.Fields("LQRAT").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("LQRAT").Value) AndAlso Rs3.Fields("LQRAT").Value <> 0 Then
                             ' Unlike the H and P rate boxes, this one also gets the LFCRY value
                             ' appended after the four decimals.
                             Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000") & Rs3.Fields("LFCRY").Value
@@ -205,7 +205,7 @@ Partial Public Class ReportTutor
                         Else
                             Text411.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("LCOST").Value) And Rs3.Fields("LCOST").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("LCOST").Value) AndAlso Rs3.Fields("LCOST").Value <> 0 Then
                             Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000") & Rs3.Fields("LFCRY").Value
                         Else
                             Text412.Text = 0
@@ -220,7 +220,7 @@ Partial Public Class ReportTutor
                         Else
                             Text414.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("PUP").Value) And Rs3.Fields("PUP").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("PUP").Value) AndAlso Rs3.Fields("PUP").Value <> 0 Then
                             Text415.Text = Format(Rs3.Fields("PUP").Value, "####0.0000")
                         Else
                             Text415.Text = 0
@@ -230,7 +230,7 @@ Partial Public Class ReportTutor
                         Else
                             Text416.Text = 0
                         End If
-                        If Not IsDBNull(Rs3.Fields("PQRAT").Value) And Rs3.Fields("PQRAT").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("PQRAT").Value) AndAlso Rs3.Fields("PQRAT").Value <> 0 Then
                             Text417.Text = Format(Rs3.Fields("PQRAT").Value, "#0.0000")
                         Else
                             Text417.Text = 0
@@ -240,7 +240,7 @@ Partial Public Class ReportTutor
                         Else
                             Text418.Text = ""
                         End If
-                        If Not IsDBNull(Rs3.Fields("PCOST").Value) And Rs3.Fields("PCOST").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("PCOST").Value) AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                             Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000") & Rs3.Fields("PFCRY").Value
                         Else
                             Text419.Text = 0
@@ -438,7 +438,7 @@ Partial Public Class ReportTutor
                         ' MQUP holds the formatted last price for display, with one to four
                         ' decimals (12.5 stays "12.5", 12.34567 becomes "12.3457"). OPUP keeps the
                         ' raw number. Zero or null gives "" and 0.
-                        If Not IsDBNull(Rs3.Fields("PUP").Value) And Rs3.Fields("PUP").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("PUP").Value) AndAlso Rs3.Fields("PUP").Value <> 0 Then
                             ExpTableStru.MQUP = Format(Rs3.Fields("PUP").Value, "####0.0###")
                             OPUP = Rs3.Fields("PUP").Value
                         Else
@@ -447,7 +447,7 @@ Partial Public Class ReportTutor
                         End If
                         ' Same split for the last cost: MPIC is formatted with one to three
                         ' decimals and OPIC holds the raw value.
-                        If Not IsDBNull(Rs3.Fields("PCOST").Value) And Rs3.Fields("PCOST").Value <> 0 Then
+                        If Not IsDBNull(Rs3.Fields("PCOST").Value) AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                             ExpTableStru.MPIC = Format(Rs3.Fields("PCOST").Value, "#####0.0##")
                             OPIC = Rs3.Fields("PCOST").Value
                         Else
@@ -456,7 +456,7 @@ Partial Public Class ReportTutor
                         End If
 
                         ' A blank or null PPINO leaves CSPI empty rather than holding spaces.
-                        If Not IsDBNull(Rs3.Fields("PPINO").Value) And Trim(Rs3.Fields("PPINO").Value) <> "" Then
+                        If Not IsDBNull(Rs3.Fields("PPINO").Value) AndAlso Trim(Rs3.Fields("PPINO").Value) <> "" Then
                             ExpOdrToHistory.CSPI = Rs3.Fields("PPINO").Value
                         Else
                             ExpOdrToHistory.CSPI = ""
@@ -465,7 +465,7 @@ Partial Public Class ReportTutor
                         ' Factory data and the margin are only worked out when the row names a
                         ' last-price factory (PFCTY). Otherwise the factory fields are cleared in
                         ' the Else below.
-                        If Not IsDBNull(Rs3.Fields("PFCTY").Value) And Trim(Rs3.Fields("PFCTY").Value) <> "" Then
+                        If Not IsDBNull(Rs3.Fields("PFCTY").Value) AndAlso Trim(Rs3.Fields("PFCTY").Value) <> "" Then
                             ExpTableStru.MFA = Trim(Rs3.Fields("PFCTY").Value)
                             OMFA = Trim(Rs3.Fields("PFCTY").Value)
                             ' Factory master row by CODE, used for the factory's default currency
@@ -474,12 +474,11 @@ Partial Public Class ReportTutor
                             Rs5.Index = "CODE"
                             Rs5.Seek(Trim(ExpTableStru.MFA), SeekEnum.adSeekFirstEQ)
                             If Not Rs5.EOF Then
-                                ' Here the string test is type 200 (adVarChar), not 202 as for the
-                                ' other files. Null columns of any other type get 0, and each fill
-                                ' is saved.
+                                ' Null text columns (type 202) get "", null columns of any other
+                                ' type get 0, and each fill is saved.
                                 For n As Integer = 0 To Rs5.Fields.Count - 1
                                     If IsDBNull(Rs5.Fields(n).Value) Then
-                                        If Rs5.Fields(n).Type = 200 Then
+                                        If Rs5.Fields(n).Type = 202 Then
                                             Rs5.Fields(n).Value = ""
                                         Else
                                             Rs5.Fields(n).Value = 0
@@ -652,12 +651,12 @@ Partial Public Class ReportTutor
                         End If
                         '
                         Rs3.Requery()
-                        ' Writes the history just shown onto the row keyed by ExpTableStru.MNBR
-                        ' and stamps it with the master company number. The values pass through
+                        ' Writes the history just shown onto the mismatched row (ChkNbr) and
+                        ' stamps it with the master company number. The values pass through
                         ' the formatted boxes, so they are stored rounded (prices to four
                         ' decimals, costs to three).
                         Rs3.Index = "NBR"
-                        Rs3.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
+                        Rs3.Seek(ChkNbr, SeekEnum.adSeekFirstEQ)
                         If Not Rs3.EOF Then
                             Rs3.Fields("OURNBR").Value = MDBCHKON
                             Rs3.Fields("HCRY").Value = Text40.Text
@@ -665,21 +664,21 @@ Partial Public Class ReportTutor
                             Rs3.Fields("HUDTE").Value = Text42.Text
                             Rs3.Fields("HQRAT").Value = CDbl(Text43.Text)
                             Rs3.Fields("HFCTY").Value = Text44.Text
-                            Rs3.Fields("HCOST").Value = CDbl(Text45.Text)
+                            Rs3.Fields("HCOST").Value = BoxNumber(Text45.Text, 3)
                             Rs3.Fields("HCDTE").Value = Text46.Text
                             Rs3.Fields("LCRY").Value = Text47.Text
                             Rs3.Fields("LUP").Value = CDbl(Text48.Text)
                             Rs3.Fields("LUDTE").Value = Text49.Text
-                            Rs3.Fields("LQRAT").Value = CDbl(Text410.Text)
+                            Rs3.Fields("LQRAT").Value = BoxNumber(Text410.Text, 4)
                             Rs3.Fields("LFCTY").Value = Text411.Text
-                            Rs3.Fields("LCOST").Value = CDbl(Text412.Text)
+                            Rs3.Fields("LCOST").Value = BoxNumber(Text412.Text, 3)
                             Rs3.Fields("LCDTE").Value = Text413.Text
                             Rs3.Fields("PCRY").Value = Text414.Text
                             Rs3.Fields("PUP").Value = CDbl(Text415.Text)
                             Rs3.Fields("PUDTE").Value = Text416.Text
                             Rs3.Fields("PQRAT").Value = CDbl(Text417.Text)
                             Rs3.Fields("PFCTY").Value = Text418.Text
-                            Rs3.Fields("PCOST").Value = CDbl(Text419.Text)
+                            Rs3.Fields("PCOST").Value = BoxNumber(Text419.Text, 3)
                             Rs3.Fields("PCDTE").Value = Text420.Text
                             Rs3.Update()
                         End If
@@ -1204,7 +1203,7 @@ Partial Public Class ReportTutor
                         If Not Rs5.EOF Then
                             For n As Integer = 0 To Rs5.Fields.Count - 1
                                 If IsDBNull(Rs5.Fields(n).Value) Then
-                                    If Rs5.Fields(n).Type = 200 Then
+                                    If Rs5.Fields(n).Type = 202 Then
                                         Rs5.Fields(n).Value = ""
                                     Else
                                         Rs5.Fields(n).Value = 0
@@ -1333,8 +1332,8 @@ Partial Public Class ReportTutor
                             ExpTableStru.OPFT = 0
                         End If
                     Else
-                        ' Without a last-price factory, the factory fields are cleared. OPFT is
-                        ' not reset on this path.
+                        ' Without a last-price factory, the factory fields are cleared and the
+                        ' margin is 0.
                         OMFA = ""
                         ExpTableStru.FNBR = ""
                         ExpTableStru.MC = ""
@@ -1343,11 +1342,12 @@ Partial Public Class ReportTutor
                         ExpTableStru.MCFT = ""
                         ExpTableStru.MNW = ""
                         ExpTableStru.MGW = ""
+                        ExpTableStru.OPFT = 0
                     End If
                 End If
             Else
                 ' The customer number was found but the re-seek by ChkNbr is at EOF, so the form
-                ' history and item fields are cleared.
+                ' history and item fields are cleared, including MMOUP, LastOdrNo and OPFT.
                 For n As Integer = 0 To 20
                     Me.Panel4.Controls.Item("Text4" & n).Text = ""
                 Next
@@ -1399,6 +1399,9 @@ Partial Public Class ReportTutor
                 ExpTableStru.MCFT = ""
                 ExpTableStru.MNW = ""
                 ExpTableStru.MGW = ""
+                ExpTableStru.OPFT = 0
+                MMOUP = 0
+                LastOdrNo = ""
             End If
         Else
             ' No customer row matched any of the three keys, so the whole customer-derived state
@@ -1635,12 +1638,13 @@ Partial Public Class ReportTutor
                             Else
                                 Text421.Text = ""
                             End If
-                            ' Country boxes show blank for zero or null, and the costs carry no
-                            ' currency code, unlike the customer boxes.
+                            ' Country boxes show 0 for zero or null here, since they are read back
+                            ' with CDbl below, and the costs carry no currency code, unlike the
+                            ' customer boxes.
                             If Not IsDBNull(RS4.Fields("HUP").Value) And RS4.Fields("HUP").Value <> 0 Then
                                 Text422.Text = Format(RS4.Fields("HUP").Value, "####0.0000")
                             Else
-                                Text422.Text = ""
+                                Text422.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("HUDTE").Value) Then
                                 Text423.Text = RS4.Fields("HUDTE").Value
@@ -1650,7 +1654,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("HQRAT").Value) And RS4.Fields("HQRAT").Value <> 0 Then
                                 Text424.Text = Format(RS4.Fields("HQRAT").Value, "#0.0000")
                             Else
-                                Text424.Text = ""
+                                Text424.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("HFCTY").Value) Then
                                 Text425.Text = RS4.Fields("HFCTY").Value
@@ -1660,7 +1664,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("HCOST").Value) And RS4.Fields("HCOST").Value <> 0 Then
                                 Text426.Text = Format(RS4.Fields("HCOST").Value, "#####0.000")
                             Else
-                                Text426.Text = ""
+                                Text426.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("HCDTE").Value) Then
                                 Text427.Text = RS4.Fields("HCDTE").Value
@@ -1675,7 +1679,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("LUP").Value) And RS4.Fields("LUP").Value <> 0 Then
                                 Text429.Text = Format(RS4.Fields("LUP").Value, "####0.0000")
                             Else
-                                Text429.Text = ""
+                                Text429.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("LUDTE").Value) Then
                                 Text430.Text = RS4.Fields("LUDTE").Value
@@ -1685,7 +1689,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("LQRAT").Value) And RS4.Fields("LQRAT").Value <> 0 Then
                                 Text431.Text = Format(RS4.Fields("LQRAT").Value, "#0.0000")
                             Else
-                                Text431.Text = ""
+                                Text431.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("LFCTY").Value) Then
                                 Text432.Text = RS4.Fields("LFCTY").Value
@@ -1695,7 +1699,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("LCOST").Value) And RS4.Fields("LCOST").Value <> 0 Then
                                 Text433.Text = Format(RS4.Fields("LCOST").Value, "#####0.000")
                             Else
-                                Text433.Text = ""
+                                Text433.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("LCDTE").Value) Then
                                 Text434.Text = RS4.Fields("LCDTE").Value
@@ -1710,7 +1714,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("PUP").Value) And RS4.Fields("PUP").Value <> 0 Then
                                 Text436.Text = Format(RS4.Fields("PUP").Value, "####0.0000")
                             Else
-                                Text436.Text = ""
+                                Text436.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("PUDTE").Value) Then
                                 Text437.Text = RS4.Fields("PUDTE").Value
@@ -1720,7 +1724,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("PQRAT").Value) And RS4.Fields("PQRAT").Value <> 0 Then
                                 Text438.Text = Format(RS4.Fields("PQRAT").Value, "#0.0000")
                             Else
-                                Text438.Text = ""
+                                Text438.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("PFCTY").Value) Then
                                 Text439.Text = RS4.Fields("PFCTY").Value
@@ -1730,7 +1734,7 @@ Partial Public Class ReportTutor
                             If Not IsDBNull(RS4.Fields("PCOST").Value) And RS4.Fields("PCOST").Value <> 0 Then
                                 Text440.Text = Format(RS4.Fields("PCOST").Value, "#####0.000")
                             Else
-                                Text440.Text = ""
+                                Text440.Text = 0
                             End If
                             If Not IsDBNull(RS4.Fields("PCDTE").Value) Then
                                 Text441.Text = RS4.Fields("PCDTE").Value
@@ -1738,12 +1742,12 @@ Partial Public Class ReportTutor
                                 Text441.Text = ""
                             End If
 
-                            ' Re-finds the same master-numbered row and writes the box values
-                            ' back. Prices and rates are stored rounded to four decimals and costs
+                            ' Re-finds the mismatched row (ChkNbr) and writes the box values
+                            ' onto it. Prices and rates are stored rounded to four decimals and costs
                             ' to three, e.g. an HUP of 1.23456 is saved as 1.2346.
                             RS4.Requery()
-                            RS4.Index = "OURNBR"
-                            RS4.Seek(MDBCHKON, SeekEnum.adSeekFirstEQ)
+                            RS4.Index = "NBR"
+                            RS4.Seek(ChkNbr, SeekEnum.adSeekFirstEQ)
                             If Not RS4.EOF Then
                                 RS4.Fields("OURNBR").Value = MDBCHKON
                                 RS4.Fields("HCRY").Value = Text421.Text
@@ -2025,4 +2029,15 @@ Partial Public Class ReportTutor
             Call PrcHiLowShow()
         End If
     End Sub
+
+    ''' <summary>
+    ''' Reads the number at the start of a box filled by Format, ignoring any code shown after its
+    ''' decimals.
+    ''' </summary>
+    Private Function BoxNumber(ByVal boxText As String, ByVal decimals As Integer) As Double
+        Dim sep As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Dim pos As Integer = boxText.IndexOf(sep, StringComparison.Ordinal)
+        If pos < 0 Then Return CDbl(boxText)
+        Return CDbl(boxText.Substring(0, Math.Min(boxText.Length, pos + sep.Length + decimals)))
+    End Function
 End Class
