@@ -21,6 +21,11 @@ Partial Public Class ReportTutor
             Text30.Focus()
             Exit Sub
         End If
+        If Trim(Text33.Text) <> "" And Not IsDate(Text33.Text) Then
+            MsgBox("日期格式不正確, 請重新來過 !!!")
+            Text33.Focus()
+            Exit Sub
+        End If
         ' Para picks the folder: PIR uses the P/I directory, QTR the quotation directory. With any
         ' other value DbsNameA keeps whatever it held before.
         If ProSinMdl01.Para = "PIR" Then
@@ -50,7 +55,7 @@ Partial Public Class ReportTutor
             ' Nulls are replaced before any edit: ADODB type 202 (adVarWChar) gets "", every other
             ' type gets 0. This first Update writes those fillers even if the later edits fail.
             For As3 As Integer = 0 To ProSinMdl01.Rs2.Fields.Count - 1
-                If IsDBNull(ProSinMdl01.Rs2.Fields(As3)) Then
+                If IsDBNull(ProSinMdl01.Rs2.Fields(As3).Value) Then
                     If ProSinMdl01.Rs2.Fields(As3).Type = 202 Then
                         ProSinMdl01.Rs2.Fields(As3).Value = ""
                     Else
