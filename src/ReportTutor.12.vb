@@ -147,7 +147,7 @@ Partial Public Class ReportTutor
             End If
             Rs100.Requery()
             Rs100.Index = "DLR"
-            Rs100.Seek(Text36.Text, ADODB.SeekEnum.adSeekFirstEQ)
+            Rs100.Seek(Trim(Text36.Text), ADODB.SeekEnum.adSeekFirstEQ)
             ' An unknown currency leaves Text37 and Text38 with their earlier values.
             If Not Rs100.EOF() Then
                 Text37.Text = Rs100.Fields("RATE").Value
