@@ -221,11 +221,11 @@ Partial Public Class ReportTutor
                 ' Walks backward by ITMREC from the last record until BOF.
                 While Not Rs1.BOF
                     Text = "計算金額材積重量中, 請稍待 !!!!!!!!"
-                    ' Nulls become "" for adVarChar fields and 0 for every other field type, so
+                    ' Nulls become "" for adVarChar and adVarWChar fields and 0 for every other field type, so
                     ' the arithmetic below never meets DBNull.
                     For Tstr6 As Double = 0 To Rs1.Fields.Count - 1
                         If IsDBNull(Rs1.Fields(Tstr6).Value) Then
-                            If Rs1.Fields(Tstr6).Type = ADODB.DataTypeEnum.adVarChar Then
+                            If Rs1.Fields(Tstr6).Type = ADODB.DataTypeEnum.adVarChar Or Rs1.Fields(Tstr6).Type = ADODB.DataTypeEnum.adVarWChar Then
                                 Rs1.Fields(Tstr6).Value = ""
                             Else
                                 Rs1.Fields(Tstr6).Value = 0
