@@ -9,7 +9,7 @@ Partial Public Class ReportTutor
             AdoOdstatu()
             ConnOdst = New ADODB.Connection
             RsOdst = New ADODB.Recordset
-            MdbOdst = LoperDir & "ODSTATU.MDB;"
+            MdbOdst = OperDir & "ODSTATU.MDB;"
             ' MdbOdst already ends in ";", which separates Data Source from the password key that
             ' follows. Dropping it breaks the connection string.
             ConnOdst.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbOdst & "Jet OLEDB:Database Password=" & PSWD & ";")
