@@ -63,13 +63,14 @@ Partial Public Class ReportTutor
                                     PageBeginItem = PageBeginItem
                                 End If
                             Else
-                                ' With no lower key, the search takes the record just before the
-                                ' nearest higher key.
+                                ' With no lower key, the search takes the nearest higher key, which
+                                ' is the first record.
                                 Rs2.Requery()
                                 Rs2.Index = "PINUMBER"
                                 Rs2.Seek(Trim(TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                                 If Not Rs2.EOF Then
                                     Rs2.MovePrevious()
+                                    If Rs2.BOF Then Rs2.MoveFirst()
                                     If Not Rs2.BOF Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
                                     Else
@@ -147,6 +148,7 @@ Partial Public Class ReportTutor
                                     Rs1.Seek(Trim(TxtNbr5.Text), SeekEnum.adSeekAfterEQ)
                                     If Not Rs1.EOF Then
                                         Rs1.MovePrevious()
+                                        If Rs1.BOF Then Rs1.MoveFirst()
                                         If Not Rs1.BOF Then
                                             PageBeginItem = Rs1.Fields("ITMREC").Value
                                         Else
