@@ -80,7 +80,8 @@ Partial Public Class ReportTutor
                                     Rs2.Requery()
                                     Rs2.Index = "PINUMBER"
                                     ' The last fallback seeks the first key at or above the input
-                                    ' and steps back one. If every step fails, PageBeginItem keeps
+                                    ' and steps back one, or uses the first record when that steps
+                                    ' past the start. If every step fails, PageBeginItem keeps
                                     ' its old value and the grid is redrawn from there.
                                     Rs2.Seek(Trim(TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
@@ -88,8 +89,8 @@ Partial Public Class ReportTutor
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
-                                            MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                            PageBeginItem = PageBeginItem
+                                            Rs2.MoveFirst()
+                                            PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         End If
                                     Else
                                         MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")
@@ -167,8 +168,8 @@ Partial Public Class ReportTutor
                                             If Not Rs1.BOF Then
                                                 PageBeginItem = Rs1.Fields("ITMREC").Value
                                             Else
-                                                MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                                PageBeginItem = PageBeginItem
+                                                Rs1.MoveFirst()
+                                                PageBeginItem = Rs1.Fields("ITMREC").Value
                                             End If
                                         Else
                                             MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")
