@@ -101,112 +101,112 @@ Partial Public Class ReportTutor
                         ExpTableStru.PIN = Rs3.Fields("PINBR").Value
                         ' In this branch missing numbers and dates default to 0, not "". The boxes
                         ' are written back later through CDbl, and CDbl("") would throw.
-                        If IsDBNull(Rs3.Fields("HCRY")) = False Then
+                        If IsDBNull(Rs3.Fields("HCRY").Value) = False Then
                             Text40.Text = Rs3.Fields("HCRY").Value
                         Else
                             Text40.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("HUP")) = False And Rs3.Fields("HUP").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("HUP").Value) = False AndAlso Rs3.Fields("HUP").Value <> 0 Then
                             Text41.Text = Format(Rs3.Fields("HUP").Value, "####0.0000")
                         Else
                             Text41.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("HUDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("HUDTE").Value) = False Then
                             Text42.Text = Rs3.Fields("HUDTE").Value
                         Else
                             Text42.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("HQRAT")) = False And Rs3.Fields("HQRAT").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("HQRAT").Value) = False AndAlso Rs3.Fields("HQRAT").Value <> 0 Then
                             Text43.Text = Format(Rs3.Fields("HQRAT").Value, "#0.0000")
                         Else
                             Text43.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("HFCTY")) = False Then
+                        If IsDBNull(Rs3.Fields("HFCTY").Value) = False Then
                             Text44.Text = Rs3.Fields("HFCTY").Value
                         Else
                             Text44.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("HCOST")) = False And Rs3.Fields("HCOST").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("HCOST").Value) = False AndAlso Rs3.Fields("HCOST").Value <> 0 Then
                             Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000")
                         Else
                             Text45.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("HCDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("HCDTE").Value) = False Then
                             Text46.Text = Rs3.Fields("HCDTE").Value
                         Else
                             Text46.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("LCRY")) = False Then
+                        If IsDBNull(Rs3.Fields("LCRY").Value) = False Then
                             Text47.Text = Rs3.Fields("LCRY").Value
                         Else
                             Text47.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("LUP")) = False And Rs3.Fields("LUP").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("LUP").Value) = False AndAlso Rs3.Fields("LUP").Value <> 0 Then
                             Text48.Text = Format(Rs3.Fields("LUP").Value, "####0.0000")
                         Else
                             Text48.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("LUDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("LUDTE").Value) = False Then
                             Text49.Text = Rs3.Fields("LUDTE").Value
                         Else
                             Text49.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("LQRAT")) = False And Rs3.Fields("LQRAT").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("LQRAT").Value) = False AndAlso Rs3.Fields("LQRAT").Value <> 0 Then
                             Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000")
                         Else
                             Text410.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("LFCTY")) = False Then
+                        If IsDBNull(Rs3.Fields("LFCTY").Value) = False Then
                             Text411.Text = Rs3.Fields("LFCTY").Value
                         Else
                             Text411.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("LCOST")) = False And Rs3.Fields("LCOST").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("LCOST").Value) = False AndAlso Rs3.Fields("LCOST").Value <> 0 Then
                             Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000")
                         Else
                             Text412.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("LCDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("LCDTE").Value) = False Then
                             Text413.Text = Rs3.Fields("LCDTE").Value
                         Else
                             Text413.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PCRY")) = False Then
+                        If IsDBNull(Rs3.Fields("PCRY").Value) = False Then
                             Text414.Text = Rs3.Fields("PCRY").Value
                         Else
                             Text414.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("PUP")) = False And Rs3.Fields("PUP").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("PUP").Value) = False AndAlso Rs3.Fields("PUP").Value <> 0 Then
                             Text415.Text = Format(Rs3.Fields("PUP").Value, "####0.0000")
                         Else
                             Text415.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PUDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("PUDTE").Value) = False Then
                             Text416.Text = Rs3.Fields("PUDTE").Value
                         Else
                             Text416.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PQRAT")) = False And Rs3.Fields("PQRAT").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("PQRAT").Value) = False AndAlso Rs3.Fields("PQRAT").Value <> 0 Then
                             Text417.Text = Format(Rs3.Fields("PQRAT").Value, "#0.0000")
                         Else
                             Text417.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PFCTY")) = False Then
+                        If IsDBNull(Rs3.Fields("PFCTY").Value) = False Then
                             Text418.Text = Rs3.Fields("PFCTY").Value
                         Else
                             Text418.Text = ""
                         End If
-                        If IsDBNull(Rs3.Fields("PCOST")) = False And Rs3.Fields("PCOST").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("PCOST").Value) = False AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                             Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000")
                         Else
                             Text419.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PCDTE")) = False Then
+                        If IsDBNull(Rs3.Fields("PCDTE").Value) = False Then
                             Text420.Text = Rs3.Fields("PCDTE").Value
                         Else
                             Text420.Text = 0
                         End If
-                        If IsDBNull(Rs3.Fields("SPMARKCSTM")) = False Then
+                        If IsDBNull(Rs3.Fields("SPMARKCSTM").Value) = False Then
                             Text443.Text = Rs3.Fields("SPMARKCSTM").Value
                         Else
                             Text443.Text = ""
@@ -219,79 +219,79 @@ Partial Public Class ReportTutor
                         ' Barcode and NCM boxes exist only for case type RT. For other case types
                         ' they are left untouched.
                         If ProSinMdl01.CaseType = "RT" Then
-                            If IsDBNull(Rs3.Fields("BARCODENBR")) Then
+                            If IsDBNull(Rs3.Fields("BARCODENBR").Value) Then
                                 Text141.Text = ""
                             Else
                                 Text141.Text = Rs3.Fields("BARCODENBR").Value
                             End If
-                            If IsDBNull(Rs3.Fields("NCMNBR")) Then
+                            If IsDBNull(Rs3.Fields("NCMNBR").Value) Then
                                 Text225.Text = ""
                             Else
                                 Text225.Text = Rs3.Fields("NCMNBR").Value
                             End If
                         End If
 
-                        If IsDBNull(Rs3.Fields("PINBR")) = False Then
+                        If IsDBNull(Rs3.Fields("PINBR").Value) = False Then
                             ExpTableStru.PIN = Trim(Rs3.Fields("PINBR").Value)
                         Else
                             ExpTableStru.PIN = ""
                         End If
                         '中文品名一
-                        If IsDBNull(Rs3.Fields("DESP1")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP1").Value) = False Then
                             ExpTableStru.MDP1 = Trim(Rs3.Fields("DESP1").Value)
                         Else
                             ExpTableStru.MDP1 = ""
                         End If
                         '中文品名二
-                        If IsDBNull(Rs3.Fields("DESP2")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP2").Value) = False Then
                             ExpTableStru.MDP2 = Trim(Rs3.Fields("DESP2").Value)
                         Else
                             ExpTableStru.MDP2 = ""
                         End If
                         '中文品名三
-                        If IsDBNull(Rs3.Fields("DESP3")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP3").Value) = False Then
                             ExpTableStru.MDP3 = Trim(Rs3.Fields("DESP3").Value)
                         Else
                             ExpTableStru.MDP3 = ""
                         End If
                         '中文品名四
-                        If IsDBNull(Rs3.Fields("DESP4")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP4").Value) = False Then
                             ExpTableStru.MDP4 = Trim(Rs3.Fields("DESP4").Value)
                         Else
                             ExpTableStru.MDP4 = ""
                         End If
                         '中文品名五
-                        If IsDBNull(Rs3.Fields("DESP5")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP5").Value) = False Then
                             ExpTableStru.MDP5 = Trim(Rs3.Fields("DESP5").Value)
                         Else
                             ExpTableStru.MDP5 = ""
                         End If
                         '中文品名六
-                        If IsDBNull(Rs3.Fields("DESP6")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP6").Value) = False Then
                             ExpTableStru.MDP6 = Trim(Rs3.Fields("DESP6").Value)
                         Else
                             ExpTableStru.MDP6 = ""
                         End If
                         '中文品名七
-                        If IsDBNull(Rs3.Fields("DESP7")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP7").Value) = False Then
                             ExpTableStru.MDP7 = Trim(Rs3.Fields("DESP7").Value)
                         Else
                             ExpTableStru.MDP7 = ""
                         End If
                         '中文品名八
-                        If IsDBNull(Rs3.Fields("DESP8")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP8").Value) = False Then
                             ExpTableStru.MDP8 = Trim(Rs3.Fields("DESP8").Value)
                         Else
                             ExpTableStru.MDP8 = ""
                         End If
                         '中文品名九
-                        If IsDBNull(Rs3.Fields("DESP9")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP9").Value) = False Then
                             ExpTableStru.MDP9 = Trim(Rs3.Fields("DESP9").Value)
                         Else
                             ExpTableStru.MDP9 = ""
                         End If
                         '中文品名十
-                        If IsDBNull(Rs3.Fields("DESP10")) = False Then
+                        If IsDBNull(Rs3.Fields("DESP10").Value) = False Then
                             ExpTableStru.MDP10 = Trim(Rs3.Fields("DESP10").Value)
                         Else
                             ExpTableStru.MDP10 = ""
@@ -299,61 +299,61 @@ Partial Public Class ReportTutor
 
                         '英文品名一
                         If ProSinMdl01.CaseType = "LAUREL" Or ProSinMdl01.CaseType = "STB" Then
-                            If IsDBNull(Rs3.Fields("DES1")) = False Then
+                            If IsDBNull(Rs3.Fields("DES1").Value) = False Then
                                 ExpTableStru.MDS1 = Trim(Rs3.Fields("DES1").Value)
                             Else
                                 ExpTableStru.MDS1 = ""
                             End If
                             '英文品名二
-                            If IsDBNull(Rs3.Fields("DES2")) = False Then
+                            If IsDBNull(Rs3.Fields("DES2").Value) = False Then
                                 ExpTableStru.MDS2 = Trim(Rs3.Fields("DES2").Value)
                             Else
                                 ExpTableStru.MDS2 = ""
                             End If
                             '英文品名三
-                            If IsDBNull(Rs3.Fields("DES3")) = False Then
+                            If IsDBNull(Rs3.Fields("DES3").Value) = False Then
                                 ExpTableStru.MDS3 = Trim(Rs3.Fields("DES3").Value)
                             Else
                                 ExpTableStru.MDS3 = ""
                             End If
                             '英文品名四
-                            If IsDBNull(Rs3.Fields("DES4")) = False Then
+                            If IsDBNull(Rs3.Fields("DES4").Value) = False Then
                                 ExpTableStru.MDS4 = Trim(Rs3.Fields("DES4").Value)
                             Else
                                 ExpTableStru.MDS4 = ""
                             End If
                             '英文品名五
-                            If IsDBNull(Rs3.Fields("DES5")) = False Then
+                            If IsDBNull(Rs3.Fields("DES5").Value) = False Then
                                 ExpTableStru.MDS5 = Trim(Rs3.Fields("DES5").Value)
                             Else
                                 ExpTableStru.MDS5 = ""
                             End If
                             '英文品名六
-                            If IsDBNull(Rs3.Fields("DES6")) = False Then
+                            If IsDBNull(Rs3.Fields("DES6").Value) = False Then
                                 ExpTableStru.MDS6 = Trim(Rs3.Fields("DES6").Value)
                             Else
                                 ExpTableStru.MDS6 = ""
                             End If
                             '英文品名七
-                            If IsDBNull(Rs3.Fields("DES7")) = False Then
+                            If IsDBNull(Rs3.Fields("DES7").Value) = False Then
                                 ExpTableStru.MDS7 = Trim(Rs3.Fields("DES7").Value)
                             Else
                                 ExpTableStru.MDS7 = ""
                             End If
                             '英文品名八
-                            If IsDBNull(Rs3.Fields("DES8")) = False Then
+                            If IsDBNull(Rs3.Fields("DES8").Value) = False Then
                                 ExpTableStru.MDS8 = Trim(Rs3.Fields("DES8").Value)
                             Else
                                 ExpTableStru.MDS8 = ""
                             End If
                             '英文品名九
-                            If IsDBNull(Rs3.Fields("DES9")) = False Then
+                            If IsDBNull(Rs3.Fields("DES9").Value) = False Then
                                 ExpTableStru.MDS9 = Trim(Rs3.Fields("DES9").Value)
                             Else
                                 ExpTableStru.MDS9 = ""
                             End If
                             '英文品名十
-                            If IsDBNull(Rs3.Fields("DES10")) = False Then
+                            If IsDBNull(Rs3.Fields("DES10").Value) = False Then
                                 ExpTableStru.MDS10 = Trim(Rs3.Fields("DES10").Value)
                             Else
                                 ExpTableStru.MDS10 = ""
@@ -361,7 +361,7 @@ Partial Public Class ReportTutor
                         End If
                         ' MQUP keeps one to four decimals, while Text415 always shows four. For
                         ' example, 12.5 becomes "12.5" here and "12.5000" in the box.
-                        If IsDBNull(Rs3.Fields("PUP")) = False And Rs3.Fields("PUP").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("PUP").Value) = False AndAlso Rs3.Fields("PUP").Value <> 0 Then
                             ExpTableStru.MQUP = Format(Rs3.Fields("PUP").Value, "####0.0###")
                             OPUP = Rs3.Fields("PUP").Value
                         Else
@@ -370,21 +370,21 @@ Partial Public Class ReportTutor
                         End If
                         ' MPIC and OPIC stay blank and zero when PCOST is zero, so a zero cost is
                         ' treated like a missing one.
-                        If IsDBNull(Rs3.Fields("PCOST").Value) = False And Rs3.Fields("PCOST").Value <> 0 Then
+                        If IsDBNull(Rs3.Fields("PCOST").Value) = False AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                             ExpTableStru.MPIC = Format(Rs3.Fields("PCOST").Value, "#####0.0##")
                             OPIC = Rs3.Fields("PCOST").Value
                         Else
                             ExpTableStru.MPIC = ""
                             OPIC = 0
                         End If
-                        If IsDBNull(Rs3.Fields("PPINO").Value) = False And Trim(Rs3.Fields("PPINO").Value) <> "" Then
+                        If IsDBNull(Rs3.Fields("PPINO").Value) = False AndAlso Trim(Rs3.Fields("PPINO").Value) <> "" Then
                             ExpOdrToHistory.CSPI = Rs3.Fields("PPINO").Value
                         Else
                             ExpOdrToHistory.CSPI = ""
                         End If
                         ' Supplier packing data is read only when a current supplier (PFCTY) is
                         ' recorded. Otherwise the supplier fields are cleared below.
-                        If IsDBNull(Rs3.Fields("PFCTY")) = False And Trim(Rs3.Fields("PFCTY").Value) <> "" Then
+                        If IsDBNull(Rs3.Fields("PFCTY").Value) = False AndAlso Trim(Rs3.Fields("PFCTY").Value) <> "" Then
                             ExpTableStru.MFA = Trim(Rs3.Fields("PFCTY").Value)
                             OMFA = Trim(Rs3.Fields("PFCTY").Value)
                             '原廠商 Supplier
@@ -395,19 +395,19 @@ Partial Public Class ReportTutor
                             ' the supplier code in PFCTY.
                             Rs8.Seek(Trim(TxtNbr0.Text))
                             If Rs8.EOF = False Then
-                                If IsDBNull(Rs8.Fields("FCTYNBR")) = False Then
+                                If IsDBNull(Rs8.Fields("FCTYNBR").Value) = False Then
                                     ExpTableStru.FNBR = Rs8.Fields("FCTYNBR").Value
                                 Else
                                     ExpTableStru.FNBR = ""
                                 End If
                                 '單價 Price per unit
-                                If IsDBNull(Rs8.Fields("NOWPRC")) = False And Rs8.Fields("NOWPRC").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("NOWPRC").Value) = False AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                     ExpTableStru.MC = Format(Rs8.Fields("NOWPRC").Value, "#####0.0##")
                                 Else
                                     ExpTableStru.MC = ""
                                 End If
                                 '尺寸
-                                If IsDBNull(Rs8.Fields("MEA")) = False And Rs8.Fields("MEA").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("MEA").Value) = False AndAlso Rs8.Fields("MEA").Value <> 0 Then
                                     ' With FRTCAC = "2" the measurement keeps up to five decimals,
                                     ' otherwise up to four. For example, 0.01234 shows as
                                     ' "0.01234" or "0.0123".
@@ -420,7 +420,7 @@ Partial Public Class ReportTutor
                                     ExpTableStru.MMEA = ""
                                 End If
                                 '數量
-                                If IsDBNull(Rs8.Fields("QNTY")) = False And Rs8.Fields("QNTY").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("QNTY").Value) = False AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                     ' "#####" has no decimal places, so a quantity of 12.6 is
                                     ' shown rounded as "13".
                                     ExpTableStru.MPQ = Format(Rs8.Fields("QNTY").Value, "#####")
@@ -428,19 +428,19 @@ Partial Public Class ReportTutor
                                     ExpTableStru.MPQ = ""
                                 End If
                                 '容量
-                                If IsDBNull(Rs8.Fields("PACK")) = False And Rs8.Fields("PACK").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("PACK").Value) = False AndAlso Rs8.Fields("PACK").Value <> 0 Then
                                     ExpTableStru.MCFT = Format(Rs8.Fields("PACK").Value, "##0.00")
                                 Else
                                     ExpTableStru.MCFT = ""
                                 End If
                                 '淨重
-                                If IsDBNull(Rs8.Fields("NW")) = False And Rs8.Fields("NW").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("NW").Value) = False AndAlso Rs8.Fields("NW").Value <> 0 Then
                                     ExpTableStru.MNW = Format(Rs8.Fields("NW").Value, "##0.00")
                                 Else
                                     ExpTableStru.MNW = ""
                                 End If
                                 '毛重
-                                If IsDBNull(Rs8.Fields("GW")) = False And Rs8.Fields("GW").Value <> 0 Then
+                                If IsDBNull(Rs8.Fields("GW").Value) = False AndAlso Rs8.Fields("GW").Value <> 0 Then
                                     ExpTableStru.MGW = Format(Rs8.Fields("GW").Value, "##0.00")
                                 Else
                                     ExpTableStru.MGW = ""
@@ -523,10 +523,9 @@ Partial Public Class ReportTutor
 
                         '===========================01/3/93=========================================
                         Rs3.Requery()
-                        ' ExpTableStru.MNBR is assigned only further down, so this seek uses the
-                        ' value MNBR held when the method was entered.
+                        ' The matched row is found again by its customer item number in ChkNbr.
                         Rs3.Index = "NBR"
-                        Rs3.Seek(ExpTableStru.MNBR)
+                        Rs3.Seek(ChkNbr)
                         If Rs3.EOF = False Then
                             ' The row is stamped with the master company number. Every H, L and P
                             ' quote field is overwritten with the values just shown, which is why
@@ -706,112 +705,112 @@ Partial Public Class ReportTutor
                 Else
                     ' Company numbers agree. The row is only read, nothing is written back, so
                     ' missing values may stay "" here.
-                    If IsDBNull(Rs3.Fields("HCRY")) = False Then
+                    If IsDBNull(Rs3.Fields("HCRY").Value) = False Then
                         Text40.Text = Rs3.Fields("HCRY").Value
                     Else
                         Text40.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HUP")) = False And Rs3.Fields("HUP").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("HUP").Value) = False AndAlso Rs3.Fields("HUP").Value <> 0 Then
                         Text41.Text = Format(Rs3.Fields("HUP").Value, "####0.0000")
                     Else
                         Text41.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HUDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("HUDTE").Value) = False Then
                         Text42.Text = Rs3.Fields("HUDTE").Value
                     Else
                         Text42.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HQRAT")) = False And Rs3.Fields("HQRAT").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("HQRAT").Value) = False AndAlso Rs3.Fields("HQRAT").Value <> 0 Then
                         Text43.Text = Format(Rs3.Fields("HQRAT").Value, "#0.0000")
                     Else
                         Text43.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HFCTY")) = False Then
+                    If IsDBNull(Rs3.Fields("HFCTY").Value) = False Then
                         Text44.Text = Rs3.Fields("HFCTY").Value
                     Else
                         Text44.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HCOST")) = False And Rs3.Fields("HCOST").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("HCOST").Value) = False AndAlso Rs3.Fields("HCOST").Value <> 0 Then
                         Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000")
                     Else
                         Text45.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("HCDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("HCDTE").Value) = False Then
                         Text46.Text = Rs3.Fields("HCDTE").Value
                     Else
                         Text46.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LCRY")) = False Then
+                    If IsDBNull(Rs3.Fields("LCRY").Value) = False Then
                         Text47.Text = Rs3.Fields("LCRY").Value
                     Else
                         Text47.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LUP")) = False And Rs3.Fields("LUP").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("LUP").Value) = False AndAlso Rs3.Fields("LUP").Value <> 0 Then
                         Text48.Text = Format(Rs3.Fields("LUP").Value, "####0.0000")
                     Else
                         Text48.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LUDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("LUDTE").Value) = False Then
                         Text49.Text = Rs3.Fields("LUDTE").Value
                     Else
                         Text49.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LQRAT")) = False And Rs3.Fields("LQRAT").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("LQRAT").Value) = False AndAlso Rs3.Fields("LQRAT").Value <> 0 Then
                         Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000")
                     Else
                         Text410.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LFCTY")) = False Then
+                    If IsDBNull(Rs3.Fields("LFCTY").Value) = False Then
                         Text411.Text = Rs3.Fields("LFCTY").Value
                     Else
                         Text411.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LCOST")) = False And Rs3.Fields("LCOST").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("LCOST").Value) = False AndAlso Rs3.Fields("LCOST").Value <> 0 Then
                         Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000")
                     Else
                         Text412.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("LCDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("LCDTE").Value) = False Then
                         Text413.Text = Rs3.Fields("LCDTE").Value
                     Else
                         Text413.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PCRY")) = False Then
+                    If IsDBNull(Rs3.Fields("PCRY").Value) = False Then
                         Text414.Text = Rs3.Fields("PCRY").Value
                     Else
                         Text414.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PUP")) = False And Rs3.Fields("PUP").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("PUP").Value) = False AndAlso Rs3.Fields("PUP").Value <> 0 Then
                         Text415.Text = Format(Rs3.Fields("PUP").Value, "####0.0000")
                     Else
                         Text415.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PUDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("PUDTE").Value) = False Then
                         Text416.Text = Rs3.Fields("PUDTE").Value
                     Else
                         Text416.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PQRAT")) = False And Rs3.Fields("PQRAT").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("PQRAT").Value) = False AndAlso Rs3.Fields("PQRAT").Value <> 0 Then
                         Text417.Text = Format(Rs3.Fields("PQRAT").Value, "#0.0000")
                     Else
                         Text417.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PFCTY")) = False Then
+                    If IsDBNull(Rs3.Fields("PFCTY").Value) = False Then
                         Text418.Text = Rs3.Fields("PFCTY").Value
                     Else
                         Text418.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PCOST")) = False And Rs3.Fields("PCOST").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("PCOST").Value) = False AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                         Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000")
                     Else
                         Text419.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("PCDTE")) = False Then
+                    If IsDBNull(Rs3.Fields("PCDTE").Value) = False Then
                         Text420.Text = Rs3.Fields("PCDTE").Value
                     Else
                         Text420.Text = ""
                     End If
-                    If IsDBNull(Rs3.Fields("SPMARKCSTM")) = False Then
+                    If IsDBNull(Rs3.Fields("SPMARKCSTM").Value) = False Then
                         Text443.Text = Rs3.Fields("SPMARKCSTM").Value
                     Else
                         Text443.Text = ""
@@ -821,167 +820,167 @@ Partial Public Class ReportTutor
                     MMOUP = Rs3.Fields("OUP").Value
                     LastOdrNo = Rs3.Fields("ODRNBR").Value
                     If ProSinMdl01.CaseType = "RT" Then
-                        If IsDBNull(Rs3.Fields("BARCODENBR")) Then
+                        If IsDBNull(Rs3.Fields("BARCODENBR").Value) Then
                             Text141.Text = ""
                         Else
                             Text141.Text = Rs3.Fields("BARCODENBR").Value
                         End If
-                        If IsDBNull(Rs3.Fields("NCMNBR")) Then
+                        If IsDBNull(Rs3.Fields("NCMNBR").Value) Then
                             Text225.Text = ""
                         Else
                             Text225.Text = Rs3.Fields("NCMNBR").Value
                         End If
                     End If
 
-                    If IsDBNull(Rs3.Fields("PINBR")) = False Then
+                    If IsDBNull(Rs3.Fields("PINBR").Value) = False Then
                         ExpTableStru.PIN = Trim(Rs3.Fields("PINBR").Value)
                     Else
                         ExpTableStru.PIN = ""
                     End If
                     '中文品名一
-                    If IsDBNull(Rs3.Fields("DESP1")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP1").Value) = False Then
                         ExpTableStru.MDP1 = Trim(Rs3.Fields("DESP1").Value)
                     Else
                         ExpTableStru.MDP1 = ""
                     End If
                     '中文品名二
-                    If IsDBNull(Rs3.Fields("DESP2")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP2").Value) = False Then
                         ExpTableStru.MDP2 = Trim(Rs3.Fields("DESP2").Value)
                     Else
                         ExpTableStru.MDP2 = ""
                     End If
                     '中文品名三
-                    If IsDBNull(Rs3.Fields("DESP3")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP3").Value) = False Then
                         ExpTableStru.MDP3 = Trim(Rs3.Fields("DESP3").Value)
                     Else
                         ExpTableStru.MDP3 = ""
                     End If
                     '中文品名四
-                    If IsDBNull(Rs3.Fields("DESP4")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP4").Value) = False Then
                         ExpTableStru.MDP4 = Trim(Rs3.Fields("DESP4").Value)
                     Else
                         ExpTableStru.MDP4 = ""
                     End If
                     '中文品名五
-                    If IsDBNull(Rs3.Fields("DESP5")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP5").Value) = False Then
                         ExpTableStru.MDP5 = Trim(Rs3.Fields("DESP5").Value)
                     Else
                         ExpTableStru.MDP5 = ""
                     End If
                     '中文品名六
-                    If IsDBNull(Rs3.Fields("DESP6")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP6").Value) = False Then
                         ExpTableStru.MDP6 = Trim(Rs3.Fields("DESP6").Value)
                     Else
                         ExpTableStru.MDP6 = ""
                     End If
                     '中文品名七
-                    If IsDBNull(Rs3.Fields("DESP7")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP7").Value) = False Then
                         ExpTableStru.MDP7 = Trim(Rs3.Fields("DESP7").Value)
                     Else
                         ExpTableStru.MDP7 = ""
                     End If
                     '中文品名八
-                    If IsDBNull(Rs3.Fields("DESP8")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP8").Value) = False Then
                         ExpTableStru.MDP8 = Trim(Rs3.Fields("DESP8").Value)
                     Else
                         ExpTableStru.MDP8 = ""
                     End If
                     '中文品名九
-                    If IsDBNull(Rs3.Fields("DESP9")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP9").Value) = False Then
                         ExpTableStru.MDP9 = Trim(Rs3.Fields("DESP9").Value)
                     Else
                         ExpTableStru.MDP9 = ""
                     End If
                     '中文品名十
-                    If IsDBNull(Rs3.Fields("DESP10")) = False Then
+                    If IsDBNull(Rs3.Fields("DESP10").Value) = False Then
                         ExpTableStru.MDP10 = Trim(Rs3.Fields("DESP10").Value)
                     Else
                         ExpTableStru.MDP10 = ""
                     End If
 
                     '英文品名一
-                    If ProSinMdl01.CaseType = "LAUREL" Then
-                        If IsDBNull(Rs3.Fields("DES1")) = False Then
+                    If ProSinMdl01.CaseType = "LAUREL" Or ProSinMdl01.CaseType = "STB" Then
+                        If IsDBNull(Rs3.Fields("DES1").Value) = False Then
                             ExpTableStru.MDS1 = Trim(Rs3.Fields("DES1").Value)
                         Else
                             ExpTableStru.MDS1 = ""
                         End If
                         '英文品名二
-                        If IsDBNull(Rs3.Fields("DES2")) = False Then
+                        If IsDBNull(Rs3.Fields("DES2").Value) = False Then
                             ExpTableStru.MDS2 = Trim(Rs3.Fields("DES2").Value)
                         Else
                             ExpTableStru.MDS2 = ""
                         End If
                         '英文品名三
-                        If IsDBNull(Rs3.Fields("DES3")) = False Then
+                        If IsDBNull(Rs3.Fields("DES3").Value) = False Then
                             ExpTableStru.MDS3 = Trim(Rs3.Fields("DES3").Value)
                         Else
                             ExpTableStru.MDS3 = ""
                         End If
                         '英文品名四
-                        If IsDBNull(Rs3.Fields("DES4")) = False Then
+                        If IsDBNull(Rs3.Fields("DES4").Value) = False Then
                             ExpTableStru.MDS4 = Trim(Rs3.Fields("DES4").Value)
                         Else
                             ExpTableStru.MDS4 = ""
                         End If
                         '英文品名五
-                        If IsDBNull(Rs3.Fields("DES5")) = False Then
+                        If IsDBNull(Rs3.Fields("DES5").Value) = False Then
                             ExpTableStru.MDS5 = Trim(Rs3.Fields("DES5").Value)
                         Else
                             ExpTableStru.MDS5 = ""
                         End If
                         '英文品名六
-                        If IsDBNull(Rs3.Fields("DES6")) = False Then
+                        If IsDBNull(Rs3.Fields("DES6").Value) = False Then
                             ExpTableStru.MDS6 = Trim(Rs3.Fields("DES6").Value)
                         Else
                             ExpTableStru.MDS6 = ""
                         End If
                         '英文品名七
-                        If IsDBNull(Rs3.Fields("DES7")) = False Then
+                        If IsDBNull(Rs3.Fields("DES7").Value) = False Then
                             ExpTableStru.MDS7 = Trim(Rs3.Fields("DES7").Value)
                         Else
                             ExpTableStru.MDS7 = ""
                         End If
                         '英文品名八
-                        If IsDBNull(Rs3.Fields("DES8")) = False Then
+                        If IsDBNull(Rs3.Fields("DES8").Value) = False Then
                             ExpTableStru.MDS8 = Trim(Rs3.Fields("DES8").Value)
                         Else
                             ExpTableStru.MDS8 = ""
                         End If
                         '英文品名九
-                        If IsDBNull(Rs3.Fields("DES9")) = False Then
+                        If IsDBNull(Rs3.Fields("DES9").Value) = False Then
                             ExpTableStru.MDS9 = Trim(Rs3.Fields("DES9").Value)
                         Else
                             ExpTableStru.MDS9 = ""
                         End If
                         '英文品名十
-                        If IsDBNull(Rs3.Fields("DES10")) = False Then
+                        If IsDBNull(Rs3.Fields("DES10").Value) = False Then
                             ExpTableStru.MDS10 = Trim(Rs3.Fields("DES10").Value)
                         Else
                             ExpTableStru.MDS10 = ""
                         End If
                     End If
-                    If IsDBNull(Rs3.Fields("PUP")) = False And Rs3.Fields("PUP").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("PUP").Value) = False AndAlso Rs3.Fields("PUP").Value <> 0 Then
                         ExpTableStru.MQUP = Format(Rs3.Fields("PUP").Value, "####0.0###")
                         OPUP = Rs3.Fields("PUP").Value
                     Else
                         ExpTableStru.MQUP = ""
                         OPUP = 0
                     End If
-                    If IsDBNull(Rs3.Fields("PCOST")) = False And Rs3.Fields("PCOST").Value <> 0 Then
+                    If IsDBNull(Rs3.Fields("PCOST").Value) = False AndAlso Rs3.Fields("PCOST").Value <> 0 Then
                         ExpTableStru.MPIC = Format(Rs3.Fields("PCOST").Value, "#####0.0##")
                         OPIC = Rs3.Fields("PCOST").Value
                     Else
                         ExpTableStru.MPIC = ""
                         OPIC = 0
                     End If
-                    If IsDBNull(Rs3.Fields("PPINO")) = False And Trim(Rs3.Fields("PPINO").Value) <> "" Then
+                    If IsDBNull(Rs3.Fields("PPINO").Value) = False AndAlso Trim(Rs3.Fields("PPINO").Value) <> "" Then
                         ExpOdrToHistory.CSPI = Rs3.Fields("PPINO").Value
                     Else
                         ExpOdrToHistory.CSPI = ""
                     End If
                     ' Unlike the mismatch branch, PFCTY is stored here without trimming.
-                    If IsDBNull(Rs3.Fields("PFCTY")) = False And Trim(Rs3.Fields("PFCTY").Value) <> "" Then
+                    If IsDBNull(Rs3.Fields("PFCTY").Value) = False AndAlso Trim(Rs3.Fields("PFCTY").Value) <> "" Then
                         ExpTableStru.MFA = Rs3.Fields("PFCTY").Value
                         OMFA = Rs3.Fields("PFCTY").Value
                         Call ConnFctyTbl()
@@ -990,19 +989,19 @@ Partial Public Class ReportTutor
                         Rs8.Seek(Trim(TxtNbr0.Text))
                         If Rs8.EOF = False Then
 
-                            If IsDBNull(Rs8.Fields("FCTYNBR")) = False Then
+                            If IsDBNull(Rs8.Fields("FCTYNBR").Value) = False Then
                                 ExpTableStru.FNBR = Rs8.Fields("FCTYNBR").Value
                             Else
                                 ExpTableStru.FNBR = ""
                             End If
                             '單價 Price per unit
-                            If IsDBNull(Rs8.Fields("NOWPRC")) = False And Rs8.Fields("NOWPRC").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("NOWPRC").Value) = False AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                 ExpTableStru.MC = Format(Rs8.Fields("NOWPRC").Value, "#####0.0##")
                             Else
                                 ExpTableStru.MC = ""
                             End If
                             '尺寸
-                            If IsDBNull(Rs8.Fields("MEA")) = False And Rs8.Fields("MEA").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("MEA").Value) = False AndAlso Rs8.Fields("MEA").Value <> 0 Then
                                 If ExpTableStru.FRTCAC = "2" Then
                                     ExpTableStru.MMEA = Format(Rs8.Fields("MEA").Value, "0.0####")
                                 Else
@@ -1012,25 +1011,25 @@ Partial Public Class ReportTutor
                                 ExpTableStru.MMEA = ""
                             End If
                             '數量
-                            If IsDBNull(Rs8.Fields("QNTY")) = False And Rs8.Fields("QNTY").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("QNTY").Value) = False AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                 ExpTableStru.MPQ = Format(Rs8.Fields("QNTY").Value, "#####")
                             Else
                                 ExpTableStru.MPQ = ""
                             End If
                             '容量
-                            If IsDBNull(Rs8.Fields("PACK")) = False And Rs8.Fields("PACK").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("PACK").Value) = False AndAlso Rs8.Fields("PACK").Value <> 0 Then
                                 ExpTableStru.MCFT = Format(Rs8.Fields("PACK").Value, "##0.00")
                             Else
                                 ExpTableStru.MCFT = ""
                             End If
                             '淨重
-                            If IsDBNull(Rs8.Fields("NW")) = False And Rs8.Fields("NW").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("NW").Value) = False AndAlso Rs8.Fields("NW").Value <> 0 Then
                                 ExpTableStru.MNW = Format(Rs8.Fields("NW").Value, "##0.00")
                             Else
                                 ExpTableStru.MNW = ""
                             End If
                             '毛重
-                            If IsDBNull(Rs8.Fields("GW")) = False And Rs8.Fields("GW").Value <> 0 Then
+                            If IsDBNull(Rs8.Fields("GW").Value) = False AndAlso Rs8.Fields("GW").Value <> 0 Then
                                 ExpTableStru.MGW = Format(Rs8.Fields("GW").Value, "##0.00")
                             Else
                                 ExpTableStru.MGW = ""
@@ -1078,8 +1077,7 @@ Partial Public Class ReportTutor
                             ExpTableStru.OPFT = 0
                         End If
                     Else
-                        ' Here OPFT is not reset when there is no supplier. It keeps whatever
-                        ' value it had before.
+                        ' With no current supplier, OPFT is set to 0 as in the mismatch branch.
                         OMFA = ""
                         ExpTableStru.FNBR = ""
                         '單價 Price per unit
@@ -1094,12 +1092,12 @@ Partial Public Class ReportTutor
                         ExpTableStru.MNW = ""
                         '毛重
                         ExpTableStru.MGW = ""
+                        ExpTableStru.OPFT = 0
                     End If
                 End If
             Else
                 ' The customer row found earlier can no longer be reached by ChkNbr. Everything
-                ' taken from the customer file is cleared. MMOUP and LastOdrNo are not reset on
-                ' this path.
+                ' taken from the customer file is cleared, including MMOUP, LastOdrNo and OPFT.
                 For iq% = 0 To 20
                     Panel4.Controls("Text4" + CStr(iq%)).Text = ""
                 Next iq%
@@ -1148,6 +1146,9 @@ Partial Public Class ReportTutor
                 ExpTableStru.MNW = ""
                 '毛重
                 ExpTableStru.MGW = ""
+                ExpTableStru.OPFT = 0
+                MMOUP = 0
+                LastOdrNo = ""
             End If
         Else
             ' No customer row matched any key. All customer-derived boxes and fields are cleared,
@@ -1254,29 +1255,29 @@ Partial Public Class ReportTutor
                 ' FNBR is blank unless the supplier table had a row for this item.
                 Text13.Text = ExpTableStru.FNBR
                 '商標(BRAND)
-                If IsDBNull(RsAuto.Fields("BRAND")) = False Then
+                If IsDBNull(RsAuto.Fields("BRAND").Value) = False Then
                     Text14.Text = Trim(RsAuto.Fields("BRAND").Value)
                 Else
                     Text14.Text = ""
                 End If
 
-                If IsDBNull(RsAuto.Fields("MODELA")) = False Then
+                If IsDBNull(RsAuto.Fields("MODELA").Value) = False Then
                     Text15.Text = Trim(RsAuto.Fields("MODELA").Value)
                 Else
                     Text15.Text = ""
                 End If
 
-                If IsDBNull(RsAuto.Fields("MODELB")) = False Then
+                If IsDBNull(RsAuto.Fields("MODELB").Value) = False Then
                     Text16.Text = Trim(RsAuto.Fields("MODELB").Value)
                 Else
                     Text16.Text = ""
                 End If
-                If IsDBNull(RsAuto.Fields("YEA")) = False Then
+                If IsDBNull(RsAuto.Fields("YEA").Value) = False Then
                     Text17.Text = Trim(RsAuto.Fields("YEA").Value)
                 Else
                     Text17.Text = ""
                 End If
-                If IsDBNull(RsAuto.Fields("UNIT")) = False Then
+                If IsDBNull(RsAuto.Fields("UNIT").Value) = False Then
                     Text19.Text = Trim(RsAuto.Fields("UNIT").Value)
                 Else
                     Text19.Text = ""
@@ -1301,60 +1302,60 @@ Partial Public Class ReportTutor
                     Text128.Text = ExpTableStru.MDS9
                     Text129.Text = ExpTableStru.MDS10
                 Else
-                    If IsDBNull(RsAuto.Fields("DES1")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES1").Value) = False Then
                         Text120.Text = Trim(RsAuto.Fields("DES1").Value)
                     Else
                         Text120.Text = ""
                     End If
-                    If IsDBNull(RsAuto.Fields("DES2")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES2").Value) = False Then
                         Text121.Text = Trim(RsAuto.Fields("DES2").Value)
                     Else
                         Text121.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES3")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES3").Value) = False Then
                         Text122.Text = Trim(RsAuto.Fields("DES3").Value)
                     Else
                         Text122.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES4")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES4").Value) = False Then
                         Text123.Text = Trim(RsAuto.Fields("DES4").Value)
                     Else
                         Text123.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES5")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES5").Value) = False Then
                         Text124.Text = Trim(RsAuto.Fields("DES5").Value)
                     Else
                         Text124.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES6")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES6").Value) = False Then
                         Text125.Text = Trim(RsAuto.Fields("DES6").Value)
                     Else
                         Text125.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES7")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES7").Value) = False Then
                         Text126.Text = Trim(RsAuto.Fields("DES7").Value)
                     Else
                         Text126.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES8")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES8").Value) = False Then
                         Text127.Text = Trim(RsAuto.Fields("DES8").Value)
                     Else
                         Text127.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES9")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES9").Value) = False Then
                         Text128.Text = Trim(RsAuto.Fields("DES9").Value)
                     Else
                         Text128.Text = ""
                     End If
 
-                    If IsDBNull(RsAuto.Fields("DES10")) = False Then
+                    If IsDBNull(RsAuto.Fields("DES10").Value) = False Then
                         Text129.Text = Trim(RsAuto.Fields("DES10").Value)
                     Else
                         Text129.Text = ""
@@ -1397,7 +1398,7 @@ Partial Public Class ReportTutor
                     Controls("Text1" + CStr(ith%)).Text = ""
                 Next ith%
                 ' MNBR and MON are set only here and in the parallel branches, after the
-                ' customer-file write-back has already used MNBR.
+                ' customer-file write-back.
                 ExpTableStru.MNBR = Trim(Text10.Text)
                 ExpTableStru.MON = Trim(Text11.Text)
             End If
