@@ -196,7 +196,7 @@ Partial Public Class ReportTutor
                             TEXT49.Text = 0
                         End If
                         If Not IsDBNull(Rs3.Fields("LQRAT").Value) And Rs3.Fields("LQRAT").Value <> 0 Then
-                            TEXT410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000") & Rs3.Fields("LFCRY").Value
+                            TEXT410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000")
                         Else
                             TEXT410.Text = 0
                         End If
@@ -626,21 +626,21 @@ Partial Public Class ReportTutor
                             Rs3.Fields("HUDTE").Value = TEXT42.Text
                             Rs3.Fields("HQRAT").Value = CDbl(TEXT43.Text)
                             Rs3.Fields("HFCTY").Value = TEXT44.Text
-                            Rs3.Fields("HCOST").Value = CDbl(TEXT45.Text)
+                            Rs3.Fields("HCOST").Value = Val(TEXT45.Text)
                             Rs3.Fields("HCDTE").Value = TEXT46.Text
                             Rs3.Fields("LCRY").Value = TEXT47.Text
                             Rs3.Fields("LUP").Value = CDbl(TEXT48.Text)
                             Rs3.Fields("LUDTE").Value = TEXT49.Text
                             Rs3.Fields("LQRAT").Value = CDbl(TEXT410.Text)
                             Rs3.Fields("LFCTY").Value = TEXT411.Text
-                            Rs3.Fields("LCOST").Value = CDbl(TEXT412.Text)
+                            Rs3.Fields("LCOST").Value = Val(TEXT412.Text)
                             Rs3.Fields("LCDTE").Value = TEXT413.Text
                             Rs3.Fields("PCRY").Value = TEXT414.Text
                             Rs3.Fields("PUP").Value = CDbl(TEXT415.Text)
                             Rs3.Fields("PUDTE").Value = TEXT416.Text
                             Rs3.Fields("PQRAT").Value = CDbl(TEXT417.Text)
                             Rs3.Fields("PFCTY").Value = TEXT418.Text
-                            Rs3.Fields("PCOST").Value = CDbl(TEXT419.Text)
+                            Rs3.Fields("PCOST").Value = Val(TEXT419.Text)
                             Rs3.Fields("PCDTE").Value = TEXT420.Text
                             Rs3.Update()
                         End If
@@ -1028,9 +1028,8 @@ Partial Public Class ReportTutor
                         Else
                             ExpTableStru.MDE10 = ""
                         End If
-                        ' Only LAUREL loads DES1–DES10 here. On this path STB also keeps its
-                        ' previous MDS1–MDS10.
-                        If CaseType = "LAUREL" Then
+                        ' DES1–DES10 are loaded only for LAUREL and STB, as in the mismatch branch.
+                        If CaseType = "LAUREL" Or CaseType = "STB" Then
                             If Not IsDBNull(Rs3.Fields("DES1").Value) Then
                                 ExpTableStru.MDS1 = Trim(Rs3.Fields("DES1").Value)
                             Else
@@ -1526,7 +1525,7 @@ Partial Public Class ReportTutor
                             Else
                                 TEXT421.Text = ""
                             End If
-                            If Not IsDBNull(Rs4.Fields("HUP").Value) And Rs4.Fields("HUP").Value <> 0 Then
+                            If Not IsDBNull(Rs4.Fields("HUP").Value) AndAlso Rs4.Fields("HUP").Value <> 0 Then
                                 TEXT422.Text = Format(Rs4.Fields("HUP").Value, "####0.0000")
                             Else
                                 TEXT422.Text = ""
@@ -1626,33 +1625,33 @@ Partial Public Class ReportTutor
                             Else
                                 TEXT441.Text = ""
                             End If
-                            ' The values just read are written back, through CDbl for each numeric
-                            ' box, to the same row: the one that carries MDBCHKON.
+                            ' The values just read are written back, through Val for each numeric
+                            ' box, to the row found for the item, which takes the master number.
                             Rs4.Requery()
-                            Rs4.index = "OURNBR"
-                            Rs4.Seek(MDBCHKON)
+                            Rs4.index = "NBR"
+                            Rs4.Seek(ChkNbr)
                             If Rs4.EOF = False Then
                                 Rs4.Fields("OURNBR").Value = MDBCHKON
                                 Rs4.Fields("HCRY").Value = TEXT421.Text
-                                Rs4.Fields("HUP").Value = CDbl(TEXT422.Text)
+                                Rs4.Fields("HUP").Value = Val(TEXT422.Text)
                                 Rs4.Fields("HUDTE").Value = TEXT423.Text
-                                Rs4.Fields("HQRAT").Value = CDbl(TEXT424.Text)
+                                Rs4.Fields("HQRAT").Value = Val(TEXT424.Text)
                                 Rs4.Fields("HFCTY").Value = TEXT425.Text
-                                Rs4.Fields("HCOST").Value = CDbl(TEXT426.Text)
+                                Rs4.Fields("HCOST").Value = Val(TEXT426.Text)
                                 Rs4.Fields("HCDTE").Value = TEXT427.Text
                                 Rs4.Fields("LCRY").Value = TEXT428.Text
-                                Rs4.Fields("LUP").Value = CDbl(TEXT429.Text)
+                                Rs4.Fields("LUP").Value = Val(TEXT429.Text)
                                 Rs4.Fields("LUDTE").Value = TEXT430.Text
-                                Rs4.Fields("LQRAT").Value = CDbl(TEXT431.Text)
+                                Rs4.Fields("LQRAT").Value = Val(TEXT431.Text)
                                 Rs4.Fields("LFCTY").Value = TEXT432.Text
-                                Rs4.Fields("LCOST").Value = CDbl(TEXT433.Text)
+                                Rs4.Fields("LCOST").Value = Val(TEXT433.Text)
                                 Rs4.Fields("LCDTE").Value = TEXT434.Text
                                 Rs4.Fields("PCRY").Value = TEXT435.Text
-                                Rs4.Fields("PUP").Value = CDbl(TEXT436.Text)
+                                Rs4.Fields("PUP").Value = Val(TEXT436.Text)
                                 Rs4.Fields("PUDTE").Value = TEXT437.Text
-                                Rs4.Fields("PQRAT").Value = CDbl(TEXT438.Text)
+                                Rs4.Fields("PQRAT").Value = Val(TEXT438.Text)
                                 Rs4.Fields("PFCTY").Value = TEXT439.Text
-                                Rs4.Fields("PCOST").Value = CDbl(TEXT440.Text)
+                                Rs4.Fields("PCOST").Value = Val(TEXT440.Text)
                                 Rs4.Fields("PCDTE").Value = TEXT441.Text
                                 Rs4.Update()
                             End If
