@@ -645,7 +645,7 @@ Partial Public Class ReportTutor
                         Text470.Text = Rs5.Fields("SNME").Value
                         MfaDlr = Rs5.Fields("CSTDLR").Value
                     End If
-                    If RsAuto.Fields("FCTY3").Value <> RsAuto.Fields("FCTY4").Value Then
+                    If Trim(RsAuto.Fields("FCTY3").Value) <> Trim(RsAuto.Fields("FCTY4").Value) Then
                         Call ConnFctyTbl()
                     End If
                     Rs8.Requery()
