@@ -551,7 +551,7 @@ Partial Public Class ReportTutor
                         Me.Controls("Label1" & B).Visible = True
                         Me.Controls("Label1" & B).Height = 1 * 290 * ScrRate
                         Me.Controls("Label1" & B).Left = Me.Left + 4850 * ScrRate2
-                        Me.Controls("Label1" & B).Top = (100 + B * 290) * ScrRate - 5800
+                        Me.Controls("Label1" & B).Top = (100 + B * 290 - 5800) * ScrRate
                         Me.Controls("Label1" & B).Width = 850 * ScrRate2
                         '------------------------------------------- 
                         Me.Controls("Text1" & B).Visible = True
