@@ -90,7 +90,7 @@ Sub LodQtTextAdd()
         Label115.Text = "單位材積"
         Label116.Text = "一箱/PCS"
         ' Only "2" selects CBM. Any other value, including blank, labels the field CFT.
-        If ExpTableStru.PiQtMFaMea = "2" Then
+        If Trim(ExpTableStru.PiQtMFaMea) = "2" Then
             Label117.Text = "一箱/CBM"
         Else
             Label117.Text = "一箱/CFT"
@@ -192,7 +192,7 @@ Sub LodQtTextAdd()
         Text139.MaxLength = 30
 
         ' This MaxLen table sets on-screen widths and has to agree with the MaxLength values set
-        ' above. i = 12 has no branch, so it keeps the value from i = 11 (10). MaxLen is not
+        ' above. i = 12 shares the branch with i = 15 (8). MaxLen is not
         ' declared in this method, so its value persists between calls.
         For i = 0 To 39
             If i = 0 Or i = 1 Or i = 2 Or i = 3 Then
@@ -206,7 +206,7 @@ Sub LodQtTextAdd()
                 MaxLen = 5
             ElseIf i = 11 Or i = 13 Or i = 14 Then
                 MaxLen = 10
-            ElseIf i = 15 Then
+            ElseIf i = 12 Or i = 15 Then
                 MaxLen = 8
             ElseIf i = 16 Or i = 17 Or i = 18 Or i = 19 Then
                 MaxLen = 6
