@@ -73,7 +73,7 @@ Partial Public Class ReportTutor
         Label116.Text = "一箱/PCS"
         ' "2" selects CBM and any other value selects CFT. The same rule drives Text187 below,
         ' where a blank value shows as not set.
-        If PiQtMFaMea = "2" Then
+        If Trim(PiQtMFaMea) = "2" Then
             Label117.Text = "一箱/CBM"
         Else
             Label117.Text = "一箱/CFT"
@@ -162,13 +162,13 @@ Partial Public Class ReportTutor
         For X = 0 To 39
             ' MaxLen only sets the box width, at 120 units per character, so keep it in step with
             ' the MaxLength values above. For example, 22 characters gives 2640 units. X = 12
-            ' matches no branch and keeps the 10 from X = 11.
+            ' shares the branch with X = 15 (8).
             If X = 0 Or X = 1 Or X = 2 Or X = 3 Then MaxLen = 22
             If X = 4 Or X = 5 Or X = 6 Or X = 7 Then MaxLen = 15
             If X = 8 Then MaxLen = 7
             If X = 9 Or X = 10 Then MaxLen = 5
             If X = 11 Or X = 13 Or X = 14 Then MaxLen = 10
-            If X = 15 Then MaxLen = 8
+            If X = 12 Or X = 15 Then MaxLen = 8
             If X = 16 Or X = 17 Or X = 18 Or X = 19 Then MaxLen = 6
             If X >= 20 Then MaxLen = 30
             If X < 20 Then
