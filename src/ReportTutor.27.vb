@@ -175,7 +175,7 @@ Partial Public Class ReportTutor
         '.......................................................
         '....一箱的請輸入一箱數量[--TEXT75--]               ....
         '.......................................................
-        If Trim(Text75.Text) = "" Then Text75.Text = "1"
+        If Trim(Text75.Text) = "" OrElse Not IsNumeric(Text75.Text) OrElse CDbl(Text75.Text) = 0 Then Text75.Text = "1"
 
         '.......................................................
         '....換算成 1. CFT 2. CBM [--TEXT76--]              ....
@@ -232,6 +232,10 @@ Partial Public Class ReportTutor
                 Text117.Text = Format(ExpTableStru.LWH * ExpTableStru.CInToCft * ExpTableStru.CftToCbmRate, "#0.####")
                 Text115.Text = Format(Text117.Text / Text75.Text, "#0.####")
             End If
+        End If
+        If Trim(Text74.Text) = "2" Then
+            Text115.Text = Text117.Text
+            Text117.Text = Format(Text117.Text * Text75.Text, If(Text76.Text = "1", "###0.##", "#0.####"))
         End If
         Cmd117.Visible = False
         Cmd118.Visible = False
