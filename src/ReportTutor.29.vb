@@ -196,7 +196,7 @@ Partial Public Class ReportTutor
             If Trim(Text711.Text) = "2" Then
                 Text187.Text = "材積" & Text711.Text & ". CBM"
                 If ExpTableStru.FRTCAC = "1" Then
-                    ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT * ExpTableStru.CftToCbmRate)
+                    ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT * ExpTableStru.CbmToCftRate)
                 Else
                     ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT * 1)
                 End If
@@ -274,7 +274,7 @@ Partial Public Class ReportTutor
                 If ExpTableStru.FRTCAC = "1" Then
                     ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT * 1)
                 Else
-                    ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT * (ExpTableStru.CbmToCftRate))
+                    ExpTableStru.PiQtUseMfrt = CDbl(ExpTableStru.MFRT / (ExpTableStru.CbmToCftRate))
                 End If
 
             End If
@@ -385,7 +385,11 @@ Partial Public Class ReportTutor
         Cmd25.Visible = False
 
 
-        If Trim(CStr(ExpTableStru.MON)) <> "" And Not IsDBNull(ExpTableStru.MON) Then
+        If Not IsDBNull(ExpTableStru.MON) AndAlso Trim(CStr(ExpTableStru.MON)) <> "" Then
+            If PicItem.Image IsNot Nothing Then
+                PicItem.Image.Dispose()
+                PicItem.Image = Nothing
+            End If
             ' Looks for BMP, then JPG, then PNG under PictDir, and the first file found is shown.
             ' Dir returns "" when no file matches.
             If Dir(ProSinMdl01.PictDir & Trim(CStr(ExpTableStru.MON)) & ".BMP") <> "" Then
@@ -480,6 +484,10 @@ Partial Public Class ReportTutor
         Me.Text = "官票資料添加, 修改, 刪項, 插項, 印表"
 
         PicItem.Visible = False
+        If PicItem.Image IsNot Nothing Then
+            PicItem.Image.Dispose()
+            PicItem.Image = Nothing
+        End If
         For I = 0 To 43
             Me.Controls("Text1" & I).Visible = True
             Me.Controls("Label1" & I).Visible = True
