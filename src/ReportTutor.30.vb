@@ -134,6 +134,7 @@ Partial Public Class ReportTutor
                                     MsgBox("此項產品已經出了 " & OLDSHPQ & ", 不能改成少於出貨數量 !!!")
                                     Text18.Text = OLDQTY
                                     Text18.Focus()
+                                    Exit Sub
                                 End If
                             End If
                         End If
