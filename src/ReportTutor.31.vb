@@ -101,6 +101,9 @@ Partial Public Class ReportTutor
                     GG1 = "CFT"
                 End If
 
+                Dim CostVal As Double = 0
+                If IsNumeric(Text113.Text) Then CostVal = CDbl(Text113.Text)
+
                 ' Example: cost 100, PiQtMfaRate 1, MQRAT 30, margin 20, freight 10, BB1 0.5.
                 ' Formula 1 gives 100*1/30*1.2 = 4.00, and formula 2 gives 4.00 + 10*0.5 = 9.00.
                 ' Formula 3 gives (3.333 + 5)*1.2 = 10.00, and formula 4 gives 8.333 / 0.8 =
@@ -115,17 +118,17 @@ Partial Public Class ReportTutor
                                             "我們輸入的匯率為 " & MQRAT & " 產品的報價成本是 " & PiQtMfaDlr & Text113.Text & " 1 " & GG1 & " 的海運費是 " & PiQtUseMfrt & _
                                             " 產品的材積是 " & BB1 & GG1 & " . 各公式計算的結果會產生不同的價錢. 利潤是 " & Text110.Text & " %.  * 表示 [乘], / 表示 [除以]" & Chr(13) + Chr(10) & _
                                             " [公式 1 ] 報價 = (PI成本 / 匯率) * (1 + 利潤%)" & Chr(13) + Chr(10) & _
-                                            "            (" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & _
-                                            ") * (1 + " & DD1 / 100 & ")" & " = " & Format((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) * (1 + (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & _
+                                            "            (" & CostVal & " * " & PiQtMfaRate & "/" & MQRAT & _
+                                            ") * (1 + " & DD1 / 100 & ")" & " = " & Format((CostVal * PiQtMfaRate / MQRAT) * (1 + (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & _
                                             " [公式 2 ] 報價 = (PI成本 / 匯率) * (1 + 利潤%) + (1" & GG1 & "海運費*單位材積) " & Chr(13) + Chr(10) & _
-                                            "            (" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & _
-                                            ") * (1 + " & DD1 / 100 & ")" & " + (" & PiQtUseMfrt & "*" & BB1 & ") = " & Format(((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) * (1 + (DD1 / 100))) + (PiQtUseMfrt * BB1), "######0.00") & Chr(13) + Chr(10) & _
+                                            "            (" & CostVal & " * " & PiQtMfaRate & "/" & MQRAT & _
+                                            ") * (1 + " & DD1 / 100 & ")" & " + (" & PiQtUseMfrt & "*" & BB1 & ") = " & Format(((CostVal * PiQtMfaRate / MQRAT) * (1 + (DD1 / 100))) + (PiQtUseMfrt * BB1), "######0.00") & Chr(13) + Chr(10) & _
                                             " [公式 3 ] 報價 = (PI成本 / 匯率 + 1" & GG1 & "海運費*單位材積) * (1 + 利潤%)" & Chr(13) + Chr(10) & _
-                                            "            " & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & _
-                                            PiQtUseMfrt & "*" & BB1 & ") *" & (1 + (DD1 / 100)) & " = " & Format(CDbl((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * BB1)) * (1 + (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & _
+                                            "            " & CostVal & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & _
+                                            PiQtUseMfrt & "*" & BB1 & ") *" & (1 + (DD1 / 100)) & " = " & Format(CDbl((CostVal * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * BB1)) * (1 + (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & _
                                             " [公式 4 ]報價 = [(PI成本 / 匯率 + 1" & GG1 & "海運費*單位材積)] / (1 - 利潤%)" & Chr(13) + Chr(10) & _
-                                            "            [(" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ")] /" & _
-                                            (1 - (DD1 / 100)) & " = " & Format(CDbl((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * BB1)) / (1 - (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & " ")
+                                            "            [(" & CostVal & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ")] /" & _
+                                            (1 - (DD1 / 100)) & " = " & Format(CDbl((CostVal * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * BB1)) / (1 - (DD1 / 100)), "######0.00") & Chr(13) + Chr(10) & " ")
             Else
                 ' This branch is reached only when the margin is zero, empty or not numeric. If
                 ' Text111 is not numeric either, no help string is set here.
