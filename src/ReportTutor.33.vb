@@ -73,7 +73,7 @@ Partial Public Class ReportTutor
                     OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT)  '（算出毛利率）
                 Else
                     If MCAC = "3" Then
-                        OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))     '(算出毛利率)
+                        OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))     '(算出毛利率)
                     Else
                         ' Net margin as a share of the quoted price. Example: MQUP 20, MINS 0.05,
                         ' cost 10, freight 2 gives (19 - 12) / 20 * 100 = 35.
@@ -139,7 +139,7 @@ Partial Public Class ReportTutor
                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
                         Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                         If Para = "ODAD" Or Para = "ODAM" Then
-                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
+                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                             Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                             Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                         End If
@@ -224,7 +224,7 @@ Partial Public Class ReportTutor
                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
                         Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                         If Para = "ODAD" Or Para = "ODAM" Then
-                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
+                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                             Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                             Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                         End If
