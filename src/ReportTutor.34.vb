@@ -12,10 +12,10 @@ Partial Public Class ReportTutor
 
             ' Full recompute in add modes, or when no price has been entered in Text111. Otherwise
             ' the next branch recomputes only when the margin has changed.
-            If Para = "QTAD" Or Para = "ODAD" Or Para2 = "AD" Or Text111.Text = 0 Then
+            If Para = "QTAD" Or Para = "ODAD" Or Para2 = "AD" Or Not IsNumeric(Text111.Text) OrElse CDbl(Text111.Text) = 0 Then
 
                 ' A zero margin or zero cost skips costing and uses the Text111 price instead.
-                If ExpTableStru.MPFT <> 0 And Not Text113.Text = 0 Then
+                If ExpTableStru.MPFT <> 0 And IsNumeric(Text113.Text) AndAlso CDbl(Text113.Text) <> 0 Then
                     Rs1("USD").Value = ""
 
                     If ExpTableStru.MCAC = "1" Then
