@@ -206,152 +206,152 @@ Partial Public Class ReportTutor
 
         ' A null field shows as an empty box. DESC1 to DESC10 fill Text20 to Text29, and DESE1 to
         ' DESE10 fill Text210 to Text219.
-        If Not IsDBNull(Rs1.Fields("DESC1")) Then
+        If Not IsDBNull(Rs1.Fields("DESC1").Value) Then
             Text20.Text = Trim(Rs1.Fields("DESC1").Value)
         Else
             Text20.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC2")) Then
+        If Not IsDBNull(Rs1.Fields("DESC2").Value) Then
             Text21.Text = Trim(Rs1.Fields("DESC2").Value)
         Else
             Text21.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC3")) Then
+        If Not IsDBNull(Rs1.Fields("DESC3").Value) Then
             Text22.Text = Trim(Rs1.Fields("DESC3").Value)
         Else
             Text22.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC4")) Then
+        If Not IsDBNull(Rs1.Fields("DESC4").Value) Then
             Text23.Text = Trim(Rs1.Fields("DESC4").Value)
         Else
             Text23.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC5")) Then
+        If Not IsDBNull(Rs1.Fields("DESC5").Value) Then
             Text24.Text = Trim(Rs1.Fields("DESC5").Value)
         Else
             Text24.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC6")) Then
+        If Not IsDBNull(Rs1.Fields("DESC6").Value) Then
             Text25.Text = Trim(Rs1.Fields("DESC6").Value)
         Else
             Text25.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC7")) Then
+        If Not IsDBNull(Rs1.Fields("DESC7").Value) Then
             Text26.Text = Trim(Rs1.Fields("DESC7").Value)
         Else
             Text26.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC8")) Then
+        If Not IsDBNull(Rs1.Fields("DESC8").Value) Then
             Text27.Text = Trim(Rs1.Fields("DESC8").Value)
         Else
             Text27.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC9")) Then
+        If Not IsDBNull(Rs1.Fields("DESC9").Value) Then
             Text28.Text = Trim(Rs1.Fields("DESC9").Value)
         Else
             Text28.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESC10")) Then
+        If Not IsDBNull(Rs1.Fields("DESC10").Value) Then
             Text29.Text = Trim(Rs1.Fields("DESC10").Value)
         Else
             Text29.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE1")) Then
+        If Not IsDBNull(Rs1.Fields("DESE1").Value) Then
             Text210.Text = Trim(Rs1.Fields("DESE1").Value)
         Else
             Text210.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE2")) Then
+        If Not IsDBNull(Rs1.Fields("DESE2").Value) Then
             Text211.Text = Trim(Rs1.Fields("DESE2").Value)
         Else
             Text211.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE3")) Then
+        If Not IsDBNull(Rs1.Fields("DESE3").Value) Then
             Text212.Text = Trim(Rs1.Fields("DESE3").Value)
         Else
             Text212.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE4")) Then
+        If Not IsDBNull(Rs1.Fields("DESE4").Value) Then
             Text213.Text = Trim(Rs1.Fields("DESE4").Value)
         Else
             Text213.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE5")) Then
+        If Not IsDBNull(Rs1.Fields("DESE5").Value) Then
             Text214.Text = Trim(Rs1.Fields("DESE5").Value)
         Else
             Text214.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE6")) Then
+        If Not IsDBNull(Rs1.Fields("DESE6").Value) Then
             Text215.Text = Trim(Rs1.Fields("DESE6").Value)
         Else
             Text215.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE7")) Then
+        If Not IsDBNull(Rs1.Fields("DESE7").Value) Then
             Text216.Text = Trim(Rs1.Fields("DESE7").Value)
         Else
             Text216.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE8")) Then
+        If Not IsDBNull(Rs1.Fields("DESE8").Value) Then
             Text217.Text = Trim(Rs1.Fields("DESE8").Value)
         Else
             Text217.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE9")) Then
+        If Not IsDBNull(Rs1.Fields("DESE9").Value) Then
             Text218.Text = Trim(Rs1.Fields("DESE9").Value)
         Else
             Text218.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("DESE10")) Then
+        If Not IsDBNull(Rs1.Fields("DESE10").Value) Then
             Text219.Text = Trim(Rs1.Fields("DESE10").Value)
         Else
             Text219.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("CBCNBR")) Then
+        If Not IsDBNull(Rs1.Fields("CBCNBR").Value) Then
             Text220.Text = Trim(Rs1.Fields("CBCNBR").Value)
         Else
             Text220.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("CODENBR")) Then
+        If Not IsDBNull(Rs1.Fields("CODENBR").Value) Then
             Text221.Text = Trim(Rs1.Fields("CODENBR").Value)
         Else
             Text221.Text = ""
         End If
 
         ' A stored price of zero shows as blank instead of "0".
-        If Rs1.Fields("UPCBC").Value <> 0 Then
+        If Not IsDBNull(Rs1.Fields("UPCBC").Value) AndAlso Rs1.Fields("UPCBC").Value <> 0 Then
             Text222.Text = (Rs1.Fields("UPCBC").Value)
         Else
             Text222.Text = ""
         End If
 
-        If Rs1.Fields("UPINV").Value <> 0 Then
+        If Not IsDBNull(Rs1.Fields("UPINV").Value) AndAlso Rs1.Fields("UPINV").Value <> 0 Then
             Text223.Text = (Rs1.Fields("UPINV").Value)
         Else
             Text223.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("UPUDR")) And Rs1.Fields("UPUDR").Value <> 0 Then
+        If Not IsDBNull(Rs1.Fields("UPUDR").Value) AndAlso Rs1.Fields("UPUDR").Value <> 0 Then
             Text224.Text = (Rs1.Fields("UPUDR").Value)
         Else
             Text224.Text = ""
@@ -360,13 +360,13 @@ Partial Public Class ReportTutor
         ' For RT, Text225 holds NCMNBR and keeps a value of zero. For every other case type it
         ' holds BRCN, and zero shows as blank.
         If CaseType = "RT" Then
-            If Not IsDBNull(Rs1.Fields("NCMNBR")) Then
+            If Not IsDBNull(Rs1.Fields("NCMNBR").Value) Then
                 Text225.Text = (Rs1.Fields("NCMNBR").Value)
             Else
                 Text225.Text = ""
             End If
         Else
-            If Not IsDBNull(Rs1.Fields("BRCN")) And Rs1.Fields("BRCN").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("BRCN").Value) AndAlso Rs1.Fields("BRCN").Value <> 0 Then
                 Text225.Text = (Rs1.Fields("BRCN").Value)
             Else
                 Text225.Text = ""
@@ -377,35 +377,35 @@ Partial Public Class ReportTutor
         ' Text226 to Text228. Mid returns "" when the start is past the end, so a 45-character
         ' value fills the first two boxes and leaves the third empty. Characters after 90 are not
         ' shown.
-        If Not IsDBNull(Rs1.Fields("BTL1")) Then
+        If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
             Text226.Text = (Trim(Mid(Rs1.Fields("BTL1").Value, 1, 30)))
         Else
             Text226.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("BTL1")) Then
+        If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
             Text227.Text = (Trim(Mid(Rs1.Fields("BTL1").Value, 31, 30)))
         Else
             Text227.Text = ""
         End If
 
-        If Not IsDBNull(Rs1.Fields("BTL1")) Then
+        If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
             Text228.Text = (Trim(Mid(Rs1.Fields("BTL1").Value, 61, 30)))
         Else
             Text228.Text = ""
         End If
         ' BTL2 uses the same three-piece split, for Text229 to Text231.
-        If Not IsDBNull(Rs1.Fields("BTL2")) Then
+        If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
             Text229.Text = (Trim(Mid(Rs1.Fields("BTL2").Value, 1, 30)))
         Else
             Text229.Text = ""
         End If
-        If Not IsDBNull(Rs1.Fields("BTL2")) Then
+        If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
             Text230.Text = (Trim(Mid(Rs1.Fields("BTL2").Value, 31, 30)))
         Else
             Text230.Text = ""
         End If
-        If Not IsDBNull(Rs1.Fields("BTL2")) Then
+        If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
             Text231.Text = (Trim(Mid(Rs1.Fields("BTL2").Value, 61, 30)))
         Else
             Text231.Text = ""
