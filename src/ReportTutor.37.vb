@@ -198,7 +198,7 @@ Partial Public Class ReportTutor
             If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or _
                Para = "QTPRC" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb, FileAttribute.Normal)) = "" Then
                     Call AdoQtrcFile()
                 End If
