@@ -245,7 +245,7 @@ Partial Public Class ReportTutor
                             If MCAC = "3" Then
                                 ' Under MCAC "3" the price is reduced the same way as "2", but the
                                 ' divisor is the converted cost plus freight.
-                                SPFT = Math.Round(((((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA)) - (MPIC / MQRAT)) * 100 / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))), 2) & "%"
+                                SPFT = Math.Round(((((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA)) - (MPIC * PiQtMfaRate / MQRAT)) * 100 / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))), 2) & "%"
                             Else
                                 'MCAC = 4
                                 SPFT = Math.Round((((MQUP * (1 - MINS)) - ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))) / MQUP * 100), 2) & "%"
