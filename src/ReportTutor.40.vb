@@ -193,7 +193,7 @@ Partial Public Class ReportTutor
         ' field becomes "" when its ADO type is 202 (adVarWChar) and 0 for any other type, and
         ' each change is written back with Update.
         For I = 0 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(I)) Then
+            If IsDBNull(Rs1.Fields(I).Value) Then
                 If Rs1.Fields(I).Type = 202 Then
                     'should be character field
                     Rs1.Fields(I).Value = ""
