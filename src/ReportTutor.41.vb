@@ -309,10 +309,10 @@ Partial Public Class ReportTutor
         Rs9.Index = "NBRFCTY"
         Rs9.Seek(New Object() {MNBR, Text80.Text})
 
-        ' An existing row only has NOWPRC changed, taken from Text83; its other fields are kept.
+        ' An existing row only has NOWPRC changed, taken from Text82; its other fields are kept.
         If Rs9.EOF = False Then
-            If IsNumeric(Text83.Text) Then
-                Rs9.Fields("NOWPRC").Value = Text83.Text
+            If IsNumeric(Text82.Text) Then
+                Rs9.Fields("NOWPRC").Value = Text82.Text
                 Rs9.Update()
             End If
         Else
