@@ -44,8 +44,8 @@ Partial Public Class ReportTutor
                         ' Index keys can repeat, so a row is the page start only when its ITMREC
                         ' also matches StatuBeginRecNo; other rows with the same key are stepped
                         ' over by the MoveNext below.
-                        If RsQtst.Fields(IndexField).Value = StatuPageBeginItem And
-                            RsQtst.Fields("ITMREC").Value = StatuBeginRecNo Then
+                        If RsQtst.EOF = False AndAlso (RsQtst.Fields(IndexField).Value = StatuPageBeginItem And
+                            RsQtst.Fields("ITMREC").Value = StatuBeginRecNo) Then
                             DD = 1
                             ' A page step is 15 rows back; from the 20th record the page starts at
                             ' the 5th, and from the 8th it starts at the first.
@@ -72,7 +72,7 @@ Partial Public Class ReportTutor
                         Else
                             ' The scan has passed every row with this key without an ITMREC match,
                             ' so the page is rebuilt from the first row that holds the key.
-                            If RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
+                            If RsQtst.EOF OrElse RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
                                 RsQtst.Seek(StatuPageBeginItem)
                                 DD = 1
                                 Do While DD <= 15
@@ -113,8 +113,8 @@ Partial Public Class ReportTutor
                 If RsOdst.EOF = False Then
                     YBY1 = True
                     Do While YBY1 = True
-                        If RsOdst.Fields(IndexField).Value = StatuPageBeginItem And
-                            RsOdst.Fields("ITMREC").Value = StatuBeginRecNo Then
+                        If RsOdst.EOF = False AndAlso (RsOdst.Fields(IndexField).Value = StatuPageBeginItem And
+                            RsOdst.Fields("ITMREC").Value = StatuBeginRecNo) Then
                             DD = 1
                             Do While DD <= 15
                                 RsOdst.MovePrevious()
@@ -133,7 +133,7 @@ Partial Public Class ReportTutor
                             YBY1 = False
                             Exit Do
                         Else
-                            If RsOdst.Fields(IndexField).Value <> StatuPageBeginItem Then
+                            If RsOdst.EOF OrElse RsOdst.Fields(IndexField).Value <> StatuPageBeginItem Then
                                 RsOdst.Seek(StatuPageBeginItem)
                                 DD = 1
                                 Do While DD <= 15
@@ -234,8 +234,8 @@ Partial Public Class ReportTutor
                 If RsQtst.EOF = False Then
                     YBY = True
                     Do While YBY = True
-                        If RsQtst.Fields(IndexField).Value = StatuPageEndItem And
-                            RsQtst.Fields("ITMREC").Value = StatuEndRecNo Then
+                        If RsQtst.EOF = False AndAlso (RsQtst.Fields(IndexField).Value = StatuPageEndItem And
+                            RsQtst.Fields("ITMREC").Value = StatuEndRecNo) Then
                             ' The row after the end of the current page becomes the start of the
                             ' next page.
                             RsQtst.MoveNext()
@@ -249,6 +249,7 @@ Partial Public Class ReportTutor
                                 RsQtst.MovePrevious()
                                 RsQtst.MovePrevious()
                                 RsQtst.MovePrevious()
+                                If RsQtst.BOF Then RsQtst.MoveFirst()
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             End If
@@ -257,7 +258,7 @@ Partial Public Class ReportTutor
                         Else
                             ' No row matched both the end key and StatuEndRecNo, so the next page
                             ' starts at the first row with the end key instead of after it.
-                            If RsQtst.Fields(IndexField).Value <> StatuPageEndItem Then
+                            If RsQtst.EOF OrElse RsQtst.Fields(IndexField).Value <> StatuPageEndItem Then
                                 RsQtst.Seek(StatuPageEndItem)
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
@@ -283,8 +284,8 @@ Partial Public Class ReportTutor
                 If RsOdst.EOF = False Then
                     YBY = True
                     Do While YBY = True
-                        If RsOdst.Fields(IndexField).Value = StatuPageEndItem And
-                            RsOdst.Fields("ITMREC").Value = StatuEndRecNo Then
+                        If RsOdst.EOF = False AndAlso (RsOdst.Fields(IndexField).Value = StatuPageEndItem And
+                            RsOdst.Fields("ITMREC").Value = StatuEndRecNo) Then
                             RsOdst.MoveNext()
                             If RsOdst.EOF = False Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
@@ -293,13 +294,14 @@ Partial Public Class ReportTutor
                                 RsOdst.MovePrevious()
                                 RsOdst.MovePrevious()
                                 RsOdst.MovePrevious()
+                                If RsOdst.BOF Then RsOdst.MoveFirst()
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             End If
                             YBY = False
                             Exit Do
                         Else
-                            If RsOdst.Fields(IndexField).Value <> StatuPageEndItem Then
+                            If RsOdst.EOF OrElse RsOdst.Fields(IndexField).Value <> StatuPageEndItem Then
                                 RsOdst.Seek(StatuPageEndItem)
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
