@@ -375,7 +375,7 @@ Partial Public Class ReportTutor
                         OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT)
                     Else
                         If MCAC = "3" Then
-                            OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))
+                            OPFT = (((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))
                         Else
                             OPFT = (((MQUP * (1 - MINS)) - (MPIC * PiQtMfaRate / MQRAT + PiQtUseMfrt * MMEA)) / MQUP) * 100
                         End If
