@@ -15,7 +15,7 @@ Partial Public Class ReportTutor
             ' DBNull. adVarWChar fields get "" and every other type gets 0, so the stored record
             ' changes.
             For I As Integer = 0 To rs3.Fields.Count - 1
-                If IsDBNull(rs3.Fields(I)) Then
+                If IsDBNull(rs3.Fields(I).Value) Then
                     If rs3.Fields(I).Type = DataTypeEnum.adVarWChar Then
                         rs3.Fields(I).Value = ""
                     Else
