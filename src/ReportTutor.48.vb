@@ -11,7 +11,7 @@ Partial Public Class ReportTutor
         DGd1.Rows.Clear()
         TxtR1Show = "QTSTATU"
         Me.Top = 0
-        Me.Left = Me.Left + QuareTecMdl01.ScrRate2 * 50
+        Me.Left = QuareTecMdl01.ScrRate2 * 50
         ' Heights and vertical positions scale with ScrRate, while widths and horizontal positions
         ' scale with ScrRate2.
         Me.Height = QuareTecMdl01.ScrRate * 7200
@@ -88,6 +88,10 @@ Partial Public Class ReportTutor
                                 Exit Do
                             Else
                                 RsQtst.MoveNext()
+                                If RsQtst.EOF = True Then
+                                    RsQtst.MovePrevious()
+                                    YBY = False
+                                End If
                             End If
                         End If
                     Loop
@@ -106,7 +110,7 @@ Partial Public Class ReportTutor
         ' Null fields of the current record are set to "" for adVarWChar and 0 for any other type.
         ' Update stores the change in the recordset, not only on screen.
         For FieldNo = 0 To RsQtst.Fields.Count - 1
-            If IsDBNull(RsQtst.Fields(FieldNo)) = True Then
+            If IsDBNull(RsQtst.Fields(FieldNo).Value) = True Then
                 If RsQtst.Fields(FieldNo).Type = ADODB.DataTypeEnum.adVarWChar Then
                     RsQtst.Fields(FieldNo).Value = ""
                 Else
@@ -397,13 +401,13 @@ Partial Public Class ReportTutor
             ' coordinates. It is converted to screen coordinates before scaling.
             pt01 = New Point(CmdNextStep.Left + 20, CmdNextStep.Top + 20)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            ' mouse_event with &H8000 Or &H1 moves the pointer in absolute coordinates, scaled to
-            ' 0..65535 over the screen's width and height. For example, x 960 on a 1920-wide
+            Screen1 = SystemInformation.VirtualScreen
+            ' mouse_event with &H4000 Or &H8000 Or &H1 moves the pointer in absolute coordinates,
+            ' scaled to 0..65535 over the virtual desktop's width and height. For example, x 960 on a 1920-wide
             ' screen gives 960 * 65535 / 1920 = 32767.5.
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
-            mouse_event(&H8000 Or &H1, x1, y1, 0, 0)
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
+            mouse_event(&H4000 Or &H8000 Or &H1, x1, y1, 0, 0)
         Else
             Text111.Focus()
         End If
