@@ -40,7 +40,7 @@ Partial Public Class ReportTutor
                         StatuPageBeginItem = RsQtst(IndexField).Value
                         StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                         ' With both boxes filled, an exact customer and country row is preferred.
-                        ' Otherwise any row for the customer is taken.
+                        ' Otherwise any row for the filled box is taken.
                         If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
                             ' AndAlso checks EOF before the field is read. The scan stops at the
                             ' first row of a different item.
@@ -78,6 +78,16 @@ Partial Public Class ReportTutor
                                 While Not RsQtst.EOF AndAlso RsQtst(IndexField).Value = StatuPageBeginItem
                                     If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                         FindCstm = "Y"
+                                        StatuPageBeginItem = RsQtst(IndexField).Value
+                                        StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
+                                        Exit While
+                                    End If
+                                    RsQtst.MoveNext()
+                                End While
+                            ElseIf Trim(TxtCnty.Text) <> "" Then
+                                While Not RsQtst.EOF AndAlso RsQtst(IndexField).Value = StatuPageBeginItem
+                                    If Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
+                                        FindCnty = "Y"
                                         StatuPageBeginItem = RsQtst(IndexField).Value
                                         StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                         Exit While
@@ -137,19 +147,20 @@ Partial Public Class ReportTutor
             If Not RsQtst.EOF Then
                 RsQtst.MoveNext()
                 If Not RsQtst.EOF Then
-                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                    If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                         StatuPageBeginItem = RsQtst(IndexField).Value
                         HaveFind = "Y"
                     End If
                 End If
             Else
                 ' If nothing was found before the number, AfterEQ is tried and the cursor steps
-                ' back one row. Reaching BOF ends this index without a hit.
+                ' back one row. Reaching BOF returns the cursor to the first row.
                 RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                 If Not RsQtst.EOF Then
                     RsQtst.MovePrevious()
+                    If RsQtst.BOF Then RsQtst.MoveNext()
                     If Not RsQtst.BOF Then
-                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -170,7 +181,7 @@ Partial Public Class ReportTutor
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst(IndexField).Value
                             StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             HaveFind = "Y"
@@ -180,8 +191,9 @@ Partial Public Class ReportTutor
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
                         RsQtst.MovePrevious()
+                        If RsQtst.BOF Then RsQtst.MoveNext()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -204,7 +216,7 @@ Partial Public Class ReportTutor
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -213,8 +225,9 @@ Partial Public Class ReportTutor
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
                         RsQtst.MovePrevious()
+                        If RsQtst.BOF Then RsQtst.MoveNext()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -236,7 +249,7 @@ Partial Public Class ReportTutor
                 If Not RsQtst.EOF Then
                     RsQtst.MoveNext()
                     If Not RsQtst.EOF Then
-                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                        If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                             StatuPageBeginItem = RsQtst(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -245,8 +258,9 @@ Partial Public Class ReportTutor
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
                         RsQtst.MovePrevious()
+                        If RsQtst.BOF Then RsQtst.MoveNext()
                         If Not RsQtst.BOF Then
-                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
+                            If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = Trim(ExpTableStru.MNBR) Then
                                 StatuPageBeginItem = RsQtst(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                 HaveFind = "Y"
