@@ -80,7 +80,8 @@ Partial Public Class ReportTutor
             End If
 
             If RsOp2 = "Y" Then
-
+                Rs2.Close()
+                RsOp2 = ""
             End If
 
             If RsOp3 = "Y" Then
@@ -181,7 +182,7 @@ Partial Public Class ReportTutor
 
             If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or Para = "QTPRC" Then '19.10.2020
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then
                     AdoQtrcFile() '19.10.2020
                 End If
