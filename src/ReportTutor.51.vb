@@ -108,6 +108,21 @@ Partial Public Class ReportTutor
 
                             Loop
 
+                        ElseIf Trim(TxtCnty.Text) <> "" Then
+                            Do Until RsOdst.EOF
+                                If RsOdst.Fields(IndexField).Value = StatuPageBeginItem Then
+                                    If Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
+                                        FindCnty = "Y"
+                                        StatuPageBeginItem = RsOdst.Fields(IndexField).Value
+                                        StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
+                                        Exit Do
+                                    Else
+                                        RsOdst.MoveNext()
+                                    End If
+                                Else
+                                    Exit Do
+                                End If
+                            Loop
                         End If
                     End If
 
@@ -171,9 +186,8 @@ Partial Public Class ReportTutor
             If Not RsOdst.EOF Then
                 RsOdst.MoveNext()
                 If Not RsOdst.EOF Then
-                    ' The prefix length comes from the trimmed MNBR, but the comparison uses MNBR
-                    ' as it stands.
-                    If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                    ' Both the prefix length and the comparison use the trimmed MNBR.
+                    If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                         StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -184,9 +198,8 @@ Partial Public Class ReportTutor
                 RsOdst.Seek(Trim(MNBR), 4)
                 If Not RsOdst.EOF Then
 
-                    RsOdst.MovePrevious()
                     If Not RsOdst.BOF Then
-                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                        If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -212,7 +225,7 @@ Partial Public Class ReportTutor
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                        If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             HaveFind = "Y"
@@ -222,9 +235,8 @@ Partial Public Class ReportTutor
 
                     RsOdst.Seek(Trim(MNBR), 4)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                            If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -249,7 +261,7 @@ Partial Public Class ReportTutor
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                        If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -258,9 +270,8 @@ Partial Public Class ReportTutor
 
                     RsOdst.Seek(Trim(MNBR), 4)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                            If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -286,7 +297,7 @@ Partial Public Class ReportTutor
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
-                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                        If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -295,9 +306,8 @@ Partial Public Class ReportTutor
 
                     RsOdst.Seek(Trim(MNBR), 4)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
-                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
+                            If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(MNBR))) = Trim(MNBR) Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                                 HaveFind = "Y"
