@@ -55,15 +55,15 @@ Partial Public Class ReportTutor
             ' Any MCAC value other than "4", "3" or "1", including empty, falls through to formula
             ' 2, so one formula is always preselected.
             If MCAC = "4" Then
-                Optkind4.Checked = True
+                OptKind3.Checked = True
             Else
                 If MCAC = "3" Then
-                    OptKind3.Checked = True
+                    OptKind2.Checked = True
                 Else
                     If MCAC = "1" Then
-                        OptKind1.Checked = True
+                        OptKind0.Checked = True
                     Else
-                        OptKind2.Checked = True
+                        OptKind1.Checked = True
                     End If
                 End If
             End If
