@@ -47,6 +47,7 @@ Partial Public Class ReportTutor
                     ' Only QUP is scaled, and UP is left alone. Example: QUP 12.345 with MPFT 110
                     ' gives 13.5795, which is saved as 13.6 with one decimal. Codes "3" and "4"
                     ' give three and four places, and any other code gives two.
+                    If IsDBNull(Rs1.Fields("QUP").Value) = False Then
                     If ExpTableStru.MDCI = "1" Then
                         Rs1.Fields("QUP").Value = CDbl(Format((Rs1.Fields("QUP").Value * ExpTableStru.MPFT) / 100, "#######0.0"))
                     Else
@@ -61,6 +62,7 @@ Partial Public Class ReportTutor
                         End If
                     End If
                     Rs1.Update()
+                    End If
                     Rs1.MoveNext()
                 Loop
             End If
@@ -183,8 +185,8 @@ Partial Public Class ReportTutor
                                     Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.0"))
                                 Else
                                     If ExpTableStru.MDCI = "0" Then
-                                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                     Else
                                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.000"))
                                         Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))
@@ -254,8 +256,8 @@ Partial Public Class ReportTutor
                                         Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.0"))
                                     Else
                                         If ExpTableStru.MDCI = "0" Then
-                                            Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                                            Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                            Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                                            Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                         Else
                                             Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.000"))
                                             Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))
