@@ -70,8 +70,9 @@ Partial Public Class ReportTutor
             End If
 
         Else 'tutorStatus<>"Y"
-            ' The quotation history file is loaded only when GoVer is LOCAL and Cmd0Trn is "1".
-            If GoVer = "LOCAL" Then
+            ' The quotation history file is loaded only when GoVer is neither LOCAL nor AZURE and
+            ' Cmd0Trn is "1".
+            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                 'FOR XML
                 If Cmd0Trn = "1" Then Call CallQtstatuFile()
             End If
@@ -147,12 +148,12 @@ Partial Public Class ReportTutor
                 ' so PointToScreen is needed before scaling.
                 pt01 = New System.Drawing.Point(Cmd20.Left + 20, Cmd20.Top + 10)
                 pts1 = PointToScreen(pt01)
-                Screen1 = Screen.GetBounds(pts1)
+                Screen1 = SystemInformation.VirtualScreen
                 ' Pixel coordinates are scaled to the 0–65535 range that MOUSEEVENTF_ABSOLUTE
                 ' expects, e.g. X 960 on a 1920-wide screen gives 32767.5.
-                x1 = pts1.X * 65535 / Screen1.Width
-                y1 = pts1.Y * 65535 / Screen1.Height
-                mouse_event(MOUSEEVENTF_MOVE Or MOUSEEVENTF_ABSOLUTE, x1, y1, 0, 0)
+                x1 = (pts1.X - Screen1.Left) * 65535 / Screen1.Width
+                y1 = (pts1.Y - Screen1.Top) * 65535 / Screen1.Height
+                mouse_event(MOUSEEVENTF_MOVE Or MOUSEEVENTF_ABSOLUTE Or &H4000, x1, y1, 0, 0)
 
                 ' Cmd20 is named as the flash target; with a 200 ms interval Timer1 ticks five
                 ' times a second.
