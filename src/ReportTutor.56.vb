@@ -88,15 +88,15 @@ Partial Public Class ReportTutor
 
 
     ''' <summary>
-    ''' Shared key handler for the fourteen edit fields Text80 to Text813. T1 is set only by the
-    ''' KeyPress handlers, and Windows Forms raises KeyPress after KeyDown, so here T1 holds the
-    ''' index of the field where a character was last typed.
+    ''' Shared key handler for the fourteen edit fields Text80 to Text813. Windows Forms raises
+    ''' KeyPress after KeyDown, so T1 is taken here from the sender's name and holds the index
+    ''' of the field where the key was pressed.
     ''' </summary>
     Private Sub Text80_KeyDown(sender As Object, e As KeyEventArgs) Handles Text813.KeyDown, Text812.KeyDown, _
     Text811.KeyDown, Text810.KeyDown, Text89.KeyDown, Text88.KeyDown, Text87.KeyDown, Text86.KeyDown, _
     Text85.KeyDown, Text84.KeyDown, Text83.KeyDown, Text82.KeyDown, Text81.KeyDown, Text80.KeyDown
 
-        T1 = T1
+        T1 = CInt(CType(sender, System.Windows.Forms.Control).Name.Substring(5))
 
         If ProSinMdl01.Para3 = "DL" Then
             If e.KeyCode = Keys.Return Or e.KeyCode = Keys.Down Then
@@ -303,7 +303,7 @@ Partial Public Class ReportTutor
             ElseIf MDCI = "1" Then
                 Text88.Text = CDbl(Format(CDbl(MUP), "####0.0"))
             ElseIf MDCI = "0" Then
-                Text88.Text = CDbl(Format(CDbl(MUP), "#####"))
+                Text88.Text = CDbl(Format(CDbl(MUP), "####0"))
             Else
                 Text88.Text = CDbl(Format(CDbl(MUP), "####0.000"))
             End If
