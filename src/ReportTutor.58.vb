@@ -37,14 +37,14 @@ Partial Public Class ReportTutor
         ' pt01 is in form client coordinates. It must be converted to screen coordinates before it
         ' is scaled for mouse_event.
         pts1 = Me.PointToScreen(pt01)
-        Screen1 = Windows.Forms.Screen.GetBounds(pts1)
-        ' Win32 absolute mouse coordinates run 0 to 65535 across the screen. For example, a point
-        ' at X 960 on a 1920-wide screen gives 960 * 65535 / 1920, about 32767.
-        x1 = pts1.X * 65535 / Screen1.Width
-        y1 = pts1.Y * 65535 / Screen1.Height
-        ' 32775 is MOUSEEVENTF_ABSOLUTE | MOVE | LEFTDOWN | LEFTUP, so the pointer moves to the
-        ' target and clicks it in one call.
-        mouse_event(32775, x1, y1, 0, 0)
+        Screen1 = Windows.Forms.SystemInformation.VirtualScreen
+        ' Win32 absolute mouse coordinates run 0 to 65535 across the virtual desktop. For example, a point
+        ' at X 960 on a single 1920-wide screen gives 960 * 65535 / 1920, about 32767.
+        x1 = (pts1.X - Screen1.Left) * 65535 / Screen1.Width
+        y1 = (pts1.Y - Screen1.Top) * 65535 / Screen1.Height
+        ' 49159 is MOUSEEVENTF_VIRTUALDESK | ABSOLUTE | MOVE | LEFTDOWN | LEFTUP, so the pointer moves to the
+        ' target on any monitor and clicks it in one call.
+        mouse_event(49159, x1, y1, 0, 0)
 
     End Sub
     ''' <summary>
@@ -90,11 +90,11 @@ Partial Public Class ReportTutor
         End If
 
         pts1 = Me.PointToScreen(pt01)
-        Screen1 = Windows.Forms.Screen.GetBounds(pts1)
-        x1 = pts1.X * 65535 / Screen1.Width
-        y1 = pts1.Y * 65535 / Screen1.Height
-        ' 32769 is MOUSEEVENTF_ABSOLUTE | MOVE, so the pointer only moves and nothing is clicked.
-        mouse_event(32769, x1, y1, 0, 0)
+        Screen1 = Windows.Forms.SystemInformation.VirtualScreen
+        x1 = (pts1.X - Screen1.Left) * 65535 / Screen1.Width
+        y1 = (pts1.Y - Screen1.Top) * 65535 / Screen1.Height
+        ' 49153 is MOUSEEVENTF_VIRTUALDESK | ABSOLUTE | MOVE, so the pointer only moves and nothing is clicked.
+        mouse_event(49153, x1, y1, 0, 0)
 
     End Sub
     ''' <summary>
@@ -119,10 +119,10 @@ Partial Public Class ReportTutor
             pt01 = New Point(Cmd05.Left + 40, Cmd05.Top + 10)
         End If
         pts1 = Me.PointToScreen(pt01)
-        Screen1 = Windows.Forms.Screen.GetBounds(pts1)
-        x1 = pts1.X * 65535 / Screen1.Width
-        y1 = pts1.Y * 65535 / Screen1.Height
-        mouse_event(32775, x1, y1, 0, 0)
+        Screen1 = Windows.Forms.SystemInformation.VirtualScreen
+        x1 = (pts1.X - Screen1.Left) * 65535 / Screen1.Width
+        y1 = (pts1.Y - Screen1.Top) * 65535 / Screen1.Height
+        mouse_event(49159, x1, y1, 0, 0)
 
     End Sub
     Public Sub SendKeyProcedure()
