@@ -13,9 +13,7 @@ Partial Public Class ReportTutor
         DGd1.Rows.Clear()
         '
         Me.Top = 0
-        ' Left is increased from its current value, so every call moves the form a further 50
-        ' scaled units to the right.
-        Me.Left = Me.Left + ScrRate2 * 50
+        Me.Left = ScrRate2 * 50
         Me.Height = ScrRate * 7200
         Me.Width = ScrRate2 * 9600
         ' The buttons Cmd10 to Cmd12 are found by name and placed side by side, each 3200 units

@@ -163,13 +163,13 @@ Partial Public Class ReportTutor
                 ' coordinates, then turned into screen coordinates.
                 pt01 = New Point(Text110.Left + 10, Text110.Top + 10)
                 pts1 = PointToScreen(pt01)
-                Screen1 = Screen.GetBounds(pts1)
+                Screen1 = SystemInformation.VirtualScreen
                 ' Scales the screen point onto 0 to 65535 across the width and height of the
-                ' screen that holds it. On a 1920 x 1080 screen, point (960, 540) gives x1 = 960 *
+                ' virtual desktop. On a single 1920 x 1080 screen, point (960, 540) gives x1 = 960 *
                 ' 65535 / 1920 = 32767.5, and y1 = 540 * 65535 / 1080 = 32767.5.
-                x1 = (pts1.X * 65535) / Screen1.Width
-                y1 = (pts1.Y * 65535) / Screen1.Height
-                mouse_event(32775, x1, y1, 0, 0)
+                x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+                y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
+                mouse_event(49159, x1, y1, 0, 0)
                 ' F1 goes to whichever control has focus when the key is processed. The pointer
                 ' event above is sent first so the key follows it.
                 SendKeys.Send("{F1}")

@@ -59,7 +59,7 @@ Partial Public Class ReportTutor
             End If
             If Para = "QTAD" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then
                     AdoQtrcFile()
                 End If
