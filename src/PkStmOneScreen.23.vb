@@ -33,9 +33,9 @@ Partial Public Class PkStmOneScreen
                 Rs1.Requery(-1)
                 Rs1.Index = "ITMREC"
                 Rs1.MoveLast()
-                ' This seek needs an exact match. It finds a row only if a record carries exactly
-                ' that ITMREC.
-                Rs1.Seek(Rs1.Fields("ITMREC").Value - 15, ADODB.SeekEnum.adSeekFirstEQ)
+                ' This seek finds the row with that ITMREC, or the next higher ITMREC if no record
+                ' carries exactly that value.
+                Rs1.Seek(Rs1.Fields("ITMREC").Value - 15, ADODB.SeekEnum.adSeekAfterEQ)
                 BgnItemRs1 = Rs1.Fields("ITMREC").Value
                 BeginShowRs1 = "N"
                 PkItemChoose()
@@ -216,9 +216,8 @@ Partial Public Class PkStmOneScreen
             Else
                 Rs5.Requery(-1)
                 Rs5.Index = "ITMREC"
-                ' The fields below come from the row for RECN, not PIRCN. CDbl raises an error if
-                ' RECN is not numeric.
-                Rs5.Seek(CDbl(RECN), ADODB.SeekEnum.adSeekFirstEQ)
+                ' The fields below come from the row for PIRCN.
+                Rs5.Seek(PIRCN, ADODB.SeekEnum.adSeekFirstEQ)
                 Text24.Text = Rs5.Fields("NBR").Value
                 Text25.Text = Rs5.Fields("QTY").Value
                 ' Text26 is the total of BQ01 to BQ10, and Text27 is QTY minus that total. For

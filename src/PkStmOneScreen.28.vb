@@ -748,6 +748,7 @@ Partial Public Class PkStmOneScreen
                 Else
                     LabelNwGw.Text = "目前共:" & TTPKG & "箱, 總材積:" & TTMEA & "CFT, 總毛重:" & TTGW & "KGS 尾箱號:" & LASTPKG
                 End If
+            End If
 
                 ' When more than 3 rows remain, the grid starts display three items before the
                 ' deleted position, so deleting item 10 starts the display at item 7. If PKREC - 3
@@ -776,7 +777,6 @@ Partial Public Class PkStmOneScreen
                     Me.Close()
                     EXPALL.Show()
                 End If
-            End If
         End If                      '<========================
 
 
