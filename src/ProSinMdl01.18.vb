@@ -21,6 +21,7 @@ Partial Module ProSinMdl01
             Cat = New CatalogClass() 'LOADS CATALOG
 
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             Cat = Nothing
         Else
@@ -140,6 +141,7 @@ Partial Module ProSinMdl01
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass() 'LOADS CATALOG
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
 
@@ -257,6 +259,7 @@ Partial Module ProSinMdl01
             Cat = New CatalogClass() 'LOADS CATALOG
 
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             Cat = Nothing
         Else
@@ -394,6 +397,7 @@ Partial Module ProSinMdl01
             Cat = New CatalogClass() 'LOADS CATALOG
 
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
 
             Cat = Nothing
         Else
