@@ -617,15 +617,15 @@ Sub LodQtTextAdd()
                             ExpBrarorexA.pt01 = New Point(Text110.Left + 10, Text110.Top + 10)
                             ExpBrarorexA.pts1 = Me.PointToScreen(ExpBrarorexA.pt01)
 
-                            ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
+                            ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
                             ' mouse_event with the absolute flag takes coordinates scaled to
-                            ' 0–65535 across the screen, not pixels. For example, X 960 on a
-                            ' 1920-pixel-wide screen gives 960 * 65535 / 1920 = 32767.5, which
+                            ' 0–65535 across the virtual desktop, not pixels. For example, X 960 on a
+                            ' single 1920-pixel-wide screen gives 960 * 65535 / 1920 = 32767.5, which
                             ' CInt rounds to 32768. The same conversion is repeated for each
                             ' tutorial step below.
-                            ExpBrarorexA.x1 = CInt(ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width)
-                            ExpBrarorexA.y1 = CInt(ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height)
-                            ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                            ExpBrarorexA.x1 = CInt((ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width)
+                            ExpBrarorexA.y1 = CInt((ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height)
+                            ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE Or &H4000, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                         End If
 
@@ -677,10 +677,10 @@ Sub LodQtTextAdd()
                             ExpBrarorexA.pt01 = New Point(CmdOdQtSt0.Left + 20, CmdOdQtSt0.Top + 10)
                             ExpBrarorexA.pts1 = Me.PointToScreen(ExpBrarorexA.pt01)
 
-                            ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                            ExpBrarorexA.x1 = CInt(ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width)
-                            ExpBrarorexA.y1 = CInt(ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height)
-                            ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                            ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                            ExpBrarorexA.x1 = CInt((ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width)
+                            ExpBrarorexA.y1 = CInt((ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height)
+                            ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE Or &H4000, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                             ' The flash settings are reset before Timer1 starts at a 200 ms
                             ' interval. This is the only place in this method where the timer is
@@ -722,10 +722,10 @@ Sub LodQtTextAdd()
                         ExpBrarorexA.pt01 = New Point(CmdNextPage.Left + 20, CmdNextPage.Top + 5)
                         ExpBrarorexA.pts1 = Me.PointToScreen(ExpBrarorexA.pt01)
 
-                        ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                        ExpBrarorexA.x1 = CInt(ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width)
-                        ExpBrarorexA.y1 = CInt(ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height)
-                        ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                        ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                        ExpBrarorexA.x1 = CInt((ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width)
+                        ExpBrarorexA.y1 = CInt((ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height)
+                        ExpBrarorexA.mouse_event(VBtoC2005.MouseEventFlag.MOVE_And_ABSOLUTE Or &H4000, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                     End If
                 Else

@@ -489,17 +489,17 @@ Partial Public Class ReportTutor
 
                     pt01 = New Point(CmdOdQtSt1.Left + 20, CmdOdQtSt1.Top + 10)
                     pts1 = PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
+                    Screen1 = SystemInformation.VirtualScreen
                     ' This scales the pixel position to the 0 to 65535 range. For example, X = 960
                     ' on a 1920-wide screen gives 960 * 65535 / 1920 = 32767.5, which CInt rounds
                     ' to even as 32768.
-                    x1 = CInt(pts1.X * 65535 / Screen1.Width)
-                    y1 = CInt(pts1.Y * 65535 / Screen1.Height)
-                    ' The flag &H8001 is MOUSEEVENTF_MOVE with MOUSEEVENTF_ABSOLUTE, which moves
-                    ' the pointer to absolute coordinates scaled 0 to 65535 across the screen. The
+                    x1 = CInt((pts1.X - Screen1.Left) * 65535 / Screen1.Width)
+                    y1 = CInt((pts1.Y - Screen1.Top) * 65535 / Screen1.Height)
+                    ' The flag &HC001 is MOUSEEVENTF_MOVE with MOUSEEVENTF_ABSOLUTE and VIRTUALDESK, which moves
+                    ' the pointer to absolute coordinates scaled 0 to 65535 across the virtual desktop. The
                     ' point is taken from the button's Left and Top as form client coordinates, so
                     ' the button must sit directly on the form.
-                    mouse_event(&H8001, x1, y1, 0, 0)
+                    mouse_event(&HC001, x1, y1, 0, 0)
                     ' Changing FlashObj2 here marks the step as done, so a repeat call does not
                     ' rerun it.
                     FlashObj2 = "ODSTAT-1"
@@ -554,10 +554,10 @@ Partial Public Class ReportTutor
                     CmdNextStep.Width = CInt(ScrRate2 * 3000)
                     pt01 = New Point(Cmd20.Left + 20, Cmd20.Top + 10)
                     pts1 = PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
-                    x1 = CInt(pts1.X * 65535 / Screen1.Width)
-                    y1 = CInt(pts1.Y * 65535 / Screen1.Height)
-                    mouse_event(&H8001, x1, y1, 0, 0)
+                    Screen1 = SystemInformation.VirtualScreen
+                    x1 = CInt((pts1.X - Screen1.Left) * 65535 / Screen1.Width)
+                    y1 = CInt((pts1.Y - Screen1.Top) * 65535 / Screen1.Height)
+                    mouse_event(&HC001, x1, y1, 0, 0)
                     FlashObj2 = "CMD20"
                     TextFlash.Text = "0"
                     FlashSec = 20

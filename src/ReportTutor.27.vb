@@ -430,14 +430,14 @@ Partial Public Class ReportTutor
                 ' scaling.
                 ExpBrarorexA.pt01 = New Point(Cmd22.Left + 20, Cmd22.Top + 10)
                 ExpBrarorexA.pts1 = Me.PointToScreen(ExpBrarorexA.pt01)
-                ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                ' Absolute mouse_event coordinates run from 0 to 65535 across the screen, so the
-                ' pixel position is scaled to that range; X = 960 on a 1920-pixel-wide screen
+                ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                ' Absolute mouse_event coordinates run from 0 to 65535 across the virtual desktop, so the
+                ' pixel position is scaled to that range; X = 960 on a single 1920-pixel-wide screen
                 ' gives about 32767.
-                ExpBrarorexA.x1 = CInt(ExpBrarorexA.pts1.X * 65535) / ExpBrarorexA.Screen1.Width
-                ExpBrarorexA.y1 = CInt(ExpBrarorexA.pts1.Y * 65535) / ExpBrarorexA.Screen1.Height
-                ' MOUSEEVENTF_MOVE Or MOUSEEVENTF_ABSOLUTE
-                ExpBrarorexA.mouse_event(&H8001,
+                ExpBrarorexA.x1 = CInt((ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535) / ExpBrarorexA.Screen1.Width
+                ExpBrarorexA.y1 = CInt((ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535) / ExpBrarorexA.Screen1.Height
+                ' MOUSEEVENTF_MOVE Or MOUSEEVENTF_ABSOLUTE Or MOUSEEVENTF_VIRTUALDESK
+                ExpBrarorexA.mouse_event(&HC001,
                 ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 ' FlashObj2, TextFlash and FlashSec are set before Timer1 starts, so its first
                 ' tick, 200 ms later, already sees the new flash target.

@@ -72,14 +72,14 @@ Partial Public Class ReportTutor
                     '啟動滑鼠打算點下
                     ExpBrarorexA.pt01 = New Point(Cmd21.Left + 20, Cmd21.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                    ' Absolute mouse_event coordinates run 0 to 65535 across the screen. For
-                    ' example, X = 960 on a 1920-wide screen gives 960 × 65535 / 1920 ≈ 32767.
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height
+                    ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                    ' Absolute mouse_event coordinates run 0 to 65535 across the virtual desktop. For
+                    ' example, X = 960 on a single 1920-wide screen gives 960 × 65535 / 1920 ≈ 32767.
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height
 
-                    ' &H8001 is MOVE with ABSOLUTE: the pointer is moved but not clicked.
-                    ExpBrarorexA.mouse_event(&H8001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ' &HC001 is MOVE with ABSOLUTE and VIRTUALDESK: the pointer is moved but not clicked.
+                    ExpBrarorexA.mouse_event(&HC001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                     ' Names the control that Timer1's flashing targets.
                     ExpBrarorexA.FlashObj2 = "CMD21"
@@ -176,11 +176,11 @@ Partial Public Class ReportTutor
                     If ProSinMdl01.Para = "ODAD" Or ProSinMdl01.Para = "QTAD" Then
                         ExpBrarorexA.pt01 = New Point(Cmd24.Left + 20, Cmd24.Top + 10)
                         ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                        ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                        ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width
-                        ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height
+                        ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                        ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width
+                        ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height
 
-                        ExpBrarorexA.mouse_event(&H8001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                        ExpBrarorexA.mouse_event(&HC001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                         ExpBrarorexA.FlashObj2 = "CMD24"
 
@@ -238,11 +238,11 @@ Partial Public Class ReportTutor
                         '啟動滑鼠打算點下
                         ExpBrarorexA.pt01 = New Point(Cmd21.Left + 20, Cmd21.Top + 10)
                         ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                        ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                        ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width
-                        ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height
+                        ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                        ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width
+                        ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height
 
-                        ExpBrarorexA.mouse_event(&H8001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                        ExpBrarorexA.mouse_event(&HC001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                         ExpBrarorexA.FlashObj2 = "CMD21"
 
@@ -344,11 +344,11 @@ Partial Public Class ReportTutor
                 '啟動滑鼠打算點下
                 ExpBrarorexA.pt01 = New Point(Cmd21.Left + 20, Cmd21.Top + 10)
                 ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width
-                ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height
+                ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width
+                ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height
 
-                ExpBrarorexA.mouse_event(&H8001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                ExpBrarorexA.mouse_event(&HC001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                 ExpBrarorexA.FlashObj2 = "CMD21"
 
@@ -433,11 +433,11 @@ Partial Public Class ReportTutor
                 ' caption.
                 ExpBrarorexA.pt01 = New Point(Cmd23.Left + 50, Cmd23.Top + 10)
                 ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                ExpBrarorexA.Screen1 = Screen.GetBounds(ExpBrarorexA.pts1)
-                ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width
-                ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height
+                ExpBrarorexA.Screen1 = SystemInformation.VirtualScreen
+                ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width
+                ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height
 
-                ExpBrarorexA.mouse_event(&H8001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                ExpBrarorexA.mouse_event(&HC001, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
 
                 ExpBrarorexA.FlashObj2 = "CMD23"
 

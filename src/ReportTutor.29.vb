@@ -68,15 +68,15 @@ Partial Public Class ReportTutor
 
                     pt01 = New Point(ChkToDes.Left + 20, ChkToDes.Top + 10)
                     pts1 = PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
-                    ' mouse_event with absolute coordinates expects 0..65535 across the screen.
-                    ' For example, pixel 960 on a 1920-wide screen gives 960 * 65535 / 1920 =
+                    Screen1 = SystemInformation.VirtualScreen
+                    ' mouse_event with absolute coordinates expects 0..65535 across the virtual desktop.
+                    ' For example, pixel 960 on a single 1920-wide screen gives 960 * 65535 / 1920 =
                     ' 32768.
-                    x1 = CInt(pts1.X * 65535 / Screen1.Width)
-                    y1 = CInt(pts1.Y * 65535 / Screen1.Height)
-                    ' 32769 is MOUSEEVENTF_MOVE combined with MOUSEEVENTF_ABSOLUTE, so the pointer
+                    x1 = CInt((pts1.X - Screen1.Left) * 65535 / Screen1.Width)
+                    y1 = CInt((pts1.Y - Screen1.Top) * 65535 / Screen1.Height)
+                    ' 49153 is MOUSEEVENTF_MOVE combined with MOUSEEVENTF_ABSOLUTE and VIRTUALDESK, so the pointer
                     ' jumps to the check box without clicking it.
-                    Call mouse_event(32769, x1, y1, 0, 0)
+                    Call mouse_event(49153, x1, y1, 0, 0)
 
                     ' FlashObj2 names the control for Timer1 to flash, and TextFlash starts the
                     ' count at "0". Both must be set before the timer starts.
@@ -155,10 +155,10 @@ Partial Public Class ReportTutor
 
                     pt01 = New Point(Cmd25.Left + 20, Cmd25.Top + 10)
                     pts1 = PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
-                    x1 = CInt(pts1.X * 65535 / Screen1.Width)
-                    y1 = CInt(pts1.Y * 65535 / Screen1.Height)
-                    Call mouse_event(32769, x1, y1, 0, 0)
+                    Screen1 = SystemInformation.VirtualScreen
+                    x1 = CInt((pts1.X - Screen1.Left) * 65535 / Screen1.Width)
+                    y1 = CInt((pts1.Y - Screen1.Top) * 65535 / Screen1.Height)
+                    Call mouse_event(49153, x1, y1, 0, 0)
 
                     FlashObj2 = "CMD25"
                     TextFlash.Text = "0"
@@ -331,10 +331,10 @@ Partial Public Class ReportTutor
 
                 pt01 = New Point(ChkToDes.Left + 20, ChkToDes.Top + 10)
                 pts1 = PointToScreen(pt01)
-                Screen1 = Screen.GetBounds(pts1)
-                x1 = CInt(pts1.X * 65535 / Screen1.Width)
-                y1 = CInt(pts1.Y * 65535 / Screen1.Height)
-                Call mouse_event(32769, x1, y1, 0, 0)
+                Screen1 = SystemInformation.VirtualScreen
+                x1 = CInt((pts1.X - Screen1.Left) * 65535 / Screen1.Width)
+                y1 = CInt((pts1.Y - Screen1.Top) * 65535 / Screen1.Height)
+                Call mouse_event(49153, x1, y1, 0, 0)
 
                 FlashObj2 = "CHKTODES"
                 TextFlash.Text = "0"

@@ -86,13 +86,13 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(Cmd010.Left + 100, Cmd010.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            ' &H8007 combines the absolute, move, left-down and right-down flags of mouse_event.
+            ' &HC007 combines the virtual-desk, absolute, move, left-down and right-down flags of mouse_event.
             ' x1 and y1 must already be scaled to 0..65535.
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
 
@@ -109,11 +109,11 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(CmdSave.Left + 100, CmdSave.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
 
@@ -125,11 +125,11 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(Cmd115.Left + 100, Cmd115.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
         '-----------------------
@@ -140,11 +140,11 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(CmdHiLowRtn.Left + 20, CmdHiLowRtn.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
 
@@ -164,11 +164,11 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(CmdHiLowRtn.Left + 20, CmdHiLowRtn.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
 
@@ -193,22 +193,22 @@ Partial Public Class ReportTutor
 
                     pt01 = New Point(Cmd120.Left + 20, Cmd120.Top + 10)
                     pts1 = Me.PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
-                    x1 = (pts1.X * 65535) / Screen1.Width
-                    y1 = (pts1.Y * 65535) / Screen1.Height
+                    Screen1 = SystemInformation.VirtualScreen
+                    x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+                    y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-                    mouse_event(&H8007, x1, y1, 0, 0)
+                    mouse_event(&HC007, x1, y1, 0, 0)
                 End If
 
                 If PIQT = "QT" Then
 
                     pt01 = New Point(Cmd120.Left + 20, Cmd120.Top + 10)
                     pts1 = Me.PointToScreen(pt01)
-                    Screen1 = Screen.GetBounds(pts1)
-                    x1 = (pts1.X * 65535) / Screen1.Width
-                    y1 = (pts1.Y * 65535) / Screen1.Height
+                    Screen1 = SystemInformation.VirtualScreen
+                    x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+                    y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-                    mouse_event(&H8007, x1, y1, 0, 0)
+                    mouse_event(&HC007, x1, y1, 0, 0)
 
 
                 End If
@@ -216,11 +216,11 @@ Partial Public Class ReportTutor
             Else
                 pt01 = New Point(Cmd120.Left + 20, Cmd120.Top + 10)
                 pts1 = Me.PointToScreen(pt01)
-                Screen1 = Screen.GetBounds(pts1)
-                x1 = (pts1.X * 65535) / Screen1.Width
-                y1 = (pts1.Y * 65535) / Screen1.Height
+                Screen1 = SystemInformation.VirtualScreen
+                x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+                y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-                mouse_event(&H8007, x1, y1, 0, 0)
+                mouse_event(&HC007, x1, y1, 0, 0)
 
             End If
 
@@ -232,11 +232,11 @@ Partial Public Class ReportTutor
 
             pt01 = New Point(Cmd120.Left + 20, Cmd120.Top + 10)
             pts1 = Me.PointToScreen(pt01)
-            Screen1 = Screen.GetBounds(pts1)
-            x1 = (pts1.X * 65535) / Screen1.Width
-            y1 = (pts1.Y * 65535) / Screen1.Height
+            Screen1 = SystemInformation.VirtualScreen
+            x1 = ((pts1.X - Screen1.Left) * 65535) / Screen1.Width
+            y1 = ((pts1.Y - Screen1.Top) * 65535) / Screen1.Height
 
-            mouse_event(&H8007, x1, y1, 0, 0)
+            mouse_event(&HC007, x1, y1, 0, 0)
 
         End If
 

@@ -173,15 +173,15 @@ Partial Public Class ReportTutor
                     ' as form client coordinates.
                     ExpBrarorexA.pt01 = New Point(ChkToDes.Left + 20, ChkToDes.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
                     ' Scales the screen pixel into the 0 to 65535 range, in proportion to the
-                    ' screen size, before it is passed to mouse_event. On a screen 1920 wide, X =
+                    ' virtual desktop's size, before it is passed to mouse_event. On a single screen 1920 wide, X =
                     ' 960 gives 960 * 65535 / 1920 = 32767.5, the horizontal middle. y1 is scaled
                     ' the same way against the height.
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
@@ -251,11 +251,11 @@ Partial Public Class ReportTutor
                 If ExpTableStru.PIQT = "QT" Then
                     ExpBrarorexA.pt01 = New Point(Cmd21.Left + 20, Cmd21.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
@@ -320,11 +320,11 @@ Partial Public Class ReportTutor
                 If ExpTableStru.PIQT = "QT" Then
                     ExpBrarorexA.pt01 = New Point(Cmd20.Left + 20, Cmd20.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
@@ -385,11 +385,11 @@ Partial Public Class ReportTutor
                 If ExpTableStru.PIQT = "QT" Then
                     ExpBrarorexA.pt01 = New Point(CmdOdQtSt1.Left + 20, CmdOdQtSt1.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
@@ -443,11 +443,11 @@ Partial Public Class ReportTutor
                     Cmd12.Cursor = System.Windows.Forms.Cursors.Hand
                     ExpBrarorexA.pt01 = New Point(Cmd12.Left + 20, Cmd12.Top + 20)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
@@ -513,11 +513,11 @@ Partial Public Class ReportTutor
                 If ExpTableStru.PIQT = "QT" Then
                     ExpBrarorexA.pt01 = New Point(CmdOdQtSt0.Left + 20, CmdOdQtSt0.Top + 10)
                     ExpBrarorexA.pts1 = PointToScreen(ExpBrarorexA.pt01)
-                    ExpBrarorexA.Screen1 = System.Windows.Forms.Screen.GetBounds(ExpBrarorexA.pts1)
-                    ExpBrarorexA.x1 = ExpBrarorexA.pts1.X * 65535 / ExpBrarorexA.Screen1.Width()
-                    ExpBrarorexA.y1 = ExpBrarorexA.pts1.Y * 65535 / ExpBrarorexA.Screen1.Height()
-                    ExpBrarorexA.mouse_event(32769, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
-                    ExpBrarorexA.mouse_event(32775, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.Screen1 = System.Windows.Forms.SystemInformation.VirtualScreen
+                    ExpBrarorexA.x1 = (ExpBrarorexA.pts1.X - ExpBrarorexA.Screen1.Left) * 65535 / ExpBrarorexA.Screen1.Width()
+                    ExpBrarorexA.y1 = (ExpBrarorexA.pts1.Y - ExpBrarorexA.Screen1.Top) * 65535 / ExpBrarorexA.Screen1.Height()
+                    ExpBrarorexA.mouse_event(49153, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
+                    ExpBrarorexA.mouse_event(49159, ExpBrarorexA.x1, ExpBrarorexA.y1, 0, 0)
                 End If
             Else
             End If
