@@ -150,7 +150,7 @@ Partial Public Class PkFromPi
                     ' PKREC or lower.
                     While Rs1.Fields("ITMREC").Value > PKREC
                         Rs1.Fields("ITMREC").Value = Rs1.Fields("ITMREC").Value + 1
-                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value + 1
+                        Rs1.Fields("CTNIDX").Value = Rs1.Fields("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     End While
@@ -315,9 +315,15 @@ Partial Public Class PkFromPi
                 Else
                     Rs1.Fields("NMK").Value = "L"
                 End If
-                ' ITMREC and CTNIDX are taken from RecordCount before Update.
-                Rs1.Fields("ITMREC").Value = Rs1.RecordCount + 1
-                Rs1.Fields("CTNIDX").Value = Rs1.RecordCount + 1
+                ' Outside insert mode, ITMREC and CTNIDX are taken from RecordCount before Update;
+                ' in insert mode they take the slot freed after PKREC.
+                If Para3 = "IN" Then
+                    Rs1.Fields("ITMREC").Value = PKREC + 1
+                    Rs1.Fields("CTNIDX").Value = PKREC + 1
+                Else
+                    Rs1.Fields("ITMREC").Value = Rs1.RecordCount + 1
+                    Rs1.Fields("CTNIDX").Value = Rs1.RecordCount + 1
+                End If
                 ITEMNOR = ITEMNOR + 1
                 Rs1.Update()
                 ' Moving PKREC forward puts the next inserted line after this one.

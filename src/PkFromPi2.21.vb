@@ -112,7 +112,7 @@ Partial Public Class PkFromPi2
                 End If
             Else
                 If OLDQTY + QTYCHK > Rs5.Fields("QTY").Value Then
-                    MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & Rs5.Fields("TSHQTY").Value + QTYCHK)
+                    MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & OLDQTY + QTYCHK)
                     If Para2 = "IN" Then
                     Else
                     End If
@@ -123,14 +123,14 @@ Partial Public Class PkFromPi2
         If Para2 = "AM" Then
             ' The amendment is applied only when the total stays within the ordered QTY.
             If OLDQTY + QTYCHK > Rs5.Fields("QTY").Value Then
-                MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & Rs5.Fields("TSHQTY").Value + QTYCHK)
+                MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & OLDQTY + QTYCHK)
             Else
                 Call PkItemAmd()
             End If
         End If
         If Para2 = "DL" Then
             If OLDQTY + QTYCHK > Rs5.Fields("QTY").Value Then
-                MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & Rs5.Fields("TSHQTY").Value + QTYCHK)
+                MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & OLDQTY + QTYCHK)
             Else
                 Call PkItemAmd()
             End If
@@ -143,7 +143,7 @@ Partial Public Class PkFromPi2
                 End If
             Else
                 If OLDQTY + QTYCHK > Rs5.Fields("QTY").Value Then
-                    MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & Rs5.Fields("TSHQTY").Value + QTYCHK)
+                    MsgBox("此單只訂了 " & Rs5.Fields("QTY").Value & ", 無法出 " & OLDQTY + QTYCHK)
                     If Para2 = "IN" Then
                     Else
                     End If

@@ -106,10 +106,10 @@ Partial Public Class PkFromPi2
                     Rs1.MoveLast()
                     ' Rows above PKREC move up one, starting from the last, so each row takes its
                     ' new number before the row below it gives up the old one. ITMREC 5 becomes 6
-                    ' and CTNIDX becomes 7.
+                    ' and CTNIDX becomes 6.
                     While Rs1("ITMREC").Value > PKREC
                         Rs1("ITMREC").Value = Rs1("ITMREC").Value + 1
-                        Rs1("CTNIDX").Value = Rs1("ITMREC").Value + 1
+                        Rs1("CTNIDX").Value = Rs1("ITMREC").Value
                         Rs1.Update()
                         Rs1.MovePrevious()
                     End While
@@ -276,8 +276,13 @@ Partial Public Class PkFromPi2
                 Else
                     Rs1("NMK").Value = "L"
                 End If
-                Rs1("ITMREC").Value = Rs1.RecordCount + 1
-                Rs1("CTNIDX").Value = Rs1.RecordCount + 1
+                If Para3 = "IN" Then
+                    Rs1("ITMREC").Value = PKREC + 1
+                    Rs1("CTNIDX").Value = PKREC + 1
+                Else
+                    Rs1("ITMREC").Value = Rs1.RecordCount + 1
+                    Rs1("CTNIDX").Value = Rs1.RecordCount + 1
+                End If
                 IL = IL + 1
                 Rs1.Update()
                 If Para3 = "IN" Then

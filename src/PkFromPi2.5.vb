@@ -53,7 +53,8 @@ TblLoop2:
 
                                 ' Walks backward from the M row down to row PKRCN. With PKRCN 10
                                 ' and M at 13, row 13 gets 4M7, rows 12 and 11 get 4M6 and row 10
-                                ' gets 4M5. The walk ends on the first row outside that range.
+                                ' gets 4M5. The walk ends on the first row outside that range, and
+                                ' the cursor then returns to row PKRCN.
                                 If Rs1.Fields("ITMREC").Value <= ChkPkTypeRec And Rs1.Fields("ITMREC").Value >= PKRCN Then
                                     If Rs1.Fields("ITMREC").Value = ChkPkTypeRec Then
                                         Rs1.Fields("CTN").Value = "4M7"
@@ -69,6 +70,7 @@ TblLoop2:
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() Else GoTo TblLoop2
                                 End If
+                                Rs1.Seek(PKRCN, SeekEnum.adSeekFirstEQ)
                             End If
                         Else
                             ' The next row is not M, so the current row gets 2O2 and PKTYPE is
