@@ -86,6 +86,7 @@ Partial Public Class PkFromPi
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
+                                Rs1.Seek(PKRCN)
                             End If
                         Else
                             Rs1.Requery()
@@ -109,8 +110,7 @@ Partial Public Class PkFromPi
             End If
         End If
 
-        ' This block tests whichever row is current, which after the block above may be the PKRCN
-        ' row again.
+        ' This block tests the current row, which after the block above is the PKRCN row again.
         If Trim(Rs1.Fields("PIODNB").Value) = "" And Rs1.Fields("RCN").Value = 0 And _
             Rs1.Fields("PK1").Value <> 0 And Rs1.Fields("SQ").Value = 0 And _
             Rs1.Fields("NW").Value <> 0 And Rs1.Fields("GW").Value <> 0 And Rs1.Fields("MEA").Value <> 0 Then

@@ -103,8 +103,10 @@ Partial Public Class PkFromPi
             BgnItemRs1 = Rs1.Fields("ITMREC").Value
             Call PkItemChoose()
         Else
-            Rs1.MoveFirst()
-            BgnItemRs1 = Rs1.Fields("ITMREC").Value
+            If Rs1.RecordCount <> 0 Then
+                Rs1.MoveFirst()
+                BgnItemRs1 = Rs1.Fields("ITMREC").Value
+            End If
             Call PkItemChoose()
         End If
     End Sub

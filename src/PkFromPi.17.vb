@@ -153,6 +153,7 @@ Partial Public Class PkFromPi
         ' Only modify ("AM") and delete ("DL") mode accept grid picks. Add mode and P/I mode get
         ' the message at the end.
         If Para2 = "AM" Or Para2 = "DL" Then
+            If e.RowIndex < 0 Then Exit Sub
             PKREC = DGd1.CurrentRow.Cells(0).Value
             ' Grid rows with no numeric sequence number cannot be edited or deleted.
             If IsNumeric(PKREC) = True Then

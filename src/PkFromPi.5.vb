@@ -560,6 +560,7 @@ Partial Public Class PkFromPi
     Private Sub DGd2_MouseClick(sender As Object, e As MouseEventArgs) Handles DGd2.MouseClick
         ' Column 0 holds the order number. It is copied into the search box and into PINO before
         ' the seek.
+        If DGd2.CurrentRow Is Nothing Then Exit Sub
         TextRs2Seek.Text = DGd2.Item(0, DGd2.CurrentRow.Index).Value
         If Trim(TextRs2Seek.Text) <> "" Then
             DGd2.Rows.Clear()

@@ -354,7 +354,7 @@ Partial Public Class PkFromPi2
         DGd1.Columns(7).Name = "箱數"
         DGd1.Columns(7).Width = ScrRate2 * Rs1ColmSize * 300
         DGd1.Columns(7).ReadOnly = True
-        DGd1.Columns(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGd1.Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGd1.Columns(8).Name = "@"
         DGd1.Columns(8).Width = ScrRate2 * 180
         DGd1.Columns(8).ReadOnly = True
