@@ -88,8 +88,8 @@ Partial Public Class PkStmOneScreen2RT
                 ProSinMdl01.Rs5.Seek(CDbl(RECN), ADODB.SeekEnum.adSeekFirstEQ)
                 Text22.Text = ProSinMdl01.Rs5.Fields("NBR").Value
                 Text23.Text = ProSinMdl01.Rs5.Fields("OURNBR").Value
-                Text24.Text = ProSinMdl01.Rs5.Fields("PINBR").Value
-                Text25.Text = ProSinMdl01.Rs5.Fields("FCTYNBR").Value
+                Text24.Text = If(IsDBNull(ProSinMdl01.Rs5.Fields("PINBR").Value), "", ProSinMdl01.Rs5.Fields("PINBR").Value)
+                Text25.Text = If(IsDBNull(ProSinMdl01.Rs5.Fields("FCTYNBR").Value), "", ProSinMdl01.Rs5.Fields("FCTYNBR").Value)
                 Text26.Text = ""
                 Text27.Text = ""
                 Text28.ForeColor = Drawing.Color.Blue
