@@ -443,6 +443,7 @@ Partial Public Class PkStmOneScreen
     Private Sub DGd2_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGd2.MouseClick
         ' Column 0 holds the order number of the clicked row, and it is also put in the search
         ' box.
+        If DGd2.CurrentRow Is Nothing Then Exit Sub
         TextRs2Seek.Text = DGd2.Item(0, DGd2.CurrentRow.Index).Value
         If Trim(TextRs2Seek.Text) <> "" Then
             DGd2.Rows.Clear()

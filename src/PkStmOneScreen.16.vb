@@ -198,20 +198,28 @@ Partial Public Class PkStmOneScreen
                     ElseIf (1 * Dgd5Clm4) > Dgd5Clm13 Then
                         QtyChkOk = "N" : MsgBox("1. 未出貨只有 " & Dgd5Clm13 & "無法出這麼多 " & Dgd5Clm4 & " !!") : Dgd5Clm4 = 0
                     End If
+                    If NowIndexRs5 = "ITMREC" Then
+                        Rs5.Requery()
+                        Rs5.Index = "ITMREC"
+                        Rs5.Seek(Str(DGd5(1, DGd5.CurrentRow.Index).Value), ADODB.SeekEnum.adSeekFirstEQ)
+                    Else
+                        Rs5.Requery()
+                        Rs5.Index = "FCTY"
+                        Rs5.Seek(New Object() {CStr(DGd5(12, DGd5.CurrentRow.Index).Value), Str(DGd5(1, DGd5.CurrentRow.Index).Value)}, ADODB.SeekEnum.adSeekFirstEQ)
+                    End If
                     If QtyChkOk = "Y" Then
-                        ' No Seek is done here, so MEMK is written to whichever record Rs5 is
-                        ' currently on.
-                        Rs5.Fields("MEMK").Value = "*"
+                        ' The record is sought from the edited row before the mark is written.
+                        If Not Rs5.EOF Then Rs5.Fields("MEMK").Value = "*"
                         MergeQty = MergeQty + 1
                         DGd5(0, DGd5.CurrentRow.Index).Value = "*"
                     Else
-                        Rs5.Fields("MEMK").Value = ""
+                        If Not Rs5.EOF Then Rs5.Fields("MEMK").Value = ""
                         ' MergeQty goes up whether or not the quantity passed, so it counts
                         ' checks, not accepted rows.
                         MergeQty = MergeQty + 1
                         DGd5(0, DGd5.CurrentRow.Index).Value = ""
                     End If
-                    Rs5.Update()
+                    If Not Rs5.EOF Then Rs5.Update()
                 End If '--------If DGd5.CurrentCell.ColumnIndex = 4 Then
 
             End If '-------BeginEndMerge Then

@@ -119,8 +119,7 @@ Partial Public Class PkStmOneScreen
 
         CHKPKNO = PKTRN & PINO
 
-        ' Only checks whether the batch's TABLE1 holds any rows. If the file is missing,
-        ' NowPkNoRec is not set here.
+        ' Only checks whether the batch's TABLE1 holds any rows. A missing file counts as empty.
         If Trim(Dir(OPKDIR + CHKPKNO + ".MDB")) <> "" Then
             Mdb11 = OPKDIR + CHKPKNO + ".MDB;"
             SqlString11 = "TABLE1"
@@ -139,6 +138,8 @@ Partial Public Class PkStmOneScreen
             Rs11.Close()
             Conn11.Close()
             RsOp11 = "N"
+        Else
+            NowPkNoRec = "Y"
         End If
 
         ChosePkBth.Minimum = 1

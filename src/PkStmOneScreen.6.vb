@@ -41,9 +41,10 @@ Partial Public Class PkStmOneScreen
                 Rs1.Update()
             Else
                 Dim MISCHK As String = ""
+                Dim ChkPkNowRec As Double = Rs1.Fields("ITMREC").Value
 SKIPPKTYPENM:
                 ' Only the row right after this one is checked. An "M" there closes a multi-row
-                ' group, and anything else gives that next row 2O2 with PKTYPE cleared.
+                ' group, and anything else gives this row 2O2 with PKTYPE cleared.
                 If MISCHK = "" Then
                     Rs1.MoveNext()
                     If Rs1.EOF = False Then
@@ -55,7 +56,8 @@ SKIPPKTYPENM:
                             If Rs1.EOF = False Then
                                 ' Walks backward from the "M" row to row PKRCN. The "M" row gets
                                 ' 4M7, row PKRCN gets 4M5 and each row between gets 4M6. The loop
-                                ' stops once MovePrevious lands below PKRCN.
+                                ' stops once MovePrevious lands below PKRCN, and the cursor then
+                                ' returns to the current row.
                                 Do While Rs1.Fields("ITMREC").Value <= ChkPkTypeRec And Rs1.Fields("ITMREC").Value >= PKRCN
                                     If Rs1.Fields("ITMREC").Value = ChkPkTypeRec Then
                                         Rs1.Fields("CTN").Value = "4M7"
@@ -73,11 +75,12 @@ SKIPPKTYPENM:
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
+                                Rs1.Seek(ChkPkNowRec, 1)
                             End If
                         Else
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
-                            Rs1.Seek(ChkPkTypeRec, 1)
+                            Rs1.Seek(ChkPkNowRec, 1)
                             Rs1.Fields("CTN").Value = "2O2"
                             Rs1.Fields("PKTYPE").Value = ""
                             Rs1.Update()

@@ -90,6 +90,7 @@ Partial Public Class PkStmOneScreen
     Private Sub DGd1_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGd1.CellMouseClick
         ' A grid click only does something in amend (AM), delete (DL) or insert (IN) mode.
         If Para2 = "AM" Or Para2 = "DL" Or Para2 = "IN" Then
+            If e.RowIndex < 0 Then Exit Sub
             PKREC = DGd1.CurrentRow.Cells(0).Value
             ' Cell 0 holds the line number. Clicking a row whose cell 0 is not numeric, such as an
             ' empty row, is rejected.
@@ -107,7 +108,7 @@ Partial Public Class PkStmOneScreen
                     If Para2 = "AM" Or Para2 = "DL" Then
                         ' A line that has an order number but RCN 0 is deleted straight away in
                         ' both amend and delete modes. The rest of the handler is skipped.
-                        If ProSinMdl01.Rs1.Fields("PIODNB").Value <> "" And ProSinMdl01.Rs1.Fields("RCN").Value = 0 Then
+                        If Not IsDBNull(ProSinMdl01.Rs1.Fields("PIODNB").Value) AndAlso ProSinMdl01.Rs1.Fields("PIODNB").Value <> "" AndAlso ProSinMdl01.Rs1.Fields("RCN").Value = 0 Then
                             MsgBox("此項有訂單號碼,  但確沒有筆號 !!  要刪除 !!!")
                             ProSinMdl01.Rs1.Requery()
                             ProSinMdl01.Rs1.Index = "ITMREC"
