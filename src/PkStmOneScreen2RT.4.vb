@@ -417,6 +417,7 @@ Partial Public Class PkStmOneScreen2RT
 
     Private Sub DGd2_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGd2.MouseClick
         ' The order number in column 0 of the current row is used, whichever cell was clicked.
+        If DGd2.CurrentRow Is Nothing Then Exit Sub
         TextRs2Seek.Text = DGd2.Item(0, DGd2.CurrentRow.Index).Value
         If Trim(TextRs2Seek.Text) <> "" Then
             DGd2.Rows.Clear()

@@ -135,6 +135,8 @@ Partial Public Class PkStmOneScreen2RT
             Rs11.Close()
             Conn11.Close()
             RsOp11 = "N"
+        Else
+            NowPkNoRec = "Y"
         End If
         If NowPkNoRec = "Y" Then
             ChosePkBth.Maximum = PKTRN

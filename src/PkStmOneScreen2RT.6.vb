@@ -93,7 +93,7 @@ Partial Public Class PkStmOneScreen2RT
 
                                 ' Walks backward from the "M" row down to PKRCN. Example: PKRCN 10
                                 ' and an M row at 13 give 13 as 4M7, 12 and 11 as 4M6, and 10 as
-                                ' 4M5.
+                                ' 4M5. The cursor then returns to the current row.
                                 While Rs1.Fields!ITMREC.Value <= ChkPkTypeRec And _
                                     Rs1.Fields!ITMREC.Value >= PKRCN
                                     If Rs1.Fields!ITMREC.Value = ChkPkTypeRec Then
@@ -113,6 +113,7 @@ Partial Public Class PkStmOneScreen2RT
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() : Exit While
                                 End While
+                                Rs1.Seek(ChkPkNowRec, ADODB.SeekEnum.adSeekFirstEQ)
                             End If
                             Exit Do
                         Else

@@ -127,6 +127,7 @@ Partial Public Class PkStmOneScreen2RT
         If Para2 = "AM" Or Para2 = "DL" Or Para2 = "IN" Then
             ' Cells(0) holds the item number; a blank or non-numeric cell is refused with a
             ' message.
+            If e.RowIndex < 0 Then Exit Sub
             PKREC = DGd1.CurrentRow.Cells(0).Value
 
             If IsNumeric(PKREC) Then
