@@ -136,8 +136,8 @@ Partial Public Class PkStmOneScreen2
                     Call ReCheckPiFileSameOrNot()
                     Rs5.Requery()
                     Rs5.Index = "NBR"
-                    ' The seek key is Text22.Text as typed. Only the empty check trims it.
-                    Rs5.Seek(Text22.Text)
+                    ' The empty check and the seek both use the trimmed text.
+                    Rs5.Seek(Trim(Text22.Text))
                     If Not Rs5.EOF Then
                         If ItmOrCsRec = "CSREC" Then
                             CSRECNO = Rs5.Fields("CSREC").Value

@@ -94,13 +94,13 @@ Partial Public Class PkStmOneScreen2
             If Trim(Text22.Text) <> "" Then
                 Rs5.Requery()
                 Rs5.Index = "NBR"
-                Rs5.Seek(Text22.Text)
+                Rs5.Seek(Trim(Text22.Text))
                 If Not Rs5.EOF Then
                     RECN = Rs5.Fields("ITMREC").Value
                     CSRECNO = Rs5.Fields("CSREC").Value
                     Rs5.MoveNext()
                     If Not Rs5.EOF Then
-                        If Rs5.Fields("NBR").Value = Text22.Text Then
+                        If Rs5.Fields("NBR").Value = Trim(Text22.Text) Then
                             CHK = "PNTWO"
                         Else
                             CHK = "PNHAVE"

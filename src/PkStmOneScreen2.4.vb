@@ -428,6 +428,7 @@ Partial Public Class PkStmOneScreen2
     Private Sub DGd2_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DGd2.MouseClick
         ' Column 0 holds the order number, so a click anywhere in a row selects that row's
         ' invoice.
+        If DGd2.CurrentRow Is Nothing Then Exit Sub
         TextRs2Seek.Text = DGd2(0, DGd2.CurrentRow.Index).Value
         If Trim(TextRs2Seek.Text) = "" Then
         Else

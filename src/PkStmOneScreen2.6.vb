@@ -41,6 +41,7 @@ Partial Public Class PkStmOneScreen2
                 Rs1.Update()
             Else
                 Dim LookPis = ""
+                Dim ChkPkNowRec As Double = Rs1!ITMREC
                 ' Scans forward until the next row settles the package type. At EOF the cursor is
                 ' put back on PKRCN, and CTN is left as it was.
                 Do While LookPis = ""
@@ -54,7 +55,8 @@ Partial Public Class PkStmOneScreen2
                             If Not Rs1.EOF Then
                                 ' Walks backward from the M row down to PKRCN. For example, with
                                 ' PKRCN 10 and M at 13, row 13 gets 4M7, rows 12 and 11 get 4M6,
-                                ' and row 10 gets 4M5.
+                                ' and row 10 gets 4M5. The cursor then returns to the row being
+                                ' judged.
                                 Do While Rs1!ITMREC <= ChkPkTypeRec And Rs1!ITMREC >= PKRCN   '·µ»ØEAN19Îª¶þÁãÁã¾ÍÏÂÒ»¸öºÅÊÇP----
                                     If Rs1!ITMREC = ChkPkTypeRec Then
                                         Rs1!CTN = "4M7"
@@ -70,14 +72,14 @@ Partial Public Class PkStmOneScreen2
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
+                                Rs1.Seek(ChkPkNowRec)
                             End If
                             Exit Do
                         Else
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
-                            ' This marks the following non-M row, ChkPkTypeRec, as 2O2, not the
-                            ' row being judged.
-                            Rs1.Seek(ChkPkTypeRec)  '¿ÉÒÔÈ·¶¨µÄµÚÒ»°üÓÐ£¨ÉÏ´ÎÅÐ¶ÏÓÐIDÖµ£©£¨Õâ´Î»ñÈ¡£©ÀàÐÍºÍÉÏ´Î²»Ò»Ñù----
+                            ' The row being judged, found again by its ITMREC, is marked 2O2.
+                            Rs1.Seek(ChkPkNowRec)  '¿ÉÒÔÈ·¶¨µÄµÚÒ»°üÓÐ£¨ÉÏ´ÎÅÐ¶ÏÓÐIDÖµ£©£¨Õâ´Î»ñÈ¡£©ÀàÐÍºÍÉÏ´Î²»Ò»Ñù----
                             Rs1!CTN = "2O2"
                             Rs1!PKTYPE = ""
                             Rs1.Update()

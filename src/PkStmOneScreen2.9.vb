@@ -117,6 +117,7 @@ SsRs1Up2:
             MsgBox("請先點 [修改] 或 [刪項] !!!!")
             GoTo DGd1CellMouseClick
         End If
+        If e.RowIndex < 0 Then Exit Sub
         PKREC = DGd1.CurrentRow.Cells(0).Value
         If IsNumeric(PKREC) = False Then
             MsgBox("請不要點沒有序號的格子 !!!")
