@@ -547,6 +547,39 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A new batch has no packing line yet: the size button (放大編輯) switches the list's size instead of failing on
+    ' the empty list (PkFromPi2.8).
+    <Fact>
+    Public Sub K15_SizeButtonOnANewEmptyBatch()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA3)
+            Dim f = t.Forms.PkFromPi2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            t.Click(f.BtnChRs1Size)
+            Assert.True(f.Visible)
+            Assert.Empty(PkLines(t))
+        End Using
+    End Sub
+
+    ' Once a P/I is chosen its list is emptied; a further click on the empty list does nothing (PkFromPi2.4).
+    <Fact>
+    Public Sub K15_ClickOnTheEmptiedPiList()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA3)
+            Dim f = t.Forms.PkFromPi2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            Assert.Equal(0, f.DGd2.Rows.Count)
+            Raise(f.DGd2, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+            t.Key(f.ChosePkBth, Keys.Enter)
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K16_PackingListByPiSerial()
         Using t As New TestSupport(PiData)
@@ -563,6 +596,49 @@ Partial Public Class Ship1Tests
                 t.Key(f.Text10, Keys.PageDown)
             Next
             Assert.Equal({"1: 1-10 A100 100 80 90 12", "2: 11-16 B200 60 48 54 7.2"}, PkLines(t))
+        End Using
+    End Sub
+
+    ' A P/I line number the P/I lacks, typed after a line was found, is refused (old: PkStmOneScreen.11 PiItemFind kept
+    ' the last find's result and loaded that line again without a word).
+    <Fact>
+    Public Sub K16_ALineNumberThePiLacksIsNotFound()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA7)
+            Dim f = t.Forms.PkStmOneScreen
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text21.Text = "1"
+            t.Key(f.Text21, Keys.PageDown)
+            Assert.Equal("A100", Trim(f.Text24.Text))
+            f.Text21.Text = "9"
+            t.Key(f.Text21, Keys.PageDown)
+            Assert.Equal("訂單 PI001 中沒有這筆資料 !!", t.Messages.Last())
+        End Using
+    End Sub
+
+    ' Deleting the only line: the screen ends with the program's own notice (old: PkStmOneScreen.28 PkItemAmd nested
+    ' that branch under the rows-left test, so the screen stayed on a list with no lines and said nothing).
+    <Fact>
+    Public Sub K16_DeletingTheOnlyLineEndsWithNoLinesLeft()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA7)
+            Dim f = t.Forms.PkStmOneScreen
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text21.Text = "1"
+            t.Key(f.Text21, Keys.PageDown)
+            f.Text10.Text = "1" : f.Text11.Text = "10" : f.Text12.Text = "10"
+            t.Key(f.Text10, Keys.PageDown)
+            t.Click(f.BtnPkDel)
+            CellClick(f.DGd1, 0, 0)
+            Assert.Equal("此張裝箱單已經沒有資料了 !", t.Messages.Last())
+            Assert.Empty(PkLines(t))
+            Assert.False(f.Visible)
         End Using
     End Sub
 
@@ -586,6 +662,66 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A carton count typed with the per-carton quantity left blank still fills the carton range (PkStmOneScreen2.12):
+    ' the blank quantity is left for the user to type instead of being turned into a number.
+    <Fact>
+    Public Sub K17_CartonCountWithABlankQuantityFillsTheCartonRange()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA8)
+            Dim f = t.Forms.PkStmOneScreen2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text22.Text = "B200"
+            t.Key(f.Text22, Keys.Enter)
+            f.Text26.Text = "6" : f.Text27.Text = ""
+            t.Key(f.Text27, Keys.Enter)
+            Assert.Equal({"1", "6", ""}, {f.Text10.Text, f.Text11.Text, f.Text12.Text})
+        End Using
+    End Sub
+
+    ' Letters typed in the item-number box find no item (PkStmOneScreen2.9).
+    <Fact>
+    Public Sub K17_LettersInTheItemNumberBoxAreNotANumber()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA8)
+            Dim f = t.Forms.PkStmOneScreen2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.TextRs1Seek.Text = "AB"
+            t.Key(f.TextRs1Seek, Keys.Enter)
+            Assert.Equal("沒有此序號 !!!!", t.Messages.Last())
+        End Using
+    End Sub
+
+    ' Deleting the packing list's only line says the list is empty and closes the screen (PkStmOneScreen2.20).
+    <Fact>
+    Public Sub K17_DeletingTheOnlyLineClosesTheEmptyPackingList()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            t.Click(exp.CmdPkgA8)
+            Dim f = t.Forms.PkStmOneScreen2
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text22.Text = "B200"
+            t.Key(f.Text22, Keys.Enter)
+            f.Text26.Text = "6" : f.Text27.Text = "10"
+            t.Key(f.Text27, Keys.Enter)
+            t.Key(f.Text10, Keys.PageDown)
+            Assert.Equal({"1: 1-6 B200 60 48 54 7.2"}, PkLines(t))
+            t.Click(f.BtnPkDel)
+            t.Answers.Enqueue("Y")
+            CellClick(f.DGd1, 0, 0)
+            Assert.Equal("此張裝箱單已經沒有資料了 !", t.Messages.Last())
+            Assert.Empty(PkLines(t))
+            Assert.False(f.Visible)
+        End Using
+    End Sub
+
     ' The RT build's screen (F): carton numbers, weights and measure typed by hand.
     <Fact>
     Public Sub K16_PackingListMultiNumber_RtBuild()
@@ -603,6 +739,53 @@ Partial Public Class Ship1Tests
             f.Text10.Text = "1" : f.Text11.Text = "6" : f.Text12.Text = "10" : f.Text13.Text = "8" : f.Text14.Text = "9" : f.Text15.Text = "1.2"
             t.Key(f.Text10, Keys.PageDown)
             Assert.Equal({"1: 1-6 B200 60 48 54 7.2"}, PkLines(t))
+        End Using
+    End Sub
+
+    ' The RT screen's part-number search takes the number typed with a space before it
+    ' (PkStmOneScreen2RT.10/.11/.12 sought the untrimmed text and reported the item missing).
+    <Fact>
+    Public Sub K16_APartNumberTypedWithASpaceIsFound_RtBuild()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            CaseType = "RT"
+            t.Click(exp.CmdPkgA7)
+            Dim f = t.Forms.PkStmOneScreen2RT
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text22.Text = " B200"
+            t.Key(f.Text22, Keys.Enter)
+            Assert.Empty(t.Messages)
+            Assert.Equal("60", f.Text28.Text)
+            f.Text10.Text = "1" : f.Text11.Text = "6" : f.Text12.Text = "10" : f.Text13.Text = "8" : f.Text14.Text = "9" : f.Text15.Text = "1.2"
+            t.Key(f.Text10, Keys.PageDown)
+            Assert.Equal({"1: 1-6 B200 60 48 54 7.2"}, PkLines(t))
+        End Using
+    End Sub
+
+    ' Deleting the only line of an RT packing list says the list is empty and hands back to the menu
+    ' (PkStmOneScreen2RT.20 reached that branch only while lines were left).
+    <Fact>
+    Public Sub K16_DeletingTheOnlyLineClosesTheEmptyList_RtBuild()
+        Using t As New TestSupport(PiData)
+            Dim exp = Login(t)
+            CaseType = "RT"
+            t.Click(exp.CmdPkgA7)
+            Dim f = t.Forms.PkStmOneScreen2RT
+            t.Click(f.BtnMainPi)
+            ClickRow(f.DGd2, 0)
+            t.Key(f.ChosePkBth, Keys.Enter)
+            f.Text22.Text = "B200"
+            t.Key(f.Text22, Keys.Enter)
+            f.Text10.Text = "1" : f.Text11.Text = "6" : f.Text12.Text = "10" : f.Text13.Text = "8" : f.Text14.Text = "9" : f.Text15.Text = "1.2"
+            t.Key(f.Text10, Keys.PageDown)
+            t.Click(f.BtnPkDel)
+            CellClick(f.DGd1, 0, 0)
+            Assert.Empty(PkLines(t))
+            Assert.Contains("此張裝箱單已經沒有資料了 !", t.Messages)
+            Assert.False(f.Visible)
+            Assert.True(exp.Visible)
         End Using
     End Sub
 
