@@ -165,6 +165,24 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' An item number pasted from a sheet cell brings its line break along: "A1" & CR LF is saved as "A1".
+    <Fact>
+    Public Sub Q01_ItemNumberPastedWithLineBreak()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            EnterLine(t, f, {"A1" & vbCrLf, "100", "2.5", "RED WIDGET", "F01", "50"})
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.True(Visible("EXPALL"))
+            Assert.Equal({"1/A1/100"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR, QTY FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
     ' Q02 (P02 runs the same screens on a P/I), then Q03 and Q05 printed from the modified quotation.
     <Fact>
     Public Sub Q02_Q03_Q05_ModifyAndPrintQuotation()
