@@ -689,4 +689,54 @@ Public Class TutorMfaTests
             Assert.Equal(30.1, ExpTableStru.PiQtMfaRate)
         End Using
     End Sub
+
+    ' The quotation history looked up with only the country box filled: a row of that country is found, so no
+    ' "country did not buy" warning.
+    <Fact>
+    Public Sub ReportTutorial_QuotationHistoryByCountryOnly_FindsTheCountrysRow()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            t.Click(exp.CmdBig)
+            t.Click(exp.CmdDoBig)
+            t.Click(exp.CmdRpt0)
+            Dim rt = t.Forms.ReportTutor
+            Dim nextLine As Control() = {rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd115, rt.CmdNextPage, rt.CmdHiLowRtn}
+            Dim steps As New List(Of Control) From {rt.CmdNextPage, rt.CmdNextStep, rt.CmdNextPage, rt.Cmd010, rt.CmdNextStep, rt.CmdNextPage,
+                rt.CmdSave, rt.CmdNextPage, rt.Cmd115, rt.CmdNextStep, rt.CmdNextStep, rt.CmdNextPage, rt.CmdHiLowRtn}
+            steps.AddRange(Enumerable.Repeat(Of Control)(rt.CmdNextStep, 6))
+            steps.AddRange(nextLine)
+            steps.AddRange(nextLine)
+            steps.AddRange({rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd010, rt.CmdNextPage, rt.CmdSave, rt.CmdNextPage, rt.Cmd115,
+                rt.CmdNextPage, rt.CmdHiLowRtn})
+            For Each b In steps
+                MouseClick(b)
+            Next
+            rt.TxtCstm.Text = ""
+            rt.TxtCnty.Text = "KUWAIT"
+            Dim before = t.Messages.Count
+            MouseClick(rt.CmdOdQtSt0)
+            Assert.DoesNotContain(t.Messages.Skip(before), Function(m) m.Contains("此國家此編號該客戶沒有買過"))
+            Assert.True(rt.DGd1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportTutorial_VolumeUnitOnlyRelabelledToCbm_TakesTheFreightPerCbm()
+        Using t As New TestSupport()
+            Dim rt = ReachCurrencyStep(t)
+            MouseClick(rt.Cmd22)
+            MouseClick(rt.Cmd21)
+            Assert.Equal("1", rt.Text711.Text)
+            Assert.Equal("1", ExpTableStru.FRTCAC)
+            Assert.NotEqual(0.0, CDbl(ExpTableStru.MFRT))
+            rt.Text711.Text = "2"
+            MouseClick(rt.Cmd23)
+            Assert.True(rt.FrameItemType.Visible)
+            rt.OptItem0.Checked = True
+            MouseClick(rt.Cmd25)
+            Assert.Equal("材積2. CBM", rt.Text187.Text)
+            ' Freight is quoted per CFT, so one CBM (35.315 CFT) costs 35.315 times as much.
+            Assert.Equal(CDbl(ExpTableStru.MFRT) * ExpTableStru.CbmToCftRate, ExpTableStru.PiQtUseMfrt, 6)
+        End Using
+    End Sub
 End Class
