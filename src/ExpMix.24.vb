@@ -98,9 +98,7 @@ ChkErrQtst:
             '  訂單狀況檔
             ConnOdst = New ADODB.Connection
             RsOdst = New ADODB.Recordset
-            ' In this branch the order file path is built from LoperDir, not from OperDir as in
-            ' the local branch.
-            MdbOdst = LoperDir & "ODSTATU.MDB" & ";"
+            MdbOdst = OperDir & "ODSTATU.MDB" & ";"
             ConnOdst.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbOdst & "Jet OLEDB:Database Password=" & PSWD & ";")
             With RsOdst
                 .CursorLocation = CursorLocationEnum.adUseClient

@@ -32,7 +32,7 @@ Partial Public Class ExpPiQtStm
             AdoOdstatu()
             ConnOdst = New ADODB.Connection
             RsOdst = New ADODB.Recordset
-            MdbOdst = LoperDir & "ODSTATU.MDB;"
+            MdbOdst = OperDir & "ODSTATU.MDB;"
             ConnOdst.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & MdbOdst & "Jet OLEDB:Database Password=" & PSWD & ";")
             RsOdst.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             SqlOdst = "ODSTATU"

@@ -86,7 +86,7 @@ Partial Public Class ExpPiQtStm
         Else
             ' The table file is built only when Dir finds no file at TempMdb.
             If Para = "ODAM" Or Para = "ODAD" Or Para = "PIR" Or Para = "PIPRC" Or Para = "PIPKGS" Then TempMdb = OperDir & "PIRECORD.MDB" : TempsqlStr = "PIRECORD" : If Trim(Dir(TempMdb, FileAttribute.Normal)) = "" Then Call ExpTableStru.AdoPiRcFile()
-            If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or Para = "QTPRC" Then TempMdb = OperDir & "QTRECORD.MDB" : TempsqlStr = "PIRECORD" : If Trim(Dir(TempMdb, FileAttribute.Normal)) = "" Then Call ExpTableStru.AdoQtrcFile()
+            If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or Para = "QTPRC" Then TempMdb = OperDir & "QTRECORD.MDB" : TempsqlStr = "QTRECORD" : If Trim(Dir(TempMdb, FileAttribute.Normal)) = "" Then Call ExpTableStru.AdoQtrcFile()
             If Para = "ODPRNT" Or Para = "ODEXCEL" Then
             End If
             CheckDbConnecting()

@@ -17,7 +17,7 @@ Partial Public Class ExpPiQtStm
 
         TxtR1Show = "QTSTATU" '查詢檔
         Me.Top = 0
-        Me.Left = Me.Left + ScrRate2 * 50
+        Me.Left = ScrRate2 * 50
         Me.Height = ScrRate * 7200
         Me.Width = ScrRate2 * 9500
 

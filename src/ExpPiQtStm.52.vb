@@ -14,8 +14,7 @@ Partial Public Class ExpPiQtStm
         ControlHide()
         DGd1.Rows.Clear()
         Me.Top = 0
-        ' Each call moves the form ScrRate2 * 50 further right of where it stood.
-        Me.Left = Me.Left + ScrRate2 * 50
+        Me.Left = ScrRate2 * 50
         Me.Height = ScrRate * 7200
         Me.Width = ScrRate2 * 9600
         For Idx As Integer = 0 To 2

@@ -52,7 +52,7 @@ Partial Public Class ExpPiQtStm
             End If
             If Para = "QTAD" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then
                     Call AdoQtrcFile()
                 End If

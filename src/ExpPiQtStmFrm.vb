@@ -169,7 +169,7 @@ Partial Public Class ExpPiQtStm
 
             If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or Para = "QTPRC" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb, FileAttribute.Normal)) = "" Then
                     ExpTableStru.AdoQtrcFile()
                 End If
