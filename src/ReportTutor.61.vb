@@ -4,6 +4,7 @@ Imports Microsoft.VisualBasic
 Imports Microsoft.Office.Core
 Imports ADODB
 Imports System.Drawing.Printing
+Imports System.Drawing.Imaging
 Partial Public Class ReportTutor
     Inherits System.Windows.Forms.Form
 
@@ -129,78 +130,93 @@ Partial Public Class ReportTutor
         If Mydir = "" Then
             'Copy pictures from the picture boxes to disk for the report
             bm_source = New Bitmap(PicShow1.Image)
-            bm_source.Save(PictDir & "07-0331-G1-0101.JPG")
+            bm_source.Save(PictDir & "07-0331-G1-0101.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "07-0331-MC1-QF.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow2.Image)
-            bm_source.Save(PictDir & "07-0331-MC1-QF.JPG")
+            bm_source.Save(PictDir & "07-0331-MC1-QF.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "07-0331-MC1-SF.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow3.Image)
-            bm_source.Save(PictDir & "07-0331-MC1-SF.JPG")
+            bm_source.Save(PictDir & "07-0331-MC1-SF.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "07-0331-UV1-0101.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow4.Image)
-            bm_source.Save(PictDir & "07-0331-UV1-0101.JPG")
+            bm_source.Save(PictDir & "07-0331-UV1-0101.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "999257GY.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow5.Image)
-            bm_source.Save(PictDir & "999257GY.JPG")
+            bm_source.Save(PictDir & "999257GY.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "999257PN.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow6.Image)
-            bm_source.Save(PictDir & "999257PN.JPG")
+            bm_source.Save(PictDir & "999257PN.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "220901AC.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow7.Image)
-            bm_source.Save(PictDir & "220901AC.JPG")
+            bm_source.Save(PictDir & "220901AC.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "099510B.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow8.Image)
-            bm_source.Save(PictDir & "099510B.JPG")
+            bm_source.Save(PictDir & "099510B.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "099510S.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow9.Image)
-            bm_source.Save(PictDir & "099510S.JPG")
+            bm_source.Save(PictDir & "099510S.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "0406-10NG.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow10.Image)
-            bm_source.Save(PictDir & "0406-10NG.JPG")
+            bm_source.Save(PictDir & "0406-10NG.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
 
         Mydir = Trim(Dir(PictDir & "0406-10OR.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow11.Image)
-            bm_source.Save(PictDir & "0406-10OR.JPG")
+            bm_source.Save(PictDir & "0406-10OR.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "1037D60N-24R.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow12.Image)
-            bm_source.Save(PictDir & "1037D60N-24R.JPG")
+            bm_source.Save(PictDir & "1037D60N-24R.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "1037D60N-28R.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow13.Image)
-            bm_source.Save(PictDir & "1037D60N-28R.JPG")
+            bm_source.Save(PictDir & "1037D60N-28R.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "30610-15G01.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow14.Image)
-            bm_source.Save(PictDir & "30610-15G01.JPG")
+            bm_source.Save(PictDir & "30610-15G01.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir(PictDir & "16361-60100.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicShow15.Image)
-            bm_source.Save(PictDir & "16361-60100.JPG")
+            bm_source.Save(PictDir & "16361-60100.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
 
         ' The logo is saved as a BMP file, while every other sample picture is saved as a JPG
@@ -208,17 +224,20 @@ Partial Public Class ReportTutor
         Mydir = Trim(Dir("C:\TOPEXP\LOGOSAMPLE.BMP", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicLogoA.Image)
-            bm_source.Save("C:\TOPEXP\LOGOSAMPLE.BMP")
+            bm_source.Save("C:\TOPEXP\LOGOSAMPLE.BMP", ImageFormat.Bmp)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir("C:\TOPEXP\PIQTSAMPLE.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicSignA.Image)
-            bm_source.Save("C:\TOPEXP\PIQTSAMPLE.JPG")
+            bm_source.Save("C:\TOPEXP\PIQTSAMPLE.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
         Mydir = Trim(Dir("C:\TOPEXP\ORDERSAMPLE.JPG", FileAttribute.Normal))
         If Mydir = "" Then
             bm_source = New Bitmap(PicOrderA.Image)
-            bm_source.Save("C:\TOPEXP\ORDERSAMPLE.JPG")
+            bm_source.Save("C:\TOPEXP\ORDERSAMPLE.JPG", ImageFormat.Jpeg)
+            bm_source.Dispose()
         End If
 
         'PI TRAIN
