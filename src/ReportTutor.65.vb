@@ -6,9 +6,7 @@ Partial Public Class ReportTutor
 
         ' Release the open recordset and connection before the form is disposed.
         CloseRsConn()
-        Me.Dispose()
         Me.Visible = False
-        Me.Close()
         EXPALL.Show()
 
 
