@@ -157,7 +157,7 @@ Partial Public Class ReportTutor
             Text38.Text = 0
         End If
         If Trim(Text33.Text) = "" Then
-            Text33.Text = Format(Today, "MM.DD, YYYY")
+            Text33.Text = Format(Today, "MM.dd, yyyy")
         End If
         If Trim(Text39.Text) = "" Then
             Text39.Text = 0
@@ -204,7 +204,7 @@ Partial Public Class ReportTutor
     Private Sub CmdSave_Click1(sender As System.Object, e As System.EventArgs) Handles CmdSave.Click
         ' Numbers for customer and country must not be blank, and both rates must be nonzero,
         ' before any symbol cleanup or save runs.
-        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or Trim(Text38.Text) = 0 Then
+        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or Val(Trim(Text38.Text)) = 0 Then
             MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
             Exit Sub
         End If
