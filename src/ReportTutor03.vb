@@ -18,7 +18,7 @@ Partial Public Class ReportTutor
         ' previous page.
         DGd1.Rows.Clear()
         Top = 0
-        Left = Left + ScrRate2 * 50
+        Left = ScrRate2 * 50
         Height = ScrRate * 7200
         Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
