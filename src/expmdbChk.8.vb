@@ -475,7 +475,7 @@ Partial Public Class ExpMdbChk
             If Para = "ALLCSCNFA" Then
                 OCNTY = Trim(TxtCnty.Text)
                 OCSTM = Trim(TxtCstm.Text)
-                OMFA = Trim(Label23.Text)
+                OMFA = Trim(TxtFcty.Text)
             End If
         End If
 
@@ -491,7 +491,7 @@ Partial Public Class ExpMdbChk
             If Para = "ALLCSCNFA" Then
                 OCNTY = Trim(TxtCnty.Text)
                 OCSTM = Trim(TxtCstm.Text)
-                OMFA = Trim(Label23.Text)
+                OMFA = Trim(TxtFcty.Text)
                 Call AllCsCnFaItemSeek()
             End If
         End If
