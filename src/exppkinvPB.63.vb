@@ -311,9 +311,9 @@ Partial Public Class ExpPkinvPB
         ' has been read, so these lookups must keep this order.
         VDA = Trim(UpLtrRs.Fields(VDB).Value)
         ' A blank field drops the group and its scale word, so a zero group adds nothing to the
-        ' sentence.
+        ' sentence, except that THOUSAND stays after a hundred-thousands word.
         If VDA <> "" Then
-            VDA = " " & Trim(UpLtrRs.Fields(VDB).Value) & " MILLON"
+            VDA = " " & Trim(UpLtrRs.Fields(VDB).Value) & " MILLION"
         Else
             VDA = Space(0)
         End If
@@ -327,7 +327,7 @@ Partial Public Class ExpPkinvPB
         If VDB <> "" Then
             VDB = " " & Trim(UpLtrRs.Fields(VDD).Value) & " THOUSAND"
         Else
-            VDB = Space(0)
+            If VDE <> "" Then VDB = " THOUSAND" Else VDB = Space(0)
         End If
         VDC = Trim(UpLtrRs.Fields(VDF).Value)
         If VDC <> "" Then
@@ -462,6 +462,20 @@ Partial Public Class ExpPkinvPB
                 oXL.Range(Range1).Value = Me.Controls("Text8" & SSS).Text
                 PAGEREST = PAGEREST - LINH
             Else
+                '--- Paga Pie --- 
+                If PAGEREST < 0 Then PAGEREST = 0
+                RowTrn = RowTrn + 1
+                Range1 = "A" & RowTrn
+                Range2 = "K" & RowTrn
+                oXL.Range(Range1, Range2).Merge()
+                oXL.Range(Range1).HorizontalAlignment = 4
+                oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN" : oXL.Range(Range1).Font.Size = 10
+                oXL.Range(Range1, Range2).Cells.Borders(8).LineStyle = 9
+                oXL.Range(Range1).RowHeight = LINH + PAGEREST
+                oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & Space(5)
+                Pag = Pag + 1
+                SignHeight = SignHeight + PAGEHIGH
+                PAGEREST = PAGEHIGH
                 MTIT = "2" : ExcelTitle()
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 RowTrn = RowTrn + 1
