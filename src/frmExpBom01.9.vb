@@ -54,7 +54,9 @@ Partial Public Class FrmExpBom01
                         ' the Requery and Seek below.
                         Do While EX
                             Rs2.MoveNext()
-                            If Rs2.Fields("OURNBR").Value <> PageEndItem Then
+                            If Rs2.EOF Then
+                                EX = False
+                            ElseIf Rs2.Fields("OURNBR").Value <> PageEndItem Then
                                 PageEndItem = Rs2.Fields("OURNBR").Value
                                 EX = False
                             End If
