@@ -78,25 +78,25 @@ Partial Public Class FrmMegaMaStm
             If Rs2.Fields("PREOPENDTE").Value = 0 Then
                 ExpModule1.Text1(9).Text = ""
             Else
-                ExpModule1.Text1(9).Text = Format(Rs2.Fields("PREOPENDTE").Value, "YYYY/MM/DD")
+                ExpModule1.Text1(9).Text = Format(Rs2.Fields("PREOPENDTE").Value, "yyyy/MM/dd")
             End If
 
             If Rs2.Fields("OPENDTE").Value = 0 Then
                 ExpModule1.Text1(10).Text = ""
             Else
-                ExpModule1.Text1(10).Text = Format(Rs2.Fields("OPENDTE").Value, "YYYY/MM/DD")
+                ExpModule1.Text1(10).Text = Format(Rs2.Fields("OPENDTE").Value, "yyyy/MM/dd")
             End If
 
             If Rs2.Fields("PREDONEDTE").Value = 0 Then
                 ExpModule1.Text1(11).Text = ""
             Else
-                ExpModule1.Text1(11).Text = Format(Rs2.Fields("PREDONEDTE").Value, "YYYY/MM/DD")
+                ExpModule1.Text1(11).Text = Format(Rs2.Fields("PREDONEDTE").Value, "yyyy/MM/dd")
             End If
 
             If Rs2.Fields("DONEDTE").Value = 0 Then
                 ExpModule1.Text1(12).Text = ""
             Else
-                ExpModule1.Text1(12).Text = Format(Rs2.Fields("DONEDTE").Value, "YYYY/MM/DD")
+                ExpModule1.Text1(12).Text = Format(Rs2.Fields("DONEDTE").Value, "yyyy/MM/dd")
             End If
 
             ExpModule1.Text1(13).Text = Trim(Rs2.Fields("MATNME04").Value)
@@ -174,7 +174,7 @@ Partial Public Class FrmMegaMaStm
         ExpModule1.Text1(4).MaxLength = 1
 
         ' Label1(70) sits 100 units right of the one-character group box and names the group. Any
-        ' value other than 3 gets the same caption as 2.
+        ' value other than 2 or 3 gets the wood-mold caption.
         ExpModule1.Label1(70).Visible = True
         ExpModule1.Label1(70).Top = ExpModule1.Label1(4).Top
         ExpModule1.Label1(70).Left = ExpModule1.Text1(4).Left + ExpModule1.Text1(4).Width + ScrRate2 * 100
@@ -182,7 +182,7 @@ Partial Public Class FrmMegaMaStm
         ExpModule1.Label1(70).Width = ScrRate2 * 2000
 
         If Trim(ExpModule1.Text1(4).Text) = "2" Then
-            ExpModule1.Label1(70).Text = "木模群"
+            ExpModule1.Label1(70).Text = "鋼模群"
         Else
             If Trim(ExpModule1.Text1(4).Text) = "3" Then
                 ExpModule1.Label1(70).Text = "合模群"
