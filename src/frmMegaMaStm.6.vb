@@ -94,7 +94,7 @@ Partial Public Class FrmMegaMaStm
                             PageBeginItem = PageBeginItem
                         Else
                             Rs1.AddNew()
-                            Rs1.Fields("DESCODE").Value = TxtNbr(2).Text
+                            Rs1.Fields("DESCODE").Value = Trim(TxtNbr(2).Text)
                             ' Fields 1 to 22 are copied from Text1(0) to Text1(21), one box lower
                             ' than the field number. Every field past 22 is saved as an empty
                             ' string.
