@@ -204,7 +204,7 @@ Partial Public Class ExpOrigin
         ' hundred-thousands word.
         B4 = Trim(UpLtrRs.Fields(Ch11).Value)
         If B4 <> "" Then
-            B4 = " " & Trim(UpLtrRs.Fields(Ch11).Value) & " MILLON"
+            B4 = " " & Trim(UpLtrRs.Fields(Ch11).Value) & " MILLION"
         Else
             B4 = Space(0)
         End If

@@ -250,7 +250,7 @@ Partial Public Class ExpOrigin
         UpLtrRs.MoveFirst()
         tamli = Trim(UpLtrRs.Fields(tam).Value)
         If tamli <> "" Then
-            tamli = " " & Trim(UpLtrRs.Fields(tam).Value) & " MILLON"
+            tamli = " " & Trim(UpLtrRs.Fields(tam).Value) & " MILLION"
         Else
             tamli = Space(0)
         End If

@@ -560,9 +560,10 @@ Partial Public Class ExpPkInvP
             ExpOdrToHistory.UpLtrRs.MoveFirst()
             e = Trim(ExpOdrToHistory.UpLtrRs.Fields(a).Value)
             ' When the looked-up value trims to empty, the whole group is left out, including its
-            ' MILLON, HUNDRED or THOUSAND word.
+            ' MILLION, HUNDRED or THOUSAND word, except that THOUSAND stays after a hundred-thousands
+            ' word.
             If e <> "" Then
-                e = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(a).Value) & " MILLON"
+                e = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(a).Value) & " MILLION"
             Else
                 e = Space(0)
             End If
@@ -579,7 +580,7 @@ Partial Public Class ExpPkInvP
             If d1 <> "" Then
                 d1 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(c).Value) & " THOUSAND"
             Else
-                d1 = Space(0)
+                If f <> "" Then d1 = " THOUSAND" Else d1 = Space(0)
             End If
             z = Trim(ExpOdrToHistory.UpLtrRs.Fields(d).Value)
             If z <> "" Then

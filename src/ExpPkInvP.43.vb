@@ -589,11 +589,11 @@ Partial Public Class ExpPkInvP
         Dim OOO, OOO1, OOO2, OOO3, OOO4, OOO5 As Object
         UpLtrRs.MoveFirst()
         OOO = Trim(UpLtrRs.Fields(PPP).Value)
-        If OOO <> "" Then : OOO = " " & Trim(UpLtrRs.Fields(PPP).Value) & " MILLON" : Else : OOO = Space(0) : End If
+        If OOO <> "" Then : OOO = " " & Trim(UpLtrRs.Fields(PPP).Value) & " MILLION" : Else : OOO = Space(0) : End If
         OOO1 = Trim(UpLtrRs.Fields(PPP1).Value)
         If OOO1 <> "" Then : OOO1 = " " & Trim(UpLtrRs.Fields(PPP1).Value) & " HUNDRED" : Else : OOO1 = Space(0) : End If
         OOO2 = Trim(UpLtrRs.Fields(PPPP).Value)
-        If OOO2 <> "" Then : OOO2 = " " & Trim(UpLtrRs.Fields(PPPP).Value) & " THOUSAND" : Else : OOO2 = Space(0) : End If
+        If OOO2 <> "" Then : OOO2 = " " & Trim(UpLtrRs.Fields(PPPP).Value) & " THOUSAND" : ElseIf OOO1 <> "" Then : OOO2 = " THOUSAND" : Else : OOO2 = Space(0) : End If
         OOO3 = Trim(UpLtrRs.Fields(PPPP1).Value)
         If OOO3 <> "" Then : OOO3 = " " & Trim(UpLtrRs.Fields(PPPP1).Value) & " HUNDRED" : Else : OOO3 = Space(0) : End If
         OOO4 = Trim(UpLtrRs.Fields(PPPP2).Value)

@@ -434,7 +434,7 @@ SRPPK010:
         ' When the word is blank, the whole group is left out, including its scale word.
         T8 = Trim(UpLtrRs.Fields(Trim(T1)).Value)
         If T8 <> "" Then
-            T8 = " " & Trim(UpLtrRs.Fields(Trim(T1)).Value) & " MILLON"
+            T8 = " " & Trim(UpLtrRs.Fields(Trim(T1)).Value) & " MILLION"
         Else
             T8 = Space(0)
         End If

@@ -373,7 +373,7 @@ Partial Public Class ExpPkInvP
             ExpOdrToHistory.UpLtrRs.MoveFirst()
             XStr1 = Trim(ExpOdrToHistory.UpLtrRs.Fields(LtrKey1).Value)
             ' A group whose looked-up text trims to blank is left out, with no scale word, so no
-            ' stray "MILLION" or "HUNDRED" is printed.
+            ' stray "MILLION" or "HUNDRED" is printed. THOUSAND stays after a hundred-thousands word.
             If XStr1 <> "" Then
                 XStr1 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(LtrKey1).Value) & " MILLION"
             Else
@@ -391,7 +391,7 @@ Partial Public Class ExpPkInvP
             If XStr3 <> "" Then
                 XStr3 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(LtrKey3).Value) & " THOUSAND"
             Else
-                XStr3 = Space(0)
+                If XStr2 <> "" Then XStr3 = " THOUSAND" Else XStr3 = Space(0)
             End If
 
             XStr4 = Trim(ExpOdrToHistory.UpLtrRs.Fields(LtrKey4).Value)
@@ -555,6 +555,22 @@ Partial Public Class ExpPkInvP
                         oXL.Range(Range1).Value = Me.Controls.Item("Text8" & II).Text
                         PAGEREST = PAGEREST - LINH
                     Else
+                        If PAGEREST < 0 Then
+                            PAGEREST = 0
+                        End If
+                        RowTrn = RowTrn + 1
+                        Range1 = "A" & RowTrn
+                        Range2 = "J" & RowTrn
+                        oXL.Range(Range1, Range2).Merge()
+                        oXL.Range(Range1).HorizontalAlignment = 4
+                        oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
+                        oXL.Range(Range1).Font.Size = 10
+                        oXL.Range(Range1, Range2).Cells.Borders(8).LineStyle = 9
+                        oXL.Range(Range1).RowHeight = LINH + PAGEREST
+                        oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "     "
+                        Pag = Pag + 1
+                        SignHeight = SignHeight + PAGEHIGH
+                        PAGEREST = PAGEHIGH
                         MTIT = "2"
                         ExcelTitle()
                         XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)

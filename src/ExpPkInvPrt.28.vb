@@ -375,13 +375,14 @@ Partial Public Class ExpPkInvPrt
             Call OpenUpLtrFile()
             UpLtrRs.MoveFirst()
             ' Only the first record of UpLtrRs is read. A group whose field trims to empty is left
-            ' out together with its scale word.
+            ' out together with its scale word, except that THOUSAND stays after a hundred-thousands
+            ' word.
             ll1 = Trim(UpLtrRs.Fields(HHM1).Value)
-            If ll1 <> "" Then ll1 = " " & Trim(UpLtrRs.Fields(HHM1).Value) & " MILLON" Else ll1 = Space(0)
+            If ll1 <> "" Then ll1 = " " & Trim(UpLtrRs.Fields(HHM1).Value) & " MILLION" Else ll1 = Space(0)
             ll2 = Trim(UpLtrRs.Fields(HHM2).Value)
             If ll2 <> "" Then ll2 = " " & Trim(UpLtrRs.Fields(HHM2).Value) & " HUNDRED" Else ll2 = Space(0)
             ll3 = Trim(UpLtrRs.Fields(HHM3).Value)
-            If ll3 <> "" Then ll3 = " " & Trim(UpLtrRs.Fields(HHM3).Value) & " THOUSAND" Else ll3 = Space(0)
+            If ll3 <> "" Then ll3 = " " & Trim(UpLtrRs.Fields(HHM3).Value) & " THOUSAND" Else If ll2 <> "" Then ll3 = " THOUSAND" Else ll3 = Space(0)
             ll4 = Trim(UpLtrRs.Fields(HHM4).Value)
             If ll4 <> "" Then ll4 = " " & Trim(UpLtrRs.Fields(HHM4).Value) & " HUNDRED" Else ll4 = Space(0)
             ll5 = Trim(UpLtrRs.Fields(HHM5).Value)

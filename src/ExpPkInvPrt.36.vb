@@ -619,14 +619,14 @@ Partial Public Class ExpPkInvPrt
         ' method opens it anew. The words are read from its first row only.
         OpenUpLtrFile()
         ExpOdrToHistory.UpLtrRs.MoveFirst()
-        ' An empty field value drops the whole group, along with its MILLON, HUNDRED or THOUSAND
-        ' word. A zero group therefore leaves no words behind.
+        ' An empty field value drops the whole group, along with its MILLION, HUNDRED or THOUSAND
+        ' word, except that THOUSAND stays after a hundred-thousands word.
         a1 = Trim(ExpOdrToHistory.UpLtrRs.Fields(b1).Value)
 
         If a1 = "" Then
             a1 = Space(0)
         Else
-            a1 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(b1).Value) & " MILLON"
+            a1 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(b1).Value) & " MILLION"
         End If
         a2 = Trim(ExpOdrToHistory.UpLtrRs.Fields(b2).Value)
 
@@ -638,7 +638,7 @@ Partial Public Class ExpPkInvPrt
         a3 = Trim(ExpOdrToHistory.UpLtrRs.Fields(b3).Value)
 
         If a3 = "" Then
-            a3 = Space(0)
+            If a2 <> "" Then a3 = " THOUSAND" Else a3 = Space(0)
         Else
             a3 = " " & Trim(ExpOdrToHistory.UpLtrRs.Fields(b3).Value) & " THOUSAND"
         End If

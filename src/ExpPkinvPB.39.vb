@@ -476,13 +476,14 @@ PRCEXCEL:
         OpenUpLtrFile()
         UpLtrRs.MoveFirst()
         ' Only the first record of UpLtrRs is read, and its M00..M99 columns supply the word for
-        ' each group. A group whose word field is blank is dropped together with its scale word.
+        ' each group. A group whose word field is blank is dropped together with its scale word,
+        ' except that THOUSAND stays after a hundred-thousands word.
         Q11 = Trim(UpLtrRs.Fields(Q1).Value)
-        If Q11 <> "" Then Q11 = " " & Trim(UpLtrRs.Fields(Q1).Value) & " MILLON" Else Q11 = Space(0)
+        If Q11 <> "" Then Q11 = " " & Trim(UpLtrRs.Fields(Q1).Value) & " MILLION" Else Q11 = Space(0)
         Q12 = Trim(UpLtrRs.Fields(Q2).Value)
         If Q12 <> "" Then Q12 = " " & Trim(UpLtrRs.Fields(Q2).Value) & " HUNDRED" Else Q12 = Space(0)
         Q13 = Trim(UpLtrRs.Fields(Q3).Value)
-        If Q13 <> "" Then Q13 = " " & Trim(UpLtrRs.Fields(Q3).Value) & " THOUSAND" Else Q13 = Space(0)
+        If Q13 <> "" Then Q13 = " " & Trim(UpLtrRs.Fields(Q3).Value) & " THOUSAND" Else If Q12 <> "" Then Q13 = " THOUSAND" Else Q13 = Space(0)
         Q14 = Trim(UpLtrRs.Fields(Q4).Value)
         If Q14 <> "" Then Q14 = " " & Trim(UpLtrRs.Fields(Q4).Value) & " HUNDRED" Else Q14 = Space(0)
         Q15 = Trim(UpLtrRs.Fields(Q5).Value)

@@ -473,10 +473,11 @@ Partial Public Class ExpPkinvPB
         ExpOdrToHistory.UpLtrRs.MoveFirst()
         ' The words come from the first record of UpLtrRs only; the column is picked by the field
         ' name built above. If a field trims to empty, its whole group is dropped, scale word
-        ' included. That keeps zero groups out of the sentence.
+        ' included, except that THOUSAND stays after a hundred-thousands word. That keeps zero
+        ' groups out of the sentence.
         MON = VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT1).Value)
         If MON <> "" Then
-            MON = " " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT1).Value) & " MILLON"
+            MON = " " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT1).Value) & " MILLION"
         Else
             MON = VB.Space(0)
         End If
@@ -490,7 +491,7 @@ Partial Public Class ExpPkinvPB
         If UEN <> "" Then
             UEN = " " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT3).Value) & " THOUSAND"
         Else
-            UEN = VB.Space(0)
+            If HUD <> "" Then UEN = " THOUSAND" Else UEN = VB.Space(0)
         End If
         HUD1 = VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT4).Value)
         If HUD1 <> "" Then
@@ -512,7 +513,7 @@ Partial Public Class ExpPkinvPB
         End If
         ExpOdrToHistory.UpLtrRs.Close()
         ExpOdrToHistory.UpLtrConn.Close()
-        ' For TTPKG 1234567 this reads "SAY TOTAL:" followed by the words in M01 with MILLON, M02
+        ' For TTPKG 1234567 this reads "SAY TOTAL:" followed by the words in M01 with MILLION, M02
         ' with HUNDRED, M34 with THOUSAND, M05 with HUNDRED, then M67, and finally the Text51 unit
         ' and "ONLY.".
         VOTP1 = "SAY TOTAL: " & MON & HUD & UEN & HUD1 & MEY1 & CEN & " " & VB.Trim(Text51.Text) & " ONLY."

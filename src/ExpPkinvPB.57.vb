@@ -454,7 +454,7 @@ Partial Public Class ExpPkinvPB
         ' leading space, so the parts join with single spaces.
         CCOTHH = Trim(UpLtrRs.Fields(CCOTH).Value)
         If CCOTHH <> "" Then
-            CCOTHH = Space(1) & Trim(UpLtrRs.Fields(CCOTH).Value) & " MILLON"
+            CCOTHH = Space(1) & Trim(UpLtrRs.Fields(CCOTH).Value) & " MILLION"
         Else
             CCOTHH = Space(0)
         End If
