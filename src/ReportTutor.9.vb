@@ -174,7 +174,7 @@ Partial Public Class ReportTutor
             Rs2.Fields.Item("SDMK10").Value = SIMK10
             If Trim(Text332.Text) = "" Then Rs2.Fields.Item("TERM1").Value = "" Else Rs2.Fields.Item("TERM1").Value = Text332.Text
             If Trim(Text333.Text) = "" Then Rs2.Fields.Item("TERM2").Value = "" Else Rs2.Fields.Item("TERM2").Value = Text333.Text
-            If Trim(Text334.Text) = "" Then Rs2.Fields.Item("TERM2").Value = "" Else Rs2.Fields.Item("TERM2").Value = Text333.Text
+            If Trim(Text334.Text) = "" Then Rs2.Fields.Item("TERM3").Value = "" Else Rs2.Fields.Item("TERM3").Value = Text334.Text
             ' PUMRK keeps only "S" or "X", in upper case, e.g. " s " is stored as "S". Anything
             ' else is stored as "".
             If UCase(Trim(Text331.Text)) = "S" Or UCase(Trim(Text331.Text)) = "X" Then Rs2.Fields.Item("PUMRK").Value = UCase(Trim(Text331.Text)) Else Rs2.Fields.Item("PUMRK").Value = ""
@@ -270,7 +270,7 @@ Partial Public Class ReportTutor
             Rs2.Fields.Item("SDMK10").Value = SIMK10
             If Trim(Text332.Text) = "" Then Rs2.Fields.Item("TERM1").Value = "" Else Rs2.Fields.Item("TERM1").Value = Text332.Text
             If Trim(Text333.Text) = "" Then Rs2.Fields.Item("TERM2").Value = "" Else Rs2.Fields.Item("TERM2").Value = Text333.Text
-            If Trim(Text334.Text) = "" Then Rs2.Fields.Item("TERM2").Value = "" Else Rs2.Fields.Item("TERM2").Value = Text333.Text
+            If Trim(Text334.Text) = "" Then Rs2.Fields.Item("TERM3").Value = "" Else Rs2.Fields.Item("TERM3").Value = Text334.Text
             If UCase(Trim(Text331.Text)) = "S" Or UCase(Trim(Text331.Text)) = "X" Then Rs2.Fields.Item("PUMRK").Value = UCase(Trim(Text331.Text)) Else Rs2.Fields.Item("PUMRK").Value = ""
             ' MPUMK can only be "S", "X" or "".
             MPUMK = Rs2.Fields.Item("PUMRK").Value
