@@ -95,11 +95,11 @@ Partial Public Class ExpPiQtStm
                     Exit Sub
                 End If
             Else
-                ' The two rate boxes are compared with the number 0, not with blank text. Or does
+                ' The two rate boxes are read with Val, so a blank rate counts as 0. Or does
                 ' not short-circuit, so every box in this test is read.
                 If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or _
-                       Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or _
-                       Trim(Text38.Text) = 0 Then
+                       Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or _
+                       Val(Trim(Text38.Text)) = 0 Then
                     MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
                 Else
                     ' T1 is reset so the next Enter starts again from Text30.
@@ -252,8 +252,8 @@ Partial Public Class ExpPiQtStm
                     ' record is added.
                     If Trim(Text30.Text) = "" Or _
                         Trim(Text31.Text) = "" Or _
-                        Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or _
-                        Trim(Text38.Text) = 0 Then
+                        Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or _
+                        Val(Trim(Text38.Text)) = 0 Then
                         MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
                     Else
                         T1 = 0
@@ -297,8 +297,8 @@ Partial Public Class ExpPiQtStm
                 Timer1.Enabled = False
                 T1 = 0
                 If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or _
-                    Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or _
-                    Trim(Text38.Text) = 0 Then
+                    Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or _
+                    Val(Trim(Text38.Text)) = 0 Then
                     MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
                 Else
                     T1 = 0

@@ -192,7 +192,7 @@ Partial Public Class ExpPiQtStm
             Text38.Text = 0
         End If
         If Trim(Text33.Text) = "" Then '發文日期
-            Text33.Text = Format(Today, "MM.DD, YYYY")
+            Text33.Text = Format(Today, "MM.dd, yyyy")
         End If
         If Trim(Text39.Text) = "" Then
             Text39.Text = 0
@@ -257,7 +257,7 @@ Partial Public Class ExpPiQtStm
     Private Sub CmdSave_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
         ' Codes and rates are checked before any character cleaning. Nothing is changed when this
         ' check fails.
-        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or Trim(Text38.Text) = 0 Then
+        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or Val(Trim(Text38.Text)) = 0 Then
             MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
             Exit Sub
         End If
