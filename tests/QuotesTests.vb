@@ -183,6 +183,22 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' A new quotation whose rate box is left blank is refused with the rule message, not stopped by a cast error.
+    <Fact>
+    Public Sub Q01_BlankRate_IsRefusedWithTheRuleMessage()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            Assert.Contains("輸入規則不合", String.Join("|", t.Messages))
+            Assert.Empty(Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER FROM QTRECORD"))
+        End Using
+    End Sub
+
     ' Q02 (P02 runs the same screens on a P/I), then Q03 and Q05 printed from the modified quotation.
     <Fact>
     Public Sub Q02_Q03_Q05_ModifyAndPrintQuotation()
@@ -390,6 +406,23 @@ Public Class QuotesTests
             t.Click(f.CmdSave)
             Assert.Equal({"Q001/FOB TAIPEI"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TERMS FROM QTRECORD"))
             Assert.True(Visible("EXPALL"))
+        End Using
+    End Sub
+
+    ' A quotation stored without a date opens in the record screen with today's date, month.day, year.
+    <Fact>
+    Public Sub Q16_StoredDateBlank_ShowsTodaysDate()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\QTRECORD.MDB"), "QTRECORD")
+            rs.Fields("DATE").Value = ""
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdQtA7)
+            Dim f = t.Forms.ExpPiQtStm
+            GridClick(f.DGd1, 0)
+            Assert.Equal(Format(Today, "MM.dd, yyyy"), f.Text33.Text)
         End Using
     End Sub
 

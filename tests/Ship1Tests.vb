@@ -334,6 +334,18 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' An invoice total of 100,000 is printed in words as ONE HUNDRED THOUSAND, not ONE HUNDRED.
+    <Fact>
+    Public Sub K04_PrintCommercialInvoiceOfOneHundredThousand()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            rs.Fields("QUP").Value = 999.25 : rs.Fields("UPCBC").Value = 999.25 : rs.Fields("UPINV").Value = 999.25 : rs.Update() : rs.Close()
+            Dim text = PrintDoc(t, Login(t), 1)
+            Assert.Contains("TOTAL:  .......  US$100,000.00", text)
+            Assert.Contains("SAY TOTAL: U. S. DOLLARS ONE HUNDRED THOUSAND ONLY.", text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K05_PrintWeightList()
         Using t As New TestSupport(PkData)
@@ -1029,6 +1041,28 @@ Partial Public Class Ship1Tests
             Dim sheet = SheetText(f)
             Assert.Contains("A=1. | B=A100 | D=WIDGET A100 | E=WIDGET A100 | F=100 | G=PCS | H=US$ | J=US$ | K=0.00", sheet)
             Assert.Contains("A=FINAL TOTAL:  ........  US$90.00", sheet)
+        End Using
+    End Sub
+
+    ' An invoice total of 1,100,000: the amount in words reads MILLION and keeps THOUSAND after the hundred-thousands word.
+    <Fact>
+    Public Sub K22_TotalOfOneMillionOneHundredThousandInWords_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            rs.Fields("QUP").Value = 10999.25 : rs.Fields("UPCBC").Value = 10999.25 : rs.Fields("UPINV").Value = 10999.25 : rs.Update() : rs.Close()
+            Dim exp = Login(t)
+            CaseType = "ST"
+            t.Click(exp.CmdPkgA5)
+            Dim f = t.Forms.ExpPkinvPB
+            ClickRow(f.DGd1, 0)
+            t.Answers.Enqueue("1")
+            f.OptDocKind5.Checked = True
+            t.Click(f.CmdDocKind)
+            t.Click(f.CmdPrtSend)
+            t.Click(f.CmdAray0)
+            Dim sheet = SheetText(f)
+            Assert.Contains("A=FINAL TOTAL:  ........  US$1,100,000.00", sheet)
+            Assert.Contains(" ONE MILLION ONE HUNDRED THOUSAND ONLY.", sheet)
         End Using
     End Sub
 

@@ -252,6 +252,24 @@ Public Class TutorMfaTests
         End Using
     End Sub
 
+    ' 下一頁 [A000] on the last page of the finished-goods list (one product) shows that page again.
+    <Fact>
+    Public Sub Bom_NextPageOnTheLastFinishedGoodsPage_ShowsItAgain()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            MouseClick(ExpModule1.Cmd0(7))
+            t.Click(cmb.CmdMaStmA1)
+            Dim frm = t.Forms.FrmExpBom01
+            MouseClick(ExpModule1.Cmd0(0))
+            Dim first = frm.DGd1.Rows(0).Cells(0).Value
+            MouseClick(ExpModule1.Cmd1(1))
+            Assert.Equal(first, frm.DGd1.Rows(0).Cells(0).Value)
+            Assert.Equal(15, frm.DGd1.Rows.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MaterialMaster_TwoMaterialsAdded_AreStoredAndListed()
         Using t As New TestSupport()
@@ -635,6 +653,33 @@ Public Class TutorMfaTests
             Assert.Equal("TEST", pi("TLE"))
             Assert.Equal("KUWAIT", pi("COUNTRY"))
             Assert.True(File.Exists(t.FilePath(OPIDIR & "PIC-PITEST.MDB")))
+        End Using
+    End Sub
+
+    ' The tutorial's P/I for a customer with a second and a third term keeps each term in its own column.
+    <Fact>
+    Public Sub ReportTutorial_CustomerWithThirdTerm_PiKeepsItAsTerm3()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            t.Click(exp.CmdBig)
+            t.Click(exp.CmdDoBig)
+            t.Click(exp.CmdRpt0)
+            Dim rt = t.Forms.ReportTutor
+            MouseClick(rt.CmdNextPage)
+            Dim rs = t.OpenTable(OCstmDir & "CSTMLIST.MDB", "CSTMLIST")
+            Do Until Trim(rs.Fields("SNME").Value) = "TEST"
+                rs.MoveNext()
+            Loop
+            rs.Fields("TERM2").Value = "NET 30"
+            rs.Fields("TERM3").Value = "NO PARTIAL"
+            rs.Update()
+            rs.Close()
+            For Each b In {rt.CmdNextStep, rt.CmdNextPage, rt.Cmd010, rt.CmdNextStep, rt.CmdNextPage, rt.CmdSave}
+                MouseClick(b)
+            Next
+            Dim pi = TestSupport.Rows(OperDir & "PIRECORD.MDB", "SELECT TERM2, TERM3 FROM PIRECORD WHERE PINUMBER='PIC-PITEST'").Single()
+            Assert.Equal("NET 30", pi("TERM2"))
+            Assert.Equal("NO PARTIAL", pi("TERM3"))
         End Using
     End Sub
 
