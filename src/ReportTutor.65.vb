@@ -2,7 +2,7 @@ Partial Public Class ReportTutor
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ReportTutor_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub ReportTutor_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         ' Release the open recordset and connection before the form is disposed.
         CloseRsConn()

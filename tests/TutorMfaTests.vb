@@ -653,6 +653,9 @@ Public Class TutorMfaTests
             Assert.Equal("TEST", pi("TLE"))
             Assert.Equal("KUWAIT", pi("COUNTRY"))
             Assert.True(File.Exists(t.FilePath(OPIDIR & "PIC-PITEST.MDB")))
+            ' Closing the tutorial's window brings the main menu back.
+            rt.Close()
+            Assert.True(exp.Visible)
         End Using
     End Sub
 
