@@ -41,11 +41,11 @@ Partial Public Class ExpAP
         Rs5.Fields("PINUMBER").Value = OPKPI
         Rs5.Fields("CODE").Value = MADOPIMORETLE
         Rs5.Fields("SNME").Value = MSINM
-        Rs5.Fields("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00.00"))
+        Rs5.Fields("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00"))
 
         ' SAMT is replaced by its rounded value so the discount and net figures below start from
         ' the same amount stored in PSHAMT.
-        SAMT = CDbl(Format(SAMT, "#########0.00.00"))
+        SAMT = CDbl(Format(SAMT, "#########0.00"))
         Rs5.Fields("PKODR").Value = PPINO
         Rs5.Fields("PKNO").Value = OPKBT
         Rs5.Fields("ADVAMT").Value = MADV
@@ -61,8 +61,8 @@ Partial Public Class ExpAP
         Dim SCNT As Object
         ' The discount is the amount times the percentage over 100. For example, 1000 at 5 gives
         ' 50.00. SCNT keeps the same rounded value for the subtraction below.
-        Rs5.Fields("PDCNTAMT").Value = CDbl(Format(((SAMT * MODNT) / 100), "#########0.00.00"))
-        SCNT = CDbl(Format(((SAMT * MODNT) / 100), "#########0.00.00"))
+        Rs5.Fields("PDCNTAMT").Value = CDbl(Format(((SAMT * MODNT) / 100), "#########0.00"))
+        SCNT = CDbl(Format(((SAMT * MODNT) / 100), "#########0.00"))
 
         If Not IsDBNull(Rs5.Fields("TFRMRK").Value) Then
             ' Only the exact value "N " with its trailing space leaves the stored figures
@@ -74,19 +74,19 @@ Partial Public Class ExpAP
                     Rs5.Fields("UNPCNT").Value = UNIP
                     ' Net is (amount - discount) * UNIP / 100. For example, (1000 - 50) * 80 / 100
                     ' = 760.00. With MtaxAR 0.05, tax is 38.00 and the invoice total is 798.00.
-                    Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00.00"))
-                    Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
+                    Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00"))
+                    Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
                     ' The invoice total adds the two rounded parts, so it equals UNNETAMT plus
                     ' UNTAXAMT.
-                    Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
+                    Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
                 Else
                     ' A trimmed "Y" or "y" forces the figures to be worked out again over an
                     ' existing net amount.
                     If Trim(PREO) = "Y" Or Trim(PREO) = "y" Then
                         Rs5.Fields("UNPCNT").Value = UNIP
-                        Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00.00"))
-                        Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
-                        Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
+                        Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00"))
+                        Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
+                        Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
                     End If
                 End If
             End If
@@ -95,9 +95,9 @@ Partial Public Class ExpAP
             ' recalculates while the net amount is zero.
             Rs5.Fields("TFRMRK").Value = ""
             Rs5.Fields("UNPCNT").Value = UNIP
-            Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00.00"))
-            Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
-            Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00.00"))
+            Rs5.Fields("UNNETAMT").Value = CDbl(Format((((SAMT - SCNT) * UNIP) / 100), "#########0.00"))
+            Rs5.Fields("UNTAXAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
+            Rs5.Fields("UNINVAMT").Value = CDbl(Format(((((SAMT - SCNT) * UNIP) / 100)), "#########0.00")) + CDbl(Format(((((SAMT - SCNT) * UNIP) / 100) * MtaxAR), "#########0.00"))
         End If
         ' The reference is the posting date as eight digits yyyyMMdd followed by the
         ' UNINVAMTARFOUR value. ARDATEPOSINO stores the same string.
