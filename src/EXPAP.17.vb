@@ -16,15 +16,15 @@ Partial Public Class ExpAP
         ' Each pass measures every Rs4 row at the current font size. If the columns leave 16 or
         ' more twips spare, the gap size is set and the loop ends; otherwise the font shrinks by
         ' one point and everything is measured again.
-        Do While DifLen < 15
+        Do While DifLen < 16
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
             FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0
-            FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0
+            FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldLen12 = 0
 
             FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0
 
-            TAMT = 0 : PIRECNO = 1
+            TAMT = 0 : PIRECNO = 1 : SAMT = 0
 
             Rs4.MoveFirst()
             ' These hidden text boxes only hold measured widths as text; CDbl reads each one back
@@ -111,6 +111,7 @@ Partial Public Class ExpAP
                 FONTSZ = FONTSZ - 1
             End If
         Loop
+        SAMT = 0
         ' Each column's text starts EaMLen plus 2 or 3 twips to the right of its left rule, and
         ' the next rule is EaMLen past the end of the widest text.
         FldPnt1 = 400
@@ -119,6 +120,7 @@ Partial Public Class ExpAP
         FldPnt2 = FldChr1 + FldLen1 + EaMLen
         FldChr2 = FldPnt2 + 2 + EaMLen
 
+        FldPnt3 = FldChr2 + FldLen2 + EaMLen
         FldChr3 = FldPnt3 + 2 + EaMLen
 
         FldPnt4 = FldChr3 + FldLen3 + EaMLen
