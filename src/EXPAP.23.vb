@@ -209,7 +209,7 @@ Partial Public Class ExpAP
                 ' MFA holds this record's CODE. All later reset, marking and totalling act on
                 ' every row sharing it.
                 MFA = Rs5.Fields("CODE").Value
-                SOMP = Trim(Rs5.Fields("PAIDMRK").Value)
+                SOMP = If(IsDbNull(Rs5.Fields("PAIDMRK").Value), "", Trim(Rs5.Fields("PAIDMRK").Value))
                 ' NOSAME becomes "Y" only when the stored PAIDMRK disagrees with the payment style
                 ' in OSORM: "J" with "2", or "S" with "1". Every other combination, including an
                 ' empty mark, goes straight on.
@@ -263,6 +263,7 @@ Partial Public Class ExpAP
                             Loop
                         End If
                         NOSAME = "N"
+                        SOMP = ""
                     Else
                         NOSAME = "Y"
                     End If
@@ -382,7 +383,7 @@ Partial Public Class ExpAP
                         Else : Text1(8).Text = ""
                         End If
                         Text1(8).MaxLength = 15
-                        If Not IsDbNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                             ' "###,###,##0.0" gives one decimal with grouping, e.g. 1234567.89
                             ' becomes "1,234,567.9" and 0 becomes "0.0".
                             MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
@@ -390,13 +391,13 @@ Partial Public Class ExpAP
                             MPSHA = Format(0, "###,###,##0.0")
                             Rs5.Fields("PSHAMT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                             MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                         Else
                             MPPAY = Format(0, "###,###,##0.0")
                             Rs5.Fields("PPAIDAMT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                             ' "#0.0#" keeps one or two decimals, e.g. 5 becomes "5.0%" and 2.25
                             ' becomes "2.25%". Zero or null leaves MDNT empty, so the discount
                             ' label shows no rate.
@@ -405,13 +406,13 @@ Partial Public Class ExpAP
                             MDNT = ""
                             Rs5.Fields("DSCNT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                             MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                         Else
                             MDNTA = Format(0, "###,###,##0.0")
                             Rs5.Fields("PDCNTAMT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                             MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                         Else
                             MADVR = Format(0, "###,###,##0.0")
@@ -427,13 +428,13 @@ Partial Public Class ExpAP
                         Else
                             MINRB = ""
                         End If
-                        If Not IsDbNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                             MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                         Else
                             MINAA = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTINA").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                             MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                         Else
                             MINAB = Format(0, "###,###,##0.0")
@@ -449,30 +450,31 @@ Partial Public Class ExpAP
                         Else
                             MOURB = ""
                         End If
-                        If Not IsDbNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                             MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                         Else
                             MOUAA = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTOUTA").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                             MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                         Else
                             MOUAB = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTOUTB").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                             MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                         Else
                             MINVNEA = Format(0, "###,###,##0.0")
                             Rs5.Fields("UNNETAMT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                             MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                         Else
                             MINVTXA = Format(0, "###,###,##0.0")
+                            Rs5.Fields("UNTAXAMT").Value = 0
                         End If
-                        If Not IsDbNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                        If Not IsDbNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                             EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                         Else
                             EUNIP = Format(100, "###,###,##0.0")
@@ -602,6 +604,10 @@ Partial Public Class ExpAP
                                 ' Seek landed. Totals therefore cover only the contiguous run of
                                 ' rows sharing that CODE under the "CODE" index.
                                 If MFA = OFA Then
+                                    For Each NulFld As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                        If IsDbNull(Rs5.Fields(NulFld).Value) Then Rs5.Fields(NulFld).Value = 0
+                                    Next
+                                    Rs5.Update()
                                     NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                     NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                     NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
