@@ -287,6 +287,8 @@ CMDAPEXIT:
             BtnExit.Left = Paneltext4.Left + CMD10P.Width + CMD11P.Width '/pk3/OOO/03
             BtnExit.Height = 40 : BtnExit.Width = 240
             BtnExit.Text = "訂單記錄檔目前沒有任何一筆資料 !! 無法做 !!! 請點此一下返回 !!"
+            AddHandler BtnExit.Click, AddressOf CmdEnd_Click
+            Me.Controls.Add(BtnExit) : BtnExit.BringToFront()
         End If
 
     End Sub
