@@ -11,9 +11,9 @@ Partial Public Class ExpAcnt1Rt
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0
             FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldChr1 = 0
-            ' FldLen12 and SAMT are not cleared here. SAMT is cleared before printing, so this
+            ' FldLen12 and SAMT are cleared on each pass. SAMT is cleared before printing, so this
             ' running sum never reaches a printed subtotal.
-            FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0 : PIRECNO = 1
+            FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0 : PIRECNO = 1 : FldLen12 = 0 : SAMT = 0
             ' Rs4 must have rows: ADO raises an error on MoveFirst when the recordset is empty.
             Rs4.MoveFirst()
             Do While Not Rs4.EOF
