@@ -19,9 +19,9 @@ Partial Public Class ExpAcnt1Rt
             End If
         End If
 
-        ' This runs on every key press in the rate or amount box, not only on Enter, and each pass
+        ' This runs when Enter, Down or Up is pressed in the rate or amount box, and each pass
         ' writes the record with Update.
-        If TB3.TabIndex = 6 Or TB3.TabIndex = 7 Then
+        If (TB3.TabIndex = 6 Or TB3.TabIndex = 7) And (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up) Then
             If IsNumeric(Text3(6).Text) Then
                 ' A rate above 0 wins. The amount box is overwritten with the computed value. With
                 ' rate 5 and ODRAMT 1234, DSCNTAMT = Int(61.7) = 61 and NETAMT = 1173.
@@ -63,8 +63,8 @@ Partial Public Class ExpAcnt1Rt
             Text3(7).Text = Rs6.Fields("DSCNTAMT").Value
         End If
         If e.KeyCode = Keys.Enter Then
-            ' Enter from box 47 or later wraps to box 0.
-            If TB3.TabIndex < 47 Then
+            ' Enter from box 48 wraps to box 0.
+            If TB3.TabIndex < 48 Then
                 ' Moves only when the box name matches "Text" plus its TabIndex.
                 If TB3.Name = "Text" & TB3.TabIndex Then
                     If TB3.TabIndex > 17 Then
