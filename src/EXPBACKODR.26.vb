@@ -208,8 +208,9 @@ Partial Public Class ExpBackOdr
                     FSTPRT = "N"
                     ChoPrinter = PDialog1.PrinterSettings.PrinterName
                     ' This makes the chosen printer the Windows default before a new Printer is
-                    ' created. The Printer object starts on the system default printer.
-                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)
+                    ' created. The Printer object starts on the system default printer, so Shell
+                    ' waits for rundll32 to finish.
+                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                     Printer = New Printer
                 End If
             End If
@@ -350,7 +351,7 @@ Partial Public Class ExpBackOdr
                                     Printer.FontBold = True
                                     ' The page number is right-aligned 300 twips inside the right
                                     ' grid line.
-                                    Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15) - 300
+                                    Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15) - 300
                                     Printer.Print("PAGE   " & Format(Pag, "####"))
                                     Printer.FontBold = False
                                     Printer.DrawWidth = 2
