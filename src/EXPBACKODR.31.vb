@@ -12,9 +12,11 @@ Partial Public Class ExpBackOdr
     Sub ExcelClmTle()
 
         If OptKind1.Checked = True Then
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("標楷體", 11)
             ' XFont is the font the captions are measured with. It must match the font name and
             ' FONTSZ set on the cells, or the width tests stop reflecting what Excel shows.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("標楷體", FONTSZ)
             ' The heading goes on the row after the last one written, and later output continues
             ' from this RowTrn.
@@ -219,7 +221,7 @@ Partial Public Class ExpBackOdr
             Else
                 If FldChr7 + FldChr8 >= g.MeasureString("單 價", XFont).Width * 15 / 129.17118 Then
                     oXL.Range(Range1).RowHeight = g.MeasureString("單 價", XFont).Height * 15 / 19.627 * 1.6
-                    oXL.Range(Range1).Value = "PRICE"
+                    oXL.Range(Range1).Value = "單 價"
                 Else
                     If FldChr7 + FldChr8 >= g.MeasureString("單價", XFont).Width * 15 / 129.17118 Then
                         oXL.Range(Range1).RowHeight = g.MeasureString("單價", XFont).Height * 15 / 19.627 * 1.6
@@ -244,15 +246,15 @@ Partial Public Class ExpBackOdr
             oXL.Range(Range2).Cells.Borders(10).LineStyle = 9 '10=xlEdgeRight
             oXL.Range(Range1, Range2).Cells.Borders(9).LineStyle = 9 '9=xlEdgeBottom
             oXL.Range(Range1, Range2).Cells.Borders(8).LineStyle = 9 '8=xlEdgeTop
-            If FldChr7 + FldChr8 >= g.MeasureString("工廠代碼", XFont).Width * 15 / 129.17118 Then
+            If FldChr9 + FldChr10 >= g.MeasureString("工廠代碼", XFont).Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = g.MeasureString("工廠代碼", XFont).Height * 15 / 19.627 * 1.6
                 oXL.Range(Range1).Value = "工廠代碼"
             Else
-                If FldChr7 + FldChr8 >= g.MeasureString("工 廠", XFont).Width * 15 / 129.17118 Then
+                If FldChr9 + FldChr10 >= g.MeasureString("工 廠", XFont).Width * 15 / 129.17118 Then
                     oXL.Range(Range1).RowHeight = g.MeasureString("工 廠", XFont).Height * 15 / 19.627 * 1.6
                     oXL.Range(Range1).Value = "工 廠"
                 Else
-                    If FldChr7 + FldChr8 >= g.MeasureString("工廠", XFont).Width * 15 / 129.17118 Then
+                    If FldChr9 + FldChr10 >= g.MeasureString("工廠", XFont).Width * 15 / 129.17118 Then
                         oXL.Range(Range1).RowHeight = g.MeasureString("工廠", XFont).Height * 15 / 19.627 * 1.6
                         oXL.Range(Range1).Value = "工廠"
                     Else
@@ -267,9 +269,11 @@ Partial Public Class ExpBackOdr
             PAGEREST = PAGEREST - (g.MeasureString("工廠代碼TOTHAWXYL", XFont).Height * 15 / 19.627 * 1.6)
         End If
         If OptKind0.Checked = True Then
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 11)
             ' Measuring font for the English row. It must stay in step with the Times New Roman
             ' set on each cell below.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
@@ -406,7 +410,7 @@ Partial Public Class ExpBackOdr
                     oXL.Range(Range1).Value = "Description"
                 Else
                     oXL.Range(Range1).RowHeight = g.MeasureString("Descrip", XFont).Height * 15 / 19.627 * 1.6
-                    oXL.Range(Range1).Value = "Describ"
+                    oXL.Range(Range1).Value = "Descrip"
                 End If
             End If
             Range1 = "E" & RowTrn
