@@ -77,7 +77,7 @@ Partial Public Class ExpMix
     Private Sub Text80_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text80.Click
         ' VarA picks this row's box by name, so "Text8" & 0 is the box that was clicked.
         VarA = 0
-        VarB = "R0" & T2 & "0"
+        VarB = "R" & Format(T2, "00") & "0"
         ' Only a trimmed "Y" counts as on, so a blank, "N" or any other text is switched to "Y" on
         ' click.
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
@@ -96,7 +96,7 @@ Partial Public Class ExpMix
     Private Sub Text81_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text81.Click
         ' This handler works the same way as Text80_Click, only for row 1.
         VarA = 1
-        VarB = "R0" & T2 & "1"
+        VarB = "R" & Format(T2, "00") & "1"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -110,7 +110,7 @@ Partial Public Class ExpMix
 
     Private Sub Text82_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text82.Click
         VarA = 2
-        VarB = "R0" & T2 & "2"
+        VarB = "R" & Format(T2, "00") & "2"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -124,7 +124,7 @@ Partial Public Class ExpMix
 
     Private Sub Text83_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text83.Click
         VarA = 3
-        VarB = "R0" & T2 & "3"
+        VarB = "R" & Format(T2, "00") & "3"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -138,7 +138,7 @@ Partial Public Class ExpMix
 
     Private Sub Text84_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text84.Click
         VarA = 4
-        VarB = "R0" & T2 & "4"
+        VarB = "R" & Format(T2, "00") & "4"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -152,7 +152,7 @@ Partial Public Class ExpMix
 
     Private Sub Text85_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text85.Click
         VarA = 5
-        VarB = "R0" & T2 & "5"
+        VarB = "R" & Format(T2, "00") & "5"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -166,7 +166,7 @@ Partial Public Class ExpMix
 
     Private Sub Text86_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text86.Click
         VarA = 6
-        VarB = "R0" & T2 & "6"
+        VarB = "R" & Format(T2, "00") & "6"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -180,7 +180,7 @@ Partial Public Class ExpMix
 
     Private Sub Text87_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text87.Click
         VarA = 7
-        VarB = "R0" & T2 & "7"
+        VarB = "R" & Format(T2, "00") & "7"
         If Trim(Me.Controls("Text8" & VarA).Text) = "Y" Then
             Me.Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
