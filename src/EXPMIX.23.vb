@@ -114,7 +114,7 @@ Partial Public Class ExpMix
                 Me.Text325.Text = Rs2.Fields("SHMK5").Value
                 Me.Text326.Text = Rs2.Fields("SHMK6").Value
                 Me.Text327.Text = Rs2.Fields("SHMK7").Value
-                Me.Text338.Text = Rs2.Fields("SHMK8").Value
+                Me.Text328.Text = Rs2.Fields("SHMK8").Value
                 Me.Text329.Text = Rs2.Fields("SHMK9").Value
                 Me.Text330.Text = Rs2.Fields("SHMK10").Value
                 Me.Text331.Text = Rs2.Fields("OTMKA").Value
@@ -287,6 +287,9 @@ Partial Public Class ExpMix
                 RsOp3 = "N"
                 Rs4.Close()
                 RsOp4 = "N"
+            Else
+                Rs2.Close()
+                RsOp2 = "N"
             End If
             PiHisRs.MoveNext()
         Loop
