@@ -74,7 +74,7 @@ Partial Public Class ExpMix
                     If Rs1.Fields(JJ).Type = 202 Then Rs1.Fields(JJ).Value = "" Else Rs1.Fields(JJ).Value = 0
                 Next
                 Rs1.Update()
-                Rs1.Fields("ITEMREC").Value = 1
+                Rs1.Fields("ITEMREC").Value = 2
                 Rs1.Fields("PICNAME").Value = "PIQTSIGN"
                 If Version = "TW" Then
                     Rs1.Fields("PICDES").Value = "報價單/官票的簽名"
@@ -113,7 +113,7 @@ Partial Public Class ExpMix
                     If Rs1.Fields(JJ).Type = 202 Then Rs1.Fields(JJ).Value = "" Else Rs1.Fields(JJ).Value = 0
                 Next
                 Rs1.Update()
-                Rs1.Fields("ITMREC").Value = Rs1.RecordCount + 1
+                Rs1.Fields("ITMREC").Value = Rs1.RecordCount
                 Rs1.Fields("DLR").Value = LocUseDolr
                 ' The local currency row carries rate 1 against itself. LOCDLR on each seeded row
                 ' names that same local currency.
@@ -136,7 +136,7 @@ Partial Public Class ExpMix
                     If Rs1.Fields(JJ).Type = 202 Then Rs1.Fields(JJ).Value = "" Else Rs1.Fields(JJ).Value = 0
                 Next
                 Rs1.Update()
-                Rs1.Fields("ITMREC").Value = Rs1.RecordCount + 1
+                Rs1.Fields("ITMREC").Value = Rs1.RecordCount
                 Rs1.Fields("DLR").Value = "US$"
                 ' The US$ row starts with RATE 0, and nothing here sets a real rate; a value has
                 ' to be entered later.
