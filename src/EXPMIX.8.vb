@@ -165,13 +165,13 @@ LineChkA:
                                             ' with a nonzero TSHQTY, PSHQTY, TARQTY or PARQTY is
                                             ' enough to block the conversion. Null quantities
                                             ' count as not shipped.
-                                            If IsDBNull(Rs1("TSHQTY").Value) = False And Rs1("TSHQTY").Value <> 0 Then
+                                            If IsDBNull(Rs1("TSHQTY").Value) = False AndAlso Rs1("TSHQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs1("PSHQTY").Value) = False And Rs1("PSHQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs1("PSHQTY").Value) = False AndAlso Rs1("PSHQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs1("TARQTY").Value) = False And Rs1("TARQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs1("TARQTY").Value) = False AndAlso Rs1("TARQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs1("PARQTY").Value) = False And Rs1("PARQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs1("PARQTY").Value) = False AndAlso Rs1("PARQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
                                             End If
                                             Rs1.MoveNext()
@@ -331,7 +331,7 @@ LineChkB:
                     Rs4.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     Rs4.Index = "ITMREC"
                     Rs4.Open(SqlString4, Conn4, 1, 3, 512)
-                    RsOp4 = "N"
+                    RsOp4 = "Y"
 
                     If Rs4.RecordCount = 0 Then
                         CmdEnd.Font = New System.Drawing.Font("細明體", QuareTecMdl01.FontRate * 11)
@@ -694,7 +694,7 @@ LineChkD:
                                 OptItem1.Text = ""
                                 OptItem2.Text = "不刪 P/I, 也不複製, 不做任何處理 !!!"
 
-                                CmdEnd.Font = New System.Drawing.Font("細明體", QuareTecMdl01.FontRate * 12)
+                                CmdDo.Font = New System.Drawing.Font("細明體", QuareTecMdl01.FontRate * 12)
                                 CmdDo.Visible = True
                                 CmdDo.Top = QuareTecMdl01.ScrRate * 100 + FrameItemType.Top + FrameItemType.Height
                                 CmdDo.Left = QuareTecMdl01.ScrRate2 * 0
@@ -949,13 +949,13 @@ LineChkE:
                                         SHIPPED = "N"
                                         Rs3.MoveFirst()
                                         Do Until Rs3.EOF = True
-                                            If IsDBNull(Rs3("TSHQTY").Value) = False And Rs3("TSHQTY").Value <> 0 Then
+                                            If IsDBNull(Rs3("TSHQTY").Value) = False AndAlso Rs3("TSHQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs3("PSHQTY").Value) = False And Rs3("PSHQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs3("PSHQTY").Value) = False AndAlso Rs3("PSHQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs3("TARQTY").Value) = False And Rs3("TARQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs3("TARQTY").Value) = False AndAlso Rs3("TARQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
-                                            ElseIf IsDBNull(Rs3("PARQTY").Value) = False And Rs3("PARQTY").Value <> 0 Then
+                                            ElseIf IsDBNull(Rs3("PARQTY").Value) = False AndAlso Rs3("PARQTY").Value <> 0 Then
                                                 SHIPPED = "Y"
                                             End If
                                             Rs3.MoveNext()
