@@ -15,6 +15,7 @@ Partial Public Class ExpMix
         Width = QuareTecMdl01.ScrRate2 * 9600
 
         If PicType = "PIQTEXCEL" Or PicType = "PIQTPRINT" Then
+            If bm_source IsNot Nothing Then bm_source.Dispose()
             ' Dir returns "" when no file matches. If any of the three files exists, the first
             ' found in the order BMP, PNG, JPG is used.
             If Trim(Dir("C:\TOPEXP\PIQTSIGN.BMP")) = "" And Trim(Dir("C:\TOPEXP\PIQTSIGN.PNG")) = "" And Trim(Dir("C:\TOPEXP\PIQTSIGN.JPG")) = "" Then
@@ -25,6 +26,7 @@ Partial Public Class ExpMix
                     ' saved on disk is reused and PicSignA's current image is not written again.
                     bm_source = New Bitmap(PicSignA.Image)
                     bm_source.Save("C:\TOPEXP\PIQTSAMPLE.JPG")
+                    bm_source.Dispose()
 
                 End If
                 bm_source = New Bitmap("C:\TOPEXP\PIQTSAMPLE.JPG")
@@ -62,12 +64,14 @@ Partial Public Class ExpMix
         End If
 
         If PicType = "ODREXCEL" Or PicType = "ODRPRINT" Then
+            If bm_source IsNot Nothing Then bm_source.Dispose()
             If Trim(Dir("C:\TOPEXP\ORDERSIGN.BMP")) = "" And Trim(Dir("C:\TOPEXP\ORDERSIGN.PNG")) = "" And Trim(Dir("C:\TOPEXP\ORDERSIGN.JPG")) = "" Then
                 MsgBox("請將你公司 訂單 的簽名圖檔 .BMP 或 .PNG 或 .JPG 複製到 C:\TOPEXP  的資料夾, 並將他改名為 ORDERSIGN.BMP或.PNG或.JPG ")
                 If Trim(Dir("C:\TOPEXP\ORDERSAMPLE.JPG")) = "" Then
 
                     bm_source = New Bitmap(PicOrderA.Image)
                     bm_source.Save("C:\TOPEXP\ORDERSAMPLE.JPG")
+                    bm_source.Dispose()
 
                 End If
 
@@ -102,12 +106,14 @@ Partial Public Class ExpMix
 
 
         If PicType = "ODRENEXCEL" Or PicType = "ODRENPRINT" Then
+            If bm_source IsNot Nothing Then bm_source.Dispose()
             If Trim(Dir("C:\TOPEXP\ODRENSIGN.BMP")) = "" And Trim(Dir("C:\TOPEXP\ODRENSIGN.PNG")) = "" And Trim(Dir("C:\TOPEXP\ODRENSIGN.JPG")) = "" Then
                 MsgBox("請將你公司 英文訂單 的簽名圖檔 .BMP 或 .PNG 或 .JPG 複製到 C:\TOPEXP  的資料夾, 並將他改名為 ODRENSIGN.BMP或.PNG或.JPG ")
                 If Trim(Dir("C:\TOPEXP\ODRENSAMPLE.JPG")) = "" Then
 
                     bm_source = New Bitmap(PicSignA.Image)
                     bm_source.Save("C:\TOPEXP\ODRENSAMPLE.JPG")
+                    bm_source.Dispose()
 
                 End If
                 bm_source = New Bitmap("C:\TOPEXP\ODRENSAMPLE.JPG")
@@ -141,12 +147,14 @@ Partial Public Class ExpMix
         End If
         ' ===================================================================================================
         If PicType = "PKINEXCEL" Or PicType = "PKINPRINT" Then
+            If bm_source IsNot Nothing Then bm_source.Dispose()
             If Trim(Dir("C:\TOPEXP\PKINSIGN.BMP")) = "" And Trim(Dir("C:\TOPEXP\PKINSIGN.PNG")) = "" And Trim(Dir("C:\TOPEXP\PKINSIGN.JPG")) = "" Then
                 MsgBox("請將你公司PACKING,INVOICE 的簽名圖檔 .BMP 或 .PNG 或 .JPG 複製到 C:\TOPEXP  的資料夾, 並將他改名為 PKINSIGN.BMP或.PNG或.JPG ")
                 If Trim(Dir("C:\TOPEXP\PKINSAMPLE.JPG")) = "" Then
 
                     bm_source = New Bitmap(PicSignA.Image)
                     bm_source.Save("C:\TOPEXP\PKINSAMPLE.JPG")
+                    bm_source.Dispose()
 
                 End If
                 bm_source = New Bitmap("C:\TOPEXP\PKINSAMPLE.JPG")
@@ -376,6 +384,7 @@ Partial Public Class ExpMix
 
         ' The source is stretched to fill bm_dest, so the preview shows the scaled size and not
         ' the original size.
+        If gr_dest IsNot Nothing Then gr_dest.Dispose()
         gr_dest = Graphics.FromImage(bm_dest)
         gr_dest.DrawImage(bm_source, 0, 0, bm_dest.Width, bm_dest.Height)
 
