@@ -165,19 +165,19 @@ Partial Public Class ExpOdQtStatuChk
                     ' Walks forward from the first match. Each slot gets NBR while OURNBR still
                     ' equals MON, or else an empty string. Slots 9 and 10 are not filled here.
                     Do While Mtrn <= 10
-                        If Mtrn = 1 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON01 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON01 = ""
-                        If Mtrn = 2 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON02 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON02 = ""
-                        If Mtrn = 3 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON03 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON03 = ""
-                        If Mtrn = 4 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON04 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON04 = ""
-                        If Mtrn = 5 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON05 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON05 = ""
-                        If Mtrn = 6 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON06 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON06 = ""
-                        If Mtrn = 7 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON07 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON07 = ""
-                        If Mtrn = 8 Then If ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON08 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON08 = ""
+                        If Mtrn = 1 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON01 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON01 = ""
+                        If Mtrn = 2 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON02 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON02 = ""
+                        If Mtrn = 3 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON03 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON03 = ""
+                        If Mtrn = 4 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON04 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON04 = ""
+                        If Mtrn = 5 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON05 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON05 = ""
+                        If Mtrn = 6 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON06 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON06 = ""
+                        If Mtrn = 7 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON07 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON07 = ""
+                        If Mtrn = 8 Then If Not ProSinMdl01.RsAuto.EOF AndAlso ProSinMdl01.RsAuto.Fields("OURNBR").Value = ExpTableStru.MON Then MON08 = ProSinMdl01.RsAuto.Fields("NBR").Value Else MON08 = ""
                         If Mtrn = 9 Then
                         End If
                         If Mtrn = 10 Then
                         End If
-                        ProSinMdl01.RsAuto.MoveNext()
+                        If Not ProSinMdl01.RsAuto.EOF Then ProSinMdl01.RsAuto.MoveNext()
                         Mtrn = Mtrn + 1
                     Loop
                 Else
@@ -279,7 +279,7 @@ Partial Public Class ExpOdQtStatuChk
                     ' The page start is identified by key plus ITMREC, because several records can
                     ' share one key; the scan walks forward through that key's records until both
                     ' match.
-                    If ProSinMdl01.Rs1.Fields(ProSinMdl01.IndexField).Value = PageBeginItem And ProSinMdl01.Rs1.Fields("ITMREC").Value = BeginRecNo Then
+                    If Not ProSinMdl01.Rs1.EOF AndAlso (ProSinMdl01.Rs1.Fields(ProSinMdl01.IndexField).Value = PageBeginItem And ProSinMdl01.Rs1.Fields("ITMREC").Value = BeginRecNo) Then
                         ProSinMdl01.DD = 1
                         ' Steps back at most 15 records, one page. Example: if the current page
                         ' starts at the 40th record, the new page starts at the 25th; from the 6th
@@ -305,7 +305,7 @@ Partial Public Class ExpOdQtStatuChk
                     Else
                         ' The key changed without BeginRecNo being found, so page back from the
                         ' first record of the key instead.
-                        If ProSinMdl01.Rs1.Fields(ProSinMdl01.IndexField).Value <> PageBeginItem Then
+                        If ProSinMdl01.Rs1.EOF OrElse ProSinMdl01.Rs1.Fields(ProSinMdl01.IndexField).Value <> PageBeginItem Then
                             ProSinMdl01.Rs1.Seek(PageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
                             ProSinMdl01.DD = 1
                             Do While ProSinMdl01.DD <= 15
