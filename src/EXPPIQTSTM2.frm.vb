@@ -38,7 +38,7 @@ Partial Public Class ExpPiQtStm2
         ' current data.
         Rs1.Requery()
         Rs1.Index = "ITMREC"
-        Rs1.MoveFirst()
+        If Not Rs1.EOF Then Rs1.MoveFirst()
         ' This option only scales the existing QUP. Example: QUP 12.5 at 80% with MDCI "1" gives
         ' 10.0. When OptDes0 is unchecked, no record is touched.
         If OptIndex0.Checked = True Then
@@ -63,7 +63,7 @@ Partial Public Class ExpPiQtStm2
                     Rs1.MoveNext()
                 Loop
             End If
-        Else
+        ElseIf Not Rs1.EOF Then
             ' Currency and rate are read once, from the first record, and then applied to every
             ' item.
             If Trim(Rs1("CSTDLR").Value) <> "" Then
@@ -115,7 +115,7 @@ Partial Public Class ExpPiQtStm2
                 Do While Not Rs1.EOF
                     ' Text115 and Text113 carry the measurement and cost as scratch values. Null
                     ' or zero becomes "0".
-                    If Not IsDBNull(Rs1("MEA").Value) And Rs1("MEA").Value <> 0 Then
+                    If Not IsDBNull(Rs1("MEA").Value) AndAlso Rs1("MEA").Value <> 0 Then
                         Text115.Text = Rs1("MEA").Value
                     Else
                         Text115.Text = "0"
@@ -123,14 +123,14 @@ Partial Public Class ExpPiQtStm2
                     ' OptIndex1 prices from PICST and OptIndex2 from CST. Any other choice leaves
                     ' cost 0, so the record is skipped.
                     If OptIndex1.Checked = True Then
-                        If Not IsDBNull(Rs1("PICST").Value) And Rs1("PICST").Value <> 0 Then
+                        If Not IsDBNull(Rs1("PICST").Value) AndAlso Rs1("PICST").Value <> 0 Then
                             Text113.Text = Rs1("PICST").Value
                         Else
                             Text113.Text = "0"
                         End If
                     Else
                         If OptIndex2.Checked = True Then
-                            If Not IsDBNull(Rs1("CST").Value) And Rs1("CST").Value <> 0 Then
+                            If Not IsDBNull(Rs1("CST").Value) AndAlso Rs1("CST").Value <> 0 Then
                                 Text113.Text = Rs1("CST").Value
                             Else
                                 Text113.Text = "0"
@@ -181,8 +181,8 @@ Partial Public Class ExpPiQtStm2
                                     Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                                 Else
                                     If MDCI = "0" Then
-                                        Rs1("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                                        Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                                        Rs1("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                                        Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                                     Else
                                         Rs1("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
                                         Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.000"))
@@ -198,21 +198,21 @@ Partial Public Class ExpPiQtStm2
                 ' This mode prices only items whose QUP is still 0. Items that already have a
                 ' price are left as they are.
                 Do While Not Rs1.EOF
-                    If Not IsDBNull(Rs1("QUP").Value) And Rs1("QUP").Value = 0 Then
-                        If Not IsDBNull(Rs1("MEA").Value) And Rs1("MEA").Value <> 0 Then
+                    If Not IsDBNull(Rs1("QUP").Value) AndAlso Rs1("QUP").Value = 0 Then
+                        If Not IsDBNull(Rs1("MEA").Value) AndAlso Rs1("MEA").Value <> 0 Then
                             Text115.Text = Rs1("MEA").Value
                         Else
                             Text115.Text = "0"
                         End If
                         If OptIndex1.Checked = True Then
-                            If Not IsDBNull(Rs1("PICST").Value) And Rs1("PICST").Value <> 0 Then
+                            If Not IsDBNull(Rs1("PICST").Value) AndAlso Rs1("PICST").Value <> 0 Then
                                 Text113.Text = Rs1("PICST").Value
                             Else
                                 Text113.Text = "0"
                             End If
                         Else
                             If OptIndex2.Checked = True Then
-                                If Not IsDBNull(Rs1("CST").Value) And Rs1("CST").Value <> 0 Then
+                                If Not IsDBNull(Rs1("CST").Value) AndAlso Rs1("CST").Value <> 0 Then
                                     Text113.Text = Rs1("CST").Value
                                 Else
                                     Text113.Text = "0"
@@ -252,8 +252,8 @@ Partial Public Class ExpPiQtStm2
                                         Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                                     Else
                                         If MDCI = "0" Then
-                                            Rs1("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                                            Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                                            Rs1("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                                            Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                                         Else
                                             Rs1("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
                                             Rs1("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.000"))
