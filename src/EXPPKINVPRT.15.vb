@@ -34,7 +34,7 @@ Partial Public Class ExpPkInvPrt
         If CaseType = "RT" Then
             If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" _
             Or ExpTableStru.PRTFORM = "MEXICOPK" Then
-                If T1 < 5 Then
+                If T1 <= 5 Then
                     If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
                         If T1 < 5 Then
                             ' The target is looked up by name, and + binds tighter than &. With T1
@@ -130,7 +130,7 @@ Partial Public Class ExpPkInvPrt
             ' to Text52. Any print form not listed here gets no keyboard movement.
             If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "HKSPK" _
             Or ExpTableStru.PRTFORM = "SASOPK" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
-                If T1 < 2 Then
+                If T1 <= 2 Then
                     If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
                         If T1 < 2 Then
                             Me.Controls("Text5" & T1 + 1).Focus()
