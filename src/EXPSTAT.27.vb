@@ -29,6 +29,7 @@ Partial Public Class ExpStat
 #Disable Warning BC42016 ' 隱含的轉換 'Object' 為 'String'。
         ' When MTIT is not "1", nothing is written and RowTrn and PAGEREST stay unchanged.
         If MTIT = "1" Then
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("標楷體", 17)
             RowTrn = RowTrn + 1
             Range1 = "A" + CStr(RowTrn)
@@ -51,6 +52,7 @@ Partial Public Class ExpStat
             Range1 = "A" + CStr(RowTrn)
             Range2 = "E" + CStr(RowTrn)
 
+            XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", 11)
 
             oXL.Range(Range1, Range2).Merge() '合併儲存格
