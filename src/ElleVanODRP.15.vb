@@ -125,6 +125,7 @@ Partial Public Class ElleVanOdrp
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -178,6 +179,7 @@ Partial Public Class ElleVanOdrp
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -294,6 +296,7 @@ Partial Public Class ElleVanOdrp
             ' This leaves one row as a gap. PAGEREST is still reduced by one line of 11-point text
             ' for it.
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
@@ -316,10 +319,11 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
-            XFont = New Font("標楷體", 11)
+            XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("DELIVERY DATE:  " & Text81.Text & Space(10) & "PAYMENT:  " & OURPTERM, XFont)
             RowTrn += 1
             Range1 = "A" & RowTrn
@@ -339,6 +343,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
 
             PAGEREST -= Xsz.Height
@@ -396,6 +401,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
