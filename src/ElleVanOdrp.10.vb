@@ -170,8 +170,8 @@ Partial Public Class ElleVanOdrp
                     Rs1.MoveNext()
                     HH += 1
                 Loop
-                ' For LOCAL and AZURE only the recordsets are closed and the connections stay
-                ' open. Otherwise both are closed. Each close is guarded by its open flag.
+                ' For LOCAL and AZURE only the status recordsets are closed and their connections
+                ' stay open. Otherwise both are closed. Each close is guarded by its open flag.
                 If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                     If RsOpOdst = "Y" Then
                         RsOdst.Close()
@@ -199,6 +199,7 @@ Partial Public Class ElleVanOdrp
                     End If
                     If RsOp3 = "Y" Then
                         Rs3.Close()
+                        Conn3.Close()
                         RsOp3 = "N"
                     End If
                 End If
