@@ -10,14 +10,15 @@ Partial Public Class ElleVanOdrp
     ''' </summary>
     Public Sub NoPicChtTitle()
         ' The company-name rows in the non-ELLEVAN branches write to the range set here and do
-        ' not advance RowTrn first, so changing these three lines moves where that name lands.
-        RowTrn = 0
+        ' not advance RowTrn first, so the name goes on the row after the last one used.
+        RowTrn = RowTrn + 1
         Range1 = "A" & RowTrn
         Range2 = "J" & RowTrn
 
         ' Only ELLEVAN takes this block. The GoTo PPX at its end keeps it from also running the
-        ' 標楷體 layouts below.
+        ' 標楷體 layouts below. Its rows advance RowTrn themselves, so the step above is undone.
         If ProSinMdl01.CaseType = "ELLEVAN" Then
+            RowTrn = RowTrn - 1
             If MTIT = "0" Then
                 ' The title depends on Version: TW gets one wording and every other version gets
                 ' the other.
@@ -282,19 +283,19 @@ ppB:
                 GoTo ppC
             End If
             XFont = New Font("標楷體", 13)
-            Xsz = g.MeasureString(OURCO, XFont)
+            Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
             If Xsz.Width <= 718.2 Then
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "標楷體"
-                oXL.Range(Range1).Font.Size = 12
+                oXL.Range(Range1).Font.Size = 13
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                 PAGEREST = PAGEREST - (Xsz.Height)
                 GoTo ppC
             End If
             XFont = New Font("標楷體", 12)
-            Xsz = g.MeasureString(OURCO, XFont)
+            Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
             If Xsz.Width <= 718.2 Then
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
@@ -306,12 +307,12 @@ ppB:
                 GoTo ppC
             End If
             XFont = New Font("標楷體", 11)
-            Xsz = g.MeasureString(OURCO, XFont)
+            Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
             If Xsz.Width <= 718.2 Then
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "標楷體"
-                oXL.Range(Range1).Font.Size = 12
+                oXL.Range(Range1).Font.Size = 11
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                 PAGEREST = PAGEREST - (Xsz.Height)
@@ -342,7 +343,7 @@ ppC:
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                oXL.Range(Range1).Font.Size = 12
+                oXL.Range(Range1).Font.Size = 11
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                 PAGEREST = PAGEREST - (Xsz.Height)
@@ -354,7 +355,7 @@ ppC:
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                oXL.Range(Range1).Font.Size = 12
+                oXL.Range(Range1).Font.Size = 10
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                 PAGEREST = PAGEREST - (Xsz.Height)
@@ -420,6 +421,7 @@ ppD:
 
             PAGEREST = PAGEREST - (Xsz.Height * 1.2)
             RowTrn = RowTrn + 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
@@ -442,6 +444,7 @@ ppD:
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - (Xsz.Height)
 
@@ -464,6 +467,7 @@ ppD:
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
+            Range1 = "A" & RowTrn
             oXL.Range(Range1).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - (Xsz.Height)
 
@@ -497,6 +501,7 @@ ppD:
             PAGEREST = PAGEREST - (Xsz.Height)
             If ProSinMdl01.CaseType <> "ELLEVAN" Then
                 RowTrn = RowTrn + 1
+                Range1 = "A" & RowTrn
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 PAGEREST = PAGEREST - (Xsz.Height)
 
