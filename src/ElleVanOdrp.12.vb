@@ -144,6 +144,7 @@ Partial Public Class ElleVanOdrp
                         Xsz = g.MeasureString(OURADD1, XFont)
 
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -205,6 +206,7 @@ Partial Public Class ElleVanOdrp
                         Xsz = g.MeasureString(OURADD2, XFont)
 
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -328,7 +330,7 @@ Partial Public Class ElleVanOdrp
             ' This is a spacer row. RowTrn moves on and PAGEREST loses one line height, but Range1
             ' and Range2 are not reassigned here, so nothing is merged or written for the new row.
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -353,7 +355,7 @@ Partial Public Class ElleVanOdrp
             ' row. That text is never written.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -377,7 +379,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -434,7 +436,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
