@@ -90,7 +90,7 @@ Partial Public Class ElleVanOdrp
                 PAGEREST -= Xsz.Height
             Else
                 XFont = New System.Drawing.Font("標楷體", 13)
-                Xsz = g.MeasureString(OURCO, XFont)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL(Range1, Range2).Merge()
                     oXL(Range1).HorizontalAlignment = 3
@@ -101,7 +101,7 @@ Partial Public Class ElleVanOdrp
                     PAGEREST -= Xsz.Height
                 Else
                     XFont = New System.Drawing.Font("標楷體", 12)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL(Range1, Range2).Merge()
                         oXL(Range1).HorizontalAlignment = 3
@@ -112,12 +112,12 @@ Partial Public Class ElleVanOdrp
                         PAGEREST -= Xsz.Height
                     Else
                         XFont = New System.Drawing.Font("標楷體", 11)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL(Range1, Range2).Merge()
                             oXL(Range1).HorizontalAlignment = 3
                             oXL(Range1).Font.Name = "標楷體"
-                            oXL(Range1).Font.Size = 12
+                            oXL(Range1).Font.Size = 11
                             oXL(Range1).RowHeight = Xsz.Height
                             oXL(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST -= Xsz.Height
@@ -148,7 +148,7 @@ Partial Public Class ElleVanOdrp
                     oXL(Range1, Range2).Merge()
                     oXL(Range1).HorizontalAlignment = 3
                     oXL(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL(Range1).Font.Size = 12
+                    oXL(Range1).Font.Size = 11
                     oXL(Range1).RowHeight = Xsz.Height
                     oXL(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                     PAGEREST -= Xsz.Height
@@ -159,7 +159,7 @@ Partial Public Class ElleVanOdrp
                         oXL(Range1, Range2).Merge()
                         oXL(Range1).HorizontalAlignment = 3
                         oXL(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL(Range1).Font.Size = 12
+                        oXL(Range1).Font.Size = 10
                         oXL(Range1).RowHeight = Xsz.Height
                         oXL(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                         PAGEREST -= Xsz.Height
@@ -232,6 +232,7 @@ Partial Public Class ElleVanOdrp
             ' This leaves a blank spacer row after the line above, and its measured height is
             ' still charged to PAGEREST.
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
@@ -256,6 +257,7 @@ Partial Public Class ElleVanOdrp
             ' spacer row. It is never written to the sheet.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
@@ -280,6 +282,7 @@ Partial Public Class ElleVanOdrp
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
+            Range1 = "A" & RowTrn
             oXL(Range1).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
@@ -467,7 +470,7 @@ Partial Public Class ElleVanOdrp
             oXL(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
             oXL(Range1, Range2).RowHeight = 3
             oXL(Range1).Value = ""
-            PAGEREST -= 1
+            PAGEREST -= 3
 
             ' Only MTIT "2" adds this closing blank row. Its height is that of a single space
             ' measured in 標楷體 11, even though the cell font is set to Times New Roman 8.
