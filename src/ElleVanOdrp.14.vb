@@ -89,18 +89,18 @@ Partial Public Class ElleVanOdrp
                 PAGEREST = PAGEREST - Xsz.Height
             Else
                 XFont = New Font("標楷體", 13)
-                Xsz = g.MeasureString(OURCO, XFont)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 13
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New Font("標楷體", 12)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -111,12 +111,12 @@ Partial Public Class ElleVanOdrp
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New Font("標楷體", 11)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 11
                             oXL.Range(Range1).RowHeight = Xsz.Height
                             oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST = PAGEREST - Xsz.Height
@@ -149,7 +149,7 @@ Partial Public Class ElleVanOdrp
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                     PAGEREST = PAGEREST - Xsz.Height
@@ -160,7 +160,7 @@ Partial Public Class ElleVanOdrp
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
                         oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                         PAGEREST = PAGEREST - Xsz.Height
@@ -229,11 +229,10 @@ Partial Public Class ElleVanOdrp
             PAGEREST = PAGEREST - (Xsz.Height * 1.2)
 
 
-            ' Spacer row. Only RowTrn and PAGEREST move here; Range1 still names the supplier-side
-            ' row written above, so the height call below lands on that row and replaces the 1.2
-            ' times height it was just given.
+            ' Spacer row. Range1 still names the supplier-side row written above, so the height
+            ' is set on the new row by its own address.
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
 
@@ -259,7 +258,7 @@ Partial Public Class ElleVanOdrp
             ' itself is never written.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -279,7 +278,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -316,7 +315,7 @@ Partial Public Class ElleVanOdrp
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("標楷體", 11)
