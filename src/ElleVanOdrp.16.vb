@@ -90,9 +90,8 @@ Partial Public Class ElleVanOdrp
                     ' Requery so Seek sees current data rather than a stale keyset.
                     Rs12.Requery()
                     Rs12.Index = "SNME"
-                    ' The English lookup seeks the untrimmed Text50, while the Chinese one trims
-                    ' it.
-                    Rs12.Seek(Text50.Text, SeekEnum.adSeekFirstEQ)
+                    ' The English lookup seeks the trimmed Text50, as the Chinese one does.
+                    Rs12.Seek(Trim(Text50.Text), SeekEnum.adSeekFirstEQ)
                     If Not Rs12.EOF Then
                         If Trim(Rs12.Fields("NAMEA").Value) <> "" Then
                             ' NAMEA "ABC" with NAMEB "TRADING" gives "ABC TRADING". A blank NAMEA
@@ -188,6 +187,7 @@ Partial Public Class ElleVanOdrp
                         Else
                             OURADD1 = ""
                         End If
+                        OURADD2 = ""
 
                         If Trim(Rs8.Fields("TEL1").Value) <> "" Then
                             OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value)
