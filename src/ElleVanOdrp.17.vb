@@ -648,6 +648,7 @@ CHKBARCODE:
                         oSheet.SaveAs("C:\EXCEL-ODR\" & PINO & "\" & MFA & ".XLS")
                     End If
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
                 End If
             Else
