@@ -16,6 +16,7 @@ Partial Public Class ElleVanOdrp
     ''' PAGEREST, so later rows know how much page is left.
     ''' </summary>
     Sub PictureExcelTleCht()
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", CType(FONTSZ, Single))
         ' RowTrn is advanced before use, so each call writes a new row below the previous one.
         RowTrn = RowTrn + 1
@@ -29,6 +30,7 @@ Partial Public Class ElleVanOdrp
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 9
+        XFont.Dispose()
         XFont = New Font("標楷體", CType(FONTSZ, Single))
         ' The label is measured in the same font and size as the cell, so the width test matches
         ' the text Excel will draw.
@@ -40,6 +42,7 @@ Partial Public Class ElleVanOdrp
             oXL.Range(Range1).RowHeight = Xsz.Height
             oXL.Range(Range1).Value = "單價/數量/金額"
         Else
+            XFont.Dispose()
             XFont = New Font("標楷體", CType(FONTSZ, Single))
             Xsz = g.MeasureString("價量金額", XFont)
             ' The fallback label is measured again, so the row height follows the text actually
@@ -59,6 +62,7 @@ Partial Public Class ElleVanOdrp
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
+        XFont.Dispose()
         XFont = New Font("標楷體", CType(FONTSZ, Single))
         Xsz = g.MeasureString("產品說明", XFont)
         ' This uses the same scaled width test against FldChr2, with two fallback labels when the
@@ -67,6 +71,7 @@ Partial Public Class ElleVanOdrp
             oXL.Range(Range1).RowHeight = Xsz.Height
             oXL.Range(Range1).Value = "產品說明"
         Else
+            XFont.Dispose()
             XFont = New Font("標楷體", CType(FONTSZ, Single))
             Xsz = g.MeasureString("Description", XFont)
             If (FldChr2 >= (Xsz.Width * 15 / 129.17118)) Then
@@ -87,6 +92,7 @@ Partial Public Class ElleVanOdrp
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
+        XFont.Dispose()
         XFont = New Font("標楷體", CType(FONTSZ, Single))
         Xsz = g.MeasureString("圖片[可調大小]", XFont)
         ' The picture label is written without a width test and may spill past a narrow column.
