@@ -133,6 +133,7 @@ Partial Public Class ElleVanOdrp
                 ' 300 by 225 points.
                 PicHeight = bm.Height * 0.75
                 PicWidth = bm.Width * 0.75
+                bm.Dispose()
                 ' The picture box is five rows tall: LinhTwip * 5 / 20 is about 88.32 points,
                 ' and 179.55 points is its width. Each rate is the picture's size over the
                 ' box's size, so a rate above 1 means that side does not fit.
@@ -197,6 +198,7 @@ Partial Public Class ElleVanOdrp
                     Dim bm As New System.Drawing.Bitmap(PictDir & Trim(ExpTableStru.MON) & ".JPG")
                     PicHeight = bm.Height * 0.75
                     PicWidth = bm.Width * 0.75
+                    bm.Dispose()
                     PicrateH = PicHeight / ((LinhTwip * 5) / 20)
                     PicRateW = PicWidth / 179.55
 
@@ -233,6 +235,7 @@ Partial Public Class ElleVanOdrp
                         Dim bm As New System.Drawing.Bitmap(PictDir & Trim(ExpTableStru.MON) & ".PNG")
                         PicHeight = bm.Height * 0.75
                         PicWidth = bm.Width * 0.75
+                        bm.Dispose()
                         PicrateH = PicHeight / ((LinhTwip * 5) / 20)
                         PicRateW = PicWidth / 179.55
 
@@ -382,12 +385,9 @@ Partial Public Class ElleVanOdrp
         Range1 = "A" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = Excel.XlHAlign.xlHAlignGeneral
         oXL.Range(Range1).RowHeight = LINH
-        ' The side borders of A and B on this row are drawn only for items of five or fewer
-        ' lines.
-        If TtlLin <= 5 Then
-            oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
-            oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 9
-        End If
+        ' The side borders of A and B on this row are drawn for every item.
+        oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
+        oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 9
         ' The unit cost is rounded to two places before multiplying, so the subtotal agrees
         ' with the printed unit price. CST 2.346 with QTY 10 shows 2.35 and 23.50, not 23.46.
         ' The quantity follows the same TutorStatus rule as the quantity row.
@@ -407,11 +407,9 @@ Partial Public Class ElleVanOdrp
 
         Range1 = "B" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = Excel.XlHAlign.xlHAlignGeneral
-        ' Follows the same five-line rule as column A above.
-        If TtlLin <= 5 Then
-            oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
-            oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 1
-        End If
+        ' Follows the same border rule as column A above.
+        oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 1
+        oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 1
         oXL.Range(Range1).RowHeight = LINH
         If OptDes1.Checked = True Then
             oXL.Range(Range1).Caption = Rs1.Fields("DESP5").Value
