@@ -558,7 +558,7 @@ Partial Public Class ElleVanOdrp
                                                     ' Same numbering as the description fields: DESEN1
                                                     ' to DESEN10.
                                                     ExpBrarorexA.BIGDESVAR = "DESEN" & Format(f, "##")
-                                                    If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) And Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
+                                                    If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) AndAlso Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
                                                         ExpBrarorexA.BIGDES(f) = Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value
                                                         ExpBrarorexA.BIGLIN = ExpBrarorexA.BIGLIN + 1
                                                     End If
@@ -569,6 +569,7 @@ Partial Public Class ElleVanOdrp
                                                 Next f
                                                 ExpBrarorexA.BIGLIN = 0
                                             End If
+                                            OldBigC = Rs1.Fields("BRAND").Value
                                             NowRec = NowRec + 1
                                         Else
                                             ' After the first printed row, notes are loaded again
@@ -583,7 +584,7 @@ Partial Public Class ElleVanOdrp
                                                     ExpBrarorexA.BIGLIN = 0
                                                     For f = 1 To 10
                                                         ExpBrarorexA.BIGDESVAR = "DESEN" & Format(f, "##")
-                                                        If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) And Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
+                                                        If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) AndAlso Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
                                                             ExpBrarorexA.BIGDES(f) = Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value
                                                             ExpBrarorexA.BIGLIN = ExpBrarorexA.BIGLIN + 1
                                                         End If
@@ -945,6 +946,7 @@ Partial Public Class ElleVanOdrp
                     End If
 
                     oBook.Close()
+                    oXL.Quit()
                     oXL = Nothing
 
 
