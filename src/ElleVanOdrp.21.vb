@@ -1003,7 +1003,6 @@ Partial Public Class ElleVanOdrp
                     oXL.Range(Range1).Text = ""
                     PAGEREST -= LINH
                     oXL.Range(Range1).Text = ""
-                    PAGEREST -= LINH
                     Me.Font = New Font("標楷體", 11)
                     Xsz = g.MeasureString("附註條款:", XFont)
                     RowTrn += 1
@@ -1101,15 +1100,20 @@ Partial Public Class ElleVanOdrp
 
         '-------------------------------------------  
         If HavePic = "Y" Then
+            Using bSize As New Drawing.Bitmap(ProSinMdl01.PicFileName)
+                PicHeight = bSize.Height
+                PicWidth = bSize.Width
+            End Using
             ' The image needs more room than PicHeight × 15 / 15.2851 × PicrateH × 1.02. Example:
             ' PicHeight 100 and PicrateH 0.5 need PAGEREST above about 50.05.
             If PAGEREST > PicHeight * 15 / 15.2851 * PicrateH * 1.02 Then
                 ' The Bitmap supplies the pixel size. HavePic is "Y" only when Dir$ found the
                 ' file, but a file that exists and is not a readable image still makes this
                 ' constructor throw.
-                Dim bImage As New Drawing.Bitmap(ProSinMdl01.PicFileName)
-                PicHeight = bImage.Height
-                PicWidth = bImage.Width
+                Using bImage As New Drawing.Bitmap(ProSinMdl01.PicFileName)
+                    PicHeight = bImage.Height
+                    PicWidth = bImage.Width
+                End Using
                 ' The picture's top is aligned with the top of the cell two rows below the last
                 ' written row, and PicLeft is used as given. Neither RowTrn nor PAGEREST is
                 ' advanced for the picture.
@@ -1150,9 +1154,10 @@ Partial Public Class ElleVanOdrp
                 ' Takes three quarters of PicHeight, as it stands before the reload below, off the
                 ' new page; e.g. 200 takes 150.
                 PAGEREST -= PicHeight * 3 / 4
-                Dim bImage2 As New Drawing.Bitmap(ProSinMdl01.PicFileName)
-                PicHeight = bImage2.Height
-                PicWidth = bImage2.Width
+                Using bImage2 As New Drawing.Bitmap(ProSinMdl01.PicFileName)
+                    PicHeight = bImage2.Height
+                    PicWidth = bImage2.Width
+                End Using
                 R = oSheet.Cells(RowTrn + 2, 1)
                 oSheet.Shapes.AddPicture(PicFileName, Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, PicLeft, R.Top, PicWidth * PicRateW, PicHeight * PicrateH)
             End If
