@@ -956,8 +956,6 @@ Partial Public Class ElleVanOdrp
                     oXL.Range(Range1).RowHeight = LINH
                     oXL.Range(Range1).Value = ""
                     PAGEREST = PAGEREST - LINH
-                    oXL.Range(Range1).Value = ""
-                    PAGEREST = PAGEREST - LINH
                     Me.Font = New Drawing.Font("TIMES NEW ROMAN", 11)
                     Xsz = g.MeasureString("Remark Terms :", XFont)
                     RowTrn = RowTrn + 1
@@ -1052,15 +1050,16 @@ Partial Public Class ElleVanOdrp
         '貼公司英文大小章
         '所有 Remark Terms 清單均貨打出後
         If HavePic = "Y" Then
+            Dim aImage As System.Drawing.Bitmap
+            ' The bitmap is loaded from the file found above to read its pixel height and
+            ' width for sizing.
+            aImage = New System.Drawing.Bitmap(PicFileName)
+            PicHeight = aImage.Height
+            PicWidth = aImage.Width
+            aImage.Dispose()
             ' The room check scales PicHeight by 15 / 15.2851, by PicrateH and by a 2% margin. For
             ' example, a height of 100 at rate 0.5 needs more than about 50.05 of PAGEREST.
             If PAGEREST > ((((PicHeight * 15) / 15.2851) * PicrateH) * 1.02) Then
-                Dim aImage As System.Drawing.Bitmap
-                ' The bitmap is loaded from the file found above to read its pixel height and
-                ' width for sizing.
-                aImage = New System.Drawing.Bitmap(PicFileName)
-                PicHeight = aImage.Height
-                PicWidth = aImage.Width
                 ' The picture's top edge is taken from the cell two rows below the last written
                 ' row, which leaves one empty row under the remark terms. PicLeft from the record
                 ' is used as the left edge unchanged.
@@ -1079,6 +1078,7 @@ Partial Public Class ElleVanOdrp
                 oXL.Range(Range1).RowHeight = LINH + PAGEREST
                 oXL.Range(Range1).Value = "PAGE   " & Format(Pag, "####") & "   To be Continued "
                 Pag = Pag + 1
+                SignHeight = SignHeight + PAGEHIGH
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 Call PicEngTitle()
