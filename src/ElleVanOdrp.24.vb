@@ -187,10 +187,8 @@ Partial Public Class ElleVanOdrp
                                 FLD10 = ""
                             Else
                                 FLD4 = Rs1.Fields(DESVAR1).Value
-                                ' Here the quantity is formatted with "#######", which gives a
-                                ' string with no decimals. The other branches assign the raw
-                                ' difference instead.
-                                FLD5 = Format(Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value, "#######")
+                                ' As in the other branches, the quantity is the raw difference.
+                                FLD5 = Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value
                                 FLD6 = Rs1.Fields("UNIT").Value
                                 FLD7 = MDLR
                                 If OptDci0.Checked = True Then
@@ -239,9 +237,9 @@ Partial Public Class ElleVanOdrp
                             FLD4 = Rs1.Fields(DESVAR1).Value
                             FLD5 = ""
                             FLD6 = ""
-                            FLD7 = ""
+                            FLD7 = Space(6)
                             FLD8 = ""
-                            FLD9 = ""
+                            FLD9 = Space(6)
                             FLD10 = ""
                         End If
                     End If
