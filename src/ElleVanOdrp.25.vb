@@ -16,7 +16,7 @@ Partial Public Class ElleVanOdrp
                 ' PrintQty 3 gives 3.768, which FLD10 prints as 3.77. OptDci0, OptDci1, OptDci3
                 ' and OptDci4 give 0, 1, 3 and 4 decimals; any other choice gives 2. These formats
                 ' must stay the same as the ones used for FLD8.
-                If OptDci0.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "##########")) * PrintQty Else If OptDci1.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#######0.0")) * PrintQty Else If OptDci3.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#####0.000")) * PrintQty Else If OptDci4.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "####0.0000")) * PrintQty Else SAMT = CDbl(Format$(Rs1("CST").Value, "######0.00")) * PrintQty
+                If OptDci0.Checked = True Then SAMT = Val(Format$(Rs1("CST").Value, "##########")) * PrintQty Else If OptDci1.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#######0.0")) * PrintQty Else If OptDci3.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#####0.000")) * PrintQty Else If OptDci4.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "####0.0000")) * PrintQty Else SAMT = CDbl(Format$(Rs1("CST").Value, "######0.00")) * PrintQty
                 If xxi = 1 Then
                     If OptIndex1.Checked = True Then FLD1 = Format$(Rs1("CSREC").Value, "####") & "." Else FLD1 = Format$(Rs1("ITMREC").Value, "####") & "."
                     ' FLD2 and FLD3 hold up to two reference numbers picked by the OptNbr options.
@@ -167,7 +167,7 @@ Partial Public Class ElleVanOdrp
         ' so xxi must already hold a number from 1 to TtlLin.
         If MTIT = "2" Then
             '標準的輸出
-            If OptDci0.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "##########")) * PrintQty Else If OptDci1.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#######0.0")) * PrintQty Else If OptDci3.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#####0.000")) * PrintQty Else If OptDci4.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "####0.0000")) * PrintQty Else SAMT = CDbl(Format$(Rs1("CST").Value, "######0.00")) * PrintQty
+            If OptDci0.Checked = True Then SAMT = Val(Format$(Rs1("CST").Value, "##########")) * PrintQty Else If OptDci1.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#######0.0")) * PrintQty Else If OptDci3.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "#####0.000")) * PrintQty Else If OptDci4.Checked = True Then SAMT = CDbl(Format$(Rs1("CST").Value, "####0.0000")) * PrintQty Else SAMT = CDbl(Format$(Rs1("CST").Value, "######0.00")) * PrintQty
             If xxi = 1 Then
                 If OptIndex1.Checked = True Then FLD1 = Format$(Rs1("CSREC").Value, "####") & "." Else FLD1 = Format$(Rs1("ITMREC").Value, "####") & "."
                 If OptNbr10.Checked = True Then
