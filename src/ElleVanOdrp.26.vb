@@ -54,17 +54,17 @@ Partial Public Class ElleVanOdrp
         oXL.Range(Range1).HorizontalAlignment = 2
         If xxi = TtlLin Then
         End If
-        oXL.Range(Range1).Range.Text = FLD2
+        oXL.Range(Range1).Value = FLD2
         Range1 = "C" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = 2
         If xxi = TtlLin Then
         End If
-        oXL.Range(Range1).Range.Text = FLD3
+        oXL.Range(Range1).Value = FLD3
         Range1 = "D" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = 2
         If xxi = TtlLin Then
         End If
-        oXL.Range(Range1).Range.Text = FLD4
+        oXL.Range(Range1).Value = FLD4
         Range1 = "E" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = 4
         If xxi = TtlLin Then
