@@ -169,7 +169,7 @@ Partial Public Class ElleVanOdrp
         If FldChr4 >= (g.MeasureString("DESCRIPTION", XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString("產品說明", XFont).Height * 1.1
                     oXL.Range(Range1).Value = "產品說明"
-        ElseIf FldChr4 >= (g.MeasureString("Description", XFont).Width) Then
+        ElseIf FldChr4 >= (g.MeasureString("Description", XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString("Description", XFont).Height * 1.1
                     oXL.Range(Range1).Value = "Description"
         Else
