@@ -43,7 +43,7 @@ Partial Public Class ElleVanOdrp
             oXL.Range(Range1).RowHeight = g.MeasureString("REC.", XFont).Height * 1.1
             oXL.Range(Range1).Value = "REC."
         Else
-            If FldChr1 >= g.MeasureString("Rec", XFont).Width * 15 / 129.17118 Then
+            If FldChr1 >= g.MeasureString("Rec.", XFont).Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = g.MeasureString("Rec", XFont).Height * 1.1
                 oXL.Range(Range1).Value = "Rec."
             Else
@@ -112,7 +112,7 @@ ElseIf OptNbr8.Checked = True Then
     NBRATLE2 = "OEM Number"
     NBRATLE3 = "Oem No."
 
-    NBRBTLE1 = "MAKE NUMBER"
+    NBRBTLE1 = "MAKER NUMBER"
     NBRBTLE2 = "Maker Number"
     NBRBTLE3 = "Maker No."
 ElseIf OptNbr9.Checked = True Then
@@ -291,6 +291,9 @@ End If
                     oXL.Range(Range1).Value = "S/Total"
                 Else
                     If FldChr9 + FldChr10 >= g.MeasureString("Sub", XFont).Width * 15 / 129.17118 Then
+                        oXL.Range(Range1).RowHeight = g.MeasureString("Sub", XFont).Height * 1.1
+                        oXL.Range(Range1).Value = "Sub"
+                    Else
                         oXL.Range(Range1).RowHeight = g.MeasureString("Sub", XFont).Height * 1.1
                         oXL.Range(Range1).Value = "Sub"
                     End If
