@@ -344,7 +344,7 @@ Partial Public Class ElleVanOdrp
         Text810.KeyDown, Text811.KeyDown, Text812.KeyDown, Text813.KeyDown, Text814.KeyDown, Text815.KeyDown, Text816.KeyDown, _
         Text817.KeyDown, Text818.KeyDown, Text819.KeyDown, Text820.KeyDown, Text821.KeyDown
 
-        T1 = T1
+        T1 = CInt(Mid(CType(sender, System.Windows.Forms.Control).Name, 6))
 
         If e.KeyCode = Keys.Enter Then
 
