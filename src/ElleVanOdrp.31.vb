@@ -255,7 +255,7 @@ Partial Public Class ElleVanOdrp
             DGd3.Columns(35).HeaderText = "附註第 30 行 "
         Catch ex As Exception
 
-            MsgBox("WRONG")
+            MsgBox("WRONG" & vbCrLf & ex.Message)
         End Try
 
         DGd3.Focus()
