@@ -334,14 +334,14 @@ Partial Public Class ElleVanOdrp
             Text3(Text3XTab.TabIndex).Width = 700
             Text3(Text3XTab.TabIndex - 1).Width = 350
             Label3(Text3XTab.TabIndex).Visible = True
-            ' Only slots 20–23 have a right-column label at slot+25 to hide. Slot+24 is the right
+            ' Only slots 20–24 have a right-column label at slot+25 to hide. Slot+24 is the right
             ' label of the row above, which is shown again.
-            If Not Text3XTab.TabIndex > 23 Then
+            If Not Text3XTab.TabIndex > 24 Then
                 Label3(Text3XTab.TabIndex + 25).Visible = False
                 Label3(Text3XTab.TabIndex + 24).Visible = True
             End If
             ' Clicks on slot 24 or any right-column box put slots 18–23 back to width 350 and show
-            ' their labels again, undoing earlier widening.
+            ' their labels and right labels 45–48 again, undoing earlier widening.
             If Text3XTab.TabIndex > 23 Then
                 Label3(18).Visible = True
                 Text3(18).Width = 350
@@ -355,6 +355,10 @@ Partial Public Class ElleVanOdrp
                 Text3(22).Width = 350
                 Label3(23).Visible = True
                 Text3(23).Width = 350
+                Label3(45).Visible = True
+                Label3(46).Visible = True
+                Label3(47).Visible = True
+                Label3(48).Visible = True
 
             End If
         End If
