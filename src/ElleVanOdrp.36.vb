@@ -677,7 +677,6 @@ Partial Public Class ElleVanOdrp
                                                 End If
                                             Next I
                                         End If
-                                        Rs4.Close()
                                     Else
                                         ' For case types other than RT and LAUREL, with neither
                                         ' Text55 nor OptOmk2 set, the remarks already stored on
