@@ -306,7 +306,7 @@ Partial Public Class ElleVanOdrp
         If Rs1.EOF = False Then
             ' Trim makes a value of only spaces count as unmarked. OTRB flips between "*" and "",
             ' and the "*" shows in the 選 column.
-            If Trim(Rs1.Fields("OTRB").Value) = "" Then
+            If IsDBNull(Rs1.Fields("OTRB").Value) OrElse Trim(Rs1.Fields("OTRB").Value) = "" Then
                 Rs1.Fields("OTRB").Value = "*"
             Else
                 Rs1.Fields("OTRB").Value = ""
@@ -319,6 +319,7 @@ Partial Public Class ElleVanOdrp
             Call PiItemShow()
         Else
             ' If the number is not found, nothing is changed and the page is simply redrawn.
+            Rs1.Index = NowIndex
             Call PiItemShow()
         End If
     End Sub
