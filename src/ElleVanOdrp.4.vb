@@ -233,6 +233,7 @@ Partial Public Class ElleVanOdrp
     End Sub
 
     Private Sub CmdChoose2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdChoose2.Click
+        CloseRsConn()
         Me.Close()
         EXPALL.Show()
     End Sub
@@ -472,17 +473,17 @@ Partial Public Class ElleVanOdrp
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
-            Rs15.Close()
-            Rs15 = Nothing
-            Conn15.Close()
-            Conn15 = Nothing
-            RsOp15 = "N"
-            Rs18.Close()
-            Rs18 = Nothing
-            Conn18.Close()
-            Conn18 = Nothing
-            RsOp18 = "N"
         End If
+        Rs15.Close()
+        Rs15 = Nothing
+        Conn15.Close()
+        Conn15 = Nothing
+        RsOp15 = "N"
+        Rs18.Close()
+        Rs18 = Nothing
+        Conn18.Close()
+        Conn18 = Nothing
+        RsOp18 = "N"
     End Sub
 
 End Class
