@@ -267,7 +267,7 @@ Partial Public Class ElleVanOdrp
             Else  ' 沒有找到，不變更 
                 MsgBox("NOT FOUND, NOT CHANGE !")
                 If Rs1.Index = "FCTY" Then
-                    PageBeginItem = PageBeginItem : PageBgnRec = Rs1.Fields("ITMREC").Value
+                    PageBeginItem = PageBeginItem : PageBgnRec = PageBgnRec
                 Else
                     PageBeginItem = PageBeginItem
                 End If
