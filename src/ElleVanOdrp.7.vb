@@ -190,7 +190,7 @@ Partial Public Class ElleVanOdrp
     End Sub
 
     Private Sub Optacnt1_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptAcnt1.Click
-        OptAcnt2.Checked = True
+        OptAcnt1.Checked = True
     End Sub
     Private Sub Optacnt2_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptAcnt2.Click
         OptAcnt2.Checked = True
