@@ -65,7 +65,7 @@ Partial Public Class ElleVanOdrp
                                 End If
                             Next
 
-                            If IsDBNull(Rs6.Fields("DSCNT").Value) = False And Rs6.Fields("DSCNT").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("DSCNT").Value) = False AndAlso Rs6.Fields("DSCNT").Value <> 0 Then
                                 ZZD = Rs6.Fields("DSCNT").Value
                                 ' "##.##" drops trailing zeros: 12.50 shows as "12.5%".
                                 Text70.Text = Trim(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%"
@@ -85,7 +85,7 @@ Partial Public Class ElleVanOdrp
                             ' PPINO falls back to PINO when the row has no order number of its
                             ' own. It keeps the value from the last row read and is written back
                             ' to Rs2 below.
-                            If IsDBNull(Rs6.Fields("ODRNBR").Value) = False And Trim(Rs6.Fields("ODRNBR").Value) <> "" Then
+                            If IsDBNull(Rs6.Fields("ODRNBR").Value) = False AndAlso Trim(Rs6.Fields("ODRNBR").Value) <> "" Then
                                 PPINO = Rs6.Fields("ODRNBR").Value
                             Else
                                 PPINO = PINO
@@ -108,7 +108,7 @@ Partial Public Class ElleVanOdrp
                                 Text832.Text = "0"
                             End If
 
-                            If IsDBNull(Rs6.Fields("INARMK").Value) = False And Trim(Rs6.Fields("INARMK").Value) <> "" Then
+                            If IsDBNull(Rs6.Fields("INARMK").Value) = False AndAlso Trim(Rs6.Fields("INARMK").Value) <> "" Then
                                 Text833.Text = Trim(Rs6.Fields("INARMK").Value)
                             Else
                                 Text833.Text = ""
@@ -122,7 +122,7 @@ Partial Public Class ElleVanOdrp
                                 Text834.Text = "0"
                             End If
 
-                            If IsDBNull(Rs6.Fields("INBRMK").Value) = False And Trim(Rs6.Fields("INBRMK").Value) <> "" Then
+                            If IsDBNull(Rs6.Fields("INBRMK").Value) = False AndAlso Trim(Rs6.Fields("INBRMK").Value) <> "" Then
                                 Text835.Text = Trim(Rs6.Fields("INBRMK").Value)
                             Else
                                 Text835.Text = ""
@@ -136,7 +136,7 @@ Partial Public Class ElleVanOdrp
                                 Text836.Text = "0"
                             End If
 
-                            If IsDBNull(Rs6.Fields("OUTARMK").Value) = False And Trim(Rs6.Fields("OUTARMK").Value) <> "" Then
+                            If IsDBNull(Rs6.Fields("OUTARMK").Value) = False AndAlso Trim(Rs6.Fields("OUTARMK").Value) <> "" Then
                                 Text837.Text = Trim(Rs6.Fields("OUTARMK").Value)
                             Else
                                 Text837.Text = ""
@@ -151,7 +151,7 @@ Partial Public Class ElleVanOdrp
                             End If
 
 
-                            If IsDBNull(Rs6.Fields("OUTBRMK").Value) = False And Trim(Rs6.Fields("OUTBRMK").Value) <> "" Then
+                            If IsDBNull(Rs6.Fields("OUTBRMK").Value) = False AndAlso Trim(Rs6.Fields("OUTBRMK").Value) <> "" Then
                                 Text839.Text = Trim(Rs6.Fields("OUTBRMK").Value)
                             Else
                                 Text839.Text = ""
@@ -301,7 +301,7 @@ Partial Public Class ElleVanOdrp
                 Me.Left = 0
                 Me.Height = ScrRate * 6900
 
-                Me.Top = ScrRate * 9600
+                Me.Width = ScrRate2 * 9600
 
                 Me.CmdEnd.Visible = True
                 Me.CmdEnd.Text = "此張訂單沒有建會計檔, 請重新進入訂單列印或轉EXCEL, 於折扣選項中選 [要重算折扣], 目前請點一下這裏離開 !!"
