@@ -100,7 +100,7 @@ PiQtData2Err1:
     End Sub
     Private Sub TxtNbr0_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtNbr0.KeyDown, TxtNbr1.KeyDown, TxtNbr2.KeyDown, TxtNbr3.KeyDown, TxtNbr4.KeyDown, TxtNbr5.KeyDown
         T1 = T1
-        If Para = "ODPRNT" Or PRTFORM = "ODRPICTURE" Or Para = "FALST" Or Para = "ODCHOP" Then
+        If Para = "ODPRNT" Or Para = "ODRPICTURE" Or Para = "FALST" Or Para = "ODCHOP" Then
             If e.KeyCode = Keys.Enter Then
                 If T1 = 4 Then
                     If Trim(TxtNbr4.Text) <> "" Then
@@ -134,6 +134,7 @@ PiQtData2Err1:
                                 Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                 If Not Rs2.EOF Then
                                     Rs2.MovePrevious()
+                                    If Rs2.BOF Then Rs2.MoveNext()
                                     If Not Rs2.BOF Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
                                     Else
@@ -190,6 +191,7 @@ PiQtData2Err1:
                                     Rs1.Seek(Trim(TxtNbr5.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                     If Not Rs1.EOF Then
                                         Rs1.MovePrevious()
+                                        If Rs1.BOF Then Rs1.MoveNext()
                                         If Not Rs1.BOF Then
                                             PageBeginItem = Rs1.Fields("FCTY").Value
                                             PageBgnRec = Rs1.Fields("ITMREC").Value
@@ -236,6 +238,7 @@ PiQtData2Err1:
                                         Rs1.Seek(CDbl(TxtNbr5.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                         If Not Rs1.EOF Then
                                             Rs1.MovePrevious()
+                                            If Rs1.BOF Then Rs1.MoveNext()
                                             If Not Rs1.BOF Then
                                                 PageBeginItem = Rs1.Fields("ITMREC").Value
                                             Else
