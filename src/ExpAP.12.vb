@@ -50,7 +50,7 @@ Partial Public Class ExpAP
         If IsDBNull(ProSinMdl01.Rs33.Fields("TFRMRK").Value) = False Then
             If ProSinMdl01.Rs33.Fields("TFRMRK").Value <> "N " Then
 
-                If IsDBNull(ProSinMdl01.Rs33.Fields("UNNETAMT").Value) = True Or ProSinMdl01.Rs33.Fields("UNNETAMT").Value = 0 Then
+                If IsDBNull(ProSinMdl01.Rs33.Fields("UNNETAMT").Value) = True OrElse ProSinMdl01.Rs33.Fields("UNNETAMT").Value = 0 Then
                     ProSinMdl01.Rs33.Fields("UNPCNT").Value = UNIP
                     ProSinMdl01.Rs33.Fields("UNNETAMT").Value = CDbl(Format((SAMT - P) * UNIP / 100, "#########0.00"))
                     ' MtaxAR is multiplied in directly as a fraction, not divided by 100 like
