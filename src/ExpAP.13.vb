@@ -43,8 +43,8 @@ Partial Public Class ExpAP
             .Height = ScrRate * 6825
             .Width = ScrRate2 * 3600
         End With
-        Paneltext5.Controls.Add(Label2(10))
         Label2(10) = New System.Windows.Forms.Label
+        Paneltext5.Controls.Add(Label2(10))
         With (Label2(10))
             .Visible = True
             .Top = Top + ScrRate * 0
