@@ -383,7 +383,7 @@ Partial Public Class ExpAP
                         ExpModule1.Text1(8).Text = ""
                     End If
                     ExpModule1.Text1(8).MaxLength = 15
-                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         ' "###,###,##0.0" gives one decimal with group separators, so 1234567.89
                         ' shows as 1,234,567.9.
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
@@ -391,13 +391,13 @@ Partial Public Class ExpAP
                         MPSHA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PSHAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                         MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                     Else
                         MPPAY = Format(0, "###,###,##0.0")
                         Rs5.Fields("PPAIDAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                         ' DSCNT is shown as "#0.0#" followed by "%", so 5 shows as 5.0% and 2.25
                         ' as 2.25%.
                         MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") + "%"
@@ -405,13 +405,13 @@ Partial Public Class ExpAP
                         MDNT = ""
                         Rs5.Fields("DSCNT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                         MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                     Else
                         MDNTA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PDCNTAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                         MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                     Else
                         MADVR = Format(0, "###,###,##0.0")
@@ -428,13 +428,13 @@ Partial Public Class ExpAP
                     Else
                         MINRB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                         MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                     Else
                         MINAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTINA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                         MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                     Else
                         MINAB = Format(0, "###,###,##0.0")
@@ -450,30 +450,31 @@ Partial Public Class ExpAP
                     Else
                         MOURB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                         MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                     Else
                         MOUAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                         MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                     Else
                         MOUAB = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTB").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                         MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                     Else
                         MINVNEA = Format(0, "###,###,##0.0")
                         Rs5.Fields("UNNETAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                     Else
                         EUNIP = Format(100, "###,###,##0.0")
@@ -607,6 +608,10 @@ Partial Public Class ExpAP
                             PKPI = Rs5.Fields("PINUMBER").Value
                             PKBT = Rs5.Fields("PKNO").Value
                             If ExpTableStru.MFA = OFA Then
+                                For Each NZF As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                    If IsDBNull(Rs5.Fields(NZF).Value) Then Rs5.Fields(NZF).Value = 0
+                                Next
+                                Rs5.Update()
                                 NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                 NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                 NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
