@@ -62,6 +62,7 @@ Partial Public Class ExpAP
             ' When the field count differs from MPKZ, AdoPkFile is called and the table is
             ' reopened once, with no second check.
             If Rs1.Fields.Count <> MPKZ Then
+                Rs1.Close()
                 ExpTableStru.AdoPkFile()
                 CheckDbConnecting()
                 Rs1 = New ADODB.Recordset
@@ -159,7 +160,7 @@ Partial Public Class ExpAP
                 Exit Sub
             End If
         Else
-            If PORN = "Y" Then
+            If Trim(PORN) = "Y" Or Trim(PORN) = "y" Then
                 AmtPayPrt()
             Else
                 MsgBox("處理好了 !!!!")
