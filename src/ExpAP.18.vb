@@ -92,12 +92,14 @@ Partial Public Class ExpAP
             End If
             ' The name is printed in the Chinese font. XFont switches with it so any measurement
             ' taken in this font matches what prints.
+            XFont.Dispose()
             XFont = New Font("標楷體", FONTSZ)
             Printer.CurrentX = FldChr1
             Printer.CurrentY = CY + 10
             Printer.FontName = "標楷體"
             Printer.FontSize = FONTSZ
             Printer.Print(FLD1)
+            XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             Printer.CurrentX = FldChr2
             Printer.CurrentY = CY + 10
