@@ -9,6 +9,7 @@ Partial Public Class ExpAP
     Public Sub ClmTle()
         LINH = 250
         ' XFont mirrors the printer font, so the measured sizes match what is printed.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", 17)
         Printer.FontName = "標楷體"
         Printer.FontSize = 17
@@ -26,6 +27,7 @@ Partial Public Class ExpAP
         PAGEREST = PAGEREST - g.MeasureString("訂單 " & Trim(PPINO) & " 第 " & PKTRN & " 批船貨款明細表", XFont).Height * 15 - 30
         CY = CY + g.MeasureString("訂單 " & Trim(PPINO) & " 第 " & PKTRN & " 批船貨款明細表", XFont).Height * 15 + 30
 
+        XFont.Dispose()
         XFont = New Font("標楷體", 11)
         Printer.FontName = "標楷體"
         Printer.FontSize = 11
@@ -41,6 +43,7 @@ Partial Public Class ExpAP
         Printer.CurrentY = CY
         ' LINH stays 300 after this method returns; the page-number row above used 250.
         LINH = 300
+        XFont.Dispose()
         XFont = New Font("TIMES NEW ROMAN", FONTSZ)
         Printer.FontSize = FONTSZ
         Printer.FontBold = False
@@ -58,6 +61,7 @@ Partial Public Class ExpAP
         Printer.Line(FldPnt6, CY, FldPnt6, CY + LINH, , False, False)
         Printer.Line(FldPnt7, CY, FldPnt7, CY + LINH, , False, False)
         Printer.Line(FldPnt8, CY, FldPnt8, CY + LINH, , False, False)
+        XFont.Dispose()
         XFont = New Font("標楷體", 11)
         Printer.FontName = "標楷體"
         Printer.FontSize = 11
