@@ -898,8 +898,9 @@ Partial Public Class ExpAP
                             CY = CY + LINH + 30
                             Rect = Rect + 1
                         End If
-                        ' Same space check and order block as the non-last branch above.
-                        If PAGEREST >= LINH * 5 Then
+                        ' Same order block as the non-last branch above. The space check also
+                        ' counts the ten cheque and signature rows when they print.
+                        If PAGEREST >= LINH * 5 + If(Trim(TAXP) = "Y", 0, LINH * 10) Then
 
                             Printer.DrawWidth = 4
                             Printer.Line(567, CY, 10773, CY)   'FIRST HORIZON
@@ -1012,7 +1013,7 @@ Partial Public Class ExpAP
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY
+                                    Printer.CurrentY = CY + 20
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
