@@ -62,6 +62,7 @@ Partial Public Class ExpAP
             MFAX = ""
             MMAIL = ""
         End If
+        If RsOp8 <> "Y" Then Call OpenRs8()
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek(MCSTM, SeekEnum.adSeekFirstEQ)
