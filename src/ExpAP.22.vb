@@ -256,31 +256,31 @@ Partial Public Class ExpAP
                     Text1(8).MaxLength = 15
                     ' The else branch writes 0 back into the field. The payable arithmetic after
                     ' Update then reads numbers for these fields, not DBNull.
-                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                     Else
                         MPSHA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PSHAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                         MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                     Else
                         MPPAY = Format(0, "###,###,##0.0")
                         Rs5.Fields("PPAIDAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                         MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                     Else
                         MDNT = ""
                         Rs5.Fields("DSCNT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                         MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                     Else
                         MDNTA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PDCNTAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                         MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                     Else
                         MADVR = Format(0, "###,###,##0.0")
@@ -298,13 +298,13 @@ Partial Public Class ExpAP
                     End If
 
 
-                    If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                         MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                     Else
                         MINAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTINA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                         MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                     Else
                         MINAB = Format(0, "###,###,##0.0")
@@ -321,30 +321,31 @@ Partial Public Class ExpAP
                     Else
                         MOURB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                         MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                     Else
                         MOUAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                         MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                     Else
                         MOUAB = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTB").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                         MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                     Else
                         MINVNEA = Format(0, "###,###,##0.0")
                         Rs5.Fields("UNNETAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                     Else
                         ' A missing or zero invoice percentage is stored as 100. The tax label
@@ -499,6 +500,7 @@ Partial Public Class ExpAP
                             ' OFA is fixed to the first code found. The group ends at the first
                             ' record with another code or at EOF.
                             If ExpTableStru.MFA = OFA Then
+                                ZeroNullAmounts()
                                 NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                 NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                 NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
@@ -641,9 +643,9 @@ Partial Public Class ExpAP
                     Text1(Lti).Left = Label1(Lti).Left + Label1(Lti).Width
                     Text1(Lti).Height = ScrRate * 300
                     If Lti <= 8 Then
-                        ' The field width grows with the row index, and the hint box starts where
-                        ' the field ends.
-                        Text1(Lti).Width = ScrRate2 * 12 * 1.55 * Lti
+                        ' The field width follows the row's maximum length, and the hint box starts
+                        ' where the field ends.
+                        Text1(Lti).Width = ScrRate2 * 12 * 1.55 * MaxLen
                         Text1(Lti + 20).Visible = True
                         Text1(Lti + 20).Top = Text1(Lti).Top
                         Text1(Lti + 20).Left = Text1(Lti).Left + Text1(Lti).Width
@@ -736,6 +738,17 @@ Partial Public Class ExpAP
                 Text1(18).Text = CBEPAY
             End If
         End If
+    End Sub
+
+    Private Sub ZeroNullAmounts()
+        Dim Changed As Boolean = False
+        For Each FName As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+            If IsDBNull(Rs5.Fields(FName).Value) Then
+                Rs5.Fields(FName).Value = 0
+                Changed = True
+            End If
+        Next
+        If Changed Then Rs5.Update()
     End Sub
 #End Region
 End Class
