@@ -90,6 +90,7 @@ Partial Public Class ExpAP
                 ' EOF together with BOF means the recordset is empty. MoveFirst would fail there,
                 ' so the stored start key is left as it was.
                 If Rs35.EOF And Rs35.BOF Then
+                    MsgBox("沒有任何一筆餘額")
                 Else
                     ' The stored start key was not found, so paging restarts from the first
                     ' record.
@@ -97,7 +98,6 @@ Partial Public Class ExpAP
                     MADOPIMORETLE = Rs35.Fields("CODE").Value
                     PageBeginItem = Rs35.Fields("ARDATEPOSINO").Value
                 End If
-                MsgBox("沒有任何一筆餘額")
             End If
         End If
 
