@@ -107,8 +107,8 @@ Partial Public Class ExpAP
                         MsgBox("Rs34無聯合沖轉號碼")
                     Else
                         ' The loop stops at the first row whose WATERNO is filled, or once it
-                        ' moves past the last row. Either way KeyDo becomes "P" and a new serial
-                        ' is built below.
+                        ' moves past the last row. A filled WATERNO sets KeyDo to "N" and that
+                        ' number is reused; otherwise KeyDo becomes "P" and a new serial is built below.
                         Do While KeyDo <> "N" And KeyDo <> "P"
                             If Rs34.Fields("WATERNO").Value = "" Or Rs34.Fields("WATERNO").Value = vbNullString Then
                                 If Rs34.BOF And Rs34.EOF Then
@@ -125,7 +125,7 @@ Partial Public Class ExpAP
                                     End If
                                 End If
                             Else
-                                KeyDo = "P"
+                                KeyDo = "N"
                             End If
                             If KeyDo = "P" Then
                                 APMOD.MAdoOdrAcntAP8ARDATE = Text1(1).Text
@@ -171,9 +171,9 @@ Partial Public Class ExpAP
                     KeyDo = ""
                     ' Every Rs34 row, in CODEARMO order, gets the same WATER number and a running
                     ' WATERITMREC of 1, 2, 3 and so on.
-                    Do While KeyDo <> "N"
+                    Do While KeyDo <> "N" And Not (Rs34.BOF And Rs34.EOF)
                         Rs34.Fields("WATERNO").Value = APMOD.MAdoOdrAcntAP8WATER
-                        Rs34.Fields("WATERNO8").Value = Mid(APMOD.MAdoOdrAcntAP8WATER, 9, 4)
+                        Rs34.Fields("WATERNO8").Value = Mid(APMOD.MAdoOdrAcntAP8WATER, 1, 8)
                         RS34WATERITMREC = RS34WATERITMREC + 1
                         Rs34.Fields("WATERITMREC").Value = RS34WATERITMREC
                         Rs34.Fields("WATERFOUR").Value = Trim(Mid(APMOD.MAdoOdrAcntAP8WATER, 9, 4))
