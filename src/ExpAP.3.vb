@@ -29,7 +29,7 @@ Partial Public Class ExpAP
         CMD10P.Text = "上一頁"
         CMD10P.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         CMD10P.Top = Paneltext4.Top + 1400 / 3 * ScrRate
-        CMD10P.Left = Paneltext4.Left + 200 / 3 * ScrRate
+        CMD10P.Left = Paneltext4.Left + 200 / 3 * ScrRate2
         CMD10P.Height = 800 / 3 * ScrRate
         ' Width must be set before CMD11P, cmdend and CMDAP02 read it for their Left, so keep this
         ' order.
@@ -44,7 +44,7 @@ Partial Public Class ExpAP
         CMD11P.Text = "下一頁"
         CMD11P.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         CMD11P.Top = Paneltext4.Top + 1400 / 3 * ScrRate
-        CMD11P.Left = Paneltext4.Left + 200 / 3 * ScrRate + CMD10P.Width
+        CMD11P.Left = Paneltext4.Left + 200 / 3 * ScrRate2 + CMD10P.Width
         CMD11P.Height = 800 / 3 * ScrRate
         CMD11P.Width = 1200 * ScrRate2
         Paneltext4.Controls.Add(CMD11P)
@@ -117,7 +117,7 @@ Partial Public Class ExpAP
         PictureBox101.Height = 8000 / 3 * ScrRate
         PictureBox101.Font = New System.Drawing.Font("細明體", 9 * FontRate)
         PictureBox101.Left = Dgd1.Left + Dgd1.Width + 50 * ScrRate2
-        PictureBox101.Top = Dgd1.Left
+        PictureBox101.Top = Dgd1.Top
         PictureBox101.Visible = True
     End Sub
     Public Sub Pan3()
