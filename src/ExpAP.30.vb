@@ -633,9 +633,11 @@ Partial Public Class ExpAP
         If Rs34.EOF = False Then
             GG = "1"
             Call FieldValueAdd9()
-            ' PageEndItem is read from the current row, which is the fifteenth row, or the last
-            ' row of Rs34 when there are fewer than 15.
+            ' PageEndItem is read from the row before the current one, which is the fifteenth
+            ' row, and the cursor is then put back where it was.
+            Rs34.MovePrevious()
             PageEndItem = Rs34.Fields("ARDATEPOSINO").Value
+            Rs34.MoveNext()
         Else
             If Rs34.EOF = True And Rs34.BOF = True Then Else Rs34.MovePrevious()
             PageEndItem = Rs34.Fields("ARDATEPOSINO").Value
