@@ -26,6 +26,9 @@ Partial Public Class ExpAP
         ' Each call creates eight new labels and adds them to the panel. Label1 is shared with
         ' PANARBK01, so it points at whichever screen was built last.
         For intj = 0 To 7
+            For Each oldCtl As System.Windows.Forms.Control In Paneltext10.Controls.Find("Label1(" & CStr(intj) & ")", False)
+                oldCtl.Dispose()
+            Next
             Label1(intj) = New System.Windows.Forms.Label
             Label1(intj).Name = "Label1(" & CStr(intj) & ")"
             Label1(intj).Text = "Label1(" & CStr(intj) & ")"
@@ -188,7 +191,7 @@ Partial Public Class ExpAP
         Cmd1006.Font = New Font("細明體", ProSinMdl01.FontRate * 9.0F)
         ' Sits 200 units to the right of TextBox1008 on the same row, so TextBox1008 must be
         ' placed first.
-        Cmd1006.Location = New System.Drawing.Point(TextBox1008.Location.X + TextBox1008.Width + 200.0# * ProSinMdl01.ScrRate, TextBox1008.Location.Y)
+        Cmd1006.Location = New System.Drawing.Point(TextBox1008.Location.X + TextBox1008.Width + 200.0# * ProSinMdl01.ScrRate2, TextBox1008.Location.Y)
         Cmd1006.Height = 266.66666666666663# * ProSinMdl01.ScrRate
         Cmd1006.Width = 1200.0# * ProSinMdl01.ScrRate2
 
@@ -225,6 +228,9 @@ Partial Public Class ExpAP
         AllowDrop = True
         Dim intj As Integer
         For intj = 0 To 7
+            For Each oldCtl As System.Windows.Forms.Control In PaneltextARBK.Controls.Find("Label1(" & CStr(intj) & ")", False)
+                oldCtl.Dispose()
+            Next
             Label1(intj) = New System.Windows.Forms.Label
             Label1(intj).Name = "Label1(" & CStr(intj) & ")"
             Label1(intj).Text = "Label1(" & CStr(intj) & ")"
@@ -351,13 +357,13 @@ Partial Public Class ExpAP
         ' A disabled grid takes no clicks or selection from the user.
         DgdARBK01.Enabled = False
         ''----------------------檢查輸入值-------------------------------
-        TextBox1001.MaxLength = 14
-        TextBox1002.MaxLength = 4
-        TextBox1003.MaxLength = 2
-        TextBox1004.MaxLength = 2
-        TextBox1005.MaxLength = 4
-        TextBox1006.MaxLength = 2
-        TextBox1007.MaxLength = 2
+        TextARBK01.MaxLength = 14
+        TextARBK02.MaxLength = 4
+        TextARBK03.MaxLength = 2
+        TextARBK04.MaxLength = 2
+        TextARBK05.MaxLength = 4
+        TextARBK06.MaxLength = 2
+        TextARBK07.MaxLength = 2
         TextARBK08.Width = 1200.0# * ProSinMdl01.ScrRate2
         TextARBK08.Height = 266.66666666666663# * ProSinMdl01.ScrRate
         TextARBK08.Font = New Font("細明體", ProSinMdl01.FontRate * 9.0F)
@@ -381,7 +387,7 @@ Partial Public Class ExpAP
         CmdARBK06.Visible = True
         CmdARBK06.Text = "步驟4.確定刪除"
         CmdARBK06.Font = New Font("細明體", ProSinMdl01.FontRate * 9.0F)
-        CmdARBK06.Location = New System.Drawing.Point(TextARBK08.Location.X + TextARBK08.Width + 200.0# * ProSinMdl01.ScrRate, TextARBK08.Location.Y)
+        CmdARBK06.Location = New System.Drawing.Point(TextARBK08.Location.X + TextARBK08.Width + 200.0# * ProSinMdl01.ScrRate2, TextARBK08.Location.Y)
         CmdARBK06.Height = 266.66666666666663# * ProSinMdl01.ScrRate
         CmdARBK06.Width = 1200.0# * ProSinMdl01.ScrRate2
 
