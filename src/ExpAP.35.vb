@@ -128,6 +128,11 @@ Partial Public Class ExpAP
                 End If
             Loop
         Else
+            If Rs32.Fields("ARDATE").Value > MDgd101005to07 Then
+                KeyDo = "N"
+            Else
+                KeyDo = "Y"
+            End If
 
         End If
 
