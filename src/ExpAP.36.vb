@@ -171,11 +171,11 @@ Partial Public Class ExpAP
             Txt10.Text = Rs34.Fields("ARDATE").Value
             ' The first two digits of ACCT4 choose the label: 12 receivables, 11 bank deposits, 22
             ' payables. Other prefixes leave Txt2 empty.
-            If Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
-            ElseIf Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "11" Then
+            ElseIf Mid(Txt1.Text, 1, 2) = "11" Then
                 Txt2.Text = "銀行存款"
-            ElseIf Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "22" Then
+            ElseIf Mid(Txt1.Text, 1, 2) = "22" Then
                 Txt2.Text = "應付帳款"
             End If
             Txt9.Text = Rs34.Fields("ARDATEP").Value
