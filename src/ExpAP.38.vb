@@ -64,9 +64,9 @@ Partial Public Class ExpAP
             If Rs35.EOF And Rs35.BOF = True Then
             Else
                 Rs35.MoveFirst()
+                ARMOD.MADOPIMORETLE = Rs35.Fields("CODE").Value
+                PageBeginItem = Rs35.Fields("ARDATEPOSINO").Value
             End If
-            ARMOD.MADOPIMORETLE = Rs35.Fields("CODE").Value
-            PageBeginItem = Rs35.Fields("ARDATEPOSINO").Value
             ' Later calls go through the seek branch, so paging moves on from the saved key.
             BeginShow = "N"
 
