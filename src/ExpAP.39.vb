@@ -106,13 +106,13 @@ Partial Public Class ExpAP
 
             ' Only the prefixes 12, 11 and 22 set a label. Any other prefix leaves Txt2 empty,
             ' because the box was created empty just above.
-            If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 Else
-                    If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "22" Then
+                    If Mid(Txt1.Text, 1, 2) = "22" Then
                         Txt2.Text = "應付帳款"
                     End If
 
