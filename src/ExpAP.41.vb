@@ -75,13 +75,13 @@ Partial Class ExpAP
             Txt10.Text = Rs34.Fields("ARDATE").Value
             ' The first two digits of ACCT4 pick the label: 12 is receivables, 11 is bank
             ' deposits, 22 is payables. Other prefixes leave Txt2 empty.
-            If Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 Else
-                    If Mid(Rs34.Fields("ACCT4").Value, 1, 2) = "22" Then
+                    If Mid(Txt1.Text, 1, 2) = "22" Then
                         Txt2.Text = "應付帳款"
                     End If
                 End If
