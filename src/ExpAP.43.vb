@@ -82,7 +82,7 @@ Partial Public Class ExpAP
                             KeyDo = "N"
                             Rs32.Update()
                         Else
-                            If OMAdoOdrAcntAP9WATERNO = MAdoOdrAcntAP9WATERNO Then
+                            If CStr(Rs32.Fields("WATERNO").Value) = MAdoOdrAcntAP9WATERNO Then
                                 KeyDo = ""
                                 Rs32.Update()
                             Else
@@ -121,7 +121,7 @@ Partial Public Class ExpAP
                             KeyDo = "N"
                             Rs33.Update()
                         Else
-                            If OMAdoOdrAcntAP9WATERNO = MAdoOdrAcntAP9WATERNO Then
+                            If CStr(Rs33.Fields("WATERNO").Value) = MAdoOdrAcntAP9WATERNO Then
                                 KeyDo = ""
                                 Rs33.Update()
                             Else
@@ -168,7 +168,7 @@ Partial Public Class ExpAP
                             KeyDo = "M"
                             Rs37.Update()
                         Else
-                            If OMAdoOdrAcntAP9WATERNO = MAdoOdrAcntAP9WATERNO Then
+                            If CStr(Rs37.Fields("WATERNO").Value) = MAdoOdrAcntAP9WATERNO Then
                                 KeyDo = ""
                                 Rs37.Update()
                             Else
