@@ -108,6 +108,10 @@ Partial Public Class ExpAP
             End If
         Else
             '==========================================================================
+            '---Start------Rs33
+            Rs33.Requery()
+            Rs33.Index = "ARDATEC"
+            Rs33.Seek(New Object() {MAdoOdrAcntAP8ARDATE}, SeekEnum.adSeekLastEQ)
             '---Start----Rs5
             Rs5.Requery()
             Rs5.Index = "ARDATEC"
@@ -271,7 +275,7 @@ Partial Public Class ExpAP
             Else
                 MAdoOdrAcntAP8UNINVAMTARNO = Rs34.Fields("UNINVAMTARNO").Value '標籤1
             End If
-            If Rs34.Fields("UNINVAMTARNO").Value = Nothing Then
+            If Rs34.Fields("UNINVAMTARFOUR").Value = Nothing Then
                 MAdoOdrAcntAP8UNINVAMTARFOUR = ""
             Else
                 MAdoOdrAcntAP8UNINVAMTARFOUR = Rs34.Fields("UNINVAMTARFOUR").Value '標籤2
@@ -294,7 +298,7 @@ Partial Public Class ExpAP
             Else
                 MAdoOdrAcntAP8ARDATEP = Rs34.Fields("ARDATEP").Value '過去入帳日
             End If
-            If Rs34.Fields("ARDATEP").Value = Nothing Then
+            If Rs34.Fields("ARDATEA").Value = Nothing Then
                 MAdoOdrAcntAP8ARDATEA = #12/30/1899#
             Else
                 MAdoOdrAcntAP8ARDATEA = Rs34.Fields("ARDATEA").Value '平均入帳日
