@@ -24,11 +24,13 @@ Partial Public Class ExpAP
         End If
         If MAdoOdrAcntAP8UNINVAMTARNO = Nothing Then
             MAdoOdrAcntAP8UNINVAMTARNO = ""
+            Rs34.Fields("UNINVAMTARNO").Value = ""
         Else
             Rs34.Fields("UNINVAMTARNO").Value = MAdoOdrAcntAP8UNINVAMTARNO
         End If
         If MAdoOdrAcntAP8UNINVAMTARFOUR = Nothing Then
             MAdoOdrAcntAP8UNINVAMTARFOUR = ""
+            Rs34.Fields("UNINVAMTARFOUR").Value = ""
         Else
             Rs34.Fields("UNINVAMTARFOUR").Value = MAdoOdrAcntAP8UNINVAMTARFOUR
         End If
