@@ -27,7 +27,7 @@ Partial Public Class ExpAP
         Rs34.Index = "ACCT4"
 
         ' Seek is skipped on an empty recordset. BOF and EOF then both stay true, the message
-        ' below is shown, and every row block takes its GG "0" branch without moving.
+        ' below is shown, and the grid is left as it was.
         If Rs34.BOF And Rs34.EOF Then
         Else
             ' The key values must follow the field order of index ACCT4: account, factory code,
@@ -36,6 +36,7 @@ Partial Public Class ExpAP
         End If
         If Rs34.EOF Then
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         Else
             ' DD counts successful steps back, so at most fifteen moves are made. If BOF is hit
             ' first, MoveNext returns to the first record. For example, if the shown row is the
