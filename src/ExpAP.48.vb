@@ -15,8 +15,6 @@ Partial Public Class ExpAP
             Exit Sub
         End If
 
-        ' The rows are cleared before the columns are reset, and only then are the new rows added.
-        DgdARBK01.Rows.Clear()
         DgdARBK01.Visible = True
         DgdARBK01.ColumnCount = 17
         DgdARBK01.ColumnHeadersVisible = True
@@ -64,11 +62,12 @@ Partial Public Class ExpAP
             CStr(DgdARBK01.Rows(14).Cells(0).Value)}, SeekEnum.adSeekFirstEQ)
         End If
 
-        ' This is only a message, not an exit. The page is still filled, starting from the last
-        ' record.
+        ' The page is cleared only after the seek has read its key from row 14.
         If Rs34.EOF Then
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         End If
+        DgdARBK01.Rows.Clear()
 
         If Not Rs34.EOF And Not Rs34.BOF Then
             GG = "1"
@@ -671,10 +670,11 @@ Partial Public Class ExpAP
 
         If RsOp36 = "Y" Then
             ' Only a completely empty box is rejected, and it is tested before Trim, so a box of
-            ' spaces passes and becomes an empty code. An empty box only shows a message; the Rs37
-            ' lookup below still runs with the previous MAdoOdrAcntAPJANCACCT4.
+            ' spaces passes and becomes an empty code. An empty box shows a message and leaves
+            ' without copying anything.
             If TextARBK01.Text = "" Then
                 MsgBox("銀行代碼為空白")
+                Exit Sub
             Else
                 ' Rs36 and Conn36 are closed and the flag is reset, so that OpenRs36 opens again
                 ' after MAdoOdrAcntAPJANCACCT4 has taken the new code.
@@ -687,6 +687,7 @@ Partial Public Class ExpAP
         Else
             If TextARBK01.Text = "" Then
                 MsgBox("銀行代碼為空白")
+                Exit Sub
             Else
                 ' MAdoOdrAcntAPJANCACCT4 is set before OpenRs36 runs, as in the reopen branch
                 ' above.
@@ -751,8 +752,8 @@ Partial Public Class ExpAP
                 Loop
             End If
         End If
-        ' This runs on every path, including an empty code, an empty Rs37 and a code that was not
-        ' found.
+        ' This runs on every path past the bank code check, including an empty Rs37 and a code
+        ' that was not found.
         Rs36LastDate()
     End Sub
 
