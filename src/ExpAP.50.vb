@@ -44,7 +44,7 @@ Partial Public Class ExpAP
         If RsOp37 = "Y" Then Else OpenRs37()
 
         '有入新的銀行代碼
-        If MAdoOdrAcntAPJANCACCT4 = "" Then
+        If TextARBK01.Text = "" Then
             MsgBox("請輸入銀行科目代碼")
         Else
             MAdoOdrAcntAPJANCACCT4 = TextARBK01.Text
@@ -161,6 +161,10 @@ Partial Public Class ExpAP
         End If
 
         KeyDo = ""
+        If Rs36.EOF And Rs36.BOF Then
+            MsgBox("Rs36並無任何一筆")
+            KeyDo = "N"
+        End If
 
         ' When the loop ends, KeyDo is "Y" if the cursor sits on the first entry with start <=
         ' ARDATE <= end. It is "N" if there is no such entry.
