@@ -10,15 +10,13 @@ Partial Public Class ExpAP
         MAdoOdrAcntAP17ITEMREC = Rs37.Fields("ITMREC").Value
         MAdoOdrAcntAP17ACCT4 = Rs37.Fields("ACCT4").Value
         MAdoOdrAcntAP17ARDATEPOSINO = Rs37.Fields("ARDATEPOSINO").Value
-        If Rs37.Fields("UNINVAMTARNO").Value = Nothing Then
+        If IsDBNull(Rs37.Fields("UNINVAMTARNO").Value) OrElse Rs37.Fields("UNINVAMTARNO").Value = Nothing Then
             MAdoOdrAcntAP17UNINVAMTARNO = ""
-            MAdoOdrAcntAP17UNINVAMTARNO = Rs37.Fields("UNINVAMTARNO").Value
         Else
             MAdoOdrAcntAP17UNINVAMTARNO = Rs37.Fields("UNINVAMTARNO").Value
         End If
-        If Rs37.Fields("UNINVAMTARFOUR").Value = Nothing Then
+        If IsDBNull(Rs37.Fields("UNINVAMTARFOUR").Value) OrElse Rs37.Fields("UNINVAMTARFOUR").Value = Nothing Then
             MAdoOdrAcntAP17UNINVAMTARFOUR = ""
-            MAdoOdrAcntAP17UNINVAMTARFOUR = Rs37.Fields("UNINVAMTARFOUR").Value
         Else
             MAdoOdrAcntAP17UNINVAMTARFOUR = Rs37.Fields("UNINVAMTARFOUR").Value
         End If
@@ -114,15 +112,13 @@ Partial Public Class ExpAP
         MAdoOdrAcntAP17ITEMREC = Rs36.Fields("ITMREC").Value
         MAdoOdrAcntAP17ACCT4 = Rs36.Fields("ACCT4").Value
         MAdoOdrAcntAP17ARDATEPOSINO = Rs36.Fields("ARDATEPOSINO").Value
-        If Rs36.Fields("UNINVAMTARNO").Value = Nothing Then
+        If IsDBNull(Rs36.Fields("UNINVAMTARNO").Value) OrElse Rs36.Fields("UNINVAMTARNO").Value = Nothing Then
             MAdoOdrAcntAP17UNINVAMTARNO = ""
-            MAdoOdrAcntAP17UNINVAMTARNO = Rs36.Fields("UNINVAMTARNO").Value
         Else
             MAdoOdrAcntAP17UNINVAMTARNO = Rs36.Fields("UNINVAMTARNO").Value
         End If
-        If Rs36.Fields("UNINVAMTARFOUR").Value = Nothing Then
+        If IsDBNull(Rs36.Fields("UNINVAMTARFOUR").Value) OrElse Rs36.Fields("UNINVAMTARFOUR").Value = Nothing Then
             MAdoOdrAcntAP17UNINVAMTARFOUR = ""
-            MAdoOdrAcntAP17UNINVAMTARFOUR = Rs36.Fields("UNINVAMTARFOUR").Value
         Else
             MAdoOdrAcntAP17UNINVAMTARFOUR = Rs36.Fields("UNINVAMTARFOUR").Value
         End If
