@@ -287,9 +287,10 @@ Lx3:
         Rs34.Delete()
         Rs34.Update()
         Rs34.MoveNext()
-        ' If the cursor ran off an end, the grid is only cleared, not refilled.
+        ' If the cursor ran off an end, the grid is cleared and then refilled.
         If Rs34.EOF Or Rs34.BOF Then
             DgdARBK01.Rows.Clear()
+            DgdARBK01In()
         Else
             DgdARBK01In()
         End If
