@@ -38,9 +38,9 @@ Partial Public Class ExpAP
                 If Not Rs34.BOF Then DD = DD + 1 Else Rs34.MoveNext() : DD = 16 : Exit While
             End While
         Else
-            ' Execution does not stop here. The grid is still rebuilt from EOF, so the first row
-            ' steps back onto the last record.
+            ' Execution stops here, so the grid keeps the current page.
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         End If
 
         Dgd10.Rows.Clear()
