@@ -24,8 +24,6 @@ Partial Public Class ExpAP
             Exit Sub
         End If
 
-        Dgd10.Rows.Clear()  'CLEAR JRS24
-
         Dgd10.Visible = True
         ' Seventeen columns take the seventeen text boxes of each row; only the first fifteen get
         ' names.
@@ -77,9 +75,12 @@ Partial Public Class ExpAP
         End If
 
         If Rs34.EOF Then
-            ' The handler does not stop here; the else branch below steps back to the last record.
+            ' The handler stops here and the current page stays as it is.
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         End If
+
+        Dgd10.Rows.Clear()  'CLEAR JRS24
 
         If Not Rs34.EOF And Not Rs34.BOF Then
             ' GG is "1" while the cursor is on a real record and "0" once the end has been passed.
