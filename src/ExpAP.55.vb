@@ -56,9 +56,9 @@ Partial Public Class ExpAP
             If Rs38.EOF And Rs38.BOF Then
             Else
                 Rs38.MoveFirst()
+                MADOPIMORETLE = Rs38.Fields.Item("CODE").Value
+                PageBeginItem = Rs38.Fields.Item("ARDATEPOSINO").Value
             End If
-            MADOPIMORETLE = Rs38.Fields.Item("CODE").Value
-            PageBeginItem = Rs38.Fields.Item("ARDATEPOSINO").Value
             BeginShow = "N"
         Else
             '從第一個日期開始查詢
@@ -76,9 +76,9 @@ Partial Public Class ExpAP
                 If Rs38.EOF And Rs38.BOF Then
                 Else
                     Rs38.MoveFirst()
+                    MADOPIMORETLE = Rs38.Fields.Item("CODE").Value
+                    PageBeginItem = Rs38.Fields.Item("ARDATEPOSINO").Value
                 End If
-                MADOPIMORETLE = Rs38.Fields.Item("CODE").Value
-                PageBeginItem = Rs38.Fields.Item("ARDATEPOSINO").Value
             End If
         End If
 
@@ -186,7 +186,10 @@ Partial Public Class ExpAP
         Dim VarTtt04 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text,
             Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text,
             Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
-        Rs38.MoveNext()
+        If Rs38.EOF And Rs38.BOF Then
+        Else
+            Rs38.MoveNext()
+        End If
         If Not Rs38.EOF Then
             GG = "1"
             FieldValueAdd13()
@@ -202,7 +205,10 @@ Partial Public Class ExpAP
         Dim VarTtt05 As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text,
             Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text,
             Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
-        Rs38.MoveNext()
+        If Rs38.EOF And Rs38.BOF Then
+        Else
+            Rs38.MoveNext()
+        End If
         If Not Rs38.EOF Then
             GG = "1"
             FieldValueAdd13()
