@@ -48,7 +48,7 @@ Partial Public Class ExpAP
         DgdARBALL02.Columns(8).Name = "-"
         DgdARBALL02.Columns(9).Name = "-"
         DgdARBALL02.Columns(10).Name = "-"
-        DgdARBALL02.Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DgdARBALL02.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DgdARBALL02.Columns(11).Name = "-"
         DgdARBALL02.Columns(12).Name = "-"
         DgdARBALL02.Columns(13).Name = "-"
@@ -66,12 +66,12 @@ Partial Public Class ExpAP
             If Rs39.EOF And Rs39.BOF Then
             Else
                 Rs39.MoveFirst()
-            End If
 
-            ' MADOPIMORETLE and PageBeginItemCodeBal both take the first record's CODE. The else
-            ' branch below reuses PageBeginItemCodeBal as its Seek key.
-            MADOPIMORETLE = Rs39.Fields("CODE").Value
-            PageBeginItemCodeBal = Rs39.Fields("CODE").Value
+                ' MADOPIMORETLE and PageBeginItemCodeBal both take the first record's CODE. The else
+                ' branch below reuses PageBeginItemCodeBal as its Seek key.
+                MADOPIMORETLE = Rs39.Fields("CODE").Value
+                PageBeginItemCodeBal = Rs39.Fields("CODE").Value
+            End If
             ' This clears BeginShow, not BeginShowCodeBal. The first-load branch therefore runs on
             ' every call until the caller changes BeginShowCodeBal.
             BeginShow = "N"
@@ -96,10 +96,10 @@ Partial Public Class ExpAP
                 If Rs39.EOF And Rs39.BOF Then
                 Else
                     Rs39.MoveFirst()
-                End If
 
-                MADOPIMORETLE = Rs39.Fields("CODE").Value
-                PageBeginItemCodeBal = Rs39.Fields("CODE").Value
+                    MADOPIMORETLE = Rs39.Fields("CODE").Value
+                    PageBeginItemCodeBal = Rs39.Fields("CODE").Value
+                End If
             End If
 
         End If
@@ -315,7 +315,10 @@ Partial Public Class ExpAP
         B4(15) = Txt15.Text
         B4(16) = Txt16.Text
 
-        Rs39.MoveNext()
+        If Rs39.EOF And Rs39.BOF Then
+        Else
+            Rs39.MoveNext()
+        End If
         If Rs39.EOF = False Then
             GG = "1"
             FieldValueAdd19()
@@ -350,7 +353,10 @@ Partial Public Class ExpAP
         B5(15) = Txt15.Text
         B5(16) = Txt16.Text
 
-        Rs39.MoveNext()
+        If Rs39.EOF And Rs39.BOF Then
+        Else
+            Rs39.MoveNext()
+        End If
         If Rs39.EOF = False Then
             GG = "1"
             FieldValueAdd19()
