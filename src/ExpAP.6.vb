@@ -157,6 +157,13 @@ Partial Public Class ExpAP
                             Next
 
                             Rs3.Update()
+                            If ExpTableStru.PRTFORM = "CAC" Or ExpTableStru.PRTFORM = "PAY" Then
+                                Rs4.Seek(New Object() {Trim(ExpTableStru.PINO), PiRec}, ADODB.SeekEnum.adSeekFirstEQ)
+                                If Rs4.EOF <> True Then
+                                    Rs4.Fields("PSHQTY").Value = 0
+                                    Rs4.Update()
+                                End If
+                            End If
                         ElseIf PiRec > Rs3.RecordCount Then         '裝箱單明細檔有資料, 而  PKINV 相對應的項次卻沒有
                             MsgBox("裝箱單第  " & ProSinMdl01.DD & "   筆有錯誤 !!!!  訂單  " & ExpTableStru.PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!!")
                             ProSinMdl01.EE1 = "STOP"
