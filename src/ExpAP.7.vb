@@ -23,11 +23,13 @@ REM ACNT廠商帳務發票 V1.1.2
         ' The grouping below compares each line only with the line before it, so this sort order
         ' is what keeps each factory/PI pair together.
         Rs4.Index = "FCTYPINO"
-        Rs4.MoveLast()
-        ' LASTMFA keeps the factory of the last line in sort order; MoveFirst then rewinds for the
-        ' grouping pass.
-        LASTMFA = Rs4.Fields("FCTY").Value
-        Rs4.MoveFirst()
+        If Not (Rs4.BOF And Rs4.EOF) Then
+            Rs4.MoveLast()
+            ' LASTMFA keeps the factory of the last line in sort order; MoveFirst then rewinds for the
+            ' grouping pass.
+            LASTMFA = Rs4.Fields("FCTY").Value
+            Rs4.MoveFirst()
+        End If
         REM 需先計算再寫入暫存檔   SAMT算總金額
         SAMT = 0
         MADOPIMORETLE = ""
@@ -43,24 +45,24 @@ REM ACNT廠商帳務發票 V1.1.2
         Call OpenRS33()
         ' The previous-key values are seeded from the first line so the first pass counts as a
         ' match and starts adding, instead of writing out an empty group.
-        If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
             OFA = Rs4.Fields("FCTY").Value
         Else
             OFA = ""
         End If
-        If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
             OPKPI = Rs4.Fields("PINO").Value
         Else
             OPKPI = ""
         End If
-        If Not IsDBNull(Rs4.Fields("PKNO").Value) And Trim(Rs4.Fields("PKNO").Value) <> "" Then
+        If Not Rs4.EOF AndAlso Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
             OPKBT = Rs4.Fields("PKNO").Value
         Else
             OPKBT = ""
         End If
         RsOp6 = "N"
         While Rs4.EOF = False
-            If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                 MFA = Rs4.Fields("FCTY").Value
             Else
                 MFA = ""
@@ -72,7 +74,7 @@ REM ACNT廠商帳務發票 V1.1.2
             Else
                 ACFA = OFA
             End If
-            If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                 PKPI = Rs4.Fields("PINO").Value
             Else
                 PKPI = ""
@@ -83,12 +85,12 @@ REM ACNT廠商帳務發票 V1.1.2
                 ' Cost is rounded to three decimals before it is multiplied, e.g. cost 12.3456 and
                 ' quantity 100 give 12.346 * 100 = 1234.6.
                 SAMT = SAMT + CDbl(Format(Rs4.Fields("CST").Value, "#####0.000")) * Rs4.Fields("PSHQTY").Value
-                If Not IsDBNull(Rs4.Fields("FCTY").Value) And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                     OFA = Rs4.Fields("FCTY").Value
                 Else
                     OFA = ""
                 End If
-                If Not IsDBNull(Rs4.Fields("PINO").Value) And Trim(Rs4.Fields("PINO").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                     OPKPI = Rs4.Fields("PINO").Value
                 Else
                     OPKPI = ""
@@ -207,9 +209,11 @@ REM ACNT廠商帳務發票 V1.1.2
 
                     ' Rs6 is opened again for each PI, so it is closed after each group; in LOCAL
                     ' and AZURE modes the connection itself stays open.
-                    Rs6.Close()
-                    If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                        Conn6.Close()
+                    If Trim(OPKPI) <> "" Then
+                        Rs6.Close()
+                        If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
+                            Conn6.Close()
+                        End If
                     End If
                     RsOp6 = "N"
                     ' This leaves Rs4 at EOF so the While loop ends.
@@ -291,9 +295,11 @@ REM ACNT廠商帳務發票 V1.1.2
                     Call CacSAR12()
                 End If
 
-                Rs6.Close()
-                If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                    Conn6.Close()
+                If Trim(OPKPI) <> "" Then
+                    Rs6.Close()
+                    If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
+                        Conn6.Close()
+                    End If
                 End If
                 RsOp6 = "N"
                 AllNetAmt = AllNetAmt + Rs5.Fields("UNNETAMT").Value
