@@ -94,9 +94,7 @@ Partial Public Class ExpAP
         End If
         If RsOp9 = "Y" Then
             Rs9.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                Conn9.Close()
-            End If
+            Conn9.Close()
             RsOp9 = ""
         End If
         If RsOp10 = "Y" Then
@@ -108,9 +106,7 @@ Partial Public Class ExpAP
         End If
         If RsOp11 = "Y" Then
             Rs11.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                Conn11.Close()
-            End If
+            Conn11.Close()
             RsOp11 = ""
         End If
         If RsOp12 = "Y" Then
@@ -259,6 +255,7 @@ Partial Public Class ExpAP
             ' CheckDbConnecting. Outside LOCAL and AZURE, AdoPiFile runs every time before
             ' opening.
             If Rs3.Fields.Count <> MPIZ Then
+                Rs3.Close()
 
                 AdoPiFile()
                 Call CheckDbConnecting()
