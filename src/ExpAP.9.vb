@@ -87,6 +87,7 @@ Partial Public Class ExpAP
             MODDA = 0
             MSINM = ""
             MODNB = ""
+            UNIP = 100
         End If
     End Sub
     Public Sub CacS2()
@@ -112,10 +113,10 @@ Partial Public Class ExpAP
         Rs5("PINUMBER").Value = OPKPI
         Rs5("CODE").Value = ARMOD.MADOPIMORETLE
         Rs5("SNME").Value = ""
-        Rs5("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00.00"))
+        Rs5("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00"))
         ' SAMT is rounded before the discount and unpaid amounts are derived from it, so they
         ' agree with the stored PSHAMT.
-        SAMT = CDbl(Format(SAMT, "#########0.00.00"))
+        SAMT = CDbl(Format(SAMT, "#########0.00"))
         Rs5("PKODR").Value = ExpTableStru.PPINO
         Rs5("PKNO").Value = OPKBT
         Rs5("ADVAMT").Value = MADV
