@@ -77,13 +77,13 @@ Partial Public Class ExpAP
             Txt10.Text = Rs35.Fields("ARDATE").Value
             ' The first two characters of ACCT4 pick the label: "12", "11" or "22". Any other
             ' prefix leaves Txt2 empty.
-            If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 Else
-                    If Mid(Rs35.Fields("ACCT4").Value, 1, 2) = "22" Then
+                    If Mid(Txt1.Text, 1, 2) = "22" Then
                         Txt2.Text = "應付帳款"
                     End If
                 End If
