@@ -97,39 +97,39 @@ Partial Public Class ExpAR
         End If
         Rs5.Fields("ACCT4").Value = "1211" : Rs5.Fields("PINUMBER").Value = OPKPI
         Rs5.Fields("CODE").Value = MADOPIMORETLE : Rs5.Fields("SNME").Value = MSINM
-        Rs5.Fields("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00.00"))
-        SAMT = CDbl(Format(SAMT, "#########0.00.00"))
+        Rs5.Fields("PSHAMT").Value = CDbl(Format(SAMT, "#########0.00"))
+        SAMT = CDbl(Format(SAMT, "#########0.00"))
         Rs5.Fields("PKODR").Value = PPINO : Rs5.Fields("PKNO").Value = OPKBT
         Rs5.Fields("ADVAMT").Value = MADV : Rs5.Fields("ADVREST").Value = MADR
         Rs5.Fields("ADVUSED").Value = MADU : Rs5.Fields("ODRAMT").Value = MODAM
         Rs5.Fields("NETAMT").Value = MODNE : Rs5.Fields("DSCNT").Value = MODNT : Rs5.Fields("DSCNTAMT").Value = MODDA
         Rs5.Fields("ODRNBR").Value = MODNB
-        Rs5.Fields("PDCNTAMT").Value = CDbl(Format((SAMT * MODNT) / 100, "#########0.00.00"))
-        Dim TOOO As Object = CDbl(Format((SAMT * MODNT) / 100, "#########0.00.00"))
+        Rs5.Fields("PDCNTAMT").Value = CDbl(Format((SAMT * MODNT) / 100, "#########0.00"))
+        Dim TOOO As Object = CDbl(Format((SAMT * MODNT) / 100, "#########0.00"))
         ' The split rules here are the same as in CacSAR12.
         If IsDBNull(Rs5.Fields("TFRMRK").Value) = False Then
 
             If Rs5.Fields("TFRMRK").Value <> "N " Then
                 If (IsDBNull(Rs5.Fields("UNNETAMT").Value) = True) OrElse (Rs5.Fields("UNNETAMT").Value = 0) Then
                     Rs5.Fields("UNPCNT").Value = UNIP
-                    Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00"))
-                    Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
-                    Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
+                    Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00"))
+                    Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
+                    Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
                 Else
                     If Trim(PREO) = "Y" Or Trim(PREO) = "y" Then
                         Rs5.Fields("UNPCNT").Value = UNIP
-                        Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00"))
-                        Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
-                        Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
+                        Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00"))
+                        Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
+                        Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
                     End If
                 End If
             End If
         Else
             Rs5.Fields("TFRMRK").Value = ""
             Rs5.Fields("UNPCNT").Value = UNIP
-            Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00"))
-            Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
-            Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00.00"))
+            Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00"))
+            Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
+            Rs5.Fields("UNINVAMT").Value = CDbl(Format(((SAMT - TOOO) * UNIP) / 100, "#########0.00")) + CDbl(Format((((SAMT - TOOO) * UNIP) / 100) * MtaxAR, "#########0.00"))
         End If
         '/* Ar Invoice Number for Tax Utilisation.
         Rs5.Fields("UNINVAMTARNO").Value = Trim(CStr(Format(MAdoOdrAcntARARDate, "yyyyMMdd") & Rs5.Fields("UNINVAMTARFOUR").Value))
