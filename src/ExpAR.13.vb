@@ -153,8 +153,8 @@ Partial Public Class ExpAR
         List2.Left = Me.Left + ScrRate2 * 0
         List2.Height = ScrRate * 6825
         List2.Width = ScrRate2 * 3600
-        Paneltext5.Controls.Add(Label2(10))
         Label2(10) = New System.Windows.Forms.Label
+        Paneltext5.Controls.Add(Label2(10))
         Label2(10).Visible = True
         Label2(10).Top = Me.Top + ScrRate * 0
         Label2(10).Left = ScrRate2 * 0
