@@ -190,7 +190,7 @@ Partial Public Class ExpAR
         Rs5.Find("ITMREC='" & PiRec & "'", , SearchDirectionEnum.adSearchForward, 1)
         If Rs5.EOF Then Exit Sub
         MFA = Rs5.Fields("CODE").Value
-        SOMP = Trim(Rs5.Fields("PAIDMRK").Value)
+        SOMP = Trim(Rs5.Fields("PAIDMRK").Value.ToString())
         ' PAIDMRK "J" with OSORM "2", or "S" with OSORM "1", means the stored payment mode differs
         ' from the current one.
         If SOMP = "J" And Trim(OSORM) = "2" Then
@@ -329,29 +329,29 @@ Partial Public Class ExpAR
                     Text1(8).Text = ""
                 End If
                 Text1(8).MaxLength = 15
-                If Not IsDBNull(Rs5.Fields("PSHAMT").Value) = True And Rs5.Fields("PSHAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("PSHAMT").Value) = True AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                     MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                 Else
                     ' Null or zero money fields are written back as 0, so the balance arithmetic
                     ' below never meets DBNull. The Update further down saves these defaults.
                     MPSHA = Format(0, "###,###,##0.0") : Rs5.Fields("PSHAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) = True And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) = True AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                     MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                 Else
                     MPPAY = Format(0, "###,###,##0.0") : Rs5.Fields("PPAIDAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("DSCNT").Value) = True And Rs5.Fields("DSCNT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("DSCNT").Value) = True AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                     MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                 Else
                     MDNT = "" : Rs5.Fields("DSCNT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) = True And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) = True AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                     MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                 Else
                     MDNTA = Format(0, "###,###,##0.0") : Rs5.Fields("PDCNTAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("ADVREST").Value) = True And Rs5.Fields("ADVREST").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("ADVREST").Value) = True AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                     MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                 Else
                     MADVR = Format(0, "###,###,##0.0") : Rs5.Fields("ADVREST").Value = 0
@@ -366,12 +366,12 @@ Partial Public Class ExpAR
                 Else
                     MINRB = ""
                 End If
-                If Not IsDBNull(Rs5.Fields("OTINA").Value) = True And Rs5.Fields("OTINA").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("OTINA").Value) = True AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                     MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                 Else
                     MINAA = Format(0, "###,###,##0.0") : Rs5.Fields("OTINA").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("OTINB").Value) = True And Rs5.Fields("OTINB").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("OTINB").Value) = True AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                     MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                 Else
                     MINAB = Format(0, "###,###,##0.0") : Rs5.Fields("OTINB").Value = 0
@@ -386,27 +386,27 @@ Partial Public Class ExpAR
                 Else
                     MOURB = ""
                 End If
-                If Not IsDBNull(Rs5.Fields("OTOUTA").Value) = True And Rs5.Fields("OTOUTA").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("OTOUTA").Value) = True AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                     MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                 Else
                     MOUAA = Format(0, "###,###,##0.0") : Rs5.Fields("OTOUTA").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("OTOUTB").Value) = True And Rs5.Fields("OTOUTB").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("OTOUTB").Value) = True AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                     MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                 Else
                     MOUAB = Format(0, "###,###,##0.0") : Rs5.Fields("OTOUTB").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) = True And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) = True AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                     MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                 Else
                     MINVNEA = Format(0, "###,###,##0.0") : Rs5.Fields("UNNETAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) = True And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) = True AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else
-                    MINVTXA = Format(0, "###,###,##0.0")
+                    MINVTXA = Format(0, "###,###,##0.0") : Rs5.Fields("UNTAXAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("UNPCNT").Value) = True And Rs5.Fields("UNPCNT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("UNPCNT").Value) = True AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                     EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                 Else
                     ' A missing or zero taxable percentage defaults to 100 and is saved.
@@ -513,6 +513,9 @@ Partial Public Class ExpAR
                     Do
                         MFA = Rs5.Fields("CODE").Value : ACFA = MFA : PKPI = Rs5.Fields("PINUMBER").Value : PKBT = Rs5.Fields("PKNO").Value
                         If MFA = OFA Then
+                            For Each nullFld As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                If IsDBNull(Rs5.Fields(nullFld).Value) Then Rs5.Fields(nullFld).Value = 0 : Rs5.Update()
+                            Next
                             NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                             NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                             NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
