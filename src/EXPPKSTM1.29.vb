@@ -231,6 +231,7 @@ Partial Public Class ExpPkStm1
 
 						Rs1 = New ADODB.RecordSet
 						Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+						Rs1.Index = "ITMREC"
 						Rs1.Open(TempsqlStr, TempConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, 512)
 						RsOp1 = "Y"
 					End If
