@@ -87,12 +87,12 @@ Partial Public Class ExpAR
                 PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
             Else
                 If Rs15.EOF And Rs15.BOF Then
+                    MsgBox("沒有任何一筆餘額")
                 Else
                     Rs15.MoveFirst()
                     MADOPIMORETLE = Rs15.Fields("CODE").Value
                     PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
                 End If
-                MsgBox("沒有任何一筆餘額")
             End If
         End If
 

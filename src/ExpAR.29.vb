@@ -171,9 +171,9 @@ Partial Class ExpAR
             End If
             RS14WATERITMREC = 0
             KeyDo = ""
-            Do While Not KeyDo = "N"
+            Do While Not KeyDo = "N" And Not (Rs14.BOF And Rs14.EOF)
                 Rs14.Fields("WATERNO").Value = MAdoOdrAcntAR8WATER
-                Rs14.Fields("WATERNO8").Value = Mid(MAdoOdrAcntAR8WATER, 9, 4)
+                Rs14.Fields("WATERNO8").Value = Mid(MAdoOdrAcntAR8WATER, 1, 8)
                 RS14WATERITMREC = RS14WATERITMREC + 1
                 Rs14.Fields("WATERITMREC").Value = RS14WATERITMREC
                 Rs14.Fields("WATERFOUR").Value = Trim(Mid(MAdoOdrAcntAR8WATER, 9, 4))

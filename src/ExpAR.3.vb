@@ -121,7 +121,7 @@ Partial Public Class ExpAR
         Cmd10.Text = "上一頁"
         Cmd10.Font = New Drawing.Font("細明體", 9 * FontRate)
         Cmd10.Top = Paneltext4.Top + 466.66666666666663R * ScrRate
-        Cmd10.Left = Paneltext4.Left + 66.666666666666657R * ScrRate
+        Cmd10.Left = Paneltext4.Left + 66.666666666666657R * ScrRate2
         Cmd10.Height = 266.66666666666663R * ScrRate
         Cmd10.Width = 1200R * ScrRate2
 
@@ -135,7 +135,7 @@ Partial Public Class ExpAR
         Cmd11.Top = Paneltext4.Top + 466.66666666666663R * ScrRate
         ' Buttons run left to right by adding up the widths before them: Cmd10, Cmd11, CmdEnd,
         ' then CmdAR02. Changing one width shifts every later button.
-        Cmd11.Left = Paneltext4.Left + 66.666666666666657R * ScrRate + Cmd10.Width
+        Cmd11.Left = Paneltext4.Left + 66.666666666666657R * ScrRate2 + Cmd10.Width
         Cmd11.Height = 266.66666666666663R * ScrRate
         Cmd11.Width = 1200R * ScrRate2
 
@@ -218,7 +218,7 @@ Partial Public Class ExpAR
         ARPictureBox101.Height = 2666.6666666666665R * ScrRate
         ARPictureBox101.Font = New Drawing.Font("細明體", 9 * FontRate)
         ARPictureBox101.Left = Dgd1.Left + Dgd1.Width + 50R * ScrRate2
-        ARPictureBox101.Top = Dgd1.Left
+        ARPictureBox101.Top = Dgd1.Top
         ARPictureBox101.Visible = True
     End Sub
 

@@ -197,8 +197,8 @@ Partial Class ExpAR
         Cmd1006.Visible = True
         Cmd1006.Text = "步驟4.確定刪除"
         Cmd1006.Font = New Font("細明體", FontRate * 9)
-        ' The button sits to the right of TextBox1008, with a 200×ScrRate gap, on the same row.
-        Cmd1006.Location = New Point(TextBox1008.Location.X + TextBox1008.Width + 200 * ScrRate, TextBox1008.Location.Y)
+        ' The button sits to the right of TextBox1008, with a 200×ScrRate2 gap, on the same row.
+        Cmd1006.Location = New Point(TextBox1008.Location.X + TextBox1008.Width + 200 * ScrRate2, TextBox1008.Location.Y)
         Cmd1006.Height = 40 / 1080 * 7200 * ScrRate
         Cmd1006.Width = 1200 * ScrRate2
 
@@ -366,13 +366,13 @@ Partial Class ExpAR
         ' A disabled grid cannot be selected, edited or scrolled by the user.
         DgdARBK01.Enabled = False
 
-        TextBox1001.MaxLength = 14
-        TextBox1002.MaxLength = 4
-        TextBox1003.MaxLength = 2
-        TextBox1004.MaxLength = 2
-        TextBox1005.MaxLength = 4
-        TextBox1006.MaxLength = 2
-        TextBox1007.MaxLength = 2
+        TextARBK01.MaxLength = 14
+        TextARBK02.MaxLength = 4
+        TextARBK03.MaxLength = 2
+        TextARBK04.MaxLength = 2
+        TextARBK05.MaxLength = 4
+        TextARBK06.MaxLength = 2
+        TextARBK07.MaxLength = 2
 
         TextARBK08.Width = 1200 * ScrRate2
         TextARBK08.Height = 40 / 1080 * 7200 * ScrRate
@@ -396,7 +396,7 @@ Partial Class ExpAR
         CmdARBK06.Visible = True
         CmdARBK06.Text = "步驟4.確定刪除"
         CmdARBK06.Font = New Font("細明體", FontRate * 9)
-        CmdARBK06.Location = New Point(TextARBK08.Location.X + TextARBK08.Width + 200 * ScrRate, TextARBK08.Location.Y)
+        CmdARBK06.Location = New Point(TextARBK08.Location.X + TextARBK08.Width + 200 * ScrRate2, TextARBK08.Location.Y)
         CmdARBK06.Height = 40 / 1080 * 7200 * ScrRate
         CmdARBK06.Width = 1200 * ScrRate2
 

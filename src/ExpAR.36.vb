@@ -129,6 +129,12 @@ Partial Public Class ExpAR
                 End If
 
             Loop
+        Else
+            If Rs12("ARDATE").Value > MDgd101005to07 Then
+                KeyDo = "N"
+            Else
+                KeyDo = "Y"
+            End If
         End If
 
         If KeyDo = "Y" Then

@@ -130,6 +130,9 @@ Partial Public Class ExpAR
             End If
 
         Else
+            Rs13.Requery()
+            Rs13.Index = "ARDATEC"
+            Rs13.Seek(New Object() {MAdoOdrAcntAR8ARDATE}, SeekEnum.adSeekLastEQ)
 
             Rs5.Requery()
             Rs5.Index = "ARDATEC"
@@ -343,7 +346,7 @@ Partial Public Class ExpAR
             MAdoOdrAcntAR8UNINVAMTARNO = Rs14.Fields("UNINVAMTARNO").Value
         End If
 
-        If Rs14.Fields("UNINVAMTARNO").Value = Nothing Then
+        If Rs14.Fields("UNINVAMTARFOUR").Value = Nothing Then
             MAdoOdrAcntAR8UNINVAMTARFOUR = ""
         Else
             MAdoOdrAcntAR8UNINVAMTARFOUR = Rs14.Fields("UNINVAMTARFOUR").Value
@@ -368,7 +371,7 @@ Partial Public Class ExpAR
             MAdoOdrAcntAR8ARDATEP = Rs14.Fields("ARDATEP").Value 'Date沒設格式，date hh:mm  012521
         End If
 
-        If Rs14.Fields("ARDATEP").Value = Nothing Then
+        If Rs14.Fields("ARDATEA").Value = Nothing Then
             MAdoOdrAcntAR8ARDATEA = #1/1/1900#
         Else
             MAdoOdrAcntAR8ARDATEA = Rs14.Fields("ARDATEA").Value 'Date沒設格式，date hh:mm  012521

@@ -41,9 +41,9 @@ Partial Public Class ExpAR
                 If Rs14.BOF = False Then DD = DD + 1 Else Rs14.MoveNext() : DD = 1 * 15 + 1 : Exit Do
             Loop
         Else
-            ' The cursor is left at EOF, so the fill below still runs. Its first row takes the
-            ' past-end branch and starts from the last record with GG "0".
+            ' Execution stops here, so the grid keeps the current page.
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         End If
 
 

@@ -15,8 +15,6 @@ Partial Public Class ExpAR
         If DgdARBK01.Rows(14).Cells(0).Value = "" Or DgdARBK01.Rows(14).Cells(1).Value = "" Or DgdARBK01.Rows(14).Cells(3).Value = "" Then
             MsgBox("無法找到下一頁")
         Else
-            DgdARBK01.Rows.Clear()
-
             DgdARBK01.Visible = True '顯示控制項（每檔案第一次執行專案時若無顯示控制項，則無法修改顯示列數）
             ' Seventeen columns match the seventeen text values copied into each row; columns 15
             ' and 16 keep their default names.
@@ -60,9 +58,12 @@ Partial Public Class ExpAR
                 rs14.Seek(New Object() {CStr(DgdARBK01.Rows(14).Cells(1).Value), CStr(DgdARBK01.Rows(14).Cells(3).Value), CStr(DgdARBK01.Rows(14).Cells(0).Value)}, SeekEnum.adSeekFirstEQ)
             End If
 
+            ' The page is cleared only after the seek has read its key from row 14.
             If rs14.EOF Then
                 MsgBox("NOT FOUND, NOT CHANGE !")
+                Exit Sub
             End If
+            DgdARBK01.Rows.Clear()
 
             ' GG is "1" only when the cursor sits on a record, and "0" after it ran past the end
             ' and was stepped back to the last record.
@@ -449,6 +450,7 @@ Partial Public Class ExpAR
         If RsOp16 = "Y" Then
             If TextARBK01.Text = "" Then
                 MsgBox("銀行代碼為空白")
+                Exit Sub
             Else
                 rs16.Close()
                 Conn16.Close()
@@ -459,6 +461,7 @@ Partial Public Class ExpAR
         Else
             If TextARBK01.Text = "" Then
                 MsgBox("銀行代碼為空白")
+                Exit Sub
             Else
                 MAdoOdrAcntARJANCACCT4 = Trim(TextARBK01.Text)
                 OpenRS16()

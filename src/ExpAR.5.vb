@@ -184,6 +184,8 @@ Partial Public Class ExpAR
             CmdQuit.Height = 40
             CmdQuit.Width = 240
             CmdQuit.Text = "訂單記錄檔目前沒有任何一筆資料 !! 無法做 !!! 請點此一下返回 !!"
+            AddHandler CmdQuit.Click, AddressOf CmdEnd_Click
+            Me.Controls.Add(CmdQuit) : CmdQuit.BringToFront()
         End If
 
 

@@ -48,9 +48,9 @@ Partial Public Class ExpAR
             OpenRS17()
         End If
 
-        ' The text box is copied only when this already holds a code. MsgBox does not stop the
-        ' method, so an empty code still reaches the Seek below.
-        If MAdoOdrAcntARJANCACCT4 = "" Then
+        ' The typed code is taken unless the box is empty. MsgBox does not stop the method, so an
+        ' empty box still reaches the Seek below with the code held before.
+        If TextARBK01.Text = "" Then
             MsgBox("請輸入銀行科目代碼")
         Else
             MAdoOdrAcntARJANCACCT4 = TextARBK01.Text  '由轉入

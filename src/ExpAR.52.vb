@@ -215,9 +215,10 @@ Partial Public Class ExpAR
 
 
         ' The cursor lands past the deleted row. At either end of the recordset the grid is
-        ' cleared instead of reloaded.
+        ' cleared and then reloaded.
         If Rs14.EOF Or Rs14.BOF Then
             Dgd10.Rows.Clear()
+            Dgd10In()
         Else
             Dgd10In()
         End If
@@ -315,6 +316,7 @@ Partial Public Class ExpAR
 
         If Rs14.EOF Or Rs14.BOF Then
             DgdARBK01.Rows.Clear()
+            DgdARBK01In()
         Else
             DgdARBK01In()
 

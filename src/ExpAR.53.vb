@@ -49,9 +49,9 @@ Sub1001:
                 End If
             Loop
         Else
-            ' The refill below still runs after this message. From EOF the first row's branch
-            ' moves back onto the last record, so every row is built with GG = "0".
+            ' Execution stops here, so the grid keeps the current page.
             MsgBox("NOT FOUND, NOT CHANGE !")
+            Exit Sub
         End If
 
 

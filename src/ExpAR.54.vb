@@ -13,7 +13,6 @@ Partial Public Class ExpAR
             Exit Sub
         Else
             ''GG72
-            Dgd10.Rows.Clear()
             Dgd10.Visible = True
             ' This must stay at 17 to match the 17 values in each row array. Columns 15 and 16 are
             ' not named here.
@@ -53,10 +52,12 @@ Partial Public Class ExpAR
                 ' matches, the recordset ends at EOF.
                 Rs14.Seek(New Object() {CStr(Dgd10.Rows(14).Cells(1).Value), CStr(Dgd10.Rows(14).Cells(3).Value), CStr(Dgd10.Rows(14).Cells(0).Value)}, ADODB.SeekEnum.adSeekFirstEQ)
             End If
-            ' The message does not stop the method. The page is still built by the steps below.
+            ' The page is cleared only after the seek has read its key from row 14.
             If Rs14.EOF Then
                 MsgBox("NOT FOUND, NOT CHANGE !")
+                Exit Sub
             End If
+            Dgd10.Rows.Clear()
 
             ' The record found by the seek becomes row one of the new page. When the cursor has
             ' run off the end, it steps back to the last record and calls FieldValueAdd10 with GG

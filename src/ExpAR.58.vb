@@ -42,7 +42,7 @@ Partial Public Class ExpAR
         DgdARBALL02.Columns(8).Name = "-"
         DgdARBALL02.Columns(9).Name = "-"
         DgdARBALL02.Columns(10).Name = "-"
-        DgdARBALL02.Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DgdARBALL02.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         DgdARBALL02.Columns(11).Name = "-"
         DgdARBALL02.Columns(12).Name = "-"
