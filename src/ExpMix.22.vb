@@ -24,7 +24,7 @@ Partial Public Class ExpMix
         VarA = 8
         ' The column name is built from T2, so T2 must be set before any click. With T2 = "3" this
         ' writes column R038.
-        VarB = "R0" & T2 & "8"
+        VarB = "R" & Format(T2, "00") & "8"
         ' Trim lets a padded "Y " count as Y; any other text, empty included, is treated as N and
         ' becomes Y.
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
@@ -42,7 +42,7 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text89_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text89.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 9
-        VarB = "R0" & T2 & "9"
+        VarB = "R" & Format(T2, "00") & "9"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -55,8 +55,8 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text810_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text810.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 10
-        ' No zero is inserted here: with T2 = "3" this writes column R310.
-        VarB = "R" & T2 & "10"
+        ' With T2 = 3 this writes column R0310, and with T2 = 12 column R1210.
+        VarB = "R" & Format(T2, "00") & "10"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -69,7 +69,7 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text811_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text811.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 11
-        VarB = "R" & T2 & "11"
+        VarB = "R" & Format(T2, "00") & "11"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -82,7 +82,7 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text812_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text812.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 12
-        VarB = "R" & T2 & "12"
+        VarB = "R" & Format(T2, "00") & "12"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -95,7 +95,7 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text813_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text813.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 13
-        VarB = "R" & T2 & "13"
+        VarB = "R" & Format(T2, "00") & "13"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
@@ -108,7 +108,7 @@ Partial Public Class ExpMix
     End Sub
     Private Sub Text814_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text814.Click    '/= SELECCION PROVEEDOR ONU
         VarA = 14
-        VarB = "R" & T2 & "14"
+        VarB = "R" & Format(T2, "00") & "14"
         If Trim(Controls("Text8" & VarA).Text) = "Y" Then
             Controls("Text8" & VarA).text = "N"
             Rs1.Fields(VarB).Value = "N"
