@@ -190,8 +190,8 @@ Partial Public Class ExpOdrP
                 Rs1.MoveNext()
                 HH += 1
             Loop
-            ' For LOCAL and AZURE only the recordsets are closed and the connections stay open.
-            ' Every other version closes both.
+            ' For LOCAL and AZURE only the status recordsets are closed and their connections stay
+            ' open. Every other version closes both.
             If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                 If RsOpOdst = "Y" Then
                     RsOdst.Close()
@@ -219,6 +219,7 @@ Partial Public Class ExpOdrP
                 End If
                 If RsOp3 = "Y" Then
                     Rs3.Close()
+                    Conn3.Close()
                     RsOp3 = "N"
                 End If
             End If

@@ -97,18 +97,18 @@ Partial Public Class ExpOdrP
             Else
 
                 XFont = New System.Drawing.Font("標楷體", 13)
-                Xsz = g.MeasureString(OURCO, XFont)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 13
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New System.Drawing.Font("標楷體", 12)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -119,12 +119,12 @@ Partial Public Class ExpOdrP
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New System.Drawing.Font("標楷體", 11)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 11
                             oXL.Range(Range1).RowHeight = Xsz.Height
                             oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST = PAGEREST - Xsz.Height
@@ -158,7 +158,7 @@ Partial Public Class ExpOdrP
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                     PAGEREST = PAGEREST - Xsz.Height
@@ -169,7 +169,7 @@ Partial Public Class ExpOdrP
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
                         oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                         PAGEREST = PAGEREST - Xsz.Height
@@ -244,7 +244,7 @@ Partial Public Class ExpOdrP
             ' This is a gap row. RowTrn moves on with no value written, and PAGEREST is charged
             ' one more line of the height just measured.
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New System.Drawing.Font("標楷體", 11)
@@ -269,7 +269,7 @@ Partial Public Class ExpOdrP
             ' Nothing is written, so the RowTrn step leaves a blank gap row of that height.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New System.Drawing.Font("標楷體", 11)
@@ -294,7 +294,7 @@ Partial Public Class ExpOdrP
             ' Roman 11 line.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
 
@@ -334,7 +334,7 @@ Partial Public Class ExpOdrP
             If CaseType <> "ELLEVAN" Then
 
                 RowTrn += 1
-                oXL.Range(Range1).RowHeight = Xsz.Height
+                oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
                 PAGEREST = PAGEREST - Xsz.Height
 
 

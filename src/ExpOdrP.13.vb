@@ -287,7 +287,7 @@ Partial Public Class ExpOdrP
             ' spacer.
             PAGEREST = PAGEREST - (XSZ.Height * 1.2)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = XSZ.Height
+            oXL.Range("A" & RowTrn).RowHeight = XSZ.Height
             PAGEREST = PAGEREST - XSZ.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -310,7 +310,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = XSZ.Height
+            oXL.Range("A" & RowTrn).RowHeight = XSZ.Height
             PAGEREST = PAGEREST - XSZ.Height
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("DELIVERY DATE:  " & Text81.Text & Space(10) & "PAYMENT:  " & OURPTERM, XFont)
@@ -329,7 +329,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = XSZ.Height
+            oXL.Range("A" & RowTrn).RowHeight = XSZ.Height
             PAGEREST = PAGEREST - XSZ.Height
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("SUPPLIER:  " & ExpTableStru.CSTMNAME, XFont)
@@ -379,7 +379,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = XSZ.Height
+            oXL.Range("A" & RowTrn).RowHeight = XSZ.Height
             PAGEREST = PAGEREST - XSZ.Height
             XFont = New Font("TIMES NEW ROMAN", 11)
             XSZ = g.MeasureString("DELIVERY : [    ]  PORT/CONTAINER YARD    [    ]   WAITING ADVISE", XFont)

@@ -89,18 +89,18 @@ Partial Public Class ExpOdrP
                 PAGEREST -= Xsz.Height
             Else
                 XFont = New Font("標楷體", 13)
-                Xsz = g.MeasureString(OURCO, XFont)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= (718.2) Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 13
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                     PAGEREST -= Xsz.Height
                 Else
                     XFont = New Font("標楷體", 12)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= (718.2) Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -111,12 +111,12 @@ Partial Public Class ExpOdrP
                         PAGEREST -= Xsz.Height
                     Else
                         XFont = New Font("標楷體", 11)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= (718.2) Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 11
                             oXL.Range(Range1).RowHeight = Xsz.Height
                             oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST -= Xsz.Height
@@ -147,7 +147,7 @@ Partial Public Class ExpOdrP
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                     PAGEREST -= Xsz.Height
@@ -158,7 +158,7 @@ Partial Public Class ExpOdrP
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
                         oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                         PAGEREST -= Xsz.Height
@@ -225,7 +225,7 @@ Partial Public Class ExpOdrP
             End If
             PAGEREST -= Xsz.Height * 1.2
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -251,7 +251,7 @@ Partial Public Class ExpOdrP
             ' written.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -276,7 +276,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -314,7 +314,7 @@ Partial Public Class ExpOdrP
             ' ELLEVAN orders leave out the delivery-place block entirely.
             If ProSinMdl01.CaseType <> "ELLEVAN" Then
                 RowTrn += 1
-                oXL.Range(Range1).RowHeight = Xsz.Height
+                oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
                 PAGEREST -= Xsz.Height
                 XFont = New Font("標楷體", 11)
                 ' The empty brackets are tick boxes left for filling in by hand. The wording is

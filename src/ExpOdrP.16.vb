@@ -120,6 +120,7 @@ Partial Public Class ExpOdrP
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -174,6 +175,7 @@ Partial Public Class ExpOdrP
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -287,7 +289,7 @@ Partial Public Class ExpOdrP
             ' RowTrn moves on without writing a cell, so the next row is left blank. PAGEREST is
             ' still charged one line.
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -309,7 +311,7 @@ Partial Public Class ExpOdrP
             ' 11 pt line for the blank row.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("標楷體", 11)
@@ -330,7 +332,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)
@@ -382,7 +384,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn += 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & RowTrn).RowHeight = Xsz.Height
             PAGEREST -= Xsz.Height
 
             XFont = New Font("TIMES NEW ROMAN", 11)

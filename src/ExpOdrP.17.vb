@@ -87,9 +87,8 @@ Partial Public Class ExpOdrP
                 End If
                 Rs12.Requery()
                 Rs12.Index = "SNME"
-                ' Unlike the code-table branch, the English lookup seeks the untrimmed supplier
-                ' text, so surrounding spaces can make it miss.
-                Rs12.Seek(Text50.Text, SeekEnum.adSeekFirstEQ)
+                ' The English lookup seeks the trimmed text, as the code-table branch does.
+                Rs12.Seek(Trim(Text50.Text), SeekEnum.adSeekFirstEQ)
                 If Not Rs12.EOF Then
                     If Trim(Rs12.Fields("NAMEA").Value) <> "" Then
                         ' The second name line is added only when the first is not blank, e.g.
@@ -181,6 +180,7 @@ Partial Public Class ExpOdrP
                     Else
                         OURADD1 = ""
                     End If
+                    OURADD2 = ""
                     If Trim(Rs8.Fields("TEL1").Value) <> "" Then
                         OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value)
                     Else

@@ -876,6 +876,7 @@ Partial Public Class ExpOdrP
 
 
                         oBook.Close()
+                        oXL.Quit()
                         oXL = Nothing
 
                     End If
