@@ -489,8 +489,8 @@ Partial Public Class ExpPiQtStm
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0"))
                   ElseIf MDCI = "0" Then
-                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "#####"))
-                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "#####"))
+                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0"))
+                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0"))
                   Else
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.000"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.000"))
@@ -554,8 +554,8 @@ Partial Public Class ExpPiQtStm
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0"))
                   ElseIf MDCI = "0" Then
-                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "#####"))
-                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "#####"))
+                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0"))
+                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0"))
                   Else
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.000"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.000"))
@@ -574,8 +574,8 @@ Partial Public Class ExpPiQtStm
                      MQUP = Format(CDbl(Text111.Text) * 1, "####0.0")
                      MUP = Format(((CDbl(Text111.Text) * MQRAT) / MRATE) * 1, "####0.0")
                   ElseIf MDCI = "0" Then
-                     MQUP = Format(CDbl(Text111.Text) * 1, "#####")
-                     MUP = Format(((CDbl(Text111.Text) * MQRAT) / MRATE) * 1, "#####")
+                     MQUP = Format(CDbl(Text111.Text) * 1, "####0")
+                     MUP = Format(((CDbl(Text111.Text) * MQRAT) / MRATE) * 1, "####0")
                   Else
                      MQUP = Format(CDbl(Text111.Text) * 1, "####0.000")
                      MUP = Format(((CDbl(Text111.Text) * MQRAT) / MRATE) * 1, "####0.000")
@@ -592,8 +592,8 @@ Partial Public Class ExpPiQtStm
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.0"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.0"))
                   ElseIf MDCI = "0" Then
-                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "#####"))
-                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "#####"))
+                     Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0"))
+                     Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0"))
                   Else
                      Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.000"))
                      Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0.000"))
@@ -646,12 +646,12 @@ Partial Public Class ExpPiQtStm
                      Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0.0"))
                   End If
                ElseIf MDCI = "0" Then
-                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "#####"))
-                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "#####"))
+                  Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0"))
+                  Rs1.Fields("QUP").Value = CDbl(Format(MQUP, "####0"))
                   If Para = "ODAD" Or Para = "ODAM" Then
-                     Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "#####"))
-                     Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "#####"))
-                     Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "#####"))
+                     Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0"))
+                     Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0"))
+                     Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0"))
                   End If
                Else
                   Rs1.Fields("UP").Value = CDbl(Format(MUP, "####0.000"))
@@ -700,9 +700,9 @@ Partial Public Class ExpPiQtStm
                   Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.0"))
                   Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0.0"))
                ElseIf MDCI = "0" Then
-                  Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "#####"))
-                  Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "#####"))
-                  Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "#####"))
+                  Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0"))
+                  Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0"))
+                  Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0"))
                Else
                   Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0.000"))
                   Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.000"))
@@ -724,9 +724,9 @@ Partial Public Class ExpPiQtStm
                   Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.0"))
                   Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0.0"))
                ElseIf MDCI = "0" Then
-                  Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "#####"))
-                  Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "#####"))
-                  Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "#####"))
+                  Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0"))
+                  Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0"))
+                  Rs1.Fields("UPUDR").Value = CDbl(Format(MQUP, "####0"))
                Else
                   Rs1.Fields("UPINV").Value = CDbl(Format(MQUP, "####0.000"))
                   Rs1.Fields("UPCBC").Value = CDbl(Format(MQUP, "####0.000"))

@@ -501,12 +501,12 @@ Partial Public Class ExpPiQtStm
                             End If
                         Else
                             If ExpTableStru.MDCI = "0" Then
-                                Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                                Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                                Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                 If Para = "ODAD" Or Para = "ODAM" Then
-                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                    Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                    Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                    Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                    Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                 End If
                             Else
                                 Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.000"))
@@ -559,8 +559,8 @@ Partial Public Class ExpPiQtStm
                                 Rs1.Fields("QUP").Value = CDbl(Format(ExpTableStru.MQUP, "####0.0"))
                             Else
                                 If ExpTableStru.MDCI = "0" Then
-                                    Rs1.Fields("UP").Value = CDbl(Format(ExpTableStru.MUP, "#####"))
-                                    Rs1.Fields("QUP").Value = CDbl(Format(ExpTableStru.MQUP, "#####"))
+                                    Rs1.Fields("UP").Value = CDbl(Format(ExpTableStru.MUP, "####0"))
+                                    Rs1.Fields("QUP").Value = CDbl(Format(ExpTableStru.MQUP, "####0"))
                                 Else
                                     Rs1.Fields("UP").Value = CDbl(Format(ExpTableStru.MUP, "####0.000"))
                                     Rs1.Fields("QUP").Value = CDbl(Format(ExpTableStru.MQUP, "####0.000"))
@@ -619,12 +619,12 @@ Partial Public Class ExpPiQtStm
                                     End If
                                 Else
                                     If ExpTableStru.MDCI = "0" Then
-                                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                         If Para = "ODAD" Or Para = "ODAM" Then
-                                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                         End If
                                     Else
                                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.000"))
@@ -714,11 +714,11 @@ Partial Public Class ExpPiQtStm
                             Else
                                 If ExpTableStru.MDCI = "0" Then
                                     Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.00"))
-                                    Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                    Rs1.Fields("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                     If Para = "ODAD" Or Para = "ODAM" Then
-                                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                     End If
                                 Else
                                     Rs1.Fields("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.00"))
@@ -776,9 +776,9 @@ Partial Public Class ExpPiQtStm
                                 Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.0"))
                             Else
                                 If ExpTableStru.MDCI = "0" Then
-                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                    Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                    Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                    Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                    Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                 Else
                                     Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))
                                     Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))
@@ -805,9 +805,9 @@ Partial Public Class ExpPiQtStm
                                     Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.0"))
                                 Else
                                     If ExpTableStru.MDCI = "0" Then
-                                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                                     Else
                                         Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))
                                         Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0.000"))

@@ -32,7 +32,7 @@ Partial Public Class ExpPiQtStm
             ' current for the currency read below.
             Rs1.Requery()
             Rs1.Index = "ITMREC"
-            Rs1.MoveFirst()
+            If Rs1.EOF <> True Then Rs1.MoveFirst()
             ' In this mode the percentage scales the existing QUP, and UP is left alone. Lines are
             ' rewritten only when OptDes0 is checked. Example: QUP 12.50 at 110 becomes 13.75.
             If OptIndex0.Checked = True Then
@@ -57,7 +57,7 @@ Partial Public Class ExpPiQtStm
                         Rs1.MoveNext()
                     Loop
                 End If
-            Else
+            ElseIf Rs1.EOF <> True Then
                 ' The cost currency and its rate are read once, from the line current after
                 ' MoveFirst, and used for every line. A nonzero CRUSD on that line overrides the
                 ' currency table, and a currency missing from the table counts as rate 1.
@@ -108,7 +108,7 @@ Partial Public Class ExpPiQtStm
                     Do While Rs1.EOF <> True
                         ' Text115 and Text113 hold the volume and cost as text, and the formulas
                         ' below convert them back to numbers.
-                        If IsDBNull(Rs1.Fields("MEA").Value) = False And Rs1.Fields("MEA").Value <> 0 Then
+                        If IsDBNull(Rs1.Fields("MEA").Value) = False AndAlso Rs1.Fields("MEA").Value <> 0 Then
                             Text115.Text = Rs1.Fields("MEA").Value
                         Else
                             Text115.Text = "0"
@@ -116,14 +116,14 @@ Partial Public Class ExpPiQtStm
                         ' Only OptIndex1 (PICST) and OptIndex2 (CST) give a cost. Any other choice
                         ' leaves cost at 0, so no line is priced.
                         If OptIndex1.Checked = True Then
-                            If IsDBNull(Rs1.Fields("PICST").Value) = False And Rs1.Fields("PICST").Value <> 0 Then
+                            If IsDBNull(Rs1.Fields("PICST").Value) = False AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                 Text113.Text = Rs1.Fields("PICST").Value
                             Else
                                 Text113.Text = "0"
                             End If
                         Else
                             If OptIndex2.Checked = True Then
-                                If IsDBNull(Rs1.Fields("CST").Value) = False And Rs1.Fields("CST").Value <> 0 Then
+                                If IsDBNull(Rs1.Fields("CST").Value) = False AndAlso Rs1.Fields("CST").Value <> 0 Then
                                     Text113.Text = Rs1.Fields("CST").Value
                                 Else
                                     Text113.Text = "0"
@@ -182,8 +182,8 @@ Partial Public Class ExpPiQtStm
                                         Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                                     Else
                                         If MDCI = "0" Then
-                                            Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                                            Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                                            Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                                            Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                                         Else
                                             Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
                                             Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.000"))
@@ -199,21 +199,21 @@ Partial Public Class ExpPiQtStm
                     Do While Rs1.EOF <> True
                         ' In this mode only lines whose QUP is exactly 0 are priced. A null QUP is
                         ' skipped.
-                        If IsDBNull(Rs1.Fields("QUP").Value) = False And Rs1.Fields("QUP").Value = 0 Then
-                            If IsDBNull(Rs1.Fields("MEA").Value) = False And Rs1.Fields("MEA").Value <> 0 Then
+                        If IsDBNull(Rs1.Fields("QUP").Value) = False AndAlso Rs1.Fields("QUP").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("MEA").Value) = False AndAlso Rs1.Fields("MEA").Value <> 0 Then
                                 Text115.Text = Rs1.Fields("MEA").Value
                             Else
                                 Text115.Text = "0"
                             End If
                             If OptIndex1.Checked = True Then
-                                If IsDBNull(Rs1.Fields("PICST").Value) = False And Rs1.Fields("PICST").Value <> 0 Then
+                                If IsDBNull(Rs1.Fields("PICST").Value) = False AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                     Text113.Text = Rs1.Fields("PICST").Value
                                 Else
                                     Text113.Text = "0"
                                 End If
                             Else
                                 If OptIndex2.Checked = True Then
-                                    If IsDBNull(Rs1.Fields("CST").Value) = False And Rs1.Fields("CST").Value <> 0 Then
+                                    If IsDBNull(Rs1.Fields("CST").Value) = False AndAlso Rs1.Fields("CST").Value <> 0 Then
                                         Text113.Text = Rs1.Fields("CST").Value
                                     Else
                                         Text113.Text = "0"
@@ -253,8 +253,8 @@ Partial Public Class ExpPiQtStm
                                             Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                                         Else
                                             If MDCI = "0" Then
-                                                Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                                                Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                                                Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                                                Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                                             Else
                                                 Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
                                                 Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.000"))

@@ -356,7 +356,7 @@ Partial Public Class ExpPiQtStm
                 Text88.Text = CDbl(Format(CDbl(MUP), "####0.0"))
 
             ElseIf MDCI = "0" Then
-                Text88.Text = CDbl(Format(CDbl(MUP), "#####"))
+                Text88.Text = CDbl(Format(CDbl(MUP), "####0"))
 
             Else
                 Text88.Text = CDbl(Format(CDbl(MUP), "####0.000"))

@@ -152,12 +152,12 @@ Partial Public Class ReportTutor
                             Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                         End If
                     ElseIf (MDCI = "0") Then
-                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                         If Para = "ODAD" Or Para = "ODAM" Then
-                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0"))
                         End If
                     Else
                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
@@ -237,12 +237,12 @@ Partial Public Class ReportTutor
                             Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0.0"))
                         End If
                     ElseIf (MDCI = "0") Then
-                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "#####"))
-                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                        Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0"))
+                        Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                         If Para = "ODAD" Or Para = "ODAM" Then
-                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                            Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                            Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                            Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0"))
                         End If
                     Else
                         Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.000"))
@@ -321,11 +321,11 @@ Partial Public Class ReportTutor
                     End If
                 ElseIf (MDCI = "0") Then
                     Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.00"))
-                    Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                    Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0"))
                     If Para = "ODAD" Or Para = "ODAM" Then
-                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "#####"))
-                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "#####"))
+                        Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                        Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0"))
+                        Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0"))
                     End If
                 Else
                     Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.00"))

@@ -61,7 +61,7 @@ Partial Public Class ReportTutor
 
                     End If
 
-                    ' MDCI gives the decimals: 0, 1, 2 or 4. Any other value gives 3. "#####"
+                    ' MDCI gives the decimals: 0, 1, 2 or 4. Any other value gives 3. "####0"
                     ' rounds to a whole number.
                     If ExpTableStru.MDCI = "2" Then
 
@@ -103,14 +103,14 @@ Partial Public Class ReportTutor
 
                     ElseIf ExpTableStru.MDCI = "0" Then
 
-                        ' "#####" rounds to the nearest whole number.
-                        Rs1("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                        Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                        ' "####0" rounds to the nearest whole number.
+                        Rs1("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                        Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                         If Para = "ODAD" Or Para = "ODAM" Then
 
-                            Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                            Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                            Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                            Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                            Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                            Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
 
                         End If
 
@@ -256,13 +256,13 @@ Partial Public Class ReportTutor
 
                     ElseIf ExpTableStru.MDCI = "0" Then
 
-                        Rs1("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "#####"))
-                        Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                        Rs1("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0"))
+                        Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                         If Para = "ODAD" Or Para = "ODAM" Then
 
-                            Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                            Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                            Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                            Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                            Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                            Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
 
                         End If
 
@@ -406,12 +406,12 @@ Partial Public Class ReportTutor
 
                     ' UP stays at 2 decimals, while QUP is a whole number.
                     Rs1("UP").Value = CDbl(Format(CDbl(ExpTableStru.MUP), "####0.00"))
-                    Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                    Rs1("QUP").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
                     If Para = "ODAD" Or Para = "ODAM" Then
 
-                        Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                        Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
-                        Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "#####"))
+                        Rs1("UPINV").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                        Rs1("UPCBC").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
+                        Rs1("UPUDR").Value = CDbl(Format(CDbl(ExpTableStru.MQUP), "####0"))
 
                     End If
 
