@@ -27,6 +27,7 @@ Partial Public Class ExpStat
         End If
 
         If MTIT = "1" Then
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("標楷體", 17)
             RowTrn += 1
             ' RowTrn is a Double and must hold a whole number, since "A" & 3.5 would give the
@@ -52,6 +53,7 @@ Partial Public Class ExpStat
             RowTrn += 1
             Range1 = ("A" & RowTrn)
             Range2 = ("E" & RowTrn)
+            XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
 
             oXL.Range(Range1, Range2).Merge()
@@ -67,6 +69,7 @@ Partial Public Class ExpStat
             ' here.
             Range1 = ("F" & RowTrn)
             Range2 = ("H" & RowTrn)
+            XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
 
             oXL.Range(Range1, Range2).Merge()
@@ -111,6 +114,7 @@ Partial Public Class ExpStat
         End If
 
         If MTIT = "1" Then
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("標楷體", 17)
             RowTrn += 1
             Range1 = ("A" & RowTrn)
@@ -130,6 +134,7 @@ Partial Public Class ExpStat
             RowTrn += 1
             Range1 = ("A" & RowTrn)
             Range2 = ("E" & RowTrn)
+            XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
 
             oXL.Range(Range1, Range2).Merge()
@@ -143,6 +148,7 @@ Partial Public Class ExpStat
 
             Range1 = ("F" & RowTrn)
             Range2 = ("G" & RowTrn)
+            XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
 
             oXL.Range(Range1, Range2).Merge()
