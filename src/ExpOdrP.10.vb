@@ -54,7 +54,7 @@ Partial Public Class ExpOdrP
                                     Me.Controls("Text7" & I).Text = ""
                                 End If
                             Next
-                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) And Rs6.Fields("DSCNT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) AndAlso Rs6.Fields("DSCNT").Value <> 0 Then
                                 ' Right-aligns the discount in five characters plus "%", so 12.5
                                 ' gives " 12.5%". This matches the six blanks used when there is
                                 ' no discount.
@@ -72,7 +72,7 @@ Partial Public Class ExpOdrP
                                 OTAMT = 0
                             End If
                             ' An order without its own ODRNBR falls back to the main PINO.
-                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) And Rs6.Fields("ODRNBR").Value <> "" Then
+                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) AndAlso Rs6.Fields("ODRNBR").Value <> "" Then
                                 PPINO = Rs6.Fields("ODRNBR").Value
                             Else
                                 PPINO = ExpTableStru.PINO

@@ -362,11 +362,8 @@ Partial Public Class ExpOdrP
         Range1 = "A" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = XlHAlign.xlHAlignGeneral
         oXL.Range(Range1).RowHeight = LINH
-        ' Row five gets side borders in A and B only when the block ends at five lines.
-        If TtlLin <= 5 Then  '1st Page
-            oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = XlLineStyle.xlContinuous
-            oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = 9
-        End If
+        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = XlLineStyle.xlContinuous
+        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = 9
         If ExpBrarorexA.TutorStatus = "Y" Or ExpBrarorexA.TutorStatus = "X" Then
             If PrintLang = "EN" Then
                 ' The price is rounded to two decimals through Format and CDbl before it is
@@ -387,10 +384,8 @@ Partial Public Class ExpOdrP
 
         Range1 = "B" & RowTrn
         oXL.Range(Range1).HorizontalAlignment = XlHAlign.xlHAlignGeneral
-        If TtlLin <= 5 Then  '1st Page
-            oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = XlLineStyle.xlContinuous
-            oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = XlLineStyle.xlContinuous
-        End If
+        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = XlLineStyle.xlContinuous
+        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = XlLineStyle.xlContinuous
         oXL.Range(Range1).RowHeight = LINH
         If OptDes1.Checked = True Then
             oXL.Range(Range1).Characters.Caption = Rs1.Fields("DESP5").Value

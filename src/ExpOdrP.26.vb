@@ -15,7 +15,7 @@ Partial Class ExpOdrP
                     ' The amount is taken from the price after rounding to the chosen decimals, so
                     ' it matches the printed unit price times quantity. With one decimal, CST
                     ' 12.36 becomes "12.4", and 10 pieces give 124 rather than 123.6.
-                    SAMT = Format(Rs1.Fields("CST").Value, "##########") * PrintQty
+                    SAMT = Val(Format(Rs1.Fields("CST").Value, "##########")) * PrintQty
                 Else
                     If OptDci1.Checked = True Then
                         SAMT = Format(Rs1.Fields("CST").Value, "#######0.0") * PrintQty
@@ -306,7 +306,7 @@ Partial Class ExpOdrP
         ' called once.
         If MTIT = "2" Then
             If OptDci0.Checked = True Then
-                SAMT = Format(Rs1.Fields("CST").Value, "##########") * PrintQty
+                SAMT = Val(Format(Rs1.Fields("CST").Value, "##########")) * PrintQty
             Else
                 If OptDci1.Checked = True Then
                     SAMT = Format(Rs1.Fields("CST").Value, "#######0.0") * PrintQty

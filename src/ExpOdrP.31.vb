@@ -338,7 +338,7 @@ Partial Public Class ExpOdrP
     ''' then down the side column.
     ''' </summary>
     Private Sub Text82_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text82.KeyDown, Text83.KeyDown, Text84.KeyDown, Text85.KeyDown, Text86.KeyDown, Text87.KeyDown, Text88.KeyDown, Text89.KeyDown, Text810.KeyDown, Text811.KeyDown, Text812.KeyDown, Text813.KeyDown, Text814.KeyDown, Text815.KeyDown, Text816.KeyDown, Text817.KeyDown, Text818.KeyDown, Text819.KeyDown, Text820.KeyDown, Text821.KeyDown
-        T1 = T1
+        T1 = CInt(Mid(CType(sender, System.Windows.Forms.Control).Name, 6))
         If e.KeyCode = Keys.Enter Then
             ' Enter stops at the last box, Text821; it does not wrap.
             If T1 < 21 Then

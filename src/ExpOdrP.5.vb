@@ -157,6 +157,7 @@ L0:
                                 Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                 If Rs2.EOF = False Then
                                     Rs2.MovePrevious()
+                                    If Rs2.BOF Then Rs2.MoveNext()
                                     If Rs2.BOF = False Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
                                     Else

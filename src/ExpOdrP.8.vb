@@ -203,7 +203,7 @@ Partial Public Class ExpOdrP
     End Sub
 
     Private Sub Optacnt1_Click1(sender As Object, e As EventArgs) Handles OptAcnt1.Click
-        OptAcnt2.Checked = True
+        OptAcnt1.Checked = True
 
     End Sub
 

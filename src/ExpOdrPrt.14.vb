@@ -37,8 +37,7 @@ Partial Public Class ExpOdrPrt
         OptOmk1.Checked = False
     End Sub
     Private Sub Optacnt1_Click1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OptAcnt1.Click
-        ' Clicking OptAcnt1 still ends with OptAcnt2 selected.
-        OptAcnt2.Checked = True
+        OptAcnt1.Checked = True
     End Sub
     Private Sub Optacnt2_Click1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OptAcnt2.Click
         OptAcnt2.Checked = True

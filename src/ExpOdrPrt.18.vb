@@ -776,7 +776,6 @@ Partial Public Class ExpOdrPrt
                                                         End If
                                                     Next
                                                 End If
-                                                Rs4.Close()
                                             End With
                                         ElseIf CaseType = "RT" Then
                                             With Rs21
