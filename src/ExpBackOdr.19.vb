@@ -249,8 +249,8 @@ Partial Public Class ExpBackOdr
                     FSTPRT = "N"
                     ChoPrinter = PDialog1.PrinterSettings.PrinterName
                     ' printui /y makes the chosen printer the Windows default, which is where the
-                    ' VB6-compatible Printer created next sends its output.
-                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)
+                    ' VB6-compatible Printer created next sends its output; Shell waits for it to finish.
+                    Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                     Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
                 End If
             End If
@@ -375,7 +375,7 @@ Partial Public Class ExpBackOdr
                                     Printer.FontSize = FONTSZ : Printer.FontBold = True
                                     ' The page number ends 300 twips inside FldPnt8, measured with
                                     ' XFont.
-                                    Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15) - 300
+                                    Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15) - 300
                                     Printer.Print("PAGE   " & Format(Pag, "####"))
                                     Printer.FontBold = False
                                     Printer.DrawWidth = 2

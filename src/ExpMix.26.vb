@@ -16,7 +16,7 @@ Partial Public Class ExpMix
                 ' Sets the chosen printer as the Windows default, which the VB6-style Printer
                 ' created below prints to. Quotes are stripped so the name cannot break out of the
                 ' quoted argument.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If

@@ -18,7 +18,7 @@ Partial Public Class ExpOdrPrt
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' printui /y makes the chosen printer the Windows default. The Printer object is
                 ' created only after this call.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Printer
             End If
         End If

@@ -619,7 +619,7 @@ Partial Public Class ExpOdrPrt
                                             Printer.FontBold = True
                                             ' This right-aligns the page number 300 units inside
                                             ' the right grid edge FldPnt8.
-                                            Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE " + Format(Pag, "####"), XFont).Width * 15 - 300
+                                            Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE   " + Format(Pag, "####"), XFont).Width * 15 - 300
                                             Printer.Print("PAGE   " + Format(Pag, "####"))
                                             Printer.FontBold = False
                                             Printer.DrawWidth = 2

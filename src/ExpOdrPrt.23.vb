@@ -508,7 +508,7 @@ Partial Public Class ExpOdrPrt
                                             Else
                                                 I = I - 1 : Printer.DrawWidth = 4 : Printer.FontBold = True : Printer.Line(FldPnt1, cy, FldPnt8, cy) : cy = cy + 10 : Printer.CurrentY = cy
                                                 Printer.FontSize = FONTSZ : Printer.FontBold = True
-                                                Printer.CurrentX = (FldPnt8 - (g.MeasureString("PAGE " + Format(CInt(Pag), "####"), XFont).Width * 15) - 300)
+                                                Printer.CurrentX = (FldPnt8 - (g.MeasureString("PAGE " + "  " + Format(CInt(Pag), "####"), XFont).Width * 15) - 300)
                                                 Printer.Print("PAGE " + "  " + Format(CInt(Pag), "####"))
                                                 Printer.FontBold = False
                                                 Printer.DrawWidth = 2

@@ -35,7 +35,7 @@ Partial Public Class ExpOdrPrt
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' The /y switch makes the chosen printer the Windows default. The Printer object
                 ' is only created after this call.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
 
                 ' A new Printer is created for each run, so each run starts a fresh document.
                 Printer = New VB6.Printer

@@ -506,7 +506,7 @@ Partial Public Class ExpOrigin
                         Printer.FontBold = True
                         ' The page number sits 300 in from the right rule, in bold at the current
                         ' font size.
-                        Printer.CurrentX = FldPnt6 - (g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15) - 300
+                        Printer.CurrentX = FldPnt6 - (g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15) - 300
                         If TOPRINT = "Y" Then Printer.Print("PAGE   " & Format(Pag, "####"))
                         Printer.FontBold = False
                         Printer.DrawWidth = 2

@@ -583,9 +583,9 @@ Partial Class ExpPiQtPrt
             Else
                 FSTPRT = "N"
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
-                ' PrintUIEntry /y makes the chosen printer the Windows default. Shell does not
-                ' wait for it to finish.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, False)
+                ' PrintUIEntry /y makes the chosen printer the Windows default. Shell waits for it
+                ' to finish.
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If
@@ -895,7 +895,7 @@ Partial Class ExpPiQtPrt
                         XFont = New Font("TIMES NEW ROMAN", FONTSZ, FontStyle.Bold)
                         ' The page number is placed right-aligned against the table's right rule,
                         ' 300 in from it.
-                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width - 300
+                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15 - 300
                         If TOPRINT = "Y" Then Printer.Print("PAGE   " & Format(Pag, "####"))
                         Printer.FontBold = False
                         XFont = New Font("TIMES NEW ROMAN", FONTSZ)

@@ -391,7 +391,7 @@ Partial Public Class ExpPiQtPrt
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' printui /y makes the chosen printer the Windows default. This is done before the
                 ' compatibility Printer object is created.
-                Call Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")))
+                Call Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus, True)
                 Printer = New VB6.Printer
             End If
         End If
@@ -504,7 +504,7 @@ Partial Public Class ExpPiQtPrt
                         Printer.FontSize = FONTSZ
                         Printer.FontBold = True
                         ' Right-aligns the page number 300 units in from the table's right edge.
-                        Printer.CurrentX = FldPnt14 - g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15 - 300
+                        Printer.CurrentX = FldPnt14 - g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15 - 300
                         Printer.Print("PAGE   " & Format(Pag, "####"))
                         Printer.FontBold = False
                         Pag = Pag + 1

@@ -256,7 +256,7 @@ Partial Public Class ExpPiQtPrt
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 ' The compatibility Printer prints to the Windows default printer, so the chosen
                 ' printer is made default before a new Printer is created.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter))
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", ChoPrinter), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If
@@ -423,7 +423,7 @@ Partial Public Class ExpPiQtPrt
                                         CY = CY + 10
                                         Printer.CurrentY = CY : Printer.FontSize = FONTSZ : Printer.FontBold = True
                                         ' The page number ends 300 left of the right border.
-                                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15 - 300
+                                        Printer.CurrentX = FldPnt8 - g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15 - 300
                                         Printer.Print("PAGE   " & Format(Pag, "####"))
                                         Printer.FontBold = False
                                         Pag = Pag + 1

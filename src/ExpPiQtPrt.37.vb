@@ -432,7 +432,7 @@ Partial Public Class ExpPiQtPrt
                 ' The chosen printer is made the Windows default before the Printer object is
                 ' created. Quotes are stripped from the name because the name is quoted on the
                 ' command line.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If
@@ -692,7 +692,7 @@ Partial Public Class ExpPiQtPrt
                         Printer.FontSize = FONTSZ
                         Printer.FontBold = True
                         ' The page number is right-aligned 300 twips inside the right-hand rule.
-                        Printer.CurrentX = FldPnt12 - (g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15) - 300
+                        Printer.CurrentX = FldPnt12 - (g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15) - 300
                         Printer.Print("PAGE   " & Format(Pag, "####"))
                         Printer.FontBold = False
                         Printer.DrawWidth = 2

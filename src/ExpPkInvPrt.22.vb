@@ -541,7 +541,7 @@ Partial Public Class ExpPkInvPrt
                 ' The chosen printer is made the Windows default before the VB6-style Printer is
                 ' created, so the Printer starts on that printer. Quotes are removed from the name
                 ' so that it cannot break the quoted argument.
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(ChoPrinter, """", "")), AppWinStyle.MinimizedFocus, True)
                 Printer = New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
             End If
         End If
@@ -827,7 +827,7 @@ Partial Public Class ExpPkInvPrt
                                 If TOPRINT = "Y" Then Printer.Line(FldPnt1, CY, FldPnt8, CY)
                                 CY = CY + 10 : Printer.CurrentY = CY : Printer.FontSize = FONTSZ : Printer.FontBold = True
                                 ' The page number is right-aligned 300 inside the right border.
-                                Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15) - 300
+                                Printer.CurrentX = FldPnt8 - (g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15) - 300
                                 If TOPRINT = "Y" Then Printer.Print("PAGE   " & Format(Pag, "####"))
                                 Printer.FontBold = False
                                 Printer.DrawWidth = 2 : Pag = Pag + 1

@@ -87,7 +87,7 @@ Partial Public Class ExpPkInvPrt
                 ' is wrapped in quotes on the command line.
                 ChoPrinter = PDialog1.PrinterSettings.PrinterName
                 defMySetName2 = ChoPrinter
-                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(defMySetName2, """", "")), AppWinStyle.MinimizedFocus)
+                Shell(String.Format("rundll32 printui.dll,PrintUIEntry /y /n ""{0}""", Replace(defMySetName2, """", "")), AppWinStyle.MinimizedFocus, True)
 
                 Printer = New Printer
             End If
@@ -358,7 +358,7 @@ Partial Public Class ExpPkInvPrt
 
                                 ' The page number is right-aligned, 300 twips in from the right
                                 ' box edge.
-                                Printer.CurrentX = FldPnt11 - g.MeasureString("PAGE " & Format(Pag, "####"), XFont).Width * 15 - 300
+                                Printer.CurrentX = FldPnt11 - g.MeasureString("PAGE   " & Format(Pag, "####"), XFont).Width * 15 - 300
                                 If TOPRINT = "Y" Then
                                     Printer.Print("PAGE   " & Format(Pag, "####"))
                                 End If
