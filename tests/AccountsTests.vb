@@ -378,6 +378,19 @@ Public Class AccountsTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub R06_PostReceivables_EmptyOrderFile_ShowsTheNoticeThatReturns()
+        Using t As New TestSupport()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA7)
+            Dim f = t.Forms.ExpAR
+            Dim notice = f.Controls.OfType(Of Button)().Single(Function(b) b.Text.StartsWith("訂單記錄檔目前沒有任何一筆資料"))
+            Raise(notice, "OnClick", LeftClick)
+            Assert.False(f.Visible)
+            Assert.True(exp.Visible)
+        End Using
+    End Sub
     <Fact>
     Public Sub R07_Settlement_LowersTheBalanceAndBooksTheBank()
         Using t = Shipments()
@@ -457,6 +470,49 @@ Public Class AccountsTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub R10_SubsidiaryLedger_FromTheDayOfAnEntry_ListsItsEntries()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            PostReceivable(t, exp, "P001", "1", "2026/12/01")
+            Settle(t, exp, "ACME", "2026/12/10", "-200", "1101")
+            t.Click(exp.CmdPayA11)
+            Dim f = t.Forms.ExpAR
+            f.TextBox1001.Text = "ACME"
+            Raise(f.Cmd1003, "OnMouseClick", LeftClick)
+            ' The search starts on the receivable's own day, 2026/12/01.
+            f.TextBox1003.Text = "12"
+            Raise(f.Cmd1004, "OnMouseClick", LeftClick)
+            Assert.Equal({"202612010001", "202612100001"}, GridRows(f.Dgd10).Select(Function(r) r.Split(";"c)(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R10_SubsidiaryLedger_NextPage_ContinuesFromTheFifteenthEntry()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            PostReceivable(t, exp, "P001", "1", "2026/12/01")
+            ' Fifteen more entries of that day in ACME's ledger, copies of the receivable.
+            Dim rs = t.OpenTable(OTemAcntDirARC & "ACME.MDB", "TABLE1")
+            Dim first = Enumerable.Range(0, rs.Fields.Count).ToDictionary(Function(i) rs.Fields(i).Name, Function(i) rs.Fields(i).Value)
+            For n = 2 To 16
+                rs.AddNew()
+                For Each kv In first : rs.Fields(kv.Key).Value = kv.Value : Next
+                rs.Fields("ARDATEPOSI").Value = Format(n, "0000")
+                rs.Fields("ARDATEPOSINO").Value = "20261201" & Format(n, "0000")
+                rs.Update()
+            Next
+            rs.Close()
+            t.Click(exp.CmdPayA11)
+            Dim f = t.Forms.ExpAR
+            f.TextBox1001.Text = "ACME"
+            Raise(f.Cmd1003, "OnMouseClick", LeftClick)
+            Raise(f.Cmd1004, "OnMouseClick", LeftClick)
+            Raise(f.Cmd1002, "OnMouseClick", LeftClick)
+            Assert.Equal({"202612010015", "202612010016"}, GridRows(f.Dgd10).Select(Function(r) r.Split(";"c)(0)))
+        End Using
+    End Sub
     <Fact>
     Public Sub R11_BankLedger_ListsTheDeposit()
         Using t = Shipments()

@@ -748,6 +748,25 @@ Public Class ListsTests
         End Using
     End Sub
 
+
+    ' A rights box writes the column it shows: R<group as two digits><box>, for groups 10-12 and boxes 10-14 too.
+    <Fact>
+    Public Sub Y01_RightsOfGroupTwelveAndOfBoxTen_AreStored()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdMtnA0)
+            Dim m = t.Forms.ExpMix
+            t.Click(m.Cmd02)
+            GridMouseClick(m.DGd3, GridRow(m.DGd3, "USER"))
+            t.Click(m.Cmd112)
+            t.Click(m.Text80)
+            t.Click(m.Cmd12)
+            t.Click(m.Text810)
+            Dim user = TestSupport.Rows(AlldtaDir & "EXPALL.MDB", "SELECT * FROM USERLIST").Single(Function(r) CStr(r("USERNAME")) = "USER")
+            Assert.Equal("N", user("R120"))
+            Assert.Equal("N", user("R0210"))
+        End Using
+    End Sub
     ' A click with the mouse arguments a real button click brings (ExpMix's Cmd3 handler takes MouseEventArgs).
     Private Shared Sub MouseClick(ByVal target As Control)
         Dim m = target.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(EventArgs)}, Nothing)
@@ -947,6 +966,25 @@ Public Class ListsTests
         End Using
     End Sub
 
+
+    ' More than 15 quoted lines show the clicked line's product below the grid; A-100 has only B-200 after it in
+    ' the master file, so the walk over its same-number products reaches the end of the file.
+    <Fact>
+    Public Sub G06_ClickedLine_ShowsItsProductNearTheEndOfTheMasterFile()
+        Using t As New TestSupport(Data.Files("sixteen", Sub(s)
+                                                             s.LoginExp()
+                                                             QuotesTests.MakePi(s, "P001", "ACME", Enumerable.Range(0, 16).Select(Function(i) TwoLines(i Mod 2)).ToArray())
+                                                         End Sub))
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA4)
+            Dim f = t.Forms.ExpOdQtStatuChk
+            t.Click(f.Cmd03)
+            f.DGd1.CurrentCell = f.DGd1.Rows(GridRow(f.DGd1, "A-100")).Cells(0)
+            t.Click(f.DGd1)
+            Assert.Equal({"A-100", ""}, {f.Label20.Text, f.Label21.Text})
+            Assert.Equal("RED WIDGET", f.Label212.Text)
+        End Using
+    End Sub
     <Fact>
     Public Sub G08_HighLowPriceByCountryAndFactory()
         Using t = WithDeals()

@@ -163,6 +163,53 @@ Public Class OrdersTests
         End Using
     End Sub
 
+
+
+    ' O02 with a free line (factory cost 0) and prices shown without decimals: both builds still make the factory's sheet.
+    <Fact>
+    Public Sub O02_FreeLineWithNoDecimals()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            Dim rs = t.OpenTable(OPIDIR & "P001.MDB", "TABLE1")
+            rs.Fields("CST").Value = 0 : rs.Update() : rs.Close()
+            t.Click(exp.CmdOdrA1)
+            Dim x = t.Forms.ExpOdrP
+            RowClick(x.DGd1, 0)
+            x.OptDci0.Checked = True
+            t.Click(x.CmdPrtSend) : t.Click(x.CmdToWord) : t.Click(x.CmdDo) : t.Click(x.CmdEnd)
+            Assert.Contains("=A-100" & vbLf, SheetText(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX")))
+            File.Delete(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX"))
+            CaseType = "ELLEVAN"
+            t.Click(exp.CmdOdrA1)
+            Dim ev = t.Forms.ElleVanOdrp
+            RowClick(ev.DGd1, 0)
+            ev.OptDci0.Checked = True
+            t.Click(ev.CmdPrtSend) : t.Click(ev.CmdToWord) : t.Click(ev.CmdDo) : t.Click(ev.CmdEnd)
+            Assert.Contains("9:2=A-100" & vbLf, SheetText(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX")))
+        End Using
+    End Sub
+    ' O02 for the ELLEVAN build with F01 in English and F02 in Chinese: F02's letterhead has no address line left over
+    ' from F01's English one.
+    <Fact>
+    Public Sub O02_EllevanChineseOrderAfterEnglish_NoEnglishAddressLine()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            CaseType = "ELLEVAN"
+            t.Click(exp.CmdOdrA1)
+            Dim f = t.Forms.ElleVanOdrp
+            RowClick(Ctl(f, "DGd1"), 0)
+            t.Click(Ctl(f, "CmdPrtSend"))
+            t.Click(Ctl(f, "CmdToWord"))
+            CellClick(Ctl(f, "DGd3"), 2, 0)
+            Assert.Equal("EN", Ctl(f, "DGd3").Item(2, 0).Value)
+            t.Click(Ctl(f, "CmdDo"))
+            t.Click(Ctl(f, "CmdEnd"))
+            Assert.Contains("Sample City", SheetText(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX")))
+            Assert.DoesNotContain("Sample City", SheetText(t.FilePath("C:\EXCEL-ODR\P001\F02.XLSX")))
+        End Using
+    End Sub
     ' O03: CmdOdrA2 -> ExpOdrP (ODRPICTURE): the product picture from the picture folder goes into its factory's sheet.
     <Fact>
     Public Sub O03_OrdersWithPicturesToExcel()

@@ -450,6 +450,30 @@ Public Class QuotesTests
         End Using
     End Sub
 
+
+    ' Q17 from the factory cost on a quotation priced in whole numbers: a new price under 0.5 is stored as 0 and the
+    ' run goes on to the next line.
+    <Fact>
+    Public Sub Q17_WholeNumberPriceUnderOneHalf_IsStoredAsZero()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", {New String() {"A-100", "100", "2.5", "RED WIDGET", "F01", "5"}, TwoLines(1)})
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\QTRECORD.MDB"), "QTRECORD")
+            rs.Fields("AM").Value = "0"
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdQtA8)
+            Dim f = t.Forms.ExpPiQtStm
+            GridClick(f.DGd1, 0)
+            f.OptIndex2.Checked = True
+            f.OptKind0.Checked = True
+            f.OptDes0.Checked = True
+            f.TextPcnt.Text = "10"
+            t.Click(f.CmdPrt)
+            Assert.Equal({"0", "7"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT QUP FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
     ' Q18 (P22 copies a P/I the same way), Q19 and P23; missing or unknown numbers are refused first.
     <Fact>
     Public Sub Q18_Q19_P22_P23_CopyAndConvert()

@@ -321,6 +321,21 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+
+    ' On the packing-list print screen Up from the third shipping-mark box goes back to the second.
+    <Fact>
+    Public Sub K03_UpFromTheThirdMarkBoxGoesBackToTheSecond()
+        Using t As New TestSupport(PkData)
+            t.Click(OpenPk(t, Login(t)).Cmd04)
+            Dim p = t.Forms.ExpPkInvPrt
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.Text52)
+            p.Text52.Focus()
+            t.Key(p.Text52, Keys.Up)
+            Assert.Same(p.Text51, p.ActiveControl)
+        End Using
+    End Sub
     <Fact>
     Public Sub K04_PrintCommercialInvoice()
         Using t As New TestSupport(PkData)
