@@ -604,10 +604,7 @@ Partial Public Class ExpAP
                                 ' Seek landed. Totals therefore cover only the contiguous run of
                                 ' rows sharing that CODE under the "CODE" index.
                                 If MFA = OFA Then
-                                    For Each NulFld As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
-                                        If IsDbNull(Rs5.Fields(NulFld).Value) Then Rs5.Fields(NulFld).Value = 0
-                                    Next
-                                    Rs5.Update()
+                                    ZeroNullAmounts()
                                     NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                     NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                     NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
