@@ -32,10 +32,12 @@ Partial Public Class ExpAR
             Me.Text = "應付貨款查詢及付款"
         End If
 
+        If CmdPrt IsNot Nothing Then CmdPrt.Dispose()
         CmdPrt = New Button
         Paneltext6.Controls.Add(CmdPrt)
         AddHandler CmdPrt.Click, AddressOf CmdPrt_Click
 
+        If CmdReturn1 IsNot Nothing Then CmdReturn1.Dispose()
         CmdReturn1 = New Button
         Paneltext6.Controls.Add(CmdReturn1)
         AddHandler CmdReturn1.Click, AddressOf CmdReturn1_Click
@@ -295,7 +297,11 @@ Partial Public Class ExpAR
         PanHide()
 
         If PRTFORM = "CAC" Then
-            UNIP = CDbl((ExpModule1.Text5(1).Text))
+            If IsNumeric(Replace(ExpModule1.Text5(1).Text, "%", "")) Then
+                UNIP = CDbl(Replace(ExpModule1.Text5(1).Text, "%", ""))
+            Else
+                UNIP = 100
+            End If
             PREO = Trim((ExpModule1.Text5(2).Text))
             IOON = Trim((ExpModule1.Text5(3).Text))
             PORN = Trim((ExpModule1.Text5(4).Text))
@@ -311,6 +317,7 @@ Partial Public Class ExpAR
             End If
 
             OpenRs6()
+            Try
             ' Requery refreshes the recordset before the seek. The index must be set before Seek,
             ' which finds the shipment by PKNO.
             Rs6.Requery()
@@ -327,11 +334,13 @@ Partial Public Class ExpAR
                     Rs6.Update()
                 End If
             End If
+            Finally
             Rs6.Close()
             ' For "LOCAL" and "AZURE" the connection stays open and only the recordset is closed.
             If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn6.Close()
             ' RsOp6 is set to "N" once Rs6 has been closed.
             RsOp6 = "N"
+            End Try
         Else
             ' Pay mode has no invoice-percentage or adjustment prompt, so UNIP is fixed at 100 and
             ' IOON at "Y".
