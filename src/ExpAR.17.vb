@@ -5,8 +5,8 @@ Partial Public Class ExpAR
         Call ControlHide()
         FONTSZ = 11
         DifLen = 0
-        ' The loop repeats until the measured columns leave at least 15 units spare.
-        Do While DifLen < 15        '--印表機寬度
+        ' The loop repeats until the measured columns leave at least 16 units spare.
+        Do While DifLen < 16        '--印表機寬度
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", CSng(FONTSZ))
             FldLen1 = 0
             FldLen2 = 0
@@ -19,11 +19,13 @@ Partial Public Class ExpAR
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
             ' Each pass reads Rs4 to EOF, so the cursor must go back to the first row before
             ' measuring again.
@@ -129,6 +131,7 @@ Partial Public Class ExpAR
         FldChr1 = FldPnt1 + 3 + EaMLen
         FldPnt2 = FldChr1 + FldLen1 + EaMLen
         FldChr2 = FldPnt2 + 2 + EaMLen
+        FldPnt3 = FldChr2 + FldLen2 + EaMLen
         FldChr3 = FldPnt3 + 2 + EaMLen
         FldPnt4 = FldChr3 + FldLen3 + EaMLen
         FldChr4 = FldPnt4 + 2 + EaMLen
@@ -193,7 +196,7 @@ Partial Public Class ExpAR
                     ' This is the fixed name printed for the no-factory group.
                     MSNM = "無工廠"
                 Else
-                    If Not IsDBNull(Rs5.Fields("SNME").Value) = True And Trim(Rs5.Fields("SNME").Value) <> "" Then
+                    If Not IsDBNull(Rs5.Fields("SNME").Value) = True AndAlso Trim(Rs5.Fields("SNME").Value) <> "" Then
                         ' The name is the short name followed by the code. When SNME is blank, the
                         ' code is used alone.
                         MSNM = Rs5.Fields("SNME").Value & Rs5.Fields("CODE").Value
@@ -529,7 +532,7 @@ Partial Public Class ExpAR
                 If ACFA = "ZZZZZZZZ" Then
                     MSNM = "無工廠"
                 Else
-                    If Not IsDBNull(Rs5.Fields("SNME").Value) = True And Trim(Rs5.Fields("SNME").Value) <> "" Then
+                    If Not IsDBNull(Rs5.Fields("SNME").Value) = True AndAlso Trim(Rs5.Fields("SNME").Value) <> "" Then
                         MSNM = Rs5.Fields("SNME").Value & Rs5.Fields("CODE").Value
                     Else
                         MSNM = Rs5.Fields("CODE").Value
