@@ -172,7 +172,8 @@ Partial Public Class ExpAR
             Printer.CurrentX = FldPnt6 + Int((FldLen7 + FldLen8 + 2 * EaMLen - g.MeasureString("單價", XFont).Width * 15) / 2)
             Printer.Print("單價")
         Else
-
+            Printer.CurrentX = FldPnt6
+            Printer.Print("單價")
         End If
 
         Printer.CurrentY = CY + 30
