@@ -12,8 +12,10 @@ Partial Public Class ExpAR
         Rs5.Requery()
         Rs5.Index = "CODE"
         ' Reading CODE right after MoveFirst needs at least one row in Rs5.
-        Rs5.MoveFirst()
-        OFA = Rs5.Fields("CODE").Value
+        If Not (Rs5.BOF And Rs5.EOF) Then
+            Rs5.MoveFirst()
+            OFA = Rs5.Fields("CODE").Value
+        End If
         Do While Not Rs5.EOF
             If Rs5.Fields("CHOS1").Value = "*" Then
                 PAYD23 = "Y"
@@ -930,7 +932,7 @@ Partial Public Class ExpAR
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY
+                                    Printer.CurrentY = CY + 20
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
