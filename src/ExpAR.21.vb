@@ -40,6 +40,7 @@ Partial Public Class ExpAR
         End If
         ' The customer lookup runs whether or not an own-company code was entered, and it seeks
         ' MCSTM, so MCSTM must already hold the customer code. LodQtRcdSeek sets it from TLE.
+        If RsOp8 <> "Y" Then OpenRs8()
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek(MCSTM)
