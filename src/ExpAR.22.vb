@@ -100,7 +100,7 @@ Partial Public Class ExpAR
             If Rs5.EOF Then
             Else
                 MFA = Rs5.Fields("CODE").Value
-                SOMP = Rs5.Fields("PAIDMRK").Value
+                If IsDBNull(Rs5.Fields("PAIDMRK").Value) = False Then SOMP = Rs5.Fields("PAIDMRK").Value Else SOMP = ""
                 TBEPAY = 0
                 ' SORM "2" shows this one bill. Any other SORM totals every bill with the same
                 ' customer code.
@@ -154,7 +154,7 @@ Partial Public Class ExpAR
                     If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0") Else MOUAB = Format(0, "###,###,##0.0") : Rs5.Fields("OTOUTB").Value = 0
 
                     If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0") Else MINVNEA = Format(0, "###,###,##0.0") : Rs5.Fields("UNNETAMT").Value = 0
-                    If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0") Else MINVTXA = Format(0, "###,###,##0.0")
+                    If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0") Else MINVTXA = Format(0, "###,###,##0.0") : Rs5.Fields("UNTAXAMT").Value = 0
                     ' An unset or zero invoice percentage is shown and stored as 100.
                     If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0") Else EUNIP = Format(100, "###,###,##0.0") : Rs5.Fields("UNPCNT").Value = 100
 
@@ -245,9 +245,9 @@ Partial Public Class ExpAR
                             PKPI = Rs5.Fields("PINUMBER").Value
                             PKBT = Rs5.Fields("PKNO").Value
                             If MFA = OFA Then
-                                NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
-                                NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
-                                NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
+                                NPSHA = NPSHA + NzAmt(Rs5.Fields("PSHAMT").Value)
+                                NPPAY = NPPAY + NzAmt(Rs5.Fields("PPAIDAMT").Value)
+                                NDNTA = NDNTA + NzAmt(Rs5.Fields("PDCNTAMT").Value)
                                 '*****************************************************************
                                 'SONET500 數金額加"已收金額"
                                 'ADVREST已收, ADVUSED已從已收扣除, 所餘ADVREST帶入counter side
@@ -258,38 +258,38 @@ Partial Public Class ExpAR
                                     ' capped at that bill's amount before advances. Example: an
                                     ' amount of 9400 with advances of 12000 adds 9400 to NADVR.
                                     ' Unlike the single-bill view, NADVR includes ADVUSED.
-                                    If (Rs5.Fields("ADVREST").Value + Rs5.Fields("ADVUSED").Value) <= (Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value) Then
-                                        NADVR = NADVR + Rs5.Fields("ADVREST").Value + Rs5.Fields("ADVUSED").Value
+                                    If (NzAmt(Rs5.Fields("ADVREST").Value) + NzAmt(Rs5.Fields("ADVUSED").Value)) <= (NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)) Then
+                                        NADVR = NADVR + NzAmt(Rs5.Fields("ADVREST").Value) + NzAmt(Rs5.Fields("ADVUSED").Value)
                                     Else
-                                        NADVR = NADVR + Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                                        NADVR = NADVR + NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
                                     End If
                                 Else
-                                    If (Rs5.Fields("ADVREST").Value + Rs5.Fields("ADVUSED").Value) <= (Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value) Then
-                                        NADVR = NADVR + Rs5.Fields("ADVREST").Value + Rs5.Fields("ADVUSED").Value
+                                    If (NzAmt(Rs5.Fields("ADVREST").Value) + NzAmt(Rs5.Fields("ADVUSED").Value)) <= (NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)) Then
+                                        NADVR = NADVR + NzAmt(Rs5.Fields("ADVREST").Value) + NzAmt(Rs5.Fields("ADVUSED").Value)
                                     Else
-                                        NADVR = NADVR + Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                                        NADVR = NADVR + NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
                                     End If
                                 End If
-                                NINAA = NINAA + Rs5.Fields("OTINA").Value
-                                NINAB = NINAB + Rs5.Fields("OTINB").Value
-                                NOUAA = NOUAA + Rs5.Fields("OTOUTA").Value
-                                NOUAB = NOUAB + Rs5.Fields("OTOUTB").Value
-                                NINVNEA = NINVNEA + Rs5.Fields("UNNETAMT").Value
-                                NINVTXA = NINVTXA + Rs5.Fields("UNTAXAMT").Value
+                                NINAA = NINAA + NzAmt(Rs5.Fields("OTINA").Value)
+                                NINAB = NINAB + NzAmt(Rs5.Fields("OTINB").Value)
+                                NOUAA = NOUAA + NzAmt(Rs5.Fields("OTOUTA").Value)
+                                NOUAB = NOUAB + NzAmt(Rs5.Fields("OTOUTB").Value)
+                                NINVNEA = NINVNEA + NzAmt(Rs5.Fields("UNNETAMT").Value)
+                                NINVTXA = NINVTXA + NzAmt(Rs5.Fields("UNTAXAMT").Value)
 
 
                                 If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                                    MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
-                                    BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                                    MBEPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("ADVREST").Value) - NzAmt(Rs5.Fields("ADVUSED").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
+                                    BRDPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
                                 Else
-                                    MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
-                                    BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                                    MBEPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("ADVREST").Value) - NzAmt(Rs5.Fields("ADVUSED").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
+                                    BRDPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
                                 End If
 
                                 If MBEPAY > 0 Then MBEPAY = MBEPAY Else MBEPAY = 0
                                 ' TBEPAY sums each bill's floored due minus what was already paid
                                 ' on it. GBEPAY sums the floored dues without that subtraction.
-                                TBEPAY = TBEPAY + MBEPAY - Rs5.Fields("PPAIDAMT").Value
+                                TBEPAY = TBEPAY + MBEPAY - NzAmt(Rs5.Fields("PPAIDAMT").Value)
                                 GBEPAY = GBEPAY + MBEPAY
                                 Rs5.MoveNext()
                                 '**************************
@@ -360,7 +360,7 @@ Partial Public Class ExpAR
                     Text1(Lti).Left = Label1(Lti).Left + Label1(Lti).Width
                     Text1(Lti).Height = ScrRate * 300
                     If Lti <= 8 Then
-                        Text1(Lti).Width = ScrRate2 * 12 * 1.55 * Lti
+                        Text1(Lti).Width = ScrRate2 * 12 * 1.55 * MaxLen
                         ' Text1(20) to Text1(28) are the hint boxes next to entry boxes 0 to 8.
                         ' Each starts where its entry box ends and runs to the 9600 edge.
                         Text1(Lti + 20).Visible = 1
@@ -447,5 +447,10 @@ Partial Public Class ExpAR
         End If
 
     End Sub
+
+    Private Function NzAmt(ByVal v As Object) As Object
+        If IsDBNull(v) Then Return 0
+        Return v
+    End Function
 
 End Class
