@@ -218,7 +218,11 @@ Partial Public Class ExpAR
                 ' code. SOMP is the stored payment mark: "J" means several shipments paid
                 ' together, "S" means one shipment at a time.
                 MFA = Rs5.Fields("CODE").Value
-                SOMP = Trim(Rs5.Fields("PAIDMRK").Value)
+                If Not IsDBNull(Rs5.Fields("PAIDMRK").Value) Then
+                    SOMP = Trim(Rs5.Fields("PAIDMRK").Value)
+                Else
+                    SOMP = ""
+                End If
                 ' A conflict exists when the stored mark disagrees with OSORM. "J" conflicts with
                 ' OSORM "2" (single), and "S" conflicts with OSORM "1" (combined).
                 If SOMP = "J" And Trim(OSORM) = "2" Then
@@ -267,6 +271,7 @@ Partial Public Class ExpAR
                                 End If
                             Loop
                         End If
+                        SOMP = ""
                         NOSAME = "N"
                     Else
                         ' If the user declines, NOSAME stays "Y", nothing is shown, and focus
@@ -400,13 +405,13 @@ Partial Public Class ExpAR
                         ' Null or zero amounts are written back to the row as 0, and UNPCNT as
                         ' 100, then saved by the Update below. Formatting gives one decimal with
                         ' thousands separators, so 1234567.89 becomes "1,234,567.9".
-                        If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                             MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                         Else
                             MPSHA = Format(0, "###,###,##0.0")
                             Rs5.Fields("PSHAMT").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                             MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                         Else
                             MPPAY = Format(0, "###,###,##0.0")
@@ -414,19 +419,19 @@ Partial Public Class ExpAR
                         End If
                         ' The discount rate is shown with one or two decimals plus "%", so 5
                         ' becomes "5.0%" and 2.25 becomes "2.25%". A zero rate is shown as blank.
-                        If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                             MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                         Else
                             MDNT = ""
                             Rs5.Fields("DSCNT").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                             MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                         Else
                             MDNTA = Format(0, "###,###,##0.0")
                             Rs5.Fields("PDCNTAMT").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                             MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                         Else
                             MADVR = Format(0, "###,###,##0.0")
@@ -442,13 +447,13 @@ Partial Public Class ExpAR
                         Else
                             MINRB = ""
                         End If
-                        If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                             MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                         Else
                             MINAA = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTINA").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                             MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                         Else
                             MINAB = Format(0, "###,###,##0.0")
@@ -464,31 +469,32 @@ Partial Public Class ExpAR
                         Else
                             MOURB = ""
                         End If
-                        If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                             MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                         Else
                             MOUAA = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTOUTA").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                             MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                         Else
                             MOUAB = Format(0, "###,###,##0.0")
                             Rs5.Fields("OTOUTB").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                             MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                         Else
                             MINVNEA = Format(0, "###,###,##0.0")
                             Rs5.Fields("UNNETAMT").Value = 0
                         End If
-                        If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                             MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                         Else
                             MINVTXA = Format(0, "###,###,##0.0")
+                            Rs5.Fields("UNTAXAMT").Value = 0
                         End If
                         ' When no invoice percentage is stored, 100 is shown and saved.
-                        If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                        If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                             EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                         Else
                             EUNIP = Format(100, "###,###,##0.0")
