@@ -99,10 +99,10 @@ Partial Public Class ExpAR
             End If
             Txt10.Text = Rs15.Fields("ARDATE").Value
             ' Account prefix 12 sets 應收帳款 and 11 sets 銀行存款. Any other prefix leaves Txt2 empty.
-            If Mid(Rs15.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs15.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 End If
             End If
