@@ -83,8 +83,11 @@ Partial Public Class ExpAR
                 End If
             End If
         Else
-            ' Rs17 has a record for the date here, so Rs14 is sought to decide how its value
-            ' enters the comparison.
+            ' Rs17 has a record for the date here, so Rs13 and Rs14 are sought to decide how their
+            ' values enter the comparison.
+            ProSinMdl01.Rs13.Requery()
+            ProSinMdl01.Rs13.Index = "ARDATEC"
+            ProSinMdl01.Rs13.Seek(New Object() {ARMOD.MAdoOdrAcntAR8ARDATE}, 2)
             ProSinMdl01.Rs14.Requery()
             ProSinMdl01.Rs14.Index = "ARDATEC"
             ProSinMdl01.Rs14.Seek(New Object() {ARMOD.MAdoOdrAcntAR8ARDATE}, 2)
@@ -149,9 +152,10 @@ Partial Public Class ExpAR
         Dgd9.Columns(11).Name = ""
         Dgd9.Columns(12).Name = ""
         Dgd9.Columns(13).Name = ""
-        ' MoveFirst raises an error on an empty recordset, so it is skipped when BOF and EOF are
-        ' both true.
+        ' An empty recordset has no record to move to or read, so the page is left empty when BOF
+        ' and EOF are both true.
         If ProSinMdl01.Rs14.EOF And ProSinMdl01.Rs14.BOF Then
+            Exit Sub
         Else
             ProSinMdl01.Rs14.MoveFirst()
         End If
