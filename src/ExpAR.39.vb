@@ -54,10 +54,10 @@ Partial Public Class ExpAR
             If Rs15.EOF And Rs15.BOF Then
             Else
                 Rs15.MoveFirst()
-            End If
 
-            ARMOD.MADOPIMORETLE = Rs15.Fields("CODE").Value
-            PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
+                ARMOD.MADOPIMORETLE = Rs15.Fields("CODE").Value
+                PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
+            End If
             BeginShow = "N"
         Else
             Rs15.Requery(-1)
@@ -74,9 +74,9 @@ Partial Public Class ExpAR
                 If Rs15.EOF And Rs15.BOF Then
                 Else
                     Rs15.MoveFirst()
+                    ARMOD.MADOPIMORETLE = Rs15.Fields("CODE").Value
+                    PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
                 End If
-                ARMOD.MADOPIMORETLE = Rs15.Fields("CODE").Value
-                PageBeginItem = Rs15.Fields("ARDATEPOSINO").Value
             End If
         End If
         ' Seeks again so that both branches above leave the cursor on the page's first record
@@ -183,7 +183,10 @@ Partial Public Class ExpAR
         Dim Lima As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text,
           Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text,
           Txt15.Text, Txt16.Text}
-        Rs15.MoveNext()
+        If Rs15.EOF And Rs15.BOF Then
+        Else
+            Rs15.MoveNext()
+        End If
 
         If Rs15.EOF = False Then
             GG = "1"
@@ -200,7 +203,10 @@ Partial Public Class ExpAR
         Dim Mike As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text,
           Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text,
           Txt15.Text, Txt16.Text}
-        Rs15.MoveNext()
+        If Rs15.EOF And Rs15.BOF Then
+        Else
+            Rs15.MoveNext()
+        End If
 
         If Rs15.EOF = False Then
             GG = "1"
