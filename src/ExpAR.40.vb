@@ -81,10 +81,10 @@ Partial Public Class ExpAR
 
             ' The first two characters of ACCT4 choose the account label. Any prefix other than
             ' "12" or "11" leaves Txt2 empty.
-            If Mid(Rs15.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs15.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 End If
             End If
