@@ -85,9 +85,9 @@ Partial Public Class ExpAR
             Txt10.Text = Rs14.Fields("ARDATE").Value
             ' The first two characters of ACCT4 give the label: "12" receivable, "11" bank
             ' deposit. Any other prefix leaves Txt2 empty.
-            If Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
-            ElseIf Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "11" Then
+            ElseIf Mid(Txt1.Text, 1, 2) = "11" Then
                 Txt2.Text = "銀行存款"
             End If
             Txt9.Text = Rs14.Fields("ARDATEP").Value
