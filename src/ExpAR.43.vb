@@ -88,7 +88,7 @@ Partial Public Class ExpAR
                             KeyDo = "N"
                             Rs12.Update()
                         Else
-                            If OMAdoOdrAcntAR9WATERNO = MAdoOdrAcntAR9WATERNO Then
+                            If Rs12.Fields("WATERNO").Value = OMAdoOdrAcntAR9WATERNO Then
                                 KeyDo = ""
                                 Rs12.Update()
                             Else
@@ -126,7 +126,7 @@ Partial Public Class ExpAR
                             KeyDo = "N"
                             Rs13.Update()
                         Else
-                            If OMAdoOdrAcntAR9WATERNO = MAdoOdrAcntAR9WATERNO Then
+                            If Rs13.Fields("WATERNO").Value = OMAdoOdrAcntAR9WATERNO Then
                                 KeyDo = ""
                                 Rs13.Update()
                             Else
@@ -169,7 +169,7 @@ Partial Public Class ExpAR
                             KeyDo = "M"
                             Rs17.Update()
                         Else
-                            If OMAdoOdrAcntAR9WATERNO = MAdoOdrAcntAR9WATERNO Then
+                            If Rs17.Fields("WATERNO").Value = OMAdoOdrAcntAR9WATERNO Then
                                 KeyDo = ""
                                 Rs17.Update()
                             Else
@@ -228,7 +228,7 @@ Partial Public Class ExpAR
         KeyDo = ""
     End Sub
     Private Sub Cmd906_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Cmd906.MouseClick
-        If Rs14.EOF And Rs14.EOF Then
+        If Rs14.EOF And Rs14.BOF Then
             MsgBox("無法刪除")
         Else
             ' Deleting needs all four number fields. They are blanked when the grid empties, so a
