@@ -23,12 +23,12 @@ Partial Public Class ExpAR
             Rs14.Fields("ARDATEPOSINO").Value = MAdoOdrAcntAR8ARDATEPOSINO
         End If
         If MAdoOdrAcntAR8UNINVAMTARNO = Nothing Then
-            MAdoOdrAcntAR8UNINVAMTARNO = ""
+            Rs14.Fields("UNINVAMTARNO").Value = ""
         Else
             Rs14.Fields("UNINVAMTARNO").Value = MAdoOdrAcntAR8UNINVAMTARNO
         End If
         If MAdoOdrAcntAR8UNINVAMTARFOUR = Nothing Then
-            MAdoOdrAcntAR8UNINVAMTARFOUR = ""
+            Rs14.Fields("UNINVAMTARFOUR").Value = ""
         Else
             Rs14.Fields("UNINVAMTARFOUR").Value = MAdoOdrAcntAR8UNINVAMTARFOUR
         End If
