@@ -45,13 +45,13 @@ Partial Public Class ExpAR
         If Me.BeginShow = "Y" Then
             Rs18.Requery()
             Rs18.index = "CODEARMO"
-            ' An empty recordset skips MoveFirst, but the field reads below still run.
+            ' An empty recordset skips MoveFirst and the field reads.
             If Rs18.EOF And Rs18.BOF Then
             Else
                 Rs18.MoveFirst()
+                MADOPIMORETLE = Rs18.Fields("CODE").Value
+                PageBeginItem = Rs18.Fields("ARDATEPOSINO").Value
             End If
-            MADOPIMORETLE = Rs18.Fields("CODE").Value
-            PageBeginItem = Rs18.Fields("ARDATEPOSINO").Value
             ' Cleared so later calls page from the stored key instead of jumping back to the
             ' start.
             Me.BeginShow = "N"
@@ -175,7 +175,10 @@ Partial Public Class ExpAR
         Dim Txtebound999_ As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text,
             Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text,
             Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
-        Rs18.MoveNext()
+        If Rs18.EOF And Rs18.BOF Then
+        Else
+            Rs18.MoveNext()
+        End If
         If Not Rs18.EOF Then
             GG = "1"
             FieldValueAdd13()
@@ -190,7 +193,10 @@ Partial Public Class ExpAR
         Dim Txtebound990_ As String() = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text,
             Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text,
             Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
-        Rs18.MoveNext()
+        If Rs18.EOF And Rs18.BOF Then
+        Else
+            Rs18.MoveNext()
+        End If
         If Not Rs18.EOF Then
             GG = "1"
             FieldValueAdd13()
