@@ -40,7 +40,7 @@ Partial Public Class ExpAR
 					Else
 						' Non-SIN builds take the department from OTR5. A blank value is filled
 						' from DptChoose and saved to the packing list. SIN always uses "0".
-						If IsDBNull(RS1.Fields("OTR5").Value) = True Or Trim(RS1.Fields("OTR5").Value) = "" Then
+						If IsDBNull(RS1.Fields("OTR5").Value) = True OrElse Trim(RS1.Fields("OTR5").Value) = "" Then
 							DEPTCODE = DptChoose
 							RS1.Fields("OTR5").Value = DEPTCODE
 							RS1.Update()
@@ -48,7 +48,7 @@ Partial Public Class ExpAR
 							DEPTCODE = Trim(RS1.Fields("OTR5").Value)
 						End If
 					End If
-					If IsDBNull(RS1.Fields("PK2").Value) = False And RS1.Fields("PK2").Value > 0 Then
+					If IsDBNull(RS1.Fields("PK2").Value) = False AndAlso RS1.Fields("PK2").Value > 0 Then
 						RS1.Fields("S2").Value = "-"
 						' Q is the carton range times the quantity per carton. Cartons 3 to 7 with
 						' SQ 12 give (7 - 3 + 1) * 12 = 60. Without a range end, Q is just SQ.
@@ -113,7 +113,7 @@ Partial Public Class ExpAR
 						For d1 As Integer = 1 To 15
 							OTEXPN = "PK" + Format(d1, "00")
 							BB = "BQ" + Format(d1, "00")
-							If IsDBNull(RS3.Fields(OTEXPN).Value) = False And Trim(RS3.Fields(OTEXPN).Value) <> "" Then
+							If IsDBNull(RS3.Fields(OTEXPN).Value) = False AndAlso Trim(RS3.Fields(OTEXPN).Value) <> "" Then
 								' Only the slot of the current packing list is zeroed, so
 								' quantities from other packing lists stay.
 								If RS3.Fields(OTEXPN).Value = PKNO Then
@@ -234,7 +234,7 @@ Partial Public Class ExpAR
 
 						DEPTCODE = "0"
 					Else
-						If IsDBNull(RS1.Fields("OTR5").Value) = True Or Trim(RS1.Fields("OTR5").Value) = "" Then
+						If IsDBNull(RS1.Fields("OTR5").Value) = True OrElse Trim(RS1.Fields("OTR5").Value) = "" Then
 							DEPTCODE = DptChoose
 							RS1.Fields("OTR5").Value = DEPTCODE
 							RS1.Update()
@@ -299,7 +299,7 @@ Partial Public Class ExpAR
 							For d1 As Integer = 1 To 15
 								OTEXPN = "PK" + Format(d1, "00")
 								BB = "BQ" + Format(d1, "00")
-								If IsDBNull(RS3.Fields(OTEXPN).Value) = False And Trim(RS3.Fields(OTEXPN).Value) <> "" Then
+								If IsDBNull(RS3.Fields(OTEXPN).Value) = False AndAlso Trim(RS3.Fields(OTEXPN).Value) <> "" Then
 									If RS3.Fields(OTEXPN).Value = PKNO Then
 										VOTP1 = "Y"
 										RS3.Fields(BB).Value = RS3.Fields("PSHQTY").Value
