@@ -29,24 +29,24 @@ Partial Public Class ExpAR
             OpenRS13()
             ' The first row seeds the group keys. A null or blank FCTY, PINO or PKNO is treated as
             ' "".
-            If IsDBNull(Rs4("FCTY").Value) = False And Trim(Rs4("FCTY").Value) <> "" Then
+            If IsDBNull(Rs4("FCTY").Value) = False AndAlso Trim(Rs4("FCTY").Value) <> "" Then
                 OFA = Rs4("FCTY").Value
             Else
                 OFA = ""
             End If
-            If IsDBNull(Rs4("PINO").Value) = False And Trim(Rs4("PINO").Value) <> "" Then
+            If IsDBNull(Rs4("PINO").Value) = False AndAlso Trim(Rs4("PINO").Value) <> "" Then
                 OPKPI = Rs4("PINO").Value
             Else
                 OPKPI = ""
             End If
-            If IsDBNull(Rs4("PKNO").Value) = False And Trim(Rs4("PKNO").Value) <> "" Then
+            If IsDBNull(Rs4("PKNO").Value) = False AndAlso Trim(Rs4("PKNO").Value) <> "" Then
                 OPKBT = Rs4("PKNO").Value
             Else
                 OPKBT = ""
             End If
             RsOp6 = "N"
             Do While Not Rs4.EOF
-                If IsDBNull(Rs4("FCTY").Value) = False And Trim(Rs4("FCTY").Value) <> "" Then
+                If IsDBNull(Rs4("FCTY").Value) = False AndAlso Trim(Rs4("FCTY").Value) <> "" Then
                     MFA = Rs4("FCTY").Value
                 Else
                     MFA = ""
@@ -58,7 +58,7 @@ Partial Public Class ExpAR
                 Else
                     ACFA = OFA
                 End If
-                If IsDBNull(Rs4("PINO").Value) = False And Trim(Rs4("PINO").Value) <> "" Then
+                If IsDBNull(Rs4("PINO").Value) = False AndAlso Trim(Rs4("PINO").Value) <> "" Then
                     PKPI = Rs4("PINO").Value
                 Else
                     PKPI = ""
@@ -271,8 +271,8 @@ Partial Public Class ExpAR
                     Rs13.Update()
                     ' The new group is seeded from the current row, which is still unread; the
                     ' next iteration adds it to the fresh SAMT.
-                    SAMT = 0 : OFA = Rs4.Fields("FCTY").Value
-                    OPKPI = Rs4.Fields("PINO").Value
+                    SAMT = 0 : OFA = If(IsDBNull(Rs4.Fields("FCTY").Value) OrElse Trim(Rs4.Fields("FCTY").Value) = "", "", Rs4.Fields("FCTY").Value)
+                    OPKPI = If(IsDBNull(Rs4.Fields("PINO").Value) OrElse Trim(Rs4.Fields("PINO").Value) = "", "", Rs4.Fields("PINO").Value)
                 End If
             Loop
             ' Receivables are balanced only after every group has been written.
