@@ -85,9 +85,7 @@ Partial Public Class ExpAR
         End If
         If RsOp9 = "Y" Then
             Rs9.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                Conn9.Close()
-            End If
+            Conn9.Close()
             RsOp9 = ""
         End If
         If RsOp10 = "Y" Then
@@ -99,9 +97,7 @@ Partial Public Class ExpAR
         End If
         If RsOp11 = "Y" Then
             Rs11.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
-                Conn11.Close()
-            End If
+            Conn11.Close()
             RsOp11 = ""
         End If
         If RsOp12 = "Y" Then
@@ -178,6 +174,7 @@ Partial Public Class ExpAR
             ' A field count other than MPIZ makes AdoPiFile run, and then the connection and Rs3
             ' are opened again so Rs3 reflects the table after that call.
             If Rs3.Fields.Count <> MPIZ Then
+                Rs3.Close()
                 AdoPiFile()
                 Call CheckDbConnecting()
                 Rs3 = New ADODB.Recordset
