@@ -83,10 +83,10 @@ Partial Public Class ExpAR
             Txt10.Text = Rs14.Fields("ARDATE").Value
             ' The first two characters of ACCT4 choose the account name. "12" gives 應收帳款 and "11"
             ' gives 銀行存款. Any other prefix leaves Txt2 empty.
-            If Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 End If
             End If
