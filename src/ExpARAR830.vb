@@ -20,11 +20,12 @@ Partial Public Class ExpAR
         Rs14.Requery()
         Rs14.Index = "ACCT4"
         If Rs14.EOF And Rs14.BOF Then
+            Exit Sub
         Else
             Rs14.MoveFirst()
         End If
         ' Reads the first row in ACCT4 order. These values are overwritten for each row in the
-        ' loop, except WATERNO and WATERNO8.
+        ' loop.
         MAdoOdrAcntAR8WITEMREC = Rs14.Fields("WATERITMREC").Value
         MAdoOdrAcntAR8ACCT4 = Rs14.Fields("ACCT4").Value
         If RsOp12 = "Y" Then
@@ -42,8 +43,8 @@ Partial Public Class ExpAR
         Else
             MAdoOdrAcntAR8WATER = Rs14.Fields("WATERNO").Value
         End If
-        ' WATERNO and WATERNO8 are set only here, so every row copied below carries these values
-        ' from the first row.
+        ' WATERNO and WATERNO8 are set here from the first row and again for each row in the
+        ' loop below.
         MAdoOdrAcntAR8WATERNO8 = Mid(Rs14.Fields("WATERNO").Value, 1, 8)
         MAdoOdrAcntAR8ARDATE = Rs14.Fields("ARDATE").Value
         MAdoOdrAcntAR8ARDATEPOSI = Rs14.Fields("ARDATEPOSI").Value
@@ -72,6 +73,12 @@ Partial Public Class ExpAR
             ' Inside the loop UNINVAMTARFOUR comes from its own column, not from characters 9 to
             ' 12 of UNINVAMTARNO.
             MAdoOdrAcntA8RCUNINVAMTARFOUR = Rs14.Fields("UNINVAMTARFOUR").Value
+            If Rs14.Fields("WATERNO").Value = Nothing Then
+                MAdoOdrAcntAR8WATER = ""
+            Else
+                MAdoOdrAcntAR8WATER = Rs14.Fields("WATERNO").Value
+            End If
+            MAdoOdrAcntAR8WATERNO8 = Mid(Rs14.Fields("WATERNO").Value, 1, 8)
             MAdoOdrAcntAR8ARDATE = Rs14.Fields("ARDATE").Value
             MAdoOdrAcntAR8ARDATEPOSI = Rs14.Fields("ARDATEPOSI").Value
             MAdoOdrAcntAR8ARDATEP = Rs14.Fields("ARDATEP").Value
