@@ -15,28 +15,34 @@ Partial Public Class ExpAcnt1
         OpenTemOdracnt()
         Rs4.Requery()
         Rs4.Index = "FCTYPINO"
-        ' Reads the last factory first, then goes back to the start. This assumes Rs4 has at least
-        ' one row.
-        Rs4.MoveLast()
-        LASTMFA = Rs4.Fields("FCTY").Value
-        Rs4.MoveFirst()
+        ' Reads the last factory first, then goes back to the start. This is done only when Rs4
+        ' has at least one row.
         SAMT = 0
-        If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
-            OFA = Rs4.Fields("FCTY").Value
-        Else
-            OFA = ""
-        End If
+        If Not (Rs4.BOF And Rs4.EOF) Then
+            Rs4.MoveLast()
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) Then
+                LASTMFA = Rs4.Fields("FCTY").Value
+            Else
+                LASTMFA = ""
+            End If
+            Rs4.MoveFirst()
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
+                OFA = Rs4.Fields("FCTY").Value
+            Else
+                OFA = ""
+            End If
 
-        If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
-            OPKPI = Rs4.Fields("PINO").Value
-        Else
-            OPKPI = ""
-        End If
+            If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
+                OPKPI = Rs4.Fields("PINO").Value
+            Else
+                OPKPI = ""
+            End If
 
-        If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
-            OPKBT = Rs4.Fields("PKNO").Value
-        Else
-            OPKBT = ""
+            If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
+                OPKBT = Rs4.Fields("PKNO").Value
+            Else
+                OPKBT = ""
+            End If
         End If
         RsOp6 = "N"
         While Not Rs4.EOF
@@ -182,8 +188,8 @@ Partial Public Class ExpAcnt1
                 End If
                 ' Resets the sum and the group keys for the row that caused the break.
                 SAMT = 0
-                OFA = Rs4.Fields("FCTY").Value
-                OPKPI = Rs4.Fields("PINO").Value
+                OFA = MFA
+                OPKPI = PKPI
 
             End If
 
