@@ -83,9 +83,9 @@ Partial Public Class ExpAcnt1
         End If
 
 
-        If QtyPair > 0 Then
-            Text25.Text = QtyPair & "PAIRS, "
-            Text35.Text = AmtPair
+        If QtyGross > 0 Then
+            Text25.Text = QtyGross & "GROSS, "
+            Text35.Text = AmtGross
         Else
             Text25.Text = ""
             Text35.Text = ""
