@@ -75,9 +75,9 @@ Partial Public Class ExpAcnt1
             Text319.Text = ""
         End If
 
-        If TQtyPair > 0 Then
-            Text220.Text = TQtyPair & "PAIRS, "
-            Text320.Text = TAmtPair
+        If TQtyGross > 0 Then
+            Text220.Text = TQtyGross & "GROSS, "
+            Text320.Text = TAmtGross
         Else
             Text220.Text = ""
             Text320.Text = ""
