@@ -85,6 +85,8 @@ Partial Public Class ExpAcnt1
             MODNE = 0.0
             MODNT = 0.0
             MODDA = 0.0
+            ' The percentage falls back to the one entered on the start screen, as CmdPrt set it.
+            If PRTFORM = "CAC" Then UNIP = Text51.Text Else UNIP = 100
             MSINM = ""
             MODNB = ""
         End If
