@@ -173,6 +173,9 @@ Partial Public Class ExpAcnt1
             MMAIL = ""
         End If
         ' The customer lookup always runs, after the company lookup, and reuses the same Rs8.
+        If RsOp8 <> "Y" Then
+            Call OpenRs8()
+        End If
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek(MCSTM, SeekEnum.adSeekFirstEQ)
@@ -278,6 +281,8 @@ Partial Public Class ExpAcnt1
             Else
                 MsgBox("處理好了 !!!!")
                 Call CloseRsConn()
+                Me.Close()
+                EXPALL.Show()
             End If
         End If
     End Sub
