@@ -95,7 +95,7 @@ Partial Public Class ExpAcnt1
                 Text18.Text = ""
             End If
             Text18.MaxLength = 15
-            If IsDBNull(Rs5.Fields("PSHAMT").Value) = False And Rs5.Fields("PSHAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PSHAMT").Value) = False AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                 MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
             Else
                 MPSHA = Format(0, "###,###,##0.0")
@@ -103,13 +103,13 @@ Partial Public Class ExpAcnt1
                 ' below never meet a null in that field.
                 Rs5.Fields("PSHAMT").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                 MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
             Else
                 MPPAY = Format(0, "###,###,##0.0")
                 Rs5.Fields("PPAIDAMT").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("DSCNT").Value) = False And Rs5.Fields("DSCNT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("DSCNT").Value) = False AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                 ' Shown as a percentage with one or two decimals, e.g. 7.25 gives "7.25%" and 5
                 ' gives "5.0%". A zero discount leaves MDNT empty, so the discount label shows no
                 ' rate.
@@ -118,13 +118,13 @@ Partial Public Class ExpAcnt1
                 MDNT = ""
                 Rs5.Fields("DSCNT").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                 MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
             Else
                 MDNTA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PDCNTAMT").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("ADVREST").Value) = False And Rs5.Fields("ADVREST").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("ADVREST").Value) = False AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                 MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
             Else
                 MADVR = Format(0, "###,###,##0.0")
@@ -140,13 +140,13 @@ Partial Public Class ExpAcnt1
             Else
                 MINRB = ""
             End If
-            If IsDBNull(Rs5.Fields("OTINA").Value) = False And Rs5.Fields("OTINA").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTINA").Value) = False AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                 MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
             Else
                 MINAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTINA").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("OTINB").Value) = False And Rs5.Fields("OTINB").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTINB").Value) = False AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                 MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
             Else
                 MINAB = Format(0, "###,###,##0.0")
@@ -162,34 +162,35 @@ Partial Public Class ExpAcnt1
             Else
                 MOURB = ""
             End If
-            If IsDBNull(Rs5.Fields("OTOUTA").Value) = False And Rs5.Fields("OTOUTA").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTOUTA").Value) = False AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                 MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
             Else
                 MOUAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTA").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("OTOUTB").Value) = False And Rs5.Fields("OTOUTB").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                 MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
             Else
                 MOUAB = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTB").Value = 0
             End If
 
-            If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False And Rs5.Fields("UNNETAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                 MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
             Else
                 MINVNEA = Format(0, "###,###,##0.0")
                 Rs5.Fields("UNNETAMT").Value = 0
             End If
-            If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                 MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
             Else
                 MINVTXA = Format(0, "###,###,##0.0")
+                Rs5.Fields("UNTAXAMT").Value = 0
             End If
 
             ' A missing or zero taxable share defaults to 100, and the tax label then reads "+ 應稅
             ' 100.0% :".
-            If IsDBNull(Rs5.Fields("UNPCNT").Value) = False And Rs5.Fields("UNPCNT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                 EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
             Else
                 EUNIP = Format(100, "###,###,##0.0")
