@@ -43,10 +43,10 @@ Partial Public Class ExpAcnt1
                     Rs5.Fields("UNNETAMT").value = CDbl(Text11.Text)
                     Rs5.Fields("UNTAXAMT").value = CDbl(Format(CDbl(Text11.Text) * Mtax, "#########0"))
                     Rs5.Fields("UNINVAMT").value = CDbl(CDbl(Text11.Text) + CDbl(Format(CDbl(Text11.Text) * Mtax, "#########0")))
-                    ' Guards against division by zero. When PSHAMT is zero, UNPCNT keeps its
-                    ' previous value.
-                    If Rs5.Fields("PSHAMT").Value <> 0 Then
-                        Rs5.Fields("UNPCNT").value = CDbl(Format(CDbl(Text11.Text) / Rs5.Fields("PSHAMT").Value, "##0.00"))
+                    ' The percent is taken of PSHAMT less the DSCNT percent, as above. When that is
+                    ' zero, UNPCNT keeps its previous value.
+                    If (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)) <> 0 Then
+                        Rs5.Fields("UNPCNT").value = CDbl(Format(CDbl(Text11.Text) * 100# / (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)), "##0.00"))
                     End If
                     Rs5.Fields("UNINVNBR").value = Text13.Text
                 End If
