@@ -60,6 +60,7 @@ nxt1:
                 Rs7.Requery()
                 Rs7.Index = "PINUMBER"
                 Rs7.Seek(PKPI)
+                If Rs7.EOF Then GoTo nxt2
                 ' Rs7 starts again from its own advance, not from what was left in Rs6.
                 MTADVR = (Rs7.Fields("ADVAMT").Value)
                 If MTADVR = 0 Then GoTo nxt2
