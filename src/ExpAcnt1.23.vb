@@ -14,6 +14,7 @@ Partial Public Class ExpAcnt1
         ' returns pixels, and the factor 15 turns them into twips at 96 DPI (1440 / 96 = 15), the
         ' unit the Printer coordinates use here.
         While (DifLen < 15)
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0
             FldLen2 = 0
@@ -26,12 +27,14 @@ Partial Public Class ExpAcnt1
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
 
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1 'Default BalanceSheet RecordNumber if for One
 
             ' The previous pass left Rs4 at EOF, so every pass starts again from the first row.
@@ -130,7 +133,7 @@ Partial Public Class ExpAcnt1
             ' a 20 margin. Example: TtlWidth 10000 gives DifLen 753, so EaMLen = Int(753 / 8 / 2)
             ' = 47.
             DifLen = 10773 - TtlWidth - 20
-            If DifLen >= 16 Then
+            If DifLen >= 15 Then
                 ' The slack is split into 16 equal pads, one on each side of the 8 ruled cells
                 ' between FldPnt1 and FldPnt9. The position steps below add EaMLen exactly 16
                 ' times, so the table spans about 10753 units from FldPnt1.
@@ -973,6 +976,7 @@ Partial Public Class ExpAcnt1
         CY = CY + LINH + 50
         ' XFont is rebuilt at the same face and size as the printer font, so the measured width
         ' matches the printed text.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New Font("標楷體", 11)
         Printer.DrawWidth = 4
         Printer.FontName = "標楷體"
