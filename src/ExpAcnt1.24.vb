@@ -17,7 +17,7 @@ Partial Public Class ExpAcnt1
             XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0
             FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldChr1 = 0
-            FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0 : PIRECNO = 1
+            FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0 : PIRECNO = 1 : FldLen12 = 0 : SAMT = 0
             Rs4.MoveFirst()
             Do While Not Rs4.EOF = True
 
@@ -75,12 +75,12 @@ Partial Public Class ExpAcnt1
             ' Spare width is the page width minus every column and 20 units of slack. For example,
             ' columns totalling 10500 leave 253, and Int(253 / 8 / 2) gives an EaMLen of 15.
             DifLen = 10773 - TtlWidth - 20
-            If DifLen >= 16 Then
+            If DifLen >= 15 Then
                 ' The spare width is split over the 8 printed cells, with half on each side of a
                 ' cell. This is why each cell below adds EaMLen before and after its text.
                 EaMLen = Int((DifLen / 8) / 2)
             Else
-                FONTSZ = FONTSZ - 1
+                FONTSZ = FONTSZ - 1 : XFont.Dispose()
             End If
         Loop
         ' FldPnt values are the vertical rule positions and FldChr values are the text start
@@ -310,7 +310,7 @@ Partial Public Class ExpAcnt1
                     Rs5.MoveNext()
                     ' A change of factory code triggers the subtotal row, which needs 2 lines of
                     ' space, and then the factory sums are zeroed.
-                    If Rs5.Fields("CODE").Value <> OFA Then                               '當執行另一發票時, 有後筆資料是跟下筆不同時的加總處理
+                    If Rs5.EOF OrElse Rs5.Fields("CODE").Value <> OFA Then                               '當執行另一發票時, 有後筆資料是跟下筆不同時的加總處理
                         CTINVA = Format$(TTINVA, "###,###,##0.0") : CTNETA = Format$(TTNETA, "###,###,##0.0")
                         CTXAMT = Format$(MTTAXA, "###,###,##0.0") : CTBEPAY = Format$(TBEPAY, "###,###,##0.0")
                         CINAMT = Format$(TINAMT, "###,###,##0.0") : COUAMT = Format$(TOUAMT, "###,###,##0.0")
@@ -327,7 +327,7 @@ Partial Public Class ExpAcnt1
                         End If
                         '加總總額後清成0
                         TAMT = 0 : TTINVA = 0 : TTNETA = 0 : MTTAXA = 0 : TBEPAY = 0 : TINAMT = 0 : TOUAMT = 0
-                        OFA = Rs5.Fields("CODE").Value
+                        If Not Rs5.EOF Then OFA = Rs5.Fields("CODE").Value
                     Else
                     End If
                     MFT = " "
@@ -356,8 +356,10 @@ Partial Public Class ExpAcnt1
             CY = CY + LINH + 50
             Printer.DrawWidth = 4
             ' The page count is right-aligned 150 units inside the last rule.
-            Printer.FontName = "標楷體" : Printer.FontSize = 11 : Printer.CurrentX = FldPnt9 - 150 - _
-                                                 g.MeasureString("共 " & Pag & " 頁  結 束", XFont).Width * 15 : Printer.CurrentY = CY
+            Using FootFont As New Drawing.Font("標楷體", 11)
+                Printer.FontName = "標楷體" : Printer.FontSize = 11 : Printer.CurrentX = FldPnt9 - 150 - _
+                                                 g.MeasureString("共 " & Pag & " 頁  結 束", FootFont).Width * 15 : Printer.CurrentY = CY
+            End Using
             Printer.Print("共 " & Pag & " 頁  結 束")
             Printer.Line(FldPnt1, CY + LINH, FldPnt9, CY + LINH)
             Printer.EndDoc()
