@@ -25,11 +25,13 @@ Partial Public Class ExpAcnt1
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             Do While Not Rs4.EOF
@@ -545,8 +547,8 @@ Partial Public Class ExpAcnt1
                     End If
                 Loop
             End If
-            If LASTREC <> "Y" Then
-                Rs5.MoveNext()
+            Rs5.MoveNext()
+            If Not Rs5.EOF Then
                 ' A change of factory code prints the factory subtotal. It needs two lines of
                 ' room, otherwise it goes on a new page.
                 If Rs5.Fields("CODE").Value <> OFA Then
@@ -595,6 +597,7 @@ Partial Public Class ExpAcnt1
             Else
                 ' After the last record, the final factory subtotal is printed and Rs5 is forced
                 ' to EOF to end the report.
+                Rs5.MoveLast()
                 CTINVA = Format(TTINVA, "###,###,##0.0")
                 CTNETA = Format(TTNETA, "###,###,##0.0")
                 CTXAMT = Format(MTTAXA, "###,###,##0.0")
