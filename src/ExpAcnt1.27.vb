@@ -11,6 +11,7 @@ Partial Public Class ExpAcnt1
         LINH = 250
         ' XFont is kept the same as the Printer font, so the measured widths match the printed
         ' text.
+        If XFont IsNot Nothing Then XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", 17)
         Printer.FontName = "標楷體"
         Printer.FontSize = 17
@@ -28,6 +29,7 @@ Partial Public Class ExpAcnt1
         ' cursor.
         PAGEREST = PAGEREST - g.MeasureString("訂單 " & Trim(PPINO) & " 第 " & ExpTableStru.PKTRN & " 批船貨款明細表", XFont).Height * 15 - 30
         CY = CY + g.MeasureString("訂單 " & Trim(PPINO) & " 第 " & ExpTableStru.PKTRN & " 批船貨款明細表", XFont).Height * 15 + 30
+        XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", 11)
         Printer.FontName = "標楷體"
         Printer.FontSize = 11
@@ -43,6 +45,7 @@ Partial Public Class ExpAcnt1
         Printer.CurrentX = FldPnt1
         Printer.CurrentY = CY
         LINH = 300
+        XFont.Dispose()
         XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
         Printer.FontSize = FONTSZ
         Printer.FontBold = False
@@ -60,6 +63,7 @@ Partial Public Class ExpAcnt1
         Printer.Line(FldPnt6, CY, FldPnt6, CY + LINH, , , False)
         Printer.Line(FldPnt7, CY, FldPnt7, CY + LINH, , , False)
         Printer.Line(FldPnt8, CY, FldPnt8, CY + LINH, , , False)
+        XFont.Dispose()
         XFont = New System.Drawing.Font("標楷體", 11)
         Printer.FontName = "標楷體"
         Printer.FontSize = 11
@@ -165,6 +169,9 @@ Partial Public Class ExpAcnt1
             Else
                 If FldLen7 + FldLen8 + EaMLen * 2 >= g.MeasureString("單價", XFont).Width * 15 Then
                     Printer.CurrentX = FldPnt6 + Int((FldLen7 + FldLen8 + 2 * EaMLen - g.MeasureString("單價", XFont).Width * 15) / 2)
+                    Printer.Print("單價")
+                Else
+                    Printer.CurrentX = FldPnt6
                     Printer.Print("單價")
                 End If
             End If
