@@ -165,6 +165,8 @@ Partial Public Class ExpAcnt1
                                 End If
 
                                 Rs7.Update()
+                                MTPAID = MTPAID + Rs7.Fields("PPAIDAMT").Value
+                                MTUSED = MTUSED + Rs7.Fields("ADVUSED").Value
                                 Rs7.MoveNext()
                             Else
                                 If Rs7.Fields("PINUMBER").Value <> PKPI Then
