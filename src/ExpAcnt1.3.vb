@@ -187,6 +187,7 @@ Partial Public Class ExpAcnt1
             ' If the table's column count differs from MPIZ, AdoPiFile runs and the recordset is
             ' reopened, so its fields are read again after that call.
             If QuareTecMdl01.Rs3.Fields.Count <> QuareTecMdl01.MPIZ Then
+                QuareTecMdl01.Rs3.Close()
                 AdoPiFile()
                 CheckDbConnecting()
                 QuareTecMdl01.Rs3 = New RecordsetClass
@@ -307,12 +308,13 @@ Partial Public Class ExpAcnt1
                         Else
                             ' If nothing lies at or before the input, try at or after it and step
                             ' back one record. BOF after MovePrevious means there is no earlier
-                            ' key.
+                            ' key, so the first key is used.
                             QuareTecMdl01.Rs2.Requery()
                             QuareTecMdl01.Rs2.Index = "PINUMBER"
                             QuareTecMdl01.Rs2.Seek(Trim(TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                             If QuareTecMdl01.Rs2.EOF = False Then
                                 QuareTecMdl01.Rs2.MovePrevious()
+                                If QuareTecMdl01.Rs2.BOF = True Then QuareTecMdl01.Rs2.MoveFirst()
                                 If QuareTecMdl01.Rs2.BOF = False Then
                                     PageBeginItem = QuareTecMdl01.Rs2.Fields("PINUMBER").Value
                                 Else 'Rs2.EOF = False
@@ -356,8 +358,10 @@ Partial Public Class ExpAcnt1
             If Trim(Dir(TempMdb, vbNormal)) = "" Then
                 AdoPiRcFile()
             End If
+            Dim TitleText As String = Text
             Text = "系統開擋案 1"
             CheckDbConnecting()
+            Text = TitleText
             QuareTecMdl01.Rs2 = New RecordsetClass
             QuareTecMdl01.Rs2.CursorLocation = CursorLocationEnum.adUseServer
             QuareTecMdl01.Rs2.Index = "PINUMBER"
