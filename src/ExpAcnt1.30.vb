@@ -23,12 +23,15 @@ Partial Public Class ExpAcnt1
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
+            XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             ' ADO raises an error from MoveFirst on an empty recordset, so Rs4 must hold at least
             ' one row here.
             Rs4.MoveFirst()
@@ -188,6 +191,30 @@ Partial Public Class ExpAcnt1
             OpenFaAcnt()
             Rs7.Requery()
             Rs7.Index = "PINUMBER"
+            MDCNT = 0
+            MSNM = MFA
+            NTSHA = 0
+            NTAXA = 0
+            CTAXA = ""
+            CTXPT = ""
+            NUNETA = 0
+            NTINVA = 0
+            MINRA = ""
+            MINRB = ""
+            MINAA = 0
+            MINAB = 0
+            CINAA = ""
+            CINAB = ""
+            MOURA = ""
+            MOURB = ""
+            MOUAA = 0
+            MOUAB = 0
+            COUAA = ""
+            COUAB = ""
+            NTNOPAY = 0
+            CTNOPAY = ""
+            NBEPAY = 0
+            CBEPAY = ""
             ' Seek on the PINUMBER index lands on the first row for this PI, then rows are scanned
             ' for the matching PKNO. MoveLast followed by MoveNext forces EOF to leave the loop
             ' once a decision is made.
@@ -572,7 +599,7 @@ Partial Public Class ExpAcnt1
                 ' Rs5 is read in CODE order, so a change of code after MoveNext closes the current
                 ' factory. Its subtotal prints, and its totals are cleared before the next factory
                 ' starts.
-                If Rs5.Fields("CODE").Value <> OFA Then
+                If Rs5.EOF = True OrElse Rs5.Fields("CODE").Value <> OFA Then
                     CTINVA = Format(TTINVA, "###,###,##0.0")
                     CTNETA = Format(TTNETA, "###,###,##0.0")
                     CTXAMT = Format(MTTAXA, "###,###,##0.0")
@@ -616,7 +643,7 @@ Partial Public Class ExpAcnt1
                     TBEPAY = 0
                     TINAMT = 0
                     TOUAMT = 0
-                    OFA = Rs5.Fields("CODE").Value
+                    If Rs5.EOF <> True Then OFA = Rs5.Fields("CODE").Value
                 End If
                 MFT = " "
             Else
