@@ -242,13 +242,13 @@ Partial Public Class ExpAcnt1
                 ' A Null or zero amount is shown as "0.0" and written back as 0 on the row.
                 ' Rs5.Update below saves that 0, so the balance arithmetic never meets a Null in
                 ' these fields.
-                If IsDBNull(Rs5.Fields("PSHAMT").Value) = False And Rs5.Fields("PSHAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PSHAMT").Value) = False AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                     MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                 Else
                     MPSHA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PSHAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                     MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                 Else
                     MPPAY = Format(0, "###,###,##0.0")
@@ -256,19 +256,19 @@ Partial Public Class ExpAcnt1
                 End If
                 ' The percent is shown as "#0.0#" plus a sign, so 5 shows as "5.0%" and 2.25 as
                 ' "2.25%". A zero or Null discount leaves the label with no percent at all.
-                If IsDBNull(Rs5.Fields("DSCNT").Value) = False And Rs5.Fields("DSCNT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("DSCNT").Value) = False AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                     MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                 Else
                     MDNT = ""
                     Rs5.Fields("DSCNT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                     MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                 Else
                     MDNTA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PDCNTAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("ADVREST").Value) = False And Rs5.Fields("ADVREST").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("ADVREST").Value) = False AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                     MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                 Else
                     MADVR = Format(0, "###,###,##0.0")
@@ -284,13 +284,13 @@ Partial Public Class ExpAcnt1
                 Else
                     MINRB = ""
                 End If
-                If IsDBNull(Rs5.Fields("OTINA").Value) = False And Rs5.Fields("OTINA").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTINA").Value) = False AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                     MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                 Else
                     MINAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTINA").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("OTINB").Value) = False And Rs5.Fields("OTINB").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTINB").Value) = False AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                     MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                 Else
                     MINAB = Format(0, "###,###,##0.0")
@@ -306,31 +306,32 @@ Partial Public Class ExpAcnt1
                 Else
                     MOURB = ""
                 End If
-                If IsDBNull(Rs5.Fields("OTOUTA").Value) = False And Rs5.Fields("OTOUTA").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTOUTA").Value) = False AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                     MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                 Else
                     MOUAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTA").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("OTOUTB").Value) = False And Rs5.Fields("OTOUTB").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                     MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                 Else
                     MOUAB = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTB").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                     MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                 Else
                     MINVNEA = Format(0, "###,###,##0.0")
                     Rs5.Fields("UNNETAMT").Value = 0
                 End If
-                If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else
                     MINVTXA = Format(0, "###,###,##0.0")
+                    Rs5.Fields("UNTAXAMT").Value = 0
                 End If
                 ' A missing or zero taxable percentage defaults to 100 and is saved as 100.
-                If IsDBNull(Rs5.Fields("UNPCNT").Value) = False And Rs5.Fields("UNPCNT").Value <> 0 Then
+                If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                     EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                 Else
                     EUNIP = Format(100, "###,###,##0.0")
@@ -590,10 +591,10 @@ Partial Public Class ExpAcnt1
                 Controls("Text1" & Lti).Left = Controls("Label1" & Lti).Left + Controls("Label1" & Lti).Width
                 Controls("Text1" & Lti).Height = ScrRate * 300
                 If Lti <= 8 Then
-                    ' The first box's width grows with its row: 125 * Lti gives 0 for row 0 and
-                    ' 1,000 for row 8. The hint box beside it takes the rest of the width up to
-                    ' 9600.
-                    Controls("Text1" & Lti).Width = ScrRate2 * 125 * Lti
+                    ' The first box's width follows its field length: 125 * MaxLen gives 1,250
+                    ' for 10 characters and 1,875 for 15. The hint box beside it takes the rest
+                    ' of the width up to 9600.
+                    Controls("Text1" & Lti).Width = ScrRate2 * 125 * MaxLen
                     ' Row Lti has a read-only hint box named Text1 followed by Lti+20 (Text120 to
                     ' Text128) on the same line.
                     Controls("Text1" & (Lti + 20)).Visible = True
