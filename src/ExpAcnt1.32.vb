@@ -254,6 +254,7 @@ Partial Public Class ExpAcnt1
                     Loop
                 End If
                 NOSAME = "N"
+                SOMP = ""
             Else
                 ' A No keeps NOSAME "Y", which skips all loading below and returns focus to List2.
                 NOSAME = "Y"
@@ -303,9 +304,9 @@ Partial Public Class ExpAcnt1
             Rs5.Index = "CODE"
             Rs5.Seek(MFA, ADODB.SeekEnum.adSeekFirstEQ)
             TBEPAY = 0
-            ' With SORM "2" the fields come from the first record with this CODE in index order.
-            ' That need not be the entry that was clicked.
+            ' With SORM "2" the fields come from the clicked record, found again by its ITMREC.
             If Trim(SORM) = "2" Then
+                Rs5.Find("ITMREC='" & PiRec & "'", , ADODB.SearchDirectionEnum.adSearchForward, 1)
                 ACFA = Rs5.Fields("CODE").Value
                 PKPI = Rs5.Fields("PINUMBER").Value
                 PKBT = Rs5.Fields("PKNO").Value
@@ -445,6 +446,7 @@ Partial Public Class ExpAcnt1
                 If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else : MINVTXA = Format(0, "###,###,##0.0")
+                    Rs5.Fields("UNTAXAMT").Value = 0
                 End If
                 ' A missing or 0 invoicing percentage is treated as 100 and saved as 100.
                 If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
@@ -559,6 +561,12 @@ Partial Public Class ExpAcnt1
                         PKPI = Rs5.Fields("PINUMBER").Value
                         PKBT = Rs5.Fields("PKNO").Value
                         If MFA = OFA Then
+                            For Each FLDN As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                If IsDBNull(Rs5.Fields(FLDN).Value) Then
+                                    Rs5.Fields(FLDN).Value = 0
+                                    Rs5.Update()
+                                End If
+                            Next
                             NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                             NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                             NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
