@@ -89,7 +89,7 @@ Partial Public Class ExpAcnt1
             DGd3.Columns(34).HeaderText = "附註第 30 行 "
 
         Catch ex As Exception
-            MsgBox("WRONG")
+            MsgBox("WRONG" & vbCrLf & ex.Message)
         End Try
         DGd3.Focus()
     End Sub
