@@ -273,26 +273,26 @@ Partial Public Class ExpAcnt1
             Text3(zA.TabIndex).Width = 700
             Text3(zA.TabIndex - 1).Width = 350
             Label3(zA.TabIndex).Visible = True
-            ' For indices 19-23, this hides the label 24 places on and shows the label 23 places
-            ' on. For example, clicking index 20 hides Label3(44) and shows Label3(43).
+            ' For indices 19-23, this hides the label 25 places on and shows the label 24 places
+            ' on. For example, clicking index 20 hides Label3(45) and shows Label3(44).
             If zA.TabIndex <= 23 Then
-                Label3(zA.TabIndex + 24).Visible = False
-                Label3(zA.TabIndex + 23).Visible = True
+                Label3(zA.TabIndex + 25).Visible = False
+                Label3(zA.TabIndex + 24).Visible = True
             End If
-            ' Above index 23, the labels for 18-23 are shown again and those boxes are reset to
-            ' 350 wide.
+            ' Above index 23, the right-column labels beside rows 18-23 are shown again and
+            ' boxes 18-23 are reset to 350 wide.
             If zA.TabIndex > 23 Then
-                Label3(18).Visible = True
+                Label3(43).Visible = True
                 Text3(18).Width = 350
-                Label3(19).Visible = True
+                Label3(44).Visible = True
                 Text3(19).Width = 350
-                Label3(20).Visible = True
+                Label3(45).Visible = True
                 Text3(20).Width = 350
-                Label3(21).Visible = True
+                Label3(46).Visible = True
                 Text3(21).Width = 350
-                Label3(22).Visible = True
+                Label3(47).Visible = True
                 Text3(22).Width = 350
-                Label3(23).Visible = True
+                Label3(48).Visible = True
                 Text3(23).Width = 350
             End If
         End If
