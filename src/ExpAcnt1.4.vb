@@ -346,6 +346,7 @@ Partial Public Class ExpAcnt1
         ' Column 0 holds the order number. TxtR1Show decides what the click does. Only "ODQTRCD"
         ' goes on to LodQtRcdSeek. "PKAM" and "PKMEA" keep the number in TxtNbr0 and clear the
         ' grid. Any other value ignores the click.
+        If DGd1.CurrentRow Is Nothing Then Exit Sub
         If TxtR1Show = "ODQTRCD" Then
             TxtNbr0.Text = DGd1(0, DGd1.CurrentRow.Index).Value
             ' A blank number leaves the grid as it is.
