@@ -325,6 +325,7 @@ Partial Public Class ExpAcnt1
             Text56.KeyDown, _
             Text55.KeyDown, _
             Text53.KeyDown, _
+            Text52.KeyDown, _
             Text50.KeyDown, _
             Text51.KeyDown, _
             Text54.KeyDown
