@@ -63,7 +63,7 @@ Partial Public Class ExpAcnt1
                         Else
                             ' A blank department is filled from DptChoose and saved on the packing
                             ' line, so later runs use the same department for this line.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                                 Rs1.Fields("OTR5").Value = DEPTCODE
                                 Rs1.Update()
@@ -74,7 +74,7 @@ Partial Public Class ExpAcnt1
                         ' A positive PK2 means a numbered range PK1 to PK2, both ends counted,
                         ' each holding SQ. For example PK1 = 5, PK2 = 8 and SQ = 12 give 4 × 12 =
                         ' 48. A null or non-positive PK2 means a single entry with Q = SQ.
-                        If Not IsDBNull(Rs1.Fields("PK2").Value) And Rs1.Fields("PK2").Value > 0 Then
+                        If Not IsDBNull(Rs1.Fields("PK2").Value) AndAlso Rs1.Fields("PK2").Value > 0 Then
                             Rs1.Fields("S2").Value = "-"
                             Rs1.Fields("Q").Value = (Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value + 1) * Rs1.Fields("SQ").Value
                         Else
@@ -170,7 +170,7 @@ Partial Public Class ExpAcnt1
                             For DD As Integer = 1 To 15
                                 OTEXPN = "PK" + Format(DD, "00")
                                 BB = "BQ" + Format(DD, "00")
-                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                     If Rs3.Fields(OTEXPN).Value = PKNO Then
                                         VOTP1 = "Y"
                                         Rs3.Fields(BB).Value = 0
@@ -300,7 +300,7 @@ Partial Public Class ExpAcnt1
                         If GoVer = "SIN" Then
                             DEPTCODE = "0"
                         Else
-                            If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                                 Rs1.Fields("OTR5").Value = DEPTCODE
                                 Rs1.Update()
@@ -387,7 +387,7 @@ Partial Public Class ExpAcnt1
                                 For DD As Integer = 1 To 15
                                     OTEXPN = "PK" + Format(DD, "00")
                                     BB = "BQ" + Format(DD, "00")
-                                    If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                    If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                         If Rs3.Fields(OTEXPN).Value = PKNO Then
                                             VOTP1 = "Y"
                                             ' The slot takes the running total rather than TEMPQ,
