@@ -24,19 +24,19 @@ Partial Public Class ExpAcnt1Rt
         Rs4.MoveFirst()
         SAMT = 0
         ' The first row's values seed the group keys that later rows are compared against.
-        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
             OFA = Rs4.Fields.Item("FCTY").Value
         Else
             OFA = ""
         End If
-        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
             OPKPI = Rs4.Fields.Item("PINO").Value
         Else
             OPKPI = ""
         End If
         ' OPKBT is set only here, so every PKNO comparison below is against the first row's
         ' packing number.
-        If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) And Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
+        If Not IsDBNull(Rs4.Fields.Item("PKNO").Value) AndAlso Trim(Rs4.Fields.Item("PKNO").Value) <> "" Then
             OPKBT = Rs4.Fields.Item("PKNO").Value
         Else
             OPKBT = ""
@@ -44,7 +44,7 @@ Partial Public Class ExpAcnt1Rt
         ' Rs6 starts marked as closed, so the first written group opens it.
         RsOp6 = "N"
         While Not Rs4.EOF
-            If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+            If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
                 ExpTableStru.MFA = Rs4.Fields.Item("FCTY").Value
             Else
                 ExpTableStru.MFA = ""
@@ -55,7 +55,7 @@ Partial Public Class ExpAcnt1Rt
                 ACFA = OFA
             End If
             If ExpTableStru.MFA = OFA Then
-                If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
                     PKPI = Rs4.Fields.Item("PINO").Value
                 Else
                     PKPI = ""
@@ -70,12 +70,12 @@ Partial Public Class ExpAcnt1Rt
                     ' The keys of the next row are read ahead. At the end of Rs4 the last group is
                     ' written here, because the loop will not run again.
                     If Not Rs4.EOF Then
-                        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) And Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
                             ExpTableStru.MFA = Rs4.Fields.Item("FCTY").Value
                         Else
                             ExpTableStru.MFA = ""
                         End If
-                        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) And Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields.Item("PINO").Value) AndAlso Trim(Rs4.Fields.Item("PINO").Value) <> "" Then
                             PKPI = Rs4.Fields.Item("PINO").Value
                         Else
                             PKPI = ""
@@ -110,7 +110,7 @@ Partial Public Class ExpAcnt1Rt
                             ' invoice, without such a row adds a new row instead.
                             While True
                                 If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                                    If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                                    If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                         CacS2()
                                         If ExpTableStru.PRTFORM = "PAY" Then
                                             DOSORM()
@@ -187,13 +187,15 @@ Partial Public Class ExpAcnt1Rt
                             End If
                         Next
                         Rs5.Update()
-                        ' Rs7 and Rs6 are closed after every group and their flags reset. The next
+                        ' Rs7, and Rs6 when it was opened, are closed after every group and their flags reset. The next
                         ' group then opens them again for its own invoice and factory.
                         Rs7.Close()
                         Conn7.Close()
                         RsOp7 = "N"
-                        Rs6.Close()
-                        Conn6.Close()
+                        If Trim(OPKPI) <> "" Then
+                            Rs6.Close()
+                            Conn6.Close()
+                        End If
                         RsOp6 = "N"
                         ' SAMT restarts from zero for the next group.
                         SAMT = 0
@@ -223,7 +225,7 @@ Partial Public Class ExpAcnt1Rt
                         ADN = " "
                         While True
                             If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                                If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                                If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                     CacS2()
                                     ADN = "N"
                                     Exit While
@@ -296,8 +298,10 @@ Partial Public Class ExpAcnt1Rt
                     Rs7.Close()
                     Conn7.Close()
                     RsOp7 = "N"
-                    Rs6.Close()
-                    Conn6.Close()
+                    If Trim(OPKPI) <> "" Then
+                        Rs6.Close()
+                        Conn6.Close()
+                    End If
                     RsOp6 = "N"
                     ' The current row has not been added to SAMT yet. With OPKPI now equal to its
                     ' PINO, the next pass counts it as the first row of the new group.
@@ -326,7 +330,7 @@ Partial Public Class ExpAcnt1Rt
                     ADN = " "
                     While True
                         If Rs7.Fields.Item("PINUMBER").Value = OPKPI Then
-                            If IsDBNull(Rs7.Fields.Item("PKNO").Value) Or Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
+                            If IsDBNull(Rs7.Fields.Item("PKNO").Value) OrElse Trim(Rs7.Fields.Item("PKNO").Value) = "" Then
                                 CacS2()
                                 If ExpTableStru.PRTFORM = "PAY" Then
                                     DOSORM()
@@ -405,14 +409,20 @@ Partial Public Class ExpAcnt1Rt
                 Rs7.Close()
                 Conn7.Close()
                 RsOp7 = "N"
-                Rs6.Close()
-                Conn6.Close()
+                If Trim(OPKPI) <> "" Then
+                    Rs6.Close()
+                    Conn6.Close()
+                End If
                 RsOp6 = "N"
                 SAMT = 0
                 OPKPI = PKPI
                 ' The current row has a new factory. It becomes the first row of the next group on
                 ' the next pass.
-                OFA = Rs4.Fields.Item("FCTY").Value
+                If Not IsDBNull(Rs4.Fields.Item("FCTY").Value) AndAlso Trim(Rs4.Fields.Item("FCTY").Value) <> "" Then
+                    OFA = Rs4.Fields.Item("FCTY").Value
+                Else
+                    OFA = ""
+                End If
                 ExpTableStru.MFA = OFA
             End If
         End While
