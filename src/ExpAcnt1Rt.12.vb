@@ -81,7 +81,7 @@ Partial Public Class ExpAcnt1Rt
             Text26.Text = "" : Text36.Text = ""
         End If
         ' Trim drops the space after each comma, so 10 pieces and 2 sets give "10PCS,2SETS,".
-        Text214.Text = Trim(Text20.Text) & Trim(Text21.Text) & Trim(Text22.Text) & Trim(Text23.Text) & Trim(Text24.Text) & Trim(Text25.Text) & Trim(Text26.Text)
+        Text214.Text = Trim(Text20.Text) & Trim(Text21.Text) & Trim(Text22.Text) & Trim(Text23.Text) & Trim(Text24.Text) & IIf(QtyGross > 0, QtyGross & "GROSS,", "") & Trim(Text25.Text) & Trim(Text26.Text)
     End Sub
     Sub PutQtyIntoEachOrder()
         ' Characters 1–75 go to RMK01 and 76–150 to RMK02; anything past 150 is not stored.
