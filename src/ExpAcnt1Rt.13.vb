@@ -105,11 +105,11 @@ Partial Public Class ExpAcnt1Rt
     Sub DOSORM()
         'Input Odr Detail
         If Trim(SORM) = "1" Then
-            If IsDBNull(Rs6.Fields("PAIDMRK").Value) Or Trim(Rs6.Fields("PAIDMRK").Value) = "" Then
+            If IsDBNull(Rs6.Fields("PAIDMRK").Value) OrElse Trim(Rs6.Fields("PAIDMRK").Value) = "" Then
                 Rs6.Fields("PAIDMRK").Value = "J"
             End If
         Else
-            If IsDBNull(Rs6.Fields("PAIDMRK").Value) Or Trim(Rs6.Fields("PAIDMRK").Value) = "" Then
+            If IsDBNull(Rs6.Fields("PAIDMRK").Value) OrElse Trim(Rs6.Fields("PAIDMRK").Value) = "" Then
                 Rs6.Fields("PAIDMRK").Value = "S"
             End If
         End If
