@@ -26,7 +26,7 @@ Partial Public Class ExpAcnt1Rt
         Rs8.Index = "CODE"
         Rs8.Seek(ACFA, SeekEnum.adSeekFirstEQ)
         If Not Rs8.EOF Then
-            MSINM = Rs8.Fields("SNME").Value
+            MSINM = If(IsDBNull(Rs8.Fields("SNME").Value), "", Rs8.Fields("SNME").Value)
         Else
             MSINM = ""
         End If
@@ -91,6 +91,7 @@ Partial Public Class ExpAcnt1Rt
             MODNE = 0
             MODNT = 0
             MODDA = 0
+            UNIP = 0
             MSINM = ""
             MODNB = ""
         End If
@@ -104,7 +105,7 @@ Partial Public Class ExpAcnt1Rt
         Rs8.Index = "CODE"
         Rs8.Seek(ACFA, SeekEnum.adSeekFirstEQ)
         If Not Rs8.EOF Then
-            MSINM = Rs8.Fields("SNME").Value
+            MSINM = If(IsDBNull(Rs8.Fields("SNME").Value), "", Rs8.Fields("SNME").Value)
         Else
             MSINM = ""
         End If
