@@ -157,7 +157,7 @@ Partial Public Class ExpAcnt1Rt
                     MODDA = 0
                 End If
                 If Not IsDBNull(Rs6.Fields("ODRNBR").Value) AndAlso Trim(CStr(Rs6.Fields("ODRNBR").Value)) <> "" Then
-                    MODNB = Rs7.Fields("ODRNBR").Value
+                    MODNB = Rs6.Fields("ODRNBR").Value
                 Else
                     MODNB = ""
                 End If
