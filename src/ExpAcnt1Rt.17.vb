@@ -167,6 +167,9 @@ Partial Public Class ExpAcnt1Rt
             MFAX = ""
             MMAIL = ""
         End If
+        If RsOp8 <> "Y" Then
+            OpenRs8()
+        End If
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek((MCSTM))
