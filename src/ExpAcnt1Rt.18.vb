@@ -360,31 +360,31 @@ Partial Public Class ExpAcnt1Rt
                     Text18.MaxLength = 15
                     ' Null or zero amounts display as "0.0" and are written back as 0, so the sum
                     ' below never meets a null. The Update after the last check saves them.
-                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         ' Example: 1234567.89 becomes "1,234,567.9".
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                     Else
                         MPSHA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PSHAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                         MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                     Else
                         MPPAY = Format(0, "###,###,##0.0")
                         Rs5.Fields("PPAIDAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                         ' Example: 5 shows as "5.0%", 2.55 as "2.55%".
                         MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                     Else
                         MDNT = "" : Rs5.Fields("DSCNT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                         MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                     Else
                         MDNTA = Format(0, "###,###,##0.0") : Rs5.Fields("PDCNTAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                         MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                     Else
                         MADVR = Format(0, "###,###,##0.0") : Rs5.Fields("ADVREST").Value = 0
@@ -399,12 +399,12 @@ Partial Public Class ExpAcnt1Rt
                     Else
                         MINRB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                         MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                     Else
                         MINAA = Format(0, "###,###,##0.0") : Rs5.Fields("OTINA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                         MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                     Else
                         MINAB = Format(0, "###,###,##0.0") : Rs5.Fields("OTINB").Value = 0
@@ -419,28 +419,28 @@ Partial Public Class ExpAcnt1Rt
                     Else
                         MOURB = ""
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                         MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                     Else
                         MOUAA = Format(0, "###,###,##0.0") : Rs5.Fields("OTOUTA").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                         MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                     Else
                         MOUAB = Format(0, "###,###,##0.0") : Rs5.Fields("OTOUTB").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                         MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                     Else
                         MINVNEA = Format(0, "###,###,##0.0") : Rs5.Fields("UNNETAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
-                        MINVTXA = Format(0, "###,###,##0.0")
+                        MINVTXA = Format(0, "###,###,##0.0") : Rs5.Fields("UNTAXAMT").Value = 0
                     End If
                     ' An empty or zero percentage is taken as 100 and saved.
-                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                     Else
                         EUNIP = Format(100, "###,###,##0.0") : Rs5.Fields("UNPCNT").Value = 100
