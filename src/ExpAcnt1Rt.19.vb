@@ -349,6 +349,7 @@ Partial Public Class ExpAcnt1Rt
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
 
 
