@@ -91,7 +91,7 @@ Partial Public Class ExpAcnt1Rt
             Me.Text18.MaxLength = 15
             ' A null or zero amount is written back to the current Rs5 row as 0. The formulas
             ' below then read numbers only.
-            If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                 ' The format gives one decimal with thousands separators, e.g. 1234567.89 becomes
                 ' "1,234,567.9".
                 MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
@@ -99,7 +99,7 @@ Partial Public Class ExpAcnt1Rt
                 MPSHA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PSHAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                 MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
             Else
                 MPPAY = Format(0, "###,###,##0.0")
@@ -107,19 +107,19 @@ Partial Public Class ExpAcnt1Rt
             End If
             ' The discount rate is shown only in the caption, e.g. 5 becomes "5.0%" and 7.25
             ' becomes "7.25%". A blank caption means no discount.
-            If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                 MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
             Else
                 MDNT = ""
                 Rs5.Fields("DSCNT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                 MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
             Else
                 MDNTA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PDCNTAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                 MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
             Else
                 MADVR = Format(0, "###,###,##0.0")
@@ -135,13 +135,13 @@ Partial Public Class ExpAcnt1Rt
             Else
                 MINRB = ""
             End If
-            If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                 MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
             Else
                 MINAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTINA").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                 MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
             Else
                 MINAB = Format(0, "###,###,##0.0")
@@ -157,33 +157,33 @@ Partial Public Class ExpAcnt1Rt
             Else
                 MOURB = ""
             End If
-            If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                 MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
             Else
                 MOUAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTA").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                 MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
             Else
                 MOUAB = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTB").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                 MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
             Else
                 MINVNEA = Format(0, "###,###,##0.0")
                 Rs5.Fields("UNNETAMT").Value = 0
             End If
             ' Unlike the other amounts, UNTAXAMT is only formatted here and is not written back.
-            If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                 MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
             Else
                 MINVTXA = Format(0, "###,###,##0.0")
             End If
             ' A missing or zero tax percent defaults to 100 and is stored as 100. The tax caption
             ' then reads "100.0%".
-            If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                 EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
             Else
                 EUNIP = Format(100, "###,###,##0.0")
