@@ -5,47 +5,47 @@ Partial Public Class ExpAcnt1Rt
 
     Dim ChkNumeric1 As String
     Private Sub Text10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text10.Click
-        ' A click on any box sets T1 to 0, whichever box was clicked.
+        ' A click on a box sets T1 to the index of the box that was clicked.
         T1 = 0
     End Sub
     Private Sub Text11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text11.Click
-        T1 = 0
+        T1 = 1
     End Sub
 
     Private Sub Text12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text12.Click
-        T1 = 0
+        T1 = 2
     End Sub
 
     Private Sub Text13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text13.Click
-        T1 = 0
+        T1 = 3
     End Sub
     Private Sub Text14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text14.Click
-        T1 = 0
+        T1 = 4
     End Sub
 
     Private Sub Text15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text15.Click
-        T1 = 0
+        T1 = 5
     End Sub
 
     Private Sub Text16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text16.Click
-        T1 = 0
+        T1 = 6
     End Sub
 
 
     Private Sub Text17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text17.Click
-        T1 = 0
+        T1 = 7
     End Sub
     Private Sub Text18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text18.Click
-        T1 = 0
+        T1 = 8
     End Sub
 
     Private Sub Text19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text19.Click
-        T1 = 0
+        T1 = 9
     End Sub
 
 
     Private Sub Text110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text110.Click
-        T1 = 0
+        T1 = 10
     End Sub
 
     ''' <summary>
@@ -102,29 +102,27 @@ Partial Public Class ExpAcnt1Rt
             ' Keys.Next is Page Down. The checks stop at the first failing box, so later boxes are
             ' only tested when earlier ones pass.
             If e.KeyCode = Keys.Next Then
-                ' Text10 may be blank; a blank Text10 is emptied and none of the other checks run.
-                If IsNumeric(Text10.Text) = False Then
+                ' Text10 may be blank; a blank Text10 is emptied and the other checks still run.
+                If IsNumeric(Text10.Text) = False And Trim(Text10.Text) <> "" Then
+                    ChkNumeric1 = "Y"
+                Else
                     If Trim(Text10.Text) = "" Then
                         Text10.Text = ""
-                    Else
-                        ChkNumeric1 = "Y"
-
                     End If
-                Else
                     If IsNumeric(Text11.Text) = False And Trim(Text11.Text) <> "" Then
                         ChkNumeric1 = "Y"
                     Else
-                        If IsNumeric(Text14.Text) = False And Trim(Text15.Text) <> "" Then
+                        If IsNumeric(Text14.Text) = False And Trim(Text14.Text) <> "" Then
                             ChkNumeric1 = "Y"
                         Else
-                            If IsNumeric(Text16.Text) = False And Trim(Text17.Text) <> "" Then
+                            If IsNumeric(Text16.Text) = False And Trim(Text16.Text) <> "" Then
                                 ChkNumeric1 = "Y"
                             Else
-                                If IsNumeric(Text18.Text) = False And Trim(Text19.Text) <> "" Then
+                                If IsNumeric(Text18.Text) = False And Trim(Text18.Text) <> "" Then
                                     ChkNumeric1 = "Y"
 
                                 Else
-                                    If IsNumeric(Text110.Text) = False And Trim(Text111.Text) <> "" Then
+                                    If IsNumeric(Text110.Text) = False And Trim(Text110.Text) <> "" Then
                                         ChkNumeric1 = "Y"
                                     Else
                                         ChkNumeric1 = "N"
