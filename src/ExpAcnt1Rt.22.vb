@@ -40,10 +40,10 @@ Partial Public Class ExpAcnt1Rt
                     Rs5("UNNETAMT").Value = CDbl(Text11.Text)
                     Rs5("UNTAXAMT").Value = CDbl(Format(CDbl(Text11.Text) * Mtax, "#########0"))
                     Rs5("UNINVAMT").Value = CDbl(Text11.Text) + CDbl(Format(CDbl(Text11.Text) * Mtax, "#########0"))
-                    ' With a zero batch amount, UNPCNT keeps its previous value instead of
-                    ' dividing by zero.
-                    If Rs5("PSHAMT").Value <> 0 Then
-                        Rs5("UNPCNT").Value = CDbl(Format(CDbl(Text11.Text) / Rs5("PSHAMT").Value, "##0.00"))
+                    ' With a zero batch amount after discount, UNPCNT keeps its previous value
+                    ' instead of dividing by zero.
+                    If Rs5("PSHAMT").Value * (1 - (Rs5("DSCNT").Value / 100)) <> 0 Then
+                        Rs5("UNPCNT").Value = CDbl(Format(CDbl(Text11.Text) * 100 / (Rs5("PSHAMT").Value * (1 - (Rs5("DSCNT").Value / 100))), "##0.00"))
                     End If
                     Rs5("UNINVNBR").Value = Text13.Text
                 End If
