@@ -33,7 +33,12 @@ Partial Public Class ExpAcnt1Rt
                 Rs6.Index = "CODE"
 
                 Rs6.MoveFirst()
-                MTADVR = Rs6.Fields("ADVAMT").Value
+                Do Until Rs6.EOF
+                    If Rs6.Fields("PINUMBER").Value = PKPI Then Exit Do
+                    Rs6.MoveNext()
+                Loop
+                MTADVR = 0
+                If Not Rs6.EOF Then MTADVR = Rs6.Fields("ADVAMT").Value
                 If MTADVR <> 0 Then
                     Do Until Rs6.EOF
                         If Rs6.Fields("PINUMBER").Value = PKPI Then
@@ -75,7 +80,8 @@ Partial Public Class ExpAcnt1Rt
 
                 Rs7.Seek(PKPI)
                 ' Rs7 starts again from its own ADVAMT rather than Rs6's leftover.
-                MTADVR = Rs7.Fields("ADVAMT").Value
+                MTADVR = 0
+                If Not Rs7.EOF Then MTADVR = Rs7.Fields("ADVAMT").Value
                 If MTADVR <> 0 Then
                     Do Until Rs7.EOF
                         If Rs7.Fields("PINUMBER").Value = PKPI Then
@@ -109,6 +115,7 @@ Partial Public Class ExpAcnt1Rt
                 If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn6.Close()
                 ' Clearing the flag makes the next proforma reopen Rs6.
                 RsOp6 = "N"
+                Rs5.MoveNext()
             Else
                 OFA = Rs5.Fields("CODE").Value
             End If
