@@ -18,7 +18,7 @@ Partial Public Class ExpAcnt1Rt
         DifLen = 0
         ' Each pass remeasures every column at the current size and drops the font one point
         ' until at least 16 units are spare on the 10773-wide line. FONTSZ has no lower bound.
-        Do While DifLen < 15
+        Do While DifLen < 16
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0
             FldLen2 = 0
@@ -31,11 +31,13 @@ Partial Public Class ExpAcnt1Rt
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             Do While Not Rs4.EOF
@@ -609,7 +611,7 @@ Partial Public Class ExpAcnt1Rt
                     Rs5.MoveNext()
                     ' Rs5 is walked in CODE order, so a change of code ends one supplier and
                     ' prints its subtotal (title 3), which needs two line heights.
-                    If Rs5.Fields("CODE").Value <> OFA Then
+                    If Rs5.EOF OrElse Rs5.Fields("CODE").Value <> OFA Then
                         '廠商之小計
                         CTINVA = Format(TTINVA, "###,###,##0.0")
                         CTNETA = Format(TTNETA, "###,###,##0.0")
@@ -651,7 +653,7 @@ Partial Public Class ExpAcnt1Rt
                         TBEPAY = 0
                         TINAMT = 0
                         TOUAMT = 0
-                        OFA = Rs5.Fields("CODE").Value
+                        If Not Rs5.EOF Then OFA = Rs5.Fields("CODE").Value
 
                     End If
                     MFT = " "
