@@ -10,7 +10,7 @@ Partial Public Class ExpAcnt1Rt
 		Call Me.Refresh()
 		FONTSZ = 11
 		DifLen = 0
-		Do While DifLen < 15
+		Do While DifLen < 16
 			FldLen1 = 0
 			FldLen2 = 0
 			FldLen3 = 0
@@ -22,11 +22,13 @@ Partial Public Class ExpAcnt1Rt
 			FldLen9 = 0
 			FldLen10 = 0
 			FldLen11 = 0
+			FldLen12 = 0
 			FldChr1 = 0
 			FldChr5 = 0
 			FldChr7 = 0
 			FldChr8 = 0
 			TAMT = 0
+			SAMT = 0
 			PIRECNO = 1
 			Rs4.MoveFirst()
 			Do While Not Rs4.EOF
@@ -181,7 +183,7 @@ Partial Public Class ExpAcnt1Rt
 					If (Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI) Then
 						If ACFA = "ZZZZZZZZ" Then
 							MSNM = "無工廠"
-						Else If (Not IsDBNull(Rs7.Fields("SNME").Value) And Trim(Rs7.Fields("SNME").Value) <> "") Then
+						Else If (Not IsDBNull(Rs7.Fields("SNME").Value) AndAlso Trim(Rs7.Fields("SNME").Value) <> "") Then
 							MSNM = Rs7.Fields("SNME").Value & Rs7.Fields("CODE").Value
 						Else
 							MSNM = Rs7.Fields("CODE").Value
@@ -519,8 +521,8 @@ Partial Public Class ExpAcnt1Rt
 			End If
 			' After advancing Rs5, a change of factory code prints the factory totals row ("3")
 			' and resets the totals for the next factory.
-			If LASTREC <> "Y" Then
-				Rs5.MoveNext()
+			Rs5.MoveNext()
+			If Not Rs5.EOF Then
 				If Rs5.Fields("CODE").Value <> OFA Then
 					CTINVA = Format$(TTINVA, "###,###,##0.0")
 					CTNETA = Format$(TTNETA, "###,###,##0.0")
@@ -567,6 +569,7 @@ Partial Public Class ExpAcnt1Rt
 			Else
 				' On the last record, the final totals row prints. Rs5 is then moved past its end
 				' to leave the outer loop.
+				Rs5.MovePrevious()
 				CTINVA = Format$(TTINVA, "###,###,##0.0")
 				CTNETA = Format$(TTNETA, "###,###,##0.0")
 				CTXAMT = Format$(MTTAXA, "###,###,##0.0")
