@@ -14,6 +14,7 @@ Partial Public Class ExpAcnt1Rt
             ' vertical rules span exactly this height, so stacked rows join into unbroken column
             ' lines.
             LINH = 250
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             Printer.FontName = "TIMES NEW ROMAN"
             Printer.FontSize = FONTSZ
@@ -167,12 +168,14 @@ Partial Public Class ExpAcnt1Rt
             ' XFont must name the same font the printer is set to before each MeasureString. The
             ' right-aligned columns below are placed by measuring their text in XFont, so changing
             ' one without the other misaligns them.
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("標楷體", FONTSZ)
             Printer.CurrentX = FldChr1
             Printer.CurrentY = CY + 10
             Printer.FontName = "標楷體"
             Printer.FontSize = FONTSZ
             Printer.Print(FLD1)
+            If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             Printer.CurrentX = FldChr2
             Printer.CurrentY = CY + 10
