@@ -152,6 +152,9 @@ Partial Public Class ExpAcnt1Rt
                 If FldLen7 + FldLen8 + EaMLen * 2 >= g.MeasureString("單價", XFont).Width * 15 Then
                     Printer.CurrentX = FldPnt6 + Int((FldLen7 + FldLen8 + 2 * EaMLen - g.MeasureString("單價", XFont).Width * 15) / 2)
                     Printer.Print("單價")
+                Else
+                    Printer.CurrentX = FldPnt6
+                    Printer.Print("單價")
                 End If
             End If
         End If
