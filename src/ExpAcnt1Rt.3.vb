@@ -199,6 +199,7 @@ Partial Public Class ExpAcnt1Rt
             ' If TABLE1's field count differs from MPIZ, AdoPiFile is called and the table is
             ' opened again.
             If Rs3.Fields.Count <> MPIZ Then
+                Rs3.Close()
                 AdoPiFile()
                 CheckDbConnecting()
                 Rs3 = New ADODB.Recordset
@@ -394,13 +395,16 @@ STEP0:
                             End If
                         Else
                             ' This branch runs when no key sorts at or before the typed number. If
-                            ' stepping back from the key found by adSeekAfterEQ hits BOF, message
-                            ' [3] is shown.
+                            ' stepping back from the key found by adSeekAfterEQ hits BOF, the first
+                            ' key is used.
                             Rs2.Requery()
                             Rs2.Index = "PINUMBER"
                             Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                             If Rs2.EOF = False Then
                                 Rs2.MovePrevious()
+                                If Rs2.BOF = True Then
+                                    Rs2.MoveFirst()
+                                End If
                                 If Rs2.BOF = False Then
                                     PageBeginItem = Rs2.Fields("PINUMBER").Value
                                 Else
