@@ -71,9 +71,9 @@ Partial Public Class ExpAcnt1Rt
                     ' Any other PAIDMRK ends the slip at this row, so a supplier with several
                     ' rows not marked J gets one page per row.
                     If Rs5.Fields("PAIDMRK").Value = "J" Then
-                        ' This look-ahead sets NextPAYMARK to N when the next row has the same
-                        ' CODE. It sets Y when this row is the last of the recordset or the
-                        ' next row belongs to another supplier.
+                        ' This look-ahead sets NextPAYMARK to N when the next row is chosen and
+                        ' has the same CODE. It sets Y when this row is the last of the
+                        ' recordset or the next row belongs to another supplier or is not chosen.
                         Rs5.MoveNext()
                         If (Rs5.EOF) Then
                             NextPAYMARK = "Y"
@@ -83,9 +83,9 @@ Partial Public Class ExpAcnt1Rt
                         Else
 
                             ' The match relies on the CODE index keeping one supplier's rows
-                            ' next to each other. Only CODE is compared here; the next row's
-                            ' CHOS1 and PAIDMRK are not looked at.
-                            If Rs5.Fields("CODE").Value = MFA Then
+                            ' next to each other. Only CODE and CHOS1 are compared here; the
+                            ' next row's PAIDMRK is not looked at.
+                            If Rs5.Fields("CODE").Value = MFA AndAlso Rs5.Fields("CHOS1").Value = "*" Then
                                 NextPAYMARK = "N"
                                 If FirstMFA = "" Then
                                     FirstMFA = "Y"
@@ -873,8 +873,9 @@ Partial Public Class ExpAcnt1Rt
                             Rect = Rect + 1
                         End If
 
-                        ' This is the same five-row check used for the other rows.
-                        If PAGEREST >= (LINH * 5) Then
+                        ' This is the five-row check used for the other rows, plus the ten rows
+                        ' of the cheque table and signature line when they follow.
+                        If PAGEREST >= (LINH * 5) + If(Trim(TAXP) = "Y", 0, LINH * 10) Then
 
                             Printer.DrawWidth = 4
                             Printer.Line(567, CY, 10773, CY)  '標題橫線 條文橫線
@@ -982,7 +983,7 @@ Partial Public Class ExpAcnt1Rt
                                     Printer.CurrentY = CY + 20
                                     Printer.Print("應        稅: ")
                                     Printer.CurrentX = 6669 - g.MeasureString("分 開 付", XFont).Width * 15
-                                    Printer.CurrentY = CY
+                                    Printer.CurrentY = CY + 20
                                     Printer.Print("分 開 付")
                                     Printer.CurrentX = 6871
                                     Printer.CurrentY = CY + 20
