@@ -26,6 +26,8 @@ Partial Public Class ExpAcnt1Rt
             FldChr7 = 0
             FldChr8 = 0
             TAMT = 0
+            SAMT = 0
+            FldLen12 = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             While Not Rs4.EOF
@@ -298,6 +300,11 @@ Partial Public Class ExpAcnt1Rt
                             Rs7.MoveLast() : Rs7.MoveNext() '只印一筆運費P/O
                         Else
                             Rs7.MoveNext() '還有同一進口單號運費PO值繼續找
+                            If Rs7.EOF Then
+                                MDCNT = 0 : MSNM = MFA : NTSHA = 0 : NTAXA = 0 : CTAXA = "" : CTXPT = "" : NUNETA = 0 : NTINVA = 0
+                                MINRA = "" : MINRB = "" : MINAA = 0 : MINAB = 0 : CINAA = "" : CINAB = "" : MOURA = "" : MOURB = ""
+                                MOUAA = 0 : MOUAB = 0 : COUAA = "" : COUAB = "" : NTNOPAY = 0 : CTNOPAY = "" : NBEPAY = 0 : CBEPAY = ""
+                            End If
                         End If
                     End If
                 End While
@@ -457,11 +464,11 @@ Partial Public Class ExpAcnt1Rt
                     End If
                 End While
             End If
-            ' Rs4 is not finished, so the next Rs5 code is read. A change from OFA prints the
+            ' The next Rs5 code is read. A change from OFA prints the
             ' supplier subtotal and resets the totals.
-            If LASTREC <> "Y" Then
-                Rs5.MoveNext()
-                If Rs5.Fields("CODE").Value <> OFA Then
+            Rs5.MoveNext()
+            If Not Rs5.EOF Then
+                If Rs5.Fields("CODE").Value <> OFA AndAlso Not (OFA = "" AndAlso Rs5.Fields("CODE").Value = "ZZZZZZZZ") Then
                     CTINVA = Format(TTINVA, "###,###,##0.0") : CTNETA = Format(TTNETA, "###,###,##0.0") : CTXAMT = Format(MTTAXA, "###,###,##0.0")
                     CTBEPAY = Format(TBEPAY, "###,###,##0.0")
                     CINAMT = Format(TINAMT, "###,###,##0.0") : COUAMT = Format(TOUAMT, "###,###,##0.0")
@@ -496,8 +503,9 @@ Partial Public Class ExpAcnt1Rt
                 End If
                 MFT = " "
             Else
-                ' The last Rs4 record has been reached. The final subtotal is printed and Rs5 is
-                ' forced to EOF, which ends the outer loop.
+                ' The last Rs5 order has been printed. Rs5 returns to it, the final subtotal is
+                ' printed and Rs5 is forced to EOF, which ends the outer loop.
+                Rs5.MovePrevious()
                 CTINVA = Format(TTINVA, "###,###,##0.0") : CTNETA = Format(TTNETA, "###,###,##0.0") : CTXAMT = Format(MTTAXA, "###,###,##0.0")
                 CTBEPAY = Format(TBEPAY, "###,###,##0.0")
                 CINAMT = Format(TINAMT, "###,###,##0.0") : COUAMT = Format(TOUAMT, "###,###,##0.0")
