@@ -330,6 +330,7 @@ Partial Public Class ExpAcnt1Rt
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
 
                     ' A missing or zero taxable percentage defaults to 100 and is saved. The label
@@ -482,6 +483,9 @@ Lo20:
                         PKPI = Rs5.Fields("PINUMBER").Value
                         PKBT = Rs5.Fields("PKNO").Value
                         If ExpTableStru.MFA = OFA Then
+                            For Each NzFld As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                If IsDBNull(Rs5.Fields(NzFld).Value) Then Rs5.Fields(NzFld).Value = 0
+                            Next NzFld
                             NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                             NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                             NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
@@ -596,7 +600,7 @@ Lo20:
                     Controls("Text1" & Lti).Left = Controls("Label1" & Lti).Left + Controls("Label1" & Lti).Width
                     Controls("Text1" & Lti).Height = ScrRate * 300
                     If Lti <= 8 Then
-                        Controls("Text1" & Lti).Width = ScrRate2 * 125 * Lti
+                        Controls("Text1" & Lti).Width = ScrRate2 * 125 * MaxLen
                         Controls("Text1" & Lti + 20).Visible = True
                         Controls("Text1" & Lti + 20).Top = Controls("Text1" & Lti).Top
                         Controls("Text1" & Lti + 20).Left = Controls("Text1" & Lti).Left + Controls("Text1" & Lti).Width
