@@ -295,6 +295,7 @@ Partial Public Class ExpAcnt1Rt
                     Loop
                 End If
                 NOSAME = "N"
+                SOMP = ""
             Else
                 NOSAME = "Y"
             End If
@@ -429,34 +430,34 @@ Partial Public Class ExpAcnt1Rt
                 Text18.MaxLength = 15
 
                 ' A null or zero amount is written back as 0 and saved by the Update below, so the
-                ' sums that follow read numbers. UNTAXAMT is only formatted here, not written
-                ' back, so the formulas read it as stored.
-                If IsDBNull(Rs5!PSHAMT) = False And Rs5!PSHAMT <> 0 Then
+                ' sums that follow read numbers. UNTAXAMT is handled the same way, so the
+                ' formulas read a number.
+                If IsDBNull(Rs5!PSHAMT) = False AndAlso Rs5!PSHAMT <> 0 Then
                     MPSHA = Format(Rs5!PSHAMT, "###,###,##0.0")
                 Else
                     MPSHA = Format(CDbl(0), "###,###,##0.0")
                     Rs5!PSHAMT = 0
                 End If
-                If IsDBNull(Rs5!PPAIDAMT) = False And Rs5!PPAIDAMT <> 0 Then
+                If IsDBNull(Rs5!PPAIDAMT) = False AndAlso Rs5!PPAIDAMT <> 0 Then
                     MPPAY = Format(Rs5!PPAIDAMT, "###,###,##0.0")
                 Else
                     MPPAY = Format(CDbl(0), "###,###,##0.0")
                     Rs5!PPAIDAMT = 0
                 End If
-                If IsDBNull(Rs5!DSCNT) = False And Rs5!DSCNT <> 0 Then
+                If IsDBNull(Rs5!DSCNT) = False AndAlso Rs5!DSCNT <> 0 Then
                     MDNT = Format(Rs5!DSCNT, "#0.0#") & "%"
                 Else
                     MDNT = ""
                     Rs5!DSCNT = 0
                 End If
-                If IsDBNull(Rs5!PDCNTAMT) = False And Rs5!PDCNTAMT <> 0 Then
+                If IsDBNull(Rs5!PDCNTAMT) = False AndAlso Rs5!PDCNTAMT <> 0 Then
                     MDNTA = Format(Rs5!PDCNTAMT, "###,###,##0.0")
                 Else
                     MDNTA = Format(CDbl(0), "###,###,##0.0")
                     Rs5!PDCNTAMT = 0
                 End If
 
-                If IsDBNull(Rs5!ADVREST) = False And Rs5!ADVREST <> 0 Then
+                If IsDBNull(Rs5!ADVREST) = False AndAlso Rs5!ADVREST <> 0 Then
                     MADVR = Format(Rs5!ADVREST, "###,###,##0.0")
                 Else
                     MADVR = Format(CDbl(0), "###,###,##0.0")
@@ -474,13 +475,13 @@ Partial Public Class ExpAcnt1Rt
                     MINRB = ""
                 End If
 
-                If IsDBNull(Rs5!OTINA) = False And Rs5!OTINA <> 0 Then
+                If IsDBNull(Rs5!OTINA) = False AndAlso Rs5!OTINA <> 0 Then
                     MINAA = Format(Rs5!OTINA, "###,###,##0.0")
                 Else
                     MINAA = Format(CDbl(0), "###,###,##0.0")
                     Rs5!OTINA = 0
                 End If
-                If IsDBNull(Rs5!OTINB) = False And Rs5!OTINB <> 0 Then
+                If IsDBNull(Rs5!OTINB) = False AndAlso Rs5!OTINB <> 0 Then
                     MINAB = Format(Rs5!OTINB, "###,###,##0.0")
                 Else
                     MINAB = Format(CDbl(0), "###,###,##0.0")
@@ -498,35 +499,36 @@ Partial Public Class ExpAcnt1Rt
                     MOURB = ""
                 End If
 
-                If IsDBNull(Rs5!OTOUTA) = False And Rs5!OTOUTA <> 0 Then
+                If IsDBNull(Rs5!OTOUTA) = False AndAlso Rs5!OTOUTA <> 0 Then
                     MOUAA = Format(Rs5!OTOUTA, "###,###,##0.0")
                 Else
                     MOUAA = Format(CDbl(0), "###,###,##0.0")
                     Rs5!OTOUTA = 0
                 End If
 
-                If IsDBNull(Rs5!OTOUTB) = False And Rs5!OTOUTB <> 0 Then
+                If IsDBNull(Rs5!OTOUTB) = False AndAlso Rs5!OTOUTB <> 0 Then
                     MOUAB = Format(Rs5!OTOUTB, "###,###,##0.0")
                 Else
                     MOUAB = Format(CDbl(0), "###,###,##0.0")
                     Rs5!OTOUTB = 0
                 End If
 
-                If IsDBNull(Rs5!UNNETAMT) = False And Rs5!UNNETAMT <> 0 Then
+                If IsDBNull(Rs5!UNNETAMT) = False AndAlso Rs5!UNNETAMT <> 0 Then
                     MINVNEA = Format(Rs5!UNNETAMT, "###,###,##0.0")
                 Else
                     MINVNEA = Format(CDbl(0), "###,###,##0.0")
                     Rs5!UNNETAMT = 0
                 End If
-                If IsDBNull(Rs5!UNTAXAMT) = False And Rs5!UNTAXAMT <> 0 Then
+                If IsDBNull(Rs5!UNTAXAMT) = False AndAlso Rs5!UNTAXAMT <> 0 Then
                     MINVTXA = Format(Rs5!UNTAXAMT, "###,###,##0.0")
                 Else
                     MINVTXA = Format(CDbl(0), "###,###,##0.0")
+                    Rs5!UNTAXAMT = 0
                 End If
 
                 ' A null or zero invoice percent is stored as 100 and shows as "100.0" in the tax
                 ' label.
-                If IsDBNull(Rs5!UNPCNT) = False And Rs5!UNPCNT <> 0 Then
+                If IsDBNull(Rs5!UNPCNT) = False AndAlso Rs5!UNPCNT <> 0 Then
                     EUNIP = Format(Rs5!UNPCNT, "###,###,##0.0")
                 Else
                     EUNIP = Format(CDbl(100), "###,###,##0.0")
