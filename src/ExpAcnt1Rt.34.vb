@@ -99,8 +99,9 @@ Partial Public Class ExpAcnt1Rt
             DGd3.Columns(33).HeaderText = "附註第 29 行 "
             DGd3.Columns(34).HeaderText = "附註第 30 行 "
 
-        Catch
-            MsgBox("WRONG")
+        Catch ex As Exception
+            MsgBox("WRONG" & vbCrLf & ex.Message)
+            Return
 
         End Try
 
