@@ -387,6 +387,7 @@ Partial Public Class ExpAcnt1Rt
     Private Sub DGd1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGd1.MouseClick
         ' The click action follows TxtR1Show, not Para. Column 0, the order number of the clicked
         ' row, goes into TxtNbr0, and a blank value does nothing.
+        If DGd1.CurrentRow Is Nothing Then Exit Sub
         If TxtR1Show = "ODQTRCD" Then
 
             TxtNbr0.Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
