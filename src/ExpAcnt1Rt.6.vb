@@ -165,7 +165,8 @@ Partial Public Class ExpAcnt1Rt
         End If
         ' A batch may not be more than one past the last consecutive file. With batches 1 to 3
         ' present, entering 5 falls back to 3.
-        If CDbl(PKTRN) > NewPkTrn + 1 Or PKTRN = "" Then
+        If IsNumeric(PKTRN) Then PKTRN = Format(CDbl(PKTRN), "##") Else PKTRN = ""
+        If PKTRN = "" OrElse CDbl(PKTRN) > NewPkTrn + 1 Then
             MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
             PKTRN = Format(NewPkTrn, "##")
         End If
