@@ -185,7 +185,7 @@ Partial Public Class ExpAcnt1Rt
     ''' The lookup goes through Me.Controls, so the boxes must stay direct children of the form and
     ''' keep these names; a name that is not found gives Nothing and the Focus call fails.
     ''' </summary>
-    Private Sub Text50_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text58.KeyDown, Text57.KeyDown, Text56.KeyDown, Text55.KeyDown, Text53.KeyDown, Text50.KeyDown, Text51.KeyDown, Text54.KeyDown
+    Private Sub Text50_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text58.KeyDown, Text57.KeyDown, Text56.KeyDown, Text55.KeyDown, Text53.KeyDown, Text50.KeyDown, Text51.KeyDown, Text52.KeyDown, Text54.KeyDown
         T1 = T1
         If PRTFORM = "CAC" Then
             If e.KeyCode = Keys.Enter Then
