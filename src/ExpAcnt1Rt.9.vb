@@ -72,7 +72,7 @@ Partial Public Class ExpAcnt1Rt
                             If GoVer = "SIN" Then
                                 DEPTCODE = "0"
                             Else
-                                If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                     DEPTCODE = DptChoose
                                     Rs1.Fields("OTR5").Value = DEPTCODE
                                     Rs1.Update()
@@ -83,7 +83,7 @@ Partial Public Class ExpAcnt1Rt
                             ' A carton range PK1 to PK2 multiplies the per-carton quantity: PK1 =
                             ' 3, PK2 = 7, SQ = 12 gives (7 - 3 + 1) × 12 = 60. Without a range, Q
                             ' is SQ alone. S2 "-" marks the line as a range.
-                            If IsDBNull(Rs1.Fields("PK2").Value) = False And Rs1.Fields("PK2").Value > 0 Then
+                            If IsDBNull(Rs1.Fields("PK2").Value) = False AndAlso Rs1.Fields("PK2").Value > 0 Then
                                 Rs1.Fields("S2").Value = "-"
                                 Rs1.Fields("Q").Value = ((Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value) + 1) * Rs1.Fields("SQ").Value
                             Else
@@ -180,7 +180,7 @@ Partial Public Class ExpAcnt1Rt
                                 For PkIdx As Integer = 1 To 15
                                     OTEXPN = "PK" + Format(PkIdx, "00")
                                     BB = "BQ" + Format(PkIdx, "00")
-                                    If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                    If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                         If Rs3.Fields(OTEXPN).Value = PKNO Then
                                             VOTP1 = "Y" : Rs3.Fields(BB).Value = 0 : PkIdx = 16
                                         End If
@@ -309,7 +309,7 @@ Partial Public Class ExpAcnt1Rt
                                 If GoVer = "SIN" Then
                                     DEPTCODE = "0"
                                 Else
-                                    If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                    If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                         DEPTCODE = DptChoose
                                         Rs1.Fields("OTR5").Value = DEPTCODE
                                         Rs1.Update()
@@ -396,7 +396,7 @@ Partial Public Class ExpAcnt1Rt
                                         For PkIdx As Integer = 1 To 15
                                             OTEXPN = "PK" + Format(PkIdx, "00")
                                             BB = "BQ" + Format(PkIdx, "00")
-                                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                            If IsDBNull(Rs3.Fields(OTEXPN).Value) = False AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                                 If Rs3.Fields(OTEXPN).Value = PKNO Then
                                                     VOTP1 = "Y"
                                                     Rs3.Fields(BB).Value = Rs3.Fields("PSHQTY").Value
