@@ -58,7 +58,7 @@ Partial Public Class ExpAcnt2
                             ' A line with no department code takes DptChoose, and that value is
                             ' written back to the line. The second pass then reads the same code
                             ' from OTR5.
-                            If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                                 Rs1.Fields("OTR5").Value = DEPTCODE
                                 Rs1.Update()
@@ -67,7 +67,7 @@ Partial Public Class ExpAcnt2
                             End If
                         End If
 
-                        If IsDBNull(Rs1.Fields("PK2").Value) = False And Rs1.Fields("PK2").Value > 0 Then
+                        If IsDBNull(Rs1.Fields("PK2").Value) = False AndAlso Rs1.Fields("PK2").Value > 0 Then
                             Rs1.Fields("S2").Value = "-"
                             ' A carton range multiplies the per-carton quantity. For example, PK1
                             ' = 3, PK2 = 7 and SQ = 12 give (7 - 3 + 1) * 12 = 60, and S2 is set
