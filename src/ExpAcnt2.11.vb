@@ -89,8 +89,10 @@ Partial Public Class ExpAcnt2
                     AllTtlAmt = AllTtlAmt + Rs5.Fields("UNINVAMT").Value
 
 
-                    Rs6.Close()
-                    Conn6.Close()
+                    If Trim(OPKPI) <> "" Then
+                        Rs6.Close()
+                        Conn6.Close()
+                    End If
                     RsOp6 = "N"
                     ' Rs4 is already at EOF here, and MoveLast then MoveNext leave it past the
                     ' last row, so the While loop ends after the final group is written.
@@ -127,8 +129,10 @@ Partial Public Class ExpAcnt2
                     CacS2()
                 End If
 
-                Rs6.Close()
-                Conn6.Close()
+                If Trim(OPKPI) <> "" Then
+                    Rs6.Close()
+                    Conn6.Close()
+                End If
                 RsOp6 = "N"
 
                 AllNetAmt = AllNetAmt + Rs5.Fields("UNNETAMT").Value
@@ -136,8 +140,8 @@ Partial Public Class ExpAcnt2
                 AllTtlAmt = AllTtlAmt + Rs5.Fields("UNINVAMT").Value
                 '=============================================================================================
                 SAMT = 0
-                OFA = Rs4.Fields("FCTY").Value
-                OPKPI = Rs4.Fields("PINO").Value
+                If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then OFA = Rs4.Fields("FCTY").Value Else OFA = ""
+                If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then OPKPI = Rs4.Fields("PINO").Value Else OPKPI = ""
 
             End If
         End While
