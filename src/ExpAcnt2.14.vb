@@ -113,7 +113,7 @@ Partial Public Class ExpAcnt2
         Dim PDCNTAMT As Object = CDbl(Format((SAMT * MODNT) / 100, "#########0"))
         If Not IsDBNull(Rs5.Fields("TFRMRK").Value) Then
             If Rs5.Fields("TFRMRK").Value <> "N " Then
-                If IsDBNull(Rs5.Fields("UNNETAMT").Value) Or Rs5.Fields("UNNETAMT").Value = 0 Then
+                If IsDBNull(Rs5.Fields("UNNETAMT").Value) OrElse Rs5.Fields("UNNETAMT").Value = 0 Then
                     Rs5.Fields("UNPCNT").Value = UNIP
                     Rs5.Fields("UNNETAMT").Value = CDbl(Format(((SAMT - PDCNTAMT) * UNIP) / 100, "#########0"))
                     Rs5.Fields("UNTAXAMT").Value = CDbl(Format((((SAMT - PDCNTAMT) * UNIP) / 100) * Mtax, "#########0"))
