@@ -150,6 +150,7 @@ Partial Public Class ExpAcnt2
         End If
         ' The customer MCSTM is looked up on the same recordset, even when our company code is
         ' blank.
+        If RsOp8 <> "Y" Then Call OpenRs8()
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek(MCSTM, 1)
@@ -252,6 +253,8 @@ Partial Public Class ExpAcnt2
             Else
                 MsgBox("處理好了 !!!!")
                 Call CloseRsConn()
+                Me.Close()
+                EXPALL.Show()
             End If
         End If
     End Sub
