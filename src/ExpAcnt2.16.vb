@@ -475,6 +475,7 @@ KKJKK2:
                             MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                         Else
                             MINVTXA = Format(0, "###,###,##0.0")
+                            Rs5.Fields("UNTAXAMT").Value = 0
                         End If
                         ' A missing or zero taxable percentage defaults to 100, both on screen
                         ' and in the record, so the tax label reads "+ 應稅 100.0% :".
