@@ -326,6 +326,7 @@ Partial Public Class ExpAcnt2
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
                     ' An empty or zero UNPCNT is treated as 100 percent and written back. EUNIP
                     ' carries it into the tax label.
