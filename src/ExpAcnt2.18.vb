@@ -67,16 +67,16 @@ Partial Public Class ExpAcnt2
                     If Not (IsNumeric(Text1(1).Text)) And Trim(Text1(1).Text) <> "" Then
                         mofields = "Y"
                     Else
-                        If Not (IsNumeric(Text1(4).Text)) And Trim(Text1(5).Text) <> "" Then
+                        If Not (IsNumeric(Text1(4).Text)) And Trim(Text1(4).Text) <> "" Then
                             mofields = "Y"
                         Else
-                            If Not (IsNumeric(Text1(6).Text)) And Trim(Text1(7).Text) <> "" Then
+                            If Not (IsNumeric(Text1(6).Text)) And Trim(Text1(6).Text) <> "" Then
                                 mofields = "Y"
                             Else
-                                If Not (IsNumeric(Text1(8).Text)) And Trim(Text1(9).Text) <> "" Then
+                                If Not (IsNumeric(Text1(8).Text)) And Trim(Text1(8).Text) <> "" Then
                                     mofields = "Y"
                                 Else
-                                    If Not (IsNumeric(Text1(10).Text)) And Trim(Text1(11).Text) <> "" Then
+                                    If Not (IsNumeric(Text1(10).Text)) And Trim(Text1(10).Text) <> "" Then
                                         mofields = "Y"
                                     Else
                                         mofields = "N"
