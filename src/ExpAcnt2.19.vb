@@ -59,8 +59,8 @@ Partial Public Class ExpAcnt2
                     ' Skipping this when PSHAMT is zero avoids a division by zero, and UNPCNT then
                     ' keeps its previous value.
                     If Rs5.Fields("PSHAMT").Value <> 0 Then
-                        ' Stored as a ratio to two decimals, for example 500 / 2000 = 0.25.
-                        Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(Text1(1).Text) / Rs5.Fields("PSHAMT").Value, "##0.00"))
+                        ' Stored as a percentage to two decimals, for example 500 / 2000 × 100 = 25.
+                        Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(Text1(1).Text) / Rs5.Fields("PSHAMT").Value * 100, "##0.00"))
                     End If
                     Rs5.Fields("UNINVNBR").Value = Text1(3).Text
                 End If
