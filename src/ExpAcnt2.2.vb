@@ -113,7 +113,7 @@ Partial Class ExpAcnt2
                     Label2(I).Text = ""
                 End If
                 Label2(I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
-                Label1(I).TabIndex = 0
+                Label2(I).TabIndex = 0
                 Label2(I).Visible = False
             End If
             If I > 40 Then
@@ -124,7 +124,7 @@ Partial Class ExpAcnt2
                     Label3(I).Text = ""
                 End If
                 Label3(I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
-                Label1(I).TabIndex = 0
+                Label3(I).TabIndex = 0
                 Label3(I).Visible = False
             End If
             If I > 10 Then
@@ -135,7 +135,7 @@ Partial Class ExpAcnt2
                     Label5(I).Text = ""
                 End If
                 Label5(I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
-                Label1(I).TabIndex = 0
+                Label5(I).TabIndex = 0
                 Label5(I).Visible = False
             End If
             If I > 150 Then
@@ -244,7 +244,7 @@ Partial Class ExpAcnt2
                     Me.Controls.Add(OptIndex(I))
                 End If
                 OptIndex(I).Font = New System.Drawing.Font("細明體", 9 * FontRate)
-                OptKind(I).TabIndex = 0
+                OptIndex(I).TabIndex = 0
                 OptIndex(I).Visible = False
             End If
             If I > 1 Then
