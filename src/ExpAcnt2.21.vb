@@ -26,6 +26,7 @@ Partial Public Class ExpAcnt2
             FldLen9 = 0 '標價符號
             FldLen10 = 0 '標價
             FldLen11 = 0 '貨款符號
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
@@ -33,6 +34,7 @@ Partial Public Class ExpAcnt2
 
 
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
 
