@@ -13,7 +13,7 @@ Partial Public Class ExpAcnt2
         ' Measures every item row at the current font size and drops one point per pass until the
         ' twelve columns fit. FldLen1 to FldLen12 end up holding the widest value of each column
         ' at the chosen size.
-        Do While DifLen < 15
+        Do While DifLen < 16
             XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0
             FldLen2 = 0
@@ -26,12 +26,14 @@ Partial Public Class ExpAcnt2
             FldLen9 = 0
             FldLen10 = 0
             FldLen11 = 0
+            FldLen12 = 0
             FldChr1 = 0
             FldChr5 = 0
             FldChr7 = 0
             FldChr8 = 0
 
             TAMT = 0
+            SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             Do While Not Rs4.EOF
