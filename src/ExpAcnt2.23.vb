@@ -20,12 +20,12 @@ Partial Public Class ExpAcnt2
         DifLen = 0
         ' Fitting loop: each pass measures every Rs4 row at FONTSZ and steps the font down one
         ' point until at least 16 units of width are left over.
-        Do While DifLen < 15
+        Do While DifLen < 16
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0 : FldLen7 = 0
-            FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0
+            FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldLen12 = 0
             FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0
-            TAMT = 0
+            TAMT = 0 : SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             Do Until Rs4.EOF
@@ -146,13 +146,21 @@ Partial Public Class ExpAcnt2
             ' zeroed in the Else branch.
             Rs7.Seek(PKPI)
             If Not Rs7.EOF Then
+                MDCNT = 0 : MSNM = MFA
+                NTSHA = 0 : NTAXA = 0 : CTAXA = "" : CTXPT = ""
+                NUNETA = 0 : NTINVA = 0 : MINRA = "" : MINRB = ""
+                MINAA = 0 : MINAB = 0 : CINAA = "" : CINAB = ""
+                MOURA = "" : MOURB = "" : MOUAA = 0 : MOUAB = 0
+                COUAA = "" : COUAB = ""
+                NTNOPAY = 0 : CTNOPAY = ""
+                NBEPAY = 0 : CBEPAY = ""
                 Do Until Rs7.EOF
                     ' Only a row matching both order and packing number supplies amounts. Rows for
                     ' the same order with another packing number are skipped.
                     If Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI Then
                         If ACFA = "ZZZZZZZZ" Then
                             MSNM = "無工廠"
-                        ElseIf Not IsDBNull(Rs7.Fields("SNME").Value) And Trim(CStr(Rs7.Fields("SNME").Value)) <> "" Then
+                        ElseIf Not IsDBNull(Rs7.Fields("SNME").Value) AndAlso Trim(CStr(Rs7.Fields("SNME").Value)) <> "" Then
                             MSNM = Rs7.Fields("SNME").Value & Rs7.Fields("CODE").Value
                         Else
                             MSNM = CStr(Rs7.Fields("CODE").Value)
@@ -461,7 +469,7 @@ Partial Public Class ExpAcnt2
                 Rs5.MoveNext()
                 ' A new CODE means the previous factory is complete. Its totals are printed, which
                 ' needs two lines of room, and then reset.
-                If Rs5.Fields("CODE").Value <> OFA Then
+                If Rs5.EOF OrElse Rs5.Fields("CODE").Value <> OFA Then
                     CTINVA = Format(TTINVA, "###,###,##0.0")
                     CTNETA = Format(TTNETA, "###,###,##0.0")
                     CTXAMT = Format(MTTAXA, "###,###,##0.0")
@@ -492,7 +500,7 @@ Partial Public Class ExpAcnt2
                     TAMT = 0
                     TTINVA = 0 : TTNETA = 0 : MTTAXA = 0 : TBEPAY = 0
                     TINAMT = 0 : TOUAMT = 0
-                    OFA = Rs5.Fields("CODE").Value
+                    If Not Rs5.EOF Then OFA = Rs5.Fields("CODE").Value
                 End If
                 MFT = " "
             Else
