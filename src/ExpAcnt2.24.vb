@@ -561,7 +561,7 @@ Partial Public Class ExpAcnt2
             Printer.FontSize = FONTSZ
             ' The label is placed to end at FldPnt8, where "NT$" starts; the total is
             ' right-aligned to FldPnt9 less 50.
-            Printer.CurrentX = (FldPnt8) - (g.MeasureString("= 此批應付款總額 ... ", XFont).Width * 15)
+            Printer.CurrentX = (FldPnt8) - (g.MeasureString(" 此批應付款總額 ... ", XFont).Width * 15)
             Printer.CurrentY = CY + 150
             Printer.FontSize = FONTSZ
             Printer.Print(" 此批應付款總額 ... ")
