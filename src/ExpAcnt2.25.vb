@@ -132,7 +132,8 @@ Partial Public Class ExpAcnt2
                 .CurrentX = FldPnt6 + Int((FldLen7 + FldLen8 + 2 * EaMLen - g.MeasureString("單價", XFont).Width * 15) / 2)
                 .Print("單價")
             Else
-
+                .CurrentX = FldPnt6
+                .Print("單價")
             End If
 
             .CurrentY = CY + 30
