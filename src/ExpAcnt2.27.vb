@@ -10,8 +10,8 @@ Partial Public Class ExpAcnt2
         ' Each pass sizes every column at the current font and repeats until the spare width
         ' reaches at least 15. A pass with too little room lowers FONTSZ by one.
         While DifLen < 15
-            FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0 : FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0
-            FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0
+            FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0 : FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldLen12 = 0
+            FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0 : TAMT = 0 : SAMT = 0
             PIRECNO = 1
             Rs4.MoveFirst()
             While Rs4.EOF = False
@@ -68,7 +68,7 @@ Partial Public Class ExpAcnt2
             DifLen = 10773 - TtlWidth - 20
             ' EaMLen is the padding placed on each side of a column. With DifLen 1753 it is
             ' Int(1753 / 8 / 2) = 109.
-            If DifLen >= 16 Then EaMLen = Int((DifLen / 8) / 2) Else FONTSZ = FONTSZ - 1
+            If DifLen >= 15 Then EaMLen = Int((DifLen / 8) / 2) Else FONTSZ = FONTSZ - 1
         End While
         ' FldPnt values are the positions of the vertical rules and FldChr values are where text
         ' starts, counted from the left margin at 400.
@@ -109,9 +109,8 @@ Partial Public Class ExpAcnt2
         Rs5.Index = ("CODE")
         Rs5.MoveFirst()
         ' OFA holds the factory code whose subtotal is being built. The code "ZZZZZZZZ" stands for
-        ' no factory and is kept as blank.
+        ' no factory and is kept as read, so it matches the codes compared below.
         OFA = Rs5.Fields("CODE").Value
-        If OFA = "ZZZZZZZZ" Then OFA = ""
         While Rs5.EOF = False
             MFA = Rs5.Fields("CODE").Value
             ' MFA becomes blank so the Rs4 seek matches blank factory rows. ACFA keeps "ZZZZZZZZ"
@@ -277,9 +276,11 @@ Partial Public Class ExpAcnt2
                             End If
                             Rs4.MovePrevious()
                         Else
-                            ' LASTREC = "Y" means this is the final row of the whole recordset. It
-                            ' also ends the Rs5 loop further down.
-                            LASTREC = "Y"
+                            ' LASTREC = "Y" means this is the final row of the whole recordset and
+                            ' no Rs5 row follows. It also ends the Rs5 loop further down.
+                            Rs5.MoveNext()
+                            If Rs5.EOF Then LASTREC = "Y" Else LASTREC = "N"
+                            Rs5.MovePrevious()
                             RCT = 1 : Rs4.MovePrevious()
                         End If
                         ' Each line amount is CST x PSHQTY rounded to one decimal. The discount
@@ -367,9 +368,9 @@ Partial Public Class ExpAcnt2
             End If
             If LASTREC <> "Y" Then
                 Rs5.MoveNext()
-                ' A factory subtotal is printed only when the next Rs5 row has a different code.
-                ' This needs two lines of room.
-                If Rs5.Fields("CODE").Value <> OFA Then
+                ' A factory subtotal is printed only when the next Rs5 row has a different code or
+                ' no Rs5 row follows. This needs two lines of room.
+                If Rs5.EOF OrElse Rs5.Fields("CODE").Value <> OFA Then
                     CTINVA = Format(TTINVA, "###,###,##0.0") : CTNETA = Format(TTNETA, "###,###,##0.0")
                     CTXAMT = Format(MTTAXA, "###,###,##0.0") : CTBEPAY = Format(TBEPAY, "###,###,##0.0")
                     CINAMT = Format(TINAMT, "###,###,##0.0") : COUAMT = Format(TOUAMT, "###,###,##0.0")
@@ -394,7 +395,8 @@ Partial Public Class ExpAcnt2
                     End If
                     ' Clearing the totals here keeps one factory's subtotal from carrying into the
                     ' next.
-                    TAMT = 0 : TTINVA = 0 : TTNETA = 0 : MTTAXA = 0 : TBEPAY = 0 : TINAMT = 0 : TOUAMT = 0 : OFA = Rs5.Fields("CODE").Value
+                    TAMT = 0 : TTINVA = 0 : TTNETA = 0 : MTTAXA = 0 : TBEPAY = 0 : TINAMT = 0 : TOUAMT = 0
+                    If Rs5.EOF = False Then OFA = Rs5.Fields("CODE").Value
                 End If
                 MFT = " "
             Else
