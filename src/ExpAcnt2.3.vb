@@ -270,12 +270,14 @@ Partial Public Class ExpAcnt2
                                 End If
                             Else
                                 ' Nothing sorts before the typed number: seek the first key at or
-                                ' after it, then step back to the nearest key before it.
+                                ' after it, then step back to the nearest key before it, or return
+                                ' to the found key when there is none.
                                 Rs2.Requery()
                                 Rs2.Index = "PINUMBER"
                                 Rs2.Seek(Trim(TxtNbr(4).Text), ADODB.SeekEnum.adSeekAfterEQ)
                                 If Not Rs2.EOF Then
                                     Rs2.MovePrevious()
+                                    If Rs2.BOF Then Rs2.MoveNext()
 
                                     If Not Rs2.BOF Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
@@ -331,6 +333,7 @@ Partial Public Class ExpAcnt2
         Else
             Rs2.Close()
             Conn2.Close()
+            RsOp2 = ""
 
             CmdEnd.Visible = True
             CmdEnd.Top = ScrRate * 1000
