@@ -650,6 +650,7 @@ Partial Public Class ExpAcnt2
         End If
 
         If TxtR1Show = "PKAM" Then
+            If DGd1.CurrentRow Is Nothing Then Exit Sub
             TxtNbr(0).Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
             ' In this mode the click only copies the order number and clears the grid; no load is
             ' started here.
@@ -662,6 +663,7 @@ Partial Public Class ExpAcnt2
         End If
 
         If TxtR1Show = "PKMEA" Then 'FOR PACKMEA PROGRAMING
+            If DGd1.CurrentRow Is Nothing Then Exit Sub
 
             TxtNbr(0).Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
 
