@@ -111,20 +111,20 @@ Partial Public Class ExpAcnt2
                 End If
 
                 ' Only PINUMBER and ODRNBR are checked for DBNull above. Every field from here on
-                ' is assigned as it comes, so it must hold a value for this view to fill.
-                Txt2.Text = ProSinMdl01.Rs2.Fields("DATE").Value
-                Txt3.Text = ProSinMdl01.Rs2.Fields("TLE").Value
-                Txt4.Text = ProSinMdl01.Rs2.Fields("COUNTRY").Value
-                Txt5.Text = ProSinMdl01.Rs2.Fields("TERMS").Value
-                Txt6.Text = ProSinMdl01.Rs2.Fields("QDLR").Value
-                Txt7.Text = ProSinMdl01.Rs2.Fields("QRAT").Value
-                Txt8.Text = ProSinMdl01.Rs2.Fields("QCAC").Value
-                Txt9.Text = ProSinMdl01.Rs2.Fields("AM").Value
-                Txt10.Text = ProSinMdl01.Rs2.Fields("PUMRK").Value
-                Txt11.Text = ProSinMdl01.Rs2.Fields("CUSTOMER").Value
-                Txt12.Text = ProSinMdl01.Rs2.Fields("ADDRESS").Value
-                Txt13.Text = ProSinMdl01.Rs2.Fields("CITY").Value
-                Txt14.Text = ProSinMdl01.Rs2.Fields("ODRDTE").Value
+                ' is joined with an empty string, so a DBNull value shows as an empty field.
+                Txt2.Text = ProSinMdl01.Rs2.Fields("DATE").Value & ""
+                Txt3.Text = ProSinMdl01.Rs2.Fields("TLE").Value & ""
+                Txt4.Text = ProSinMdl01.Rs2.Fields("COUNTRY").Value & ""
+                Txt5.Text = ProSinMdl01.Rs2.Fields("TERMS").Value & ""
+                Txt6.Text = ProSinMdl01.Rs2.Fields("QDLR").Value & ""
+                Txt7.Text = ProSinMdl01.Rs2.Fields("QRAT").Value & ""
+                Txt8.Text = ProSinMdl01.Rs2.Fields("QCAC").Value & ""
+                Txt9.Text = ProSinMdl01.Rs2.Fields("AM").Value & ""
+                Txt10.Text = ProSinMdl01.Rs2.Fields("PUMRK").Value & ""
+                Txt11.Text = ProSinMdl01.Rs2.Fields("CUSTOMER").Value & ""
+                Txt12.Text = ProSinMdl01.Rs2.Fields("ADDRESS").Value & ""
+                Txt13.Text = ProSinMdl01.Rs2.Fields("CITY").Value & ""
+                Txt14.Text = ProSinMdl01.Rs2.Fields("ODRDTE").Value & ""
                 Txt15.Text = ""
                 Txt16.Text = ""
             End If
