@@ -86,7 +86,7 @@ Partial Public Class ExpAcnt2
         Else
             ' Batches go in order, so the choice may be at most one past the last existing batch.
             ' With NewPkTrn = 2, entering 4 falls back to 2.
-            If (CDbl(PKTRN) > (NewPkTrn + 1)) Or (PKTRN = "") Then
+            If (Not IsNumeric(PKTRN)) OrElse (CDbl(PKTRN) > (NewPkTrn + 1)) Or (PKTRN = "") Then
                 MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                 PKTRN = Format(NewPkTrn, "##")
             End If
