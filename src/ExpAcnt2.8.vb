@@ -312,7 +312,7 @@ Partial Public Class ExpAcnt2
             If e.KeyCode = Keys.Enter Then
                 ' The "PAY" panel shows fewer rows, so its bounds use 5 where "CAC" uses 7. Down
                 ' from above 5 stays on box 5.
-                If sendx.Tabindex <= 5 Then
+                If sendx.Tabindex < 5 Then
                     Text5(sendx.Tabindex + 1).Focus()
                 Else
                     Text5(0).Focus()
