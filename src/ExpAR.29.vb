@@ -86,7 +86,7 @@ Partial Class ExpAR
         End If
         ' The bank code must start with "11" and have a digit (ASCII 48 to 57) as its third
         ' character.
-        If Len(Text1(2).Text) >= 3 AndAlso Mid(Text1(2).Text, 1, 1) = "1" And Mid(Text1(2).Text, 2, 1) = "1" And Asc(Mid(Text1(2).Text, 3, 1)) >= 48 And Asc(Mid(Text1(2).Text, 3, 1)) <= 57 Then
+        If Len(Text1(2).Text) >= 3 AndAlso Mid(Text1(2).Text, 1, 1) = "1" AndAlso Mid(Text1(2).Text, 2, 1) = "1" AndAlso Asc(Mid(Text1(2).Text, 3, 1)) >= 48 AndAlso Asc(Mid(Text1(2).Text, 3, 1)) <= 57 Then
         Else
             MsgBox("所輸入的銀行代碼格式不符")
             Exit Sub
@@ -128,7 +128,7 @@ Partial Class ExpAR
                             End If
                         End If
                     Else
-                        KeyDo = "P"
+                        KeyDo = "N"
                     End If
                 End While
                 If KeyDo = "P" Then
