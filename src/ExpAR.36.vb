@@ -60,17 +60,16 @@ Partial Public Class ExpAR
 
         Dim sDate As Date
         Dim oDate As Date
+        If IsDate(TextBox1002.Text & "/" & TextBox1003.Text & "/" & TextBox1004.Text) And IsDate(TextBox1005.Text & "/" & TextBox1006.Text & "/" & TextBox1007.Text) Then
+        Else
+            MsgBox("所輸入的日期格式不符")
+            Exit Sub
+        End If
         sDate = TextBox1002.Text & "/" & TextBox1003.Text & "/" & TextBox1004.Text
         oDate = TextBox1005.Text & "/" & TextBox1006.Text & "/" & TextBox1007.Text
 
         MDgd101002to04 = sDate
         MDgd101005to07 = oDate
-
-        If IsDate(MDgd101002to04) And IsDate(MDgd101005to07) Then
-        Else
-            MsgBox("所輸入的日期格式不符")
-            Exit Sub
-        End If
 
         If RsOp12 = "Y" Then
         Else
