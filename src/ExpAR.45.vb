@@ -402,7 +402,11 @@ Partial Public Class ExpAR
             MAdoOdrAcntAR8PKNO = Rs14.Fields("PKNO").Value
         End If
 
-        ' TextBox801 must hold a number; CDbl throws on empty or non-numeric text.
+        ' TextBox801 must hold a number; empty or non-numeric text is refused before CDbl.
+        If Not IsNumeric(TextBox801.Text) Then
+            MsgBox("請輸入數字")
+            Exit Sub
+        End If
         If CDbl(TextBox801.Text) = 0 Then
             MAdoOdrAcntAR8UNINVAMT = 0
         Else
