@@ -237,7 +237,7 @@ Partial Public Class ExpAR
                 Rs2.MoveFirst()
                 ' This is a prefix match on the typed key (LIKE 'key*'). If nothing matches, the
                 ' page starts at the first record.
-                Rs2.Find("PINUMBER like '" & PageBeginItem & "*'", 1, SearchDirectionEnum.adSearchForward)
+                Rs2.Find("PINUMBER like '" & PageBeginItem & "*'", 0, SearchDirectionEnum.adSearchForward)
                 If Rs2.EOF Then
                     ' EOF and BOF together mean an empty table, and PageBeginItem is left
                     ' unchanged.
