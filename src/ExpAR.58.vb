@@ -54,14 +54,13 @@ Partial Public Class ExpAR
 
             Rs19.Requery()     '重新擷取資料
             Rs19.Index = "ACCT4"
-            ' On an empty recordset the cursor is left where it is; the CODE read that follows
-            ' needs at least one record.
+            ' On an empty recordset the cursor is left where it is and no CODE is read.
             If Rs19.EOF = True And Rs19.BOF = True Then
             Else
                 Rs19.MoveFirst()
+                MADOPIMORETLE = Rs19.Fields("CODE").Value
+                PageBeginItemCodeBal = Rs19.Fields("CODE").Value
             End If
-            MADOPIMORETLE = Rs19.Fields("CODE").Value
-            PageBeginItemCodeBal = Rs19.Fields("CODE").Value
             BeginShow = "N"
         Else
 
@@ -195,7 +194,10 @@ Partial Public Class ExpAR
                                     Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text,
                                     Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
         '如果筆數比第15筆少則將空白的資料加入顯示
-        Rs19.MoveNext()
+        If Rs19.EOF = True And Rs19.BOF = True Then
+        Else
+            Rs19.MoveNext()
+        End If
         If Rs19.EOF = False Then
             GG = "1"
             Call FieldValueAdd19()
@@ -212,7 +214,10 @@ Partial Public Class ExpAR
                                     Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text,
                                     Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
         '如果筆數比第15筆少則將空白的資料加入顯示
-        Rs19.MoveNext()
+        If Rs19.EOF = True And Rs19.BOF = True Then
+        Else
+            Rs19.MoveNext()
+        End If
         If Rs19.EOF = False Then
             GG = "1"
             Call FieldValueAdd19()
