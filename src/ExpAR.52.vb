@@ -81,10 +81,10 @@ Partial Public Class ExpAR
 
             ' The first two characters of ACCT4 pick the label: "12" gives 應收帳款 and "11" gives
             ' 銀行存款. Any other prefix leaves Txt2 empty.
-            If Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "12" Then
+            If Mid(Txt1.Text, 1, 2) = "12" Then
                 Txt2.Text = "應收帳款"
             Else
-                If Mid(Rs14.Fields("ACCT4").Value, 1, 2) = "11" Then
+                If Mid(Txt1.Text, 1, 2) = "11" Then
                     Txt2.Text = "銀行存款"
                 End If
             End If

@@ -433,8 +433,12 @@ Partial Public Class ExpAR
             DgdARBALL01.Enabled = True
             Call DgdARBALLIn()
             Call DgdARCodeBALIn()
-            Rs19.MoveFirst()
-            KeyDo = ""  '' GG02
+            If Rs19.EOF And Rs19.BOF Then
+                KeyDo = "N"
+            Else
+                Rs19.MoveFirst()
+                KeyDo = ""  '' GG02
+            End If
             ' The total starts from zero so that an earlier click does not add into it.
             MDGDARBALLUNINVATAR = 0
 
