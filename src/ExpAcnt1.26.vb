@@ -548,7 +548,7 @@ Partial Public Class ExpAcnt1
             XFont = New Drawing.Font("標楷體", (FONTSZ))
             Printer.FontName = "標楷體"
             Printer.FontSize = FONTSZ
-            Printer.CurrentX = FldPnt8 - (g.MeasureString("= 此批應付款總額 ... ", XFont).Width * 15)
+            Printer.CurrentX = FldPnt8 - (g.MeasureString(" 此批應付款總額 ... ", XFont).Width * 15)
             Printer.CurrentY = CY + 150
             Printer.FontSize = FONTSZ
             Printer.Print(" 此批應付款總額 ... ")

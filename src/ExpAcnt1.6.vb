@@ -145,7 +145,8 @@ Partial Public Class ExpAcnt1
         Else
             ' Batches must be done in order. With NewPkTrn = 2, an entry of 4 is reset to 2, while
             ' 3 is allowed.
-            If CDbl(PKTRN) > NewPkTrn + 1 Or PKTRN = "" Then
+            If IsNumeric(PKTRN) Then PKTRN = Format(CDbl(PKTRN), "##") Else PKTRN = ""
+            If PKTRN = "" OrElse CDbl(PKTRN) > NewPkTrn + 1 Then
                 MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                 PKTRN = Format(NewPkTrn, "##")
             End If
@@ -188,6 +189,7 @@ Partial Public Class ExpAcnt1
                 ' A field count different from MPKZ triggers AdoPkFile, and then the recordset is
                 ' reopened.
                 If Rs1.Fields.Count <> MPKZ Then
+                    Rs1.Close()
                     AdoPkFile() : CheckDbConnecting()
 
                     Rs1 = New ADODB.Recordset
