@@ -57,7 +57,7 @@ Partial Public Class ExpAcntToExcel
                         If GoVer = "SIN" Then
                             DEPTCODE = "0"
                         Else
-                            If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                                 ' A blank department code is filled from DptChoose and saved, so
                                 ' both passes and later runs use the same code.
@@ -67,7 +67,7 @@ Partial Public Class ExpAcntToExcel
                                 DEPTCODE = Trim(Rs1.Fields("OTR5").Value)
                             End If
                         End If
-                        If (IsDBNull(Rs1.Fields("PK2").Value) = False) And (Rs1.Fields("PK2").Value > 0) Then
+                        If (IsDBNull(Rs1.Fields("PK2").Value) = False) AndAlso (Rs1.Fields("PK2").Value > 0) Then
                             Rs1.Fields("S2").Value = "-"
                             ' A carton range PK1 to PK2 holds SQ pieces per carton, so cartons 3
                             ' to 7 with SQ 12 give 5 x 12 = 60. Without PK2 the line is a single
@@ -141,7 +141,7 @@ Partial Public Class ExpAcntToExcel
                             For DT As Integer = 1 To 15
                                 OTEXPN = "PK" + Format(DT, "00")
                                 BB = "BQ" + Format(DT, "00")
-                                If (IsDBNull(Rs3.Fields(OTEXPN).Value) = False) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                If (IsDBNull(Rs3.Fields(OTEXPN).Value) = False) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                     If Rs3.Fields(OTEXPN).Value = PKNO Then
                                         VOTP1 = "Y"
                                         Rs3.Fields(BB).Value = 0
@@ -273,7 +273,7 @@ Partial Public Class ExpAcntToExcel
                         If GoVer = "SIN" Then
                             DEPTCODE = "0"
                         Else
-                            If IsDBNull(Rs1.Fields("OTR5").Value) = True Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                            If IsDBNull(Rs1.Fields("OTR5").Value) = True OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                 DEPTCODE = DptChoose
                                 Rs1.Fields("OTR5").Value = DEPTCODE
                                 Rs1.Update()
@@ -350,7 +350,7 @@ Partial Public Class ExpAcntToExcel
                                 For DT As Integer = 1 To 15
                                     OTEXPN = "PK" + Format(DT, "00")
                                     BB = "BQ" + Format(DT, "00")
-                                    If (IsDBNull(Rs3.Fields(OTEXPN).Value) = False) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                    If (IsDBNull(Rs3.Fields(OTEXPN).Value) = False) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                         If Rs3.Fields(OTEXPN).Value = PKNO Then
                                             VOTP1 = "Y"
                                             ' BQ takes the running PSHQTY, not TEMPQ. Each later

@@ -12,36 +12,38 @@ Partial Public Class ExpAcntToExcel
         ' Grouping depends on this index keeping rows of the same factory and invoice together,
         ' since a group ends at the first row whose keys differ.
         Rs4.Index = "FCTYPINO"
-        Rs4.MoveLast()
-        LASTMFA = Rs4.Fields("FCTY").Value
-        Rs4.MoveFirst()
         SAMT = 0
-        If Not IsDBNull(Rs4.Fields("FCTY").Value) And Not Trim$(Rs4.Fields("FCTY").Value) = "" Then
-            OFA = Rs4.Fields("FCTY").Value
-        Else
-            OFA = ""
-        End If
-        If Not IsDBNull(Rs4.Fields("PINO").Value) And Not Trim$(Rs4.Fields("PINO").Value) = "" Then
-            OPKPI = Rs4.Fields("PINO").Value
-        Else
-            OPKPI = ""
-        End If
-        If Not IsDBNull(Rs4.Fields("PKNO").Value) And Not Trim$(Rs4.Fields("PKNO").Value) = "" Then
-            OPKBT = Rs4.Fields("PKNO").Value
-        Else
-            OPKBT = ""
+        If Not (Rs4.BOF And Rs4.EOF) Then
+            Rs4.MoveLast()
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) Then LASTMFA = Rs4.Fields("FCTY").Value Else LASTMFA = ""
+            Rs4.MoveFirst()
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Not Trim$(Rs4.Fields("FCTY").Value) = "" Then
+                OFA = Rs4.Fields("FCTY").Value
+            Else
+                OFA = ""
+            End If
+            If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Not Trim$(Rs4.Fields("PINO").Value) = "" Then
+                OPKPI = Rs4.Fields("PINO").Value
+            Else
+                OPKPI = ""
+            End If
+            If Not IsDBNull(Rs4.Fields("PKNO").Value) AndAlso Not Trim$(Rs4.Fields("PKNO").Value) = "" Then
+                OPKBT = Rs4.Fields("PKNO").Value
+            Else
+                OPKBT = ""
+            End If
         End If
         RsOp6 = "N"
         Me.Refresh()
         Do While Not Rs4.EOF
-            If Not IsDBNull(Rs4.Fields("FCTY").Value) And Not Trim$(Rs4.Fields("FCTY").Value) = "" Then
+            If Not IsDBNull(Rs4.Fields("FCTY").Value) AndAlso Not Trim$(Rs4.Fields("FCTY").Value) = "" Then
                 MFA = Rs4.Fields("FCTY").Value
             Else
                 MFA = ""
             End If
             ' Rows with a blank factory are stored in the account table under the key "NONE".
             If OFA = "" Then ACFA = "NONE" Else ACFA = OFA
-            If Not IsDBNull(Rs4.Fields("PINO").Value) And Not Trim$(Rs4.Fields("PINO").Value) = "" Then
+            If Not IsDBNull(Rs4.Fields("PINO").Value) AndAlso Not Trim$(Rs4.Fields("PINO").Value) = "" Then
                 PKPI = Rs4.Fields("PINO").Value
             Else
                 PKPI = ""
@@ -118,8 +120,8 @@ Partial Public Class ExpAcntToExcel
                 AllTaxAmt = AllTaxAmt + Rs5.Fields("UNTAXAMT").Value
                 AllTtlAmt = AllTtlAmt + Rs5.Fields("UNINVAMT").Value
                 SAMT = 0
-                OFA = Rs4.Fields("FCTY").Value
-                OPKPI = Rs4.Fields("PINO").Value
+                OFA = MFA
+                OPKPI = PKPI
             End If
         Loop
         If PRTFORM = "CAC" Then

@@ -51,21 +51,18 @@ Partial Public Class ExpAcntToExcel
 
             ' Keys.Next is Page Down.
             If e.KeyCode = Keys.Next Then
-                If Not IsNumeric(Text1(0).Text) Then
-                    If Trim(Text1(0).Text) = "" Then
-                        Text1(0).Text = ""
-                    Else
-                        ChkNumeric1 = "Y"
-                    End If
+                If Trim(Text1(0).Text) = "" Then Text1(0).Text = ""
+                If Not IsNumeric(Text1(0).Text) And Trim(Text1(0).Text) <> "" Then
+                    ChkNumeric1 = "Y"
                 ElseIf Not IsNumeric(Text1(1).Text) And Not Trim(Text1(1).Text) = "" Then
                     ChkNumeric1 = "Y"
-                ElseIf Not IsNumeric(Text1(4).Text) And Not Trim(Text1(5).Text) = "" Then
+                ElseIf Not IsNumeric(Text1(4).Text) And Not Trim(Text1(4).Text) = "" Then
                     ChkNumeric1 = "Y"
-                ElseIf Not IsNumeric(Text1(6).Text) And Not Trim(Text1(7).Text) = "" Then
+                ElseIf Not IsNumeric(Text1(6).Text) And Not Trim(Text1(6).Text) = "" Then
                     ChkNumeric1 = "Y"
-                ElseIf Not IsNumeric(Text1(8).Text) And Not Trim(Text1(9).Text) = "" Then
+                ElseIf Not IsNumeric(Text1(8).Text) And Not Trim(Text1(8).Text) = "" Then
                     ChkNumeric1 = "Y"
-                ElseIf Not IsNumeric(Text1(10).Text) And Not Trim(Text1(11).Text) = "" Then
+                ElseIf Not IsNumeric(Text1(10).Text) And Not Trim(Text1(10).Text) = "" Then
                     ChkNumeric1 = "Y"
                 Else
                     ChkNumeric1 = "N"

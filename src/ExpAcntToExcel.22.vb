@@ -53,9 +53,9 @@ Partial Public Class ExpAcntToExcel
                     ' 3000 gives 150.
                     Rs5.Fields("UNTAXAMT").Value = CDbl(Format(ExpModule1.Text1(1).Text * 0.05, "#########0"))
                     Rs5.Fields("UNINVAMT").Value = CDbl(ExpModule1.Text1(1).Text) + CDbl(Format(ExpModule1.Text1(1).Text * 0.05, "#########0"))
-                    ' This is skipped when PSHAMT is zero to avoid dividing by zero. UNPCNT then
-                    ' keeps its stored value.
-                    If Rs5.Fields("PSHAMT").Value <> 0 Then Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(ExpModule1.Text1(1).Text) / Rs5.Fields("PSHAMT").Value, "##0.00"))
+                    ' The percent is taken of PSHAMT less the DSCNT percent, as above; when that is
+                    ' zero, UNPCNT keeps its stored value.
+                    If (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)) <> 0 Then Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(ExpModule1.Text1(1).Text) / (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)) * 100, "##0.00"))
                     Rs5.Fields("UNINVNBR").Value = ExpModule1.Text1(16).Text
                 End If
             End If

@@ -244,8 +244,8 @@ Partial Public Class ExpAcntToExcel
             DifLen = 0
             ' Each pass measures every detail line at the current font size. When the leftover
             ' width is too small, the font is lowered by one point. The loop ends only when DifLen
-            ' is 15 or more.
-            While DifLen < 15
+            ' is 16 or more.
+            While DifLen < 16
                 XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                 FldLen1 = 0
                 FldLen2 = 0
@@ -258,11 +258,13 @@ Partial Public Class ExpAcntToExcel
                 FldLen9 = 0     '總價
                 FldLen10 = 0    '總價數值
                 FldLen11 = 0
+                FldLen12 = 0
                 FldChr1 = 0
                 FldChr5 = 0
                 FldChr7 = 0
                 FldChr8 = 0
                 TAMT = 0
+                SAMT = 0
                 PIRECNO = 1
                 Rs4.MoveFirst()
                 While Not Rs4.EOF

@@ -82,7 +82,8 @@ Partial Public Class ExpAcntToExcel
         If Para <> "CMB" Then
             ' Batches go strictly in order: the chosen batch may be at most one past the last
             ' existing file. With NewPkTrn = 2, entering 4 falls back to 2.
-            If CDbl(PKTRN) > NewPkTrn + 1 Or PKTRN = "" Then
+            If IsNumeric(PKTRN) Then PKTRN = Format(CDbl(PKTRN), "##") Else PKTRN = ""
+            If PKTRN = "" OrElse CDbl(PKTRN) > NewPkTrn + 1 Then
                 MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                 PKTRN = Format(NewPkTrn, "##")
             End If

@@ -77,7 +77,7 @@ Partial Public Class ExpAcntToExcelRt
                             Else
                                 ' A blank OTR5 is filled with DptChoose and saved. The second pass
                                 ' and later runs then read the same department for this line.
-                                If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                     DEPTCODE = ProSinMdl01.DptChoose
                                     Rs1.Fields("OTR5").Value = DEPTCODE
                                     Rs1.Update()
@@ -90,7 +90,7 @@ Partial Public Class ExpAcntToExcelRt
                             ' 7 at 12 each give (7 - 3 + 1) * 12 = 60. S2 "-" marks the line as a
                             ' range. With PK2 empty or 0 the line is a single carton and Q equals
                             ' SQ.
-                            If Not IsDBNull(Rs1.Fields("PK2").Value) And Rs1.Fields("PK2").Value > 0 Then
+                            If Not IsDBNull(Rs1.Fields("PK2").Value) AndAlso Rs1.Fields("PK2").Value > 0 Then
                                 Rs1.Fields("S2").Value = "-"
                                 Rs1.Fields("Q").Value = (Rs1.Fields("PK2").Value - Rs1.Fields("PK1").Value + 1) * Rs1.Fields("SQ").Value
                             Else
@@ -194,7 +194,7 @@ Partial Public Class ExpAcntToExcelRt
                                 For dt As Integer = 1 To 15
                                     OTEXPN = "PK" + Format(dt, "00")
                                     BB = "BQ" + Format(dt, "00")
-                                    If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                    If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                         If Rs3.Fields(OTEXPN).Value = ExpTableStru.PKNO Then
                                             VOTP1 = "Y"
                                             Rs3.Fields(BB).Value = 0
@@ -342,7 +342,7 @@ Partial Public Class ExpAcntToExcelRt
                                 If ProSinMdl01.GoVer = "SIN" Then
                                     DEPTCODE = "0"
                                 Else
-                                    If IsDBNull(Rs1.Fields("OTR5").Value) Or Trim(Rs1.Fields("OTR5").Value) = "" Then
+                                    If IsDBNull(Rs1.Fields("OTR5").Value) OrElse Trim(Rs1.Fields("OTR5").Value) = "" Then
                                         DEPTCODE = ProSinMdl01.DptChoose
                                         Rs1.Fields("OTR5").Value = DEPTCODE
                                         Rs1.Update()
@@ -455,7 +455,7 @@ Partial Public Class ExpAcntToExcelRt
                                         For dt As Integer = 1 To 15
                                             OTEXPN = "PK" + Format(dt, "00")
                                             BB = "BQ" + Format(dt, "00")
-                                            If Not IsDBNull(Rs3.Fields(OTEXPN).Value) And Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
+                                            If Not IsDBNull(Rs3.Fields(OTEXPN).Value) AndAlso Trim(Rs3.Fields(OTEXPN).Value) <> "" Then
                                                 If Rs3.Fields(OTEXPN).Value = ExpTableStru.PKNO Then
                                                     VOTP1 = "Y"
                                                     ' The slot gets the accumulated PSHQTY, not TEMPQ.

@@ -20,33 +20,34 @@ Partial Public Class ExpAcntToExcelRt
         Call OpenTemOdracnt()
         Rs4.Requery()
         Rs4.Index = "FCTYPINO"
-        ' Reads the last factory before rewinding. Rs4 must hold at least one row, or MoveLast
-        ' fails.
-        Rs4.MoveLast()
-        LASTMFA = Rs4.Fields("FCTY").Value
-        Rs4.MoveFirst()
+        ' Reads the last factory before rewinding, only when Rs4 holds at least one row.
         SAMT = 0
         SINSTKAMT = 0
         SOUTSTKAMT = 0
-        If IsDBNull(Rs4.Fields("FCTY").Value) = False And Trim(Rs4.Fields("FCTY").Value) <> "" Then
-            OFA = Rs4.Fields("FCTY").Value
-        Else
-            OFA = ""
-        End If
-        If IsDBNull(Rs4.Fields("PINO").Value) = False And Trim(Rs4.Fields("PINO").Value) <> "" Then
-            OPKPI = Rs4.Fields("PINO").Value
-        Else
-            OPKPI = ""
-        End If
-        If IsDBNull(Rs4.Fields("PKNO").Value) = False And Trim(Rs4.Fields("PKNO").Value) <> "" Then
-            OPKBT = Rs4.Fields("PKNO").Value
-        Else
-            OPKBT = ""
+        If Not (Rs4.BOF And Rs4.EOF) Then
+            Rs4.MoveLast()
+            If IsDBNull(Rs4.Fields("FCTY").Value) = False Then LASTMFA = Rs4.Fields("FCTY").Value Else LASTMFA = ""
+            Rs4.MoveFirst()
+            If IsDBNull(Rs4.Fields("FCTY").Value) = False AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
+                OFA = Rs4.Fields("FCTY").Value
+            Else
+                OFA = ""
+            End If
+            If IsDBNull(Rs4.Fields("PINO").Value) = False AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
+                OPKPI = Rs4.Fields("PINO").Value
+            Else
+                OPKPI = ""
+            End If
+            If IsDBNull(Rs4.Fields("PKNO").Value) = False AndAlso Trim(Rs4.Fields("PKNO").Value) <> "" Then
+                OPKBT = Rs4.Fields("PKNO").Value
+            Else
+                OPKBT = ""
+            End If
         End If
         RsOp6 = "N"
         Me.Refresh()
         Do While Not Rs4.EOF
-            If IsDBNull(Rs4.Fields("FCTY").Value) = False And Trim(Rs4.Fields("FCTY").Value) <> "" Then
+            If IsDBNull(Rs4.Fields("FCTY").Value) = False AndAlso Trim(Rs4.Fields("FCTY").Value) <> "" Then
                 ExpTableStru.MFA = Rs4.Fields("FCTY").Value
             Else
                 ExpTableStru.MFA = ""
@@ -57,7 +58,7 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 ACFA = OFA
             End If
-            If IsDBNull(Rs4.Fields("PINO").Value) = False And Trim(Rs4.Fields("PINO").Value) <> "" Then
+            If IsDBNull(Rs4.Fields("PINO").Value) = False AndAlso Trim(Rs4.Fields("PINO").Value) <> "" Then
                 PKPI = Rs4.Fields("PINO").Value
             Else
                 PKPI = ""
@@ -157,8 +158,8 @@ Partial Public Class ExpAcntToExcelRt
                 SAMT = 0
                 SINSTKAMT = 0
                 SOUTSTKAMT = 0
-                OFA = Rs4.Fields("FCTY").Value
-                OPKPI = Rs4.Fields("PINO").Value
+                OFA = ExpTableStru.MFA
+                OPKPI = PKPI
             End If
         Loop
         If ExpTableStru.PRTFORM = "CAC" Then

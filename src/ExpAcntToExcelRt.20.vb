@@ -46,27 +46,24 @@ Partial Public Class ExpAcntToExcelRt
             ' Keys.Next is Page Down. Each check runs only if the earlier ones passed, so the
             ' first failure decides the result.
             If e.KeyCode = System.Windows.Forms.Keys.[Next] Then
-                If Not IsNumeric(Text1(0).Text) Then
-                    If Trim(Text1(0).Text) = "" Then
-                        Text1(0).Text = ""
-                    Else
-                        ChkNumeric1 = "Y"
-                    End If
+                If Trim(Text1(0).Text) = "" Then Text1(0).Text = ""
+                If Not IsNumeric(Text1(0).Text) And Trim(Text1(0).Text) <> "" Then
+                    ChkNumeric1 = "Y"
                 Else
                     ' A blank field passes. Only non-blank text that is not numeric fails.
                     If Not IsNumeric(Text1(1).Text) And Trim(Text1(1).Text) <> "" Then
                         ChkNumeric1 = "Y"
                     Else
-                        If Not IsNumeric(Text1(4).Text) And Trim(Text1(5).Text) <> "" Then
+                        If Not IsNumeric(Text1(4).Text) And Trim(Text1(4).Text) <> "" Then
                             ChkNumeric1 = "Y"
                         Else
-                            If Not IsNumeric(Text1(6).Text) And Trim(Text1(7).Text) <> "" Then
+                            If Not IsNumeric(Text1(6).Text) And Trim(Text1(6).Text) <> "" Then
                                 ChkNumeric1 = "Y"
                             Else
-                                If Not IsNumeric(Text1(8).Text) And Trim(Text1(9).Text) <> "" Then
+                                If Not IsNumeric(Text1(8).Text) And Trim(Text1(8).Text) <> "" Then
                                     ChkNumeric1 = "Y"
                                 Else
-                                    If Not IsNumeric(Text1(10).Text) And Trim(Text1(11).Text) <> "" Then
+                                    If Not IsNumeric(Text1(10).Text) And Trim(Text1(10).Text) <> "" Then
                                         ChkNumeric1 = "Y"
                                     Else
                                         ChkNumeric1 = "N"

@@ -48,12 +48,12 @@ Partial Public Class ExpAcntToExcelRt
                     Rs5.Fields("UNNETAMT").Value = CDbl(Text1(1).Text)
                     Rs5.Fields("UNTAXAMT").Value = CDbl(Format(CDbl(Text1(1).Text * 0.05), "#########0"))
                     Rs5.Fields("UNINVAMT").Value = CDbl(Text1(1).Text) + CDbl(Format(CDbl(Text1(1).Text * 0.05), "#########0"))
-                    ' This check avoids dividing by zero. When PSHAMT is 0, UNPCNT keeps its
-                    ' earlier value.
-                    If Rs5.Fields("PSHAMT").Value <> 0 Then
-                        ' The ratio is stored to two decimals, for example 4500 / 10000 gives
-                        ' 0.45.
-                        Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(Text1(1).Text) / Rs5.Fields("PSHAMT").Value, "##0.00"))
+                    ' The percent is taken of PSHAMT less the DSCNT percent, as above. When that is
+                    ' 0, UNPCNT keeps its earlier value.
+                    If (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)) <> 0 Then
+                        ' Stored as a percentage to two decimals, for example 4500 / (10000 × 0.9) ×
+                        ' 100 gives 50.
+                        Rs5.Fields("UNPCNT").Value = CDbl(Format(CDbl(Text1(1).Text) / (Rs5.Fields("PSHAMT").Value * (1 - Rs5.Fields("DSCNT").Value / 100)) * 100, "##0.00"))
                     End If
                     Rs5.Fields("UNINVNBR").Value = Text1(16).Text
                 End If

@@ -242,17 +242,17 @@ Partial Public Class ExpAcntToExcelRt
                 EXPALL.Show()
             End If
         Else
-            ' Detailed layout. Every item row is measured, and if the columns leave less than 15
+            ' Detailed layout. Every item row is measured, and if the columns leave less than 16
             ' spare the font drops one point and everything is measured again. If they never fit,
             ' FONTSZ reaches 0 and the Font constructor throws.
             DifLen = 0
-            Do While DifLen < 15
+            Do While DifLen < 16
                 XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                 FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0
                 FldLen6 = 0 : FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0
-                FldLen11 = 0
+                FldLen11 = 0 : FldLen12 = 0
                 FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0
-                TAMT = 0 : PIRECNO = 1
+                TAMT = 0 : SAMT = 0 : PIRECNO = 1
                 Rs4.MoveFirst()
                 Do While Not Rs4.EOF
                     Text6(1).Text = g.MeasureString(Rs4.Fields("FCTY").Value, XFont).Width * 15 + g.MeasureString("工廠代", XFont).Width * 15

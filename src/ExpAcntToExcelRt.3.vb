@@ -404,6 +404,7 @@ Partial Public Class ExpAcntToExcelRt
         Else
             Rs2.Close()
             Conn2.Close()
+            RsOp2 = ""
             CmdEnd.Visible = True
             CmdEnd.Top = ScrRate * 1000
             CmdEnd.Left = ScrRate2 * 1000

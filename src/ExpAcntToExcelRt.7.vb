@@ -82,7 +82,7 @@ Partial Public Class ExpAcntToExcelRt
                 ' Batches must be done in order. The chosen batch may be at most one past the
                 ' highest existing one; for example, with NewPkTrn = 3 an entry of 5 is reset to
                 ' 3.
-                If CDbl(pktrn) > NewPkTrn + 1 Or pktrn = "" Then
+                If (Not IsNumeric(pktrn)) OrElse CDbl(pktrn) > NewPkTrn + 1 Or pktrn = "" Then
                     MsgBox("做裝箱單必須一批一批的做, 不要跳過去 ! ")
                     pktrn = Format(NewPkTrn, "##")
                 End If
