@@ -302,6 +302,54 @@ Public Class AccountsTests
     End Sub
 
     <Fact>
+    Public Sub R01_FactoryPayables_PageDownSavesAnAddedChargeWithItsRemark()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            Dim a = OpenPayables(t, exp.CmdPayA0, "P001")
+            a.List2.SelectedIndex = 1
+            Raise(a.List2, "OnDoubleClick", EventArgs.Empty)
+            a.Text16.Text = "" : a.Text17.Text = "FREIGHT" : a.Text18.Text = "5"
+            t.Key(a.Text18, Keys.PageDown)
+            Assert.DoesNotContain(t.Messages, Function(m) m.Contains("輸成文字"))
+            Dim got = Rows(OTemAcntDir & "P001.MDB").OrderBy(Function(r) r("CODE")).ToList()
+            Assert.Equal({0.0, 5.0}, got.Select(Function(r) CDbl(r("OTOUTA"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R01_FactoryPayables_InvoiceByAmount_KeepsThePercentOnTheNextSave()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            Dim a = OpenPayables(t, exp.CmdPayA0, "P001")
+            ' F01 (150.0) invoiced by amount: no percent, 50 in 或者開多少金額; then opened again and saved as shown.
+            AdjustFactory(a, 0, New Dictionary(Of TextBox, String) From {{a.Text10, ""}, {a.Text11, "50"}})
+            AdjustFactory(a, 0, New Dictionary(Of TextBox, String))
+            t.Click(a.CmdDo)
+            Dim f01 = Rows(OTemAcntDir & "P001.MDB").First(Function(r) CStr(r("CODE")) = "F01")
+            Assert.Equal(33.33, CDbl(f01("UNPCNT")))
+            Assert.Equal(50.0, CDbl(f01("UNNETAMT")))
+            Assert.Equal(53.0, CDbl(f01("UNINVAMT")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R01_FactoryPayables_EnterOnTheClickedLastBox_Saves()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            Dim a = OpenPayables(t, exp.CmdPayA0, "P001")
+            ' F02's line, 貼補費用金額二 filled, then a click on that (last) box and Enter.
+            a.List2.SelectedIndex = 1
+            Raise(a.List2, "OnDoubleClick", EventArgs.Empty)
+            a.Text110.Text = "5"
+            Raise(a.Text110, "OnClick", LeftClick)
+            t.Key(a.Text110, Keys.Enter)
+            t.Click(a.CmdDo)
+            Dim f02 = Rows(OTemAcntDir & "P001.MDB").First(Function(r) CStr(r("CODE")) = "F02")
+            Assert.Equal(5.0, CDbl(f02("OTOUTB")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub R02_FactoryPayables_Combined_TakesEveryPackingList()
         Using t = Shipments()
             Dim exp = Login(t)
@@ -314,6 +362,19 @@ Public Class AccountsTests
             Assert.Equal(473.0, Sum(got, "UNINVAMT"))
             Assert.Equal({"158.0", "105.0", "126.0", "84.0"}, AfterEach(Printed(t), "此單應付金額:"))
             Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R01_FactoryPayables_BatchTypedWithALeadingZero_TakesThatBatch()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA0)
+            Dim a = t.Forms.ExpAcnt1
+            t.Answers.Enqueue("01")
+            ClickRow(a.DGd1, "P001")
+            t.Click(a.CmdPrt)
+            Assert.Contains("總貨款: 270.00 應稅: 14.00 總應付: 284.00", a.Text)
         End Using
     End Sub
 
@@ -341,6 +402,19 @@ Public Class AccountsTests
             ' F01's payable over both P/Is: 158 (P001) + 105 (P002).
             Assert.Contains("H11= 此批應付款總額 ... NT$263.0", cells)
             Assert.Contains(cells, Function(c) c.Contains("總應付 : 473"))
+            Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R03_FactoryPayablesToExcel_EmptyOrderFile_ShowsTheNoticeThatReturns()
+        Using t As New TestSupport()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA2)
+            Dim f = t.Forms.ExpAcntToExcel
+            Dim notice = f.Controls.OfType(Of Button)().Single(Function(b) b.Text.StartsWith("訂單記錄檔目前沒有任何一筆資料"))
+            Raise(notice, "OnClick", LeftClick)
+            Assert.False(f.Visible)
             Assert.True(exp.Visible)
         End Using
     End Sub
@@ -391,6 +465,19 @@ Public Class AccountsTests
             Assert.True(exp.Visible)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub R06_PostReceivables_SearchByPrefix_StartsAtTheFirstMatch()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA7)
+            Dim f = t.Forms.ExpAR
+            ' "P" matches both P001 and P002: the page starts at the first of them.
+            ExpModule1.Text1(3).Text = "P"
+            Raise(f.Controls.Find("CMDAR02", True)(0), "OnClick", LeftClick)
+            Assert.Equal("P001", GridRows(f.Dgd1)(0).Split(";"c)(0))
+        End Using
+    End Sub
     <Fact>
     Public Sub R07_Settlement_LowersTheBalanceAndBooksTheBank()
         Using t = Shipments()
@@ -404,6 +491,34 @@ Public Class AccountsTests
             Assert.Equal({"1101", "1211"}, journal.Select(Function(r) CStr(r("ACCT4"))))
             Assert.Equal({200.0, -200.0}, journal.Select(Function(r) CDbl(r("UNINVAMT"))))
             Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R07_Settlement_EmptyAmount_IsRefusedWithANotice()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            PostReceivable(t, exp, "P001", "1", "2026/12/01")
+            Dim f = ChooseSettlement(t, exp, "ACME", "2026/12/10")
+            f.Dgd8.CurrentCell = f.Dgd8.Rows(0).Cells(0)
+            Raise(f.Dgd8, "OnMouseClick", LeftClick)
+            ' The user clears the amount box and clicks →: the amount is asked for again.
+            f.TextBox801.Text = ""
+            Raise(f.CmdAR15, "OnMouseClick", LeftClick)
+            Assert.Contains("請輸入數字", t.Messages)
+            Assert.True(f.TextBox801.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R07_Settlement_TwoCharacterBankCode_AsksForTheFormat()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            PostReceivable(t, exp, "P001", "1", "2026/12/01")
+            Dim f = ChooseSettlement(t, exp, "ACME", "2026/12/10")
+            ExpModule1.Text1(2).Text = "11"
+            Raise(f.CmdAR14, "OnMouseClick", LeftClick)
+            Assert.Contains("所輸入的銀行代碼格式不符", t.Messages)
         End Using
     End Sub
 
@@ -485,6 +600,21 @@ Public Class AccountsTests
             f.TextBox1003.Text = "12"
             Raise(f.Cmd1004, "OnMouseClick", LeftClick)
             Assert.Equal({"202612010001", "202612100001"}, GridRows(f.Dgd10).Select(Function(r) r.Split(";"c)(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R10_SubsidiaryLedger_NoSuchMonth_AsksForTheFormat()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            PostReceivable(t, exp, "P001", "1", "2026/12/01")
+            t.Click(exp.CmdPayA11)
+            Dim f = t.Forms.ExpAR
+            f.TextBox1001.Text = "ACME"
+            Raise(f.Cmd1003, "OnMouseClick", LeftClick)
+            f.TextBox1003.Text = "13"
+            Raise(f.Cmd1004, "OnMouseClick", LeftClick)
+            Assert.Contains("所輸入的日期格式不符", t.Messages)
         End Using
     End Sub
 
