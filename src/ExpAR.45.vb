@@ -404,7 +404,7 @@ Partial Public Class ExpAR
 
         ' TextBox801 must hold a number; empty or non-numeric text is refused before CDbl.
         If Not IsNumeric(TextBox801.Text) Then
-            MsgBox("請輸入數字")
+            MsgBox("金額的地方要輸數字 !!!")
             Exit Sub
         End If
         If CDbl(TextBox801.Text) = 0 Then

@@ -505,7 +505,7 @@ Public Class AccountsTests
             ' The user clears the amount box and clicks →: the amount is asked for again.
             f.TextBox801.Text = ""
             Raise(f.CmdAR15, "OnMouseClick", LeftClick)
-            Assert.Contains("請輸入數字", t.Messages)
+            Assert.Contains("金額的地方要輸數字 !!!", t.Messages)
             Assert.True(f.TextBox801.Visible)
         End Using
     End Sub
