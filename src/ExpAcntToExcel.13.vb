@@ -85,7 +85,8 @@ Partial Public Class ExpAcntToExcel
             Text3(6).Text = ""
         End If
         ' Trim drops each part's trailing space, so 100 pieces and 20 sets give "100PCS,20SETS,".
-        Text2(14).Text = Trim(Text2(0).Text) & Trim(Text2(1).Text) & Trim(Text2(2).Text) & Trim(Text2(3).Text) & Trim(Text2(4).Text) & Trim(Text2(5).Text) & Trim(Text2(6).Text)
+        ' A gross total above zero, which has no box of its own, is added to the summary directly.
+        Text2(14).Text = Trim(Text2(0).Text) & Trim(Text2(1).Text) & Trim(Text2(2).Text) & Trim(Text2(3).Text) & Trim(Text2(4).Text) & If(QtyGross > 0, QtyGross & "GROSS,", "") & Trim(Text2(5).Text) & Trim(Text2(6).Text)
     End Sub
     Sub PutQtyIntoEachOrder()
         ' The summary is split over two 75-character remarks; text past 150 characters is not
