@@ -220,6 +220,9 @@ Partial Public Class ExpAcntToExcel
             MFAX = ""
             MMAIL = ""
         End If
+        If RsOp8 <> "Y" Then
+            OpenRs8()
+        End If
         Rs8.Requery()
         Rs8.Index = "CODE"
         Rs8.Seek(ExpTableStru.MCSTM)
