@@ -456,10 +456,11 @@ Partial Public Class ExpAcntToExcel
                     MINVNEA = Format(CInt("0"), "###,###,##0.0")
                     Rs5.Fields("UNNETAMT").Value = 0
                 End If
-                If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else
                     MINVTXA = Format(CInt("0"), "###,###,##0.0")
+                    Rs5.Fields("UNTAXAMT").Value = 0
                 End If
                 ' A null or zero UNPCNT is stored as 100, so invoicing defaults to the full
                 ' amount.
