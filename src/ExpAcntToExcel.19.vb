@@ -253,7 +253,7 @@ Partial Public Class ExpAcntToExcel
                     Text1(8).MaxLength = 15
                     ' A null or zero amount is shown as 0.0 and written back as 0, so the sums
                     ' below work with a number.
-                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                     Else
                         MPSHA = Format(0, "###,###,##0.0")
@@ -335,10 +335,11 @@ Partial Public Class ExpAcntToExcel
                         MINVNEA = Format(0, "###,###,##0.0")
                         Rs5.Fields("UNNETAMT").Value = 0
                     End If
-                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
                     If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
@@ -479,7 +480,7 @@ Partial Public Class ExpAcntToExcel
                         ' The walk relies on the CODE index keeping one customer's records
                         ' together. It stops at the first record with another CODE or at EOF. PKPI
                         ' and PKBT end up holding the last record of the group.
-                        Do While True
+                        Do While Rs5.Fields("CODE").Value = OFA
                             MFA = Rs5.Fields("CODE").Value
                             ACFA = MFA              '客戶別
                             PKPI = Rs5.Fields("PINUMBER").Value     '揀選訂貨單編號
