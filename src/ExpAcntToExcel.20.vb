@@ -109,7 +109,7 @@ Partial Public Class ExpAcntToExcel
             End If
             Text1(8).MaxLength = 15
             '出貨金額
-            If IsDBNull(Rs5.Fields("PSHAMT").Value) = False And Rs5.Fields("PSHAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PSHAMT").Value) = False AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                 MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
             Else
                 MPSHA = Format(0, "###,###,##0.0")
@@ -120,7 +120,7 @@ Partial Public Class ExpAcntToExcel
 
             '已付金額
 
-            If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                 MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
             Else
                 MPPAY = Format(0, "###,###,##0.0")
@@ -128,7 +128,7 @@ Partial Public Class ExpAcntToExcel
             End If
 
             '折扣比率
-            If IsDBNull(Rs5.Fields("DSCNT").Value) = False And Rs5.Fields("DSCNT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("DSCNT").Value) = False AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                 ' "#0.0#" keeps one or two decimals. For example, 5 becomes "5.0%" and 2.25
                 ' becomes "2.25%". With no rate, MDNT is empty and label 10 reads just "- 折扣: ".
                 MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
@@ -137,14 +137,14 @@ Partial Public Class ExpAcntToExcel
                 Rs5.Fields("DSCNT").Value = 0
             End If
             '折扣金額
-            If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                 MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
             Else
                 MDNTA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PDCNTAMT").Value = 0
             End If
             '預付款
-            If IsDBNull(Rs5.Fields("ADVREST").Value) = False And Rs5.Fields("ADVREST").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("ADVREST").Value) = False AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                 MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
             Else
                 MADVR = Format(0, "###,###,##0.0")
@@ -163,14 +163,14 @@ Partial Public Class ExpAcntToExcel
                 MINRB = ""
             End If
             '其他扣除額1
-            If IsDBNull(Rs5.Fields("OTINA").Value) = False And Rs5.Fields("OTINA").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTINA").Value) = False AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                 MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
             Else
                 MINAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTINA").Value = 0
             End If
             '其他扣除額2
-            If IsDBNull(Rs5.Fields("OTINB").Value) = False And Rs5.Fields("OTINB").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTINB").Value) = False AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                 MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
             Else
                 MINAB = Format(0, "###,###,##0.0")
@@ -189,14 +189,14 @@ Partial Public Class ExpAcntToExcel
                 MOURB = ""
             End If
             '其他補貼額3
-            If IsDBNull(Rs5.Fields("OTOUTA").Value) = False And Rs5.Fields("OTOUTA").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTOUTA").Value) = False AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                 MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
             Else
                 MOUAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTA").Value = 0
             End If
             '其他補貼額4
-            If IsDBNull(Rs5.Fields("OTOUTB").Value) = False And Rs5.Fields("OTOUTB").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                 MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
             Else
                 MOUAB = Format(0, "###,###,##0.0")
@@ -204,7 +204,7 @@ Partial Public Class ExpAcntToExcel
             End If
 
             '應稅金額(不含稅)
-            If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False And Rs5.Fields("UNNETAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                 MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
             Else
                 MINVNEA = Format(0, "###,###,##0.0")
@@ -212,14 +212,15 @@ Partial Public Class ExpAcntToExcel
             End If
             '應稅金額(含稅)
 
-            If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                 MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
             Else
                 MINVTXA = Format(0, "###,###,##0.0")
+                Rs5.Fields("UNTAXAMT").Value = 0
             End If
 
             '應稅率 
-            If IsDBNull(Rs5.Fields("UNPCNT").Value) = False And Rs5.Fields("UNPCNT").Value <> 0 Then
+            If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                 EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
             Else
                 ' A missing or zero rate defaults to 100 and is stored back, so label 11 reads "+
