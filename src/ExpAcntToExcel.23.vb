@@ -56,7 +56,7 @@ Partial Public Class ExpAcntToExcel
                 Rs7.Requery()
                 Rs7.Index = "PINUMBER"
                 Rs7.Seek(PKPI)
-                MTADVR = Rs7.Fields("ADVAMT").Value
+                If Rs7.EOF Then MTADVR = 0 Else MTADVR = Rs7.Fields("ADVAMT").Value
                 If MTADVR <> 0 Then
                     Do While Not Rs7.EOF
                         If Rs7.Fields("PINUMBER").Value = PKPI Then
