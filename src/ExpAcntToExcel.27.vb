@@ -189,7 +189,7 @@ Partial Public Class ExpAcntToExcel
             Else
                 ' With a second adjustment row still to come, H–J here holds only its right border
                 ' and no text.
-                oXL.Range(Range1).RowHeight = LINH : oXL.Range(Range1).Cells.Borders(10).LineStyle = 1
+                oXL.Range(Range1).RowHeight = LINH : oXL.Range(Range2).Cells.Borders(10).LineStyle = 1
             End If
             Range1 = "K" + CStr(RowTrn) : Range2 = "L" + CStr(RowTrn) : oXL.Range(Range1, Range2).Merge()
             If MINAB = 0 And MOUAB = 0 Then
