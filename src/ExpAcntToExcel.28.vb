@@ -48,7 +48,7 @@ Partial Public Class ExpAcntToExcel
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = ClmFtSze5
         oXL.Range(Range1).Value = "第 " & Pag & " 頁"
-        PAGEREST -= g.MeasureString(PIQTTLE, XFont).Height * 15 / 15.2851 * 1.5  ' 清單抬頭
+        PAGEREST -= g.MeasureString(PIQTTLE, New System.Drawing.Font("標楷體", 17)).Height * 15 / 15.2851 * 1.5  ' 清單抬頭
         '=============================================================================
         XFont = New System.Drawing.Font("標楷體", 11)
         RowTrn += 1
