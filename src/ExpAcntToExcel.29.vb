@@ -39,8 +39,8 @@ Partial Public Class ExpAcntToExcel
         Rs5.Index = "CODE"      'SEARCH PI LOOP *****************************************************
         Rs5.Seek(MFA, ADODB.SeekEnum.adSeekFirstEQ)
 
-        ' MADR and MADU are read once here, from the first record found for this CODE. The loop
-        ' branch reuses these same two values for every invoice and detail row it writes.
+        ' MADR and MADU are read here from the first record found for this CODE. The loop
+        ' branch reads MADU again from each invoice record and carries MADR from one to the next.
         MADR = Rs5.Fields("ADVREST").Value   '取前筆未付待扺之預付額
         MADU = Rs5.Fields("ADVUSED").Value  '取前筆已使用
         MFA = Rs5.Fields("CODE").Value
@@ -111,15 +111,15 @@ Partial Public Class ExpAcntToExcel
                     Do While Not Rs7.EOF  '子檔未碰檔尾
                         ' Only rows matching both PKNO and PINUMBER receive the cheque data. Other
                         ' rows with the same PINUMBER only get nulls filled and their amounts
-                        ' counted. In this branch the updated row itself is not added to MTPAID or
-                        ' MTUSED.
+                        ' counted. The updated row's amounts are added to MTPAID and MTUSED as
+                        ' well.
                         If Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI Then   '如果發票碼與付款字號相同
-                            ' Null fields are replaced before Update: "" for adError-typed fields
+                            ' Null fields are replaced before Update: "" for text fields
                             ' and 0 for the rest. This keeps the additions into MTPAID and MTUSED
                             ' away from DBNull.
                             For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                 If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                    If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                    If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                         Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                     Else
                                         Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -153,6 +153,8 @@ Partial Public Class ExpAcntToExcel
                                 Rs7.Fields("PAIDMRK").Value = ""
                             End If
                             Rs7.Update()       '更新
+                            MTPAID = MTPAID + Rs7.Fields("PPAIDAMT").Value   '計算ㄧ個付款字號上之總付款金額
+                            MTUSED = MTUSED + Rs7.Fields("ADVUSED").Value   '計算ㄧ個付款字號上之總使用預付金額
                             Rs7.MoveNext()     '移迴後鍵
                         Else                   '如果發票碼與付款字號不同
                             If Rs7.Fields("PINUMBER").Value <> PKPI Then   '如果發票碼與付款字號不同
@@ -162,7 +164,7 @@ Partial Public Class ExpAcntToExcel
                             Else
                                 For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                     If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                         Else
                                             Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -188,7 +190,7 @@ Partial Public Class ExpAcntToExcel
                         If Rs7.Fields("PINUMBER").Value = PKPI Then
                             For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                 If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                    If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                    If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                         Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                     Else
                                         Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -233,6 +235,7 @@ Partial Public Class ExpAcntToExcel
             Do While True
                 PKPI = Rs5.Fields("PINUMBER").Value
                 PKBT = Rs5.Fields("PKNO").Value
+                MADU = Rs5.Fields("ADVUSED").Value
                 If Rs5.Fields("CODE").Value = OFA Then        ' SEARCH PI LOOP1 ***************************************
                     If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then '是否含稅
                         ' MBEPAY subtracts ADVREST and ADVUSED, but BRDPAY does not. Example:
@@ -304,7 +307,7 @@ Partial Public Class ExpAcntToExcel
                             If Rs7.Fields("PKNO").Value = PKBT And Rs7.Fields("PINUMBER").Value = PKPI Then   '如果發票碼與付款字號相同
                                 For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                     If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                         Else
                                             Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -356,7 +359,7 @@ Partial Public Class ExpAcntToExcel
                                 Else
                                     For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                         If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                            If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                            If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                                 Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                             Else
                                                 Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -380,7 +383,7 @@ Partial Public Class ExpAcntToExcel
                             If Rs7.Fields("PINUMBER").Value = PKPI Then
                                 For I As Integer = 0 To Rs7.Fields.Count - 1 Step +1  '子檔資料欄位個數
                                     If IsDBNull(Rs7.Fields(I)) Then       '資料欄位值為空值時
-                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""     'SET FIELDS VALUE = ""
                                         Else
                                             Rs7.Fields(I).Value = 0   'SET FIELDS VALUE = 0
@@ -406,6 +409,7 @@ Partial Public Class ExpAcntToExcel
                     ' TRESTA can go negative here. Every later invoice then records a paid amount
                     ' of 0.
                     TRESTA = TRESTA - MBEPAY
+                    MADR = MADR - (Rs5.Fields("ADVUSED").Value - MADU)
                     Rs5.MoveNext()
                     If Rs5.EOF Then Exit Do
                 Else
