@@ -430,7 +430,7 @@ Partial Public Class ExpAcntToExcel
                 oXL.Range(Range1).Value = "此單應付金額:"
             Else
                 oXL.Range(Range1).RowHeight = LINH
-                oXL.Range(Range1).Cells.Borders(EXCEL.XlBordersIndex.xlEdgeRight).LineStyle = 1
+                oXL.Range(Range2).Cells.Borders(EXCEL.XlBordersIndex.xlEdgeRight).LineStyle = 1
             End If
             Range1 = "K" & RowTrn
             Range2 = "L" & RowTrn
