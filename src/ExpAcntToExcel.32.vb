@@ -12,6 +12,7 @@ Partial Public Class ExpAcntToExcel
     ''' number, and a blank number leaves the grid untouched.
     ''' </summary>
     Private Sub DGd1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGd1.MouseClick
+        If DGd1.CurrentRow Is Nothing Then Exit Sub
         If TxtR1Show = "ODQTRCD" Then
             ' Option Strict Off lets the cell's Object value convert to text implicitly.
             TxtNbr(0).Text = DGd1.Item(0, DGd1.CurrentRow.Index).Value
