@@ -296,14 +296,14 @@ Partial Public Class ExpAcntToExcel
 
                     ' Each Null or zero amount is shown as 0.0 and set to 0 in the record, so the
                     ' due arithmetic further down reads numbers rather than DBNull.
-                    If IsDBNull(Rs5.Fields("PSHAMT").Value) = False And Rs5.Fields("PSHAMT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("PSHAMT").Value) = False AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                         MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                     Else
                         MPSHA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PSHAMT").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                         MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                     Else
                         MPPAY = Format(0, "###,###,##0.0")
@@ -313,21 +313,21 @@ Partial Public Class ExpAcntToExcel
 
                     ' "#0.0#" keeps one to two decimals, so 5 shows as "5.0%" and 2.25 as "2.25%".
                     ' A zero discount leaves the percent text empty.
-                    If IsDBNull(Rs5.Fields("DSCNT").Value) = False And Rs5.Fields("DSCNT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("DSCNT").Value) = False AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                         MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                     Else
                         MDNT = ""
                         Rs5.Fields("DSCNT").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                         MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                     Else
                         MDNTA = Format(0, "###,###,##0.0")
                         Rs5.Fields("PDCNTAMT").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("ADVREST").Value) = False And Rs5.Fields("ADVREST").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("ADVREST").Value) = False AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                         MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                     Else
                         MADVR = Format(0, "###,###,##0.0")
@@ -346,14 +346,14 @@ Partial Public Class ExpAcntToExcel
                         MINRB = ""
                     End If
 
-                    If IsDBNull(Rs5.Fields("OTINA").Value) = False And Rs5.Fields("OTINA").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("OTINA").Value) = False AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                         MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                     Else
                         MINAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTINA").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("OTINB").Value) = False And Rs5.Fields("OTINB").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("OTINB").Value) = False AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                         MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                     Else
                         MINAB = Format(0, "###,###,##0.0")
@@ -372,36 +372,37 @@ Partial Public Class ExpAcntToExcel
                         MOURB = ""
                     End If
 
-                    If IsDBNull(Rs5.Fields("OTOUTA").Value) = False And Rs5.Fields("OTOUTA").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("OTOUTA").Value) = False AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                         MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                     Else
                         MOUAA = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTA").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("OTOUTB").Value) = False And Rs5.Fields("OTOUTB").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("OTOUTB").Value) = False AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                         MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                     Else
                         MOUAB = Format(0, "###,###,##0.0")
                         Rs5.Fields("OTOUTB").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False And Rs5.Fields("UNNETAMT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("UNNETAMT").Value) = False AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                         MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                     Else
                         MINVNEA = Format(0, "###,###,##0.0")
                         Rs5.Fields("UNNETAMT").Value = 0
                     End If
 
-                    If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                         MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5.Fields("UNTAXAMT").Value = 0
                     End If
 
                     ' A Null or zero invoice percentage becomes 100, both in the label text
                     ' (EUNIP) and in the stored field.
-                    If IsDBNull(Rs5.Fields("UNPCNT").Value) = False And Rs5.Fields("UNPCNT").Value <> 0 Then
+                    If IsDBNull(Rs5.Fields("UNPCNT").Value) = False AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                         EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                     Else
                         EUNIP = Format(100, "###,###,##0.0")
