@@ -254,6 +254,7 @@ Partial Public Class ExpAcntToExcel
                                 End If
                             Loop
                         End If
+                        SOMP = ""
                         NOSAME = "N"
                     Else
                         NOSAME = "Y"
@@ -650,8 +651,12 @@ Partial Public Class ExpAcntToExcel
                                 ' starting where Seek landed. The first row with a different code
                                 ' ends the sums.
                                 If MFA = OFA Then
-                                    ' Unlike the one-by-one branch, these sums read the fields
-                                    ' directly, without null checks or zero-filling.
+                                    ' As in the one-by-one branch, empty amount fields are first
+                                    ' set to 0 and saved, so the sums below read numbers.
+                                    For Each FN As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                        If IsDBNull(ProSinMdl01.Rs5.Fields(FN).Value) Then ProSinMdl01.Rs5.Fields(FN).Value = 0
+                                    Next
+                                    ProSinMdl01.Rs5.Update()
                                     NPSHA = NPSHA + ProSinMdl01.Rs5.Fields("PSHAMT").Value
                                     NPPAY = NPPAY + ProSinMdl01.Rs5.Fields("PPAIDAMT").Value
                                     NDNTA = NDNTA + ProSinMdl01.Rs5.Fields("PDCNTAMT").Value
