@@ -332,6 +332,7 @@ Partial Public Class ExpAcntToExcel
     ' MoveNext further on.
     Dim GridViewContent() As Object = {Aa, Bb, Cc, Dd, Ee, Ff, Gg1, Hh, Ii, Jj, Kk, Ll, Mm, Nn, Oo}
 
+    DGd1.Rows.Clear()
     For Each Contents As String() In GridViewContent   '將新的資料加入到MyGridView中
       DGd1.Rows.Add(Contents)
     Next
