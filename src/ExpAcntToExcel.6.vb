@@ -308,8 +308,8 @@ Partial Public Class ExpAcntToExcel
         End If
         If TxtR1Show = "CMBRCRD" Then
             If Index.TabIndex = 0 Then
-                ' Seek uses only PI01. BTH01 is read from the record reached and kept beside it.
-                Rs27.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
+                ' Seek uses PI01 and BTH01. BTH01 is read from the record reached and kept beside it.
+                Rs27.Seek(New Object() {PageBeginItem, PageBeginItem2}, SeekEnum.adSeekFirstEQ)
                 If Not Rs27.EOF Then
                     DD = 1
                     Do While DD <= 15
