@@ -84,7 +84,7 @@ Partial Public Class ExpAcntToExcelRt
             Text3(6).Text = ""
         End If
         ' Trim removes only the trailing space, so each part keeps its comma, e.g. "10PCS,5SETS,".
-        Text2(14).Text = Trim(Text2(0).Text) & Trim(Text2(1).Text) & Trim(Text2(2).Text) & Trim(Text2(3).Text) & Trim(Text2(4).Text) & Trim(Text2(5).Text) & Trim(Text2(6).Text)
+        Text2(14).Text = Trim(Text2(0).Text) & Trim(Text2(1).Text) & Trim(Text2(2).Text) & Trim(Text2(3).Text) & Trim(Text2(4).Text) & If(QtyGross > 0, QtyGross & "GROSS,", "") & Trim(Text2(5).Text) & Trim(Text2(6).Text)
     End Sub
     Public Sub PutQtyIntoEachOrder()
         ' RMK01 takes characters 1–75 and RMK02 takes 76–150, so anything past 150 characters is
