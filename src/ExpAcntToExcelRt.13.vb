@@ -21,6 +21,9 @@ Partial Public Class ExpAcntToExcelRt
         ElseIf Trim(Rs4.Fields("UNIT").Value) = "GROSS" Or Trim(Rs4.Fields("UNIT").Value) = "GRS" Or Trim(Rs4.Fields("UNIT").Value) = "GROS" Then
             TQtyGross = TQtyGross + Rs4.Fields("PSHQTY").Value
             TAmtGross = TAmtGross + CDbl(Format(Rs4.Fields("UP").Value, "#####0.000")) * Rs4.Fields("PSHQTY").Value
+        ElseIf Trim(Rs4.Fields("UNIT").Value) = "PAIR" Or Trim(Rs4.Fields("UNIT").Value) = "PAIRS" Then
+            TQtyPair = TQtyPair + Rs4.Fields("PSHQTY").Value
+            TAmtPair = TAmtPair + CDbl(Format(Rs4.Fields("UP").Value, "#####0.000")) * Rs4.Fields("PSHQTY").Value
         ElseIf Trim(Rs4.Fields("UNIT").Value) = "BAG" Or Trim(Rs4.Fields("UNIT").Value) = "BAGS" Then
             TQtyBag = TQtyBag + Rs4.Fields("PSHQTY").Value
             TAmtBag = TAmtBag + CDbl(Format(Rs4.Fields("UP").Value, "#####0.000")) * Rs4.Fields("PSHQTY").Value
