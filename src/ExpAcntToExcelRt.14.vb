@@ -48,7 +48,7 @@ Partial Public Class ExpAcntToExcelRt
             MODNE = 0.0
             MODNT = 0.0
             MODDA = 0.0
-            MSINM = ""
+            If Rs8.EOF Then MSINM = ""
             MODNB = ""
             MUNIB = ""
         End If
