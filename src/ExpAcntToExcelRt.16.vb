@@ -71,6 +71,7 @@ Partial Public Class ExpAcntToExcelRt
             MMAIL = ""
         End If
         'mcstm = 收件人 廠代號
+        If RsOp8 <> "Y" Then OpenRs8()
         Rs8.Requery()
         Rs8.Index = "CODE"
         ' This seeks the recipient whether or not the company code was entered. EOF means no CODE
