@@ -292,9 +292,10 @@ Partial Class ExpAcntToExcelRt
                     Rs5.Index = "CODE"
                     Rs5.Seek(ExpTableStru.MFA)  ' Rs5第二後段顯示
                     TBEPAY = 0
-                    ' SORM "2" (one document at a time) reads only the record that Seek landed on.
-                    ' Any other value totals every record in the group.
+                    ' SORM "2" (one document at a time) reads only the selected record, found again
+                    ' by ITMREC. Any other value totals every record in the group.
                     If Trim(SORM) = "2" Then
+                        Rs5.Find("ITMREC='" & PiRec & "'", , 1, 1)
                         ' ACFA, PKPI and PKBT keep the key values of the record shown.
                         ACFA = Rs5.Fields("CODE").Value
                         PKPI = Rs5.Fields("PINUMBER").Value
@@ -432,6 +433,7 @@ Partial Class ExpAcntToExcelRt
                         If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                             MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                         Else : MINVTXA = Format(0, "###,###,##0.0")
+                            Rs5.Fields("UNTAXAMT").Value = 0
                         End If
                         ' A null or zero invoice percentage is treated as 100 and stored. Format
                         ' gives "100.0", which appears in the tax label.
@@ -557,6 +559,10 @@ Partial Class ExpAcntToExcelRt
                                 PKPI = Rs5.Fields("PINUMBER").Value
                                 PKBT = Rs5.Fields("PKNO").Value
                                 If ExpTableStru.MFA = OFA Then
+                                    For Each pNulFld As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                        If IsDBNull(Rs5.Fields(pNulFld).Value) Then Rs5.Fields(pNulFld).Value = 0
+                                    Next
+                                    Rs5.Update()
                                     NPSHA = NPSHA + Rs5.Fields("PSHAMT").Value
                                     NPPAY = NPPAY + Rs5.Fields("PPAIDAMT").Value
                                     NDNTA = NDNTA + Rs5.Fields("PDCNTAMT").Value
