@@ -255,7 +255,7 @@ Partial Public Class ExpAcntToExcelRt
                 Text1(8).Text = ""
             End If
             Text1(8).MaxLength = 15
-            If Not (IsDBNull(Rs5.Fields("PSHAMT").Value)) And Rs5.Fields("PSHAMT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("PSHAMT").Value)) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                 ' With this mask, 1234567.89 shows as "1,234,567.9" and 0 shows as "0.0".
                 MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
             Else
@@ -264,13 +264,13 @@ Partial Public Class ExpAcntToExcelRt
                 ' these checks saves it before the payable formulas read the fields directly.
                 Rs5.Fields("PSHAMT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("PPAIDAMT").Value)) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("PPAIDAMT").Value)) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                 MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
             Else
                 MPPAY = Format(0, "###,###,##0.0")
                 Rs5.Fields("PPAIDAMT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("DSCNT").Value)) And Rs5.Fields("DSCNT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("DSCNT").Value)) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                 ' The "#0.0#" mask gives 5 -> "5.0%" and 7.25 -> "7.25%". A zero or null rate
                 ' shows no percentage at all.
                 MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") + "%"
@@ -278,13 +278,13 @@ Partial Public Class ExpAcntToExcelRt
                 MDNT = ""
                 Rs5.Fields("DSCNT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("PDCNTAMT").Value)) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("PDCNTAMT").Value)) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                 MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
             Else
                 MDNTA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PDCNTAMT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("ADVREST").Value)) And Rs5.Fields("ADVREST").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("ADVREST").Value)) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                 MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
             Else
                 MADVR = Format(0, "###,###,##0.0")
@@ -300,13 +300,13 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 MINRB = ""
             End If
-            If Not (IsDBNull(Rs5.Fields("OTINA").Value)) And Rs5.Fields("OTINA").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("OTINA").Value)) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                 MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
             Else
                 MINAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTINA").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("OTINB").Value)) And Rs5.Fields("OTINB").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("OTINB").Value)) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                 MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
             Else
                 MINAB = Format(0, "###,###,##0.0")
@@ -322,31 +322,31 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 MOURB = ""
             End If
-            If Not (IsDBNull(Rs5.Fields("OTOUTA").Value)) And Rs5.Fields("OTOUTA").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("OTOUTA").Value)) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                 MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
             Else
                 MOUAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTA").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("OTOUTB").Value)) And Rs5.Fields("OTOUTB").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("OTOUTB").Value)) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                 MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
             Else
                 MOUAB = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTB").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("UNNETAMT").Value)) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("UNNETAMT").Value)) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                 MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
             Else
                 MINVNEA = Format(0, "###,###,##0.0")
                 Rs5.Fields("UNNETAMT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("UNTAXAMT").Value)) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("UNTAXAMT").Value)) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                 MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
             Else
                 MINVTXA = Format(0, "###,###,##0.0")
-
+                Rs5.Fields("UNTAXAMT").Value = 0
             End If
-            If Not (IsDBNull(Rs5.Fields("UNPCNT").Value)) And Rs5.Fields("UNPCNT").Value <> 0 Then
+            If Not (IsDBNull(Rs5.Fields("UNPCNT").Value)) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                 EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
             Else
                 ' A null or zero invoice percent is treated as 100 and saved that way.
