@@ -89,7 +89,7 @@ Partial Public Class ExpAcntToExcelRt
                 Text1(8).Text = ""
             End If
             Text1(8).MaxLength = 15
-            If Not IsDBNull(Rs5.Fields("PSHAMT").Value) And Rs5.Fields("PSHAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PSHAMT").Value) AndAlso Rs5.Fields("PSHAMT").Value <> 0 Then
                 ' Amounts use thousands separators and one decimal: 1234567.89 gives
                 ' "1,234,567.9".
                 MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
@@ -99,13 +99,13 @@ Partial Public Class ExpAcntToExcelRt
                 ' 185-189 add numbers only.
                 Rs5.Fields("PSHAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) And Rs5.Fields("PPAIDAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PPAIDAMT").Value) AndAlso Rs5.Fields("PPAIDAMT").Value <> 0 Then
                 MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
             Else
                 MPPAY = Format(0, "###,###,##0.0")
                 Rs5.Fields("PPAIDAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("DSCNT").Value) And Rs5.Fields("DSCNT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("DSCNT").Value) AndAlso Rs5.Fields("DSCNT").Value <> 0 Then
                 ' Discount shows as a percent with one or two decimals: 5 gives "5.0%", 12.25
                 ' gives "12.25%". A null or zero discount leaves MDNT empty, so label 10 shows no
                 ' percent.
@@ -114,13 +114,13 @@ Partial Public Class ExpAcntToExcelRt
                 MDNT = ""
                 Rs5.Fields("DSCNT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) And Rs5.Fields("PDCNTAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("PDCNTAMT").Value) AndAlso Rs5.Fields("PDCNTAMT").Value <> 0 Then
                 MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
             Else
                 MDNTA = Format(0, "###,###,##0.0")
                 Rs5.Fields("PDCNTAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("ADVREST").Value) And Rs5.Fields("ADVREST").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("ADVREST").Value) AndAlso Rs5.Fields("ADVREST").Value <> 0 Then
                 MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
             Else
                 MADVR = Format(0, "###,###,##0.0")
@@ -136,13 +136,13 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 MINRB = ""
             End If
-            If Not IsDBNull(Rs5.Fields("OTINA").Value) And Rs5.Fields("OTINA").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTINA").Value) AndAlso Rs5.Fields("OTINA").Value <> 0 Then
                 MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
             Else
                 MINAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTINA").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("OTINB").Value) And Rs5.Fields("OTINB").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTINB").Value) AndAlso Rs5.Fields("OTINB").Value <> 0 Then
                 MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
             Else
                 MINAB = Format(0, "###,###,##0.0")
@@ -158,30 +158,31 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 MOURB = ""
             End If
-            If Not IsDBNull(Rs5.Fields("OTOUTA").Value) And Rs5.Fields("OTOUTA").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTOUTA").Value) AndAlso Rs5.Fields("OTOUTA").Value <> 0 Then
                 MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
             Else
                 MOUAA = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTA").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("OTOUTB").Value) And Rs5.Fields("OTOUTB").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("OTOUTB").Value) AndAlso Rs5.Fields("OTOUTB").Value <> 0 Then
                 MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
             Else
                 MOUAB = Format(0, "###,###,##0.0")
                 Rs5.Fields("OTOUTB").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) And Rs5.Fields("UNNETAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNNETAMT").Value) AndAlso Rs5.Fields("UNNETAMT").Value <> 0 Then
                 MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
             Else
                 MINVNEA = Format(0, "###,###,##0.0")
                 Rs5.Fields("UNNETAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) And Rs5.Fields("UNTAXAMT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNTAXAMT").Value) AndAlso Rs5.Fields("UNTAXAMT").Value <> 0 Then
                 MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
             Else
                 MINVTXA = Format(0, "###,###,##0.0")
+                Rs5.Fields("UNTAXAMT").Value = 0
             End If
-            If Not IsDBNull(Rs5.Fields("UNPCNT").Value) And Rs5.Fields("UNPCNT").Value <> 0 Then
+            If Not IsDBNull(Rs5.Fields("UNPCNT").Value) AndAlso Rs5.Fields("UNPCNT").Value <> 0 Then
                 EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
             Else
                 ' A missing or zero UNPCNT defaults to 100 and is written back. Label 11 then
@@ -218,7 +219,7 @@ Partial Public Class ExpAcntToExcelRt
             TBEPAY = MBEPAY
             CBEPAY = Format(TBEPAY, "###,###,##0.0")
         Else
-            ' This branch does no DBNull checks on the amount fields and writes no defaults back.
+            ' This branch reads null amount fields as 0 and writes no defaults back.
             ' It also leaves EUNIP unassigned, so label 11 shows whatever EUNIP already holds.
             If Not IsDBNull(Rs5.Fields("CHKNBR").Value) Then
                 Text1(0).Text = Rs5.Fields("CHKNBR").Value
@@ -290,42 +291,42 @@ Partial Public Class ExpAcntToExcelRt
                 Text1(8).Text = ""
             End If
             Text1(8).MaxLength = 15
-            NPSHA = Rs5.Fields("PSHAMT").Value
+            NPSHA = AmtOrZero(Rs5.Fields("PSHAMT").Value)
             MPSHA = Format(NPSHA, "###,###,##0.0")
-            NPPAY = Rs5.Fields("PPAIDAMT").Value
+            NPPAY = AmtOrZero(Rs5.Fields("PPAIDAMT").Value)
             MPPAY = Format(NPPAY, "###,###,##0.0")
             ' No discount percent is shown in this branch.
             MDNT = ""
-            NDNTA = Rs5.Fields("PDCNTAMT").Value
+            NDNTA = AmtOrZero(Rs5.Fields("PDCNTAMT").Value)
             MDNTA = Format(NDNTA, "###,###,##0.0")
-            NADVR = Rs5.Fields("ADVREST").Value
+            NADVR = AmtOrZero(Rs5.Fields("ADVREST").Value)
             MADVR = Format(NADVR, "###,###,##0.0")
             ' Deduction and subsidy captions are fixed here instead of coming from
             ' INARMK/INBRMK/OUTARMK/OUTBRMK.
             MINRA = "扣除額 1"
             MINRB = "扣除額 2"
-            NINAA = Rs5.Fields("OTINA").Value
+            NINAA = AmtOrZero(Rs5.Fields("OTINA").Value)
             MINAA = Format(NINAA, "###,###,##0.0")
-            NINAB = Rs5.Fields("OTINB").Value
+            NINAB = AmtOrZero(Rs5.Fields("OTINB").Value)
             MINAB = Format(NINAB, "###,###,##0.0")
             MOURA = "補貼額 1"
             MOURB = "補貼額 2"
-            NOUAA = Rs5.Fields("OTOUTA").Value
+            NOUAA = AmtOrZero(Rs5.Fields("OTOUTA").Value)
             MOUAA = Format(NOUAA, "###,###,##0.0")
-            NOUAB = Rs5.Fields("OTOUTB").Value
+            NOUAB = AmtOrZero(Rs5.Fields("OTOUTB").Value)
             MOUAB = Format(NOUAB, "###,###,##0.0")
-            NINVNEA = Rs5.Fields("UNNETAMT").Value
+            NINVNEA = AmtOrZero(Rs5.Fields("UNNETAMT").Value)
             MINVNEA = Format(NINVNEA, "###,###,##0.0")
-            NINVTXA = Rs5.Fields("UNTAXAMT").Value
+            NINVTXA = AmtOrZero(Rs5.Fields("UNTAXAMT").Value)
             MINVTXA = Format(NINVTXA, "###,###,##0.0")
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                 ' Here payments already received (PPAIDAMT) are subtracted, along with the same
                 ' terms as the other branch.
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
-                BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                MBEPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) - AmtOrZero(Rs5.Fields("ADVREST").Value) - AmtOrZero(Rs5.Fields("ADVUSED").Value) - AmtOrZero(Rs5.Fields("PPAIDAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
+                BRDPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
             Else
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
-                BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                MBEPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) + AmtOrZero(Rs5.Fields("UNTAXAMT").Value) - AmtOrZero(Rs5.Fields("ADVREST").Value) - AmtOrZero(Rs5.Fields("ADVUSED").Value) - AmtOrZero(Rs5.Fields("PPAIDAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
+                BRDPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) + AmtOrZero(Rs5.Fields("UNTAXAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
             End If
 
             If MBEPAY > 0 Then
@@ -467,4 +468,9 @@ Partial Public Class ExpAcntToExcelRt
         Text1(18).Text = CBEPAY
 
     End Sub
+
+    Private Function AmtOrZero(ByVal v As Object) As Object
+        If IsDBNull(v) Then Return 0
+        Return v
+    End Function
 End Class
