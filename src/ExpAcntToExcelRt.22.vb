@@ -78,7 +78,7 @@ Partial Public Class ExpAcntToExcelRt
                         .Seek(PKPI, SeekEnum.adSeekFirstEQ)
 
                         ' Rs7 starts again from its own ADVAMT, whatever Rs6 left over.
-                        MTADVR = .Fields("ADVAMT").Value
+                        If .EOF Then MTADVR = 0 Else MTADVR = .Fields("ADVAMT").Value
                         If MTADVR <> 0 Then
                             Do While Not .EOF
                                 If .Fields("PINUMBER").Value = PKPI Then
