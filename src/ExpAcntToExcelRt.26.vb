@@ -522,7 +522,7 @@ Partial Public Class ExpAcntToExcelRt
                 oXL.Range(RANGE1).Value = "此單應付金額:"
             Else
                 oXL.Range(RANGE1).RowHeight = Me.LINH
-                oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = 1
+                oXL.Range(RANGE2).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = 1
             End If
             RANGE1 = "K" & CStr(RowTrn)
             RANGE2 = "L" & CStr(RowTrn)
