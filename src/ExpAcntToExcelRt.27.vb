@@ -35,6 +35,7 @@ Partial Public Class ExpAcntToExcelRt
         ' 30 gives 30 * 15 / 15.2851 * 1.5 ≈ 44.2.
         oXL.Range(Range1).RowHeight = g.MeasureString(PIQTTLE, XFont).Height * 15 / 15.2851 * 1.5
         oXL.Range(Range1).Value = PIQTTLE
+        PAGEREST -= g.MeasureString(PIQTTLE, XFont).Height * 15 / 15.2851 * 1.5
 
         XFont = New System.Drawing.Font("標楷體", 11)
         ' The page number shares the title row, in the two columns to the right of the merged
@@ -46,7 +47,6 @@ Partial Public Class ExpAcntToExcelRt
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = 11
         oXL.Range(Range1).Value = "第 " & Pag & " 頁"
-        PAGEREST -= g.MeasureString(PIQTTLE, XFont).Height * 15 / 15.2851 * 1.5
 
         XFont = New System.Drawing.Font("標楷體", 11)
         ' Header row. RowHeight on any single cell sets the height of the whole row, so each
@@ -261,7 +261,7 @@ Partial Public Class ExpAcntToExcelRt
         If ProSinMdl01.CaseType = "RT" Then
             If FldChr9 + FldChr10 >= g.MeasureString("入出庫標記", XFont).Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = g.MeasureString("入出庫標記", XFont).Height * 15 / 15.2851 * 1.6
-                oXL.Range(Range1).Value = ""
+                oXL.Range(Range1).Value = "入出庫標記"
             Else
                 If FldChr9 + FldChr10 >= g.MeasureString("入出庫記", XFont).Width * 15 / 129.17118 Then
                     oXL.Range(Range1).RowHeight = g.MeasureString("入出庫記", XFont).Height * 15 / 15.2851 * 1.6
