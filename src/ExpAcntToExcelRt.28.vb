@@ -103,10 +103,10 @@ Partial Public Class ExpAcntToExcelRt
                         If Rs7!PKNO = PKBT And Rs7!PINUMBER = PKPI Then
                             For I As Integer = 0 To Rs7.Fields.Count - 1
                                 ' Null fields are filled before Update so the sums below never add
-                                ' DBNull. A field of type adError gets an empty string and any
-                                ' other type gets 0.
+                                ' DBNull. A text field gets an empty string and any other type
+                                ' gets 0.
                                 If IsDBNull(Rs7.Fields(I)) = True Then
-                                    If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                    If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                         Rs7.Fields(I).Value = ""
                                     Else
                                         Rs7.Fields(I).Value = 0
@@ -141,6 +141,8 @@ Partial Public Class ExpAcntToExcelRt
                                 Rs7!PAIDMRK = ""
                             End If
                             Rs7.Update()
+                            MTPAID = MTPAID + Rs7!PPAIDAMT
+                            MTUSED = MTUSED + Rs7!ADVUSED
                             Rs7.MoveNext()
                         Else
                             If Rs7!PINUMBER <> PKPI Then
@@ -155,7 +157,7 @@ Partial Public Class ExpAcntToExcelRt
                                 ' group.
                                 For I As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(I)) = True Then
-                                        If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""
                                         Else
                                             Rs7.Fields(I).Value = 0
@@ -178,7 +180,7 @@ Partial Public Class ExpAcntToExcelRt
                         If Rs7!PINUMBER = PKPI Then
                             For I As Integer = 0 To Rs7.Fields.Count - 1
                                 If IsDBNull(Rs7.Fields(I)) = True Then
-                                    If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                    If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                         Rs7.Fields(I).Value = ""
                                     Else
                                         Rs7.Fields(I).Value = 0
@@ -217,6 +219,7 @@ Partial Public Class ExpAcntToExcelRt
                 ' Rs5 follows the CODE index, so the first row with another code ends this
                 ' supplier's purchases.
                 If Rs5!CODE = OFA Then
+                    MADU = Rs5!ADVUSED
                     If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                         ' MBEPAY is what is still owed after advances, and BRDPAY is the gross
                         ' amount owed before them. Example: PSHAMT 1000, PDCNTAMT 50, ADVREST 100,
@@ -285,7 +288,7 @@ Partial Public Class ExpAcntToExcelRt
                             If Rs7!PKNO = PKBT And Rs7!PINUMBER = PKPI Then
                                 For I As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(I)) = True Then
-                                        If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""
                                         Else
                                             Rs7.Fields(I).Value = 0
@@ -332,7 +335,7 @@ Partial Public Class ExpAcntToExcelRt
                                 Else
                                     For I As Integer = 0 To Rs7.Fields.Count - 1
                                         If IsDBNull(Rs7.Fields(I)) = True Then
-                                            If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                            If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                                 Rs7.Fields(I).Value = ""
                                             Else
                                                 Rs7.Fields(I).Value = 0
@@ -354,7 +357,7 @@ Partial Public Class ExpAcntToExcelRt
                             If Rs7!PINUMBER = PKPI Then
                                 For I As Integer = 0 To Rs7.Fields.Count - 1
                                     If IsDBNull(Rs7.Fields(I)) = True Then
-                                        If Rs7.Fields(I).Type = DataTypeEnum.adError Then
+                                        If Rs7.Fields(I).Type = DataTypeEnum.adVarWChar Then
                                             Rs7.Fields(I).Value = ""
                                         Else
                                             Rs7.Fields(I).Value = 0
@@ -379,6 +382,7 @@ Partial Public Class ExpAcntToExcelRt
                     ' as 0 paid. Example: cheques of 1000 against purchases owing 680 and 500
                     ' record 680, then 320, leaving TRESTA at -180.
                     TRESTA = TRESTA - MBEPAY
+                    MADR = MADR - (Rs5!ADVUSED - MADU)
                     Rs5.MoveNext()
                     If Rs5.EOF = True Then Exit Do
                 Else
