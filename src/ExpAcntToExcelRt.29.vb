@@ -481,7 +481,7 @@ Partial Public Class ExpAcntToExcelRt
                 oXL.Range(Range1).Value = "此單應付金額:"
             Else
                 ' With an extra row to follow, H to J here gets only its right edge and no label.
-                oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
+                oXL.Range(Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
             'KL
             Range1 = "K" & RowTrn
