@@ -47,6 +47,8 @@ Partial Public Class ExpAcntToExcelRt
             Else
                 DGd1.Rows.Clear()
 
+                Call LodQtRcdSeek()
+
             End If
 
         End If
