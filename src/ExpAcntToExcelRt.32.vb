@@ -261,31 +261,31 @@ Partial Public Class ExpAcntToExcelRt
                 ' display string. The payable formulas below read Rs5.Fields directly, and a
                 ' DBNull in that arithmetic would fail. The "###,###,##0.0" format turns 1234567.8
                 ' into "1,234,567.8" and 0 into "0.0".
-                If (IsDBNull(Rs5.Fields("PSHAMT").Value) = False) And (Rs5.Fields("PSHAMT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("PSHAMT").Value) = False) AndAlso (Rs5.Fields("PSHAMT").Value <> 0) Then
                     MPSHA = Format(Rs5.Fields("PSHAMT").Value, "###,###,##0.0")
                 Else
                     MPSHA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PSHAMT").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False) And (Rs5.Fields("PPAIDAMT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("PPAIDAMT").Value) = False) AndAlso (Rs5.Fields("PPAIDAMT").Value <> 0) Then
                     MPPAY = Format(Rs5.Fields("PPAIDAMT").Value, "###,###,##0.0")
                 Else
                     MPPAY = Format(0, "###,###,##0.0")
                     Rs5.Fields("PPAIDAMT").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("DSCNT").Value) = False) And (Rs5.Fields("DSCNT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("DSCNT").Value) = False) AndAlso (Rs5.Fields("DSCNT").Value <> 0) Then
                     MDNT = Format(Rs5.Fields("DSCNT").Value, "#0.0#") & "%"
                 Else
                     MDNT = ""
                     Rs5.Fields("DSCNT").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False) And (Rs5.Fields("PDCNTAMT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("PDCNTAMT").Value) = False) AndAlso (Rs5.Fields("PDCNTAMT").Value <> 0) Then
                     MDNTA = Format(Rs5.Fields("PDCNTAMT").Value, "###,###,##0.0")
                 Else
                     MDNTA = Format(0, "###,###,##0.0")
                     Rs5.Fields("PDCNTAMT").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("ADVREST").Value) = False) And (Rs5.Fields("ADVREST").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("ADVREST").Value) = False) AndAlso (Rs5.Fields("ADVREST").Value <> 0) Then
                     MADVR = Format(Rs5.Fields("ADVREST").Value, "###,###,##0.0")
                 Else
                     MADVR = Format(0, "###,###,##0.0")
@@ -301,13 +301,13 @@ Partial Public Class ExpAcntToExcelRt
                 Else
                     MINRB = ""
                 End If
-                If (IsDBNull(Rs5.Fields("OTINA").Value) = False) And (Rs5.Fields("OTINA").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("OTINA").Value) = False) AndAlso (Rs5.Fields("OTINA").Value <> 0) Then
                     MINAA = Format(Rs5.Fields("OTINA").Value, "###,###,##0.0")
                 Else
                     MINAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTINA").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("OTINB").Value) = False) And (Rs5.Fields("OTINB").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("OTINB").Value) = False) AndAlso (Rs5.Fields("OTINB").Value <> 0) Then
                     MINAB = Format(Rs5.Fields("OTINB").Value, "###,###,##0.0")
                 Else
                     MINAB = Format(0, "###,###,##0.0")
@@ -323,32 +323,33 @@ Partial Public Class ExpAcntToExcelRt
                 Else
                     MOURB = ""
                 End If
-                If (IsDBNull(Rs5.Fields("OTOUTA").Value) = False) And (Rs5.Fields("OTOUTA").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("OTOUTA").Value) = False) AndAlso (Rs5.Fields("OTOUTA").Value <> 0) Then
                     MOUAA = Format(Rs5.Fields("OTOUTA").Value, "###,###,##0.0")
                 Else
                     MOUAA = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTA").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("OTOUTB").Value) = False) And (Rs5.Fields("OTOUTB").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("OTOUTB").Value) = False) AndAlso (Rs5.Fields("OTOUTB").Value <> 0) Then
                     MOUAB = Format(Rs5.Fields("OTOUTB").Value, "###,###,##0.0")
                 Else
                     MOUAB = Format(0, "###,###,##0.0")
                     Rs5.Fields("OTOUTB").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("UNNETAMT").Value) = False) And (Rs5.Fields("UNNETAMT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("UNNETAMT").Value) = False) AndAlso (Rs5.Fields("UNNETAMT").Value <> 0) Then
                     MINVNEA = Format(Rs5.Fields("UNNETAMT").Value, "###,###,##0.0")
                 Else
                     MINVNEA = Format(0, "###,###,##0.0")
                     Rs5.Fields("UNNETAMT").Value = 0
                 End If
-                If (IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False) And (Rs5.Fields("UNTAXAMT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("UNTAXAMT").Value) = False) AndAlso (Rs5.Fields("UNTAXAMT").Value <> 0) Then
                     MINVTXA = Format(Rs5.Fields("UNTAXAMT").Value, "###,###,##0.0")
                 Else
                     MINVTXA = Format(0, "###,###,##0.0")
+                    Rs5.Fields("UNTAXAMT").Value = 0
                 End If
                 ' A null or zero UNPCNT is stored as 100 and shown as "100.0". Label1(11) prints
                 ' it as the taxable percentage.
-                If (IsDBNull(Rs5.Fields("UNPCNT").Value) = False) And (Rs5.Fields("UNPCNT").Value <> 0) Then
+                If (IsDBNull(Rs5.Fields("UNPCNT").Value) = False) AndAlso (Rs5.Fields("UNPCNT").Value <> 0) Then
                     EUNIP = Format(Rs5.Fields("UNPCNT").Value, "###,###,##0.0")
                 Else
                     EUNIP = Format(100, "###,###,##0.0")
