@@ -321,9 +321,9 @@ Partial Public Class ExpAcntToExcelRt
                 Rs5.Seek(ExpTableStru.MFA)
 
                 TBEPAY = 0
-                ' Mode "2" uses only the current row, which after Seek is the customer's first row
-                ' in index order.
+                ' Mode "2" uses only the current row, which Find moves back to the clicked order.
                 If Trim(SORM) = "2" Then
+                    Rs5.Find("ITMREC='" & PiRec & "'", 0, SearchDirectionEnum.adSearchForward, 1)
                     ACFA = Rs5.Fields("CODE").Value   '===> 付款的客戶碼
                     PKPI = Rs5.Fields("PINUMBER").Value
                     PKBT = Rs5!PKNO.Value
@@ -521,6 +521,7 @@ Partial Public Class ExpAcntToExcelRt
                         MINVTXA = Format(Rs5!UNTAXAMT.Value, "###,###,##0.0")
                     Else
                         MINVTXA = Format(0, "###,###,##0.0")
+                        Rs5!UNTAXAMT.Value = 0
                     End If
 
                     ' A missing or zero percentage is taken as 100 and stored. It appears in the
@@ -694,9 +695,12 @@ Partial Public Class ExpAcntToExcelRt
                             PKBT = Rs5!PKNO.Value
 
                             If ExpTableStru.MFA = OFA Then
-                                ' This branch adds the fields without null checks, so every row of
-                                ' the customer needs non-null amounts here. Only the single-order
-                                ' branch writes zeros over nulls.
+                                ' Null amounts are written back as 0 first, as in the single-order
+                                ' branch, so the sums below never meet DBNull.
+                                For Each nf As String In New String() {"PSHAMT", "PPAIDAMT", "PDCNTAMT", "ADVREST", "ADVUSED", "OTINA", "OTINB", "OTOUTA", "OTOUTB", "UNNETAMT", "UNTAXAMT"}
+                                    If IsDBNull(Rs5.Fields(nf).Value) = True Then Rs5.Fields(nf).Value = 0
+                                Next
+                                Rs5.Update()
                                 NPSHA = NPSHA + Rs5!PSHAMT.Value
                                 NPPAY = NPPAY + Rs5!PPAIDAMT.Value
                                 NDNTA = NDNTA + Rs5!PDCNTAMT.Value
