@@ -308,8 +308,8 @@ Partial Public Class ExpAcntToExcelRt
         If TxtR1Show = "CMBRCRD" Then
             If Btn.TabIndex = 0 Then
                 ' In combined mode the page start is a pair of keys, PI01 and BTH01, and both are
-                ' kept together. Only PI01 is passed to Seek.
-                Rs27.Seek(PageBeginItem, ADODB.SeekEnum.adSeekFirstEQ)
+                ' kept together. Both are passed to Seek.
+                Rs27.Seek(New Object() {PageBeginItem, PageBeginItem2}, ADODB.SeekEnum.adSeekFirstEQ)
                 If Not Rs27.EOF Then
                     DD = 1
                     Do While DD <= 15
