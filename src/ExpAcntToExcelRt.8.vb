@@ -293,8 +293,8 @@ Partial Public Class ExpAcntToExcelRt
             ' In this single-line form the Else belongs to the inner If, so other keys do nothing.
             ' Enter cycles through rows 0 to 7 and wraps to 0; from rows 7 and 8 it goes to 0.
             If e.KeyCode = Keys.Enter Then If F.TabIndex < 7 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
-            ' The main-row 0 key moves focus the same way Enter does.
-            If e.KeyCode = Keys.D0 Then If F.TabIndex < 7 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
+            ' Ctrl with the main-row 0 key moves focus the same way Enter does.
+            If e.KeyCode = Keys.D0 AndAlso e.Control Then If F.TabIndex < 7 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
             ' Up stops at row 0 instead of wrapping.
             If e.KeyCode = Keys.Up Then If F.TabIndex > 0 Then Text5(F.TabIndex - 1).Focus() Else Text5(0).Focus()
             ' Down is the only key that reaches row 8, and it stays on row 8 once there.
@@ -302,10 +302,10 @@ Partial Public Class ExpAcntToExcelRt
         End If
         'PAY
         If PRTFORM = "PAY" Then
-            ' In PAY mode Enter and 0 cycle through rows 0 to 5, Up stops at 0, and Down stops at
+            ' In PAY mode Enter and Ctrl+0 cycle through rows 0 to 5, Up stops at 0, and Down stops at
             ' 5.
             If e.KeyCode = Keys.Enter Then If F.TabIndex < 5 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
-            If e.KeyCode = Keys.D0 Then If F.TabIndex < 5 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
+            If e.KeyCode = Keys.D0 AndAlso e.Control Then If F.TabIndex < 5 Then Text5(F.TabIndex + 1).Focus() Else Text5(0).Focus()
             If e.KeyCode = Keys.Up Then If F.TabIndex > 0 Then Text5(F.TabIndex - 1).Focus() Else Text5(0).Focus()
             If e.KeyCode = Keys.Down Then If F.TabIndex < 5 Then Text5(F.TabIndex + 1).Focus() Else Text5(5).Focus()
         End If
