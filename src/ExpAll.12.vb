@@ -259,7 +259,7 @@ Partial Public Class EXPALL
     Private Sub CmdFaA1_Click(sender As Object, e As EventArgs) Handles CmdFaA1.Click
 
         If (PwdOk <> "Y") Then Exit Sub
-        If (Trim(Menu2(0)) = "Y") Then
+        If (Trim(Menu2(1)) = "Y") Then
             Para = "FALIST"
             ExpCsFaListNew.Show()
         Else
