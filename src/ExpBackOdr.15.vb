@@ -244,12 +244,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' PK14 is the last slot this block compares with PK04. PK15 is never compared
-                ' here, so a copy held only in PK15 stays.
+                ' PK14 and then PK15 are the last slots this block compares with PK04.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK04").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK04").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -268,7 +271,7 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK05").Value = NewStr
                 Rs3.Update()
             End If
-            ' Slot 5 is compared with PK06 to PK14, and only the first match is removed.
+            ' Slot 5 is compared with PK06 to PK15, and only the first match is removed.
             If Rs3.Fields("PK06").Value = Rs3.Fields("PK05").Value Then
                 Rs3.Fields("PK06").Value = ""
                 ' The shift starts at the matched slot and runs upward to PK14. The pairs before
@@ -442,11 +445,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 5. PK15 is not checked.
+                ' These are the last comparisons for slot 5: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK05").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK05").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -455,7 +462,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 6 is compared with PK07 to PK14. It sees the row as already changed by the slot 4
+        ' Slot 6 is compared with PK07 to PK15. It sees the row as already changed by the slot 4
         ' and slot 5 blocks.
         If Trim(Rs3.Fields("PK06").Value) <> "" Then '========預約單序號06
             If InStr(1, Trim(Rs3.Fields("PK06").Value), "\") <> 0 Then
@@ -601,11 +608,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 6. PK15 is not checked.
+                ' These are the last comparisons for slot 6: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK06").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK06").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -614,7 +625,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 7 is compared with PK08 to PK14, and only the first match is removed.
+        ' Slot 7 is compared with PK08 to PK15, and only the first match is removed.
         If Trim(Rs3.Fields("PK07").Value) <> "" Then '========預約單序號07
             If InStr(1, Trim(Rs3.Fields("PK07").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK07").Value, 2, 15))
@@ -729,11 +740,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 7. PK15 is not checked.
+                ' These are the last comparisons for slot 7: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK07").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK07").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -742,7 +757,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 8 is compared with PK09 to PK14, and only the first match is removed.
+        ' Slot 8 is compared with PK09 to PK15, and only the first match is removed.
         If Trim(Rs3.Fields("PK08").Value) <> "" Then '========預約單序號08
             If InStr(1, Trim(Rs3.Fields("PK08").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK08").Value, 2, 15))
@@ -831,11 +846,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 8. PK15 is not checked.
+                ' These are the last comparisons for slot 8: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK08").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK08").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -844,7 +863,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 9 is compared with PK10 to PK14, and only the first match is removed.
+        ' Slot 9 is compared with PK10 to PK15, and only the first match is removed.
         If Trim(Rs3.Fields("PK09").Value) <> "" Then '========預約單序號09
             If InStr(1, Trim(Rs3.Fields("PK09").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK09").Value, 2, 15))
@@ -911,11 +930,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 9. PK15 is not checked.
+                ' These are the last comparisons for slot 9: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK09").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK09").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -924,7 +947,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 10 is compared with PK11 to PK14, and only the first match is removed.
+        ' Slot 10 is compared with PK11 to PK15, and only the first match is removed.
         If Trim(Rs3.Fields("PK10").Value) <> "" Then '========預約單序號10
             If InStr(1, Trim(Rs3.Fields("PK10").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK10").Value, 2, 15))
@@ -971,11 +994,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 10. PK15 is not checked.
+                ' These are the last comparisons for slot 10: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK10").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK10").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -984,7 +1011,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 11 is compared with PK12 to PK14, and only the first match is removed.
+        ' Slot 11 is compared with PK12 to PK15, and only the first match is removed.
         If Trim(Rs3.Fields("PK11").Value) <> "" Then '========預約單序號11
             If InStr(1, Trim(Rs3.Fields("PK11").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK11").Value, 2, 15))
@@ -1015,11 +1042,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
             Else
-                ' This is the last comparison for slot 11. PK15 is not checked.
+                ' These are the last comparisons for slot 11: PK14, then PK15.
                 If Rs3.Fields("PK14").Value = Rs3.Fields("PK11").Value Then
                     Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                     Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
+                    Rs3.Fields("PK15").Value = ""
+                    Rs3.Fields("BQ15").Value = 0
+                    Rs3.Update()
+                ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK11").Value Then
                     Rs3.Fields("PK15").Value = ""
                     Rs3.Fields("BQ15").Value = 0
                     Rs3.Update()
@@ -1028,7 +1059,7 @@ Partial Public Class ExpBackOdr
                 End If
             End If
         End If
-        ' Slot 12 is compared with PK13 and PK14 only.
+        ' Slot 12 is compared with PK13 to PK15.
         If Trim(Rs3.Fields("PK12").Value) <> "" Then '========預約單序號12
             If InStr(1, Trim(Rs3.Fields("PK12").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK12").Value, 2, 15))
@@ -1053,10 +1084,14 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK15").Value = ""
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
+            ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK12").Value Then
+                Rs3.Fields("PK15").Value = ""
+                Rs3.Fields("BQ15").Value = 0
+                Rs3.Update()
             Else
             End If
         End If
-        ' Slot 13 is compared with PK14 only.
+        ' Slot 13 is compared with PK14 and PK15.
         If Trim(Rs3.Fields("PK13").Value) <> "" Then '========預約單序號13
             If InStr(1, Trim(Rs3.Fields("PK13").Value), "\") <> 0 Then
                 NewStr = Trim(Mid(Rs3.Fields("PK13").Value, 2, 15))
@@ -1071,11 +1106,15 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK15").Value = ""
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
+            ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK13").Value Then
+                Rs3.Fields("PK15").Value = ""
+                Rs3.Fields("BQ15").Value = 0
+                Rs3.Update()
             Else
 
             End If
         End If
-        ' This is the only block that compares anything with PK15.
+        ' This block compares PK15 with PK14.
         If Trim(Rs3.Fields("PK14").Value) <> "" Then '========預約單序號14
             ' Slot 14 gets the same prefix strip as every other slot, saved before its comparison.
             If InStr(1, Trim(Rs3.Fields("PK14").Value), "\") <> 0 Then
@@ -1085,11 +1124,10 @@ Partial Public Class ExpBackOdr
             End If
             ' A "\K" in PK15 is never stripped, so it does not match a stripped "K" here.
             If Rs3.Fields("PK15").Value = Rs3.Fields("PK14").Value Then
-                ' Both numbers are equal here, so PK14 keeps the same number. What changes is that
-                ' BQ14 takes BQ15's quantity. Example: PK14="K" with BQ14=2, and PK15="K" with
-                ' BQ15=6. The result is PK14="K" with BQ14=6.
+                ' Both numbers are equal here, so PK14 keeps the same number, and BQ14 keeps its
+                ' own quantity. Example: PK14="K" with BQ14=2, and PK15="K" with
+                ' BQ15=6. The result is PK14="K" with BQ14=2.
                 Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
-                Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
 
                 ' Slot 15 is cleared to an empty number and a zero quantity, so the matched pair
                 ' leaves one entry.
