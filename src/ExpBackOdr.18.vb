@@ -345,6 +345,7 @@ Partial Public Class ExpBackOdr
                     PINO = ODCHKPINO
                     Text = " *********  系統開啟檔案  ************ " + PINO
                     CallLodrQtFile()
+                    AllShip = "Y"
                     TAMT = 0
                     TCOST = 0
                     TMEA = 0
