@@ -53,7 +53,7 @@ Partial Public Class ExpBackOdr
                     ' the stored price, so it matches the printed price times the printed
                     ' quantity. For example, with QUP 12.346, QTY 10 and TSHQTY 4 at two decimals:
                     ' 12.35 × 6 = 74.10.
-                    SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "##########")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
+                    SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "#########0")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci1.Checked = True Then
                     SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "#######0.0")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci3.Checked = True Then
@@ -378,7 +378,7 @@ Partial Public Class ExpBackOdr
             If OptDci0.Checked = True Then
                 ' The amount uses the rounded unit price, so the printed amount equals the printed
                 ' price times the remaining quantity QTY − TSHQTY.
-                SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "##########")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
+                SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "#########0")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
             ElseIf OptDci1.Checked = True Then
                 SAMT = CDbl(Format(ProSinMdl01.Rs1.Fields("QUP").Value, "#######0.0")) * (ProSinMdl01.Rs1.Fields("QTY").Value - ProSinMdl01.Rs1.Fields("TSHQTY").Value)
             ElseIf OptDci3.Checked = True Then
