@@ -28,7 +28,7 @@ Partial Class ExpBackOdr
             End If
 
             If Para2 = "DL" Then
-                MsgBox("你確定要刪除這筆資料 !", vbYesNo)   'NO WORK
+                If MsgBox("你確定要刪除這筆資料 !", vbYesNo) <> vbYes Then Exit Sub
                 Dim N As Integer
                 Dim NnYesOrNo As Boolean
                 NnYesOrNo = True
@@ -304,7 +304,7 @@ Partial Class ExpBackOdr
             Text412.MaxLength = 20
             Text413.MaxLength = 20
             LblExp4.Visible = True
-            LblExp4.Top = Label311.Top + Label311.Height
+            LblExp4.Top = Label313.Top + Label313.Height
             LblExp4.Left = ScrRate2 * 0
             LblExp4.Height = ScrRate * 290
             LblExp4.Width = ScrRate2 * 9500
@@ -313,9 +313,9 @@ Partial Class ExpBackOdr
             ' packing-note lines.
             For TmpJ = 14 To 18
                 Me.Controls("Label3" & CStr(TmpJ)).Visible = True
-                ' The five note rows start 300 units below the last mark row, Label311. Row 16,
-                ' for example, is at Label311 bottom + ScrRate * (300 + 2 * 290).
-                Me.Controls("Label3" & CStr(TmpJ)).Top = ScrRate * 300 + Label311.Top + Label311.Height + ScrRate * (TmpJ - 14) * 290
+                ' The five note rows start 300 units below the last mark row, Label313. Row 16,
+                ' for example, is at Label313 bottom + ScrRate * (300 + 2 * 290).
+                Me.Controls("Label3" & CStr(TmpJ)).Top = ScrRate * 300 + Label313.Top + Label313.Height + ScrRate * (TmpJ - 14) * 290
                 Me.Controls("Label3" & CStr(TmpJ)).Left = ScrRate2 * 50
                 Me.Controls("Label3" & CStr(TmpJ)).Height = ScrRate * 290
                 Me.Controls("Label3" & CStr(TmpJ)).Width = ScrRate2 * 450
