@@ -173,9 +173,9 @@ Partial Public Class ExpBackOdr
                 Printer.CurrentY = CY
                 Printer.DrawWidth = 8
                 ' The underline runs 80 twips past each end of the title. For a title 150 pixels
-                ' wide starting at x = 400, it goes from 320 to 320 + 2250 + 80 = 2650.
+                ' wide starting at x = 400, it goes from 320 to 320 + 2250 + 160 = 2730.
                 CX = Printer.CurrentX - 80
-                TX = CX + (g.MeasureString(PIQTTLE, XFont).Width * 15) + 80
+                TX = CX + (g.MeasureString(PIQTTLE, XFont).Width * 15) + 160
                 Printer.Line(CX, CY, TX, CY, -1, False, False)
                 PAGEREST = PAGEREST - 8
                 CY = 8 + CY
@@ -241,7 +241,7 @@ Partial Public Class ExpBackOdr
                 Printer.CurrentY = CY
                 Printer.DrawWidth = 8
                 CX = Printer.CurrentX - 80
-                TX = CX + (g.MeasureString(PIQTTLE, XFont).Width * 15) + 80
+                TX = CX + (g.MeasureString(PIQTTLE, XFont).Width * 15) + 160
                 Printer.Line(CX, CY, TX, CY, -1, False, False)
                 PAGEREST = PAGEREST - 8
                 CY = 8 + CY
