@@ -47,7 +47,7 @@ Partial Public Class ExpBackOdr
                         ' multiplied by QTY, so the amount always equals the printed unit price
                         ' times the quantity. For example, UP 1.236 with the default two decimals
                         ' becomes "1.24", and 1.24 × 10 gives SAMT 12.4, printed as "12.40".
-                        SAMT = CDbl(Format(Rs1.Fields("UP").Value, "##########")) * Rs1.Fields("QTY").Value
+                        SAMT = CDbl(Format(Rs1.Fields("UP").Value, "#########0")) * Rs1.Fields("QTY").Value
                     Else
                         If OptDci1.Checked = True Then
                             SAMT = CDbl(Format(Rs1.Fields("UP").Value, "#######0.0")) * Rs1.Fields("QTY").Value
@@ -188,7 +188,7 @@ Partial Public Class ExpBackOdr
                             Else
                                 DESVAR1 = "DES" & Format(FldNbr, "##")
                             End If
-                            If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                            If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                                 If FldNbr < TtlLin Then
                                     FLD4 = Rs1.Fields(DESVAR1).Value
                                     FLD5 = ""
@@ -390,11 +390,12 @@ Partial Public Class ExpBackOdr
                 Printer.Line(FldPnt5, CY, FldPnt5, CY + LINH)
                 Printer.Line(FldPnt6, CY, FldPnt6, CY + LINH)
                 Printer.Line(FldPnt7, CY, FldPnt7, CY + LINH)
-                XFont = New Drawing.Font("TIMES NEW ROMAN", 11)
+                XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
+                FldNbr = 1
                 Printer.FontSize = FONTSZ
                 Printer.FontBold = False
                 If OptDci0.Checked = True Then
-                    SAMT = CDbl(Format(Rs1.Fields("UP").Value, "##########")) * Rs1.Fields("QTY").Value
+                    SAMT = CDbl(Format(Rs1.Fields("UP").Value, "#########0")) * Rs1.Fields("QTY").Value
                 Else
                     If OptDci1.Checked = True Then
                         SAMT = CDbl(Format(Rs1.Fields("UP").Value, "#######0.0")) * Rs1.Fields("QTY").Value
