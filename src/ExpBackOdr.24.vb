@@ -21,7 +21,7 @@ Partial Public Class ExpBackOdr
             ' CurrentY back to CY + 30 so that all headings share one row.
             Printer.CurrentY = CY + 30
             If FldLen1 + EaMLen * 2 >= g.MeasureString("序號", XFont).Width * 15 Then
-                Printer.CurrentX = FldPnt1 + Int((FldLen1 + 2 * EaMLen - g.MeasureString("REC.", XFont).Width * 15) / 2)
+                Printer.CurrentX = FldPnt1 + Int((FldLen1 + 2 * EaMLen - g.MeasureString("序號", XFont).Width * 15) / 2)
                 Printer.Print("序號")
             Else
                 ' Fit rule: the label's MeasureString width times 15 must not exceed the field
@@ -167,7 +167,7 @@ Partial Public Class ExpBackOdr
             End If
             Printer.CurrentY = CY + 30
             If FldLen4 + EaMLen * 2 >= g.MeasureString("產品說明", XFont).Width * 15 Then
-                Printer.CurrentX = FldPnt4 + Int((FldLen4 + 2 * EaMLen - g.MeasureString("DESCRIPTION", XFont).Width * 15) / 2)
+                Printer.CurrentX = FldPnt4 + Int((FldLen4 + 2 * EaMLen - g.MeasureString("產品說明", XFont).Width * 15) / 2)
                 Printer.Print("產品說明")
             Else
                 If FldLen4 + EaMLen * 2 >= g.MeasureString("Description", XFont).Width * 15 Then
@@ -227,6 +227,7 @@ Partial Public Class ExpBackOdr
                         End If
                     End If
                 End If
+            End If
                 ' For print form "ODPRNT" the last heading is the factory code; any other form
                 ' gets the packing heading. The comparison is exact, so case and spacing must
                 ' match.
@@ -248,25 +249,25 @@ Partial Public Class ExpBackOdr
                     PAGEREST -= LINH
                 Else
                     Printer.CurrentY = CY + 30
-                    If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("SUB TOTAL", XFont).Width * 15 Then
-                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("SUB TOTAL", XFont).Width * 15) / 2)
+                    If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("CARTON/CFT '", XFont).Width * 15 Then
+                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("CARTON/CFT '", XFont).Width * 15) / 2)
                         Printer.Print("CARTON/CFT '")
                     Else
-                        If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("Sub Total", XFont).Width * 15 Then
-                            Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("Sub Total", XFont).Width * 15) / 2)
+                        If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("Carton/Cft '", XFont).Width * 15 Then
+                            Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("Carton/Cft '", XFont).Width * 15) / 2)
                             Printer.Print("Carton/Cft '")
                         Else
-                            If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("S/TOTAL", XFont).Width * 15 Then
-                                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("S/TOTAL", XFont).Width * 15) / 2)
+                            If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("CTN/CFT '", XFont).Width * 15 Then
+                                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("CTN/CFT '", XFont).Width * 15) / 2)
                                 Printer.Print("CTN/CFT '")
                             Else
-                                If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("S/Total", XFont).Width * 15 Then
-                                    Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("S/Total", XFont).Width * 15) / 2)
+                                If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("Ctn/Cft '", XFont).Width * 15 Then
+                                    Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("Ctn/Cft '", XFont).Width * 15) / 2)
                                     Printer.Print("Ctn/Cft '")
                                 Else
 
-                                    If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("TOTAL", XFont).Width * 15 Then
-                                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("TOTAL", XFont).Width * 15) / 2)
+                                    If FldLen8 + FldLen9 + EaMLen * 2 >= g.MeasureString("PK'G", XFont).Width * 15 Then
+                                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + 2 * EaMLen - g.MeasureString("PK'G", XFont).Width * 15) / 2)
                                         Printer.Print("PK'G")
                                     Else
                                         Printer.CurrentX = FldPnt7
@@ -281,7 +282,6 @@ Partial Public Class ExpBackOdr
                     ' Same one-line deduction for the heading row as in the factory-code branch.
                     PAGEREST -= LINH
                 End If
-            End If
 
 
         End If
@@ -463,6 +463,7 @@ Partial Public Class ExpBackOdr
                     Printer.CurrentX = FldPnt6 + Int((FldLen7 + FldLen9 + 2 * EaMLen - g.MeasureString("Prc", XFont).Width * 15) / 2)
                     Printer.Print("Prc")
                 End If
+            End If
 
                 Printer.CurrentY = CY + 30
                 ' The total heading narrows through SUB TOTAL, S/TOTAL, S/Total and TOTAL, each
@@ -493,8 +494,6 @@ Partial Public Class ExpBackOdr
 
 
                 PAGEREST -= LINH
-                PAGEREST -= LINH
-            End If
         End If
     End Sub
 
