@@ -37,6 +37,7 @@ Partial Public Class ExpBackOdr
                 FldLen7 = 0         '單價  
                 FldLen8 = 0         '金額
                 FldLen9 = 0
+                FldLen10 = 0
                 FldChr1 = 0
 
                 FldChr5 = 0
@@ -189,7 +190,7 @@ Partial Public Class ExpBackOdr
                 DifLen = 11400 - TtlWidth - 20
 
                 If DifLen >= 14 Then
-                    If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False Then
+                    If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False And OptNbr4.Checked = False Then
                         ' The slack is shared across 8 columns when a third number column is
                         ' shown, and across 7 otherwise. For example, 1380 / 8 gives an EaMLen of
                         ' 172.
@@ -213,7 +214,7 @@ Partial Public Class ExpBackOdr
             FldChr2 = (FldLen2 + EaMLen) / 129.17118
             ' This is the same test as the slack split, so column C is zero-width whenever only
             ' one number column is used.
-            If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False Then
+            If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False And OptNbr4.Checked = False Then
                 FldChr3 = (FldLen3 + EaMLen) / 129.17118
             Else
                 FldChr3 = 0
