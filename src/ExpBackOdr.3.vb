@@ -160,7 +160,7 @@ Partial Public Class ExpBackOdr
         Else
             Me.Text = "開啟檔案 P/I... "
             ' Outside ODCHK, TempMdb and TempsqlStr keep whatever values they held before.
-            If Para = "ODCHK" Then
+            If Para = "ODCHK" Or Para = "VSODR" Then
                 TempMdb = OPIDIR & PINO & ".MDB"
                 TempsqlStr = "TABLE1"
             End If
@@ -222,7 +222,9 @@ Partial Public Class ExpBackOdr
         ' Rs1 and Conn1 are reused below for the packing file, so the order file opened in them is
         ' closed first.
         Rs1.Close()
-        Conn1.Close()
+        If GoVer <> "LOCAL" And Version <> "NOTE" Then
+            Conn1.Close()
+        End If
         RsOp1 = "N"
         PKNO = "1" & PINO
         ' Any earlier packing file for this order is deleted, so the list is rebuilt from the
@@ -285,6 +287,12 @@ Partial Public Class ExpBackOdr
                 Rs5.MoveNext()
             End If
         End While
+        Rs1.Close()
+        Conn1.Close()
+        RsOp1 = "N"
+        Rs5.Close()
+        Conn5.Close()
+        RsOp5 = "N"
         MsgBox("收付用自動裝箱單已經做好了 !!")
     End Sub
 End Class
