@@ -26,9 +26,8 @@ Partial Public Class ExpBackOdr
                     ' multiplied by the open quantity (QTY minus TSHQTY). This keeps the amount
                     ' equal to the price the sheet shows times the quantity. Example: QUP 12.346
                     ' at two decimals becomes 12.35, and 12.35 × 60 gives 741.00 rather than
-                    ' 740.76. With no decimals, a price below 0.5 formats to an empty string, and
-                    ' CDbl cannot convert that.
-                    SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
+                    ' 740.76. With no decimals, a price below 0.5 rounds to 0.
+                    SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "#########0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
                 Else
                     If OptDci1.Checked = True Then
                         SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "#######0.0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
@@ -503,7 +502,7 @@ Partial Public Class ExpBackOdr
             If OptDci0.Checked = True Then
                 ' Same order of steps as in the full pass: round the price to the chosen decimals
                 ' first, then multiply by QTY minus TSHQTY.
-                SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
+                SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "#########0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
             Else
                 If OptDci1.Checked = True Then
                     SAMT = CDbl(Format(Rs1.Fields("QUP").Value, "#######0.0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
