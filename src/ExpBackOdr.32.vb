@@ -204,7 +204,7 @@ Partial Public Class ExpBackOdr
                     ' B, C and D take a full share and E to J take half a share each: 7 shares
                     ' when column C holds a second number, otherwise 6. For example, 582 spare
                     ' over 7 shares gives Int(582/7/2) = 41.
-                    If Not OptNbr10.Checked = True And Not OptNbr0.Checked = True And Not OptNbr1.Checked = True And Not OptNbr2.Checked = True And Not OptNbr3.Checked = True Then
+                    If Not OptNbr10.Checked = True And Not OptNbr0.Checked = True And Not OptNbr1.Checked = True And Not OptNbr2.Checked = True And Not OptNbr3.Checked = True And Not OptNbr4.Checked = True Then
                         EaMLen = Int(DifLen / 7 / 2)
                     Else
                         EaMLen = Int(DifLen / 6 / 2)
@@ -227,7 +227,7 @@ Partial Public Class ExpBackOdr
             FldChr2 = (Fldlen2 + EaMLen) / 129.17118
             ' This must use the same option test as the share count above, or column C would get
             ' padding that was never budgeted.
-            If Not OptNbr10.Checked = True And Not OptNbr0.Checked = True And Not OptNbr1.Checked = True And Not OptNbr2.Checked = True And Not OptNbr3.Checked = True Then
+            If Not OptNbr10.Checked = True And Not OptNbr0.Checked = True And Not OptNbr1.Checked = True And Not OptNbr2.Checked = True And Not OptNbr3.Checked = True And Not OptNbr4.Checked = True Then
                 FldChr3 = (Fldlen3 + EaMLen) / 129.17118
             Else
                 FldChr3 = 0
