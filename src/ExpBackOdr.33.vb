@@ -28,8 +28,8 @@ Partial Public Class ExpBackOdr
                     ' multiplication, so the amount matches the unit price printed in column H.
                     ' Example: CST 12.346 with two decimals gives "12.35". With QTY 10 and TSHQTY
                     ' 4 the result is 12.35 * 6 = 74.1. The multiplication turns the formatted
-                    ' string back into a number.
-                    SAMT = Format(Rs1.Fields("CST").Value, "##########") * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
+                    ' string back into a number, and Val reads an empty string as zero.
+                    SAMT = Val(Format(Rs1.Fields("CST").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci1.Checked Then
                     SAMT = Format(Rs1.Fields("CST").Value, "#######0.0") * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci3.Checked Then
