@@ -179,6 +179,7 @@ Partial Public Class ExpBackOdr
                 ' number.
                 If Text10.Text = 0 Then
                     Rs1.Fields("PK1").Value = Text11.Text 'PK-1
+                    Text10.Text = Text11.Text
                 End If
                 ' Carton count is PK-2 minus PK-1 plus one. For example, PK-1 = 5, PK-2 = 8 and 12
                 ' per carton gives CTN1 = 4 and Q = 48. The same count feeds PKITMQTY and TTPKG.
