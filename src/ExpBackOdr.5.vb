@@ -87,7 +87,7 @@ Partial Public Class ExpBackOdr
                         Me.Controls("TxtNbr" & T1 + 1).Focus()
                         T1 = T1 + 1
                     Else
-                        If T1 = 1 Then
+                        If T1 = 3 Then
                             TxtNbr0.Focus()
                             T1 = 0
                         End If
@@ -129,6 +129,7 @@ Partial Public Class ExpBackOdr
                                     Rs2.Seek(Trim(TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
                                         Rs2.MovePrevious()
+                                        If Rs2.BOF Then Rs2.MoveFirst()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
@@ -213,7 +214,11 @@ Partial Public Class ExpBackOdr
                                     Rs1.Requery()
                                     Rs1.Index = "ITMREC"
                                     ' CDbl raises an exception when the box holds text that is not
-                                    ' a number.
+                                    ' a number, so such text is turned away first.
+                                    If Not IsNumeric(TxtNbr5.Text) Then
+                                        MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")
+                                        Exit Sub
+                                    End If
                                     Rs1.Seek(CDbl(TxtNbr5.Text), SeekEnum.adSeekFirstEQ)
                                     If Not Rs1.EOF Then
                                         PageBeginItem = Rs1.Fields("ITMREC").Value
