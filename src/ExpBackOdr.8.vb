@@ -357,7 +357,12 @@ Partial Public Class ExpBackOdr
             End If
         Else
             Rs1.MovePrevious()
-            PageEndItem = Rs1.Fields("ITMREC").Value
+            If Rs1.Index = "FCTY" Then
+                PageEndItem = Rs1.Fields("FCTY").Value
+                PageEndRec = Rs1.Fields("ITMREC").Value
+            Else
+                PageEndItem = Rs1.Fields("ITMREC").Value
+            End If
             GG = "0" '前一項次
             FieldValueAdd()
         End If
