@@ -287,6 +287,7 @@ Partial Public Class ExpBackOdr
             ' the first row of the next.
             PageEndItem = Rs1.Fields("ITMREC").Value
         Else
+            Rs1.MovePrevious()
             GG = "0"
             FieldValueAdd()
             PageEndItem = Rs1.Fields("ITMREC").Value
@@ -402,7 +403,7 @@ Partial Public Class ExpBackOdr
                 MsgBox("Not FOUND, Not CHANGE !")
                 If Rs1.Index = "FCTY" Then
                     PageBeginItem = PageBeginItem
-                    PageBgnRec = Rs1.Fields("ITMREC").Value
+                    PageBgnRec = PageBgnRec
                 Else
                     PageBeginItem = PageBeginItem
                 End If
