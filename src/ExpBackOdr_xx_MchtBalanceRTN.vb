@@ -23,7 +23,12 @@ Partial Public Class ExpBackOdr
                         Trim(Rs3.Fields("PK07").Value) = Trim(ExpTableStru.PKNO) Or
                         Trim(Rs3.Fields("PK08").Value) = Trim(ExpTableStru.PKNO) Or
                         Trim(Rs3.Fields("PK09").Value) = Trim(ExpTableStru.PKNO) Or
-                        Trim(Rs3.Fields("PK10").Value) = Trim(ExpTableStru.PKNO) Then
+                        Trim(Rs3.Fields("PK10").Value) = Trim(ExpTableStru.PKNO) Or
+                        Trim(Rs3.Fields("PK11").Value) = Trim(ExpTableStru.PKNO) Or
+                        Trim(Rs3.Fields("PK12").Value) = Trim(ExpTableStru.PKNO) Or
+                        Trim(Rs3.Fields("PK13").Value) = Trim(ExpTableStru.PKNO) Or
+                        Trim(Rs3.Fields("PK14").Value) = Trim(ExpTableStru.PKNO) Or
+                        Trim(Rs3.Fields("PK15").Value) = Trim(ExpTableStru.PKNO) Then
                 ' Each slot is tested on its own, so a packing number listed in several slots
                 ' zeroes all of them.
                 If Trim(Rs3.Fields("PK01").Value) = Trim(ExpTableStru.PKNO) Then Rs3.Fields("BQ01").Value = 0
