@@ -21,6 +21,7 @@ Partial Module ExpBrarorexA
             ' separate connection.
             Cat.Create(strConn)
             ' The catalog used for Create is released before the file is reopened below.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
             ' HaveMdb records whether the file was just created ("N") or already existed ("Y"),
             ' and chooses between building the table from scratch and repairing an older layout.
@@ -267,11 +268,11 @@ Partial Module ExpBrarorexA
             ' along with its rows.
             If CC = "HAVETABLE1" And BB = "HAVEPINO" Then
                 For N22 As Integer = 0 To Cat.Tables.Count - 1
-                    AA = Cat.Tables.Item(N22).Name : If Trim(AA) = Trim(PINO) Then : Cat.Tables.Delete(PINO) : End If
+                    AA = Cat.Tables.Item(N22).Name : If Trim(AA) = Trim(PINO) Then : Cat.Tables.Delete(PINO) : Exit For : End If
                 Next N22
             ElseIf BB = "HAVEPINO" And CC = "" Then
                 For N22 As Integer = 0 To Cat.Tables.Count - 1
-                    AA = Cat.Tables.Item(N22).Name : If Trim(AA) = PINO Then : Cat.Tables(PINO).Name = "TABLE1" : End If
+                    AA = Cat.Tables.Item(N22).Name : If Trim(AA) = Trim(PINO) Then : Cat.Tables(N22).Name = "TABLE1" : End If
                 Next N22
             End If
             ' The tables are scanned again because the delete or rename above may have changed
@@ -516,7 +517,12 @@ Partial Module ExpBrarorexA
             End If
             ' This runs for both outcomes of the repair branch: an existing TABLE1 and a freshly
             ' built one.
-            CatConn.Close() : CatConn = Nothing : Cat = Nothing
+            If DD = "HAVETABLE" Then
+                CType(Cat.ActiveConnection, ADODB.Connection).Close()
+            Else
+                CatConn.Close()
+            End If
+            CatConn = Nothing : Cat = Nothing
 
         End If
     End Sub
