@@ -14,6 +14,7 @@ Partial Module ExpBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            Cat.ActiveConnection.Close()
             Cat = Nothing
         End If
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ExpTableStru.DbsName & ";"
@@ -130,8 +131,12 @@ Partial Module ExpBrarorexA
             If DD = 66 Then
                 ' Appending through the catalog alters the table already stored in the file. The
                 ' temporary connection was closed first, so it holds no lock on the table.
-                Cat.Tables("QTRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
-                Cat.Tables("QTRECORD").Columns("INSUR").Properties("Jet OLEDB:allow zero length").Value = -1
+                Dim colInsur As New ADOX.Column
+                colInsur.Name = "INSUR"
+                colInsur.Type = ADOX.DataTypeEnum.adDouble
+                colInsur.DefinedSize = 8
+                colInsur.Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("QTRECORD").Columns.Append(colInsur)
             End If
             '----------------------------------------------------
             tbl = Nothing
