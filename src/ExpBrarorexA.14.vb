@@ -115,6 +115,7 @@ Partial Module ExpBrarorexA
         tbl.Indexes.Append("FCTY", "FCTY")
 
         Cat.Tables.Append(tbl)
+        Dim NewTbl1 As Boolean = (Err.Number = 0)
         ' This error code is the one treated as TABLE1 already being present. In that case only a
         ' missing FBND is added before leaving.
         If Err.Number = &H80040E3F Then
@@ -150,7 +151,7 @@ Partial Module ExpBrarorexA
 
         ' Any other Append outcome ends up here. The tables are re-read through a fresh catalog.
         Cat = New ADOX.Catalog
-        Cat.ActiveConnection = "Provider=Microsoft.Jet.Oledb.4.0;data source=" & DbsNameA & ";Jet OLEDB:Database Password=" & PSWD & ";"
+        Cat.ActiveConnection = CatConn
 
         BB = ""
         CC = ""
@@ -161,14 +162,20 @@ Partial Module ExpBrarorexA
             If Trim(AA) = "TABLE1" Then CC = "HAVETABLE1"
         Next
 
-        ' When both exist, TABLE1 is kept and the older PINO table is dropped.
+        ' When both exist and TABLE1 was only just created, it is dropped and the older PINO table
+        ' becomes TABLE1. Otherwise TABLE1 is kept and the older PINO table is dropped.
         If CC = "HAVETABLE1" And BB = "HAVEPINO" Then
-            For n As Integer = 0 To Cat.Tables.Count - 1
-                AA = Cat.Tables(n).Name
-                If Trim(AA) = Trim(PINO) Then
-                    Cat.Tables.Delete(PINO)
-                End If
-            Next
+            If NewTbl1 Then
+                Cat.Tables.Delete("TABLE1")
+                Cat.Tables(PINO).Name = "TABLE1"
+            Else
+                For n As Integer = 0 To Cat.Tables.Count - 1
+                    AA = Cat.Tables(n).Name
+                    If Trim(AA) = Trim(PINO) Then
+                        Cat.Tables.Delete(PINO)
+                    End If
+                Next
+            End If
         ElseIf BB = "HAVEPINO" And CC = "" Then
             For n As Integer = 0 To Cat.Tables.Count - 1
                 AA = Cat.Tables(n).Name
@@ -202,6 +209,7 @@ Partial Module ExpBrarorexA
         Else ''Create TABLE1
             ' TABLE1 is still missing, so it is created with the same definition as above.
             Cat = New ADOX.Catalog
+            CatConn.Close()
             CatConn = New ADODB.Connection
             CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsNameA & ";Jet OLEDB:Database Password=" & PSWD & ";")
             Cat.ActiveConnection = CatConn
