@@ -26,6 +26,7 @@ Partial Module ExpBrarorexA
 			
 			
 			
+			Cat.ActiveConnection.Close()
 			' Releases the creating catalog before the file is opened again through its own
 			' connection.
 			Cat = Nothing
