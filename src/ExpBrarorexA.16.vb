@@ -81,9 +81,9 @@ Partial Module ExpBrarorexA
         ElseIf InStr(1, MDATE, "2003") Then
             YEARSTR = "2003"
         Else
-            ' Any year outside 2003 to 2012, or none at all, ends up as "0" rather than a
-            ' four-digit value.
-            YEARSTR = "0"
+            ' Any year outside 2003 to 2012 is taken from the first standalone four-digit number,
+            ' and no year at all ends up as "0" rather than a four-digit value.
+            YEARSTR = FourDigitYear(MDATE)
         End If
 
         If CaseType = "RT" Then Exit Sub
@@ -128,7 +128,7 @@ Partial Module ExpBrarorexA
             DATESTR = "18"
         ElseIf InStr(1, MDATE, " 19") <> 0 Or InStr(1, MDATE, ".19") <> 0 Or InStr(1, MDATE, " 19,") <> 0 Then
             DATESTR = "19"
-        ElseIf InStr(1, MDATE, " 20") <> 0 Or InStr(1, MDATE, ".20") <> 0 Or InStr(1, MDATE, " 20,") <> 0 Then
+        ElseIf ((MDATE & " ") Like "* 20[!0-9]*") Or InStr(1, MDATE, ".20") <> 0 Or InStr(1, MDATE, " 20,") <> 0 Then
             DATESTR = "20"
         ElseIf InStr(1, MDATE, " 21") <> 0 Or InStr(1, MDATE, ".21") <> 0 Or InStr(1, MDATE, " 21,") <> 0 Then
             DATESTR = "21"
@@ -157,4 +157,12 @@ Partial Module ExpBrarorexA
             DATESTR = "0"
         End If
     End Sub
+
+    Private Function FourDigitYear(ByVal s As String) As String
+        Dim padded As String = " " & s & " "
+        For i As Integer = 1 To Len(padded) - 5
+            If Mid$(padded, i, 6) Like "[!0-9]####[!0-9]" Then Return Mid$(padded, i + 1, 4)
+        Next
+        Return "0"
+    End Function
 End Module
