@@ -15,8 +15,8 @@ Partial Module ExpBrarorexA
             If Len(Trim(ExpTableStru.MDATE)) = 11 Then
                 YEARSTR = Mid(ExpTableStru.MDATE, 1, 4)
                 MONTHSTR = Mid(ExpTableStru.MDATE, 6, 2)
-                ' The day is taken from Today, not from MDATE.
-                DATESTR = Mid(Today, 9, 2)
+                ' The day is read at positions 9 to 10 of MDATE.
+                DATESTR = Mid(ExpTableStru.MDATE, 9, 2)
             Else
                 If Len(Trim(ExpTableStru.MDATE)) = 10 Then
                     YEARSTR = Mid(ExpTableStru.MDATE, 1, 4)
@@ -26,16 +26,21 @@ Partial Module ExpBrarorexA
                     If Len(Trim(ExpTableStru.MDATE)) = 9 Then
                         YEARSTR = Mid(ExpTableStru.MDATE, 1, 4)
                         ' Nine characters, e.g. "2010/12/5" gives month "12", day "05", and
-                        ' "2010/1/15" gives month "01", day "15". Without a slash only the year is
-                        ' set.
+                        ' "2010/1/15" gives month "01", day "15". With dots, a three-digit Taiwan
+                        ' calendar year plus 1911 is read, e.g. "100.01.15" gives 2011, "01", "15".
+                        ' Otherwise only the year is set.
                         If InStr(1, ExpTableStru.MDATE, "/") <> 0 Or InStr(1, ExpTableStru.MDATE, "\") <> 0 Then
-                            If Mid(ExpTableStru.MDATE, 8, 1) = "/" Then
+                            If Mid(ExpTableStru.MDATE, 8, 1) = "/" Or Mid(ExpTableStru.MDATE, 8, 1) = "\" Then
                                 MONTHSTR = Mid(ExpTableStru.MDATE, 6, 2)
                                 DATESTR = "0" & Mid(ExpTableStru.MDATE, 9, 1)
                             Else
                                 MONTHSTR = "0" & Mid(ExpTableStru.MDATE, 6, 1)
                                 DATESTR = Mid(ExpTableStru.MDATE, 8, 2)
                             End If
+                        ElseIf InStr(1, ExpTableStru.MDATE, ".") <> 0 Then
+                            YEARSTR = Format(Mid(ExpTableStru.MDATE, 1, 3) + 1911, "0000")
+                            MONTHSTR = Mid(ExpTableStru.MDATE, 5, 2)
+                            DATESTR = Mid(ExpTableStru.MDATE, 8, 2)
                         End If
                     Else
                         If Len(Trim(ExpTableStru.MDATE)) = 8 Then
