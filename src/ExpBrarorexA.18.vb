@@ -27,8 +27,9 @@ Partial Module ExpBrarorexA
                      "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
-            ' Releasing the catalog after Create lets its connection go before the file is opened
+            ' Closing the catalog's connection after Create lets the file go before it is opened
             ' again below.
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' The path is built again here and must stay equal to DbsName. If the file is open
@@ -39,6 +40,7 @@ Partial Module ExpBrarorexA
                         "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
