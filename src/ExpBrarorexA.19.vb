@@ -22,6 +22,7 @@ Partial Module ExpBrarorexA
                            "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -182,6 +183,7 @@ Partial Module ExpBrarorexA
                            "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
 
         Else
@@ -195,6 +197,7 @@ Partial Module ExpBrarorexA
                            "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
 
         End If
@@ -330,6 +333,7 @@ Partial Module ExpBrarorexA
                            "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New CatalogClass
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
