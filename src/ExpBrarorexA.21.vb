@@ -2,6 +2,8 @@ Partial Module ExpBrarorexA
 #Region "CLASSIFICATION FILE"
     Public Sub ClassificationFile()
         Dim I As Integer
+        Dim ErrNum As Integer
+        Dim ErrDesc As String = ""
         '
         DbsName = OperDir & "BIGCLASS.MDB"
         TblName = "TABLE1"
@@ -14,6 +16,7 @@ Partial Module ExpBrarorexA
                         "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         '
@@ -82,6 +85,7 @@ Partial Module ExpBrarorexA
         Cat.Tables.Append(tbl)
         '
         If Err.Number = -2147217857 Then
+            Err.Clear()
             tbl = Nothing
             FF1 = ""
             For I = 0 To Cat.Tables("TABLE1").Columns.Count - 1
@@ -137,20 +141,27 @@ Partial Module ExpBrarorexA
                 End With
             End If
             FF1 = ""
+            ErrNum = Err.Number
+            ErrDesc = Err.Description
             CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
+            On Error GoTo 0
+            If ErrNum <> 0 Then Err.Raise(ErrNum, , ErrDesc)
             ' An existing table leaves here, so FirstOPenFile runs only when the append did not
             ' raise this error.
             Exit Sub
         End If
         '
+        ErrNum = Err.Number
+        ErrDesc = Err.Description
         tbl = Nothing
         CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
-        ' This runs when the table was just created, or when an error other than the one checked
-        ' above was raised.
+        On Error GoTo 0
+        If ErrNum <> 0 Then Err.Raise(ErrNum, , ErrDesc)
+        ' This runs only when the table was just created.
         FirstOPenFile()
     End Sub
 #End Region
