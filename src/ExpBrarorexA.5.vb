@@ -29,6 +29,7 @@ Partial Module ExpBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' The catalog used to create the file is released, and a separate connection is opened
             ' below to work on the tables.
             Cat = Nothing
@@ -43,7 +44,8 @@ Partial Module ExpBrarorexA
 
         ' From here to the end of the procedure every runtime error is swallowed and execution
         ' continues with the next statement. Errors from opening the file above still reach the
-        ' caller, but a failed column add, delete or index append below leaves no trace.
+        ' caller, but a failed column add, delete or index append below leaves no trace. A failed
+        ' table create is raised to the caller further down.
         On Error Resume Next
 
         tbl = New ADOX.Table
@@ -292,10 +294,23 @@ Partial Module ExpBrarorexA
 
         Cat.Tables.Append(tbl)
 
+        Dim AppendErrNo As Integer = Err.Number
+        Dim AppendErrSrc As String = Err.Source
+        Dim AppendErrDesc As String = Err.Description
+        Err.Clear()
+        If AppendErrNo <> 0 AndAlso AppendErrNo <> &H80040E3F Then
+            tbl = Nothing
+            CatConn.Close()
+            CatConn = Nothing
+            Cat = Nothing
+            On Error GoTo 0
+            Err.Raise(AppendErrNo, AppendErrSrc, AppendErrDesc)
+        End If
+
         ' Creating the table doubles as the existence test. Only this error number leads to the
-        ' upgrade path. No error, or any other error, falls to the Else branch, which treats the
-        ' table as newly created.
-        If Err.Number = &H80040E3F Then ' Table is existed , check to add new field
+        ' upgrade path. Any other error is raised to the caller above; no error falls to the Else
+        ' branch, which treats the table as newly created.
+        If AppendErrNo = &H80040E3F Then ' Table is existed , check to add new field
 
             ' The table definition built above was not appended. It is dropped, and the existing
             ' table is changed in place.
