@@ -25,6 +25,7 @@ Partial Module ExpBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & ProSinMdl01.PSWD & ";"
             Cat = New Catalog()
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
@@ -498,6 +499,22 @@ Partial Module ExpBrarorexA
                 Cat.Tables("PIRECORD").Columns("SHIPOUTDATE").Properties("Jet OLEDB:allow zero length").Value = -1
 
 
+            End If
+            '--
+            FF1 = ""
+
+            For ii = 0 To Cat.Tables("PIRECORD").Columns.Count - 1
+                If Cat.Tables("PIRECORD").Columns(ii).Name = "OLN21" Then
+                    FF1 = "HAVE"
+                End If
+            Next
+            If FF1 <> "HAVE" Then
+                ' OLN21 to OLN50 are added together, keyed on OLN21 alone.
+                Dim kk As Integer
+                For kk = 21 To 50
+                    Cat.Tables("PIRECORD").Columns.Append("OLN" & kk, DataTypeEnum.adVarWChar, 80)
+                    Cat.Tables("PIRECORD").Columns("OLN" & kk).Properties("Jet OLEDB:allow zero length").Value = -1
+                Next kk
             End If
             '--delete 20070528
             FF1 = ""
