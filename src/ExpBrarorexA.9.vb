@@ -26,6 +26,7 @@ Partial Module ExpBrarorexA
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";" '建檔串
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' Releases the catalog used only for creating the file. The file is then reopened
             ' through an explicit connection that the catalog can share.
             Cat = Nothing '建立資料庫
@@ -264,7 +265,7 @@ Partial Module ExpBrarorexA
             For I As Integer = 0 To .Columns.Count - 1
                 ' Makes every field accept Null, so a row can be saved with only some fields
                 ' filled. Fields appended in the upgrade path get the zero-length setting instead
-                ' and are not passed through this loop.
+                ' (SHIPOUTDATE is also appended as nullable) and are not passed through this loop.
                 .Columns(I).Attributes = 2 'ADOX.ColumnAttributesEnum.adColNullable
             Next
             'TS_20130525_01
@@ -396,7 +397,11 @@ Partial Module ExpBrarorexA
                 Cat.Tables("PIRECORD").Columns("INSPECTER").Properties("Jet OLEDB:allow zero length").Value = -1
                 Cat.Tables("PIRECORD").Columns.Append("SHIPPING", ADOX.DataTypeEnum.adVarWChar, 15)
                 Cat.Tables("PIRECORD").Columns("SHIPPING").Properties("Jet OLEDB:allow zero length").Value = -1
-                Cat.Tables("PIRECORD").Columns.Append("SHIPOUTDATE", ADOX.DataTypeEnum.adDate, 10)
+                Dim colShipOut As New ADOX.Column
+                colShipOut.Name = "SHIPOUTDATE"
+                colShipOut.Type = ADOX.DataTypeEnum.adDate
+                colShipOut.Attributes = 2 'ADOX.ColumnAttributesEnum.adColNullable
+                Cat.Tables("PIRECORD").Columns.Append(colShipOut)
                 Cat.Tables("PIRECORD").Columns("SHIPOUTDATE").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
