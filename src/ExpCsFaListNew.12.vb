@@ -649,7 +649,7 @@ Partial Public Class ExpCsFaListNew
 
             Else
                 Rs1.MoveFirst()
-                If Trim(Rs1.Fields("CODE").Value) = "" Then
+                If IsDBNull(Rs1.Fields("CODE").Value) OrElse Trim(Rs1.Fields("CODE").Value) = "" Then
                     ' Delete(1) is adAffectCurrent, so only the row under the cursor is removed.
                     Rs1.Delete(1)
                     Rs1.Update()
