@@ -37,8 +37,13 @@ Partial Public Class ExpCsFaListNew
                                 PageBeginItem = PageBeginItem
                             End If
                         Else
-                            BigCHave = "N"
-                            MsgBox("大分類檔找不到此種系列的分類 ! 將當作新的分類進入資料編輯模式 !! ")
+                            Rs1.Seek(Trim(TxtNbr1.Text), ADODB.SeekEnum.adSeekAfterEQ)
+                            If Not Rs1.EOF AndAlso Mid(Rs1.Fields("CODE").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
+                                PageBeginItem = Rs1.Fields("CODE").Value
+                            Else
+                                BigCHave = "N"
+                                MsgBox("大分類檔找不到此種系列的分類 ! 將當作新的分類進入資料編輯模式 !! ")
+                            End If
                         End If
                     End If
                     ' "N" means no category starts with the text. On a miss, Para2 is set to "AD"
