@@ -133,6 +133,7 @@ Partial Public Class ExpCsFaListNew
                 PicItem.AutoSize = True
                 PicItem.SizeMode = PictureBoxSizeMode.Zoom
                 PicItem.BackColor = Color.White
+                If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                 PicItem.Image = ab
                 ' PICTOPON records whether a picture is on screen: "Y" after one is shown, "N"
                 ' when none was found.
@@ -157,6 +158,7 @@ Partial Public Class ExpCsFaListNew
                     PicItem.AutoSize = True
                     PicItem.SizeMode = PictureBoxSizeMode.Zoom
                     PicItem.BackColor = Color.White
+                    If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                     PicItem.Image = ab
                     PICTOPON = "Y"
 
@@ -179,6 +181,7 @@ Partial Public Class ExpCsFaListNew
                         PicItem.AutoSize = True
                         PicItem.SizeMode = PictureBoxSizeMode.Zoom
                         PicItem.BackColor = Color.White
+                        If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                         PicItem.Image = ab
                         PICTOPON = "Y"
 
