@@ -256,7 +256,7 @@ Partial Public Class ExpCsFaListNew
             End If
 
             '===========導師模式========導師模式可以點內定的預設值==================
-            If TutorStatus = "Y" Or ScreenTurns = "X" Then '舞程選項(新增/修補)
+            If TutorStatus = "Y" Or TutorStatus = "X" Then '舞程選項(新增/修補)
                 CmdDo.Cursor = Cursors.Hand
                 ' The pointer target is 100 right and 10 down from CmdDo's corner, taken before
                 ' CmdDo is moved further down below.
@@ -328,7 +328,7 @@ Partial Public Class ExpCsFaListNew
     ''' </summary>
     Public Sub XXY()
 
-        If IsDBNull(Rs11.Fields("ADD1").Value) = False Then
+        If IsDBNull(Rs3.Fields("ADD1").Value) = False Then
             Text40.Text = Rs3.Fields("ADD1").Value
             ' CHRTYPE must hold the trimmed address before ChrChk runs, since CCHI and CENG are
             ' read right after it.
