@@ -45,6 +45,7 @@ Partial Public Class ExpCsFaListNew
         Dim strFileName As String = "C:\01PICTEMP"
         Dim N1 As Integer = 1
         oXL = New Microsoft.Office.Interop.Excel.Application
+        Try
         oBook = oXL.Workbooks.Open(CHOFILE)
         oSheet = CType(oBook.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
         For Each oPicture In oSheet.Pictures
@@ -58,8 +59,10 @@ Partial Public Class ExpCsFaListNew
         Next
 
         oBook.Close()
+        Finally
         ' This sub never returns. The End statement after Quit stops the whole process.
         oXL.Quit()
+        End Try
         End
     End Sub
     Public Sub SavePicturesFromExcel()
@@ -70,6 +73,7 @@ Partial Public Class ExpCsFaListNew
         Dim picture As Microsoft.Office.Interop.Excel.Picture
         Dim directoryPath = "C:\path\to\your\folder"
 
+        Try
         xlWorkBook = xlApp.Workbooks.Open("C:\path\to\your\file.xlsx")
 
         xlWorkSheet = xlWorkBook.Sheets(1)
@@ -80,7 +84,9 @@ Partial Public Class ExpCsFaListNew
         Next
 
         xlWorkBook.Close(SaveChanges:=False)
+        Finally
         xlApp.Quit()
+        End Try
     End Sub
     Public Sub FctyNbrAdd()
         ControlHide() : ExpTableStru.OON = ""
