@@ -20,7 +20,7 @@ Partial Public Class ExpCsFaListNew
         If Para2 = "AD" Then
             ' ADODB Seek needs a recordset that has an index set. Finding no match leaves Rs1 at
             ' EOF, which is what selects the new-entry branch below.
-            Rs1.Seek(TxtNbr0.Text, SeekEnum.adSeekFirstEQ)
+            Rs1.Seek(Trim(TxtNbr0.Text), SeekEnum.adSeekFirstEQ)
             If Rs1.EOF Then
                 NewItem = "Y"
                 LblExp0.Visible = True
