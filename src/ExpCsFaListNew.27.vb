@@ -7,7 +7,7 @@ Partial Public Class ExpCsFaListNew
     ''' </summary>
     Sub FctyListSaveItemOld()
         If Trim(Text10.Text) <> "" Then
-            Rs1.Seek(Text10.Text)
+            Rs1.Seek(Trim(Text10.Text))
             ' EOF after Seek means no row matched the code, so a new row is added.
             If Rs1.EOF Then
                 Rs1.AddNew()
