@@ -113,6 +113,7 @@ Partial Public Class ExpCsFaListNew
 
         ' BeginShow "Y" means the first display, so the page starts at the first record. It is set
         ' to "N" so later calls seek PageBeginItem instead.
+        If RsAuto.BOF And RsAuto.EOF Then Exit Sub
         If BeginShow = "Y" Then  ''  用PageBeginItem顯示第一個畫面之第一筆
             RsAuto.MoveFirst()
             ' The index name is also used as a field name, so this reads the index key of the
