@@ -164,14 +164,16 @@ Partial Public Class ExpCsFaListNew
             End If
         End If
         If Para = "FALIST" Then
-            ' With an empty key, the first record in CODE order is deleted without testing its
-            ' fields. The list is then reshown with BeginShow set to "Y".
+            ' With an empty key, the first record in CODE order is deleted only when its CODE is
+            ' blank. The list is then reshown with BeginShow set to "Y".
             If Trim(TxtNbr0.Text) = "" Then
                 Rs1.Requery()
                 Rs1.Index = "CODE"
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
+                If Trim(Rs1.Fields("CODE").Value) = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                End If
                 BeginShow = "Y"
                 FctyListItemShow()
             Else
@@ -266,12 +268,14 @@ Partial Public Class ExpCsFaListNew
             Rs1.Index = "SASONBR"
 
             If Trim(TxtNbr0.Text) = "" Then
-                ' With an empty key, the first record in SASONBR order is deleted without testing
-                ' its fields, and the message is shown every time.
+                ' With an empty key, the first record in SASONBR order is deleted only when its
+                ' SASONBR is blank, and the message is shown only then.
                 Rs1.MoveFirst()
-                Rs1.Delete()
-                Rs1.Update()
-                MsgBox("SASO編號空白者一律刪除 !!")
+                If Trim(Rs1.Fields("SASONBR").Value) = "" Then
+                    Rs1.Delete()
+                    Rs1.Update()
+                    MsgBox("SASO編號空白者一律刪除 !!")
+                End If
                 Rs1.Requery()
                 Rs1.Index = "SASONBR"
 
