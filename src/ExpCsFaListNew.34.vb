@@ -523,6 +523,7 @@ Partial Public Class ExpCsFaListNew
                 End If
                 '第六結三排
                 Me.Controls("Text4" & (ez + 45)).Visible = True
+                If Para2 = "CK" Then Me.Controls("Text4" & (ez + 45)).Enabled = True
                 Me.Controls("Text4" & (ez + 45)).Top = ScrRate * 6000
                 Me.Controls("Text4" & (ez + 45)).Height = ScrRate * 300
                 If ez = 0 Then
@@ -591,7 +592,7 @@ NextLi:
         Cmd40.Top = ScrRate * 6400
         Cmd40.Left = Me.Left + ScrRate2 * 0
         Cmd40.Width = ScrRate2 * 4800
-        Cmd40.Height = ScrRate2 * 400
+        Cmd40.Height = ScrRate * 400
         Cmd40.ForeColor = Color.Red
         Cmd40.Text = "圖片作業"
 
