@@ -21,6 +21,7 @@ Partial Public Class ExpCsFaListNew
 
         ' Because both sides are trimmed, an edit that only adds or removes surrounding spaces
         ' counts as unchanged and takes the in-place path.
+        On Error GoTo Step1
         If Trim(MNBR) = Trim(ONBR) Then
             GoTo Step33
         End If
@@ -55,7 +56,7 @@ Partial Public Class ExpCsFaListNew
         ' If no row has ONBR, nothing is saved and the method only repositions and redisplays.
         If RsAuto.EOF = False Then
             ' This is the rename that the duplicate check above guards.
-            RsAuto("NBR").Value = Text40.Text
+            RsAuto("NBR").Value = MNBR
             RsAuto("OURNBR").Value = Text41.Text
             RsAuto("BRAND").Value = Text42.Text
             RsAuto("MODELA").Value = Text43.Text
@@ -932,7 +933,7 @@ Step33:
 ' control continues to Step2.
 Step1:
         ' This error number is reported and then handed to ExpOdrToHistory.RecLockRsAuto. Any
-        ' error number not tested here is passed over silently and still goes on to reposition and
+        ' other error number is reported as well, and control still goes on to reposition and
         ' redisplay.
         If Err.Number = -2147217887 Then
             MsgBox(Err.Number & "  " & Err.Description)
@@ -941,6 +942,8 @@ Step1:
             ' This message also states that the UPDATE did not finish, so the user knows the
             ' record may not hold the edited values.
             MsgBox(Err.Number & "  " & Err.Description & " UPDATE 動作未完成 !!!")
+        ElseIf Err.Number <> 0 Then
+            MsgBox(Err.Number & "  " & Err.Description)
         End If
 ' Both paths end here. The list is repositioned on whichever key it was browsing by, so the saved
 ' item is shown first.
