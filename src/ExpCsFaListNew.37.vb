@@ -135,7 +135,7 @@ Partial Public Class ExpCsFaListNew
 
                 Me.Controls("Text1" & Di).Visible = True
                 Me.Controls("Text1" & Di).Top = ScrRate * 400 + ScrRate * 300 * Di
-                Me.Controls("Text1" & Di).Left = Me.Left + Me.Controls("Label1" & Di).Left + Me.Controls("Label1" & Di).Width
+                Me.Controls("Text1" & Di).Left = Me.Controls("Label1" & Di).Left + Me.Controls("Label1" & Di).Width
                 Me.Controls("Text1" & Di).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & Di).Height = ScrRate * 300
             Else
@@ -147,7 +147,7 @@ Partial Public Class ExpCsFaListNew
 
                 Me.Controls("Text1" & Di).Visible = True
                 Me.Controls("Text1" & Di).Top = Me.Controls("Label1" & Di).Top
-                Me.Controls("Text1" & Di).Left = Me.Left + Me.Controls("Label1" & Di).Left + Me.Controls("Label1" & Di).Width
+                Me.Controls("Text1" & Di).Left = Me.Controls("Label1" & Di).Left + Me.Controls("Label1" & Di).Width
                 Me.Controls("Text1" & Di).Width = ScrRate2 * 3000
                 Me.Controls("Text1" & Di).Height = ScrRate * 300
             End If
@@ -298,13 +298,13 @@ Partial Public Class ExpCsFaListNew
             If NoShow <= 89 Then
                 Me.Controls("Label1" & NoShow).Visible = True
                 Me.Controls("Label1" & NoShow).Top = Me.Controls("Label1" & (NoShow - 70)).Top
-                Me.Controls("Label1" & NoShow).Left = Me.Left + Me.Controls("Label1" & (NoShow - 70)).Left + Me.Controls("Label1" & (NoShow - 70)).Width + Me.Controls("Text1" & (NoShow - 70)).Width
+                Me.Controls("Label1" & NoShow).Left = Me.Controls("Label1" & (NoShow - 70)).Left + Me.Controls("Label1" & (NoShow - 70)).Width + Me.Controls("Text1" & (NoShow - 70)).Width
                 Me.Controls("Label1" & NoShow).Width = (ScrRate2 * 4800) - Me.Controls("Label1" & NoShow).Left
                 Me.Controls("Label1" & NoShow).Height = ScrRate * 300
             Else
                 Me.Controls("Label1" & NoShow).Visible = True
                 Me.Controls("Label1" & NoShow).Top = Me.Controls("Label1" & (NoShow - 70)).Top
-                Me.Controls("Label1" & NoShow).Left = Me.Left + Me.Controls("Label1" & (NoShow - 70)).Left + Me.Controls("Label1" & (NoShow - 70)).Width + Me.Controls("Text1" & (NoShow - 70)).Width
+                Me.Controls("Label1" & NoShow).Left = Me.Controls("Label1" & (NoShow - 70)).Left + Me.Controls("Label1" & (NoShow - 70)).Width + Me.Controls("Text1" & (NoShow - 70)).Width
                 Me.Controls("Label1" & NoShow).Width = (ScrRate2 * 9600) - Me.Controls("Label1" & NoShow).Left
                 Me.Controls("Label1" & NoShow).Height = ScrRate * 300
             End If
