@@ -159,9 +159,9 @@ Partial Public Class ExpCsFaListNew
         Rs11.Open(SqlString11, Conn11, 1, 3, ADODB.CommandTypeEnum.adCmdTableDirect)
         RsOp11 = "Y"
 
-        ' The source table needs at least one row, since MoveFirst raises an error on an empty
-        ' recordset.
-        Rs11.MoveFirst()
+        ' MoveFirst is called only when the source table has rows, since it raises an error on an
+        ' empty recordset.
+        If Not (Rs11.BOF And Rs11.EOF) Then Rs11.MoveFirst()
         ' Both branches call MoveNext, so each source row is visited once, including rows with a
         ' null or blank CODE.
         Do Until Rs11.EOF
@@ -204,7 +204,7 @@ Partial Public Class ExpCsFaListNew
                             ' and the last 11 in line two (40 - 30 + 1).
                             If CCHI + CENG > 30 Then
 
-                                Text40.Text = Trim(VB.Left(CHRTYPE, CCHI / 2 + CENG - ((CCHI + CENG) - 30) - 1))
+                                Text40.Text = Trim(VB.Left(CHRTYPE, Math.Max(0, CCHI / 2 + CENG - ((CCHI + CENG) - 30) - 1)))
                                 Text41.Text = Trim(VB.Right(CHRTYPE, (CCHI + CENG) - 30 + 1))
 
                             End If
