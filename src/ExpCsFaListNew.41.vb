@@ -89,7 +89,7 @@ Partial Public Class ExpCsFaListNew
             Me.FramKind.Controls("OptKind" & I).Visible = True
             Me.FramKind.Controls("OptKind" & I).Top = ScrRate * 300
             ' The step equals the width, so the two options sit side by side.
-            Me.FramKind.Controls("OptKind" & I).Left = ScrRate2 * 1000 + ScrRate * I * 2800
+            Me.FramKind.Controls("OptKind" & I).Left = ScrRate2 * 1000 + ScrRate2 * I * 2800
             Me.FramKind.Controls("OptKind" & I).Height = ScrRate * 400
             Me.FramKind.Controls("OptKind" & I).Width = ScrRate2 * 2800
         Next I
