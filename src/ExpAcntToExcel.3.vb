@@ -331,11 +331,10 @@ Partial Public Class ExpAcntToExcel
                                     Rs27.Requery(-1)
                                     Rs27.Index = "PINOBTH"
                                     ' Option 4 lands on the first key at or above the typed
-                                    ' number. MovePrevious then steps back one record. BOF means
-                                    ' nothing precedes it and message [3] is shown.
+                                    ' number, which is the first batch when nothing lies below
+                                    ' it. BOF means no record and message [3] is shown.
                                     Rs27.Seek(Trim(TxtNbr(4).Text), 4)
                                     If Not Rs27.EOF Then
-                                        Rs27.MovePrevious()
                                         If Not Rs27.BOF Then
                                             PageBeginItem = Rs27.Fields("PI01").Value
                                             PageBeginItem2 = Rs27.Fields("BTH01").Value
@@ -375,7 +374,6 @@ Partial Public Class ExpAcntToExcel
                                     Rs2.Index = "PINUMBER"
                                     Rs2.Seek(Trim(TxtNbr(4).Text), 4)
                                     If Not Rs2.EOF Then
-                                        Rs2.MovePrevious()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
