@@ -158,7 +158,7 @@ Partial Public Class ExpAcntToExcel
                             ' line that does not exist. The run stops before the second pass, so
                             ' no quantities are added back.
                             If PiRec > Rs3.RecordCount Then
-                                MsgBox("裝箱單第  " & DD & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!! ")
+                                MsgBox("裝箱單第  " & Rs1.Fields("ITMREC").Value & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!! ")
                                 EE1 = "STOP"
                                 PiRec = 0
                                 Exit Do
@@ -282,7 +282,7 @@ Partial Public Class ExpAcntToExcel
                             End If
                         End If
                         ' A blank OTR4 gives batch 0.
-                        If IsDBNull(Rs1.Fields("OTR4").Value) = True Or Trim(Rs1.Fields("OTR4").Value) = "" Then
+                        If IsDBNull(Rs1.Fields("OTR4").Value) = True OrElse Trim(Rs1.Fields("OTR4").Value) = "" Then
                             SHPBTH = 0
                         Else
                             SHPBTH = Rs1.Fields("OTR4").Value
