@@ -211,6 +211,7 @@ Partial Public Class ExpAcntToExcel
                     End If
                 End If
                 oBook.Close(, , )
+                oXL.Quit()
                 oXL = Nothing
                 ' All three recordsets and connections are closed, and their RsOp flags are set to
                 ' "N".
@@ -1026,6 +1027,7 @@ Partial Public Class ExpAcntToExcel
                             End If
                         End While
                     End If
+                    If MFT = "N" Then Rs5.MoveNext()
                 End If
             End While
             ' ***********顯示總金額部分*******************
@@ -1073,6 +1075,7 @@ Partial Public Class ExpAcntToExcel
                 End If
             End If
             oBook.Close(, , )
+            oXL.Quit()
             oXL = Nothing
             Rs5.Close()
             Conn5.Close()
