@@ -188,6 +188,7 @@ Partial Public Class ExpAcntToExcelRt
                 CC1 = "MORE"
                 Call AdoInFile()
                 CC1 = ""
+                CC = ""
                 Mdb4 = MoreInvCmbDir & PINO & ".MDB;"
             Else
                 If CaseType = "STA" Or CaseType = "STB" Or CaseType = "STM" Or CaseType = "ST" Then
@@ -292,7 +293,7 @@ Partial Public Class ExpAcntToExcelRt
                             Rs27.Requery()
                             ' Lookup order: first an exact key; if none, the last key below it and
                             ' then MoveNext to reach the next higher one; if that fails too, the
-                            ' first key above it and then MovePrevious. On failure the page start
+                            ' first key above it. On failure the page start
                             ' keeps its old value.
                             Rs27.Index = "PINOBTH"
                             Rs27.Seek(Trim(TxtNbr(4).Text), SeekEnum.adSeekFirstEQ)
@@ -318,7 +319,6 @@ Partial Public Class ExpAcntToExcelRt
                                     Rs27.Index = "PINOBTH"
                                     Rs27.Seek(Trim(TxtNbr(4).Text), SeekEnum.adSeekAfterEQ)
                                     If Not Rs27.EOF Then
-                                        Rs27.MovePrevious()
                                         If Not Rs27.BOF Then
                                             PageBeginItem = Rs27.Fields("PI01").Value
                                             PageBeginItem2 = Rs27.Fields("BTH01").Value
@@ -359,7 +359,6 @@ Partial Public Class ExpAcntToExcelRt
                                     Rs2.Index = "PINUMBER"
                                     Rs2.Seek(Trim(TxtNbr(4).Text), SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
-                                        Rs2.MovePrevious()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
