@@ -215,7 +215,7 @@ Partial Public Class ExpAcntToExcelRt
                                 ' RCN that still finds nothing sets PiRec to 0, so the line gets
                                 ' no order data copied.
                                 If PiRec > Rs3.RecordCount Then
-                                    MsgBox("裝箱單第  " & DD & "   筆有錯誤 !!!!  訂單  " & ExpTableStru.PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!! ")
+                                    MsgBox("裝箱單第  " & Rs1.Fields("ITMREC").Value & "   筆有錯誤 !!!!  訂單  " & ExpTableStru.PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!! ")
                                     EE1 = "STOP"
                                     PiRec = 0
                                     Exit Do
@@ -354,7 +354,7 @@ Partial Public Class ExpAcntToExcelRt
                                 ' A blank OTR4 means batch 0. The batch is part of the PINOSRCN
                                 ' key, so lines from different batches of the same order get
                                 ' separate accounting records.
-                                If IsDBNull(Rs1.Fields("OTR4").Value) Or Trim(Rs1.Fields("OTR4").Value) = "" Then
+                                If IsDBNull(Rs1.Fields("OTR4").Value) OrElse Trim(Rs1.Fields("OTR4").Value) = "" Then
 
                                     SHPBTH = 0
                                 Else
