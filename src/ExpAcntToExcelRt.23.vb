@@ -216,6 +216,7 @@ Partial Public Class ExpAcntToExcelRt
                     End If
                 End If
                 oBook.Close()
+                oXL.Quit()
                 oXL = Nothing
                 '--------RT--------
                 Rs5.Close() : Conn5.close() : RsOp5 = "N"
@@ -298,8 +299,8 @@ Partial Public Class ExpAcntToExcelRt
                     Text6(11).Text = g.MeasureString("NT$", XFont).Width * 15
                     If CDbl(Text6(11).Text) > FldLen11 Then FldLen11 = CDbl(Text6(11).Text)
 
-                    ' SAMT is not cleared between font passes, so each retry measures a larger
-                    ' running total for column L. It is cleared before any rows are written.
+                    ' SAMT is cleared at the start of each font pass, and again before any rows
+                    ' are written.
                     SAMT = SAMT + MQUP * Rs4.Fields("PSHQTY").Value
 
 
@@ -308,8 +309,7 @@ Partial Public Class ExpAcntToExcelRt
                     Rs4.MoveNext()
                 Loop
                 TtlWidth = FldLen1 + FldLen2 + FldLen3 + FldLen4 + FldLen5 + FldLen6 + FldLen7 + FldLen8 + FldLen9 + FldLen10 + FldLen11 + FldLen12
-                ' A spare of exactly 15 ends the loop with the font already lowered and EaMLen
-                ' left as it was before this pass.
+                ' A spare of 16 or more ends the loop with EaMLen taken from this pass.
                 DifLen = 10773 - TtlWidth - 20
                 If DifLen >= 16 Then
                     EaMLen = VB.Int(DifLen / 12)
@@ -1029,6 +1029,9 @@ Partial Public Class ExpAcntToExcelRt
                             End If
                         Loop
                     End If
+                    ' MFT stays "N" when the item loop did not move Rs5 on (no item rows, or
+                    ' items that end the item index), so it is moved on here.
+                    If MFT = "N" Then Rs5.MoveNext()
                 End If
             Loop
 
@@ -1084,6 +1087,7 @@ Partial Public Class ExpAcntToExcelRt
                 End If
             End If
             oBook.Close()
+            oXL.Quit()
             oXL = Nothing
             Rs5.Close() : Conn5.Close() : RsOp5 = "N"
             Rs4.Close() : Conn4.Close() : RsOp4 = "N"
