@@ -18,6 +18,7 @@ Partial Public Class ExpBackOdr
             ' DifLen, so a pass with EaMLen under 20 still ends the loop once DifLen reaches 15,
             ' with FONTSZ already lowered by 0.5.
             Do While DifLen < 15
+                Rs1.MoveFirst()
                 FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0
                 FldLen5 = 0 : FldLen6 = 0 : FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0
                 FldChr1 = 0 : FldChr5 = 0 : FldChr7 = 0 : FldChr8 = 0
@@ -189,10 +190,10 @@ Partial Public Class ExpBackOdr
                 TtlWidth = (FldLen1 + FldLen2 + FldLen3 + FldLen4 + FldLen5 + FldLen6 + FldLen7 + FldLen8 + (FldLen9 * 2))
                 DifLen = (10773 - TtlWidth) - 18
                 If DifLen >= 14 Then
-                    If Not (OptNbr10.Checked Or OptNbr0.Checked Or OptNbr1.Checked Or OptNbr2.Checked Or OptNbr3.Checked) Then
+                    If Not (OptNbr10.Checked Or OptNbr0.Checked Or OptNbr1.Checked Or OptNbr2.Checked Or OptNbr3.Checked Or OptNbr4.Checked) Then
                         ' EaMLen is half of each gap's share, one margin on each side of a rule:
                         ' 1755 over 7 gaps gives Int(1755 / 7 / 2) = 125. OptNbr10 and OptNbr0 to
-                        ' OptNbr3 use 6 gaps; every other choice, OptNbr4 included, uses 7.
+                        ' OptNbr4 use 6 gaps; every other choice uses 7.
                         EaMLen = Int((DifLen / 7) / 2)
                     Else
                         EaMLen = Int((DifLen / 6) / 2)
@@ -214,7 +215,7 @@ Partial Public Class ExpBackOdr
             FldChr1 = FldPnt1 + 3 + EaMLen
             FldPnt2 = FldChr1 + FldLen1 + EaMLen
             FldChr2 = FldPnt2 + 2 + EaMLen
-            If Not (OptNbr10.Checked Or OptNbr0.Checked Or OptNbr1.Checked Or OptNbr2.Checked Or OptNbr3.Checked) Then
+            If Not (OptNbr10.Checked Or OptNbr0.Checked Or OptNbr1.Checked Or OptNbr2.Checked Or OptNbr3.Checked Or OptNbr4.Checked) Then
                 FldPnt3 = FldChr2 + FldLen2 + EaMLen
                 FldChr3 = FldPnt3 + 2 + EaMLen
                 FldPnt4 = FldChr3 + FldLen3 + EaMLen
