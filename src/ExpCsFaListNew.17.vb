@@ -170,7 +170,7 @@ Partial Public Class ExpCsFaListNew
                             Me.Controls.Item("Text1" & T1 - 1).Focus()
                             T1 = T1 - 1
                         Else
-                            Text140.Focus() : T1 = 0
+                            Text140.Focus() : T1 = 40
                         End If
                     End If
                 End If
@@ -506,7 +506,7 @@ Partial Public Class ExpCsFaListNew
                         Me.Controls.Item("Text1" & T1 + 1).Focus()
                         T1 = T1 + 1
                     Else
-                        Text129.Focus() : T1 = 35
+                        Text135.Focus() : T1 = 35
                     End If
                 End If
 
