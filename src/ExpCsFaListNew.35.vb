@@ -394,6 +394,7 @@ Partial Public Class ExpCsFaListNew
                 PicItem.AutoSize = True
                 PicItem.SizeMode = PictureBoxSizeMode.Zoom
                 PicItem.BackColor = Color.White
+                If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                 PicItem.Image = bm
                 ' PICTOPON is "Y" once a picture is shown and "N" when no file was found.
                 PICTOPON = "Y"
@@ -411,6 +412,7 @@ Partial Public Class ExpCsFaListNew
                     PicItem.AutoSize = True
                     PicItem.SizeMode = PictureBoxSizeMode.Zoom
                     PicItem.BackColor = Color.White
+                    If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                     PicItem.Image = dg
                     PICTOPON = "Y"
                 Else
@@ -427,6 +429,7 @@ Partial Public Class ExpCsFaListNew
                         PicItem.AutoSize = True
                         PicItem.SizeMode = PictureBoxSizeMode.Zoom
                         PicItem.BackColor = Color.White
+                        If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose()
                         PicItem.Image = de
                         PICTOPON = "Y"
                     Else
