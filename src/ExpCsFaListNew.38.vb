@@ -76,8 +76,7 @@ Partial Public Class ExpCsFaListNew
             Me.Controls("Text1" & i).Top = ScrRate * 800 + ScrRate * 300 * (i - 40)
             ' The box Left is worked out from its label's Left and Width, so the label has to be
             ' placed first in each pass.
-            Me.Controls("Text1" & i).Left = Me.Left +
-                                            Me.Controls("Label1" & i).Left +
+            Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left +
                                             Me.Controls("Label1" & i).Width
             Me.Controls("Text1" & i).Width = ScrRate2 * 8000
             Me.Controls("Text1" & i).Height = ScrRate * 300
@@ -238,8 +237,7 @@ Partial Public Class ExpCsFaListNew
             ' Each box sits 100 lower than its label. For i = 42 the label Top is ScrRate * 750,
             ' and the box Top is ScrRate * 850.
             Me.Controls("Text1" & i).Top = ScrRate * 400 + ScrRate * 225 * (i - 40)
-            Me.Controls("Text1" & i).Left = Me.Left +
-                                            Me.Controls("Label1" & i).Left +
+            Me.Controls("Text1" & i).Left = Me.Controls("Label1" & i).Left +
                                             Me.Controls("Label1" & i).Width
             '=================================
             If i <= 41 Then
