@@ -129,7 +129,7 @@ Partial Public Class ExpAR
 						' inside the range that is not found only skips the copy for this line,
 						' through PiRec 0.
 						If PiRec > RS3.RecordCount Then
-							MsgBox("裝箱單第  " & DD & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & RS3.RecordCount & "  筆資料 !!!  此處確顯示 " _
+							MsgBox("裝箱單第  " & RS1.Fields("ITMREC").Value & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & RS3.RecordCount & "  筆資料 !!!  此處確顯示 " _
 								& PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!!")
 							EE1 = "STOP" : PiRec = 0
 							Exit Do

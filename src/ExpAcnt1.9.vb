@@ -184,7 +184,7 @@ Partial Public Class ExpAcnt1
                             If PiRec > Rs3.RecordCount Then
                                 ' This stops the whole run. Rows handled before this one have
                                 ' already been saved by their Update calls.
-                                MsgBox("裝箱單第  " & DD & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!!")
+                                MsgBox("裝箱單第  " & Rs1.Fields("ITMREC").Value & "   筆有錯誤 !!!!  訂單  " & PINO & "  總共只有  " & Rs3.RecordCount & "  筆資料 !!!  此處確顯示 " & PiRec & "  筆 !!! 必須先刪除裝箱單的這筆資料 !!  然後再差插入正確的 !!!")
                                 EE1 = "STOP"
                                 PiRec = 0
                                 Exit Do

@@ -274,13 +274,13 @@ Partial Public Class ExpAcntToExcel
         C = sender
 
         If PRTFORM = "CAC" Then
-            ' Enter and 0 step forward through Text5(0) to Text5(7), and from 7 or 8 wrap back to
+            ' Enter and Ctrl+0 step forward through Text5(0) to Text5(7), and from 7 or 8 wrap back to
             ' 0. Text5(8) is reached only with Down from Text5(7).
             If e.KeyCode = Keys.Enter Then
                 If C.TabIndex < 7 Then Text5(C.TabIndex + 1).Focus() Else Text5(0).Focus()
             End If
 
-            If e.KeyCode = Keys.D0 Then
+            If e.KeyCode = Keys.D0 AndAlso e.Control Then
                 If C.TabIndex < 7 Then Text5(C.TabIndex + 1).Focus() Else Text5(0).Focus()
             End If
 
@@ -295,12 +295,12 @@ Partial Public Class ExpAcntToExcel
             End If
         End If
         If PRTFORM = "PAY" Then
-            ' The PAY layout has six boxes, so Enter and 0 wrap from Text5(5) back to Text5(0).
+            ' The PAY layout has six boxes, so Enter and Ctrl+0 wrap from Text5(5) back to Text5(0).
             If e.KeyCode = Keys.Enter Then
                 If C.TabIndex < 5 Then Text5(C.TabIndex + 1).Focus() Else Text5(0).Focus()
             End If
 
-            If e.KeyCode = Keys.D0 Then
+            If e.KeyCode = Keys.D0 AndAlso e.Control Then
                 If C.TabIndex < 5 Then Text5(C.TabIndex + 1).Focus() Else Text5(0).Focus()
             End If
 
