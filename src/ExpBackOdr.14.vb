@@ -25,8 +25,7 @@ Partial Public Class ExpBackOdr
             End If
             ' Only the first later slot that matches is removed, because the ElseIf chain stops at
             ' the first hit, so a second copy of PK01 further down stays. Values are compared as
-            ' stored, with no Trim, so only an exact match counts. PK15 is never tested against
-            ' the key.
+            ' stored, with no Trim, so only an exact match counts. PK15 is the last slot tested.
             If Rs3.Fields("PK02").Value = Rs3.Fields("PK01").Value Then
                 Rs3.Fields("PK02").Value = ""
                 ' Each slot takes the one after it in rising order, so every source is read before
@@ -359,6 +358,10 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK15").Value = ""
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
+            ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK01").Value Then
+                Rs3.Fields("PK15").Value = ""
+                Rs3.Fields("BQ15").Value = 0
+                Rs3.Update()
             Else
 
             End If
@@ -654,12 +657,16 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK15").Value = ""
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
+            ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK02").Value Then
+                Rs3.Fields("PK15").Value = ""
+                Rs3.Fields("BQ15").Value = 0
+                Rs3.Update()
             Else
 
             End If
         End If
 
-        ' Last pass: PK04 to PK14 are compared with PK03. No slot after PK03 is ever used as a
+        ' Last pass: PK04 to PK15 are compared with PK03. No slot after PK03 is ever used as a
         ' key, so repeats among those slots stay in place.
         If Trim(Rs3.Fields("PK03").Value) <> "" Then
             If InStr(1, Trim(Rs3.Fields("PK03").Value), "\") <> 0 Then
@@ -669,8 +676,7 @@ Partial Public Class ExpBackOdr
                 Rs3.Fields("PK03").Value = NewStr
                 Rs3.Update()
             End If
-            ' As in the passes above, only the first later copy of PK03 is removed, and PK15 is
-            ' not compared.
+            ' As in the passes above, only the first later copy of PK03 is removed.
             If Rs3.Fields("PK04").Value = Rs3.Fields("PK03").Value Then
                 Rs3.Fields("PK04").Value = ""
                 Rs3.Fields("PK04").Value = Rs3.Fields("PK05").Value
@@ -905,6 +911,10 @@ Partial Public Class ExpBackOdr
             ElseIf Rs3.Fields("PK14").Value = Rs3.Fields("PK03").Value Then
                 Rs3.Fields("PK14").Value = Rs3.Fields("PK15").Value
                 Rs3.Fields("BQ14").Value = Rs3.Fields("BQ15").Value
+                Rs3.Fields("PK15").Value = ""
+                Rs3.Fields("BQ15").Value = 0
+                Rs3.Update()
+            ElseIf Rs3.Fields("PK15").Value = Rs3.Fields("PK03").Value Then
                 Rs3.Fields("PK15").Value = ""
                 Rs3.Fields("BQ15").Value = 0
                 Rs3.Update()
