@@ -114,7 +114,7 @@ Partial Public Class ExpCsFaListNew
                     Me.Controls("Label1" & I).Height = ScrRate * 300
                     Me.Controls("Text1" & I).Visible = True
                     Me.Controls("Text1" & I).Top = ScrRate * 1000 + ScrRate * 300 * I
-                    Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                    Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                     Me.Controls("Text1" & I).Width = ScrRate2 * 3000
                     Me.Controls("Text1" & I).Height = ScrRate * 300
                 Else
@@ -125,7 +125,7 @@ Partial Public Class ExpCsFaListNew
                     Me.Controls("Label1" & I).Height = ScrRate * 300
                     Me.Controls("Text1" & I).Visible = True
                     Me.Controls("Text1" & I).Top = Me.Controls("Label1" & I).Top
-                    Me.Controls("Text1" & I).Left = Me.Left + Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
+                    Me.Controls("Text1" & I).Left = Me.Controls("Label1" & I).Left + Me.Controls("Label1" & I).Width
                     Me.Controls("Text1" & I).Width = ScrRate2 * 3000
                     Me.Controls("Text1" & I).Height = ScrRate * 300
                 End If
@@ -279,13 +279,13 @@ Partial Public Class ExpCsFaListNew
                 If I <= 84 Then
                     Me.Controls("Label1" & I).Visible = True
                     Me.Controls("Label1" & I).Top = Me.Controls("Label1" & I - 70).Top
-                    Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
+                    Me.Controls("Label1" & I).Left = Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
                     Me.Controls("Label1" & I).Width = ScrRate2 * 4700 - Me.Controls("Label1" & I).Left
                     Me.Controls("Label1" & I).Height = ScrRate * 300
                 Else
                     Me.Controls("Label1" & I).Visible = True
                     Me.Controls("Label1" & I).Top = Me.Controls("Label1" & I - 70).Top
-                    Me.Controls("Label1" & I).Left = Me.Left + Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
+                    Me.Controls("Label1" & I).Left = Me.Controls("Label1" & I - 70).Left + Me.Controls("Label1" & I - 70).Width + Me.Controls("Text1" & I - 70).Width
                     Me.Controls("Label1" & I).Width = ScrRate2 * 9500 - Me.Controls("Label1" & I).Left
                     Me.Controls("Label1" & I).Height = ScrRate * 300
                 End If

@@ -204,7 +204,7 @@ Partial Public Class ExpCsFaListNew
         CmdPict.Visible = True : CmdPict.Left = Me.Left + ScrRate2 * 4800 : CmdPict.Top = Text120.Top + ScrRate * 300
         CmdPict.Width = ScrRate2 * 1500 : CmdPict.Height = ScrRate * 300 : CmdPict.Text = "顯示圖片請點此"
         Cmd40.Visible = True : Cmd40.Top = Text120.Top + ScrRate * 300 : Cmd40.Left = Me.Left + ScrRate2 * 8000
-        Cmd40.Height = ScrRate2 * 300 : Cmd40.Width = ScrRate2 * 1600 : Cmd40.ForeColor = Color.Red : Cmd40.Text = "圖片作業"
+        Cmd40.Height = ScrRate * 300 : Cmd40.Width = ScrRate2 * 1600 : Cmd40.ForeColor = Color.Red : Cmd40.Text = "圖片作業"
         ' Text11 can only differ from OON when the RsAuto branch above replaced it. Otherwise both
         ' come from the same OURNBR field, so this warning appears only in that case.
         If Trim(Text11.Text) <> Trim(OON) Then MsgBox("請注意 ! 此工廠此原廠編號所對應的公司編號是 " & OON & " 與總資料庫所對應的公司編號 " & Trim(Text11.Text) & " 不一樣 !! 系統將以總資料庫的公司編號為準 !!")
