@@ -407,6 +407,29 @@ Public Class AccountsTests
     End Sub
 
     <Fact>
+    Public Sub R04_FactoryPayablesToExcel_SearchBelowEveryNumber_ShowsTheFirstBatch()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA3)
+            Raise(ExpModule1.Cmd1(2), "OnClick", LeftClick)
+            ExpModule1.TxtNbr(4).Text = "A"
+            t.Key(ExpModule1.TxtNbr(4), Keys.Enter)
+            Assert.DoesNotContain(t.Messages, Function(m) m.Contains("找不到此種系列的編號"))
+            Assert.Equal("P001", Trim(CStr(DirectCast(t.Forms.ExpAcntToExcel.Controls.Find("DGd1", True)(0), DataGridView).Rows(0).Cells(0).Value)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R04_FactoryPayablesToExcel_NextPage_ShowsFifteenRows()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA3)
+            Raise(ExpModule1.Cmd1(1), "OnClick", LeftClick)
+            Assert.Equal(15, DirectCast(t.Forms.ExpAcntToExcel.Controls.Find("DGd1", True)(0), DataGridView).Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub R03_FactoryPayablesToExcel_EmptyOrderFile_ShowsTheNoticeThatReturns()
         Using t As New TestSupport()
             Dim exp = Login(t)
@@ -429,6 +452,38 @@ Public Class AccountsTests
             Assert.Contains("K12=84.0", cells)
             Assert.Contains("A16=出貨總金額: 180 +  總應稅: 9 =  總應付 : 189", cells)
             Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R05_PayablesToExcel_SearchBelowEveryNumber_StartsAtTheFirstOrder()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA5)
+            Dim grid = DirectCast(t.Forms.ExpAcntToExcelRt.Controls.Find("DGd1", True)(0), DataGridView)
+            Raise(ExpModule1.Cmd1(2), "OnClick", LeftClick)
+            ExpModule1.TxtNbr(4).Text = "P002"
+            t.Key(ExpModule1.TxtNbr(4), Keys.Enter)
+            Assert.Equal("P002", GridRows(grid)(0).Split(";"c)(0))
+            ' "A" lies below every order number: the page starts at the first order, with no notice.
+            ExpModule1.TxtNbr(4).Text = "A"
+            t.Key(ExpModule1.TxtNbr(4), Keys.Enter)
+            Assert.Equal("P001", GridRows(grid)(0).Split(";"c)(0))
+            Assert.Empty(t.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub R05_PayablesToExcel_ZeroTypedInThePercent_StaysInItsBox()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA5)
+            t.Answers.Enqueue("1")
+            ClickRow(DirectCast(t.Forms.ExpAcntToExcelRt.Controls.Find("DGd1", True)(0), DataGridView), "P002")
+            ' "10" of a 10 % invoice: the 0 is a digit of the percent, not a move to the next box.
+            ExpModule1.Text5(1).Focus()
+            t.Key(ExpModule1.Text5(1), Keys.D0)
+            Assert.True(ExpModule1.Text5(1).Focused)
         End Using
     End Sub
 

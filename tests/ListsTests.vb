@@ -147,6 +147,20 @@ Public Class ListsTests
     End Sub
 
     <Fact>
+    Public Sub F01_RowWithoutCode_IsRemovedWhenTheListOpens()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim rs = t.OpenTable(OFctyDir & "FCTYLIST.MDB", "FCTYLIST")
+            rs.AddNew()
+            rs.Fields("NAME").Value = "NO CODE CO"
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdFaA0)
+            Assert.Empty(TestSupport.Rows(OFctyDir & "FCTYLIST.MDB", "SELECT * FROM FCTYLIST WHERE CODE IS NULL"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub F02_ModifyFactory_ChosenFromTheList()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
@@ -514,6 +528,21 @@ Public Class ListsTests
         End Using
     End Sub
 
+    ' A new original number typed with a leading space is stored trimmed, as the duplicate check and the list seek it.
+    <Fact>
+    Public Sub G01_RenamedMasterProduct_IsStoredUnderTheTrimmedNumber()
+        Using t = WithProducts()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA1)
+            Dim f = t.Forms.ExpCsFaListNew
+            t.Click(f.Cmd01)
+            GridClick(f.DGd1, GridRow(f.DGd1, "ITEM-002"), 0)
+            f.Text40.Text = " ITEM-009"
+            t.Click(f.Cmd20)
+            Assert.Single(TestSupport.Rows(OperDir & "ALLGROUP.MDB", "SELECT * FROM AUTODATA WHERE NBR='ITEM-009'"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub G02_DeleteMasterProduct()
         Using t = WithProducts()
@@ -573,6 +602,23 @@ Public Class ListsTests
             t.Key(f.Text141, Keys.PageDown)
             Dim got = TestSupport.Rows(OperDir & "BIGCLASS.MDB", "SELECT * FROM TABLE1")
             Assert.Equal("杯類", got(0)("DESCH1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub G05_BigCategorySearch_PrefixOfTheFirstCategoryFindsIt()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA3)
+            Dim f = t.Forms.ExpCsFaListNew
+            f.TxtNbr1.Text = "CUPS"
+            t.Key(f.TxtNbr1, Keys.Enter)
+            f.Text141.Text = "CUPS AND MUGS"
+            t.Key(f.Text141, Keys.PageDown)
+            t.Messages.Clear()
+            f.TxtNbr1.Text = "CU"
+            t.Key(f.TxtNbr1, Keys.Enter)
+            Assert.DoesNotContain("大分類檔找不到此種系列的分類 ! 將當作新的分類進入資料編輯模式 !! ", t.Messages)
         End Using
     End Sub
 

@@ -435,6 +435,29 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' A CMBMORE file from before OLN21 to OLN50 were added (新增 20050712) is upgraded when the combined shipment opens it,
+    ' so the JALRINEX export can save those lines (AdoCmbMore had no upgrade step for them).
+    <Fact>
+    Public Sub L08_OlderCmbMoreFile_IsUpgradedForTheJalrinexExport()
+        Using t = Start(Combined())
+            t.Click(OpenCombination(t, t.LoginExp()).Cmd017)
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend) : t.Click(o.CmdAray0) : t.Click(o.CmdEnd)
+            Dim mdb = PkDir & "CMBMORE.MDB"
+            t.Restart()
+            Dim cat As New ADOX.Catalog
+            cat.ActiveConnection = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";"
+            For n = 21 To 50
+                cat.Tables("PIRECORD").Columns.Delete("OLN" & n)
+            Next
+            CType(cat.ActiveConnection, ADODB.Connection).Close()
+            t.Click(OpenCombination(t, t.LoginExp()).Cmd017)
+            o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend) : t.Click(o.CmdAray0)
+            Assert.Equal("轉 好 了  !!!  請 點 一 下 這 裏 !!", o.CmdEnd.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L09_PrintsTheCombinedShippingOrder_Rt()
         Using t = Start(Combined())

@@ -237,6 +237,24 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' 工廠名錄資料修改 (CmdFaA1) 看 R021 (ExpMix 權限表的 UPDATEFAC), 不看新增權 R020.
+    <Fact> Public Sub FactoryModifyButtonChecksTheModifyRight()
+        Using t As New TestSupport()
+            t.LoginExp()
+            Dim rs = t.OpenTable(ExpTableStru.AlldtaDir & "EXPALL.MDB", "USERLIST")
+            rs.MoveFirst()
+            rs.Fields("R020").Value = "N"
+            rs.Fields("R021").Value = "Y"
+            rs.Update()
+            rs.Close()
+            t.Restart()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdFaA1)
+            Assert.DoesNotContain("你沒有權力使用此功能", t.Messages)
+            Assert.True(t.Forms.ExpCsFaListNew.Visible)
+        End Using
+    End Sub
+
     <Fact> Public Sub WebKeyCheckFailsOfflineAndChangesNothing()
         Using t As New TestSupport()
             Dim exp = t.StartExp()
