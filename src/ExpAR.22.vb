@@ -448,9 +448,4 @@ Partial Public Class ExpAR
 
     End Sub
 
-    Private Function NzAmt(ByVal v As Object) As Object
-        If IsDBNull(v) Then Return 0
-        Return v
-    End Function
-
 End Class

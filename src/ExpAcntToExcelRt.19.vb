@@ -291,42 +291,42 @@ Partial Public Class ExpAcntToExcelRt
                 Text1(8).Text = ""
             End If
             Text1(8).MaxLength = 15
-            NPSHA = AmtOrZero(Rs5.Fields("PSHAMT").Value)
+            NPSHA = NzAmt(Rs5.Fields("PSHAMT").Value)
             MPSHA = Format(NPSHA, "###,###,##0.0")
-            NPPAY = AmtOrZero(Rs5.Fields("PPAIDAMT").Value)
+            NPPAY = NzAmt(Rs5.Fields("PPAIDAMT").Value)
             MPPAY = Format(NPPAY, "###,###,##0.0")
             ' No discount percent is shown in this branch.
             MDNT = ""
-            NDNTA = AmtOrZero(Rs5.Fields("PDCNTAMT").Value)
+            NDNTA = NzAmt(Rs5.Fields("PDCNTAMT").Value)
             MDNTA = Format(NDNTA, "###,###,##0.0")
-            NADVR = AmtOrZero(Rs5.Fields("ADVREST").Value)
+            NADVR = NzAmt(Rs5.Fields("ADVREST").Value)
             MADVR = Format(NADVR, "###,###,##0.0")
             ' Deduction and subsidy captions are fixed here instead of coming from
             ' INARMK/INBRMK/OUTARMK/OUTBRMK.
             MINRA = "扣除額 1"
             MINRB = "扣除額 2"
-            NINAA = AmtOrZero(Rs5.Fields("OTINA").Value)
+            NINAA = NzAmt(Rs5.Fields("OTINA").Value)
             MINAA = Format(NINAA, "###,###,##0.0")
-            NINAB = AmtOrZero(Rs5.Fields("OTINB").Value)
+            NINAB = NzAmt(Rs5.Fields("OTINB").Value)
             MINAB = Format(NINAB, "###,###,##0.0")
             MOURA = "補貼額 1"
             MOURB = "補貼額 2"
-            NOUAA = AmtOrZero(Rs5.Fields("OTOUTA").Value)
+            NOUAA = NzAmt(Rs5.Fields("OTOUTA").Value)
             MOUAA = Format(NOUAA, "###,###,##0.0")
-            NOUAB = AmtOrZero(Rs5.Fields("OTOUTB").Value)
+            NOUAB = NzAmt(Rs5.Fields("OTOUTB").Value)
             MOUAB = Format(NOUAB, "###,###,##0.0")
-            NINVNEA = AmtOrZero(Rs5.Fields("UNNETAMT").Value)
+            NINVNEA = NzAmt(Rs5.Fields("UNNETAMT").Value)
             MINVNEA = Format(NINVNEA, "###,###,##0.0")
-            NINVTXA = AmtOrZero(Rs5.Fields("UNTAXAMT").Value)
+            NINVTXA = NzAmt(Rs5.Fields("UNTAXAMT").Value)
             MINVTXA = Format(NINVTXA, "###,###,##0.0")
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                 ' Here payments already received (PPAIDAMT) are subtracted, along with the same
                 ' terms as the other branch.
-                MBEPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) - AmtOrZero(Rs5.Fields("ADVREST").Value) - AmtOrZero(Rs5.Fields("ADVUSED").Value) - AmtOrZero(Rs5.Fields("PPAIDAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
-                BRDPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
+                MBEPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("ADVREST").Value) - NzAmt(Rs5.Fields("ADVUSED").Value) - NzAmt(Rs5.Fields("PPAIDAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
+                BRDPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
             Else
-                MBEPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) + AmtOrZero(Rs5.Fields("UNTAXAMT").Value) - AmtOrZero(Rs5.Fields("ADVREST").Value) - AmtOrZero(Rs5.Fields("ADVUSED").Value) - AmtOrZero(Rs5.Fields("PPAIDAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
-                BRDPAY = AmtOrZero(Rs5.Fields("PSHAMT").Value) - AmtOrZero(Rs5.Fields("PDCNTAMT").Value) + AmtOrZero(Rs5.Fields("UNTAXAMT").Value) - AmtOrZero(Rs5.Fields("OTINA").Value) - AmtOrZero(Rs5.Fields("OTINB").Value) + AmtOrZero(Rs5.Fields("OTOUTA").Value) + AmtOrZero(Rs5.Fields("OTOUTB").Value)
+                MBEPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("ADVREST").Value) - NzAmt(Rs5.Fields("ADVUSED").Value) - NzAmt(Rs5.Fields("PPAIDAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
+                BRDPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) + NzAmt(Rs5.Fields("UNTAXAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
             End If
 
             If MBEPAY > 0 Then
@@ -469,8 +469,4 @@ Partial Public Class ExpAcntToExcelRt
 
     End Sub
 
-    Private Function AmtOrZero(ByVal v As Object) As Object
-        If IsDBNull(v) Then Return 0
-        Return v
-    End Function
 End Class

@@ -156,6 +156,12 @@ Partial Module ExpModule1
         Return Convert.IsDBNull(Expression)
     End Function
 
+    ' An amount field's value, or 0 where it is null.
+    Public Function NzAmt(ByVal v As Object) As Object
+        If IsDBNull(v) Then Return 0
+        Return v
+    End Function
+
     ' Fills a grid's table from a SELECT on a .MDB through the Jet replacement (the OleDb Jet provider
     ' is not there under Mono): the same SQL, the same table.
     Public Sub JetFill(ByVal table As DataTable, ByVal sql As String, ByVal connectionString As String)
