@@ -242,7 +242,7 @@ Partial Public Class ExpCsFaListNew
                 Controls("Text1" & I + 43).Top = ProSinMdl01.ScrRate * 300 + ProSinMdl01.ScrRate * I * 290
                 ' The companion box sits directly right of its input, so it depends on the input
                 ' width set just above.
-                Controls("Text1" & I + 43).Left = Me.Left + Controls("Text1" & I).Left + Controls("Text1" & I).Width
+                Controls("Text1" & I + 43).Left = Controls("Text1" & I).Left + Controls("Text1" & I).Width
                 ' The companion box stretches to the left column's right edge at 4800 scaled
                 ' units, which is also where the right column's checkbox begins.
                 Controls("Text1" & I + 43).Width = ProSinMdl01.ScrRate2 * 4800 - Controls("Text1" & I + 43).Left
@@ -295,7 +295,7 @@ Partial Public Class ExpCsFaListNew
                 Controls("Text1" & I + 43).TabIndex = 0
                 Controls("Text1" & I + 43).Height = ProSinMdl01.ScrRate * 290
                 Controls("Text1" & I + 43).Top = ProSinMdl01.ScrRate * 300 + ProSinMdl01.ScrRate * I * 290 - ProSinMdl01.ScrRate * 21 * 290
-                Controls("Text1" & I + 43).Left = Me.Left + Controls("Text1" & I).Left + Controls("Text1" & I).Width
+                Controls("Text1" & I + 43).Left = Controls("Text1" & I).Left + Controls("Text1" & I).Width
 
 
                 ' Right-column companion boxes extend to 9600 scaled units, twice the left
