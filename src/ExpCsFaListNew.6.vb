@@ -125,14 +125,14 @@ Partial Public Class ExpCsFaListNew
                 Else
                     ' The first item whose currency or unit differs from the entry sets DlrSet and
                     ' MeaSet and ends the scan.
-                    If (Trim(Rs1.Fields("CSTDLR").Value) <> Text60.Text Or Trim(Rs1.Fields("CFTCBM").Value) <> Text61.Text) Then
+                    If (Trim(Rs1.Fields("CSTDLR").Value) <> Trim(Text60.Text) Or Trim(Rs1.Fields("CFTCBM").Value) <> Trim(Text61.Text)) Then
                         OldFaDlrExchange = "N"
-                        If Trim(Rs1.Fields("CSTDLR").Value) <> Text60.Text Then
+                        If Trim(Rs1.Fields("CSTDLR").Value) <> Trim(Text60.Text) Then
                             DlrSet = "NOTSAME"
                         Else
                             DlrSet = "SAME"
                         End If
-                        If Trim(Rs1.Fields("CFTCBM").Value) <> Text61.Text Then
+                        If Trim(Rs1.Fields("CFTCBM").Value) <> Trim(Text61.Text) Then
                             MeaSet = "NOTSAME"
                         Else
                             MeaSet = "SAME"
