@@ -20,6 +20,7 @@ Partial Public Class ExpCsFaListNew
         oXL = New Excel.Application
         oBook = oXL.Workbooks.Open(CHOFILE)
         oSheet = oBook.Worksheets(1)
+        Try
         ' Shapes can count non-picture shapes, so the loop below may still save nothing.
         If oSheet.Shapes.Count = 0 Then
             MsgBox("此張工作表沒有圖片, 請開有圖片的工作表 !!")
@@ -47,16 +48,20 @@ Partial Public Class ExpCsFaListNew
             ' Only saves when the copy put a bitmap on the clipboard. Files are named workbook +
             ' sheet + "-" + picture + ".jpg".
             If Clipboard.ContainsImage() Then
-                Clipboard.GetImage.Save(PicTempFolder & "\" & HH & oSheet.Name & "-" & picture.Name & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using clipImage As System.Drawing.Image = Clipboard.GetImage()
+                    clipImage.Save(PicTempFolder & "\" & HH & oSheet.Name & "-" & picture.Name & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
             End If
         Next
         ' Clearing the path forces a new choice before the next open.
         CHOFILE = ""
         MsgBox("已經將 EXCEL 中的圖片存到 C:\01PICTEMP 的資料夾了 !!!")
     ExitSub:
+        Finally
         '關閉workbook和Excel
         oBook.Close()
         oXL.Quit()
+        End Try
     End Sub
 #End Region
 
@@ -65,6 +70,7 @@ Partial Public Class ExpCsFaListNew
         oXL = New Excel.Application
         ' This Excel instance is created only to read its version.
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
         '=====去選那個要處理的 Excel 的檔案路徑及檔名 Start(起)
         FDialog1.Title = "請選EXCEL工作表的路徑及資料夾"
@@ -145,6 +151,7 @@ JMPOUT:
         ' Pixels times 15 gives twips at 96 DPI, the same unit as the 1766.43 by 3591 frame below.
         PicHeight = (bmp.Height) * 15
         PicWidth = (bmp.Width) * 15
+        bmp.Dispose()
         NewPicHeight = 1766.43
         NewPicWidth = 3591
         PicrateH = NewPicHeight / PicHeight
@@ -175,14 +182,18 @@ JMPOUT:
             g.DrawImage(srcImage, 0, 0, nw, nh)
         End Using
         ''' save the Dest in to a file  e.g MyimageADJ.jpg
-        bmpResized.Save(ChoFileFront & "ADJ" & ChoFileTail)
+        bmpResized.Save(ChoFileFront & "ADJ" & ChoFileTail, If(UCase(ChoFileTail) = ".JPG", System.Drawing.Imaging.ImageFormat.Jpeg, If(UCase(ChoFileTail) = ".BMP", System.Drawing.Imaging.ImageFormat.Bmp, System.Drawing.Imaging.ImageFormat.Png)))
         srcImage.Dispose()
         bmpResized.Dispose()
         If rat > 1 Then
             MsgBox("圖片太小, 我們將圖片放大了一些 !!!")
         End If
         '================================================================
-        Pic2.Image = System.Drawing.Bitmap.FromFile(ChoFileFront & "ADJ" & ChoFileTail)
+        Dim oldPic As Image = Pic2.Image
+        Using adjImage As Image = System.Drawing.Bitmap.FromFile(ChoFileFront & "ADJ" & ChoFileTail)
+            Pic2.Image = New Bitmap(adjImage)
+        End Using
+        If oldPic IsNot Nothing Then oldPic.Dispose()
     End Sub
 #End Region
 
@@ -205,8 +216,8 @@ JMPOUT:
             ' Opening with FileShare.None fails while another process holds the file, and the
             ' exception is swallowed.
             Using stream As Stream = File.Open(fileName, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
-                System.IO.File.Delete(fileName)
             End Using
+            System.IO.File.Delete(fileName)
         Catch e As Exception
         End Try
     End Sub
