@@ -13,7 +13,7 @@ Partial Public Class ExpCsFaListNew
         ' Requery first so the loop reads current rows, not the state from when Rs1 was opened.
         Rs1.Requery()
         Rs1.Index = "NBR"
-        Rs1.MoveFirst()
+        If Not Rs1.EOF Then Rs1.MoveFirst()
         Do While Not Rs1.EOF
             Rs1.Fields("CSTDLR").Value = ExpTableStru.MfaDlr
             Rs1.Fields("CFTCBM").Value = Trim(Me.Text61.Text)
@@ -26,10 +26,10 @@ Partial Public Class ExpCsFaListNew
             ' Packing volume is converted only when the chosen unit is "2" and the factory's
             ' stored unit is "1", so records already in the target unit are not converted again.
             If Trim(Me.Text61.Text) = "2" And (ExpTableStru.MfaMea) = "1" Then
-                ' Format "#0.####" rounds to four decimals, e.g. 0.283168 is stored as 0.2832.
-                Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * ExpTableStru.CftToCbmRate, "#0.####"))
                 ' A quantity of zero or less leaves MEA unchanged and avoids dividing by zero.
                 If Rs1.Fields("QNTY").Value > 0 Then Rs1.Fields("MEA").Value = CDbl(Format((Rs1.Fields("PACK").Value * ExpTableStru.CftToCbmRate / Rs1.Fields("QNTY").Value), "#0.####"))
+                ' Format "#0.####" rounds to four decimals, e.g. 0.283168 is stored as 0.2832.
+                Rs1.Fields("PACK").Value = CDbl(Format(Rs1.Fields("PACK").Value * ExpTableStru.CftToCbmRate, "#0.####"))
             End If
 
             Rs1.Update()
