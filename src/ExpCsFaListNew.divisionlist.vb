@@ -111,6 +111,7 @@ Partial Public Class ExpCsFaListNew
         ' On the first show the page starts at the first unit. Later calls start from
         ' PageBeginItem.
         If BeginShow = "Y" Then
+            If Rs1.BOF And Rs1.EOF Then Exit Sub
 
             Rs1.MoveFirst()
             PageBeginItem = Rs1.Fields("UNIT").Value
@@ -476,11 +477,10 @@ Partial Public Class ExpCsFaListNew
                 Para2 = "AM"
                 UnitShow()
             End If
-        End If
 
-        ' Para2 is set to "AM" in the block above, so after an add this block also runs in the
-        ' same call.
-        If Para2 = "AM" Then
+        ' Para2 is set to "AM" in the block above, but after an add this block does not run in
+        ' the same call.
+        ElseIf Para2 = "AM" Then
             If Trim(Text10.Text) <> "" Then
                 Rs1.Requery()
                 Rs1.Index = "UNIT"
