@@ -17,9 +17,9 @@ Partial Public Class ExpExcelToAdo
         ' loaded.
         If ExpTableStru.PIQT = "CSXLSTOCSTMBARCODE" Then
             If Trim(Me.Text80.Text) <> "" Then
-                ' Dir$ returns an empty string when no file matches. This branch therefore runs
+                ' File.Exists returns False when no file has exactly this name. This branch therefore runs
                 ' only when OCstmDir has no .MDB named after the entered code.
-                If Trim(Dir$(OCstmDir & Trim(Me.Text80.Text) & ".MDB")) = "" Then
+                If Not System.IO.File.Exists(OCstmDir & Trim(Me.Text80.Text) & ".MDB") Then
                     MsgBox("系統中沒有 " & Me.Text80.Text & " 這個客戶檔, 無法匯 !!")
                     ControlHide()
                     Me.Close()
