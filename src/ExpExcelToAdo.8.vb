@@ -9,10 +9,11 @@ Partial Public Class ExpExcelToAdo
     ''' </summary>
     Private Sub Combo1_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles Combo1.KeyPress
 
-        ' SelectedIndex 0 to 24 picks the field name BB and caption AA. At -1 or above 24 no
-        ' branch runs, so BB and AA keep whatever values they already held, and those are what get
-        ' written below.
+        ' SelectedIndex 0 to 24 picks the field name BB and caption AA. At -1 there is no choice,
+        ' so nothing is saved. Above 24 no branch runs, so BB and AA keep whatever values they
+        ' already held, and those are what get written below.
         CC = Combo1.SelectedIndex
+        If CC < 0 Then Exit Sub
         If CC = 0 Then BB = "CSREC" : AA = "客戶序號"
         If CC = 1 Then BB = "NBR" : AA = "原廠編號"
         If CC = 2 Then BB = "OURNBR" : AA = "公司編號"
