@@ -33,8 +33,8 @@ Partial Public Class ExpFileRepair
         ProSinMdl01.Rs10.Open(ProSinMdl01.SqlString10, ProSinMdl01.Conn10, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, 512)
         ProSinMdl01.RsOp10 = "Y"
 
-        ' MoveFirst raises an error if TABLE1 is empty.
-        ProSinMdl01.Rs10.MoveFirst()
+        ' MoveFirst is skipped when TABLE1 is empty, which would raise an error.
+        If Not (ProSinMdl01.Rs10.BOF And ProSinMdl01.Rs10.EOF) Then ProSinMdl01.Rs10.MoveFirst()
         Do Until ProSinMdl01.Rs10.EOF
             ' A Null CODE leaves MNBR empty, so the row is read but never written.
             If IsDBNull(ProSinMdl01.Rs10.Fields("CODE").Value) Then
@@ -125,8 +125,8 @@ Partial Public Class ExpFileRepair
                                 ExpTableStru.MDE2 = Trim(Microsoft.VisualBasic.Right(ExpOdrToHistory.CHRTYPE, CInt(ExpOdrToHistory.CCHI2 / 2 + ExpOdrToHistory.CENG2 + 1)))
                                 ExpOdrToHistory.SeekChr2 = Trim(Microsoft.VisualBasic.Right(ExpTableStru.MDE2, 1))
                             Else
-                                If InStr(1, Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) <> 0 Then
-                                    ExpTableStru.MDE2 = Trim(Mid(ExpOdrToHistory.CHRTYPE, InStr(1, Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) + 1, ExpOdrToHistory.Tbyte2))
+                                If InStr(Math.Max(1, Len(ExpTableStru.MDE1)), Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) <> 0 Then
+                                    ExpTableStru.MDE2 = Trim(Mid(ExpOdrToHistory.CHRTYPE, InStr(Math.Max(1, Len(ExpTableStru.MDE1)), Trim(ExpOdrToHistory.CHRTYPE), ExpOdrToHistory.SeekChr1) + 1, ExpOdrToHistory.Tbyte2))
                                     ExpOdrToHistory.SeekChr2 = Trim(Microsoft.VisualBasic.Right(ExpTableStru.MDE2, 1))
                                 End If
                             End If
