@@ -71,7 +71,7 @@ Partial Public Class ExpFileRepair
                 ' found.
                 Rs1.Requery(-1)
                 Rs1.Index = "CODE"
-                Rs1.Seek(MNBR, SeekEnum.adSeekFirstEQ)
+                Rs1.Seek(Mid(MNBR, 1, 15), SeekEnum.adSeekFirstEQ)
                 If Rs1.EOF = True Then
                     Rs1.AddNew()
                     ' Text fields get "" and every other field gets 0, so the new row holds no
@@ -153,11 +153,11 @@ Partial Public Class ExpFileRepair
                 RsAuto.MoveNext()        '有相同廠牌之buf
                 '=================
                 '============================================
-                ONBR = Mid(RsAuto.Fields("NBR").Value, 1, EE)
+                ONBR = MBND
                 ' This stamps BRAND on consecutive NBR rows whose first EE characters match ONBR.
                 ' For CODE "AB", rows "AB001" and "AB002" get brand "AB", and the scan stops at
                 ' the first row that begins with anything else.
-                Do While GG = True
+                Do While GG = True AndAlso RsAuto.EOF = False
                     MNBR = Mid(RsAuto.Fields("NBR").Value, 1, EE)
                     If MNBR = ONBR Then  ' If 於Buf內找到相同廠牌的產品數+1
                         RsAuto.Fields("BRAND").Value = MBND
@@ -242,7 +242,7 @@ Partial Public Class ExpFileRepair
                 End '結束應用程式
             End If
             AA = 1
-            Rs12.MoveFirst() '新複本
+            If Not Rs12.EOF Then Rs12.MoveFirst() '新複本
             Do While Not (Rs12.EOF)
                 ' The form title shows progress, with AA counting from 1.
                 Text = "RS12 HAVE " & CC1 & " Rec now is " & AA
