@@ -52,7 +52,7 @@ Partial Public Class ExpFileRepair
             End If
 
             AA = 1
-            Rs12.MoveFirst()
+            If Not Rs12.EOF Then Rs12.MoveFirst()
             Do While Not Rs12.EOF
 
                 Me.Text = "RS12 HAVE " & CC1 & " Rec now is " & AA
@@ -139,7 +139,7 @@ Partial Public Class ExpFileRepair
 
             ProPGM = "ALLDATADEL"
             AA = 1
-            Rs12.MoveFirst()
+            If Not Rs12.EOF Then Rs12.MoveFirst()
             Do While Not Rs12.EOF
 
                 Me.Text = "RS12 HAVE " & CC1 & " Rec now is " & AA
