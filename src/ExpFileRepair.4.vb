@@ -97,6 +97,7 @@ L0:
                     End If
 
                     ' The file must not be held open through the catalog when it is renamed.
+                    If CatConn IsNot Nothing AndAlso CatConn.State = ADODB.ObjectStateEnum.adStateOpen Then CatConn.Close()
                     Cat = Nothing
                     ' Compaction writes to a new file that must not already exist, so the live
                     ' file is renamed first and compacted back under its original name.
@@ -269,6 +270,7 @@ L2:
         Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection
         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         Cat.ActiveConnection = CatConn
 
 
@@ -315,8 +317,10 @@ L2:
         Cat.Tables("FCTYLIST").Indexes.Append("NAME", "NAME")
         Cat.Tables("FCTYLIST").Indexes.Append("ADD1", "ADD1")
         Cat.Tables("FCTYLIST").Indexes.Append("TEL1", "TEL1")
+        Finally
+            CatConn.Close()
+        End Try
 
-        CatConn.Close()
         CatConn = Nothing
         Cat = Nothing
         MsgBox("維修好了  !!!!")
