@@ -15,6 +15,7 @@ Partial Public Class ExpFileRepair
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";"
         Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection : CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & DbsName & ";" & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         Cat.ActiveConnection = CatConn
 
         '先檢查是否有所需的INDEX INDEX
@@ -39,7 +40,10 @@ Partial Public Class ExpFileRepair
         Cat.Tables("CSTMLIST").Indexes.Append("NAMEA", "NAMEA")
         Cat.Tables("CSTMLIST").Indexes.Append("CNTY", "CNTY")
         Cat.Tables("CSTMLIST").Indexes.Append("TEL1", "TEL1")
-        CatConn.Close() : CatConn = Nothing : Cat = Nothing
+        Finally
+        CatConn.Close()
+        End Try
+        CatConn = Nothing : Cat = Nothing
 
         MsgBox("維修好了  !!!!") : MTN = "N" : Me.Close() : EXPALL.Show()
     End Sub
@@ -59,19 +63,19 @@ Partial Public Class ExpFileRepair
             SqlQtst = "QTSTATU" : RsQtst.Open(SqlQtst, ConnQtst, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic) : RsOpQtst = "Y"
             Me.Text = "系統正在檢查 [報價歷史記錄] 檔 !!!!!!  請等待 !!!!"
 
-            RsQtst.MoveFirst()
+            If RsQtst.EOF = False Then RsQtst.MoveFirst()
             ' Only blank records ahead of the first complete one are deleted. A record with both
             ' NBR and OURNBR filled jumps to EOF and ends the scan.
             Do While RsQtst.EOF = False
-                If Trim(RsQtst.Fields("NBR").Value) = "" Or Trim(RsQtst.Fields("OURNBR").Value) = "" Then
+                If IsDBNull(RsQtst.Fields("NBR").Value) OrElse IsDBNull(RsQtst.Fields("OURNBR").Value) OrElse Trim(RsQtst.Fields("NBR").Value) = "" OrElse Trim(RsQtst.Fields("OURNBR").Value) = "" Then
                     RsQtst.Delete() : RsQtst.Update() : RsQtst.MoveNext()
                 Else
                     RsQtst.MoveLast() : RsQtst.MoveNext()
                 End If
             Loop
             RsQtst.Requery()
-            RsQtst.MoveLast()
             On Error GoTo L0
+            RsQtst.MoveLast()
             RsQtst.MoveLast()
 L0:
             ' ADO error 3021 means there is no current record, so an empty table counts as 0.
@@ -151,17 +155,17 @@ L0:
             SqlOdst = "ODSTATU" : RsOdst.Open(SqlOdst, ConnOdst, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic) : RsOpOdst = "Y"
             Me.Text = "系統正在檢查 [成交歷史記錄] 檔 !!!!!!  請等待 !!!!"
 
-            RsOdst.MoveFirst()
+            If RsOdst.EOF = False Then RsOdst.MoveFirst()
             Do While RsOdst.EOF = False
-                If Trim(RsOdst.Fields("NBR").Value) = "" Or Trim(RsOdst.Fields("OURNBR").Value) = "" Then
+                If IsDBNull(RsOdst.Fields("NBR").Value) OrElse IsDBNull(RsOdst.Fields("OURNBR").Value) OrElse Trim(RsOdst.Fields("NBR").Value) = "" OrElse Trim(RsOdst.Fields("OURNBR").Value) = "" Then
                     RsOdst.Delete() : RsOdst.Update() : RsOdst.MoveNext()
                 Else
                     RsOdst.MoveLast() : RsOdst.MoveNext()
                 End If
             Loop
             RsOdst.Requery()
-            RsOdst.MoveLast()
             On Error GoTo L0
+            RsOdst.MoveLast()
             RsOdst.MoveLast()
 L0:
             If Err.Number = 3021 Then TRecOdst = 0 Else TRecOdst = RsOdst.Fields("ITMREC").Value
