@@ -33,6 +33,7 @@ Partial Public Class ExpFileRepair
                         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                      "data source=" + DbsName + ";" &
                                      "Jet OLEDB:Database Password=" + PSWD + ";")
+                        Try
                         Cat.ActiveConnection = CatConn
                         AA1 = ""
                         BB1 = ""
@@ -138,10 +139,12 @@ Partial Public Class ExpFileRepair
                         DD1 = ""
                         EE1 = ""
                         FF1 = ""
+                        Finally
                         ' The connection is closed and both objects released before the message
                         ' box appears, so the .MDB is no longer held open by this screen while the
                         ' user reads the result.
                         CatConn.Close()
+                        End Try
                         CatConn = Nothing
                         Cat = Nothing
                         MsgBox("維修好了  !!!!")
@@ -170,6 +173,7 @@ Partial Public Class ExpFileRepair
                         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                      "data source=" + DbsName + ";" &
                                      "Jet OLEDB:Database Password=" + PSWD + ";")
+                        Try
                         Cat.ActiveConnection = CatConn
                         AA1 = ""
                         BB1 = ""
@@ -259,7 +263,9 @@ Partial Public Class ExpFileRepair
                         DD1 = ""
                         EE1 = ""
                         FF1 = ""
+                        Finally
                         CatConn.Close()
+                        End Try
                         CatConn = Nothing
                         Cat = Nothing
                         MsgBox("維修好了  !!!!")
@@ -285,6 +291,7 @@ Partial Public Class ExpFileRepair
                         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                      "data source=" + DbsName + ";" &
                                      "Jet OLEDB:Database Password=" + PSWD + ";")
+                        Try
                         Cat.ActiveConnection = CatConn
                         AA1 = ""
                         BB1 = ""
@@ -326,7 +333,9 @@ Partial Public Class ExpFileRepair
                         DD1 = ""
                         EE1 = ""
                         FF1 = ""
+                        Finally
                         CatConn.Close()
+                        End Try
                         CatConn = Nothing
                         Cat = Nothing
                         MsgBox("維修好了  !!!!")
@@ -350,6 +359,7 @@ Partial Public Class ExpFileRepair
                         CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                      "data source=" + DbsName + ";" &
                                      "Jet OLEDB:Database Password=" + PSWD + ";")
+                        Try
                         Cat.ActiveConnection = CatConn
                         AA1 = ""
                         BB1 = ""
@@ -388,7 +398,9 @@ Partial Public Class ExpFileRepair
                         DD1 = ""
                         EE1 = ""
                         FF1 = ""
+                        Finally
                         CatConn.Close()
+                        End Try
                         CatConn = Nothing
                         Cat = Nothing
                         MsgBox("維修好了  !!!!")
