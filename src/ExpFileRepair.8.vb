@@ -120,8 +120,8 @@ Partial Public Class ExpFileRepair
             LabelFR01.Text = "完成進度                    " & Format((IntCOUNTER / cnt_FileTotal) * 100, "##") & "%"
             LabelFR02.Text = "目前已找尋檔案總計: " & cnt_FileTotal & "  目前已搜尋: " & IntCOUNTER & " 要copy 的檔案: " & cnt_Copied
             ' For sourcePath "D:\DIST" and file "D:\DIST\SUB\A.DAT", fileN is "\SUB\A.DAT". It
-            ' starts with a separator only because sourcePath has no trailing one.
-            Dim fileN As String = FILENAME.Substring(sourcePath.Length)
+            ' starts with a separator, since a trailing one on sourcePath is not counted.
+            Dim fileN As String = FILENAME.Substring(sourcePath.TrimEnd("\"c).Length)
             ' Because fileN starts with "\", Path.Combine treats it as rooted and returns fileN
             ' unchanged. targetPath & newTargetPath therefore gives "C:\SINBACKUP\SUB\A.DAT".
             Dim newTargetPath As String = System.IO.Path.Combine(targetPath, fileN)
@@ -136,10 +136,9 @@ Partial Public Class ExpFileRepair
                 '如命令非法
                 My.Computer.FileSystem.CopyFile(FILENAME, targetPath & newTargetPath, True)
                 cnt_Copied = cnt_Copied + 1
-' Error 5 and every other error both reach LC00, so a failed file is passed over and the loop
-' carries on.
-LL:             If VB.Err.Number = 5 Then
-                    GoTo LC00
+' Every error resumes at LC00, so a failed file is passed over and the loop carries on.
+LL:             If VB.Err.Number <> 0 Then
+                    Resume LC00
                 End If
 
             ElseIf New System.IO.FileInfo(FILENAME).Length <> New System.IO.FileInfo(targetPath & newTargetPath).Length Or New System.IO.FileInfo(FILENAME).LastWriteTime <> New System.IO.FileInfo(targetPath & newTargetPath).LastWriteTime Then
@@ -149,8 +148,8 @@ LL:             If VB.Err.Number = 5 Then
                 System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(targetPath & newTargetPath))
                 My.Computer.FileSystem.CopyFile(FILENAME, targetPath & newTargetPath, True)
                 cnt_Copied = cnt_Copied + 1
-LL2:            If VB.Err.Number = 5 Then
-                    GoTo LC00
+LL2:            If VB.Err.Number <> 0 Then
+                    Resume LC00
                 End If
 
             End If
