@@ -37,6 +37,7 @@ Partial Public Class ExpFileRepair
 
         ' MoveFirst raises an error on an empty recordset, so the source table must hold at least
         ' one row.
+        Try
         Rs10.MoveFirst()
 
         While Not Rs10.EOF
@@ -108,6 +109,8 @@ Partial Public Class ExpFileRepair
             Rs10.MoveNext()
         End While
 
+        Finally
+        RsAuto.CancelUpdate()
         RsAuto.Close()
         ConnAuto.Close()
         RsOpAuto = ""
@@ -115,6 +118,7 @@ Partial Public Class ExpFileRepair
         Rs10.Close()
         Conn10.Close()
         RsOp10 = ""
+        End Try
 
         MsgBox("FINISHED !!!")
     End Sub
@@ -147,6 +151,7 @@ Partial Public Class ExpFileRepair
         Rs10.Open(SqlString10, Conn10, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
         RsOp10 = "Y"
 
+        Try
         Rs10.MoveFirst()
 
         While Not Rs10.EOF
@@ -282,6 +287,8 @@ Partial Public Class ExpFileRepair
             Rs10.MoveNext()
         End While
 
+        Finally
+        Rs1.CancelUpdate()
         Rs1.Close()
         Conn1.Close()
         RsOp1 = ""
@@ -289,6 +296,7 @@ Partial Public Class ExpFileRepair
         Rs10.Close()
         Conn10.Close()
         RsOp10 = ""
+        End Try
 
         MsgBox("FINISHED !!!")
     End Sub
