@@ -72,7 +72,14 @@ Partial Public Class ExpMdbChk
             ' no larger key and the search fails.
             RsQtst.Seek(MNBR, 16)                      ' 16= AdSeekBeforeEQ
             If RsQtst.EOF Then
-                FindOrNo = "NO"
+                If RsQtst.RecordCount > 0 Then
+                    RsQtst.MoveFirst()
+                    MNBR = RsQtst.Fields(TmpFlds).value
+                    RsQtst.Seek(MNBR, 2)                           '2= AdSeekLastEQ
+                    FindOrNo = "YES"
+                Else
+                    FindOrNo = "NO"
+                End If
             Else
                 If MdbIndex = "PINBR" Then
                     TempNbr = RsQtst.Fields("PINBR").value
@@ -130,7 +137,7 @@ Partial Public Class ExpMdbChk
             If DD > 0 Then
                 ' Pages hold 15 rows, so 14 matches give 1, 20 give 2 and 31 give 3. Only a count
                 ' above 1 shows CmdMore.
-                BB = Int(DD / 15) + 1
+                BB = Int((DD - 1) / 15) + 1
                 RsQtst.Seek(MNBR, 2)
                 If BB >= 1 Then
                     AA = 0
@@ -183,7 +190,14 @@ Partial Public Class ExpMdbChk
         If RsQtst.EOF Then
             RsQtst.Seek(MNBR, 16)                      '16= AdSeekBeforeEQ
             If RsQtst.EOF Then
-                FindOrNo = "NO"
+                If RsQtst.RecordCount > 0 Then
+                    RsQtst.MoveFirst()
+                    MNBR = RsQtst.Fields(TmpFlds).value
+                    RsQtst.Seek(MNBR, 2)
+                    FindOrNo = "YES"
+                Else
+                    FindOrNo = "NO"
+                End If
             Else
                 If MdbIndex = "PINBR" Then
                     TempNbr = RsQtst.Fields("PINBR").value
@@ -241,7 +255,7 @@ Partial Public Class ExpMdbChk
                 End If
             Loop
             If DD > 0 Then
-                BB = Int(DD / 15) + 1
+                BB = Int((DD - 1) / 15) + 1
                 ' The walk moved the cursor, so seek back to the last match.
                 RsQtst.Seek(MNBR, 2)
                 If BB >= 1 Then
