@@ -66,7 +66,7 @@ Partial Public Class ExpMdbChk
                 End If
                 ' A zero price shows blank, the same as a null, so the screen never shows 0.0000.
                 ' "####0.0000" keeps four decimals: 12.5 shows as "12.5000".
-                If Not IsDBNull(Rs6.Fields("HUP").Value) And Rs6.Fields("HUP").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("HUP").Value) AndAlso Rs6.Fields("HUP").Value <> 0 Then
                     Text41.Text = Format(Rs6.Fields("HUP").Value, "####0.0000")
                 Else
                     Text41.Text = ""
@@ -79,7 +79,7 @@ Partial Public Class ExpMdbChk
                     Text42.Text = ""
                 End If
                 ' Rates use "#0.0000", so 7.8 shows as "7.8000". A zero rate shows blank.
-                If Not IsDBNull(Rs6.Fields("HQRAT").Value) And Rs6.Fields("HQRAT").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("HQRAT").Value) AndAlso Rs6.Fields("HQRAT").Value <> 0 Then
                     Text43.Text = Format(Rs6.Fields("HQRAT").Value, "#0.0000")
                 Else
                     Text43.Text = ""
@@ -90,7 +90,7 @@ Partial Public Class ExpMdbChk
                     Text44.Text = ""
                 End If
                 ' Costs use "#####0.000", so 3.25 shows as "3.250". A zero cost shows blank.
-                If Not IsDBNull(Rs6.Fields("HCOST").Value) And Rs6.Fields("HCOST").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("HCOST").Value) AndAlso Rs6.Fields("HCOST").Value <> 0 Then
                     Text45.Text = Format(Rs6.Fields("HCOST").Value, "#####0.000")
                 Else
                     Text45.Text = ""
@@ -105,7 +105,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text47.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("LUP").Value) And Rs6.Fields("LUP").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("LUP").Value) AndAlso Rs6.Fields("LUP").Value <> 0 Then
                     Text48.Text = Format(Rs6.Fields("LUP").Value, "####0.0000")
                 Else
                     Text48.Text = ""
@@ -115,7 +115,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text49.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("LQRAT").Value) And Rs6.Fields("LQRAT").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("LQRAT").Value) AndAlso Rs6.Fields("LQRAT").Value <> 0 Then
                     Text410.Text = Format(Rs6.Fields("LQRAT").Value, "#0.0000")
                 Else
                     Text410.Text = ""
@@ -125,7 +125,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text411.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("LCOST").Value) And Rs6.Fields("LCOST").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("LCOST").Value) AndAlso Rs6.Fields("LCOST").Value <> 0 Then
                     Text412.Text = Format(Rs6.Fields("LCOST").Value, "#####0.000")
                 Else
                     Text412.Text = ""
@@ -140,7 +140,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text414.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("PUP").Value) And Rs6.Fields("PUP").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("PUP").Value) AndAlso Rs6.Fields("PUP").Value <> 0 Then
                     Text415.Text = Format(Rs6.Fields("PUP").Value, "####0.0000")
                 Else
                     Text415.Text = ""
@@ -150,7 +150,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text416.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("PQRAT").Value) And Rs6.Fields("PQRAT").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("PQRAT").Value) AndAlso Rs6.Fields("PQRAT").Value <> 0 Then
                     Text417.Text = Format(Rs6.Fields("PQRAT").Value, "#0.0000")
                 Else
                     Text417.Text = ""
@@ -160,7 +160,7 @@ Partial Public Class ExpMdbChk
                 Else
                     Text418.Text = ""
                 End If
-                If Not IsDBNull(Rs6.Fields("PCOST").Value) And Rs6.Fields("PCOST").Value <> 0 Then
+                If Not IsDBNull(Rs6.Fields("PCOST").Value) AndAlso Rs6.Fields("PCOST").Value <> 0 Then
                     Text419.Text = Format(Rs6.Fields("PCOST").Value, "#####0.000")
                 Else
                     Text419.Text = ""
@@ -373,7 +373,7 @@ Partial Public Class ExpMdbChk
         Dim fy, gb, gs, hd, hg, hx, ii, il, jc, jn, jq, kh, ks, ku, kv As Integer
         If ALLDO = "Y" Then
             '----------------------------------------------------------------------------------
-            If Not IsDBNull(RsAuto.Fields("FCTY1").Value) And Trim(RsAuto.Fields("FCTY1").Value) <> "" Then
+            If Not IsDBNull(RsAuto.Fields("FCTY1").Value) AndAlso Trim(RsAuto.Fields("FCTY1").Value) <> "" Then
                 ' Slot 1 fills Text442–Text450. MFA is the key for the Rs5 name seek below, and it
                 ' is set before ConnFctyTbl is called.
                 ExpTableStru.MFA = Trim(RsAuto.Fields("FCTY1").Value)
@@ -429,7 +429,7 @@ Partial Public Class ExpMdbChk
                     ' quotient instead of HIPRC and HDTE, and Label150 and Label151 change to
                     ' match. The division runs only when both PACK and QNTY are non-zero.
                     If CaseType = "HKS" Then
-                        If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                        If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                             ' PACK uses "#0.00" and QNTY uses "###0": PACK 2.5 and QNTY 10 show as
                             ' "2.50/10".
                             Text445.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
@@ -485,7 +485,7 @@ Partial Public Class ExpMdbChk
                 ' Rs8 stays open when FCTY2 equals FCTY1, because slot 2 then reads Rs8's current
                 ' row and FADO instead of seeking again. It is closed only when the next code
                 ' differs.
-                If Trim(RsAuto.Fields("FCTY2").Value) <> Trim(RsAuto.Fields("FCTY1").Value) Then
+                If IsDBNull(RsAuto.Fields("FCTY2").Value) OrElse Trim(RsAuto.Fields("FCTY2").Value) <> Trim(RsAuto.Fields("FCTY1").Value) Then
                     Rs8.Close()
                     If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                         Conn8.Close()
@@ -498,7 +498,7 @@ Partial Public Class ExpMdbChk
                 Next
             End If
             '第二家工廠-------------------------------------------------------------------------
-            If Not IsDBNull(RsAuto.Fields("FCTY2").Value) And Trim(RsAuto.Fields("FCTY2").Value) <> "" Then
+            If Not IsDBNull(RsAuto.Fields("FCTY2").Value) AndAlso Trim(RsAuto.Fields("FCTY2").Value) <> "" Then
                 ' A repeated code skips the seeks. The Else branch copies the code, takes the name
                 ' from Text443 and reads Rs8 as slot 1 left it, so slot 1 must be filled before
                 ' slot 2.
@@ -567,7 +567,7 @@ Partial Public Class ExpMdbChk
                                 Text455.Text = ""
                             End If
                         End If
-                        If Not IsDBNull(Rs8.Fields("BSTPRC")) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                        If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                             Text456.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                         Else
                             Text456.Text = ""
@@ -650,7 +650,7 @@ Partial Public Class ExpMdbChk
                     End If
                 End If
                 '第三家工廠------------------------------------------------------------------
-                If Trim(RsAuto.Fields("FCTY3").Value) <> Trim(RsAuto.Fields("FCTY2").Value) Then
+                If IsDBNull(RsAuto.Fields("FCTY3").Value) OrElse Trim(RsAuto.Fields("FCTY3").Value) <> Trim(RsAuto.Fields("FCTY2").Value) Then
                     ' Same rule one slot later: Rs8 stays open for slot 3 only when FCTY3 equals
                     ' FCTY2.
                     Rs8.Close()
@@ -666,7 +666,7 @@ Partial Public Class ExpMdbChk
                 Next
             End If
             ' Slot 3 fills Text460–Text468. A repeat of FCTY2 takes its name from Text452.
-            If Not IsDBNull(RsAuto.Fields("FCTY3").Value) And Trim(RsAuto.Fields("FCTY3").Value) <> "" Then
+            If Not IsDBNull(RsAuto.Fields("FCTY3").Value) AndAlso Trim(RsAuto.Fields("FCTY3").Value) <> "" Then
                 If Trim(RsAuto.Fields("FCTY2").Value) <> Trim(RsAuto.Fields("FCTY3").Value) Then
                     ExpTableStru.MFA = Trim(RsAuto.Fields("FCTY3").Value)
                     Text460.Text = Trim(RsAuto.Fields("FCTY3").Value)
@@ -814,7 +814,7 @@ Partial Public Class ExpMdbChk
                     End If
                 End If
                 ' Rs8 stays open for slot 4 only when FCTY4 equals FCTY3.
-                If Trim(RsAuto.Fields("FCTY4").Value) <> Trim(RsAuto.Fields("FCTY3").Value) Then
+                If IsDBNull(RsAuto.Fields("FCTY4").Value) OrElse Trim(RsAuto.Fields("FCTY4").Value) <> Trim(RsAuto.Fields("FCTY3").Value) Then
                     Rs8.Close()
                     If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                         Conn8.Close()
@@ -827,7 +827,7 @@ Partial Public Class ExpMdbChk
                 Next
             End If
             ' Slot 4 fills Text469–Text477. A repeat of FCTY3 takes its name from Text461.
-            If Not IsDBNull(RsAuto.Fields("FCTY4").Value) And Trim(RsAuto.Fields("FCTY4").Value) <> "" Then
+            If Not IsDBNull(RsAuto.Fields("FCTY4").Value) AndAlso Trim(RsAuto.Fields("FCTY4").Value) <> "" Then
                 If RsAuto.Fields("FCTY3").Value <> RsAuto.Fields("FCTY4").Value Then
                     ExpTableStru.MFA = Trim(RsAuto.Fields("FCTY4").Value)
                     Text469.Text = Trim(RsAuto.Fields("FCTY4").Value)
@@ -975,7 +975,7 @@ Partial Public Class ExpMdbChk
                     End If
                 End If
                 ' Rs8 stays open for slot 5 only when FCTY5 equals FCTY4.
-                If Trim(RsAuto.Fields("FCTY5").Value) <> Trim(RsAuto.Fields("FCTY4").Value) Then
+                If IsDBNull(RsAuto.Fields("FCTY5").Value) OrElse Trim(RsAuto.Fields("FCTY5").Value) <> Trim(RsAuto.Fields("FCTY4").Value) Then
                     Rs8.Close()
                     If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                         Conn8.Close()
@@ -988,7 +988,7 @@ Partial Public Class ExpMdbChk
                 Next
             End If
             ' Slot 5 fills Text478–Text486. A repeat of FCTY4 takes its name from Text470.
-            If Not IsDBNull(RsAuto.Fields("FCTY5").Value) And Trim(RsAuto.Fields("FCTY5").Value) <> "" Then
+            If Not IsDBNull(RsAuto.Fields("FCTY5").Value) AndAlso Trim(RsAuto.Fields("FCTY5").Value) <> "" Then
                 If Trim(RsAuto.Fields("FCTY4").Value) <> Trim(RsAuto.Fields("FCTY5").Value) Then
                     ExpTableStru.MFA = Trim(RsAuto.Fields("FCTY5").Value)
                     Text478.Text = Trim(RsAuto.Fields("FCTY5").Value)
