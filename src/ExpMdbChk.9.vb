@@ -88,10 +88,11 @@ Partial Public Class ExpMdbChk
             Dim OK As Object = True
             Do While OK
                 RsAuto.MoveNext()
-                If RsAuto.Fields(IndexField).Value <> PageEndItem Then
+                If RsAuto.EOF() Then
+                    OK = False
+                ElseIf RsAuto.Fields(IndexField).Value <> PageEndItem Then
                     PageEndItem = RsAuto.Fields(IndexField).Value : OK = False
                 End If
-                OK = False
             Loop
         End If
 
@@ -190,9 +191,9 @@ L0:
         ' Swaps the index and relabels Cmd12 and Cmd13 so the search prompt and the sort caption
         ' match the new order.
         If RsAuto.Index = "OURNBR" Then  '*-- 是'公司編號 + KEY1 + NBR' 排序 (1)
-            RsAuto.Index = "NBR" : Cmd12.Text = "輸原廠編號搜尋" : Cmd13.Text = "現在依原廠排序"
+            RsAuto.Index = "NBR" : IndexField = "NBR" : Cmd12.Text = "輸原廠編號搜尋" : Cmd13.Text = "現在依原廠排序"
         Else                            '*-- 是'NBR + KEY1 + 公司編號' 排序 (1) 
-            RsAuto.Index = "OURNBR" : Cmd12.Text = "輸公司編號搜尋" : Cmd13.Text = "現在依公司排序"
+            RsAuto.Index = "OURNBR" : IndexField = "OURNBR" : Cmd12.Text = "輸公司編號搜尋" : Cmd13.Text = "現在依公司排序"
         End If
     End Sub
 
