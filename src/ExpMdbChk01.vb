@@ -99,7 +99,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text40.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("HUP").Value) And Rs6.Fields("HUP").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("HUP").Value) AndAlso Rs6.Fields("HUP").Value <> 0 Then
                                    Text41.Text = Format(Rs6.Fields("HUP").Value, "####0.0000")
                               Else
                                    ' In this branch an empty or zero number is shown as 0 rather
@@ -113,7 +113,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text42.Text = 0
                               End If
-                              If Not IsDBNull(Rs6.Fields("HQRAT").Value) And Rs6.Fields("HQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("HQRAT").Value) AndAlso Rs6.Fields("HQRAT").Value <> 0 Then
                                    Text43.Text = Format(Rs6.Fields("HQRAT").Value, "#0.0000")
                               Else
                                    Text43.Text = 0
@@ -123,7 +123,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text44.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("HCOST").Value) And Rs6.Fields("HCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("HCOST").Value) AndAlso Rs6.Fields("HCOST").Value <> 0 Then
                                    Text45.Text = Format(Rs6.Fields("HCOST").Value, "#####0.000")
                               Else
                                    Text45.Text = 0
@@ -138,7 +138,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text47.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("LUP").Value) And Rs6.Fields("LUP").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("LUP").Value) AndAlso Rs6.Fields("LUP").Value <> 0 Then
                                    Text48.Text = Format(Rs6.Fields("LUP").Value, "####0.0000")
                               Else
                                    Text48.Text = 0
@@ -148,7 +148,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text49.Text = 0
                               End If
-                              If Not IsDBNull(Rs6.Fields("LQRAT").Value) And Rs6.Fields("LQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("LQRAT").Value) AndAlso Rs6.Fields("LQRAT").Value <> 0 Then
                                    Text410.Text = Format(Rs6.Fields("LQRAT").Value, "#0.0000")
                               Else
                                    Text410.Text = 0
@@ -158,7 +158,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text411.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("LCOST").Value) And Rs6.Fields("LCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("LCOST").Value) AndAlso Rs6.Fields("LCOST").Value <> 0 Then
                                    Text412.Text = Format(Rs6.Fields("LCOST").Value, "#####0.000")
                               Else
                                    Text412.Text = 0
@@ -173,7 +173,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text414.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("PUP").Value) And Rs6.Fields("PUP").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("PUP").Value) AndAlso Rs6.Fields("PUP").Value <> 0 Then
                                    Text415.Text = Format(Rs6.Fields("PUP").Value, "####0.0000")
                               Else
                                    Text415.Text = 0
@@ -183,7 +183,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text416.Text = 0
                               End If
-                              If Not IsDBNull(Rs6.Fields("PQRAT").Value) And Rs6.Fields("PQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("PQRAT").Value) AndAlso Rs6.Fields("PQRAT").Value <> 0 Then
                                    Text417.Text = Format(Rs6.Fields("PQRAT").Value, "#0.0000")
                               Else
                                    Text417.Text = 0
@@ -193,7 +193,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text418.Text = ""
                               End If
-                              If Not IsDBNull(Rs6.Fields("PCOST").Value) And Rs6.Fields("PCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs6.Fields("PCOST").Value) AndAlso Rs6.Fields("PCOST").Value <> 0 Then
                                    Text419.Text = Format(Rs6.Fields("PCOST").Value, "#####0.000")
                               Else
                                    Text419.Text = 0
@@ -287,7 +287,7 @@ Partial Public Class ExpMdbChk
                          End If
                          ' Zero and DBNull are both shown as blank, so on screen a stored 0 price
                          ' looks the same as no price.
-                         If Not IsDBNull(Rs6.Fields("HUP").Value) And Rs6.Fields("HUP").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("HUP").Value) AndAlso Rs6.Fields("HUP").Value <> 0 Then
                               ' "####0.0000" always shows four decimals and at least one integer
                               ' digit, with no upper limit on integer digits: 12.5 shows as
                               ' 12.5000 and 0.3 as 0.3000.
@@ -300,7 +300,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text42.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("HQRAT").Value) And Rs6.Fields("HQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("HQRAT").Value) AndAlso Rs6.Fields("HQRAT").Value <> 0 Then
                               ' Exchange rates get four decimals: 7.8 shows as 7.8000.
                               Text43.Text = Format(Rs6.Fields("HQRAT").Value, "#0.0000")
                          Else
@@ -311,7 +311,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text44.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("HCOST").Value) And Rs6.Fields("HCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("HCOST").Value) AndAlso Rs6.Fields("HCOST").Value <> 0 Then
                               ' Costs get three decimals: 0.5 shows as 0.500.
                               Text45.Text = Format(Rs6.Fields("HCOST").Value, "#####0.000")
                          Else
@@ -327,7 +327,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text47.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("LUP").Value) And Rs6.Fields("LUP").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("LUP").Value) AndAlso Rs6.Fields("LUP").Value <> 0 Then
                               Text48.Text = Format(Rs6.Fields("LUP").Value, "####0.0000")
                          Else
                               Text48.Text = ""
@@ -337,7 +337,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text49.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("LQRAT").Value) And Rs6.Fields("LQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("LQRAT").Value) AndAlso Rs6.Fields("LQRAT").Value <> 0 Then
                               Text410.Text = Format(Rs6.Fields("LQRAT").Value, "#0.0000")
                          Else
                               Text410.Text = ""
@@ -347,7 +347,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text411.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("LCOST").Value) And Rs6.Fields("LCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("LCOST").Value) AndAlso Rs6.Fields("LCOST").Value <> 0 Then
                               Text412.Text = Format(Rs6.Fields("LCOST").Value, "#####0.000")
                          Else
                               Text412.Text = ""
@@ -363,7 +363,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text414.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("PUP").Value) And Rs6.Fields("PUP").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("PUP").Value) AndAlso Rs6.Fields("PUP").Value <> 0 Then
                               Text415.Text = Format(Rs6.Fields("PUP").Value, "####0.0000")
                          Else
                               Text415.Text = ""
@@ -373,7 +373,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text416.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("PQRAT").Value) And Rs6.Fields("PQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("PQRAT").Value) AndAlso Rs6.Fields("PQRAT").Value <> 0 Then
                               Text417.Text = Format(Rs6.Fields("PQRAT").Value, "#0.0000")
                          Else
                               Text417.Text = ""
@@ -383,7 +383,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text418.Text = ""
                          End If
-                         If Not IsDBNull(Rs6.Fields("PCOST").Value) And Rs6.Fields("PCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs6.Fields("PCOST").Value) AndAlso Rs6.Fields("PCOST").Value <> 0 Then
                               Text419.Text = Format(Rs6.Fields("PCOST").Value, "#####0.000")
                          Else
                               Text419.Text = ""
@@ -477,7 +477,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text421.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("HUP").Value) And Rs7.Fields("HUP").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("HUP").Value) AndAlso Rs7.Fields("HUP").Value <> 0 Then
                                    Text422.Text = Format(Rs7.Fields("HUP").Value, "####0.0000")
                               Else
                                    ' 0 instead of blank, so CDbl in the write-back below does not
@@ -489,7 +489,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text423.Text = 0
                               End If
-                              If Not IsDBNull(Rs7.Fields("HQRAT").Value) And Rs7.Fields("HQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("HQRAT").Value) AndAlso Rs7.Fields("HQRAT").Value <> 0 Then
                                    Text424.Text = Format(Rs7.Fields("HQRAT").Value, "#0.0000")
                               Else
                                    Text424.Text = 0
@@ -499,7 +499,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text425.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("HCOST").Value) And Rs7.Fields("HCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("HCOST").Value) AndAlso Rs7.Fields("HCOST").Value <> 0 Then
                                    Text426.Text = Format(Rs7.Fields("HCOST").Value, "#####0.000")
                               Else
                                    Text426.Text = 0
@@ -514,7 +514,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text428.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("LUP").Value) And Rs7.Fields("LUP").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("LUP").Value) AndAlso Rs7.Fields("LUP").Value <> 0 Then
                                    Text429.Text = Format(Rs7.Fields("LUP").Value, "####0.0000")
                               Else
                                    Text429.Text = 0
@@ -524,7 +524,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text430.Text = 0
                               End If
-                              If Not IsDBNull(Rs7.Fields("LQRAT").Value) And Rs7.Fields("LQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("LQRAT").Value) AndAlso Rs7.Fields("LQRAT").Value <> 0 Then
                                    Text431.Text = Format(Rs7.Fields("LQRAT").Value, "#0.0000")
                               Else
                                    Text431.Text = 0
@@ -534,7 +534,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text432.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("LCOST").Value) And Rs7.Fields("LCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("LCOST").Value) AndAlso Rs7.Fields("LCOST").Value <> 0 Then
                                    Text433.Text = Format(Rs7.Fields("LCOST").Value, "#####0.000")
                               Else
                                    Text433.Text = 0
@@ -549,7 +549,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text435.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("PUP").Value) And Rs7.Fields("PUP").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("PUP").Value) AndAlso Rs7.Fields("PUP").Value <> 0 Then
                                    Text436.Text = Format(Rs7.Fields("PUP").Value, "####0.0000")
                               Else
                                    Text436.Text = 0
@@ -559,7 +559,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text437.Text = 0
                               End If
-                              If Not IsDBNull(Rs7.Fields("PQRAT").Value) And Rs7.Fields("PQRAT").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("PQRAT").Value) AndAlso Rs7.Fields("PQRAT").Value <> 0 Then
                                    Text438.Text = Format(Rs7.Fields("PQRAT").Value, "#0.0000")
                               Else
                                    Text438.Text = 0
@@ -569,7 +569,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text439.Text = ""
                               End If
-                              If Not IsDBNull(Rs7.Fields("PCOST").Value) And Rs7.Fields("PCOST").Value <> 0 Then
+                              If Not IsDBNull(Rs7.Fields("PCOST").Value) AndAlso Rs7.Fields("PCOST").Value <> 0 Then
                                    Text440.Text = Format(Rs7.Fields("PCOST").Value, "#####0.000")
                               Else
                                    Text440.Text = 0
@@ -646,7 +646,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text421.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("HUP").Value) And Rs7.Fields("HUP").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("HUP").Value) AndAlso Rs7.Fields("HUP").Value <> 0 Then
                               Text422.Text = Format(Rs7.Fields("HUP").Value, "####0.0000")
                          Else
                               Text422.Text = ""
@@ -656,7 +656,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text423.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("HQRAT").Value) And Rs7.Fields("HQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("HQRAT").Value) AndAlso Rs7.Fields("HQRAT").Value <> 0 Then
                               Text424.Text = Format(Rs7.Fields("HQRAT").Value, "#0.0000")
                          Else
                               Text424.Text = ""
@@ -666,7 +666,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text425.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("HCOST").Value) And Rs7.Fields("HCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("HCOST").Value) AndAlso Rs7.Fields("HCOST").Value <> 0 Then
                               Text426.Text = Format(Rs7.Fields("HCOST").Value, "#####0.000")
                          Else
                               Text426.Text = ""
@@ -681,7 +681,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text428.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("LUP").Value) And Rs7.Fields("LUP").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("LUP").Value) AndAlso Rs7.Fields("LUP").Value <> 0 Then
                               Text429.Text = Format(Rs7.Fields("LUP").Value, "####0.0000")
                          Else
                               Text429.Text = ""
@@ -691,7 +691,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text430.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("LQRAT").Value) And Rs7.Fields("LQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("LQRAT").Value) AndAlso Rs7.Fields("LQRAT").Value <> 0 Then
                               Text431.Text = Format(Rs7.Fields("LQRAT").Value, "#0.0000")
                          Else
                               Text431.Text = ""
@@ -701,7 +701,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text432.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("LCOST").Value) And Rs7.Fields("LCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("LCOST").Value) AndAlso Rs7.Fields("LCOST").Value <> 0 Then
                               Text433.Text = Format(Rs7.Fields("LCOST").Value, "#####0.000")
                          Else
                               Text433.Text = ""
@@ -717,7 +717,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text435.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("PUP").Value) And Rs7.Fields("PUP").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("PUP").Value) AndAlso Rs7.Fields("PUP").Value <> 0 Then
                               Text436.Text = Format(Rs7.Fields("PUP").Value, "####0.0000")
                          Else
                               Text436.Text = ""
@@ -727,7 +727,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text437.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("PQRAT").Value) And Rs7.Fields("PQRAT").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("PQRAT").Value) AndAlso Rs7.Fields("PQRAT").Value <> 0 Then
                               Text438.Text = Format(Rs7.Fields("PQRAT").Value, "#0.0000")
                          Else
                               Text438.Text = ""
@@ -737,7 +737,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text439.Text = ""
                          End If
-                         If Not IsDBNull(Rs7.Fields("PCOST").Value) And Rs7.Fields("PCOST").Value <> 0 Then
+                         If Not IsDBNull(Rs7.Fields("PCOST").Value) AndAlso Rs7.Fields("PCOST").Value <> 0 Then
                               Text440.Text = Format(Rs7.Fields("PCOST").Value, "#####0.000")
                          Else
                               Text440.Text = ""
@@ -808,7 +808,7 @@ Partial Public Class ExpMdbChk
                ' from Rs5 through the CODE index, and the factory-file row for this product. That
                ' row is searched by NBR, then OURNBR, then FCTYNBR with FNBR. ExpTableStru.MFA
                ' holds the slot's code before ConnFctyTbl is called.
-               If Not IsDBNull(RsAuto.Fields("FCTY1").Value) And Trim(RsAuto.Fields("FCTY1").Value) <> "" Then
+               If Not IsDBNull(RsAuto.Fields("FCTY1").Value) AndAlso Trim(RsAuto.Fields("FCTY1").Value) <> "" Then
                     ExpTableStru.MFA = RsAuto.Fields("FCTY1").Value
                     Text442.Text = RsAuto.Fields("FCTY1").Value
                     Rs5.Requery()
@@ -858,7 +858,7 @@ Partial Public Class ExpMdbChk
                          ' instead of the high price and its date. Label150 and Label151 are
                          ' switched the same way further down, so the two must change together.
                          If CaseType = "HKS" Then
-                              If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                    ' PACK with two decimals, a slash, then QNTY as a whole number:
                                    ' PACK 1.5 and QNTY 200 give "1.50/200". Both values must be
                                    ' non-zero, otherwise both boxes are blank.
@@ -869,7 +869,7 @@ Partial Public Class ExpMdbChk
                                    Text446.Text = ""
                               End If
                          Else
-                              If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                    Text445.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                               Else
                                    Text445.Text = ""
@@ -881,7 +881,7 @@ Partial Public Class ExpMdbChk
                               End If
                          End If
 
-                         If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                         If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                               Text447.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                          Else
                               Text447.Text = ""
@@ -891,7 +891,7 @@ Partial Public Class ExpMdbChk
                          Else
                               Text448.Text = ""
                          End If
-                         If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                         If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                               Text449.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                          Else
                               Text449.Text = ""
@@ -932,7 +932,7 @@ Partial Public Class ExpMdbChk
                ' from it.
                RsAuto.Bookmark = AllItemRec
 
-               If Not IsDBNull(RsAuto.Fields("FCTY2").Value) And Trim(RsAuto.Fields("FCTY2").Value) <> "" Then
+               If Not IsDBNull(RsAuto.Fields("FCTY2").Value) AndAlso Trim(RsAuto.Fields("FCTY2").Value) <> "" Then
                     ' A code that differs from the previous slot gets a fresh short-name lookup, a
                     ' ConnFctyTbl call and a new row search. An equal code reuses the previous
                     ' slot's name and Rs8 row.
@@ -982,7 +982,7 @@ Partial Public Class ExpMdbChk
                                    Text453.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text454.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text455.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -990,7 +990,7 @@ Partial Public Class ExpMdbChk
                                         Text455.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text454.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text454.Text = ""
@@ -1002,7 +1002,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text456.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text456.Text = ""
@@ -1012,7 +1012,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text457.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text458.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text458.Text = ""
@@ -1026,6 +1026,7 @@ Partial Public Class ExpMdbChk
                               For I As Integer = 51 To 59
                                    Me.Controls("Text4" & I).Text = ""
                               Next
+                              Text453.Text = "工廠檔無此項"
                          End If
 
                     Else
@@ -1043,7 +1044,7 @@ Partial Public Class ExpMdbChk
                                    Text453.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text454.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text455.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1051,7 +1052,7 @@ Partial Public Class ExpMdbChk
                                         Text455.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text454.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text454.Text = ""
@@ -1063,7 +1064,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text456.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text456.Text = ""
@@ -1073,7 +1074,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text457.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text458.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text458.Text = ""
@@ -1108,7 +1109,7 @@ Partial Public Class ExpMdbChk
 
                End If
 
-               If Not IsDBNull(RsAuto.Fields("FCTY3").Value) And Trim(RsAuto.Fields("FCTY3").Value) <> "" Then
+               If Not IsDBNull(RsAuto.Fields("FCTY3").Value) AndAlso Trim(RsAuto.Fields("FCTY3").Value) <> "" Then
                     If RsAuto.Fields("FCTY2").Value <> RsAuto.Fields("FCTY3").Value Then
                          ExpTableStru.MFA = RsAuto.Fields("FCTY3").Value
                          Text460.Text = RsAuto.Fields("FCTY3").Value
@@ -1157,7 +1158,7 @@ Partial Public Class ExpMdbChk
                                    Text462.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text463.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text464.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1165,7 +1166,7 @@ Partial Public Class ExpMdbChk
                                         Text464.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text463.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text463.Text = ""
@@ -1177,7 +1178,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text465.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text465.Text = ""
@@ -1187,7 +1188,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text466.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text467.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text467.Text = ""
@@ -1220,7 +1221,7 @@ Partial Public Class ExpMdbChk
                                    Text462.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text463.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text464.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1228,7 +1229,7 @@ Partial Public Class ExpMdbChk
                                         Text464.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text463.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text463.Text = ""
@@ -1240,7 +1241,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text465.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text465.Text = ""
@@ -1250,7 +1251,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text466.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text467.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text467.Text = ""
@@ -1282,7 +1283,7 @@ Partial Public Class ExpMdbChk
 
                End If
 
-               If Not IsDBNull(RsAuto.Fields("FCTY4").Value) And Trim(RsAuto.Fields("FCTY4").Value) <> "" Then
+               If Not IsDBNull(RsAuto.Fields("FCTY4").Value) AndAlso Trim(RsAuto.Fields("FCTY4").Value) <> "" Then
                     If RsAuto.Fields("FCTY3").Value <> RsAuto.Fields("FCTY4").Value Then
                          ExpTableStru.MFA = RsAuto.Fields("FCTY4").Value
                          Text469.Text = RsAuto.Fields("FCTY4").Value
@@ -1331,7 +1332,7 @@ Partial Public Class ExpMdbChk
                                    Text471.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text472.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text473.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1339,7 +1340,7 @@ Partial Public Class ExpMdbChk
                                         Text473.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text472.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text472.Text = ""
@@ -1351,7 +1352,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text474.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text474.Text = ""
@@ -1361,7 +1362,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text475.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text476.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text476.Text = ""
@@ -1376,6 +1377,7 @@ Partial Public Class ExpMdbChk
                               For I As Integer = 69 To 77
                                    Me.Controls("Text4" & I).Text = ""
                               Next
+                              Text471.Text = "工廠檔無此項"
 
                          End If
                     Else
@@ -1388,7 +1390,7 @@ Partial Public Class ExpMdbChk
                                    Text471.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text472.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text473.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1396,7 +1398,7 @@ Partial Public Class ExpMdbChk
                                         Text473.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text472.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text472.Text = ""
@@ -1408,7 +1410,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text474.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text474.Text = ""
@@ -1418,7 +1420,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text475.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text476.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text476.Text = ""
@@ -1452,7 +1454,7 @@ Partial Public Class ExpMdbChk
 
                End If
 
-               If Not IsDBNull(RsAuto.Fields("FCTY5").Value) And Trim(RsAuto.Fields("FCTY5").Value) <> "" Then
+               If Not IsDBNull(RsAuto.Fields("FCTY5").Value) AndAlso Trim(RsAuto.Fields("FCTY5").Value) <> "" Then
                     If RsAuto.Fields("FCTY4").Value <> RsAuto.Fields("FCTY5").Value Then
                          ExpTableStru.MFA = RsAuto.Fields("FCTY5").Value
                          Text478.Text = RsAuto.Fields("FCTY5").Value
@@ -1500,7 +1502,7 @@ Partial Public Class ExpMdbChk
                                    Text480.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text481.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text482.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1508,7 +1510,7 @@ Partial Public Class ExpMdbChk
                                         Text482.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text481.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text481.Text = ""
@@ -1520,7 +1522,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text483.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text483.Text = ""
@@ -1530,7 +1532,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text484.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text485.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text485.Text = ""
@@ -1561,7 +1563,7 @@ Partial Public Class ExpMdbChk
                                    Text480.Text = ""
                               End If
                               If CaseType = "HKS" Then
-                                   If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("PACK").Value) AndAlso Rs8.Fields("PACK").Value <> 0 AndAlso Not IsDBNull(Rs8.Fields("QNTY").Value) AndAlso Rs8.Fields("QNTY").Value <> 0 Then
                                         Text481.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                         Text482.Text = Rs8.Fields("UNIT").Value
                                    Else
@@ -1569,7 +1571,7 @@ Partial Public Class ExpMdbChk
                                         Text482.Text = ""
                                    End If
                               Else
-                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) And Rs8.Fields("HIPRC").Value <> 0 Then
+                                   If Not IsDBNull(Rs8.Fields("HIPRC").Value) AndAlso Rs8.Fields("HIPRC").Value <> 0 Then
                                         Text481.Text = Format(Rs8.Fields("HIPRC").Value, "#####0.000")
                                    Else
                                         Text481.Text = ""
@@ -1581,7 +1583,7 @@ Partial Public Class ExpMdbChk
                                    End If
                               End If
 
-                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) And Rs8.Fields("BSTPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("BSTPRC").Value) AndAlso Rs8.Fields("BSTPRC").Value <> 0 Then
                                    Text483.Text = Format(Rs8.Fields("BSTPRC").Value, "#####0.000")
                               Else
                                    Text483.Text = ""
@@ -1591,7 +1593,7 @@ Partial Public Class ExpMdbChk
                               Else
                                    Text484.Text = ""
                               End If
-                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then
+                              If Not IsDBNull(Rs8.Fields("NOWPRC").Value) AndAlso Rs8.Fields("NOWPRC").Value <> 0 Then
                                    Text485.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000")
                               Else
                                    Text485.Text = ""
