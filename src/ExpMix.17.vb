@@ -388,6 +388,7 @@ Partial Public Class ExpMix
             End With
         Catch ex As Exception
             MsgBox("WRONG")
+            Exit Sub
         End Try
 
         DGd3.Columns(0).HeaderText = "使用者名稱"
