@@ -146,12 +146,13 @@ Partial Public Class ExpMix
                     Else
                         rs1.Fields(I).Value = 0
                     End If
-                    rs.Update()
+                    rs1.Update()
                 End If
             Next I
             rs1.Fields("USERNAME").Value = Trim(Text70.Text)
             rs1.Fields("PWD").Value = Trim(Text71.Text)
-            If IsNumeric(Text72.Text) Then
+            If rs1.Fields("CLASS").Value = 999 Then
+            ElseIf IsNumeric(Text72.Text) Then
                 rs1.Fields("CLASS").Value = CDbl(Text72.Text)
             Else
                 rs1.Fields("CLASS").Value = 0
