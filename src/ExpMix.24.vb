@@ -318,6 +318,7 @@ ChkErrOdst:
             0, 0, _
             bm_dest.Width, _
             bm_dest.Height)
+        gr_dest.Dispose()
 
         PicLogoA.Visible = True
         PicLogoA.Top = 0
@@ -342,6 +343,7 @@ ChkErrOdst:
             0, 0, _
             bm2_dest.Width, _
             bm2_dest.Height)
+        gr2_dest.Dispose()
 
         PicSignA.Visible = True
         PicSignA.Top = 0
@@ -365,6 +367,7 @@ ChkErrOdst:
             0, 0, _
             bm3_dest.Width, _
             bm3_dest.Height)
+        gr3_dest.Dispose()
 
         PicOrderA.Visible = True
         PicOrderA.Top = ScrRate * 1500
@@ -417,8 +420,7 @@ ChkErrOdst:
         LblExp4.Text = "3. 訂單及英文簽名的圖片檔, 你可以先從系統中印出來, 簽名後掃描成圖片檔, 至於要用"
         LblExp5.Text = "   什麼檔名, 系統於各個設定中提醒你 !!"
         LblExp6.Text = "4. 當你都設定好了, 系統就會在印表及轉 EXCEL 時加上這些簽名. "
-        ' This line assigns LblExp6 a second time, so only this text is shown on that label.
-        LblExp6.Text = "5. 這些設定事告訴你設定的圖片大約的位置, 數據還是要調整到以實際報表為準 !!"
+        LblExp7.Text = "5. 這些設定事告訴你設定的圖片大約的位置, 數據還是要調整到以實際報表為準 !!"
 
     End Sub
 
