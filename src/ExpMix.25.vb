@@ -77,7 +77,7 @@ Partial Public Class ExpMix
             If Me.PicType = "LOGOPRINT" Or Me.PicType = "LOGOEXCEL" Then
                 ResetLogoPrint()
             End If
-            If Me.PicType = "PIQTEXCEL" Or Me.PicType = "PKINEXCEL" Or Me.PicType = "ODREXCEL" Or Me.PicType = "PIQTPRINT" Or Me.PicType = "PKINPRINT" Or Me.PicType = "ODRPRINT" Or Me.PicType = "ODRENEXCEL" Then
+            If Me.PicType = "PIQTEXCEL" Or Me.PicType = "PKINEXCEL" Or Me.PicType = "ODREXCEL" Or Me.PicType = "PIQTPRINT" Or Me.PicType = "PKINPRINT" Or Me.PicType = "ODRPRINT" Or Me.PicType = "ODRENEXCEL" Or Me.PicType = "ODRENPRINT" Then
                 ResetOrderAndSign()
             End If
         End If
@@ -89,9 +89,13 @@ Partial Public Class ExpMix
             Rs29.Seek(LogoName)
             If Not Rs29.EOF Then
                 Rs29.Fields("PICNAME").Value = Trim(LogoName)
-                If Me.PicType = "LOGOPRINT" Or Me.PicType = "PIQTPRINT" Or Me.PicType = "ODRPRINT" Or Me.PicType = "PKINPRINT" Then
-                    ' CDbl throws on empty or non-numeric text, leaving the edited row without its
-                    ' Update.
+                If Me.PicType = "LOGOPRINT" Or Me.PicType = "PIQTPRINT" Or Me.PicType = "ODRPRINT" Or Me.PicType = "PKINPRINT" Or Me.PicType = "ODRENPRINT" Then
+                    ' Empty or non-numeric text cancels the pending edit and leaves the form open.
+                    If Not SizeTextsAreNumeric() Then
+                        Rs29.CancelUpdate()
+                        MsgBox("寬度, 高度, 左邊, 上邊 都要輸入數字 !!")
+                        Exit Sub
+                    End If
                     Rs29.Fields("PICPRATEWIDTH").Value = CDbl(Me.Text20.Text)
                     Rs29.Fields("PICPRATEHEIGHT").Value = CDbl(Me.Text21.Text)
                     Rs29.Fields("PICPLEFT").Value = CDbl(Me.Text22.Text)
@@ -99,6 +103,11 @@ Partial Public Class ExpMix
                     Rs29.Fields("PICPATH").Value = "C:\TOPEXP\"
                 End If
                 If Me.PicType = "LOGOEXCEL" Or Me.PicType = "PIQTEXCEL" Or Me.PicType = "ODREXCEL" Or Me.PicType = "PKINEXCEL" Or Me.PicType = "ODRENEXCEL" Then
+                    If Not SizeTextsAreNumeric() Then
+                        Rs29.CancelUpdate()
+                        MsgBox("寬度, 高度, 左邊, 上邊 都要輸入數字 !!")
+                        Exit Sub
+                    End If
                     Rs29.Fields("PICERATEWIDTH").Value = CDbl(Me.Text20.Text)
                     Rs29.Fields("PICERATEHEIGHT").Value = CDbl(Me.Text21.Text)
                     Rs29.Fields("PICELEFT").Value = CDbl(Me.Text22.Text)
@@ -146,4 +155,8 @@ Partial Public Class ExpMix
             EXPALL.Show()
         End If
     End Sub
+
+    Private Function SizeTextsAreNumeric() As Boolean
+        Return IsNumeric(Me.Text20.Text) AndAlso IsNumeric(Me.Text21.Text) AndAlso IsNumeric(Me.Text22.Text) AndAlso IsNumeric(Me.Text23.Text)
+    End Function
 End Class
