@@ -35,6 +35,14 @@ Partial Public Class ExpMix
         RsOp29 = "Y"
     End Sub
 
+    Private Sub LoadSourceBitmap(ByVal path As String)
+        Dim oldSource As Image = bm_source
+        Using tmp As New Bitmap(path)
+            bm_source = New Bitmap(tmp)
+        End Using
+        If oldSource IsNot Nothing Then oldSource.Dispose()
+    End Sub
+
     'SAVEFILE(EXCEL) - Start
     Public Sub PicForLogoEXCEL()
         ControlHide()
@@ -53,21 +61,21 @@ Partial Public Class ExpMix
                 bm_source = New Bitmap(PicLogoA.Image)
                 bm_source.Save("C:\TOPEXP\LOGOSAMPLE.BMP")
             End If
-            bm_source = New Bitmap("C:\TOPEXP\LOGOSAMPLE.BMP")
+            LoadSourceBitmap("C:\TOPEXP\LOGOSAMPLE.BMP")
             PicFileName = "C:\TOPEXP\LOGOSAMPLE.BMP"
             LogoName = "LOGOSAMPLE"
         Else
             ' If more than one logo file exists, BMP is used before PNG, and PNG before JPG.
             If Trim(Dir("C:\TOPEXP\COMPANYLOGO.BMP")) <> "" Then
-                bm_source = New Bitmap("C:\TOPEXP\COMPANYLOGO.BMP")
+                LoadSourceBitmap("C:\TOPEXP\COMPANYLOGO.BMP")
                 PicFileName = "C:\TOPEXP\COMPANYLOGO.BMP"
                 LogoName = "COMPANYLOGO"
             ElseIf Trim(Dir("C:\TOPEXP\COMPANYLOGO.PNG")) <> "" Then
-                bm_source = New Bitmap("C:\TOPEXP\COMPANYLOGO.PNG")
+                LoadSourceBitmap("C:\TOPEXP\COMPANYLOGO.PNG")
                 PicFileName = "C:\TOPEXP\COMPANYLOGO.PNG"
                 LogoName = "COMPANYLOGO"
             ElseIf Trim(Dir("C:\TOPEXP\COMPANYLOGO.JPG")) <> "" Then
-                bm_source = New Bitmap("C:\TOPEXP\COMPANYLOGO.JPG")
+                LoadSourceBitmap("C:\TOPEXP\COMPANYLOGO.JPG")
                 PicFileName = "C:\TOPEXP\COMPANYLOGO.JPG"
                 LogoName = "COMPANYLOGO"
             End If
