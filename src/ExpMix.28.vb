@@ -291,15 +291,18 @@ Partial Public Class ExpMix
             If Xsz.Width * 15 <= 10773 Then
                 PAGEREST = PAGEREST - 10 - Xsz.Height * 15
                 CY = 10 + CY + Xsz.Height * 15
+                PlaceContactLine()
             Else
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 Xsz = g.MeasureString(CStr(OURTEL & OURFAX & OUREMAIL), XFont)
                 If Xsz.Width * 15 <= 10773 Then
+                    PlaceContactLine()
                 Else
                     XFont = New Font("TIMES NEW ROMAN", 9)
                     Xsz = g.MeasureString(CStr(OURTEL & OURFAX & OUREMAIL), XFont)
                     If Xsz.Width * 15 <= 10773 Then
                     End If
+                    PlaceContactLine()
                 End If
             End If
         End If
@@ -325,6 +328,43 @@ Partial Public Class ExpMix
             PAGEHIGH = PAGEHIGH + Xsz.Height + 1
         End If
         XFont = New Font("TIMES NEW ROMAN", 10)
+    End Sub
+
+    ''' <summary>
+    ''' Places tel, fax and email side by side in the current XFont at PAGEHIGH, then moves
+    ''' PAGEHIGH below the line.
+    ''' </summary>
+    Private Sub PlaceContactLine()
+        Dim telW As Single = g.MeasureString(CStr(OURTEL), XFont).Width
+        Dim faxW As Single = g.MeasureString(CStr(OURFAX), XFont).Width
+        Text33.Text = CStr(OURTEL)
+        Text33.Font = XFont
+        Text33.TextAlign = HorizontalAlignment.Left
+        Text33.BorderStyle = BorderStyle.None
+        Text33.Visible = True
+        Text33.Height = CInt(Xsz.Height)
+        Text33.Width = CInt(telW)
+        Text33.Top = CInt(PAGEHIGH)
+        Text33.Left = 20
+        Text34.Text = CStr(OURFAX)
+        Text34.Font = XFont
+        Text34.TextAlign = HorizontalAlignment.Left
+        Text34.BorderStyle = BorderStyle.None
+        Text34.Visible = True
+        Text34.Height = CInt(Xsz.Height)
+        Text34.Width = CInt(faxW)
+        Text34.Top = CInt(PAGEHIGH)
+        Text34.Left = CInt(20.0 + telW)
+        Text35.Text = CStr(OUREMAIL)
+        Text35.Font = XFont
+        Text35.BorderStyle = BorderStyle.None
+        Text35.TextAlign = HorizontalAlignment.Left
+        Text35.Visible = True
+        Text35.Height = CInt(Xsz.Height)
+        Text35.Width = CInt(g.MeasureString(CStr(OUREMAIL), XFont).Width)
+        Text35.Top = CInt(PAGEHIGH)
+        Text35.Left = CInt(20.0 + telW + faxW)
+        PAGEHIGH = PAGEHIGH + Xsz.Height + 10 / 15
     End Sub
 
 End Class
