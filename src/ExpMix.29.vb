@@ -121,8 +121,8 @@ Partial Public Class ExpMix
             End If
             ' This only ever lowers WidthSpaceForPic, so the logo room is bounded by the tightest
             ' row placed so far.
-            If (WidthSpaceForPic > (718.2 - Xsz.Width / 2) - 20) Then
-                WidthSpaceForPic = (718.2 - Xsz.Width / 2) - 20
+            If (WidthSpaceForPic > (718.2 - Xsz.Width) / 2 - 20) Then
+                WidthSpaceForPic = (718.2 - Xsz.Width) / 2 - 20
             End If
 
             HeightSpaceForPic = PAGEHIGH
@@ -424,8 +424,8 @@ Partial Public Class ExpMix
                 PAGEHIGH = PAGEHIGH + Xsz.Height + 10 / 15
             End If
             ' As in the first pass, this only lowers the side room.
-            If (WidthSpaceForPic > (718.2 - Xsz.Width / 2) - 20) Then
-                WidthSpaceForPic = (718.2 - Xsz.Width / 2) - 20
+            If (WidthSpaceForPic > (718.2 - Xsz.Width) / 2 - 20) Then
+                WidthSpaceForPic = (718.2 - Xsz.Width) / 2 - 20
             End If
 
             HeightSpaceForPic = PAGEHIGH
