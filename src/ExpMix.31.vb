@@ -54,7 +54,7 @@ Partial Public Class ExpMix
         Rs29.Requery()
         Rs29.Index = "PICNAME"
         ' Seeks on the PICNAME index. A found record supplies the scale and offsets. Its status is
-        ' "1ST" only when both rates are exactly 1.
+        ' "1ST" only when both rates are exactly 1 and both offsets are 0.
         Rs29.Seek(LogoName)
         If Not Rs29.EOF Then
             LogoName = Trim(Rs29.Fields("PICNAME").Value)
@@ -63,7 +63,7 @@ Partial Public Class ExpMix
             PicLeft = Rs29.Fields("PICPLEFT").Value
             PicTop = Rs29.Fields("PICPTOP").Value
             PicLocation = Rs29.Fields("PICPATH").Value
-            If PicRateW = 1 And PicRateH = 1 Then
+            If PicRateW = 1 And PicRateH = 1 And PicLeft = 0 And PicTop = 0 Then
                 PicStatus = "1ST"
             Else : PicStatus = "SAMPLEADJUSTED"
             End If
@@ -80,7 +80,7 @@ Partial Public Class ExpMix
             Next
             Rs29.Fields("ITMREC").Value = 1
             Rs29.Update()
-            Rs29.Fields("PICNAME").Value = "LOGOSAMPLE"
+            Rs29.Fields("PICNAME").Value = LogoName
             Rs29.Fields("PICTDES").Value = "LOGO FOR SPEEDPRO"
             Rs29.Fields("PICPATH").Value = "C:\JALMETRO\"
             Rs29.Fields("PICPLEFT").Value = 0
@@ -196,6 +196,7 @@ Partial Public Class ExpMix
         End If
         gr_Reset = Graphics.FromImage(Bm_ResetDest)
         gr_Reset.DrawImage(bm_source, 0, 0, Bm_ResetDest.Width, Bm_ResetDest.Height)
+        gr_Reset.Dispose()
         If PicType = "LOGOEXCEL" Then
             ' This branch uses the offsets with no 20-point margin, and relies on implicit
             ' string-to-integer conversion.
@@ -211,7 +212,7 @@ Partial Public Class ExpMix
         PicItem.Visible = True
         If PicType = "LOGOEXCEL" Then
             PicItem.Top = Text36.Top + Text36.Height * 2 + CInt(Text23.Text)
-            PicItem.Left = PicLogoA.Left + CInt(Text22.Text)
+            PicItem.Left = PicLogoA.Left
             PicItem.Width = WidthSpaceForPic / 0.75 - CInt(Text22.Text)
             PicItem.Height = HeightSpaceForPic / 0.75 - CInt(Text23.Text)
         Else
