@@ -66,12 +66,13 @@ Partial Public Class ExpMix
             ' gets later. Example: a 300 px width at rate 0.5 gives 300 * 0.5 / 0.75 = 200 px.
             Bm_ResetDest = New Bitmap(CInt(bm_source.Width * ProSinMdl01.PicRateW / 0.75), CInt(bm_source.Height * ProSinMdl01.PicRateH / 0.75))
         End If
-        If PicType = "PIQTPRINT" Or PicType = "ODRPRINT" Or PicType = "PKINPRINT" Then
+        If PicType = "PIQTPRINT" Or PicType = "ODRPRINT" Or PicType = "PKINPRINT" Or PicType = "ODRENPRINT" Then
             ' Print path: width times 10773/9600 (about 1.122), height times 14000/7200 (about
             ' 1.944). Example: 100 x 100 at rate 1 gives 112 x 194. Any other PicType leaves
             ' Bm_ResetDest unchanged.
             Bm_ResetDest = New Bitmap(CInt(bm_source.Width * ProSinMdl01.PicRateW * 10773 / 9600), CInt(bm_source.Height * ProSinMdl01.PicRateH * 14000 / 7200))
         End If
+        If gr_Reset IsNot Nothing Then gr_Reset.Dispose()
         gr_Reset = Graphics.FromImage(Bm_ResetDest)
         gr_Reset.DrawImage(bm_source, 0, 0, Bm_ResetDest.Width, Bm_ResetDest.Height)
         If PicType = "PIQTEXCEL" Or PicType = "PIQTPRINT" Then
@@ -99,13 +100,13 @@ Partial Public Class ExpMix
 
 
     ''' <summary>
-    ''' Only the three listed Excel types build a workbook. Print types and ODRENEXCEL do nothing
+    ''' Only the four listed Excel types build a workbook. Print types do nothing
     ''' here.
     ''' </summary>
     Sub ExcelSignOder()
         If PicType = "PIQTPRINT" Or PicType = "PKINPRINT" Or PicType = "ODRPRINT" Then
         End If
-        If PicType = "PIQTEXCEL" Or PicType = "ODREXCEL" Or PicType = "PKINEXCEL" Then
+        If PicType = "PIQTEXCEL" Or PicType = "ODREXCEL" Or PicType = "PKINEXCEL" Or PicType = "ODRENEXCEL" Then
             MTIT = "0"
             oXL = New Microsoft.Office.Interop.Excel.Application
             oBook = oXL.Workbooks.Add
@@ -153,8 +154,8 @@ Partial Public Class ExpMix
             LINH = 15.2851
             PAGEREST = 500
             SignHeight = 0
-            ' RowTrn is not reset here, so each call anchors the picture one row lower.
-            RowTrn = RowTrn + 1
+            ' Each call builds a fresh workbook, so the picture is always anchored at row 1.
+            RowTrn = 1
             Range1 = "A" & RowTrn
             Range2 = "J" & RowTrn
 
@@ -206,6 +207,7 @@ Partial Public Class ExpMix
         SqlString12 = "CSTMLIST"
         Conn12 = New ADODB.Connection
         Rs12 = New ADODB.Recordset
+        Try
         Conn12.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb12 & "Jet OLEDB:Database Password=" & PSWD & ";")
         Rs12.CursorLocation = ADODB.CursorLocationEnum.adUseServer
         ' Index and Seek need this server-side, table-direct open.
@@ -261,10 +263,12 @@ Partial Public Class ExpMix
             OUREMAIL = ""
             SignJpgName = ""
         End If
-        Rs12.Close()
-        Conn12.Close()
-        ' Mirrors RsOp12 = "Y" set after opening.
-        RsOp12 = "N"
+        Finally
+            If Rs12.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs12.Close()
+            If Conn12.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn12.Close()
+            ' Mirrors RsOp12 = "Y" set after opening.
+            RsOp12 = "N"
+        End Try
     End Sub
 
     ''' <summary>
@@ -285,6 +289,7 @@ Partial Public Class ExpMix
         rectF1 = New RectangleF(0, 0, 800, 800)
         Unit1 = GraphicsUnit.Pixel
         Mgr.DrawImage(img, img.Width * PicRateW, img.Height * PicRateH, rectF1, Unit1)
+        Mgr.Dispose()
 
         PicSign.Visible = True
         PicSign.Top = 0
@@ -313,6 +318,7 @@ Partial Public Class ExpMix
         ' 1 is FixedSingle. ResetOrderAndSign shows its preview without a border.
         PicSign.BorderStyle = 1
         PicSign.Image = bm_dest
+        img.Dispose()
         MsgBox("XXXXXXX")
 
     End Sub
