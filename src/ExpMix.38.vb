@@ -225,7 +225,7 @@ Partial Public Class ExpMix
                     .Seek(Text10.Text)
                     ' A code that already exists is not added. It falls through to the "AM" block,
                     ' which amends it.
-                    If .EOF = True Then
+                    If .EOF = True AndAlso IsNumeric(Text11.Text) Then
                         .AddNew()
                         For I As Integer = 0 To .Fields.Count - 1
                             If .Fields(I).Type = 202 Then
@@ -237,7 +237,6 @@ Partial Public Class ExpMix
                         .Update()
                         .Fields("ITMREC").Value = .RecordCount
                         .Fields("DLR").Value = Text10.Text
-                        ' CDbl raises an exception when the rate text is blank or not a number.
                         .Fields("RATE").Value = CDbl(Text11.Text)
                         .Fields("SETDATE").Value = Today
                         ' This is the current home currency. The loop below overwrites it on every
@@ -283,7 +282,7 @@ Partial Public Class ExpMix
                     .Requery()
                     .Index = "DLR"
                     .Seek(Text10.Text)
-                    If .EOF = False Then
+                    If .EOF = False AndAlso IsNumeric(Text11.Text) Then
                         ' Null fields are replaced with "" or 0 before the new values are written,
                         ' with one Update per field.
                         For I As Integer = 0 To .Fields.Count - 1
