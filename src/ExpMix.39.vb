@@ -235,15 +235,16 @@ Partial Public Class ExpMix
                             End If
                         Else
                             ' With nothing at or before the input, seek the key at or after it and
-                            ' step back one record. Message [3] means that step reached BOF.
+                            ' step back one record. If that step reaches BOF, step forward again
+                            ' onto the first key.
                             Rs1.Seek(Trim(TxtNbr1.Text), ADODB.SeekEnum.adSeekAfterEQ)
                             If Rs1.EOF = False Then
                                 Rs1.MovePrevious()
                                 If Rs1.BOF = False Then
                                     PageBeginItem = Rs1.Fields("UNIT").Value
                                 Else
-                                    MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                    PageBeginItem = PageBeginItem
+                                    Rs1.MoveNext()
+                                    PageBeginItem = Rs1.Fields("UNIT").Value
                                 End If
                             Else
                                 ' Message [1] is the case where no key lies at or after the input
@@ -253,7 +254,7 @@ Partial Public Class ExpMix
                         End If
                     End If
                     ' This runs after every non-blank Enter, found or not. On a miss PageBeginItem
-                    ' still holds the previous key, and Rs1 may be left at EOF or BOF.
+                    ' still holds the previous key, and Rs1 may be left at EOF.
                     UnitShow()
                 End If
             End If
@@ -284,8 +285,8 @@ Partial Public Class ExpMix
                                 If Rs1.BOF = False Then
                                     PageBeginItem = Rs1.Fields("DLR").Value
                                 Else
-                                    MsgBox("找不到此種系列的編號 [3] ! 請再試別的 !! ")
-                                    PageBeginItem = PageBeginItem
+                                    Rs1.MoveNext()
+                                    PageBeginItem = Rs1.Fields("DLR").Value
                                 End If
                             Else
                                 MsgBox("找不到此種系列的編號 [1] ! 請再試別的 !! ")
