@@ -111,7 +111,7 @@ Partial Public Class ExpMix
             CmdSave.Top = ScrRate * 3000
             CmdSave.Left = ScrRate2 * 500
             CmdSave.Height = ScrRate * 500
-            CmdSave.Width = ScrRate * 8500
+            CmdSave.Width = ScrRate2 * 8500
             CmdSave.Text = "修改好以後[沒改也一樣] 請點此處存檔 !!!!"
         End If
 
@@ -420,7 +420,7 @@ Partial Public Class ExpMix
             Label10.Top = ScrRate * 300
             Label10.Left = ScrRate2 * 500
             Label10.Height = ScrRate * 400
-            Label10.Width = ScrRate * 5000
+            Label10.Width = ScrRate2 * 5000
             Label10.Text = "原先版本如右, 請於此修改 !!!"
 
             Text1100.Visible = True
