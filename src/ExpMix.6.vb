@@ -5,6 +5,7 @@ Partial Public Class ExpMix
     Inherits System.Windows.Forms.Form
 #Region "匯入SimTace的WORKSHEET"
     Public Sub WorkSheetToWorkSheet()
+        On Error GoTo ErrHandler
         Me.Visible = True
         Me.Text = "開始匯入 !!"
         ExpBrarorexA.WorkSheetBase()
@@ -20,7 +21,7 @@ Partial Public Class ExpMix
         ' loop switches it to NBRFCTY before each Seek.
         Rs1.Index = "NBR"
         ' 1 and 3 are adOpenKeyset and adLockOptimistic, so records can be added and updated.
-        Rs1.Open(SqlString1, Conn1, 1, 3, ADODB.CommandTypeEnum.adCmdTable)
+        Rs1.Open(SqlString1, Conn1, 1, 3, ADODB.CommandTypeEnum.adCmdTableDirect)
         ' This flag tells CloseRsConn that Rs1 and Conn1 are open.
         RsOp1 = "Y"
         '============= TABLE1 ===========
@@ -32,6 +33,7 @@ Partial Public Class ExpMix
         Rs3 = CreateObject("ADODB.Recordset")
         Conn3.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb3 & "Jet OLEDB:Database Password=" & PSWD & ";")
         Rs3.Open(SqlString3, Conn3, 1, 3, ADODB.CommandTypeEnum.adCmdTable)
+        Rs3.Close()
         Rs3.ActiveConnection = Conn3
         Rs3.Source = "SELECT * FROM TABLE1  ORDER BY NBR"
         Rs3.Open()
@@ -219,8 +221,23 @@ Partial Public Class ExpMix
             Me.Close()
             EXPALL.Show()
         End If
+        Exit Sub
+ErrHandler:
+        Dim ex As Exception = Err.GetException()
+        CloseIfOpen(Rs1, Conn1)
+        RsOp1 = ""
+        CloseIfOpen(Rs3, Conn3)
+        Throw ex
     End Sub
 #End Region
+
+    Private Sub CloseIfOpen(ByVal Rs As Object, ByVal Conn As Object)
+        If Rs IsNot Nothing AndAlso Rs.State <> 0 Then
+            Rs.CancelUpdate()
+            Rs.Close()
+        End If
+        If Conn IsNot Nothing AndAlso Conn.State <> 0 Then Conn.Close()
+    End Sub
 
     ''' <summary>
     ''' Each recordset and connection pair is closed only when its flag is "Y". The flag is then
