@@ -10,6 +10,7 @@ Partial Public Class ExpMix
         Mdb21 = "C:\SERVERACCDB\2016\CSTMFILE.ACCDB;"
         SqlString21 = "TABLE1"
 
+        Try
         Conn21 = New ADODB.Connection
         Rs21 = New ADODB.Recordset
 
@@ -38,7 +39,7 @@ Partial Public Class ExpMix
 
         Rs21.Requery()
         Rs21.Index = "REGKEY"
-        Rs21.MoveFirst()
+        If Rs21.EOF = False Then Rs21.MoveFirst()
         While Rs21.EOF = False
             ' CC1 counts the rows already processed. For example, the first row shows "TOTAL 500
             ' RECORDS, NOW IS: 0".
@@ -66,12 +67,18 @@ Partial Public Class ExpMix
                     End If
                 Next
                 Rs11.Update()
+                Try
                 For A As Integer = 0 To Rs11.Fields.Count - 1
                     ' Fields are copied by position, so both tables must have the same field count
                     ' and order.
                     Rs11.Fields(A).Value = Rs21.Fields(A).Value
                 Next
                 Rs11.Update()
+                Catch
+                    Rs11.CancelUpdate()
+                    Rs11.Delete(AffectEnum.adAffectCurrent)
+                    Throw
+                End Try
             End If
 
             Rs21.MoveNext()
@@ -89,6 +96,27 @@ Partial Public Class ExpMix
         Conn11.Close()
         Rs11 = Nothing
         Conn11 = Nothing
+        Finally
+            If Rs21 IsNot Nothing Then
+                If Rs21.State <> ObjectStateEnum.adStateClosed Then Rs21.Close()
+                Rs21 = Nothing
+            End If
+            If Conn21 IsNot Nothing Then
+                If Conn21.State <> ObjectStateEnum.adStateClosed Then Conn21.Close()
+                Conn21 = Nothing
+            End If
+            If Rs11 IsNot Nothing Then
+                If Rs11.State <> ObjectStateEnum.adStateClosed Then
+                    Rs11.CancelUpdate()
+                    Rs11.Close()
+                End If
+                Rs11 = Nothing
+            End If
+            If Conn11 IsNot Nothing Then
+                If Conn11.State <> ObjectStateEnum.adStateClosed Then Conn11.Close()
+                Conn11 = Nothing
+            End If
+        End Try
 
         Me.Close()
         EXPALL.Show()
