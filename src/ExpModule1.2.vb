@@ -283,12 +283,14 @@ Partial Module ExpModule1
         If Err.Number = -2147217857 Then
 
             tblDistMDB = Nothing
+            CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
 
         Else
 
             tblDistMDB = Nothing
+            CatConn.Close()
             CatConn = Nothing
             Cat = Nothing
 
