@@ -19,6 +19,7 @@ Partial Module ExpModule1
         Rs = New ADODB.RecordsetClass
 
         Conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb & "Jet OLEDB:Database Password=" & PSWD & ";")
+        Try
         ' 2 is adUseServer. The Index property below works only with a server-side cursor on a
         ' table opened directly.
         Rs.CursorLocation = 2
@@ -670,9 +671,14 @@ Partial Module ExpModule1
 
         End If
 
+        Finally
         ' The recordset is closed before the connection it was opened on.
-        Rs.Close()
+        If Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            Rs.CancelUpdate()
+            Rs.Close()
+        End If
         Conn.Close()
+        End Try
 
 
     End Sub
