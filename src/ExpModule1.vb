@@ -255,6 +255,7 @@ Partial Module ExpModule1
             Exit Sub
         Else
             tbl = Nothing
+            ConnLocal.Close()
             ConnLocal = Nothing
             Cat = Nothing
             Exit Sub
@@ -319,6 +320,7 @@ Partial Module ExpModule1
             If TempConn.State = 0 Then
                 TempConn.Close()
                 TempConn = New ADODB.Connection
+                On Error GoTo 0
                 TempConn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & _
                                        TempMdb & "; Jet OLEDB:Database Password=" & PSWD & ";")
                 AllConn(RsLocal.Fields("ODR").Value) = TempConn
@@ -474,9 +476,11 @@ ErrTrap:
         FileName = "C:\dbs\ALLErrors.txt"
 
         FileNum = FreeFile()
+        FileOpen(FileNum, FileName, OpenMode.Output)
         For ErrNumber = 1 To 65535
             Err.Raise(ErrNumber)
         Next ErrNumber
+        FileClose(FileNum)
 
         Exit Function
 
@@ -484,8 +488,10 @@ ErrTrap:
         ' The fields are joined with "|" in this order: number, description, help context, help
         ' file.
         GG1 = Err.Number & "|" & Err.Description & "|" & Err.HelpContext & "|" & Err.HelpFile
+        PrintLine(FileNum, GG1)
 
         Err.Clear()
+        Resume Next
     End Function
 
     ' end error
