@@ -175,6 +175,10 @@ Partial Public Class ExpOdQtStatuChk
                 If Rs1.Fields("ITMREC").Value <> BeginRecNo Then
                     YBY = True
                     Do While YBY
+                        If Rs1.EOF Then
+                            YBY = False
+                            Exit Do
+                        End If
                         If Rs1.Fields("ITMREC").Value = BeginRecNo And Rs1.Fields(IndexField).Value = PageBeginItem Then
                             BeginRecNo = Rs1.Fields("ITMREC").Value
                             YBY = False
