@@ -206,10 +206,12 @@ Partial Public Class ExpOdQtStatuChk
             End If
             ' Both recordsets and their connections are closed before the repair routine runs, so
             ' this form does not hold the database file open during the repair.
-            Rs1.Close()
-            If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn1.Close()
-            ' RsOp1 is set to "N" here so that a later Cmd05 click does not close Rs1 again.
-            RsOp1 = "N"
+            If RsOp1 = "Y" Then
+                Rs1.Close()
+                If GoVer <> "LOCAL" And GoVer <> "AZURE" Then Conn1.Close()
+                ' RsOp1 is set to "N" here so that a later Cmd05 click does not close Rs1 again.
+                RsOp1 = "N"
+            End If
             MTN = "Y"
             If Para = "ODSTATU" Then Call ExpTableStru.AdoOdstatu()
             If Para = "QTSTATU" Then Call ExpTableStru.AdoQtstatu()
