@@ -26,7 +26,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     ' Prefix test. If "A12" is typed and the next record's NBR is "A123", then
                     ' Mid("A123", 1, 3) = "A12", so that record is taken.
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = Trim(TxtNbr1.Text) Then
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -37,8 +37,9 @@ Partial Public Class ExpOdQtStatuChk
                 Rs1.Seek(New Object() {Trim(TxtNbr1.Text), Trim(TxtCstm.Text)}, SeekEnum.adSeekAfterEQ)
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious
-                    ' MovePrevious can run past the first record. In that case BOF is set and no
-                    ' record is taken.
+                    ' MovePrevious can run past the first record. In that case it steps back onto
+                    ' the first record, which is then tested.
+                    If Rs1.BOF Then Rs1.MoveNext
                     If Not Rs1.BOF Then
                         If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
@@ -204,7 +205,7 @@ Partial Public Class ExpOdQtStatuChk
                 PageBeginItem = Rs1.Fields(IndexField).Value
                 HaveFind = "Y"
             Else
-                Rs1.Seek(New Object() {Trim(TxtNbr1.Text), Trim(TxtCstm.Text), Trim(TxtCnty.Text)}, SeekEnum.adSeekBeforeEQ)
+                Rs1.Seek(New Object() {Trim(TxtNbr1.Text), Trim(TxtCnty.Text)}, SeekEnum.adSeekBeforeEQ)
                 If Not Rs1.EOF Then
                     Rs1.MoveNext
                     If Not Rs1.EOF Then
