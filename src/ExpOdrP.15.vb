@@ -86,7 +86,7 @@ Partial Public Class ExpOdrP
                 PAGEREST = PAGEREST - Xsz.Height
             Else
                 XFont = New Font("標楷體", 13)
-                Xsz = g.MeasureString(OURCO, XFont)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
@@ -97,7 +97,7 @@ Partial Public Class ExpOdrP
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New Font("標楷體", 12)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -108,12 +108,12 @@ Partial Public Class ExpOdrP
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New Font("標楷體", 11)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 11
                             oXL.Range(Range1).RowHeight = Xsz.Height
                             oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST = PAGEREST - Xsz.Height
@@ -143,7 +143,7 @@ Partial Public Class ExpOdrP
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                     PAGEREST = PAGEREST - Xsz.Height
@@ -154,7 +154,7 @@ Partial Public Class ExpOdrP
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
                         oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
                         PAGEREST = PAGEREST - Xsz.Height
@@ -221,7 +221,7 @@ Partial Public Class ExpOdrP
             ' This skips one row as a gap and charges PAGEREST one more line height for it. No
             ' cell is written on the gap row.
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & CStr(RowTrn)).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
             XFont = New Font("標楷體", 11)
             ' Space(14) separates the order number from the order date on one left-aligned line.
@@ -244,7 +244,7 @@ Partial Public Class ExpOdrP
             ' line for the gap row that follows.
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & CStr(RowTrn)).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
             XFont = New Font("標楷體", 11)
             ' Text81.Text and OURPTERM share one line separated by Space(10). Neither value is
@@ -265,7 +265,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & CStr(RowTrn)).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
             XFont = New Font("標楷體", 11)
             ' The supplier name is not width-checked. A long CSTMNAME relies on the merged A:C
@@ -298,7 +298,7 @@ Partial Public Class ExpOdrP
             XFont = New Font("TIMES NEW ROMAN", 11)
             Xsz = g.MeasureString("SHIPPING MARK", XFont)
             RowTrn = RowTrn + 1
-            oXL.Range(Range1).RowHeight = Xsz.Height
+            oXL.Range("A" & CStr(RowTrn)).RowHeight = Xsz.Height
             PAGEREST = PAGEREST - Xsz.Height
 
             XFont = New Font("標楷體", 11)
