@@ -370,6 +370,7 @@ ReadA01End:
             PAGEREST = PAGEHIGH
             SignHeight = 0
 
+            Try
             'CREAT NEW BOOK OF EXCEL------------
             oXL = New Excel.Application
             oBook = oXL.Workbooks.Add
@@ -549,6 +550,13 @@ ReadA02End:
                 Me.Height = ScrRate * 6900
                 Me.Width = ScrRate2 * 9600
             End If
+            Finally
+                If oXL IsNot Nothing Then
+                    oBook.Close(False)
+                    oXL.Quit()
+                    oXL = Nothing 'UNLOAD THE EXCEL
+                End If
+            End Try
         End If
     End Sub
 
