@@ -114,6 +114,7 @@ Partial Public Class ExpOdrP
                 BmpImg = New Bitmap(PictDir & Trim(ExpTableStru.MON) & ".BMP")
                 PicHeight = BmpImg.Height * 0.75
                 PicWidth = BmpImg.Width * 0.75
+                BmpImg.Dispose()
                 ' Each factor compares the scaled image with a box five rows high and 179.55
                 ' points wide. The box height is 353.286 * 5 / 20 = 88.32 points. A factor below 1
                 ' means that side already fits.
@@ -177,6 +178,7 @@ Partial Public Class ExpOdrP
                     JpgImg = New Bitmap(PictDir & Trim(ExpTableStru.MON) & ".JPG")
                     PicHeight = JpgImg.Height * 0.75
                     PicWidth = JpgImg.Width * 0.75
+                    JpgImg.Dispose()
                     PicrateH = PicHeight / ((LinhTwip * 5) / 20)
                     PicRateW = PicWidth / 179.55
                     If PicrateH < 1 And PicRateW < 1 Then
@@ -213,6 +215,7 @@ Partial Public Class ExpOdrP
                         PngImg = New Bitmap(PictDir & Trim(ExpTableStru.MON) & ".PNG")
                         PicHeight = PngImg.Height * 0.75
                         PicWidth = PngImg.Width * 0.75
+                        PngImg.Dispose()
                         PicrateH = PicHeight / ((LinhTwip * 5) / 20)
                         PicRateW = PicWidth / 179.55
                         If PicrateH < 1 And PicRateW < 1 Then
