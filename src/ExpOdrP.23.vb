@@ -1102,7 +1102,6 @@ Partial Public Class ExpOdrP
                     PAGEREST = PAGEREST - LINH
 
                     oXL.Range(Range1).Text = ""
-                    PAGEREST = PAGEREST - LINH
 
                     XFont = New Font("TIMES NEW ROMAN", 11)
                     Xsz = g.MeasureString("Remark Terms :", XFont)
@@ -1208,14 +1207,15 @@ Partial Public Class ExpOdrP
 
         '========================== Show Pic=======================
         If HavePic = "Y" Then
+            Using image1 As New Bitmap(PicFileName)
+                PicHeight = image1.Height
+                PicWidth = image1.Width
+            End Using
             If PAGEREST > PicHeight * 15 / 15.2851 * PicrateH * 1.02 Then
 
                 ' PicHeight and PicWidth are the bitmap's pixel sizes. Multiplied by PicrateH and
                 ' PicRateW they give the shape's height and width in points. For example, a 200 ×
                 ' 80 image with both rates at 0.5 becomes 100 × 40.
-                Dim image1 As New Bitmap(PicFileName)
-                PicHeight = image1.Height
-                PicWidth = image1.Width
                 ' The picture's top edge is the top of column A two rows below RowTrn, leaving one
                 ' empty row under the last line written. PicLeft is passed as the left offset in
                 ' points. Neither RowTrn nor PAGEREST is advanced for the picture on this path.
