@@ -9,7 +9,7 @@ Partial Public Class ExpOdrP
                     ' amount matches the printed price. For example, CST 12.346 with one decimal
                     ' gives 12.3, and a quantity of 10 gives 123. The quantity is always QTY minus
                     ' TSHQTY.
-                    SAMT = CDbl(Format(Rs1.Fields("CST").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
+                    SAMT = Val(Format(Rs1.Fields("CST").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci1.Checked = True Then
                     SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#######0.0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
                 ElseIf OptDci3.Checked = True Then
@@ -249,7 +249,7 @@ Partial Public Class ExpOdrP
         ' layout rules are the same as in mode "1".
         If MTIT = "2" Then
             If OptDci0.Checked = True Then
-                SAMT = CDbl(Format(Rs1.Fields("CST").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
+                SAMT = Val(Format(Rs1.Fields("CST").Value, "##########")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
             ElseIf OptDci1.Checked = True Then
                 SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#######0.0")) * (Rs1.Fields("QTY").Value - Rs1.Fields("TSHQTY").Value)
             ElseIf OptDci3.Checked = True Then
