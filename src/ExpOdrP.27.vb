@@ -43,7 +43,7 @@ Partial Public Class ExpOdrP
         oXL.Range("H" & RowTrn).Cells.Borders(7).LineStyle = 1 'Left
         oXL.Range("A" & RowTrn).Cells.Borders(10).LineStyle = 1
 
-        oXL.Range("J" & RowTrn).Cells.Borders(7).LineStyle = 1 ' Line dx
+        oXL.Range("J" & RowTrn).Cells.Borders(10).LineStyle = 1 ' Line dx
 
         ' Only the last line (xxi = TtlLin) gets a bottom edge, which closes the table.
         If xxi = TtlLin Then
