@@ -186,7 +186,7 @@ Partial Public Class ExpOdrP
             oXL.Range(Range1).RowHeight = g.MeasureString("產品說明", XFont).Height * 1.6
             oXL.Range(Range1).Value = "產品說明"
         Else
-            If FldChr4 >= g.MeasureString("Description", XFont).Width Then
+            If FldChr4 >= (g.MeasureString("Description", XFont).Width * 15 / 129.17118) Then
                 oXL.Range(Range1).RowHeight = g.MeasureString("Description", XFont).Height * 1.6
                 oXL.Range(Range1).Value = "Description"
             Else
