@@ -34,8 +34,8 @@ Partial Public Class ExpOdrP
             ' the last assignment made is the one that stands.
             oXL.Range(Range1).RowHeight = g.MeasureString("REC.", XFont).Height * 1.6
             oXL.Range(Range1).Value = "REC."
-        ElseIf FldChr1 >= g.MeasureString("Rec", XFont).Width * 15 / 129.17118 Then
-            oXL.Range(Range1).RowHeight = g.MeasureString("Rec", XFont).Height * 1.6
+        ElseIf FldChr1 >= g.MeasureString("Rec.", XFont).Width * 15 / 129.17118 Then
+            oXL.Range(Range1).RowHeight = g.MeasureString("Rec.", XFont).Height * 1.6
             oXL.Range(Range1).Value = "Rec."
         Else
             oXL.Range(Range1).RowHeight = g.MeasureString("#", XFont).Height * 1.6
@@ -83,7 +83,7 @@ Partial Public Class ExpOdrP
             NBRATLE1 = "Customer No."
             NBRATLE2 = "Custm No."
             NBRATLE3 = "Cstm No."
-            NBRBTLE1 = "工廠編號"
+            NBRBTLE1 = "MAKER NUMBER"
             NBRBTLE2 = "Maker Number"
             NBRBTLE3 = "Maker No."
         ElseIf OptNbr7.Checked = True Then
@@ -97,7 +97,7 @@ Partial Public Class ExpOdrP
             NBRATLE1 = "OEM NUMBER"
             NBRATLE2 = "OEM Number"
             NBRATLE3 = "Oem No."
-            NBRBTLE1 = "MAKE NUMBER"
+            NBRBTLE1 = "MAKER NUMBER"
             NBRBTLE2 = "Maker Number"
             NBRBTLE3 = "Maker No."
         ElseIf OptNbr9.Checked = True Then
@@ -163,7 +163,7 @@ Partial Public Class ExpOdrP
         If FldChr4 >= g.MeasureString("DESCRIPTION", XFont).Width * 15 / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("DESCRIPTION", XFont).Height * 1.6
             oXL.Range(Range1).Value = "DESCRIPTION"
-        ElseIf FldChr4 >= g.MeasureString("Description", XFont).Width Then
+        ElseIf FldChr4 >= g.MeasureString("Description", XFont).Width * 15 / 129.17118 Then
             oXL.Range(Range1).RowHeight = g.MeasureString("Description", XFont).Height * 1.6
             oXL.Range(Range1).Value = "Description"
         Else
