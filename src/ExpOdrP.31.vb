@@ -349,7 +349,7 @@ Partial Public Class ExpOdrP
             End If
         End If
 
-        If e.KeyCode = Keys.D2 Then
+        If e.KeyCode = Keys.D2 AndAlso e.Control Then
             If T1 < 21 Then
                 Controls("Text8" & T1 + 1).Focus()
                 T1 = T1 + 1
