@@ -163,7 +163,7 @@ Partial Public Class ExpOdrP
 
                     Else
                         Rs6.MoveFirst()
-                        For i As Integer = 0 To Rs6.Fields.Count - 1
+                        For i As Integer = 0 To Integer.MaxValue - 1
                             ' Renumbers each factory row's ODRNBR in CODE order as Text506 plus a
                             ' running suffix, e.g. Text506 "A12" gives "A12-1", "A12-2", "A12-3".
                             ' The loop ends early when the cursor reaches EOF.
