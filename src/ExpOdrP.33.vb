@@ -15,6 +15,7 @@ Partial Public Class ExpOdrP
     ''' </summary>
     Private Sub DGd3_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGd3.CellClick
         Dim X As Integer
+        If e.RowIndex < 0 OrElse DGd3.CurrentCell Is Nothing OrElse DGd3.CurrentRow Is Nothing Then Exit Sub
         If DGd3.CurrentCell.ColumnIndex = 0 Then '---測試指定CELL
             EE = DGd3.Item(0, DGd3.CurrentRow.Index).Value
             ' Requery before Seek so the toggle starts from the stored value, not a stale copy.
