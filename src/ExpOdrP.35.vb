@@ -329,27 +329,29 @@ Partial Class ExpOdrP
             ExpModule1.Text3(myText3.TabIndex).Width = 700
             ExpModule1.Text3(myText3.TabIndex - 1).Width = 350
             ExpModule1.Label3(myText3.TabIndex).Visible = True
-            If myText3.TabIndex <= 23 Then
+            If myText3.TabIndex <= 24 Then
                 ' A widened box at Left 95 with Width 700 runs past the right-column label at Left
                 ' 450 in the same row, so that label is hidden. The label in the row above, whose
                 ' box was narrowed, is shown again.
                 ExpModule1.Label3(myText3.TabIndex + 25).Visible = False
                 ExpModule1.Label3(myText3.TabIndex + 24).Visible = True
+            ElseIf myText3.TabIndex = 25 Then
+                ExpModule1.Label3(49).Visible = True
             End If
-            ' For remark lines from 24 on, left-column rows 18 to 23 are reset to visible labels
-            ' and width 350.
+            ' For remark lines from 24 on, left-column rows 18 to 23 are reset to width 350 and
+            ' the right-column labels in those rows are shown.
             If myText3.TabIndex > 23 Then
-                ExpModule1.Label3(18).Visible = True
+                ExpModule1.Label3(43).Visible = True
                 ExpModule1.Text3(18).Width = 350
-                ExpModule1.Label3(19).Visible = True
+                ExpModule1.Label3(44).Visible = True
                 ExpModule1.Text3(19).Width = 350
-                ExpModule1.Label3(20).Visible = True
+                ExpModule1.Label3(45).Visible = True
                 ExpModule1.Text3(20).Width = 350
-                ExpModule1.Label3(21).Visible = True
+                ExpModule1.Label3(46).Visible = True
                 ExpModule1.Text3(21).Width = 350
-                ExpModule1.Label3(22).Visible = True
+                ExpModule1.Label3(47).Visible = True
                 ExpModule1.Text3(22).Width = 350
-                ExpModule1.Label3(23).Visible = True
+                ExpModule1.Label3(48).Visible = True
                 ExpModule1.Text3(23).Width = 350
             End If
         End If
@@ -390,8 +392,8 @@ Partial Class ExpOdrP
                         ExpModule1.Text3(myText3.TabIndex + 1).Width = 700
                         ExpModule1.Text3(myText3.TabIndex).Width = 350
                         If myText3.TabIndex <= 24 Then
-                            ExpModule1.Label3(myText3.TabIndex + 25).Visible = False
-                            ExpModule1.Label3(myText3.TabIndex + 24).Visible = True
+                            If myText3.TabIndex <= 23 Then ExpModule1.Label3(myText3.TabIndex + 26).Visible = False
+                            ExpModule1.Label3(myText3.TabIndex + 25).Visible = True
                         End If
                     End If
                     ExpModule1.Text3(myText3.TabIndex + 1).Focus()
@@ -408,8 +410,8 @@ Partial Class ExpOdrP
                         ExpModule1.Text3(myText3.TabIndex + 1).Width = 700
                         ExpModule1.Text3(myText3.TabIndex).Width = 350
                         If myText3.TabIndex <= 24 Then
-                            ExpModule1.Label3(myText3.TabIndex + 25).Visible = False
-                            ExpModule1.Label3(myText3.TabIndex + 24).Visible = True
+                            If myText3.TabIndex <= 23 Then ExpModule1.Label3(myText3.TabIndex + 26).Visible = False
+                            ExpModule1.Label3(myText3.TabIndex + 25).Visible = True
                         End If
                     End If
                     ExpModule1.Text3(myText3.TabIndex + 1).Focus()
