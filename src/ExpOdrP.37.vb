@@ -423,7 +423,7 @@ Partial Class ExpOdrP
             ' because FramBnd, FramKind and both buttons take their place from them. Example:
             ' FramBnd.Left = (50 + 3800 + 50) * ScrRate2 = 3900 * ScrRate2.
             FramNbr.Visible = False
-            FramNbr.Top = Label50.Top + ScrRate2 * 350
+            FramNbr.Top = Label50.Top + ScrRate * 350
             FramNbr.Left = ScrRate2 * 50
             FramNbr.Height = ScrRate * 2200
             FramNbr.Width = ScrRate2 * 3800
@@ -461,11 +461,11 @@ Partial Class ExpOdrP
             FramBnd.Controls("OptBnd2").Width = ScrRate2 * 2500
             FramBnd.Controls("OptBnd2").Text = "直接寄出或送到寄件夾"
             OptBnd2.Checked = True
-            FramKind.Controls("OptKnd1").Visible = True
-            FramKind.Controls("OptKnd1").Top = ScrRate * 250
-            FramKind.Controls("OptKnd1").Left = ScrRate2 * 100
-            FramKind.Controls("OptKnd1").Height = ScrRate * 300
-            FramKind.Controls("OptKnd1").Width = ScrRate2 * 2500
+            FramKind.Controls("OptKind1").Visible = True
+            FramKind.Controls("OptKind1").Top = ScrRate * 250
+            FramKind.Controls("OptKind1").Left = ScrRate2 * 100
+            FramKind.Controls("OptKind1").Height = ScrRate * 300
+            FramKind.Controls("OptKind1").Width = ScrRate2 * 2500
             FramKind.Controls("OptKind1").Text = "全部工廠一次寄"
             OptKind1.Checked = True
             FramKind.Controls("OptKind2").Visible = True
