@@ -438,6 +438,7 @@ Partial Public Class ExpOdrP
 										.Fields("DSCNTAMT").Value = Int(CDbl(.Fields("DSCNT").Value * s) / 100)
 										.Fields("NETAMT").Value = s - Int(CDbl(.Fields("DSCNT").Value * s) / 100)
 									End If
+									.Fields("TAXPCNT").Value = ProSinMdl01.Mtax
 									.Fields("PINUMBER").Value = EXPORTBASE.ExpTableStru.PINO
 									.Update()
 
@@ -784,7 +785,6 @@ Partial Public Class ExpOdrP
 														End If
 													Next DD1
 												End If
-												.Close()
 											End With
 										Else
 											If ProSinMdl01.CaseType = "RT" Then
