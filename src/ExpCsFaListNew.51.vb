@@ -145,8 +145,8 @@ Partial Public Class ExpCsFaListNew
                 Else
                     T3xt3(23) = Rs8.Fields("MEA").Value
                 End If
-                ' A date of 1/1/1900 counts as unset and is carried over as an empty string, the
-                ' same as a null.
+                ' A date of 1/1/1900 counts as unset and is held as an empty string, the same as a
+                ' null. An unset date is not written, so the copy keeps its zero default.
                 If Not IsDBNull(Rs8.Fields("PDTE").Value) AndAlso Rs8.Fields("PDTE").Value <> #1/1/1900# Then
                     T3xt3(25) = Rs8.Fields("PDTE").Value
                 Else
