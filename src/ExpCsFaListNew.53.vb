@@ -127,15 +127,15 @@ Partial Public Class ExpCsFaListNew
                 ' current one, each with its own date. Empty or zero slots are first seeded with
                 ' MC and today's date. Example: stored 10 / 15 / 12 with MC 8 gives BSTPRC 8 and
                 ' NOWPRC 8, both dated today, while HIPRC stays 15.
-                If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                     Rs1.Fields("BSTPRC").Value = ExpTableStru.MC
                     Rs1.Fields("LDTE").Value = Today
                 End If
-                If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                     Rs1.Fields("HIPRC").Value = ExpTableStru.MC
                     Rs1.Fields("HDTE").Value = Today
                 End If
-                If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                     Rs1.Fields("NOWPRC").Value = ExpTableStru.MC
                     Rs1.Fields("PDTE").Value = Today
                 End If
@@ -343,15 +343,15 @@ Partial Public Class ExpCsFaListNew
                             End If
 
                         Else
-                            If IsDBNull(Rs1.Fields("BSTPRC").Value) Or Rs1.Fields("BSTPRC").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("BSTPRC").Value) OrElse Rs1.Fields("BSTPRC").Value = 0 Then
                                 Rs1.Fields("BSTPRC").Value = ExpTableStru.MC
                                 Rs1.Fields("LDTE").Value = Today
                             End If
-                            If IsDBNull(Rs1.Fields("HIPRC").Value) Or Rs1.Fields("HIPRC").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("HIPRC").Value) OrElse Rs1.Fields("HIPRC").Value = 0 Then
                                 Rs1.Fields("HIPRC").Value = ExpTableStru.MC
                                 Rs1.Fields("HDTE").Value = Today
                             End If
-                            If IsDBNull(Rs1.Fields("NOWPRC").Value) Or Rs1.Fields("NOWPRC").Value = 0 Then
+                            If IsDBNull(Rs1.Fields("NOWPRC").Value) OrElse Rs1.Fields("NOWPRC").Value = 0 Then
                                 Rs1.Fields("NOWPRC").Value = ExpTableStru.MC
                                 Rs1.Fields("PDTE").Value = Today
                             End If
