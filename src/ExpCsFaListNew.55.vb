@@ -238,7 +238,7 @@ Partial Public Class ExpCsFaListNew
                     End If
                     ' A factory code already on the record is kept, and only a blank FCTY gets the
                     ' company factory MFA.
-                    If Trim(.Fields("FCTY").Value) = "" Then          '85.05.05：若已有FCTY本欄不用自動判斷
+                    If IsDBNull(.Fields("FCTY").Value) OrElse Trim(.Fields("FCTY").Value) = "" Then          '85.05.05：若已有FCTY本欄不用自動判斷
                         Text124.Text = Trim(MFA)                       '自動帶入公司廠別
                     End If
                     If Not IsDBNull(.Fields("NOWPRC").Value) Then
