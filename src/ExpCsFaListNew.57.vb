@@ -38,9 +38,11 @@ Partial Public Class ExpCsFaListNew
         DGd1.ColumnCount = 17 : DGd1.ColumnHeadersVisible = True : DGd1.AllowUserToAddRows = False : DGd1.AllowUserToDeleteRows = False : DGd1.Columns(0).Name = "SASO編號" : DGd1.Columns(1).Name = "工廠代碼" : DGd1.Columns(2).Name = "SASO品名" : DGd1.Columns(3).Name = "序號"
         DGd1.Columns(4).Name = "" : DGd1.Columns(5).Name = "" : DGd1.Columns(6).Name = "" : DGd1.Columns(7).Name = "" : DGd1.Columns(8).Name = "" : DGd1.Columns(9).Name = "" : DGd1.Columns(10).Name = "" : DGd1.Columns(11).Name = "" : DGd1.Columns(12).Name = "" : DGd1.Columns(13).Name = "" : DGd1.Columns(14).Name = "" : DGd1.Columns(15).Name = "" : DGd1.Columns(16).Name = ""
         CC = 1
+        ' After the last record is deleted there is no row left to show.
+        If Rs1.RecordCount = 0 Then Exit Sub
         If BeginShow = "Y" Then
             ' BeginShow "Y" starts at the first record once, and later calls resume at
-            ' PageBeginItem. With no records at all, reading SASONBR here has no row to read.
+            ' PageBeginItem.
             Rs1.MoveFirst() : PageBeginItem = Rs1.Fields("SASONBR").Value : BeginShow = "N"
         Else
             ' Seek looks for an exact match on the current index. If the saved number no longer
