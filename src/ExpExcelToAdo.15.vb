@@ -102,6 +102,7 @@ Partial Public Class ExpExcelToAdo
                         ' overwrite DES1 for this row.
                         If Not IsDBNull(Rs3.Fields(NbrPosit).Value) Then
                             Text40.Text = Rs3.Fields(NbrPosit).Value
+                            Text41.Text = ""
                             ExpOdrToHistory.CHRTYPE = Trim(Text40.Text)
                             ExpOdrToHistory.ChrChk()
                             If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 30 Then
@@ -124,6 +125,7 @@ Partial Public Class ExpExcelToAdo
                         DesPosit = I
                         If Not IsDBNull(Rs3.Fields(DesPosit).Value) Then
                             Text410.Text = Rs3.Fields(DesPosit).Value
+                            Text411.Text = ""
                             ExpOdrToHistory.CHRTYPE = Trim(Text410.Text)
                             ExpOdrToHistory.ChrChk()
                             If ExpOdrToHistory.CCHI + ExpOdrToHistory.CENG > 30 Then
