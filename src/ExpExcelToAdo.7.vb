@@ -141,7 +141,7 @@ Partial Public Class ExpExcelToAdo
     Do While Not Rs3.EOF
       For J = 0 To FldQty - 1   ' 一行有幾個欄位
         If Not IsDBNull(Rs3.Fields(J).Value) Then   ''欄位有資料
-          XXX = Rs3.Fields(J).Value
+          XXX = CStr(Rs3.Fields(J).Value)
           If Trim(Rs3.Fields(J).Value) = "" Then
             BlankQty = BlankQty + 1
           End If
