@@ -62,7 +62,7 @@ Partial Public Class ExpOdrP
                             Else
                                 Text70.Text = Space(6)
                             End If
-                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) And Rs6.Fields("DSCNTAMT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) AndAlso Rs6.Fields("DSCNTAMT").Value <> 0 Then
                                 ' Right-aligns the amount in 13 characters: 1234.5 becomes
                                 ' "1,234.50" with five leading spaces.
                                 Text71.Text = Space(13 - Len(Trim(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00")))) & Trim(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00"))
@@ -159,7 +159,7 @@ Partial Public Class ExpOdrP
                 Me.Top = 0
                 Me.Left = 0
                 Me.Height = ScrRate * 7200
-                Me.Width = 9600 * ScrRate
+                Me.Width = ScrRate2 * 9600
                 CmdEnd.Visible = True
                 CmdEnd.Text = "此張訂單沒有建會計檔, 請重新進入訂單列印或轉EXCEL, 於折扣選項中選 [要重算折扣], 目前請點一下這裏離開 !!"
                 CmdEnd.Top = ScrRate * 2500
