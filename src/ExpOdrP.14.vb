@@ -468,7 +468,7 @@ Partial Public Class ExpOdrP
             oXL.Range(Range1, Range2).Cells.Borders(excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
             oXL.Range(Range1, Range2).RowHeight = 3
             oXL.Range(Range1).Value = ""
-            PAGEREST -= 1
+            PAGEREST -= 3
             ' MTIT "2" adds one blank row after the rule. Its height is the height of a single
             ' space in 標楷體 11 pt, and the cell font is set to 8 pt Times New Roman.
             If MTIT = "2" Then
