@@ -88,7 +88,7 @@ Partial Public Class ExpOdrP
             End If
 
             ' QtyAll0 changes to "N" as soon as any line of this factory has QTY above 0. If every
-            ' quantity is 0, no workbook is created and the form closes.
+            ' quantity is 0, no workbook is created for this factory.
             QtyAll0 = "Y"
             FONTNME = "TIMES NEW ROMAN"
             FONTSZ = 12
@@ -553,9 +553,11 @@ Partial Public Class ExpOdrP
                                                 For J = 1 To 10
 
                                                     ExpBrarorexA.BIGDESVAR = "DESEN" & Format(J, "##")
-                                                    If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) And Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
+                                                    If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) AndAlso Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
                                                         ExpBrarorexA.BIGDES(J) = Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value
                                                         ExpBrarorexA.BIGLIN = ExpBrarorexA.BIGLIN + 1
+                                                    Else
+                                                        ExpBrarorexA.BIGDES(J) = ""
                                                     End If
 
 
@@ -579,9 +581,11 @@ Partial Public Class ExpOdrP
                                                     For J = 1 To 10
 
                                                         ExpBrarorexA.BIGDESVAR = "DESEN" & Format(J, "##")
-                                                        If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) And Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
+                                                        If Not IsDBNull(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) AndAlso Trim(Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value) <> "" Then
                                                             ExpBrarorexA.BIGDES(J) = Rs9.Fields(ExpBrarorexA.BIGDESVAR).Value
                                                             ExpBrarorexA.BIGLIN = ExpBrarorexA.BIGLIN + 1
+                                                        Else
+                                                            ExpBrarorexA.BIGDES(J) = ""
                                                         End If
 
 
@@ -620,7 +624,6 @@ Partial Public Class ExpOdrP
 
 
                                 End If
-                                ExpBrarorexA.BIGLIN = 0
 
                                 For J = 1 To 10
                                     If OptDes1.Checked = True Then
@@ -882,7 +885,7 @@ Partial Public Class ExpOdrP
                     End If
 
                 Else
-                    ' All quantities are 0. FSTPRT is set to "STOP" and the form closes without
+                    ' FSTPRT was already "STOP", so no rows are written and the form closes without
                     ' creating a file.
                     FSTPRT = "STOP"
                     Me.Top = 0
