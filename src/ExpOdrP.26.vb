@@ -158,46 +158,46 @@ Partial Class ExpOdrP
                                 DESVAR1 = "DES" & Format(xxi - 1, "##")
                             End If
                         End If
-                        ' When the description column is null or blank, FLD4 to FLD10 are not
-                        ' assigned on this pass. FldExcel2 then gets whatever they held from the
-                        ' previous line.
+                        ' When the description column is null or blank, FLD4 is left blank on
+                        ' this line.
                         If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
-                            ' With no brand lines, the last description line also carries
-                            ' quantity, unit, price and amount. Earlier lines leave those columns
-                            ' blank and pad the model columns with six spaces.
-                            If xxi < TtlLin Then
-                                FLD4 = Rs1.Fields(DESVAR1).Value
-                                FLD5 = ""
-                                FLD6 = ""
-                                FLD7 = Space(6)
-                                FLD8 = ""
-                                FLD9 = Space(6)
-                                FLD10 = ""
+                            FLD4 = Rs1.Fields(DESVAR1).Value
+                        Else
+                            FLD4 = ""
+                        End If
+                        ' With no brand lines, the last description line also carries
+                        ' quantity, unit, price and amount. Earlier lines leave those columns
+                        ' blank and pad the model columns with six spaces.
+                        If xxi < TtlLin Then
+                            FLD5 = ""
+                            FLD6 = ""
+                            FLD7 = Space(6)
+                            FLD8 = ""
+                            FLD9 = Space(6)
+                            FLD10 = ""
+                        Else
+                            FLD5 = PrintQty
+                            FLD6 = Rs1.Fields("UNIT").Value
+                            FLD7 = MDLR
+                            If OptDci0.Checked = True Then
+                                FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                             Else
-                                FLD4 = Rs1.Fields(DESVAR1).Value
-                                FLD5 = Format(PrintQty, "#######")
-                                FLD6 = Rs1.Fields("UNIT").Value
-                                FLD7 = MDLR
-                                If OptDci0.Checked = True Then
-                                    FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+                                If OptDci1.Checked = True Then
+                                    FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
                                 Else
-                                    If OptDci1.Checked = True Then
-                                        FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+                                    If OptDci3.Checked = True Then
+                                        FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
                                     Else
-                                        If OptDci3.Checked = True Then
-                                            FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+                                        If OptDci4.Checked = True Then
+                                            FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
                                         Else
-                                            If OptDci4.Checked = True Then
-                                                FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
-                                            Else
-                                                FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
-                                            End If
+                                            FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
                                         End If
                                     End If
                                 End If
-                                FLD9 = MDLR
-                                FLD10 = Format(SAMT, "#,###,##0.00")
                             End If
+                            FLD9 = MDLR
+                            FLD10 = Format(SAMT, "#,###,##0.00")
                         End If
                     End If
                 Else
@@ -228,6 +228,8 @@ Partial Class ExpOdrP
                             FLD8 = ""
                             FLD9 = ""
                             FLD10 = ""
+                        Else
+                            FLD4 = ""
                         End If
                     End If
                     If xxi > TtlLin - BndLin Then
@@ -442,39 +444,40 @@ Partial Class ExpOdrP
                         End If
                     End If
                     If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
-                        If xxi < TtlLin Then
-                            FLD4 = Rs1.Fields(DESVAR1).Value
-                            FLD5 = ""
-                            FLD6 = ""
-                            FLD7 = Space(6)
-                            FLD8 = ""
-                            FLD9 = Space(6)
-                            FLD10 = ""
+                        FLD4 = Rs1.Fields(DESVAR1).Value
+                    Else
+                        FLD4 = ""
+                    End If
+                    If xxi < TtlLin Then
+                        FLD5 = ""
+                        FLD6 = ""
+                        FLD7 = Space(6)
+                        FLD8 = ""
+                        FLD9 = Space(6)
+                        FLD10 = ""
+                    Else
+                        FLD5 = PrintQty
+                        FLD6 = Rs1.Fields("UNIT").Value
+                        FLD7 = MDLR
+                        If OptDci0.Checked = True Then
+                            FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                         Else
-                            FLD4 = Rs1.Fields(DESVAR1).Value
-                            FLD5 = PrintQty
-                            FLD6 = Rs1.Fields("UNIT").Value
-                            FLD7 = MDLR
-                            If OptDci0.Checked = True Then
-                                FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+                            If OptDci1.Checked = True Then
+                                FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
                             Else
-                                If OptDci1.Checked = True Then
-                                    FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+                                If OptDci3.Checked = True Then
+                                    FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
                                 Else
-                                    If OptDci3.Checked = True Then
-                                        FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+                                    If OptDci4.Checked = True Then
+                                        FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
                                     Else
-                                        If OptDci4.Checked = True Then
-                                            FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
-                                        Else
-                                            FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
-                                        End If
+                                        FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
                                     End If
                                 End If
                             End If
-                            FLD9 = MDLR
-                            FLD10 = Format(SAMT, "#,###,##0.00")
                         End If
+                        FLD9 = MDLR
+                        FLD10 = Format(SAMT, "#,###,##0.00")
                     End If
                 End If
             Else
@@ -503,6 +506,8 @@ Partial Class ExpOdrP
                         FLD8 = ""
                         FLD9 = Space(6)
                         FLD10 = ""
+                    Else
+                        FLD4 = ""
                     End If
                 End If
                 ' These are the same brand-line rules as above. Here the positions are counted
