@@ -83,13 +83,11 @@ Partial Public Class ExpExcelToAdo
                         End If
                         CsXlsToPiQt()
                     ElseIf MSGREPLY = MsgBoxResult.Cancel Then
-                        ' Cancel also closes recordsets 3 and 5, so they must already be open
-                        ' here.
+                        ' Cancel also closes recordset 5. Recordset 3 (the sheet) was already
+                        ' closed by ChkXlsFileStru.
                         Rs1.Close()
                         Conn1.Close()
                         RsOp1 = "N"
-                        Rs3.Close()
-                        Conn3.Close()
                         RsOp3 = "N"
                         Rs5.Close()
                         Conn5.Close()
@@ -123,8 +121,6 @@ Partial Public Class ExpExcelToAdo
                     Rs1.Close()
                     Conn1.Close()
                     RsOp1 = "N"
-                    Rs3.Close()
-                    Conn3.Close()
                     RsOp3 = "N"
                     Rs5.Close()
                     Conn5.Close()
