@@ -498,6 +498,7 @@ Partial Public Class ExpCsFaListNew
         ' .XLSX is offered as well as .XLS.
         oXL = New Excel.Application
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
         FDialog1.Title = "請選EXCEL工作表的路徑及資料夾"
         If CDbl(ExcelVer) > 10 Then

@@ -72,7 +72,7 @@ Partial Public Class ExpFileRepair
 
             AA = 1      '記錄數
 
-            Rs12.MoveFirst()
+            If Not Rs12.EOF Then Rs12.MoveFirst()
 
             Do Until Rs12.EOF
                 Me.Text = "RS12 HAVE " & CC1 & " Rec now is " & AA

@@ -16,6 +16,7 @@ Partial Public Class ExpFileRepair
             CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" & _
                 "data source=" & DbsName & ";" & _
                 "Jet OLEDB:Database Password=" & PSWD & ";")
+            Try
             Cat.ActiveConnection = CatConn
             AA1 = ""
             BB1 = ""
@@ -42,9 +43,11 @@ Partial Public Class ExpFileRepair
             Cat.Tables.Item("PIRECORD").Indexes.Append("ODRNBR", "ODRNBR")
             Cat.Tables.Item("PIRECORD").Indexes.Append("TLE", "TLE")
             Cat.Tables.Item("PIRECORD").Indexes.Append("ODRDTE", "ODRDTE")
+            Finally
             ' The catalog connection is closed and released before the rename, since the file
             ' cannot be renamed while it is held open.
             CatConn.Close()
+            End Try
             CatConn = Nothing
             Cat = Nothing
             ' Dir returns "" when the file is absent. A leftover OLD copy is deleted first,
@@ -96,6 +99,7 @@ Partial Public Class ExpFileRepair
             CatConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;" & _
                 "data source=" & DbsName & ";" & _
                 "Jet OLEDB:Database Password=" & PSWD & ";")
+            Try
             Cat.ActiveConnection = CatConn
             AA1 = ""
             BB1 = ""
@@ -117,7 +121,9 @@ Partial Public Class ExpFileRepair
             Cat.Tables.Item("QTRECORD").Indexes.Append("ODRNBR", "ODRNBR")
             Cat.Tables.Item("QTRECORD").Indexes.Append("TLE", "TLE")
             Cat.Tables.Item("QTRECORD").Indexes.Append("ODRDTE", "ODRDTE")
+            Finally
             CatConn.Close()
+            End Try
             CatConn = Nothing
             Cat = Nothing
             If Trim(Dir(OperDir & "QTRECORDOLD.MDB")) <> "" Then

@@ -184,6 +184,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Rs1.Fields("ITMREC").Value <> BeginRecNo Then
                     YBY = True
                     Do While YBY
+                        If Rs1.EOF Then Exit Do
                         If Rs1.Fields("ITMREC").Value = BeginRecNo And
                        Rs1.Fields(IndexField).Value = PageBeginItem Then
                             BeginRecNo = Rs1.Fields("ITMREC").Value

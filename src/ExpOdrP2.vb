@@ -1010,7 +1010,6 @@ Partial Public Class ExpOdrP
                     oXL.Range(Range1).Text = ""
                     PAGEREST = PAGEREST - LINH
                     oXL.Range(Range1).Text = ""
-                    PAGEREST = PAGEREST - LINH
                     XFont = New Font("標楷體", 11)
                     Xsz = g.MeasureString("附註條款:", XFont)
                     RowTrn = RowTrn + 1
@@ -1108,15 +1107,14 @@ Partial Public Class ExpOdrP
         Next el
         '國外訂單圖片post23
         If HavePic = "Y" Then
+            ' The Bitmap is loaded only to read its pixel size. It keeps the image file open
+            ' until Dispose, so Dispose must stay after the last use.
+            Dim bm As New Bitmap(PicFileName)
+            PicHeight = bm.Height
+            PicWidth = bm.Width
             ' The room needed is the scaled picture height plus 2 percent. Example: PicHeight 100,
             ' PicrateH 0.75 → 100 × 15 / 15.2851 × 0.75 × 1.02 ≈ 75.1.
             If PAGEREST > PicHeight * 15 / 15.2851 * PicrateH * 1.02 Then
-                ' The Bitmap is loaded only to read its pixel size. It keeps the image file open
-                ' until Dispose, so Dispose must stay after the last use.
-                Dim bm As New Bitmap(PicFileName)
-                PicHeight = bm.Height
-                PicWidth = bm.Width
-
                 ' The picture's top is the Top of the cell two rows below the last written row;
                 ' its left comes from PicLeft.
                 R = oSheet.Cells(RowTrn + 2, 1)
@@ -1157,10 +1155,6 @@ Partial Public Class ExpOdrP
                 oXL.Range(Range1).Text = ""
                 ' Example: PicHeight 200 → PAGEREST drops by 150.
                 PAGEREST = PAGEREST - PicHeight * 3 / 4
-
-                Dim bm As New Bitmap(PicFileName)
-                PicHeight = bm.Height
-                PicWidth = bm.Width
 
                 R = oSheet.Cells(RowTrn + 2, 1)
                 oSheet.Shapes.AddPicture(PicFileName, Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue, PicLeft, R.Top, PicWidth * PicRateW, PicHeight * PicrateH)
