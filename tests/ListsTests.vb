@@ -640,6 +640,19 @@ Public Class ListsTests
     End Sub
 
     <Fact>
+    Public Sub Y03_RepairEmptyQuoteHistory_Finishes()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdMtnA2)
+            Dim r = t.Forms.ExpFileRepair
+            t.Answers.Enqueue("Y")
+            t.Click(r.Cmd03)
+            Assert.Equal("維修好了  !!!!", t.Messages.Last())
+            Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Y02_ProgramUpdate_SaysNothingWhenNotNetworkDeployed()
         Using t As New TestSupport()
             Dim exp = t.LoginExp()
@@ -670,6 +683,25 @@ Public Class ListsTests
             Assert.Equal(31.5, rates("US$"))
             Assert.Equal(35.0, rates("EUR"))
             Assert.Equal(1.0, rates("NT$"))
+        End Using
+    End Sub
+
+    ' A new currency with its rate box left blank is not stored: no crash, no blank placeholder row.
+    <Fact>
+    Public Sub Y04_NewCurrencyWithBlankRate_StoresNoRow()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdMtnA3)
+            Dim m = t.Forms.ExpMix
+            t.Click(m.Cmd40)
+            Dim before = TestSupport.Rows(OperDir & "EXCHANGE.MDB", "SELECT * FROM TABLE1").Count
+            t.Click(m.Cmd13)
+            m.Text10.Text = "EUR"
+            m.Text11.Text = ""
+            t.Click(m.Cmd015)
+            Dim codes = TestSupport.Rows(OperDir & "EXCHANGE.MDB", "SELECT * FROM TABLE1").Select(Function(r) Trim(CStr(r("DLR")))).ToList()
+            Assert.Equal(before, codes.Count)
+            Assert.DoesNotContain("", codes)
         End Using
     End Sub
 
@@ -794,6 +826,30 @@ Public Class ListsTests
         End Using
     End Sub
 
+    ' A user whose record holds an empty (Null) right is amended (ExpMix.18: the Null fill called Update on another recordset).
+    <Fact>
+    Public Sub Y01_AmendUserWithANullRight_IsStored()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim rs = t.OpenTable(AlldtaDir & "EXPALL.MDB", "USERLIST")
+            Do While CStr(rs.Fields("USERNAME").Value) <> "USER"
+                rs.MoveNext()
+            Loop
+            rs.Fields("R020").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdMtnA0)
+            Dim m = t.Forms.ExpMix
+            t.Click(m.Cmd01)
+            GridMouseClick(m.DGd3, GridRow(m.DGd3, "USER"))
+            m.Text71.Text = "pw2"
+            t.Key(m.Text72, Keys.PageDown)
+            Dim user = TestSupport.Rows(AlldtaDir & "EXPALL.MDB", "SELECT * FROM USERLIST").Single(Function(r) CStr(r("USERNAME")) = "USER")
+            Assert.Equal("pw2", user("PWD"))
+            Assert.Equal("", user("R020"))
+        End Using
+    End Sub
+
 
     ' A rights box writes the column it shows: R<group as two digits><box>, for groups 10-12 and boxes 10-14 too.
     <Fact>
@@ -843,6 +899,23 @@ Public Class ListsTests
             Assert.Equal("C:\TOPEXP\", row("PICPATH"))
             Assert.Equal(0.5, CDbl(row("PICERATEWIDTH")))
             Assert.Equal(10.0, CDbl(row("PICELEFT")))
+        End Using
+    End Sub
+
+    ' The English-order signature (Excel) can be reset: its preview sheet is built like the other Excel types.
+    <Fact>
+    Public Sub Y07_EnglishOrderSignatureExcel_CanBeReset()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Using sign As New Drawing.Bitmap(120, 40)
+                sign.Save(t.FilePath("C:\TOPEXP\ODRENSIGN.BMP"))
+            End Using
+            t.Click(exp.CmdMtnA8)
+            MouseClick(ExpModule1.Cmd3(3))
+            t.Forms.ExpMix.Text20.Text = "0.5"
+            MouseClick(ExpModule1.Cmd3(21))
+            Assert.Equal(CDbl(0.5), CDbl(PicRateW))
+            Assert.True(ExpModule1.Cmd3(20).Visible)
         End Using
     End Sub
 
@@ -1031,6 +1104,19 @@ Public Class ListsTests
             Assert.Equal("RED WIDGET", f.Label212.Text)
         End Using
     End Sub
+
+    ' A second repair press while the form stays open finds the history file already closed by the first.
+    <Fact>
+    Public Sub G06_RepairPressedTwice_RepairsAgain()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA4)
+            Dim f = t.Forms.ExpOdQtStatuChk
+            t.Click(f.Cmd04)
+            t.Click(f.Cmd04)
+            Assert.Equal(2, t.Messages.Where(Function(s) s = "維修好了 !!!").Count())
+        End Using
+    End Sub
     <Fact>
     Public Sub G08_HighLowPriceByCountryAndFactory()
         Using t = WithDeals()
@@ -1046,6 +1132,19 @@ Public Class ListsTests
             Assert.Equal({"2.5000", "2.2000", "2.2000"}, {m.Text422.Text, m.Text429.Text, m.Text436.Text})
             ' factory MEGA: highest cost 50, lowest and latest 45
             Assert.Equal({"MEGA", "東方", "50.000", "45.000", "45.000"}, {m.Text442.Text, m.Text443.Text, m.Text445.Text, m.Text447.Text, m.Text449.Text})
+        End Using
+    End Sub
+
+    ' "Next page" on the last page (its first key is also the key after the page) stays on that page.
+    <Fact>
+    Public Sub G08_NextPageOnTheLastPage_StaysThere()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdAllA6)
+            Dim m = t.Forms.ExpMdbChk
+            t.Click(m.Cmd11)
+            t.Click(m.Cmd11)
+            Assert.Equal("B-200", m.DGd1.Rows(0).Cells(0).Value)
         End Using
     End Sub
 

@@ -189,6 +189,29 @@ Public Class OrdersTests
             Assert.Contains("9:2=A-100" & vbLf, SheetText(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX")))
         End Using
     End Sub
+
+    ' O02 with lines whose second description line is blank and the third is not: each line's last row still carries
+    ' its quantity and amount, and the first description is not repeated.
+    <Fact>
+    Public Sub O02_BlankSecondDescriptionLine_KeepsQuantityAndAmount()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            Dim rs = t.OpenTable(OPIDIR & "P001.MDB", "TABLE1")
+            Do While Not rs.EOF
+                rs.Fields("DES2").Value = "" : rs.Fields("DES3").Value = "BOXED" : rs.Update() : rs.MoveNext()
+            Loop
+            rs.Close()
+            t.Click(exp.CmdOdrA1)
+            Dim x = t.Forms.ExpOdrP
+            RowClick(x.DGd1, 0)
+            t.Click(x.CmdPrtSend) : t.Click(x.CmdToWord) : t.Click(x.CmdDo) : t.Click(x.CmdEnd)
+            Dim f01 = SheetText(t.FilePath("C:\EXCEL-ODR\P001\F01.XLSX"))
+            Assert.Contains("17:4=RED WIDGET" & vbLf, f01) : Assert.DoesNotContain("18:4=", f01)
+            Assert.Contains("18:5=100" & vbLf, f01) : Assert.Contains("18:10=150.00" & vbLf, f01)
+            Assert.Contains("20:5=10" & vbLf, f01) : Assert.Contains("20:10=30.00" & vbLf, f01)
+        End Using
+    End Sub
     ' O02 for the ELLEVAN build with F01 in English and F02 in Chinese: F02's letterhead has no address line left over
     ' from F01's English one.
     <Fact>

@@ -391,6 +391,96 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' Q15 with a date in the sheet's last column: the column screen reads the sheet and the line is imported.
+    <Fact>
+    Public Sub Q15_CustomerExcelEndingInADate_IsImported()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            Dim p = t.FilePath("ACME-DATED.xlsx")
+            Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+            Dim row = wb.CreateSheet("ORDER").CreateRow(0)
+            row.CreateCell(0).SetCellValue("X-1")
+            row.CreateCell(1).SetCellValue("STEEL PIPE")
+            Dim d = row.CreateCell(2)
+            d.SetCellValue(New Date(2024, 5, 1))
+            d.CellStyle = wb.CreateCellStyle()
+            d.CellStyle.DataFormat = 14                           ' a date cell
+            Using fs = File.Create(p)
+                wb.Write(fs)
+            End Using
+            t.Click(exp.CmdQtA6)
+            Dim x = t.Forms.ExpExcelToAdo
+            t.Click(x.Cmd40)
+            x.Text80.Text = "ACME"
+            t.Answers.Enqueue(p)                                  ' the file dialog
+            t.Click(x.CmdChoose0)
+            Dim map = {1, 9, 17}                                  ' A: number, B: name, C (the date): not taken
+            For col = 0 To 2
+                t.Click(x.Controls("Cmd1" & col))
+                ComboPick(x.Combo1, map(col))
+            Next
+            x.TextPiNo.Text = "Q012"
+            t.Click(x.CmdDo)
+            Assert.Equal({"1/X-1/STEEL PIPE"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q012.MDB", "SELECT ITMREC, NBR, DES1 FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
+    ' Q15 where a note line without a number (a long text) comes before an item with a short name: the item keeps
+    ' only its own name.
+    <Fact>
+    Public Sub Q15_NoteLineBeforeItem_LeavesItsNameAlone()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            Dim p = t.FilePath("ACME-NOTE.xlsx")
+            Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+            Dim sh = wb.CreateSheet("ORDER")
+            sh.CreateRow(0).CreateCell(0).SetCellValue(" ")
+            sh.GetRow(0).CreateCell(1).SetCellValue("DELIVERY IN TWO LOTS, THE FIRST ONE BY THE END OF MAY")
+            sh.CreateRow(1).CreateCell(0).SetCellValue("X-1")
+            sh.GetRow(1).CreateCell(1).SetCellValue("STEEL PIPE")
+            Using fs = File.Create(p)
+                wb.Write(fs)
+            End Using
+            t.Click(exp.CmdQtA6)
+            Dim x = t.Forms.ExpExcelToAdo
+            t.Click(x.Cmd40)
+            x.Text80.Text = "ACME"
+            t.Answers.Enqueue(p)                                  ' the file dialog
+            t.Click(x.CmdChoose0)
+            t.Click(x.Cmd10)
+            ComboPick(x.Combo1, 1)                                ' A: number
+            t.Click(x.Cmd11)
+            ComboPick(x.Combo1, 9)                                ' B: name
+            x.TextPiNo.Text = "Q013"
+            t.Click(x.CmdDo)
+            Assert.Equal({"X-1/STEEL PIPE/"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q013.MDB", "SELECT NBR, DES1, DES2 FROM TABLE1"))
+        End Using
+    End Sub
+
+    ' Q15 into a quotation number already in use, cancelled at the overwrite question: back to the menu, the
+    ' quotation as it was.
+    <Fact>
+    Public Sub Q15_ExistingNumberCancelled_KeepsTheQuotation()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            Import(t, exp.CmdQtA6, "Q010")
+            t.Click(exp.CmdQtA6)
+            Dim x = t.Forms.ExpExcelToAdo
+            t.Click(x.Cmd40)
+            x.Text80.Text = "ACME"
+            t.Answers.Enqueue(CustomerBook(t, 1))                 ' the file dialog; ACME's column map is kept
+            t.Click(x.CmdChoose0)
+            x.TextPiNo.Text = "Q010"
+            t.Answers.Enqueue("C")                                ' overwrite, append or cancel: cancel
+            t.Click(x.CmdDo)
+            Assert.True(Visible("EXPALL"))
+            Assert.Equal({"X-1", "X-2"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q010.MDB", "SELECT NBR FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
     ' Q16 (P20 is the same screen on PIRECORD).
     <Fact>
     Public Sub Q16_P20_RecordQueryModify()

@@ -652,6 +652,24 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' L13's 刪除資料: the only SASO entry, chosen from the list (as the grid click does) and deleted with PageDown,
+    ' leaves an empty list instead of an error.
+    <Fact>
+    Public Sub L13_DeletesTheLastSasoEntry_Hks()
+        Using t = Start(Base())
+            Dim exp = t.LoginExp()
+            CaseType = "HKS"
+            AddSasoMaster(t, exp)
+            t.Click(exp.CmdPkg2A6)
+            Dim f = t.Forms.ExpCsFaListNew
+            t.Click(f.Cmd02)
+            f.TxtNbr0.Text = CStr(f.DGd1.Rows(0).Cells(0).Value)
+            f.CsFaListItemSeek()
+            t.Key(f.Text13, Keys.PageDown)
+            Assert.Empty(Rows(t, "C:\TOPEXP\OPERATE\SASO.MDB", "TABLE1"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L14_MakesTheSasoPackingListOfOneBatch_Hks()
         Using t = Start(Hks())
