@@ -358,8 +358,8 @@ Partial Public Class ElleVanOdrp
 
         End If
 
-        ' The main-row 2 key moves focus like Down, wrapping from box 21 back to Text82.
-        If e.KeyCode = Keys.D2 Then
+        ' Ctrl+2 moves focus like Down, wrapping from box 21 back to Text82.
+        If e.KeyCode = Keys.D2 AndAlso e.Control Then
 
             If T1 < 21 Then
                 Me.Controls("Text8" & CStr(T1 + 1)).Focus()

@@ -349,6 +349,7 @@ Partial Public Class ElleVanOdrp
                                     Rs6.Fields("DSCNTAMT").Value = Int(CDbl(Rs6.Fields("DSCNT").Value * Amtx) / 100) ' DISCOUNT 
                                     Rs6.Fields("NETAMT").Value = Amtx - Int(CDbl(Rs6.Fields("DSCNT").Value * Amtx) / 100) ' NET AMOUNT
                                 End If
+                                Rs6.Fields("TAXPCNT").Value = Mtax
                                 Rs6.Fields("PINUMBER").Value = ExpTableStru.PINO ' P/I NUMBER
                                 Rs6.Update()
                                 ' Remark source for a new order record. If Text55 is filled, it
@@ -778,7 +779,6 @@ Partial Public Class ElleVanOdrp
                                 Rs6.Fields("DSCNTAMT").Value = Int(CDbl(Rs6.Fields("DSCNT").Value * Amtx) / 100) ' DISCOUNT 
                                 Rs6.Fields("NETAMT").Value = Amtx - Int(CDbl(Rs6.Fields("DSCNT").Value * Amtx) / 100) ' NET AMOUNT
                             End If
-                            ' TAXPCNT is set from Mtax only in this final-write path.
                             Rs6.Fields("TAXPCNT").Value = Mtax
                             Rs6.Fields("PINUMBER").Value = ExpTableStru.PINO ' P/I NUMBER
                             Rs6.Update()

@@ -411,6 +411,7 @@ Partial Public Class ExpOdrPrt
                                         Rs6.Fields("DSCNTAMT").Value = Int(CDbl(Rs6.Fields("DSCNT").Value * TTL) / 100)
                                         Rs6.Fields("NETAMT").Value = TTL - Int(CDbl(Rs6.Fields("DSCNT").Value * TTL) / 100)
                                     End If
+                                    Rs6.Fields("TAXPCNT").Value = Mtax
                                     Rs6.Fields("PINUMBER").Value = PINO
                                     Rs6.Update()
                                     ' Remarks for a new order are chosen in this order. With
@@ -902,8 +903,6 @@ Partial Public Class ExpOdrPrt
                                     Rs6.Fields("DSCNTAMT").Value = Int(CDbl(Rs6.Fields("DSCNT").Value * TTL) / 100)
                                     Rs6.Fields("NETAMT").Value = TTL - Int(CDbl(Rs6.Fields("DSCNT").Value * TTL) / 100)
                                 End If
-                                ' Within this handler, TAXPCNT is set from Mtax only on this
-                                ' path.
                                 Rs6.Fields("TAXPCNT").Value = Mtax
                                 Rs6.Fields("PINUMBER").Value = PINO
                                 Rs6.Update()

@@ -50,9 +50,9 @@ Partial Public Class ExpOdrPrt
             End If
         End If
 
-        ' The digit key 2 steps forward like Down and wraps from Text821 back to Text82. Enter
+        ' Ctrl+2 steps forward like Down and wraps from Text821 back to Text82. Enter
         ' stops at Text821 instead.
-        If e.KeyCode = Keys.D2 Then
+        If e.KeyCode = Keys.D2 AndAlso e.Control Then
             If T1 < 21 Then
                 Me.Controls("Text8" & T1 + 1).Focus()
                 T1 = T1 + 1
