@@ -332,7 +332,8 @@ Partial Public Class ExpMix
 
     ''' <summary>
     ''' Places tel, fax and email side by side in the current XFont at PAGEHIGH, then moves
-    ''' PAGEHIGH below the line.
+    ''' PAGEHIGH below the line as the 12pt line does (CompanyTitleForLogoEXCEL and
+    ''' CompanyTitleForLogoPrint).
     ''' </summary>
     Private Sub PlaceContactLine()
         Dim telW As Single = g.MeasureString(CStr(OURTEL), XFont).Width
@@ -364,7 +365,11 @@ Partial Public Class ExpMix
         Text35.Width = CInt(g.MeasureString(CStr(OUREMAIL), XFont).Width)
         Text35.Top = CInt(PAGEHIGH)
         Text35.Left = CInt(20.0 + telW + faxW)
-        PAGEHIGH = PAGEHIGH + Xsz.Height + 10 / 15
+        If PicType = "LOGOEXCEL" Then
+            PAGEHIGH = PAGEHIGH + Xsz.Height * 1.34
+        Else
+            PAGEHIGH = PAGEHIGH + Xsz.Height + 10 / 15
+        End If
     End Sub
 
 End Class

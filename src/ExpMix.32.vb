@@ -283,47 +283,18 @@ Partial Public Class ExpMix
                 ' At 11pt PAGEREST and CY also change, in units of 15.
                 PAGEREST = PAGEREST - 10 - (Xsz.Height * 15)
                 CY = 10 + CY + (Xsz.Height * 15)
-                Text33.Text = OURTEL
-                Text33.Font = XFont
-                Text33.TextAlign = HorizontalAlignment.Left
-                Text33.BorderStyle = BorderStyle.None
-                Text33.Visible = True
-                Text33.Height = CInt(Xsz.Height)
-                Text33.Width = CInt(g.MeasureString(OURTEL, XFont).Width)
-                Text33.Top = PAGEHIGH
-                Text33.Left = 20
-                Text34.Text = OURFAX
-                Text34.Font = XFont
-                Text34.TextAlign = HorizontalAlignment.Left
-                Text34.BorderStyle = BorderStyle.None
-                Text34.Visible = True
-                Text34.Height = CInt(Xsz.Height)
-                Text34.Width = CInt(g.MeasureString(OURFAX, XFont).Width)
-                Text34.Top = PAGEHIGH
-                Text34.Left = CInt(20.0 + g.MeasureString(OURTEL, XFont).Width)
-                Text35.Text = OUREMAIL
-                Text35.Font = XFont
-                Text35.BorderStyle = BorderStyle.None
-                Text35.TextAlign = HorizontalAlignment.Left
-                Text35.Visible = True
-                Text35.Height = CInt(Xsz.Height)
-                Text35.Width = CInt(g.MeasureString(OUREMAIL, XFont).Width)
-                Text35.Top = PAGEHIGH
-                Text35.Left = CInt(20.0 + g.MeasureString(OURTEL, XFont).Width + g.MeasureString(OURFAX, XFont).Width)
-                If PicType = "LOGOEXCEL" Then
-                    PAGEHIGH = PAGEHIGH + (Xsz.Height * 1.34)
-                Else
-                    PAGEHIGH = PAGEHIGH + Xsz.Height + 20 / 30
-                End If
+                PlaceContactLine()
             Else
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
                 If Xsz.Width * 15 <= 10773 Then
+                    PlaceContactLine()
                 Else
                     XFont = New Font("TIMES NEW ROMAN", 9)
                     Xsz = g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont)
                     If Xsz.Width * 15 <= 10773 Then
                     End If
+                    PlaceContactLine()
                 End If
             End If
         End If
