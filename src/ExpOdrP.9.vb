@@ -12,6 +12,7 @@ Partial Public Class ExpOdrP
         ' Excel is started here only to read its version into ExcelVer.
         oXL = New Microsoft.Office.Interop.Excel.Application()
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
         FSTPRT = "Y"
         If FSTPRT <> "STOP" Then
@@ -36,14 +37,14 @@ Partial Public Class ExpOdrP
                         If OptKind2.Checked = True Then
                             If Rs6.Fields("CHOS1").Value = "*" Then
                                 '---20230731 UPDATE START
-                                If IsDate(Text80.Text) Then
+                                If MTEXT80 <> #12/30/1899# Then
                                     ' A marked line always takes the typed dates and overwrites
                                     ' any stored ones. A field with no valid date is left
                                     ' untouched.
                                     Rs6.Fields("ODRDTE").Value = MTEXT80
                                     Rs6.Update()
                                 End If
-                                If IsDate(Text81.Text) Then
+                                If MTEXT81 <> #12/30/1899# Then
                                     Rs6.Fields("DELDTE").Value = MTEXT81
                                     Rs6.Update()
                                 End If
@@ -105,14 +106,14 @@ Partial Public Class ExpOdrP
                                 End If
                             Next n
 
-                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) And Rs6.Fields("DSCNT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNT").Value) AndAlso Rs6.Fields("DSCNT").Value <> 0 Then
                                 ZZD = Rs6.Fields("DSCNT").Value
                                 Text70.Text = Trim(Format(Rs6.Fields("DSCNT").Value, "##.##")) & "%"
                             Else
                                 ZZD = 0
                                 Text70.Text = "0"
                             End If
-                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) And Rs6.Fields("DSCNTAMT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("DSCNTAMT").Value) AndAlso Rs6.Fields("DSCNTAMT").Value <> 0 Then
                                 ' For example 1234.5 is shown as "1,234.50".
                                 Text71.Text = Trim(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00"))
                                 OTAMT = Rs6.Fields("DSCNTAMT").Value
@@ -121,13 +122,13 @@ Partial Public Class ExpOdrP
                                 OTAMT = 0
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) And Trim(Rs6.Fields("ODRNBR").Value) <> "" Then
+                            If Not IsDBNull(Rs6.Fields("ODRNBR").Value) AndAlso Trim(Rs6.Fields("ODRNBR").Value) <> "" Then
                                 PPINO = Rs6.Fields("ODRNBR").Value
                             Else
                                 PPINO = PINO
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("UNPCNT").Value) And Rs6.Fields("UNPCNT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("UNPCNT").Value) AndAlso Rs6.Fields("UNPCNT").Value <> 0 Then
                                 Text431.Text = Rs6.Fields("UNPCNT").Value
                                 Text831.Text = Trim(Format(Rs6.Fields("UNPCNT").Value, "###.##")) & "%"
                             Else
@@ -135,7 +136,7 @@ Partial Public Class ExpOdrP
                                 Text831.Text = ""
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("TAXPCNT").Value) And Rs6.Fields("TAXPCNT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("TAXPCNT").Value) AndAlso Rs6.Fields("TAXPCNT").Value <> 0 Then
                                 Text432.Text = Rs6.Fields("TAXPCNT").Value
                                 ' Tax is shown with three decimals; for example 5 becomes "5.000".
                                 Text832.Text = Trim(Format(Rs6.Fields("TAXPCNT").Value, "##0.000"))
@@ -144,13 +145,13 @@ Partial Public Class ExpOdrP
                                 Text832.Text = "0"
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("INARMK").Value) And Trim(Rs6.Fields("INARMK").Value) <> "" Then
+                            If Not IsDBNull(Rs6.Fields("INARMK").Value) AndAlso Trim(Rs6.Fields("INARMK").Value) <> "" Then
                                 Text833.Text = Trim(Rs6.Fields("INARMK").Value)
                             Else
                                 Text833.Text = ""
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OTINA").Value) And Rs6.Fields("OTINA").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("OTINA").Value) AndAlso Rs6.Fields("OTINA").Value <> 0 Then
                                 Text434.Text = Rs6.Fields("OTINA").Value
                                 Text834.Text = Trim(Format(Rs6.Fields("OTINA").Value, "##,###,##0.00"))
                             Else
@@ -158,13 +159,13 @@ Partial Public Class ExpOdrP
                                 Text834.Text = "0"
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("INBRMK").Value) And Trim(Rs6.Fields("INBRMK").Value) <> "" Then
+                            If Not IsDBNull(Rs6.Fields("INBRMK").Value) AndAlso Trim(Rs6.Fields("INBRMK").Value) <> "" Then
                                 Text835.Text = Trim(Rs6.Fields("INBRMK").Value)
                             Else
                                 Text835.Text = ""
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OTINB").Value) And Rs6.Fields("OTINB").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("OTINB").Value) AndAlso Rs6.Fields("OTINB").Value <> 0 Then
                                 Text436.Text = Rs6.Fields("OTINB").Value
                                 Text836.Text = Trim(Format(Rs6.Fields("OTINB").Value, "##,###,##0.00"))
                             Else
@@ -172,13 +173,13 @@ Partial Public Class ExpOdrP
                                 Text836.Text = "0"
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OUTARMK").Value) And Trim(Rs6.Fields("OUTARMK").Value) <> "" Then
+                            If Not IsDBNull(Rs6.Fields("OUTARMK").Value) AndAlso Trim(Rs6.Fields("OUTARMK").Value) <> "" Then
                                 Text837.Text = Trim(Rs6.Fields("OUTARMK").Value)
                             Else
                                 Text837.Text = ""
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OTOUTA").Value) And Rs6.Fields("OTOUTA").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("OTOUTA").Value) AndAlso Rs6.Fields("OTOUTA").Value <> 0 Then
                                 Text438.Text = Rs6.Fields("OTOUTA").Value
                                 Text838.Text = Trim(Format(Rs6.Fields("OTOUTA").Value, "##,###,##0.00"))
                             Else
@@ -186,13 +187,13 @@ Partial Public Class ExpOdrP
                                 Text838.Text = "0"
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OUTBRMK").Value) And Trim(Rs6.Fields("OUTBRMK").Value) <> "" Then
+                            If Not IsDBNull(Rs6.Fields("OUTBRMK").Value) AndAlso Trim(Rs6.Fields("OUTBRMK").Value) <> "" Then
                                 Text839.Text = Trim(Rs6.Fields("OUTBRMK").Value)
                             Else
                                 Text839.Text = ""
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("OTOUTB").Value) And Rs6.Fields("OTOUTB").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("OTOUTB").Value) AndAlso Rs6.Fields("OTOUTB").Value <> 0 Then
                                 Text440.Text = Rs6.Fields("OTOUTB").Value
                                 Text840.Text = Trim(Format(Rs6.Fields("OTOUTB").Value, "##,###,##0.00"))
                             Else
@@ -200,7 +201,7 @@ Partial Public Class ExpOdrP
                                 Text840.Text = "0"
                             End If
 
-                            If Not IsDBNull(Rs6.Fields("ADVAMT").Value) And Rs6.Fields("ADVAMT").Value <> 0 Then
+                            If Not IsDBNull(Rs6.Fields("ADVAMT").Value) AndAlso Rs6.Fields("ADVAMT").Value <> 0 Then
                                 Text441.Text = Rs6.Fields("ADVAMT").Value
                                 Text841.Text = Trim(Format(Rs6.Fields("ADVAMT").Value, "##,###,##0.00"))
                             Else
@@ -334,7 +335,7 @@ Partial Public Class ExpOdrP
                 Me.Top = 0
                 Me.Left = 0
                 Me.Height = ScrRate * 6900
-                Me.Top = ScrRate * 9600
+                Me.Width = ScrRate2 * 9600
                 CmdEnd.Visible = True
                 CmdEnd.Text = "此張訂單沒有建會計檔, 請重新進入訂單列印或轉EXCEL, 於折扣選項中選 [要重算折扣], 目前請點一下這裏離開 !!"
                 CmdEnd.Top = ScrRate * 2500
