@@ -70,7 +70,7 @@ Partial Public Class ExpOdrPrt
             FramDci.Left = FramNbr.Left
 
             FramDci.Height = ScrRate * 400
-            FramDci.Width = FramNbr.Width + ScrRate * 50 + FramBnd.Width
+            FramDci.Width = FramNbr.Width + ScrRate2 * 50 + FramBnd.Width
             FramDci.Text = "小數點位數"
 
             ' Control names are built from the counter. CStr of a whole-valued Double gives "0" to
