@@ -475,7 +475,7 @@ Partial Class ExpOdrPrt
             ' FramKind, FramDci and both buttons are placed from its Top, Left, Width and Height.
             ' Dropping this block would pile those controls at the frame's old position.
             FramNbr.Visible = False
-            FramNbr.Top = Label50.Top + (ProSinMdl01.ScrRate2 * 350)
+            FramNbr.Top = Label50.Top + (ProSinMdl01.ScrRate * 350)
             FramNbr.Left = ProSinMdl01.ScrRate2 * 50
             FramNbr.Height = ProSinMdl01.ScrRate * 2200
             FramNbr.Width = ProSinMdl01.ScrRate2 * 3800
@@ -520,11 +520,11 @@ Partial Class ExpOdrPrt
             FramBnd.Controls("OptBnd2").Text = "直接寄出或送到寄件夾"
             OptBnd2.Checked = True
 
-            FramKind.Controls("OptKnd1").Visible = True
-            FramKind.Controls("OptKnd1").Top = ProSinMdl01.ScrRate * 250
-            FramKind.Controls("OptKnd1").Left = ProSinMdl01.ScrRate2 * 100
-            FramKind.Controls("OptKnd1").Height = ProSinMdl01.ScrRate * 300
-            FramKind.Controls("OptKnd1").Width = ProSinMdl01.ScrRate2 * 2500
+            FramKind.Controls("OptKind1").Visible = True
+            FramKind.Controls("OptKind1").Top = ProSinMdl01.ScrRate * 250
+            FramKind.Controls("OptKind1").Left = ProSinMdl01.ScrRate2 * 100
+            FramKind.Controls("OptKind1").Height = ProSinMdl01.ScrRate * 300
+            FramKind.Controls("OptKind1").Width = ProSinMdl01.ScrRate2 * 2500
             FramKind.Controls("OptKind1").Text = "全部工廠一次寄"
             OptKind1.Checked = True
 
