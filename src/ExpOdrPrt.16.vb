@@ -183,8 +183,8 @@ Partial Public Class ExpOdrPrt
                 HH += 1
             Loop
 
-            ' For LOCAL and AZURE only the recordsets are closed here, and their connections stay
-            ' open. Rs4 stays open in both branches until the next call closes it.
+            ' For LOCAL and AZURE only the status recordsets are closed here, and their connections
+            ' stay open. Rs4 stays open in both branches until the next call closes it.
             If GoVer <> "LOCAL" And GoVer <> "AZURE" Then
                 If RsOpOdst = "Y" Then
                     RsOdst.Close()
@@ -212,6 +212,7 @@ Partial Public Class ExpOdrPrt
                 End If
                 If RsOp3 = "Y" Then
                     Rs3.Close()
+                    Conn3.Close()
                     RsOp3 = "N"
                 End If
             End If
