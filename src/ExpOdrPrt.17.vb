@@ -473,6 +473,7 @@ Partial Public Class ExpOdrPrt
                 Dim ADDFLD, ADDFLD1 As Object
                 Printer.FontBold = False
                 XFont = New Font("標楷體", 10)
+                Printer.FontSize = 10
                 ACSL = 0
                 OFLD = 0
                 STFtmp = 0
@@ -621,6 +622,7 @@ Partial Public Class ExpOdrPrt
                     Printer.Print("")
                     PAGEREST = PAGEREST - LINH
                     CY = CY + LINH
+                    If ProSinMdl01.CaseType <> "ELLEVAN" Then
                     ' 基本資料第五行
                     Printer.CurrentX = ADDFLD1
                     Printer.CurrentY = CY
@@ -645,10 +647,12 @@ Partial Public Class ExpOdrPrt
                     Printer.FontName = "TIMES NEW ROMAN"
                     Printer.FontBold = False
                     Printer.Print("")
+                    End If
                 Else
                     Printer.FontBold = False
                     ' This is the third and last tier, with both columns measured at 9 points.
                     XFont = New Font("標楷體", 9)
+                    Printer.FontSize = 9
                     ACSL = 0
                     OFLD = 0
                     STFtmp = 0
