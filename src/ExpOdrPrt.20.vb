@@ -661,7 +661,6 @@ Partial Public Class ExpOdrPrt
                                                 End If
                                             Next
                                         End If
-                                        Rs4.Close()
                                     Else
                                         If ProSinMdl01.CaseType = "RT" Then
                                             Rs21.Requery()
@@ -1007,7 +1006,7 @@ Partial Public Class ExpOdrPrt
                                         Else
                                             Rs8.Requery()
                                             Rs8.Index = "CODE"
-                                            Rs8.Seek("GENERAL")
+                                            Rs8.Seek(Trim(Text55.Text))
                                             If Rs8.EOF = False Then
                                                 For X = 1 To 30
                                                     OMK = "RMK" & Format(X, "00")
