@@ -68,21 +68,21 @@ Partial Public Class ExpOdrPrt
                     End If
                     If Trim(Rs8.Fields("ADD1").Value) <> "" Then
                         ' ADD2 is appended only when ADD1 has text.
-                        OURADD1 = Trim(Rs8.Fields("ADD1").Value) & Trim(Rs8.Fields("ADD2").Value) 'OUR ADDRESS 1
+                        OURADD1 = Trim(Rs8.Fields("ADD1").Value) & Trim(Convert.ToString(Rs8.Fields("ADD2").Value)) 'OUR ADDRESS 1
                     Else
                         OURADD1 = ""
                     End If
-                    If Trim(Rs8.Fields("TEL1").Value) <> "" Then
+                    If Trim(Convert.ToString(Rs8.Fields("TEL1").Value)) <> "" Then
                         OURTEL = "TEL: " & Trim(Rs8.Fields("TEL1").Value) 'OUR TELL
                     Else
                         OURTEL = ""
                     End If
-                    If Trim(Rs8.Fields("FAX1").Value) <> "" Then
+                    If Trim(Convert.ToString(Rs8.Fields("FAX1").Value)) <> "" Then
                         OURFAX = "FAX: " & Trim(Rs8.Fields("FAX1").Value) 'OUR FAX
                     Else
                         OURFAX = ""
                     End If
-                    If Trim(Rs8.Fields("EMAIL1").Value) <> "" Then
+                    If Trim(Convert.ToString(Rs8.Fields("EMAIL1").Value)) <> "" Then
                         OUREMAIL = "E-MAIL: " & Trim(Rs8.Fields("EMAIL1").Value) 'OUR EMAIL ADD
                     Else
                         OUREMAIL = ""
