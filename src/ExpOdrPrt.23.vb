@@ -17,8 +17,8 @@ Partial Public Class ExpOdrPrt
         Rs8.Index = "CODE" '2008/02/01
         Rs8.Seek(ExpTableStru.MFA, ADODB.SeekEnum.adSeekFirstEQ) '2008/02/01
         If Rs8.EOF = False Then '2008/02/01
-            ExpTableStru.CSTMNAME = Trim(Rs8.Fields("NAME").Value) + " TEL:" + Trim(Rs8.Fields("TEL1").Value) + " FAX:" + Trim(Rs8.Fields("FAX1").Value) '2008/02/01
-            ExpTableStru.MADDA = Trim(Rs8.Fields("ADD1").Value) + Trim(Rs8.Fields("ADD2").Value) '2008/02/01
+            ExpTableStru.CSTMNAME = Trim(Rs8.Fields("NAME").Value) + " TEL:" + Trim(Convert.ToString(Rs8.Fields("TEL1").Value)) + " FAX:" + Trim(Convert.ToString(Rs8.Fields("FAX1").Value)) '2008/02/01
+            ExpTableStru.MADDA = Trim(Rs8.Fields("ADD1").Value) + Trim(Convert.ToString(Rs8.Fields("ADD2").Value)) '2008/02/01
         Else
             ' When the supplier code isn't found, both fields become 60 spaces, so the heading
             ' shows blanks instead of the previous supplier's details.
@@ -334,7 +334,7 @@ Partial Public Class ExpOdrPrt
 
                     End If
                     If EaMLen < 20 Then
-                        FONTSZ = FONTSZ - 0.5
+                        FONTSZ = FONTSZ - 0.5 : DifLen = 0
                     Else
                         EaMLen = EaMLen
                     End If
@@ -418,7 +418,7 @@ Partial Public Class ExpOdrPrt
                                             DESVAR1 = "DES" & Format(J, "##")
                                         End If
                                         If J > 1 Then ' 2006.07.14
-                                            If IsDBNull(Rs1.Fields(DESVAR1).Value) = False And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                                            If IsDBNull(Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                                                 TtlLin = TtlLin + 1
                                             End If
                                         End If
@@ -439,6 +439,8 @@ Partial Public Class ExpOdrPrt
                                             Else
                                                 BndLin = 2
                                             End If
+                                        Else
+                                            BndLin = 0
                                         End If
 
                                     Else
@@ -556,7 +558,7 @@ Partial Public Class ExpOdrPrt
                     ' FSTPRT is set to "Y" above and changed nowhere else in this method, so this
                     ' branch runs only if ChineseTitle, ClmTle or FldKind sets it to "STOP".
                     If FSTPRT = "STOP" Then
-                        Me.Top = 0 : Me.Left = 0 : Me.Height = ScrRate * 6900 : Me.Top = ScrRate * 9600
+                        Me.Top = 0 : Me.Left = 0 : Me.Height = ScrRate * 6900 : Me.Width = ScrRate2 * 9600
                         CloseRsConn() : Me.Close()
                         EXPALL.Show()
                     Else
@@ -571,7 +573,7 @@ Partial Public Class ExpOdrPrt
                     ' When every quantity is zero, no print job is started, and FSTPRT "STOP"
                     ' records that.
                     FSTPRT = "STOP"
-                    Me.Top = 0 : Me.Left = 0 : Me.Height = ScrRate * 6900 : Me.Top = ScrRate * 9600
+                    Me.Top = 0 : Me.Left = 0 : Me.Height = ScrRate * 6900 : Me.Width = ScrRate2 * 9600
                 End If
             End If
         End If
