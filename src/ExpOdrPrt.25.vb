@@ -111,7 +111,7 @@ Partial Public Class ExpOdrPrt
                 ' line to 13. A formatted value longer than that makes the count negative, and
                 ' Space rejects a negative count with an error.
                 Text70.Text = VB.Space(5 - VB.Len(VB.Trim(VB.Format(ZZD, "##.##")))) & VB.Trim(VB.Format(ZZD, "##.##")) & "%"
-                Text71.Text = VB.Space(13 - VB.Len(VB.Trim(VB.Format(TAMT * ZZD, "##,###,##0.00")))) & VB.Trim(VB.Format(TAMT * ZZD, "##,###,##0.00"))
+                Text71.Text = VB.Space(13 - VB.Len(VB.Trim(VB.Format(TAMT * ZZD / 100, "##,###,##0.00")))) & VB.Trim(VB.Format(TAMT * ZZD / 100, "##,###,##0.00"))
             End If
         End If
         ' Every amount row follows one pattern. It prints when more than LINH + 20 twips remain on
@@ -170,7 +170,7 @@ Partial Public Class ExpOdrPrt
             XFont = New System.Drawing.Font("標楷體", 11)
             TTL1.Text = "訂單金額 :............... "
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
-            FLD9 = ExpTableStru.MDLR
+            FLD9 = "  " & ExpTableStru.MDLR
             FLD10 = Trim(VB.Format(TAMT, "##,###,##0.00"))
             Printer.CurrentX = FldPnt5
             Printer.CurrentY = CY + 20
@@ -1033,6 +1033,7 @@ Partial Public Class ExpOdrPrt
             Printer.CurrentY = CY + 400
             Printer.FontBold = True
             Printer.PaintPicture(oImage1, Printer.CurrentX + ProSinMdl01.PicLeft, Printer.CurrentY, ProSinMdl01.PicWidth * ProSinMdl01.PicRateW, ProSinMdl01.PicHeight * ProSinMdl01.PicRateH)
+            oImage1.Dispose()
         Else
             ' RT layout: a seller box from FLD1 to FLD4 and a buyer box from FLD5 to FLD8. FLD2
             ' and FLD3, or FLD6 and FLD7, split each box into three role columns. Each stop is a
