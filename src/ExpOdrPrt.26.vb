@@ -100,9 +100,9 @@ Partial Public Class ExpOdrPrt
 
 
                 '**********************************************************
-                Rs29.Close() : Conn29.Close() : ProSinMdl01.RsOp29 = "N"
 
             End If
+            Rs29.Close() : Conn29.Close() : ProSinMdl01.RsOp29 = "N"
         End If
 
         '**********************************************************
@@ -122,7 +122,7 @@ Partial Public Class ExpOdrPrt
                 ' gives two spaces before "7.5%". Space raises an error if the formatted rate is
                 ' longer than 5 characters. Text71 likewise needs its amount to fit in 13.
                 Text70.Text = Space(5 - Len(Trim(Format(ZZD, "##.##")))) + Trim(Format(ZZD, "##.##")) + "%"
-                Text71.Text = Space(13 - Len(Trim(Format(TAMT * ZZD, "##,###,##0.00")))) + Trim(Format(TAMT * ZZD, "##,###,##0.00"))
+                Text71.Text = Space(13 - Len(Trim(Format(TAMT * ZZD / 100, "##,###,##0.00")))) + Trim(Format(TAMT * ZZD / 100, "##,###,##0.00"))
             End If
 
         End If
@@ -195,7 +195,7 @@ Partial Public Class ExpOdrPrt
             TTL1.Text = "訂單金額 :............... "
 
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
-            FLD9 = ExpTableStru.MDLR
+            FLD9 = "  " & ExpTableStru.MDLR
             FLD10 = Trim(Format(TAMT, "##,###,##0.00"))
 
             Printer.CurrentX = FldPnt5
