@@ -27,9 +27,9 @@ Partial Public Class ExpOdrPrt
                 ' Pads the rate to 5 characters so it lines up on the right. For example, 12.5
                 ' formats as "12.5" (4 characters), gets one leading space, and shows as " 12.5%".
                 Text70.Text = Space(5 - Len(Trim(Format(ZZD, "##.##")))) & Trim(Format(ZZD, "##.##")) & "%"
-                ' The amount is TAMT * ZZD, padded to 13 characters. For example, 1234.5 becomes
+                ' The amount is TAMT * ZZD / 100, padded to 13 characters. For example, 1234.5 becomes
                 ' "1,234.50" (8 characters) with 5 leading spaces.
-                Text71.Text = Space(13 - Len(Trim(Format(TAMT * ZZD, "##,###,##0.00")))) & Trim(Format(TAMT * ZZD, "##,###,##0.00"))
+                Text71.Text = Space(13 - Len(Trim(Format(TAMT * ZZD / 100, "##,###,##0.00")))) & Trim(Format(TAMT * ZZD / 100, "##,###,##0.00"))
             End If
         End If
 
@@ -100,7 +100,7 @@ Partial Public Class ExpOdrPrt
             If Pagerest > LINH + 20 Then
                 XFont = New Drawing.Font("標楷體", 11) : CHW = g.MeasureString("折扣 : ", XFont).Width * 15
 
-                ADW = g.MeasureString(Text70.Text & "  -  " & ExpTableStru.MDLR & Text71.Text, XFont).Width * 15
+                XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ) : ADW = g.MeasureString(Text70.Text & "  -  " & ExpTableStru.MDLR & Text71.Text, XFont).Width * 15
 
                 VIEND = "折扣 : " : PUEND = Text70.Text & "  -  " & ExpTableStru.MDLR & Text71.Text
 
@@ -250,7 +250,7 @@ Partial Public Class ExpOdrPrt
             If Trim(Me.Controls("Text7" & w + 1).Text) = "TextBox1" Then : Me.Controls("Text7" & w + 1).Text = "" : End If
             If Trim(Me.Controls("Text7" & w + 1).Text) <> "" And Trim(Me.Controls("Text7" & w + 1).Text) <> "TextBox1" Then
                 If Pagerest > LINH Then
-                    Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY : Printer.FontName = "標楷體" : Printer.FontSize = FONTSZ : Printer.Print(Me.Controls("Text7" & w + 1).Text)
+                    Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY : Printer.FontName = "標楷體" : Printer.FontSize = 10 : Printer.Print(Me.Controls("Text7" & w + 1).Text)
                     Pagerest = (Pagerest - LINH) : CY = CY + LINH
                 Else
                     Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY + 10 : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = FONTSZ : Printer.Print("PAGE  " & Format(Pag, "####"))
