@@ -50,7 +50,7 @@ Partial Public Class ExpOdrPrt
                 ' example, CST 12.3456 with two decimals gives 12.35, and with PrintQty 10 that
                 ' makes SAMT 123.5.
                 If OptDci0.Checked = True Then
-                    SAMT = CDbl(Format(Rs1.Fields("CST").Value, "##########")) * PrintQty
+                    SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#########0")) * PrintQty
                 Else
                     If OptDci1.Checked = True Then
                         SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#######0.0")) * PrintQty
@@ -155,7 +155,7 @@ Partial Public Class ExpOdrPrt
                         If OptDci0.Checked = True Then
                             ' FLD8 uses the same format as the SAMT step, so the printed price and
                             ' the amount always agree.
-                            FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                            FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -229,7 +229,7 @@ Partial Public Class ExpOdrPrt
                                 FLD6 = Rs1.Fields("UNIT").Value
                                 FLD7 = ExpTableStru.MDLR
                                 If OptDci0.Checked = True Then
-                                    FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                                    FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -296,7 +296,7 @@ Partial Public Class ExpOdrPrt
                                 FLD6 = Rs1.Fields("UNIT").Value
                                 FLD7 = ExpTableStru.MDLR
                                 If OptDci0.Checked = True Then
-                                    FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                                    FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -326,7 +326,7 @@ Partial Public Class ExpOdrPrt
                             FLD6 = Rs1.Fields("UNIT").Value
                             FLD7 = ExpTableStru.MDLR
                             If OptDci0.Checked = True Then
-                                FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                                FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -449,7 +449,7 @@ Partial Public Class ExpOdrPrt
             ' The price is rounded before the multiplication, as in mode "1", so the amount
             ' matches the printed price.
             If OptDci0.Checked = True Then
-                SAMT = CDbl(Format(Rs1.Fields("CST").Value, "##########")) * PrintQty
+                SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#########0")) * PrintQty
             Else
                 If OptDci1.Checked = True Then
                     SAMT = CDbl(Format(Rs1.Fields("CST").Value, "#######0.0")) * PrintQty
@@ -541,7 +541,7 @@ Partial Public Class ExpOdrPrt
                     FLD6 = Rs1.Fields("UNIT").Value
                     FLD7 = ExpTableStru.MDLR
                     If OptDci0.Checked = True Then
-                        FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                        FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                     Else
                         If OptDci1.Checked = True Then
                             FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -604,7 +604,7 @@ Partial Public Class ExpOdrPrt
                             FLD6 = Rs1.Fields("UNIT").Value
                             FLD7 = ExpTableStru.MDLR
                             If OptDci0.Checked = True Then
-                                FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                                FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -665,7 +665,7 @@ Partial Public Class ExpOdrPrt
                             FLD6 = Rs1.Fields("UNIT").Value
                             FLD7 = ExpTableStru.MDLR
                             If OptDci0.Checked = True Then
-                                FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                                FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
@@ -692,7 +692,7 @@ Partial Public Class ExpOdrPrt
                         FLD6 = Rs1.Fields("UNIT").Value
                         FLD7 = ExpTableStru.MDLR
                         If OptDci0.Checked = True Then
-                            FLD8 = Format$(Rs1.Fields("CST").Value, "##########")
+                            FLD8 = Format$(Rs1.Fields("CST").Value, "#########0")
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format$(Rs1.Fields("CST").Value, "#######0.0")
