@@ -26,7 +26,7 @@ Partial Public Class ExpOdrPrt
         If FldLen1 + (EaMLen * 2) >= g.MeasureString("序號", XFont).Width * 15 Then
             ' Centring offset example: FldLen1 600, EaMLen 60 and a measured width of 20 give 720
             ' - 300 = 420, halved to 210, so CurrentX is FldPnt1 + 210. Int drops any fraction.
-            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("REC.", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("序號", XFont).Width * 15)) / 2)
             Printer.Print("序號")
         Else
             If FldLen1 + (EaMLen * 2) >= g.MeasureString("Rec.", XFont).Width * 15 Then
@@ -160,7 +160,7 @@ Partial Public Class ExpOdrPrt
         '第四欄產品說明
         Printer.CurrentY = CY + 30
         If FldLen4 + (EaMLen * 2) >= g.MeasureString("產品說明", XFont).Width * 15 Then
-            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("DESCRIPTION", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("產品說明", XFont).Width * 15)) / 2)
             Printer.Print("產品說明")
         Else
             If FldLen4 + (EaMLen * 2) >= g.MeasureString("Description", XFont).Width * 15 Then
@@ -256,24 +256,24 @@ Partial Public Class ExpOdrPrt
         Else
             '第七欄包裝
             Printer.CurrentY = CY + 30
-            If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("SUB TOTAL", XFont).Width * 15 Then
-                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("SUB TOTAL", XFont).Width * 15)) / 2)
+            If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("CARTON/CFT '", XFont).Width * 15 Then
+                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("CARTON/CFT '", XFont).Width * 15)) / 2)
                 Printer.Print("CARTON/CFT '")
             Else
-                If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("Sub Total", XFont).Width * 15 Then
-                    Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("Sub Total", XFont).Width * 15)) / 2)
+                If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("Carton/Cft '", XFont).Width * 15 Then
+                    Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("Carton/Cft '", XFont).Width * 15)) / 2)
                     Printer.Print("Carton/Cft '")
                 Else
-                    If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("S/TOTAL", XFont).Width * 15 Then
-                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("S/TOTAL", XFont).Width * 15)) / 2)
+                    If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("CTN/CFT '", XFont).Width * 15 Then
+                        Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("CTN/CFT '", XFont).Width * 15)) / 2)
                         Printer.Print("CTN/CFT '")
                     Else
-                        If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("S/Total", XFont).Width * 15 Then
-                            Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("S/Total", XFont).Width * 15)) / 2)
+                        If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("Ctn/Cft '", XFont).Width * 15 Then
+                            Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("Ctn/Cft '", XFont).Width * 15)) / 2)
                             Printer.Print("Ctn/Cft '")
                         Else
-                            If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("TOTAL", XFont).Width * 15 Then
-                                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("TOTAL", XFont).Width * 15)) / 2)
+                            If FldLen8 + FldLen9 + (EaMLen * 2) >= g.MeasureString("PK'G", XFont).Width * 15 Then
+                                Printer.CurrentX = FldPnt7 + Int((FldLen8 + FldLen9 + (2 * EaMLen) - (g.MeasureString("PK'G", XFont).Width * 15)) / 2)
                                 Printer.Print("PK'G")
                             Else
                                 Printer.CurrentX = FldPnt7
