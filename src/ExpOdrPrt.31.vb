@@ -18,7 +18,7 @@ Partial Public Class ExpOdrPrt
                 PanTex3ConTrolAdd()
             End If
         End If
-        If DGd3.CurrentCell.ColumnIndex = 1 Then
+        If DGd3.CurrentCell.ColumnIndex = 1 AndAlso e.RowIndex >= 0 Then
             EE = DGd3(0, DGd3.CurrentRow.Index).Value
             Rs6.Requery()
             Rs6.Index = "CODE"
@@ -51,7 +51,7 @@ Partial Public Class ExpOdrPrt
                 Rs6.Update()
             End If
         End If
-        If DGd3.CurrentCell.ColumnIndex = 2 Then
+        If DGd3.CurrentCell.ColumnIndex = 2 AndAlso e.RowIndex >= 0 Then
             EE = DGd3(0, DGd3.CurrentRow.Index).Value
             Rs6.Requery()
             Rs6.Index = "CODE"
