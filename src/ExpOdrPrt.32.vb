@@ -332,20 +332,20 @@ Partial Public Class ExpOdrPrt
                 Label3(txt.TabIndex + 25).Visible = False
                 Label3(txt.TabIndex + 24).Visible = True
             End If
-            ' For a click on 24 or later, labels 18 to 23 are shown again and boxes 18 to 23 are
-            ' set back to 350 wide. This undoes an earlier widening in the left column.
+            ' For a click on 24 or later, labels 18, 19 and 45 to 48 are shown again and boxes 18 to
+            ' 23 are set back to 350 wide. This undoes an earlier widening in the left column.
             If txt.TabIndex > 23 Then
                 Label3(18).Visible = True
                 Text3(18).Width = 350
                 Label3(19).Visible = True
                 Text3(19).Width = 350
-                Label3(20).Visible = True
+                Label3(45).Visible = True
                 Text3(20).Width = 350
-                Label3(21).Visible = True
+                Label3(46).Visible = True
                 Text3(21).Width = 350
-                Label3(22).Visible = True
+                Label3(47).Visible = True
                 Text3(22).Width = 350
-                Label3(23).Visible = True
+                Label3(48).Visible = True
                 Text3(23).Width = 350
             End If
         End If
