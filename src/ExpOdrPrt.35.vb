@@ -9,6 +9,13 @@ Partial Public Class ExpOdrPrt
     ''' </summary>
     Private Sub BtnSaveOLD_Click(sender As Object, e As EventArgs)
 
+        For Each k As Integer In New Integer() {5, 7, 8, 9, 10, 11}
+            If Not IsNumeric(Text3(k).Text) Then
+                Text3(k).Focus()
+                Exit Sub
+            End If
+        Next
+
         PanText3.Visible = False
 
         With Rs6
