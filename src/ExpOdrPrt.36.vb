@@ -428,6 +428,7 @@ Partial Public Class ExpOdrPrt
 			rs1.Index = NowIndex
 			PiItemShow()
 		Else
+			rs1.Index = NowIndex
 			PiItemShow()
 		End If
 	End Sub
