@@ -7,7 +7,7 @@ Partial Public Class ExpOdrPrt
     ''' <summary>
     ''' Handles Enter, and PageDown for the item list, in the TxtNbr boxes. Each lookup picks where
     ''' the redrawn page starts: an exact key match, else the record after the nearest lower key,
-    ''' else the record before the nearest higher key. If none of these is found, a numbered warning
+    ''' else the nearest higher key. If none of these is found, a numbered warning
     ''' is shown and the previous start point is kept.
     ''' </summary>
     Private Sub TxtNbr0_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles TxtNbr5.KeyDown, TxtNbr4.KeyDown, TxtNbr3.KeyDown, TxtNbr2.KeyDown, TxtNbr1.KeyDown, TxtNbr0.KeyDown
@@ -48,7 +48,6 @@ Partial Public Class ExpOdrPrt
                                 ' below the input.
                                 Rs2.Seek(Trim(TxtNbr4.Text), 4)
                                 If Not Rs2.EOF Then
-                                    Rs2.MovePrevious()
                                     If Not Rs2.BOF Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
                                     Else
@@ -104,7 +103,6 @@ Partial Public Class ExpOdrPrt
                                     Rs1.Index = "FCTY"
                                     Rs1.Seek(Trim(TxtNbr5.Text), 4)
                                     If Not Rs1.EOF Then
-                                        Rs1.MovePrevious()
                                         If Not Rs1.BOF Then
                                             PageBeginItem = Rs1.Fields("FCTY").Value
                                             PageBgnRec = Rs1.Fields("ITMREC").Value
@@ -146,7 +144,6 @@ Partial Public Class ExpOdrPrt
                                         Rs1.Index = "ITMREC"
                                         Rs1.Seek(CDbl(TxtNbr5.Text), 4)
                                         If Not Rs1.EOF Then
-                                            Rs1.MovePrevious()
                                             If Not Rs1.BOF Then
                                                 PageBeginItem = Rs1.Fields("ITMREC").Value
                                             Else
