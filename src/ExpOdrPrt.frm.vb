@@ -295,7 +295,7 @@ Partial Public Class ExpOdrPrt
         For I = 6 To 7
             Me.Controls("Label5" & CStr(I)).Visible = True
             Me.Controls("Label5" & CStr(I)).Top = Me.Top + ScrRate * 100 + ScrRate * (I - 6) * 300
-            Me.Controls("Label5" & CStr(I)).Left = Me.Left * ScrRate2 * 100
+            Me.Controls("Label5" & CStr(I)).Left = Me.Left + ScrRate2 * 100
             Me.Controls("Label5" & CStr(I)).Width = ScrRate2 * 3800
             Me.Controls("Label5" & CStr(I)).Height = ScrRate * 300
             If I = 6 Then : Me.Controls("Label5" & CStr(I)).Text = "請輸入或修改下單日期 (西元年/月/日) 格式 " : End If
@@ -307,7 +307,7 @@ Partial Public Class ExpOdrPrt
             Me.Controls("Text8" & CStr(I - 6)).Width = ScrRate2 * 1500
         Next I
         Label58.Visible = True
-        Label58.Left = Me.Left * ScrRate2 * 100
+        Label58.Left = Me.Left + ScrRate2 * 100
         Label58.Top = Label57.Top + ScrRate * 400
         Label58.Height = ScrRate * 270
         Label58.Width = ScrRate2 * 2000
