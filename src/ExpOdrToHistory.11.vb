@@ -35,6 +35,7 @@ tRec0:
             Else
                 TRecOdst = RsOdst.Fields("ITMREC").Value
             End If
+            On Error GoTo 0
         End If
         RsOdst.Requery()
         RsOdst.Index = "PINUMBER"
