@@ -30,13 +30,18 @@ Partial Module ExpOdrToHistory
             ' With the ITMREC index, MoveLast lands on the highest ITMREC, which becomes the base
             ' for new numbers. For example, a highest value of 57 gives the next added record 58.
             RsQtst.Index = "ITMREC"
-            On Error GoTo LastItm
+            On Error Resume Next
             RsQtst.MoveLast()
 LastItm:
+            Dim MoveErr As Integer = Err.Number
+            Dim MoveExc As Exception = Err.GetException()
+            On Error GoTo 0
             ' On an empty table MoveLast raises 3021 (no current record), so numbering starts from
             ' 0.
-            If Err.Number = 3021 Then
+            If MoveErr = 3021 Then
                 TRecQtst = 0
+            ElseIf MoveErr <> 0 Then
+                Throw MoveExc
             Else
                 TRecQtst = RsQtst.Fields("ITMREC").Value
             End If
