@@ -45,6 +45,7 @@ err_trap:
         Else
             ProSinMdl01.TRecQtst = ProSinMdl01.RsQtst.Fields("ITMREC").Value
         End If
+        On Error GoTo 0
         ProSinMdl01.RsQtst.Requery()
         ProSinMdl01.RsQtst.Index = "PINUMBER"
         ' After Requery the cursor sits on the first record in PINUMBER order, so EOF is true only
@@ -196,9 +197,9 @@ err_trap:
             ProSinMdl01.RsQtst.Fields("PACK").Value = ProSinMdl01.Rs11.Fields("PACK").Value
             ProSinMdl01.RsQtst.Fields("NW").Value = ProSinMdl01.Rs11.Fields("NW").Value
             ProSinMdl01.RsQtst.Fields("GW").Value = ProSinMdl01.Rs11.Fields("GW").Value
-            ' This branch excludes only "QT", so a "DOSQTIN" line copies the four quantities on
-            ' update though not on add.
-            If ExpTableStru.PIQT <> "QT" Then
+            ' This branch excludes "QT" and "DOSQTIN" as the add branch does, so both paths copy
+            ' the four quantities alike.
+            If ExpTableStru.PIQT <> "QT" And ExpTableStru.PIQT <> "DOSQTIN" Then
                 ProSinMdl01.RsQtst.Fields("TSHQTY").Value = ProSinMdl01.Rs11.Fields("TSHQTY").Value
                 ProSinMdl01.RsQtst.Fields("PSHQTY").Value = ProSinMdl01.Rs11.Fields("PSHQTY").Value
                 ProSinMdl01.RsQtst.Fields("TARQTY").Value = ProSinMdl01.Rs11.Fields("TARQTY").Value
