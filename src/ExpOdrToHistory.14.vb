@@ -23,6 +23,7 @@ Partial Module ExpOdrToHistory
                           & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' Catalog.Create cannot write over an existing file, so the old file is removed first.
@@ -32,6 +33,7 @@ Partial Module ExpOdrToHistory
                           & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         Cat = New Catalog
@@ -114,6 +116,7 @@ Partial Module ExpOdrToHistory
                           & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         Else
             ' The old file is deleted so that Create can write a fresh one, and its data is lost.
@@ -122,6 +125,7 @@ Partial Module ExpOdrToHistory
                           & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
         End If
         Cat = New Catalog
         CatConn = New Connection
