@@ -114,6 +114,7 @@ Partial Module ExpOdrToHistory
 
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             ' Releases the catalog used for creation so the file is reopened through its own
             ' connection below.
             Cat = Nothing
@@ -198,9 +199,9 @@ Partial Module ExpOdrToHistory
             .Columns.Append("CSTDLR", ADOX.DataTypeEnum.adVarWChar, 3)
             .Columns.Append("CFTCBM", ADOX.DataTypeEnum.adVarWChar, 1)
 
-            ' Applies adColFixed to every column appended above, text columns included.
+            ' Applies adColNullable to every column appended above, text columns included.
             For i As Integer = 0 To tbl.Columns.Count - 1
-                .Columns.Item(i).Attributes = ADOX.ColumnAttributesEnum.adColFixed
+                .Columns.Item(i).Attributes = ADOX.ColumnAttributesEnum.adColNullable
             Next
 
             indx0 = New Index
