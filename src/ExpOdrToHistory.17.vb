@@ -88,7 +88,7 @@ Partial Module ExpOdrToHistory
                     MkDir(DistDir & Trim(NETORSIN) & "\STATSFCTY\" & MCSTM)
                 End If
 
-                DbsName = DistDir & Trim(NETORSIN) & "\STATLFCTY\" & MCSTM & "\" & CacPeriods & "Amt.MDB"
+                DbsName = DistDir & Trim(NETORSIN) & "\STATSFCTY\" & MCSTM & "\" & CacPeriods & "Amt.MDB"
                 TblName = "TABLE1"
             End If
 
@@ -142,6 +142,7 @@ Partial Module ExpOdrToHistory
             ' connection so that connection can be closed at the end.
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
 
