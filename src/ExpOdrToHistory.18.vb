@@ -69,6 +69,7 @@ Partial Module ExpOdrToHistory
             & "Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New ADOX.Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, Connection).Close()
             Cat = Nothing
         End If
         ' New and existing files are both opened with PSWD, so a file made with another password
