@@ -69,7 +69,7 @@ Partial Module ExpOdrToHistory
                     MkDir(DistDir & "STATSFCTY\" & ExpTableStru.MCSTM)
                 End If
 
-                DbsName = DistDir & "STATLFCTY\" & ExpTableStru.MCSTM & "\" & OdrYear & "Amt.MDB"
+                DbsName = DistDir & "STATSFCTY\" & ExpTableStru.MCSTM & "\" & OdrYear & "Amt.MDB"
 
                 TblName = "TABLE1"
             End If
