@@ -64,13 +64,13 @@ Partial Module ExpOdrToHistory
                         End If
                     End If
                 Else
-                    ' One-byte characters fit while the count is 29 or less. Characters that fit
-                    ' none of the three lines are not counted.
-                    If TByte1 <= 29 Then
+                    ' One-byte characters fit while the count is 29 or less and the next line
+                    ' is still empty. Characters that fit none of the three lines are not counted.
+                    If TByte1 <= 29 AndAlso Tbyte2 = 0 Then
                         CENG = CENG + 1
                         TByte1 = TByte1 + 1
                     Else
-                        If Tbyte2 <= 29 Then
+                        If Tbyte2 <= 29 AndAlso Tbyte3 = 0 Then
                             CENG2 = CENG2 + 1
                             Tbyte2 = Tbyte2 + 1
                         Else
