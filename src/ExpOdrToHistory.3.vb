@@ -52,6 +52,7 @@ Partial Module ExpOdrToHistory
             strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbsName & ";Jet OLEDB:Database Password=" & PSWD & ";"
             Cat = New Catalog
             Cat.Create(strConn)
+            CType(Cat.ActiveConnection, ADODB.Connection).Close()
             Cat = Nothing
         End If
         ' New and existing files both reach this single open, so the table build below always runs
@@ -347,7 +348,7 @@ Partial Module ExpOdrToHistory
                 Cat.Tables("TABLE1").Columns.Append("NCMNBR", DataTypeEnum.adVarWChar, 22)
                 ' -1 is True for this provider property, so the added column accepts empty
                 ' strings.
-                Cat.Tables("TABLE1").Columns("NCMNBR").Properties("Jet OLEDB: allow zero length").Value = -1
+                Cat.Tables("TABLE1").Columns("NCMNBR").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
             FF1 = ""
@@ -373,7 +374,7 @@ Partial Module ExpOdrToHistory
             Next iI
             If FF1 <> "HAVE" Then
                 Cat.Tables("TABLE1").Columns.Append("CSREC2", DataTypeEnum.adVarWChar, 15)
-                Cat.Tables("TABLE1").Columns("CSREC2").Properties("Jet OLEDB: allow zero length").Value = -1
+                Cat.Tables("TABLE1").Columns("CSREC2").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
             FF1 = ""
@@ -384,7 +385,7 @@ Partial Module ExpOdrToHistory
             Next iI
             If FF1 <> "HAVE" Then
                 Cat.Tables("TABLE1").Columns.Append("CONTAINER", DataTypeEnum.adVarWChar, 15)
-                Cat.Tables("TABLE1").Columns("CONTAINER").Properties("Jet OLEDB: allow zero length").Value = -1
+                Cat.Tables("TABLE1").Columns("CONTAINER").Properties("Jet OLEDB:allow zero length").Value = -1
             End If
             FF1 = ""
             ' Both branches close CatConn and drop the catalog so the file is not held open after
