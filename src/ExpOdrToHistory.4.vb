@@ -6,8 +6,8 @@ Partial Module ExpOdrToHistory
     ''' that follow it.
     ''' </summary>
     Public Sub FaToFcty()
-        ' Runs when either number is non-blank, but the lookup below always uses MNBR.
-        If Trim(ExpTableStru.MNBR) <> "" Or Trim(ExpTableStru.MON) <> "" Then
+        ' Runs only when MNBR is non-blank, since the lookup below always uses MNBR.
+        If Trim(ExpTableStru.MNBR) <> "" Then
             ' Requery refreshes Rs1 so the Seek sees the table's current rows.
             Rs1.Requery()
             Rs1.Index = "NBR"
