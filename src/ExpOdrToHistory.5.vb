@@ -1148,14 +1148,18 @@ L3:
                 Err.Clear()
 
             Else
-                ' On normal completion, both flags are reset to "N". Any other error number leaves
-                ' both flags as they were and leaves Err uncleared.
+                ' On normal completion, both flags are reset to "N". Any other error number cancels
+                ' the pending edit, reports RsAutoNotUpDate = "Y" and leaves Err uncleared.
                 If Err.Number = 0 Then
                     RsAutoLocked = "N"
                     RsAutoNotUpDate = "N"
                     Err.Clear()
                 Else
-
+                    If RsAuto IsNot Nothing AndAlso RsAuto.State = ObjectStateEnum.adStateOpen Then
+                        RsAuto.CancelUpdate()
+                    End If
+                    RsAutoLocked = "N"
+                    RsAutoNotUpDate = "Y"
                 End If
             End If
         End If
