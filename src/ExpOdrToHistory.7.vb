@@ -17,8 +17,10 @@ Partial Module ExpOdrToHistory
                 sTimer = Now()
             Loop
             Err.Clear()
-            ' Runs even if the record is still locked after thirty seconds.
-            RsAuto.Update()
+            ' Runs only once the record is no longer locked; RecLocked stays True otherwise.
+            If RecLocked = False Then
+                RsAuto.Update()
+            End If
         Else
             RsAuto.Update()
         End If
