@@ -119,8 +119,7 @@ Partial Module ExpOdrToHistory
                     Rs3.Fields("DESP10").Value = MDS10
                 End If
 
-                ' When MDE1 is blank, DESE takes the MDP values, not what DESP received above.
-                ' With both MDP1 and MDE1 blank, DESE gets the MDP lines as they are.
+                ' When MDE1 is blank, DESE takes what DESP received above.
                 If Trim(MDE1) <> "" Then
                     Rs3.Fields("DESE1").Value = MDE1
                     Rs3.Fields("DESE2").Value = MDE2
@@ -133,16 +132,16 @@ Partial Module ExpOdrToHistory
                     Rs3.Fields("DESE9").Value = MDE9
                     Rs3.Fields("DESE10").Value = MDE10
                 Else
-                    Rs3.Fields("DESE1").Value = MDP1
-                    Rs3.Fields("DESE2").Value = MDP2
-                    Rs3.Fields("DESE3").Value = MDP3
-                    Rs3.Fields("DESE4").Value = MDP4
-                    Rs3.Fields("DESE5").Value = MDP5
-                    Rs3.Fields("DESE6").Value = MDP6
-                    Rs3.Fields("DESE7").Value = MDP7
-                    Rs3.Fields("DESE8").Value = MDP8
-                    Rs3.Fields("DESE9").Value = MDP9
-                    Rs3.Fields("DESE10").Value = MDP10
+                    Rs3.Fields("DESE1").Value = Rs3.Fields("DESP1").Value
+                    Rs3.Fields("DESE2").Value = Rs3.Fields("DESP2").Value
+                    Rs3.Fields("DESE3").Value = Rs3.Fields("DESP3").Value
+                    Rs3.Fields("DESE4").Value = Rs3.Fields("DESP4").Value
+                    Rs3.Fields("DESE5").Value = Rs3.Fields("DESP5").Value
+                    Rs3.Fields("DESE6").Value = Rs3.Fields("DESP6").Value
+                    Rs3.Fields("DESE7").Value = Rs3.Fields("DESP7").Value
+                    Rs3.Fields("DESE8").Value = Rs3.Fields("DESP8").Value
+                    Rs3.Fields("DESE9").Value = Rs3.Fields("DESP9").Value
+                    Rs3.Fields("DESE10").Value = Rs3.Fields("DESP10").Value
                 End If
 
                 ' A new item starts with high, low and current all equal to this quote and cost,
@@ -426,14 +425,12 @@ Partial Module ExpOdrToHistory
                     Rs3.Update()
 
 
-                    ' The copy source is the first record under MON in the OURNBR index, read
-                    ' again after the save above. Its brand, models, year, descriptions, quantity,
-                    ' unit and high, low and current figures are copied to every record that
-                    ' shares its OURNBR. That source is the record just updated only when that
-                    ' record sorts first under MON.
+                    ' The copy source is the record just updated, read again after the save
+                    ' above. Its brand, models, year, descriptions, quantity, unit and high, low
+                    ' and current figures are copied to every record that shares its OURNBR.
                     Rs3.Requery()
-                    Rs3.Index = "OURNBR"
-                    Rs3.Seek(MON, SeekEnum.adSeekFirstEQ)
+                    Rs3.Index = "NBR"
+                    Rs3.Seek(JNBR, SeekEnum.adSeekFirstEQ)
 
                     If Not Rs3.EOF Then
 
