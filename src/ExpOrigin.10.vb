@@ -182,13 +182,11 @@ Partial Public Class ExpOrigin
                     Text446.Text = "NOS"
                 End If
 
-                ' Roll codes also match the ROLLS block above. A roll line therefore adds to
-                ' Text44 and also resets Text417 to zero and clears its label Text447.
-                If Rs1.Fields("UNIT").Value = "ROLL" Or Rs1.Fields("UNIT").Value = "ROLLS" Or _
-                                Rs1.Fields("UNIT").Value = "ROLLO" Or Rs1.Fields("UNIT").Value = "ROLLOS" Or _
-                                Rs1.Fields("UNIT").Value = "ROL" Or Rs1.Fields("UNIT").Value = "ROLS" Then
-                    Text417.Text = 0
-                    Text447.Text = ""
+                ' Only the ROLLO spellings are totaled here. Other roll codes are totaled in
+                ' Text44 by the ROLLS block above.
+                If Rs1.Fields("UNIT").Value = "ROLLO" Or Rs1.Fields("UNIT").Value = "ROLLOS" Then
+                    Text417.Text = CDbl(Text417.Text) + Rs1.Fields("Q").Value
+                    Text447.Text = "ROLLO"
                 End If
                 ' Both branches advance the cursor, so a skipped line cannot stall the loop.
                 Rs1.MoveNext()
