@@ -31,7 +31,8 @@ Partial Public Class ExpOrigin
                     Conn8 = New ADODB.Connection
                     Rs8 = New ADODB.Recordset
                     Conn8.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb8 & "Jet OLEDB:Database Password=" & PSWD & ";")
-                    Rs8.Open(SqlString8, Conn8, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
+                    Rs8.CursorType = CursorTypeEnum.adOpenKeyset
+                    Rs8.LockType = LockTypeEnum.adLockOptimistic
                     Rs8.ActiveConnection = Conn8
                     ' Quotes in the code are doubled so the value stays one SQL literal. For
                     ' example, A'B becomes 'A''B'.
