@@ -66,7 +66,7 @@ Partial Public Class ExpOrigin
                 Label126.Visible = True : Label126.Top = Label16.Top : Label126.Left = ScrRate2 * (8100) : Label126.Width = ScrRate2 * (1500) : Label126.Height = ScrRate * (280) : Label126.Text = TTPKG & "箱"
 
                 Label17.Visible = True : Label17.Top = Label16.Top + ScrRate * (280) : Label17.Width = ScrRate2 * (750) : Label17.Height = ScrRate * (280) : Label17.Left = 0 : Label17.Text = "裝貨港"
-                Text825.Visible = True : Text825.Top = Label17.Top : Text825.Left = Label17.Left + Label17.Width : Text825.Height = ScrRate * (280) : Text825.Width = (ScrRate2 * 9600) - Text827.Left : Text825.MaxLength = 30
+                Text825.Visible = True : Text825.Top = Label17.Top : Text825.Left = Label17.Left + Label17.Width : Text825.Height = ScrRate * (280) : Text825.Width = (ScrRate2 * 9600) - Text825.Left : Text825.MaxLength = 30
                 Label18.Visible = True : Label18.Top = Label17.Top + ScrRate * (280) : Label18.Width = ScrRate2 * (750) : Label18.Height = ScrRate * (280) : Label18.Left = 0 : Label18.Text = "目的港"
                 Text826.Visible = True : Text826.Top = Label18.Top : Text826.Left = Label18.Left + Label18.Width : Text826.Height = ScrRate * (280) : Text826.Width = (ScrRate2 * 9600) - Text826.Left : Text826.MaxLength = 50
                 Label19.Visible = True : Label19.Top = Label18.Top + ScrRate * (280) : Label19.Width = ScrRate2 * (750) : Label19.Height = ScrRate * (280) : Label19.Left = 0 : Label19.Text = "開狀人"
