@@ -55,7 +55,7 @@ Partial Public Class ExpOrigin
             If (FldLen1 + EaMLen * 2) >= g.MeasureString("ITEM", XFont).Width * 15 Then
                 Printer.CurrentX = FldPnt1 + Int((((FldLen1 + 2 * EaMLen) - (g.MeasureString("ITEM", XFont).Width * 15)) / 2))
                 Printer.Print("ITEM")
-            ElseIf (FldLen1 + EaMLen * 2) >= g.MeasureString("item", XFont).Width * 15 Then
+            ElseIf (FldLen1 + EaMLen * 2) >= g.MeasureString("Item", XFont).Width * 15 Then
                 Printer.CurrentX = FldPnt1 + Int((((FldLen1 + 2 * EaMLen) - (g.MeasureString("Item", XFont).Width * 15)) / 2))
                 Printer.Print("Item")
             Else
