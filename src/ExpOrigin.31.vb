@@ -45,9 +45,9 @@ Partial Public Class ExpOrigin
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
             Range2 = "I" & RowTrn
-            ' XFont is replaced by a size-10 font and is not set back to FONTSZ here. Every later
-            ' MeasureString call in this method, including row heights and PAGEREST, uses this
-            ' size-10 font.
+            ' XFont is replaced by a size-10 font for the page-break row and the header. It is set
+            ' back to FONTSZ after ExcelTitle, so the row heights and PAGEREST that follow use the
+            ' cell font size.
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 4
@@ -65,6 +65,7 @@ Partial Public Class ExpOrigin
             ' MTIT is set to "2" before each ExcelTitle call on a page break.
             MTIT = "2"
             ExcelTitle()
+            XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
             If OTEXPN = "N" Then
                 OMK = "TOTAL:  " & ExpTableStru.MTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
@@ -120,6 +121,7 @@ Partial Public Class ExpOrigin
                     PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
+                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -170,6 +172,7 @@ Partial Public Class ExpOrigin
                     PAGEREST = PAGEHIGH
                     MTIT = "2"
                     ExcelTitle()
+                    XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
@@ -216,6 +219,7 @@ Partial Public Class ExpOrigin
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -259,6 +263,7 @@ Partial Public Class ExpOrigin
                 PAGEREST = PAGEHIGH
                 MTIT = "2"
                 ExcelTitle()
+                XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
@@ -304,6 +309,7 @@ Partial Public Class ExpOrigin
             PAGEREST = PAGEHIGH
             MTIT = "2"
             ExcelTitle()
+            XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 
             RowTrn = RowTrn + 1
             Range1 = "A" & RowTrn
