@@ -85,7 +85,7 @@ Partial Public Class ExpOrigin
                 Rs9 = VB.CreateObject("ADODB.Recordset")
                 '開啟連線
                 Conn9.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb9 & "Jet OLEDB:Database Password=" & PSWD & ";")
-                Rs9.CursorLocation = ADODB.CursorLocationEnum.adUseServer
+                Rs9.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 Rs9.ActiveConnection = Conn9
                 ' Single quotes are doubled so a short name like O'NEIL keeps the SQL string
