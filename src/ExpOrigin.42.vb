@@ -193,7 +193,7 @@ Partial Public Class ExpOrigin
         oXL.Range(Range1).Value = "Invoice Value"
         'W3035-W3040
         Range1 = "E" & RowTrn
-        Range2 = "H" & RowTrn
+        Range2 = "G" & RowTrn
         oXL.Range(Range1, Range2).Merge()
         oXL.Range(Range1).HorizontalAlignment = 1
         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
