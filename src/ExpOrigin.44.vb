@@ -733,7 +733,7 @@ Partial Public Class ExpOrigin
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = XlLineStyle.xlLineStyleNone
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = 9
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = XlLineStyle.xlLineStyleNone
-        oXL.Range(Range1).RowHeight = 1.0190044326692822 + g.MeasureString("保單", XFont).Height
+        oXL.Range(Range1).RowHeight = 2.5475110816732056 + g.MeasureString("保單", XFont).Height
         oXL.Range(Range1).Value = "到"
         RowTrn += 1
         PAGEREST -= ((20 + LINH) / 19.627)
