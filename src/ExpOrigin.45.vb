@@ -406,7 +406,7 @@ Partial Public Class ExpOrigin
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = -4142
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = 1
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = -4142
-        ' Text825 and Text826 sit on either side of "By 由 " in the left half. Text830 in L takes
+        ' Text825 and Text826 sit on either side of "By 由 " in the left half. Text830 in L-M takes
         ' the matching place in the right half.
         oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = 1
         oXL.Range(Range1).RowHeight = 1.0190044326692822 + g.MeasureString("保單", XFont).Height
@@ -440,16 +440,16 @@ Partial Public Class ExpOrigin
         oXL.Range(Range1).value = Text826.Text
         Range1 = "L" & RowTrn
         Range2 = "M" & RowTrn
-        oXL.Range(Range1).Merge()
+        oXL.Range(Range1, Range2).Merge()
         oXL.Range(Range1).HorizontalAlignment = 1
         oXL.Range(Range1).Font.Name = "標楷體"
         oXL.Range(Range1).Font.Size = 10
         oXL.Range(Range1).Font.Bold = False
         oXL.Range(Range1).Font.Underline = False
-        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = -4142
-        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = 1
-        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = -4142
-        oXL.Range(Range1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = 1
+        oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeTop).LineStyle = -4142
+        oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = 1
+        oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = -4142
+        oXL.Range(Range1, Range2).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = 1
         oXL.Range(Range1).RowHeight = 1.0190044326692822 + g.MeasureString("保單", XFont).Height
         oXL.Range(Range1).value = Text830.Text
         Range1 = "N" & RowTrn
