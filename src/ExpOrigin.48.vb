@@ -30,6 +30,7 @@ Partial Public Class ExpOrigin
             FileCopy(CHOFILE, "C:\EXCELINSU\" & ExpTableStru.PKTRN & ExpTableStru.PINO & ".XLSX")
         End If
         oXL = New Microsoft.Office.Interop.Excel.Application
+        Try
         oBook = oXL.Workbooks.Open("C:\EXCELINSU\" & ExpTableStru.PKTRN & ExpTableStru.PINO & ".XLSX")
         oSheet = oBook.Worksheets.Item(1)
         WkSheet = oSheet.Name
@@ -101,9 +102,9 @@ Partial Public Class ExpOrigin
         ' If either the base value or the rate is not numeric, the amount is 0 and is written as
         ' "0.00".
         If (IsNumeric(Text814.Text)) And (IsNumeric(Text813.Text)) Then
-            ' Insured amount is the base value plus the base divided by the rate, rounded to three
-            ' decimals; for example 10000 at 10 gives 10000 + 1000 = 11000.
-            InsuAmt = CDbl(Text813.Text) + Math.Round(CDbl(Text813.Text) / CDbl(Text814.Text), 3)
+            ' Insured amount is the base value plus the base times the rate as a percentage, rounded
+            ' to three decimals; for example 10000 at 10 gives 10000 + 1000 = 11000.
+            InsuAmt = CDbl(Text813.Text) + Math.Round(CDbl(Text813.Text) * CDbl(Text814.Text) / 100, 3)
         Else
             InsuAmt = 0
         End If
@@ -123,9 +124,14 @@ Partial Public Class ExpOrigin
         oXL.Range(Range1, Range2).Value = Text814.Text & "%"
 
         oSheet.SaveAs("C:\EXCELINSU\" & ExpTableStru.PKTRN & ExpTableStru.PINO & ".XLSX")
-        oBook.Close()
-        oXL.Quit()
-        oXL = Nothing
+        Finally
+            Try
+                If oBook IsNot Nothing Then oBook.Close(False)
+            Finally
+                oXL.Quit()
+                oXL = Nothing
+            End Try
+        End Try
         ControlHide()
         CmdEnd.Visible = True
         CmdEnd.Text = "國泰套表EXCEL轉好了, 請點一下這裏 !!"
