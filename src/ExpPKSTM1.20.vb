@@ -74,7 +74,7 @@ Partial Public Class ExpPkStm1
         For TN = 15 To 17
             Me.Controls("Label2" & TN).Visible = True
             Me.Controls("Label2" & TN).Top = ScrRate * 300 + ScrRate * (TN - 15) * 300
-            Me.Controls("Label2" & TN).Left = Label210.Left + ScrRate * 150 + Label210.Width + ScrRate2 * 50
+            Me.Controls("Label2" & TN).Left = Label210.Left + ScrRate2 * 150 + Label210.Width + ScrRate2 * 50
             Me.Controls("Label2" & TN).Height = ScrRate * 300
             Me.Controls("Label2" & TN).Width = ScrRate2 * 1500
         Next TN
@@ -82,7 +82,7 @@ Partial Public Class ExpPkStm1
         For TN = 18 To 21
             Me.Controls("Label2" & TN).Visible = True
             Me.Controls("Label2" & TN).Top = ScrRate * 300 + ScrRate * (TN - 18) * 300
-            Me.Controls("Label2" & TN).Left = Label215.Left + ScrRate * 150 + Label215.Width + ScrRate2 * 100
+            Me.Controls("Label2" & TN).Left = Label215.Left + ScrRate2 * 150 + Label215.Width + ScrRate2 * 100
             Me.Controls("Label2" & TN).Height = ScrRate * 300
             Me.Controls("Label2" & TN).Width = ScrRate2 * 1500
         Next TN
