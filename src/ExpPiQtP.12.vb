@@ -275,7 +275,7 @@ Partial Public Class ExpPiQtP
                Rs2.Fields("OTDEA3").Value <> 0 Or _
                Rs2.Fields("OTDEA4").Value <> 0 Or _
                Rs2.Fields("OTDEA5").Value <> 0 Or _
-               Rs2.Fields("OTDEA6").Value Then
+               Rs2.Fields("OTDEA6").Value <> 0 Then
                 OTEXPN = "Y"
             Else
                 OTEXPN = "N"
