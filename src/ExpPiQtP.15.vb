@@ -235,6 +235,8 @@ Partial Public Class ExpPiQtP
                                       ADODB.CursorTypeEnum.adOpenKeyset, _
                                       ADODB.LockTypeEnum.adLockOptimistic, _
                                       ADODB.CommandTypeEnum.adCmdTableDirect)
+                QuareTecMdl01.Rs12.Close()
+                QuareTecMdl01.Conn12.Close()
 
                 If QuareTecMdl01.GoVer <> "LOCAL" And QuareTecMdl01.GoVer <> "AZURE" Then
                     Call ExpTableStru.AdoFaList()
