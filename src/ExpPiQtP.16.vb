@@ -192,9 +192,9 @@ Partial Public Class ExpPiQtP
 
         ProgressBar1.Value = 0
 
-        ' An empty TABLE1 stops here with an ADO error, so Trec is never zero when the progress is
-        ' divided below.
-        Rs1.MoveFirst()
+        ' An empty TABLE1 skips MoveFirst and the loop below, so the progress is never divided by
+        ' a zero Trec.
+        If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
 
         Do While Not Rs1.EOF
 
@@ -269,7 +269,7 @@ Partial Public Class ExpPiQtP
                     ' only when they are non-blank.
                     If I > 1 Then
                         If IsDBNull(Rs1.Fields(DESVAR1).Value) = False _
-                       And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                       AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If
