@@ -131,6 +131,7 @@ Partial Public Class ExpPiQtP
                 ' image therefore measures 300 x 75 points.
                 PicHeight = BmpPic.Height * 0.75
                 PicWidth = BmpPic.Width * 0.75
+                BmpPic.Dispose()
                 ' The picture box is five rows high: 353.286 twips / 20 = 17.66 points per row,
                 ' times 5 gives 88.32 points. Its width is measured against 179.55 points. A ratio
                 ' above 1 means the picture is larger than the box in that direction.
@@ -139,11 +140,11 @@ Partial Public Class ExpPiQtP
 
                 If PicrateH < 1 And PicRateW < 1 Then
                     If PicRateW >= PicrateH Then
-                        PicrateH = PicRateW
-                        PicRateW = PicRateW
+                        PicrateH = 1 / PicRateW
+                        PicRateW = 1 / PicRateW
                     Else
-                        PicrateH = PicrateH
-                        PicRateW = PicrateH
+                        PicRateW = 1 / PicrateH
+                        PicrateH = 1 / PicrateH
                     End If
                 Else
                     ' When the picture is wider than the box but not taller, both scales become
@@ -202,16 +203,17 @@ Partial Public Class ExpPiQtP
                     JpgPic = New System.Drawing.Bitmap(PictDir & Trim(CStr(ExpTableStru.MON)) & ".JPG")
                     PicHeight = JpgPic.Height * 0.75
                     PicWidth = JpgPic.Width * 0.75
+                    JpgPic.Dispose()
                     PicrateH = PicHeight / (LinhTwip * 5 / 20)
                     PicRateW = PicWidth / 179.55
 
                     If PicrateH < 1 And PicRateW < 1 Then
                         If PicRateW >= PicrateH Then
-                            PicrateH = PicRateW
-                            PicRateW = PicRateW
+                            PicrateH = 1 / PicRateW
+                            PicRateW = 1 / PicRateW
                         Else
-                            PicrateH = PicrateH
-                            PicRateW = PicrateH
+                            PicRateW = 1 / PicrateH
+                            PicrateH = 1 / PicrateH
                         End If
                     Else
                         If PicrateH < 1 And PicRateW > 1 Then
@@ -250,16 +252,17 @@ Partial Public Class ExpPiQtP
                         PngPic = New System.Drawing.Bitmap(PictDir & Trim(CStr(ExpTableStru.MON)) & ".PNG")
                         PicHeight = PngPic.Height * 0.75
                         PicWidth = PngPic.Width * 0.75
+                        PngPic.Dispose()
                         PicrateH = PicHeight / (LinhTwip * 5 / 20)
                         PicRateW = PicWidth / 179.55
 
                         If PicrateH < 1 And PicRateW < 1 Then
                             If PicRateW >= PicrateH Then
-                                PicrateH = PicRateW
-                                PicRateW = PicRateW
+                                PicrateH = 1 / PicRateW
+                                PicRateW = 1 / PicRateW
                             Else
-                                PicrateH = PicrateH
-                                PicRateW = PicrateH
+                                PicRateW = 1 / PicrateH
+                                PicrateH = 1 / PicrateH
                             End If
                         Else
                             If PicrateH < 1 And PicRateW > 1 Then
