@@ -93,7 +93,7 @@ Partial Public Class ExpPiQtP
             If FONTSZ < 9 Then FONTSZ = 9
             ' Body lines need more than 1.5 × LINH of room to stay on the page. With LINH = 15, a
             ' PAGEREST of 22.5 or less forces a new page first.
-            If PAGEREST >= LINH * 1.5 Then
+            If PAGEREST > LINH * 1.5 Then
                 ' OTEXPN "N" labels the total with MTERM. Any other value, blank included, uses
                 ' MPTERM.
                 If OTEXPN = "N" Then
@@ -156,9 +156,9 @@ Partial Public Class ExpPiQtP
             For dj As Integer = 5 To 10
                 If Trim(Controls("Text1" & dj).Text) <> "" Then
                     ' The label is read from Text15..Text110 and the amount from the box six
-                    ' numbers later, Text111..Text116. A filled label needs a numeric amount,
-                    ' because CDbl throws on blank or non-numeric text.
-                    VOTP1 = Trim(Controls("Text1" & dj).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Controls("Text1" & dj + 6).Text), "##,###,##0.00"))
+                    ' numbers later, Text111..Text116. A blank or non-numeric amount beside a
+                    ' filled label prints as 0.00.
+                    VOTP1 = Trim(Controls("Text1" & dj).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(ChargeAmt(Controls("Text1" & dj + 6).Text), "##,###,##0.00"))
                     XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                     Xsz = g.MeasureString(VOTP1, XFont)
                     If Xsz.Width > e Then e = Xsz.Width
@@ -175,7 +175,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(Range1).Font.Bold = False
                         oXL.Range(Range1).RowHeight = LINH
                         oXL.Range(Range1).Value = VOTP1
-                        PAGEREST = PAGEREST - Xsz.Height
+                        PAGEREST = PAGEREST - LINH
                     Else
                         If PAGEREST < 0 Then PAGEREST = 0
                         RowTrn = RowTrn + 1
@@ -209,9 +209,9 @@ Partial Public Class ExpPiQtP
             For dj As Integer = 17 To 22
                 If Trim(Controls("Text1" & dj).Text) <> "" Then
                     ' Discount labels come from Text117..Text122 and amounts from
-                    ' Text123..Text128. As with charges, CDbl throws if a filled label has a blank
-                    ' or non-numeric amount.
-                    VOTP1 = Trim(Controls("Text1" & dj).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(CDbl(Controls("Text1" & dj + 6).Text), "##,###,##0.00"))
+                    ' Text123..Text128. As with charges, a blank or non-numeric amount prints as
+                    ' 0.00.
+                    VOTP1 = Trim(Controls("Text1" & dj).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(ChargeAmt(Controls("Text1" & dj + 6).Text), "##,###,##0.00"))
                     XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                     Xsz = g.MeasureString(VOTP1, XFont)
                     If Xsz.Width > e Then e = Xsz.Width
