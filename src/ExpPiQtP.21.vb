@@ -100,7 +100,7 @@ Partial Public Class ExpPiQtP
             ' order again.
             Rs1.Requery()
             Rs1.Index = "ITMREC"
-            Rs1.MoveFirst()
+            If Rs1.BOF = False Or Rs1.EOF = False Then Rs1.MoveFirst()
             Do While Rs1.EOF = False
                 ' The progress value is NowRec / Trec × 100. NowRec is set back to 1 after each
                 ' pass, so each pass runs the bar from the start again.
@@ -198,7 +198,6 @@ Partial Public Class ExpPiQtP
                 End If
                 If OptNbr3.Checked = True Then
                     Text62.Text = g.MeasureString("" & Rs1.Fields("FCTYNBR").Value & "", XFont).Width * 15
-                    Text62.Text = Xsz.Width
                     If CDbl(Text62.Text) > FldLen2 Then
                         FldLen2 = CDbl(Text62.Text)
                     End If
@@ -363,11 +362,9 @@ Partial Public Class ExpPiQtP
                             Else
                                 If OptDci3.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs1.Fields("UPBRANCH").Value, "#####0.000"), XFont).Width * 15
-                                    Text67.Text = Xsz.Width
                                 Else
                                     If OptDci4.Checked = True Then
                                         Text67.Text = g.MeasureString(Format(Rs1.Fields("UPBRANCH").Value, "####0.0000"), XFont).Width * 15
-                                        Text67.Text = Xsz.Width
                                     Else
                                         Text67.Text = g.MeasureString(Format(Rs1.Fields("UPBRANCH").Value, "######0.00"), XFont).Width * 15
                                     End If
@@ -589,10 +586,11 @@ Partial Public Class ExpPiQtP
                 Do While BTLOK <= 0
                     BTL1WIDTH = 0
                     BTLLEN = 0
+                    Dim BtlFont As New System.Drawing.Font("TIMES NEW ROMAN", CType(FONTSZ2, Single), System.Drawing.FontStyle.Regular)
                     Rs1.MoveFirst()
                     Do While Rs1.EOF = False
                         If IsDBNull(Rs1.Fields("BTL1").Value) = False And (Trim(Rs1.Fields("BTL1").Value) <> "") Then
-                            BTLLEN = (g.MeasureString(Rs1.Fields("BTL1").Value, XFont).Width * 15)
+                            BTLLEN = (g.MeasureString(Rs1.Fields("BTL1").Value, BtlFont).Width * 15)
                         Else
                             BTLLEN = 0
                         End If
@@ -601,6 +599,7 @@ Partial Public Class ExpPiQtP
                         End If
                         Rs1.MoveNext()
                     Loop
+                    BtlFont.Dispose()
                     If BTL1WIDTH > 10750 Then
                         FONTSZ2 = FONTSZ2 - 0.5
                     Else
@@ -686,10 +685,12 @@ Partial Public Class ExpPiQtP
         TTMEA = 0
         NowRec = 1
         ProgressBar1.Value = 0
-        Rs1.MoveFirst()
-        ' OldBigC holds the BRAND of the current category group. The category table is read again
-        ' only when BRAND changes.
-        OldBigC = Rs1.Fields("BRAND").Value
+        If Rs1.BOF = False Or Rs1.EOF = False Then
+            Rs1.MoveFirst()
+            ' OldBigC holds the BRAND of the current category group. The category table is read again
+            ' only when BRAND changes.
+            OldBigC = Rs1.Fields("BRAND").Value
+        End If
         Do While Rs1.EOF = False
             ProgressBar1.Value = (NowRec / Trec) * 100
             Me.Text = "資料庫共有 " & Trec & " 筆資料, " & "做到 第 " & NowRec & " 筆. " & "完成 " & ProgressBar1.Value & "%"
