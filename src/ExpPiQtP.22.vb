@@ -54,6 +54,7 @@ Partial Public Class ExpPiQtP
                     Dim xMapSign As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".bmp")
                     ProSinMdl01.PicHeight = xMapSign.Height
                     ProSinMdl01.PicWidth = xMapSign.Width
+                    xMapSign.Dispose()
                     Dim oCell As Excel.Range
                     ' The picture's top comes from the current row's top, not from PicTop. Only
                     ' PicLeft is taken from the record.
@@ -65,6 +66,7 @@ Partial Public Class ExpPiQtP
                         Dim xMapSign As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".png")
                         ProSinMdl01.PicHeight = xMapSign.Height
                         ProSinMdl01.PicWidth = xMapSign.Width
+                        xMapSign.Dispose()
                         Dim oCell As Excel.Range
                         oCell = CType(oSheet.Cells(RowTrn, 1), Excel.Range)
                         oSheet.Shapes.AddPicture(ProSinMdl01.PicName2 & ".PNG", MsoTriState.msoCTrue, _
@@ -74,6 +76,7 @@ Partial Public Class ExpPiQtP
                             Dim xMapSign As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".JPG")
                             ProSinMdl01.PicHeight = xMapSign.Height
                             ProSinMdl01.PicWidth = xMapSign.Width
+                            xMapSign.Dispose()
                             Dim oCell As Excel.Range
                             oCell = CType(oSheet.Cells(RowTrn, 1), Excel.Range)
                             oSheet.Shapes.AddPicture(ProSinMdl01.PicName2 & ".JPG", MsoTriState.msoCTrue, _
@@ -191,6 +194,7 @@ Partial Public Class ExpPiQtP
                         XFont = New Drawing.Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -245,6 +249,7 @@ Partial Public Class ExpPiQtP
                         XFont = New Drawing.Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
