@@ -54,6 +54,7 @@ Partial Public Class ExpPiQtP
                     Dim Xpic As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".bmp")
                     ProSinMdl01.PicHeight = Xpic.Height
                     ProSinMdl01.PicWidth = Xpic.Width
+                    Xpic.Dispose()
                     Dim cells As Excel.Range
                     ' The picture's top comes from the same row the company name goes on. The logo
                     ' is therefore drawn over that row, at the horizontal offset PICELEFT taken
@@ -65,6 +66,7 @@ Partial Public Class ExpPiQtP
                         Dim Xpic As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".png")
                         ProSinMdl01.PicHeight = Xpic.Height
                         ProSinMdl01.PicWidth = Xpic.Width
+                        Xpic.Dispose()
                         Dim cells As Excel.Range
                         cells = oSheet.Cells(RowTrn, 1)
                         ' Windows file names are not case sensitive, so the upper-case extension
@@ -75,6 +77,7 @@ Partial Public Class ExpPiQtP
                             Dim Xpic As New System.Drawing.Bitmap(ProSinMdl01.PicName2 & ".JPG")
                             ProSinMdl01.PicHeight = Xpic.Height
                             ProSinMdl01.PicWidth = Xpic.Width
+                            Xpic.Dispose()
                             Dim cells As Excel.Range
                             cells = oSheet.Cells(RowTrn, 1)
                             oSheet.Shapes.AddPicture(ProSinMdl01.PicName2 & ".JPG", MsoTriState.msoCTrue, MsoTriState.msoCTrue, ProSinMdl01.PicLeft, cells.Top, ProSinMdl01.PicWidth * PicRateW, ProSinMdl01.PicHeight * PicrateH)
@@ -106,7 +109,7 @@ Partial Public Class ExpPiQtP
                 ' smaller size the name is always in Times New Roman.
                 If ProSinMdl01.CaseType = "AO" Then
                     oXL.Range(Range1).Font.Name = "IMPACT"
-                    oXL.Range(Range1).Font.Color = Color.Blue
+                    oXL.Range(Range1).Font.Color = ColorTranslator.ToOle(Color.Blue)
                 Else
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                 End If
@@ -192,6 +195,7 @@ Partial Public Class ExpPiQtP
                         XFont = New Font("TIMES NEW ROMAN", 9, FontStyle.Regular)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -241,6 +245,7 @@ Partial Public Class ExpPiQtP
                         XFont = New Font("TIMES NEW ROMAN", 9, FontStyle.Regular)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -651,7 +656,7 @@ Partial Public Class ExpPiQtP
                 oXL.Range(Range1).Font.Size = 20
                 If ProSinMdl01.CaseType = "AO" Then
                     oXL.Range(Range1).Font.Name = "IMPACT"
-                    oXL.Range(Range1).Font.Color = Color.Blue
+                    oXL.Range(Range1).Font.Color = ColorTranslator.ToOle(Color.Blue)
                 Else
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                 End If
