@@ -82,7 +82,7 @@ Partial Public Class ExpPiQtP
                         Fld2Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD2, 1, 3)) = "000" Then
-                            Fld2Nbr = "NUM5"
+                            Fld2Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD2, 1, 2)) = "00" Then
                                 Fld2Nbr = "NUM2"
@@ -108,7 +108,7 @@ Partial Public Class ExpPiQtP
                         Fld3Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD3, 1, 3)) = "000" Then
-                            Fld3Nbr = "NUM5"
+                            Fld3Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD3, 1, 2)) = "00" Then
                                 Fld3Nbr = "NUM2"
