@@ -85,7 +85,7 @@ Partial Public Class ExpPiQtP
                         Fld2Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD2, 1, 3)) = "000" Then
-                            Fld2Nbr = "NUM5"
+                            Fld2Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD2, 1, 2)) = "00" Then
                                 Fld2Nbr = "NUM2"
@@ -111,7 +111,7 @@ Partial Public Class ExpPiQtP
                         Fld3Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD3, 1, 3)) = "000" Then
-                            Fld3Nbr = "NUM5"
+                            Fld3Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD3, 1, 2)) = "00" Then
                                 Fld3Nbr = "NUM2"
@@ -335,7 +335,7 @@ Partial Public Class ExpPiQtP
                         If ExpTableStru.PRTFORM = "CNPIEXCEL" Or ExpTableStru.PRTFORM = "PIEXCEL" Or ExpTableStru.PRTFORM = "PIFBND" Then
                             FLD5 = Format(Rs1.Fields("QTY").Value, "#######")
                         Else
-                            If OptKind2.Checked = True Then
+                            If OptKind2.Checked = True And CaseType <> "HKS" Then
                                 FLD5 = ""
                             Else
                                 FLD5 = Format(Rs1.Fields("QTY").Value, "#######")
@@ -398,7 +398,7 @@ Partial Public Class ExpPiQtP
                     If ExpTableStru.PRTFORM = "CNPIEXCEL" Or ExpTableStru.PRTFORM = "PIEXCEL" Or ExpTableStru.PRTFORM = "PIFBND" Then
                         FLD5 = Format(Rs1.Fields("QTY").Value, "#######")
                     Else
-                        If OptKind2.Checked = True Then
+                        If OptKind2.Checked = True And CaseType <> "HKS" Then
                             FLD5 = ""
                         Else
                             FLD5 = Format(Rs1.Fields("QTY").Value, "#######")
