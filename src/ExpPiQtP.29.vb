@@ -38,7 +38,7 @@ Partial Public Class ExpPiQtP
                     ' The price is rounded before it is multiplied, so the amount matches the
                     ' printed price. Math.Round rounds halves to even by default, so 0.125 at 2
                     ' decimals becomes 0.12, and 100 units give 12.00.
-                    SAMT = Format(Math.Round(Math.Round(Rs1.Fields("UPUDR").Value) * Rs1.Fields("QTY").Value), "######0.00")
+                    SAMT = Format(Math.Round(Math.Round(Rs1.Fields("UPUDR").Value) * Rs1.Fields("QTY").Value, 2), "######0.00")
                 ElseIf OptDci1.Checked Then
                     FLD8 = Format(Math.Round(Rs1.Fields("UPUDR").Value, 1), "#######0.0")
                     SAMT = Format(Math.Round(Math.Round(Rs1.Fields("UPUDR").Value, 1) * Rs1.Fields("QTY").Value, 2), "######0.00")
