@@ -111,6 +111,10 @@ Partial Public Class ExpPiQtP
         Else
             ' For LOCAL and AZURE only the recordsets are closed, and the Conn objects are left
             ' untouched on this branch.
+            If RsOpAuto = "Y" Then
+                RsAuto.Close()
+                RsOpAuto = ""
+            End If
             If RsOp1 = "Y" Then
                 Rs1.Close()
                 RsOp1 = ""
