@@ -206,10 +206,10 @@ Partial Public Class ExpPiQtP
             ' 金額 以下 Text1
             For dk = 5 To 10
                 ' dk 5 to 10 reads labels Text15 to Text110 ("Text1" & 10 gives Text110) and
-                ' amounts Text111 to Text116. A filled label needs a numeric amount beside it,
-                ' since CDbl rejects empty or non-numeric text.
+                ' amounts Text111 to Text116. An empty or non-numeric amount beside a filled
+                ' label prints as 0.00.
                 If Trim(Controls("Text1" & dk).Text) <> "" Then
-                    VOTP1 = Trim(Controls("Text1" & dk).Text) & "..... + " & MDLR & Trim(Format(CDbl(Controls("Text1" & dk + 6).Text), "##,###,##0.00"))
+                    VOTP1 = Trim(Controls("Text1" & dk).Text) & "..... + " & MDLR & Trim(Format(ChargeAmt(Controls("Text1" & dk + 6).Text), "##,###,##0.00"))
 
                     XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                     Xsz = g.MeasureString(VOTP1, XFont)
@@ -229,9 +229,9 @@ Partial Public Class ExpPiQtP
                         oXL.Range(Range1).Font.Bold = False  '粗體
                         oXL.Range(Range1).RowHeight = LINH
                         oXL.Range(Range1).Value = VOTP1
-                        ' This row takes the measured text height off PAGEREST, not LINH as its
-                        ' neighbours do. The two differ whenever FONTSZ does not match LINH.
-                        PAGEREST = PAGEREST - Xsz.Height
+                        ' This row takes LINH off PAGEREST, as its neighbours do, matching the
+                        ' row height it was given.
+                        PAGEREST = PAGEREST - LINH
                     Else
                         ' 檢查有否剩餘空間
                         If PAGEREST < 0 Then
@@ -277,7 +277,7 @@ Partial Public Class ExpPiQtP
                 ' dp 17 to 22 reads labels Text117 to Text122 and amounts Text123 to Text128.
                 ' These lines are printed with a minus sign before the amount.
                 If Trim(Controls("Text1" & dp).Text) <> "" Then
-                    VOTP1 = Trim(Controls("Text1" & dp).Text) & "..... - " & MDLR & Trim(Format(CDbl(Controls("Text1" & dp + 6).Text), "##,###,##0.00"))
+                    VOTP1 = Trim(Controls("Text1" & dp).Text) & "..... - " & MDLR & Trim(Format(ChargeAmt(Controls("Text1" & dp + 6).Text), "##,###,##0.00"))
 
                     XFont = New Font("TIMES NEW ROMAN", FONTSZ)
                     Xsz = g.MeasureString(VOTP1, XFont)
