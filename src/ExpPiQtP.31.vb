@@ -55,6 +55,7 @@ Partial Public Class ExpPiQtP
         End If
         PicHeight = Bmp.Height * 0.75
         PicWidth = Bmp.Width * 0.75
+        Bmp.Dispose()
 
         ' A rate above 1 means the picture is larger than the area. For example, 200 pixels tall
         ' gives 150 / 120 = 1.25.
@@ -62,11 +63,11 @@ Partial Public Class ExpPiQtP
         PicRateW = PicWidth / 269.325
         If PicrateH < 1 And PicRateW < 1 Then
             If PicRateW >= PicrateH Then
-                PicrateH = PicRateW
-                PicRateW = PicRateW
+                PicrateH = 1 / PicRateW
+                PicRateW = 1 / PicRateW
             Else
-                PicrateH = PicrateH
-                PicRateW = PicrateH
+                PicRateW = 1 / PicrateH
+                PicrateH = 1 / PicrateH
             End If
         ElseIf PicrateH < 1 And PicRateW > 1 Then
             PicrateH = 1 / PicRateW
@@ -88,7 +89,7 @@ Partial Public Class ExpPiQtP
         If TopSpace < 5 Then
             TopSpace = 0
         End If
-        LeftSpace = (269.325) + ((PicWidth * PicRateW) / 2) / 20 + ((PicLeft) * 15) / 20
+        LeftSpace = (269.325 - (PicWidth * PicRateW)) / 2 + ((PicLeft) * 15) / 20
         If LeftSpace < 5 Then
             LeftSpace = 0
         End If
