@@ -58,6 +58,10 @@ Partial Public Class ExpPiQtP
         ' remark rows are written.
         If ExpTableStru.PRTFORM = "QTEXCEL" Or ExpTableStru.PRTFORM = "QTPRNT" Or ExpTableStru.PRTFORM = "QTMAIL" Or ExpTableStru.PRTFORM = "QTPICTURE" Or ExpTableStru.PRTFORM = "QTBIG" Then
             If HavePic = "Y" Then
+                Using PFIL As New System.Drawing.Bitmap(PicFileName)
+                    PicHeight = PFIL.Height
+                    PicWidth = PFIL.Width
+                End Using
                 ' The picture goes on the current page only when the remaining height exceeds its
                 ' scaled height. Otherwise the page is closed with a "To be Continued" footer and
                 ' the picture starts a new page.
@@ -65,6 +69,7 @@ Partial Public Class ExpPiQtP
                     Dim BFIL As New System.Drawing.Bitmap(PicFileName)
                     PicHeight = BFIL.Height
                     PicWidth = BFIL.Width
+                    BFIL.Dispose()
                     ' The picture's top edge is anchored to the row two below the last written
                     ' row, which leaves one empty row above it.
                     Dim xC As Microsoft.Office.Interop.Excel.Range = Me.oSheet.Cells(RowTrn + 2, 1)
@@ -104,6 +109,7 @@ Partial Public Class ExpPiQtP
                     Dim BFIL As New System.Drawing.Bitmap(PicFileName)
                     PicHeight = BFIL.Height
                     PicWidth = BFIL.Width
+                    BFIL.Dispose()
                     Dim xC As Microsoft.Office.Interop.Excel.Range = Me.oSheet.Cells(RowTrn + 2, 1)
                     oSheet.Shapes.AddPicture(PicFileName, Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue,
                                              PicLeft, xC.Top, PicWidth * PicRateW, PicHeight * PicrateH)
@@ -189,8 +195,8 @@ Partial Public Class ExpPiQtP
                 ' placed inside a container would not be found by this name lookup.
                 If Trim(Me.Controls("Text1" + CStr(t)).Text) <> "" Then
 
-                    ' CDbl throws if the amount box beside a filled label is empty or not numeric.
-                    VOTP1 = Trim(Me.Controls("Text1" + CStr(t)).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text1" + CStr(t + 6)).Text), "##,###,##0.00"))
+                    ' An amount box beside a filled label that is empty or not numeric prints as 0.00.
+                    VOTP1 = Trim(Me.Controls("Text1" + CStr(t)).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(ChargeAmt(Me.Controls("Text1" + CStr(t + 6)).Text), "##,###,##0.00"))
                     XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ, FontStyle.Regular)
                     Xsz = g.MeasureString(VOTP1, XFont)
                     If Xsz.Width > OAMT Then OAMT = Xsz.Width
@@ -205,7 +211,7 @@ Partial Public Class ExpPiQtP
 
                         oXL.Range(Range1).RowHeight = LINH
                         oXL.Range(Range1).Value = VOTP1
-                        PAGEREST = PAGEREST - Xsz.Height
+                        PAGEREST = PAGEREST - LINH
                     Else
                         If PAGEREST < 0 Then PAGEREST = 0
                         RowTrn = RowTrn + 1
@@ -654,11 +660,16 @@ Partial Public Class ExpPiQtP
             If HavePic = "Y" Then
                 ' This is the same picture placement as for the QT forms, done after all text
                 ' rows. When the picture spills to a new page, the picture width and height
-                ' already held are reused.
+                ' read just below are used.
+                Using PFIL As New System.Drawing.Bitmap(PicFileName)
+                    PicHeight = PFIL.Height
+                    PicWidth = PFIL.Width
+                End Using
                 If PAGEREST > PicHeight * 15 / 15.2851 * PicrateH * 1.02 Then
                     Dim AFIL As New System.Drawing.Bitmap(PicFileName)
                     PicHeight = AFIL.Height
                     PicWidth = AFIL.Width
+                    AFIL.Dispose()
                     Dim xC As Microsoft.Office.Interop.Excel.Range = Me.oSheet.Cells(RowTrn + 2, 1)
                     oSheet.Shapes.AddPicture(PicFileName, Microsoft.Office.Core.MsoTriState.msoCTrue, Microsoft.Office.Core.MsoTriState.msoCTrue,
                                              PicLeft, xC.Top, PicWidth * PicRateW, PicHeight * PicrateH)
@@ -695,5 +706,10 @@ Partial Public Class ExpPiQtP
             End If
         End If
     End Sub
+
+    Private Function ChargeAmt(ByVal s As String) As Double
+        If IsNumeric(s) Then Return CDbl(s)
+        Return 0
+    End Function
 
 End Class
