@@ -46,12 +46,12 @@ Partial Public Class ExpPiQtP
 		cmddo.visible = False
 		' A blank or zero rate leaves MQRAT at 0, which skips every margin formula because MQRAT
 		' is a divisor.
-		If Trim(text52.Text) <> 0 Then
+		If Trim(text52.Text) <> "" Then
 			MQRAT = CDbl(text52.Text)
 		Else
 			MQRAT = 0
 		End If
-		If Trim(text52.Text) <> 0 Then
+		If Trim(text51.Text) <> "" Then
 			MFRT = CDbl(text51.Text)
 		Else
 			MFRT = 0
@@ -67,7 +67,7 @@ Partial Public Class ExpPiQtP
 		DifLen = 0
 		' Each pass remeasures every row at FONTSZ, starting at 11. A pass that leaves under 24
 		' twips spare lowers FONTSZ by one, and XFont is rebuilt at the top of the next pass.
-		While DifLen < 1
+		While DifLen < 24
 			XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
 			FldLen1 = 0
 			FldLen2 = 0
@@ -359,7 +359,9 @@ Partial Public Class ExpPiQtP
 					FldLen7 = CDbl(Text67.Text)
 				Else
 					Text67.Text = g.MeasureString("報單號碼", XFont).Width * 15
-					FldLen7 = CDbl(Text67.Text)
+					If CDbl(Text67.Text) > FldLen7 Then
+						FldLen7 = CDbl(Text67.Text)
+					End If
 				End If
 				If OptDci0.Checked = True then
 					Text68.Text = g.MeasureString(Format(Rs1.Fields("QUP").Value, "##########"), XFont).Width * 15
@@ -468,8 +470,9 @@ Partial Public Class ExpPiQtP
 		oSheet.Range("H1").ColumnWidth = FldChr8
 		oSheet.Range("I1").ColumnWidth = FLdChr9
 		oSheet.Range("J1").ColumnWidth = FldChr10
-		oSheet.Range("K1").ColumnWidth = FLdChr9
-		oSheet.Range("L1").ColumnWidth = FldChr10
+		oSheet.Range("K1").ColumnWidth = FldChr11
+		oSheet.Range("L1").ColumnWidth = FldChr12
+		oSheet.Range("M1").ColumnWidth = FldChr13
 		RowTrn = 0 '第幾行 in Excel
 		Rect = 1
 		Pag = 1
@@ -486,31 +489,69 @@ Partial Public Class ExpPiQtP
 			' The second pass only fills OPFT and SAMT for display. TAMT is not added to here, so
 			' the totals come from the first pass.
 			If MPIC <> 0 And MQUP <> 0 And MQRAT <> 0 Then
+				If Trim(Rs1.Fields("CSTDLR").Value) <> "" Then
+					PiQtMfaDlr = Rs1.Fields("CSTDLR").Value
+					If Rs1.Fields("CRUSD").Value <> 0 Then
+						PiQtMfaRate = Rs1.Fields("CRUSD").Value
+					Else
+						Rs100.Requery
+						Rs100.Index = "DLR"
+						Rs100.Seek(Trim(Rs1.Fields("CSTDLR").Value), SeekEnum.adSeekFirstEQ)
+						If Rs100.EOF = False Then
+							PiQtMfaRate = Rs100.Fields("RATE").Value
+						Else
+							PiQtMfaRate = 1
+						End If
+					End If
+				Else
+					PiQtMfaDlr = LocUseDolr
+					PiQtMfaRate = 1
+				End If
+				If Trim(Rs1.Fields("CFTCBM").Value) <> "" Then
+					PiQtMFaMea = Rs1.Fields("CFTCBM").Value
+					If Rs1.Fields("CFTCBM").Value = "2" Then
+						If FRTCAC = "2" Then
+							PiQtMeaRate = 1
+						Else
+							PiQtMeaRate = 0.02857142857142857
+						End If
+					Else
+						If FRTCAC = "2" Then
+							PiQtMeaRate = 0.02857142857142857
+						Else
+							PiQtMeaRate = 1
+						End If
+					End If
+				Else
+					PiQtMFaMea = "1"
+					PiQtMeaRate = 1
+				End If
+				PiQtUseMfrt = MFRT * PiQtMeaRate
 				'********************************************************************************************************
 				' 依類別選擇利潤公式 ...
 
 				If MCAC = "1" Then
 					'利潤	(ONE) =	成本利潤比 (QUOTATION PRICE-AFTER LESS DISCOUNT - (ONE FREIGHT X MEA))/PI CNF PRI
-					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100)) - (MPIC / MQRAT)) * 100) / (MPIC / MQRAT), "#0.00")
-					SAMT = Format((((((MQUP - (MQUP * OTEXPN / 100)) - (MPIC / MQRAT)) * 100) / (MPIC / MQRAT)) / 100) * (MQUP) * Rs1.Fields("QTY").Value, "######0.00")
+					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT), "#0.00")
+					SAMT = Format((((((MQUP - (MQUP * OTEXPN / 100)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT)) / 100) * (MQUP) * Rs1.Fields("QTY").Value, "######0.00")
 					'套用舊式 C61 - (C61 * (D61 / 100)) - (W61 * L61 / W57) amt = (-C61 * (D61 / 100) -W61 * L61/W57 )/* C61
 					'利潤 =	Х
 				ElseIf MCAC = "2" Then
 					'利潤	(TWO)=	成本利潤比 (QUOTATION PRICE-AFTER LESS DISCOUNT - (ONE CBM X M3))/ PI CNF PRI
-					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100) - (MFRT * MMEA)) - (MPIC / MQRAT)) * 100) / (MPIC / MQRAT), "#0.00")
-					SAMT = Format(((((((MQUP - (MQUP * OTEXPN / 100) - (MFRT * MMEA)) - (MPIC / MQRAT)) * 100) / (MPIC / MQRAT)) / 100) * MQUP) * Rs1.Fields("QTY").Value, "######0.00")
+					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100) - (PiQtUseMfrt * MMEA)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT), "#0.00")
+					SAMT = Format(((((((MQUP - (MQUP * OTEXPN / 100) - (PiQtUseMfrt * MMEA)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / (MPIC * PiQtMfaRate / MQRAT)) / 100) * MQUP) * Rs1.Fields("QTY").Value, "######0.00")
 					'套用舊式 C61 - W61 - (C61 * (D61 / 100)) - (W61 * L61 / W57) amt = (-C61 * (D61 / 100) -W61 * L61/W57 )/* C61 W61
 					'利潤 =	Х
 				ElseIf MCAC = "3" Then
 					'利潤	(THREE) =	成本利潤比(QUOTATION PRICE-AFTER LESS DISCOUNT -(ONE CBM X M3)-(ONE FREIGHT X MEA))/PI CNF PRI
-					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100) - (MFRT * MMEA)) - (MPIC / MQRAT)) * 100) / ((MPIC / MQRAT) + (MFRT * MMEA)), "#0.00")
-					SAMT = Format((((((MQUP - (MQUP * OTEXPN / 100) - (MFRT * MMEA)) - (MPIC / MQRAT)) * 100) / ((MPIC / MQRAT) + (MFRT * MMEA))) / 100) * (MQUP) * Rs1.Fields("QTY").Value, "######0.00")
+					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100) - (PiQtUseMfrt * MMEA)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA)), "#0.00")
+					SAMT = Format((((((MQUP - (MQUP * OTEXPN / 100) - (PiQtUseMfrt * MMEA)) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))) / 100) * (MQUP) * Rs1.Fields("QTY").Value, "######0.00")
 					'套用舊式 C61 - W61 - W63 - (C61 * (D61 / 100)) - (W61 * L61 / W62) amt = (-C61 * (D61 / 100) -W61 * L61/W57 )/* C61 W61 W63
 					'利潤 = Х
 				Else
 					'利潤	(FOUR)	=成本利潤比(QUOTATION PRICE-AFTER LESS DISCOUNT -( PI FREIGHT + ONE FREIGHT X MEA))/ QUOTATION PRICE-AFTER LESS DISCOUNT
-					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100)) - ((MPIC / MQRAT) + (MFRT * MMEA))) / (MQUP)) * 100, "#0.00")
-					SAMT = Format(((((((MQUP - (MQUP * OTEXPN / 100)) - ((MPIC / MQRAT) + (MFRT * MMEA))) / (MQUP)) * 100) / 100) * (MQUP)) * Rs1.Fields("QTY").Value, "######0.00")
+					OPFT = Format((((MQUP - (MQUP * OTEXPN / 100)) - ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))) / (MQUP)) * 100, "#0.00")
+					SAMT = Format(((((((MQUP - (MQUP * OTEXPN / 100)) - ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA))) / (MQUP)) * 100) / 100) * (MQUP)) * Rs1.Fields("QTY").Value, "######0.00")
 					'套用舊式 C61 - W61 - W63 - (W61 * L61 / W62) - (C61 * (D61 / 100)) amt =(-C61 * (D61 / 100) -W61 * L61/W57 - W59 * M61 )/* C61
 					'利潤 = Х
 				End If
@@ -602,6 +643,7 @@ Partial Public Class ExpPiQtP
 		' The workbook is closed only after SaveAs, so the file on disk holds every row written
 		' above.
 		oBook.Close()
+		oXL.Quit()
 		oXL = Nothing
 		CmdEnd.Visible = True
 		CmdEnd.Text = "處理好了, 請點一下這裏 !! 利潤分析表已被儲存到 C:\EXCEL-PFT 的資料夾中了 !!!"
