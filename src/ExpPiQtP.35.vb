@@ -106,14 +106,14 @@ Partial Public Class ExpPiQtP
             oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
             oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDot
             oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlDot
-            Xsz = g.MeasureString(NBRATLE1, XFont)
+            Xsz = g.MeasureString(NBRBTLE1, XFont)
             ' Column C picks among the three second titles through FldChr3 alone, with no EaMLen
             ' allowance.
             If FldChr3 >= Xsz.Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = NBRBTLE1
             Else
-                Xsz = g.MeasureString(NBRATLE2, XFont)
+                Xsz = g.MeasureString(NBRBTLE2, XFont)
                 If FldChr3 >= Xsz.Width * 15 / 129.17118 Then
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = NBRBTLE2
