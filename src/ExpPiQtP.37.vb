@@ -131,14 +131,14 @@ Partial Public Class ExpPiQtP
                 Next
                 If OptBnd1.Checked Then
                     If Not IsDBNull(Rs1.Fields("BRAND").Value) Or Not IsDBNull(Rs1.Fields("MODELA").Value) Then
-                        Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & _
-                                                       Trim(Rs1.Fields("MODELA").Value) & _
-                                                       Trim(Rs1.Fields("MODELB").Value) & _
-                                                       Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'TextWidth
-                        Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & _
-                                                        Trim(Rs1.Fields("MODELA").Value), XFont).Width * 15 'TextWidth
-                        Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & _
-                                                        Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'TextWidth
+                        Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & _
+                                                       Trim(Rs1.Fields("MODELA").Value & "") & _
+                                                       Trim(Rs1.Fields("MODELB").Value & "") & _
+                                                       Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'TextWidth
+                        Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & _
+                                                        Trim(Rs1.Fields("MODELA").Value & ""), XFont).Width * 15 'TextWidth
+                        Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") & _
+                                                        Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'TextWidth
                     Else
                         Text64.Text = 0
                         Text610.Text = 0
@@ -168,7 +168,7 @@ Partial Public Class ExpPiQtP
                 ' options give 0, 1, 3 or 4 places, with 2 as the default. A zero cost takes no
                 ' width.
                 If CaseType = "ST" Then
-                    If Rs1.Fields("PICST").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                         If OptDci0.Checked Then
                             Text67.Text = g.MeasureString(Format(Rs1.Fields("PICST").Value, "##########"), XFont).Width * 15
                         Else
@@ -190,7 +190,7 @@ Partial Public Class ExpPiQtP
                         Text67.Text = "0"
                     End If
                 Else
-                    If Rs1.Fields("CST").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                         If OptDci0.Checked Then
                             Text67.Text = g.MeasureString(Format(Rs1.Fields("CST").Value, "##########"), XFont).Width * 15
                         Else
@@ -215,8 +215,8 @@ Partial Public Class ExpPiQtP
                 If CDbl(Text67.Text) > FldLen7 Then FldLen7 = CDbl(Text67.Text)
                 ' The pack column is measured only when QNTY and PACK are both present and
                 ' non-zero.
-                If (Not IsDBNull(Rs1.Fields("QNTY").Value) And Not IsDBNull(Rs1.Fields("PACK").Value)) And _
-                (Rs1.Fields("QNTY").Value <> 0) And _
+                If (Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Not IsDBNull(Rs1.Fields("PACK").Value)) AndAlso _
+                (Rs1.Fields("QNTY").Value <> 0) AndAlso _
                 (Rs1.Fields("PACK").Value <> 0) Then
                     Text68.Text = g.MeasureString(Format(Rs1.Fields("QNTY").Value, "#####") & "/" & _
                                                        Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & _
@@ -320,17 +320,19 @@ Partial Public Class ExpPiQtP
                 If Trim(Dir("C:\EXCEL-ENQ\" & ExpTableStru.PINO, FileAttribute.Directory)) = "" Then
                     MkDir("C:\EXCEL-ENQ\" & ExpTableStru.PINO)
                 End If
-                ' An old workbook for this supplier is deleted before the new one is written, but
-                ' only for a non-blank code. An ExcelVer above 10 means .xlsx; otherwise the file
+                ' An old workbook for this supplier is deleted before the new one is written, under
+                ' the name it is saved with (ZZZZZZZZ for a blank code). An ExcelVer above 10 means .xlsx; otherwise the file
                 ' is .xls.
-                If Trim(ExpTableStru.MFA) <> "" Then
+                Dim MfaFile As String = ExpTableStru.MFA
+                If Trim(MfaFile) = "" Then MfaFile = "ZZZZZZZZ"
+                If Trim(MfaFile) <> "" Then
                     If CDbl(ExcelVer) > 10 Then
-                        If Trim(Dir("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & ExpTableStru.MFA & ".XLSX", FileAttribute.Normal)) <> "" Then
-                            Kill("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & ExpTableStru.MFA & ".XLSX")
+                        If Trim(Dir("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & MfaFile & ".XLSX", FileAttribute.Normal)) <> "" Then
+                            Kill("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & MfaFile & ".XLSX")
                         End If
                     Else
-                        If Trim(Dir("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & ExpTableStru.MFA & ".XLS", FileAttribute.Normal)) <> "" Then
-                            Kill("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & ExpTableStru.MFA & ".XLS")
+                        If Trim(Dir("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & MfaFile & ".XLS", FileAttribute.Normal)) <> "" Then
+                            Kill("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & MfaFile & ".XLS")
                         End If
                     End If
                 End If
@@ -366,13 +368,13 @@ Partial Public Class ExpPiQtP
                                 Else
                                     '確定才印單，是否印無單價的單子
                                     If CaseType = "ST" Then
-                                        If IsDBNull(Rs1.Fields("PICST").Value) Or Rs1.Fields("PICST").Value = 0 Then
+                                        If IsDBNull(Rs1.Fields("PICST").Value) OrElse Rs1.Fields("PICST").Value = 0 Then
                                             ENQPRT = "Y"
                                         Else
                                             ENQPRT = "N"
                                         End If
                                     Else
-                                        If IsDBNull(Rs1.Fields("CST").Value) Or Rs1.Fields("CST").Value = 0 Then
+                                        If IsDBNull(Rs1.Fields("CST").Value) OrElse Rs1.Fields("CST").Value = 0 Then
                                             ENQPRT = "Y"
                                         Else
                                             ENQPRT = "N"
@@ -433,13 +435,13 @@ Partial Public Class ExpPiQtP
                                     If OptBnd1.Checked Then
                                         If Not IsDBNull(Rs1.Fields("BRAND").Value) Then
                                             Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & _
-                                                                           Trim(Rs1.Fields("MODELA").Value) & _
-                                                                           Trim(Rs1.Fields("MODELB").Value) & _
-                                                                           Trim(Rs1.Fields("YEA").Value), XFont).Width * 15
+                                                                           Trim(Rs1.Fields("MODELA").Value & "") & _
+                                                                           Trim(Rs1.Fields("MODELB").Value & "") & _
+                                                                           Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15
                                             Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & _
-                                                                            Trim(Rs1.Fields("MODELA").Value), XFont).Width * 15
-                                            Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & _
-                                                                            Trim(Rs1.Fields("YEA").Value), XFont).Width * 15
+                                                                            Trim(Rs1.Fields("MODELA").Value & ""), XFont).Width * 15
+                                            Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") & _
+                                                                            Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15
                                         Else
                                             Text64.Text = 0
                                             Text610.Text = 0
@@ -454,6 +456,8 @@ Partial Public Class ExpPiQtP
                                             Else
                                                 BndLin = 2
                                             End If
+                                        Else
+                                            BndLin = 0
                                         End If
                                     Else
                                         BndLin = 0
