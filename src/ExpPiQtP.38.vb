@@ -91,35 +91,35 @@ Partial Public Class ExpPiQtP
                 oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                 PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
             Else
-                XFont = New Font("標楷體", 13)   '讀取寬度(測試字串訂約)
-                Xsz = g.MeasureString(OURCO, XFont)
+                XFont = New Font("標楷體", 11)   '讀取寬度(測試字串訂約)
+                Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "標楷體"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                     PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
                 Else
-                    XFont = New Font("標楷體", 12)   '讀取寬度(測試字串訂約)
-                    Xsz = g.MeasureString(OURCO, XFont)
+                    XFont = New Font("標楷體", 10)   '讀取寬度(測試字串訂約)
+                    Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "標楷體"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
                         oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                         PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
                     Else
-                        XFont = New Font("標楷體", 11)   '讀取寬度(測試字串訂約)
-                        Xsz = g.MeasureString(OURCO, XFont)
+                        XFont = New Font("標楷體", 9)   '讀取寬度(測試字串訂約)
+                        Xsz = g.MeasureString(OURADD1 & OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "標楷體"
-                            oXL.Range(Range1).Font.Size = 12
+                            oXL.Range(Range1).Font.Size = 9
                             oXL.Range(Range1).RowHeight = Xsz.Height
                             oXL.Range(Range1).Value = " " & OURADD1 & OURADD2
                             PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
@@ -152,7 +152,7 @@ Partial Public Class ExpPiQtP
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
                     oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                    oXL.Range(Range1).Font.Size = 12
+                    oXL.Range(Range1).Font.Size = 11
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = "TEL:" & OURTEL & "  FAX:" & OURFAX & "  E-mail:" & OUREMAIL
                     PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
@@ -163,9 +163,9 @@ Partial Public Class ExpPiQtP
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
                         oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
-                        oXL.Range(Range1).Font.Size = 12
+                        oXL.Range(Range1).Font.Size = 10
                         oXL.Range(Range1).RowHeight = Xsz.Height
-                        oXL.Range(Range1).Value = OURTEL & "  " & OURFAX & "  " & OUREMAIL
+                        oXL.Range(Range1).Value = "TEL:" & OURTEL & "  FAX:" & OURFAX & "  E-mail:" & OUREMAIL
                         PAGEREST = PAGEREST - Xsz.Height   '頁面行高殘餘
                     Else
                         XFont = New Font("標楷體", 9)   '讀取寬度(測試字串訂約)
