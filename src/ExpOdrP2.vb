@@ -279,7 +279,7 @@ Partial Public Class ExpOdrP
                 If PAGEREST < 0 Then PAGEREST = 0
                 RowTrn = RowTrn + 1
                 Range1 = "A" & RowTrn
-                Range2 = "B" & RowTrn
+                Range2 = "C" & RowTrn
                 XFont = New Font("TIMES NEW ROMAN", 10)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
