@@ -50,12 +50,12 @@ Partial Public Class ExpOdrPrt
                         ' is filled from the box when the box holds a valid date.
                         If OptKind2.Checked = True Then
                             If Rs6.Fields("CHOS1").value = "*" Then
-                                If IsDate(Text80.Text) = True Then
+                                If MTEXT80 <> #12/30/1899# Then
                                     Rs6.Fields("ODRDTE").value = MTEXT80
                                     Rs6.Update()
                                 End If
 
-                                If IsDate(Text81.Text) = True Then
+                                If MTEXT81 <> #12/30/1899# Then
                                     Rs6.Fields("DELDTE").value = MTEXT81
                                     Rs6.Update()
                                 End If
@@ -332,7 +332,7 @@ Partial Public Class ExpOdrPrt
                 Me.Top = 0
                 Me.Left = 0
                 Me.Height = ScrRate * 6900
-                Me.Top = ScrRate * 9600
+                Me.Width = ScrRate2 * 9600
                 CmdEnd.Visible = True
                 CmdEnd.Text = "此張訂單沒有建會計檔, 請重新進入訂單列印或轉EXCEL, 於折扣選項中選 [要重算折扣], 目前請點一下這裏離開 !!"
                 CmdEnd.Top = ScrRate * 2500
