@@ -11,8 +11,8 @@ Partial Public Class ExpOdrPrt
         Rs8.Index = "CODE"
         Rs8.Seek(MFA, SeekEnum.adSeekFirstEQ)
         If Not Rs8.EOF Then
-            CSTMNAME = Trim(Rs8.Fields("NAME").Value) & " TEL:" & Trim(Rs8.Fields("TEL1").Value) & " FAX:" & Trim(Rs8.Fields("FAX1").Value)
-            MADDA = Trim(Rs8.Fields("ADD1").Value) & Trim(Rs8.Fields("ADD2").Value)
+            CSTMNAME = Trim(Rs8.Fields("NAME").Value) & " TEL:" & Trim(Convert.ToString(Rs8.Fields("TEL1").Value)) & " FAX:" & Trim(Convert.ToString(Rs8.Fields("FAX1").Value))
+            MADDA = Trim(Rs8.Fields("ADD1").Value) & Trim(Convert.ToString(Rs8.Fields("ADD2").Value))
             ' Missing currency and volume values default by Version: "RMB" and "2" for "CN", "NT$"
             ' and "1" otherwise.
             If IsDBNull(Rs8.Fields("CSTDLR").Value) Then
@@ -420,7 +420,7 @@ Partial Public Class ExpOdrPrt
                     ' Example: DifLen 14 gives EaMLen = Int(14 / 12) = 1, so the font shrinks, and
                     ' because 14 is below 15 the loop measures again.
                     If EaMLen < 20 Then
-                        FONTSZ = FONTSZ - 0.5
+                        FONTSZ = FONTSZ - 0.5 : DifLen = 0
                     Else
                         EaMLen = EaMLen
                     End If
@@ -517,7 +517,7 @@ Partial Public Class ExpOdrPrt
                                     ' DES1 is skipped here because TtlLin already starts at 1 for
                                     ' it.
                                     If J > 1 Then
-                                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                                             TtlLin = TtlLin + 1
                                         End If
                                     End If
@@ -542,6 +542,8 @@ Partial Public Class ExpOdrPrt
                                         Else
                                             BndLin = 2
                                         End If
+                                    Else
+                                        BndLin = 0
                                     End If
                                 Else
                                     BndLin = 0
@@ -671,7 +673,7 @@ Partial Public Class ExpOdrPrt
                         Me.Top = 0
                         Me.Left = 0
                         Me.Height = ScrRate * 6900
-                        Me.Top = ScrRate * 9600
+                        Me.Width = ScrRate2 * 9600
                         CloseRsConn()
                         Me.Close()
                         EXPALL.Show()
@@ -690,7 +692,7 @@ Partial Public Class ExpOdrPrt
                     Me.Top = 0
                     Me.Left = 0
                     Me.Height = ScrRate * 6900
-                    Me.Top = ScrRate * 9600
+                    Me.Width = ScrRate2 * 9600
                 End If
             Else
             End If
