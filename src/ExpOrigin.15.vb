@@ -540,7 +540,7 @@ Partial Public Class ExpOrigin
 				' amounts. Blank amount boxes were stored as 0 above, so every term in the sum is
 				' a number.
 				Rs2.Update()
-				OTAMT = Rs2.Fields("OTPIA1").Value + Rs2.Fields("OTPIA2").Value + Rs2.Fields("OTPIA3").Value + Rs2.Fields("OTPIA4").Value + Rs2.Fields("OTPIA5").Value + Rs2.Fields("OTPIA6").Value - Rs2.Fields("OTDIA1").Value + Rs2.Fields("OTDIA2").Value + Rs2.Fields("OTDIA3").Value + Rs2.Fields("OTDIA4").Value + Rs2.Fields("OTDIA5").Value + Rs2.Fields("OTDIA6").Value
+				OTAMT = Rs2.Fields("OTPIA1").Value + Rs2.Fields("OTPIA2").Value + Rs2.Fields("OTPIA3").Value + Rs2.Fields("OTPIA4").Value + Rs2.Fields("OTPIA5").Value + Rs2.Fields("OTPIA6").Value - (Rs2.Fields("OTDIA1").Value + Rs2.Fields("OTDIA2").Value + Rs2.Fields("OTDIA3").Value + Rs2.Fields("OTDIA4").Value + Rs2.Fields("OTDIA5").Value + Rs2.Fields("OTDIA6").Value)
 				' OTEXPN tests each amount separately, not OTAMT. For example, OTPIA1 = 50 with
 				' OTDIA1 = 50 gives an OTAMT of 0 but an OTEXPN of "Y".
 				If Rs2.Fields("OTPIA1").Value <> 0 Or Rs2.Fields("OTPIA2").Value <> 0 Or Rs2.Fields("OTPIA3").Value <> 0 Or Rs2.Fields("OTPIA4").Value <> 0 Or Rs2.Fields("OTPIA5").Value <> 0 Or Rs2.Fields("OTPIA6").Value <> 0 Or Rs2.Fields("OTDIA1").Value <> 0 Or Rs2.Fields("OTDIA2").Value <> 0 Or Rs2.Fields("OTDIA3").Value <> 0 Or Rs2.Fields("OTDIA4").Value <> 0 Or Rs2.Fields("OTDIA5").Value <> 0 Or Rs2.Fields("OTDIA6").Value <> 0 Then
@@ -764,7 +764,7 @@ Partial Public Class ExpOrigin
 				Rs2.Update()
 				' These are the same totals as in the bank-collection branch, read after Update
 				' from the stored amounts.
-				OTAMT = Rs2.Fields("OTPIA1").Value + Rs2.Fields("OTPIA2").Value + Rs2.Fields("OTPIA3").Value + Rs2.Fields("OTPIA4").Value + Rs2.Fields("OTPIA5").Value + Rs2.Fields("OTPIA6").Value - Rs2.Fields("OTDIA1").Value + Rs2.Fields("OTDIA2").Value + Rs2.Fields("OTDIA3").Value + Rs2.Fields("OTDIA4").Value + Rs2.Fields("OTDIA5").Value + Rs2.Fields("OTDIA6").Value
+				OTAMT = Rs2.Fields("OTPIA1").Value + Rs2.Fields("OTPIA2").Value + Rs2.Fields("OTPIA3").Value + Rs2.Fields("OTPIA4").Value + Rs2.Fields("OTPIA5").Value + Rs2.Fields("OTPIA6").Value - (Rs2.Fields("OTDIA1").Value + Rs2.Fields("OTDIA2").Value + Rs2.Fields("OTDIA3").Value + Rs2.Fields("OTDIA4").Value + Rs2.Fields("OTDIA5").Value + Rs2.Fields("OTDIA6").Value)
 				If Rs2.Fields("OTPIA1").Value <> 0 Or Rs2.Fields("OTPIA2").Value <> 0 Or Rs2.Fields("OTPIA3").Value <> 0 Or Rs2.Fields("OTPIA4").Value <> 0 Or Rs2.Fields("OTPIA5").Value <> 0 Or Rs2.Fields("OTPIA6").Value <> 0 Or Rs2.Fields("OTDIA1").Value <> 0 Or Rs2.Fields("OTDIA2").Value <> 0 Or Rs2.Fields("OTDIA3").Value <> 0 Or Rs2.Fields("OTDIA4").Value <> 0 Or Rs2.Fields("OTDIA5").Value <> 0 Or Rs2.Fields("OTDIA6").Value <> 0 Then
 					OTEXPN = "Y"
 				Else
