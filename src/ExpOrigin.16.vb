@@ -128,6 +128,7 @@ Partial Public Class ExpOrigin
                     Else
                         OURADD1 = ""
                     End If
+                    OURADD2 = ""
                     If Trim$(CType(Rs8.Fields("TEL1").Value, String)) <> "" Then
                         ' The label is added only when there is a value, so a blank phone prints
                         ' nothing rather than a bare "TEL: ". FAX and E-MAIL follow the same rule.
