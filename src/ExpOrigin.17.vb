@@ -456,23 +456,29 @@ Partial Public Class ExpOrigin
                 If e.KeyCode = Keys.Enter Then
                     If T1 < 22 Then
                         Me.Controls("Text8" & (T1 + 1)).Focus()
+                        T1 = T1 + 1
                     Else
                         Text822.Focus()
+                        T1 = 22
                     End If
                 End If
                 If e.KeyCode = Keys.Up Then
                     If T1 > 22 Then
                         Me.Controls("Text8" & (T1 - 1)).Focus()
+                        T1 = T1 - 1
                     Else
                         Text822.Focus()
+                        T1 = 22
                     End If
                 End If
 
                 If e.KeyCode = Keys.Down Then
                     If T1 < 22 Then
                         Me.Controls("Text8" & (T1 + 1)).Focus()
+                        T1 = T1 + 1
                     Else
                         Text841.Focus()
+                        T1 = 41
                     End If
                 End If
             End If
