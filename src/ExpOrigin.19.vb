@@ -339,11 +339,11 @@ Partial Public Class ExpOrigin
         Printer.DrawStyle = 0
         Rect = 1
         Pag = 1
-        Rs4.MoveFirst()
+        If Rs4.RecordCount > 0 Then Rs4.MoveFirst()
 
         Do While Rs4.EOF = False
             TtlLin = 2
-            If IsDBNull(Rs4.Fields("OTL1").Value) = False And Rs4.Fields("OTL1").Value <> "" Then
+            If IsDBNull(Rs4.Fields("OTL1").Value) = False AndAlso Rs4.Fields("OTL1").Value <> "" Then
                 ' The marker is cut to 70 characters to fit on one row.
                 OMK = Mid(Rs4.Fields("OTL1").Value, 1, 70)
             Else
