@@ -49,7 +49,7 @@ Partial Public Class ExpOrigin
                 ' A null or blank description column assigns nothing for this line.
                 If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     If xxi < TtlLin Then
-                        FLD3 = Rs4.Fields(DESVAR1)
+                        FLD3 = Rs4.Fields(DESVAR1).Value
                         FLD4 = ""
                         FLD5 = Space(6)
                         FLD6 = ""
@@ -57,7 +57,7 @@ Partial Public Class ExpOrigin
                         FLD8 = ""
                         FLD9 = ""
                     Else
-                        FLD3 = Rs4.Fields(DESVAR1)
+                        FLD3 = Rs4.Fields(DESVAR1).Value
                         FLD4 = ""
                         FLD5 = ""
                         FLD6 = ""
@@ -152,7 +152,7 @@ Partial Public Class ExpOrigin
                     DESVAR1 = "DES" & Format(xxi, "##")
                 End If
                 If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
-                    FLD3 = Rs4.Fields(DESVAR1)
+                    FLD3 = Rs4.Fields(DESVAR1).Value
                     FLD4 = ""
                     FLD5 = ""
                     FLD6 = ""
@@ -165,10 +165,10 @@ Partial Public Class ExpOrigin
                 FLD1 = ""
                 FLD2 = ""
                 If xxi = (TtlLin - BndLin) + 1 Then
-                    FLD3 = Trim(Rs4.Fields("BRAND").Value) & " " & _
-                     Trim(Rs4.Fields("MODELA").Value) & " " & _
-                     Trim(Rs4.Fields("MODELB").Value) & " " & _
-                     Trim(Rs4.Fields("YEA").Value)
+                    FLD3 = Trim(Convert.ToString(Rs4.Fields("BRAND").Value)) & " " & _
+                     Trim(Convert.ToString(Rs4.Fields("MODELA").Value)) & " " & _
+                     Trim(Convert.ToString(Rs4.Fields("MODELB").Value)) & " " & _
+                     Trim(Convert.ToString(Rs4.Fields("YEA").Value))
                     FLD4 = ""
                     FLD5 = ""
                     FLD6 = ""
@@ -177,8 +177,8 @@ Partial Public Class ExpOrigin
                     FLD9 = ""
                 End If
                 If xxi = (TtlLin - BndLin) + 2 Then
-                    FLD3 = Trim(Rs4.Fields("MODELB").Value) & " " & _
-                     Trim(Rs4.Fields("YEA").Value)
+                    FLD3 = Trim(Convert.ToString(Rs4.Fields("MODELB").Value)) & " " & _
+                     Trim(Convert.ToString(Rs4.Fields("YEA").Value))
                     FLD4 = ""
                     FLD5 = ""
                     FLD6 = ""
