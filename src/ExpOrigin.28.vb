@@ -160,7 +160,7 @@ Partial Public Class ExpOrigin
                 ' Only the first line past TtlLin - BndLin gets the brand/model text. Later lines
                 ' have only FLD1 and FLD2 cleared.
                 If xxi = TtlLin - BndLin + 1 Then
-                    FLD3 = Trim(Rs4.Fields("BRAND").Value) + " " + Trim(Rs4.Fields("MODELA").Value) + " " + Trim(Rs4.Fields("MODELB").Value) + " " + Trim(Rs4.Fields("YEA").Value)
+                    FLD3 = Trim(Convert.ToString(Rs4.Fields("BRAND").Value)) + " " + Trim(Convert.ToString(Rs4.Fields("MODELA").Value)) + " " + Trim(Convert.ToString(Rs4.Fields("MODELB").Value)) + " " + Trim(Convert.ToString(Rs4.Fields("YEA").Value))
                     FLD4 = "" : FLD5 = "" : FLD6 = ""
                     FLD7 = "" : FLD8 = "" : FLD9 = ""
                 End If
