@@ -315,13 +315,13 @@ Partial Public Class ExpOrigin
             oSheet.Range("H1").ColumnWidth = FldChr8
             oSheet.Range("I1").ColumnWidth = FldChr9
 
-            Rect = 1 : Pag = 1 : Rs4.MoveFirst()
+            Rect = 1 : Pag = 1 : If Rs4.RecordCount > 0 Then Rs4.MoveFirst()
             While Rs4.EOF = False
                 Me.Text = " 資料庫共有 " + CStr(Rs4.RecordCount) + " 筆資料,  目前轉到第  " +
                 CStr(Rs4.AbsolutePosition) + " 筆 !!      " & PAGTRN
 
                 TtlLin = 2
-                If (Not IsDBNull(Rs4!OTL1)) And Rs4!OTL1 <> "" Then
+                If (Not IsDBNull(Rs4!OTL1)) AndAlso Rs4!OTL1 <> "" Then
                     ' The banner is cut to 70 characters.
                     OMK = Mid(Rs4!OTL1, 1, 70)
                 Else
@@ -348,7 +348,7 @@ Partial Public Class ExpOrigin
                             ' strings.
                             Rs4.Fields(DESVAR1).Value = "" : Rs4.Update()
                         End If
-                        If (IsDBNull(Rs4.Fields(DESVAR1).Value) = False) And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                        If (IsDBNull(Rs4.Fields(DESVAR1).Value) = False) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If
