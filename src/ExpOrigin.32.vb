@@ -302,7 +302,7 @@ Partial Public Class ExpOrigin
         End If
         '------------------------------------------
 
-        If PAGEREST > LINH * 3.5 Then
+        If PAGEREST > LINH * 3.5 AndAlso (Trim(OMK) = "" OrElse PAGEREST > LINH * 4) Then
             ' When space remains, the order is a blank line, the wording, an optional overflow
             ' line, and a trailing blank line. The page-break branch below writes the same rows
             ' after the new title.
