@@ -740,11 +740,11 @@ Partial Public Class ExpOrigin
                 ' OpenRs4.
                 Me.Text = " *********  系統開啟檔案 [1] ************"
                 OpenRs1()
-                ' A batch whose only line has Q = 0 counts as empty, the same as nothing shipped.
-                ' This test needs Rs1 to report a real count. ADO returns -1 when the cursor
-                ' cannot tell, and then neither this test nor the "> 0" test below holds.
-                If Rs1.RecordCount = 1 And
-                Rs1.Fields("Q").Value = 0 Then
+                ' A batch with no lines, or whose only line has Q = 0, counts as empty, the same as
+                ' nothing shipped. This test needs Rs1 to report a real count. ADO returns -1 when
+                ' the cursor cannot tell, and then neither this test nor the "> 0" test below holds.
+                If Rs1.RecordCount = 0 OrElse (Rs1.RecordCount = 1 AndAlso
+                Rs1.Fields("Q").Value = 0) Then
                     MsgBox("此批裝箱單沒有任何資料 !!!!!!!")
                     ' Close does not leave the method, so the packing-list screen is opened from
                     ' here after this form closes. Cmd0Trn is set to "2" only for batches whose
