@@ -9,6 +9,12 @@ Partial Public Class ElleVanOdrp
     ''' first, even when no order matches.
     ''' </summary>
     Private Sub BtnSave_Click(sender As Object, e As EventArgs)
+        For Each k As Integer In New Integer() {5, 7, 8, 9, 10, 11}
+            If Not IsNumeric(Text3(k).Text) Then
+                Text3(k).Focus()
+                Exit Sub
+            End If
+        Next
 
         ''按存
         PanText3.Visible = False

@@ -8,6 +8,12 @@ Partial Public Class ExpOdrP
     ''' discount and remarks in the grid.
     ''' </summary>
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        For Each k As Integer In New Integer() {5, 7, 8, 9, 10, 11}
+            If Not IsNumeric(Text3(k).Text) Then
+                Text3(k).Focus()
+                Exit Sub
+            End If
+        Next
 
         ' The panel is hidden and CmdDo shown before the lookup, so this also happens when the
         ' code is not found.

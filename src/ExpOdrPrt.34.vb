@@ -11,6 +11,13 @@ Partial Public Class ExpOdrPrt
     ''' copies the discount and remark values into the current grid row.
     ''' </summary>
     Private Sub BtnSave_Click(sender As System.Object, e As System.EventArgs)
+        For Each k As Integer In New Integer() {5, 7, 8, 9, 10, 11}
+            If Not IsNumeric(Text3(k).Text) Then
+                Text3(k).Focus()
+                Exit Sub
+            End If
+        Next
+
         PanText3.Visible = False
         ' Requery comes before Seek so the search runs against current table contents. The CODE
         ' index must be set, or Seek has no key to search on.
