@@ -166,8 +166,8 @@ Partial Public Class ElleVanOdrp
         For I = 6 To 7
             Me.Controls("Label5" & CStr(I)).Visible = True
             Me.Controls("Label5" & CStr(I)).Top = CInt(Me.Top + ScrRate * 100 + ScrRate * (I - 6) * 300)
-            ' Me.Left was set to 0 above, so this is 0.
-            Me.Controls("Label5" & CStr(I)).Left = CInt(Me.Left * ScrRate2 * 100)
+            ' Me.Left was set to 0 above, so this is ScrRate2 * 100.
+            Me.Controls("Label5" & CStr(I)).Left = CInt(Me.Left + ScrRate2 * 100)
             Me.Controls("Label5" & CStr(I)).Width = CInt(ScrRate2 * 3800)
             Me.Controls("Label5" & CStr(I)).Height = CInt(ScrRate * 300)
             If I = 6 Then Me.Controls("Label5" & CStr(I)).Text = "請輸入或修改下單日期 (西元年/月/日) 格式 "
@@ -182,7 +182,7 @@ Partial Public Class ElleVanOdrp
 
 
         Label58.Visible = True
-        Label58.Left = CInt(Me.Left * ScrRate2 * 100)
+        Label58.Left = CInt(Me.Left + ScrRate2 * 100)
         ' Placed relative to Label57, so the date loop above must run first.
         Label58.Top = CInt(Label57.Top + ScrRate * 400)
         Label58.Height = CInt(ScrRate * 270)

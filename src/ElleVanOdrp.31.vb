@@ -298,7 +298,7 @@ Partial Public Class ElleVanOdrp
         End If
 
         ' A click on column 2 toggles ODRLANG between "EN" and blank for that factory.
-        If DGd3.CurrentCell.ColumnIndex = 2 Then
+        If DGd3.CurrentCell.ColumnIndex = 2 AndAlso e.RowIndex >= 0 Then
 
             EE = DGd3(0, DGd3.CurrentRow.Index).Value
 

@@ -161,7 +161,7 @@ Partial Public Class ExpOdrP
         For T1 = 6 To 7
             Controls("Label5" & T1).Visible = True
             Controls("Label5" & T1).Top = Me.Top + ScrRate * 100 + ScrRate * (T1 - 6) * 300
-            Controls("Label5" & T1).Left = Me.Left * ScrRate2 * 100
+            Controls("Label5" & T1).Left = Me.Left + ScrRate2 * 100
             Controls("Label5" & T1).Width = ScrRate2 * 3800
             Controls("Label5" & T1).Height = ScrRate * 300
             If T1 = 6 Then
@@ -179,7 +179,7 @@ Partial Public Class ExpOdrP
         Next
 
         Label58.Visible = True
-        Label58.Left = Me.Left * ScrRate2 * 100
+        Label58.Left = Me.Left + ScrRate2 * 100
         ' Mark headers are placed relative to Label57, so the date rows above must be laid out
         ' first.
         Label58.Top = Label57.Top + ScrRate * 400
