@@ -514,6 +514,8 @@ SKBAND:
                                     Else
                                         BndLin = 2
                                     End If
+                                Else
+                                    BndLin = 0
                                 End If
                             Else
                                 BndLin = 0

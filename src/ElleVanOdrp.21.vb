@@ -69,11 +69,10 @@ Partial Public Class ElleVanOdrp
                 PicFileName = PicName2 & ".JPG"
                 HavePic = "Y"
             End If
-            ' Rs29 and Conn29 are closed only on this branch, when a record was found.
-            Rs29.Close()
-            Conn29.Close()
-            RsOp29 = "N"
         End If
+        Rs29.Close()
+        Conn29.Close()
+        RsOp29 = "N"
 
         '-------------------------- TOTAL AMOUNT
         If PAGEREST > LINH * 1.5 Then

@@ -28,8 +28,7 @@ Partial Public Class ElleVanOdrp
         Rs29.Requery()
         Rs29.Index = "PICNAME"
         Rs29.Seek("ODRENSIGN", SeekEnum.adSeekFirstEQ)
-        ' When no record matches, EOF is true. HavePic then stays "", no signature is placed, and
-        ' Rs29 and Conn29 are not closed in this method.
+        ' When no record matches, EOF is true. HavePic then stays "" and no signature is placed.
         If Not Rs29.EOF Then
             LogoName = Trim(Rs29.Fields("PICNAME").Value)
             PicRateW = Rs29.Fields("PICERATEWIDTH").Value
@@ -49,12 +48,10 @@ Partial Public Class ElleVanOdrp
                 PicFileName = "C:\TOPEXP\ODRENSIGN.JPG"
                 HavePic = "Y"
             End If
-            ' Rs29 and Conn29 are closed, and RsOp29 is set to "N", only on the path where the
-            ' record was found.
-            Rs29.Close()
-            Conn29.Close()
-            RsOp29 = "N"
         End If
+        Rs29.Close()
+        Conn29.Close()
+        RsOp29 = "N"
         'ODR Amount
         If PAGEREST > LINH * 1.5 Then
             XFont = New Drawing.Font("TIMES NEW ROMAN", 11)

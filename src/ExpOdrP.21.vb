@@ -941,10 +941,10 @@ Partial Public Class ExpOdrP
                     HavePic = "Y"
                 End If
             Next
-            Rs29.Close()
-            Conn29.Close()
-            RsOp29 = "N"
         End If
+        Rs29.Close()
+        Conn29.Close()
+        RsOp29 = "N"
 
         OTAMT = Math.Round(TAMT * (ZZD / 100), 0)
         TaxAmt = Math.Round(((TAMT - OTAMT) * (CDbl(Text431.Text) / 100)) * CDbl(Text432.Text), 0)

@@ -44,13 +44,10 @@ Partial Public Class ExpOdrP
                 PicFileName = "C:\JALMETRO\ODRENSIGN.JPG"
                 HavePic = "Y"
             End If
-            ' Every field has been copied into variables before the recordset and connection are
-            ' closed. The picture block at the end reads only those variables. RsOp29 is set to
-            ' "N" together with the Close calls, on this path only.
-            Rs29.Close()
-            Conn29.Close()
-            RsOp29 = "N"
         End If
+        Rs29.Close()
+        Conn29.Close()
+        RsOp29 = "N"
         ' Needs more than 1.5 line heights left (over 22.5 with LINH 15), not just one, before
         ' writing here. The rule, total and mark rows below use the looser "more than LINH" test.
         If PAGEREST > LINH * 1.5 Then
