@@ -14,6 +14,7 @@ Partial Public Class ElleVanOdrp
         ' is built.
         oXL = New Excel.Application
         ExcelVer = oXL.Version
+        oXL.Quit()
         oXL = Nothing
  
         ' FSTPRT is "Y" here, so the check below passes. It is checked again for every row.
@@ -74,7 +75,7 @@ Partial Public Class ElleVanOdrp
                                 Text70.Text = "0"
                             End If
 
-                            If IsDBNull(Rs6.Fields("DSCNTAMT").Value) = False And Rs6.Fields("DSCNTAMT").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("DSCNTAMT").Value) = False AndAlso Rs6.Fields("DSCNTAMT").Value <> 0 Then
                                 Text71.Text = Trim(Format(Rs6.Fields("DSCNTAMT").Value, "##,###,##0.00"))
                                 OTAMT = Rs6.Fields("DSCNTAMT").Value
                             Else
@@ -91,7 +92,7 @@ Partial Public Class ElleVanOdrp
                                 PPINO = PINO
                             End If
 
-                            If IsDBNull(Rs6.Fields("UNPCNT").Value) = False And Rs6.Fields("UNPCNT").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("UNPCNT").Value) = False AndAlso Rs6.Fields("UNPCNT").Value <> 0 Then
                                 Text431.Text = Rs6.Fields("UNPCNT").Value
                                 Text831.Text = Trim(Format(Rs6.Fields("UNPCNT").Value, "###.##")) & "%"
                             Else
@@ -99,7 +100,7 @@ Partial Public Class ElleVanOdrp
                                 Text831.Text = ""
                             End If
 
-                            If IsDBNull(Rs6.Fields("TAXPCNT").Value) = False And Rs6.Fields("TAXPCNT").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("TAXPCNT").Value) = False AndAlso Rs6.Fields("TAXPCNT").Value <> 0 Then
                                 Text432.Text = Rs6.Fields("TAXPCNT").Value
                                 ' Tax always shows three decimals: 5 becomes "5.000".
                                 Text832.Text = Trim(Format(Rs6.Fields("TAXPCNT").Value, "##0.000"))
@@ -114,7 +115,7 @@ Partial Public Class ElleVanOdrp
                                 Text833.Text = ""
                             End If
 
-                            If IsDBNull(Rs6.Fields("OTINA").Value) = False And Rs6.Fields("OTINA").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("OTINA").Value) = False AndAlso Rs6.Fields("OTINA").Value <> 0 Then
                                 Text434.Text = Rs6.Fields("OTINA").Value
                                 Text834.Text = Trim(Format(Rs6.Fields("OTINA").Value, "##,###,##0.00"))
                             Else
@@ -128,7 +129,7 @@ Partial Public Class ElleVanOdrp
                                 Text835.Text = ""
                             End If
 
-                            If IsDBNull(Rs6.Fields("OTINB").Value) = False And Rs6.Fields("OTINB").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("OTINB").Value) = False AndAlso Rs6.Fields("OTINB").Value <> 0 Then
                                 Text436.Text = Rs6.Fields("OTINB").Value
                                 Text836.Text = Trim(Format(Rs6.Fields("OTINB").Value, "##,###,##0.00"))
                             Else
@@ -142,7 +143,7 @@ Partial Public Class ElleVanOdrp
                                 Text837.Text = ""
                             End If
 
-                            If IsDBNull(Rs6.Fields("OTOUTA").Value) = False And Rs6.Fields("OTOUTA").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("OTOUTA").Value) = False AndAlso Rs6.Fields("OTOUTA").Value <> 0 Then
                                 Text438.Text = Rs6.Fields("OTOUTA").Value
                                 Text838.Text = Trim(Format(Rs6.Fields("OTOUTA").Value, "##,###,##0.00"))
                             Else
@@ -157,7 +158,7 @@ Partial Public Class ElleVanOdrp
                                 Text839.Text = ""
                             End If
 
-                            If IsDBNull(Rs6.Fields("OTOUTB").Value) = False And Rs6.Fields("OTOUTB").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("OTOUTB").Value) = False AndAlso Rs6.Fields("OTOUTB").Value <> 0 Then
                                 Text440.Text = Rs6.Fields("OTOUTB").Value
                                 Text840.Text = Trim(Format(Rs6.Fields("OTOUTB").Value, "##,###,##0.00"))
                             Else
@@ -165,7 +166,7 @@ Partial Public Class ElleVanOdrp
                                 Text840.Text = "0"
                             End If
 
-                            If IsDBNull(Rs6.Fields("ADVAMT").Value) = False And Rs6.Fields("ADVAMT").Value <> 0 Then
+                            If IsDBNull(Rs6.Fields("ADVAMT").Value) = False AndAlso Rs6.Fields("ADVAMT").Value <> 0 Then
                                 Text441.Text = Rs6.Fields("ADVAMT").Value
                                 Text841.Text = Trim(Format(Rs6.Fields("ADVAMT").Value, "##,###,##0.00"))
                             Else
