@@ -142,15 +142,15 @@ Partial Public Class ElleVanOdrp
 
                 If PicrateH < 1 And PicRateW < 1 Then
                     If PicRateW >= PicrateH Then
-                        ' Both sides already fit, so both rates become the larger of the two
-                        ' ratios and the proportions are kept. Example: a 90 by 44 point
+                        ' Both sides already fit, so both sides scale by 1 / the larger of the
+                        ' two ratios and the proportions are kept. Example: a 90 by 44 point
                         ' picture gives PicRateW 0.501 and PicrateH 0.498, so both become
-                        ' 0.501 and the picture is drawn about 45.1 by 22.1 points.
-                        PicrateH = PicRateW
-                        PicRateW = PicRateW
+                        ' 1 / 0.501 and the picture is drawn about 179.6 by 87.8 points.
+                        PicrateH = 1 / PicRateW
+                        PicRateW = 1 / PicRateW
                     Else
-                        PicrateH = PicrateH
-                        PicRateW = PicrateH
+                        PicRateW = 1 / PicrateH
+                        PicrateH = 1 / PicrateH
                     End If
                 ElseIf PicrateH < 1 And PicRateW > 1 Then
                     ' Width does not fit but height does: both sides scale by 1 / PicRateW and
@@ -204,11 +204,11 @@ Partial Public Class ElleVanOdrp
 
                     If PicrateH < 1 And PicRateW < 1 Then
                         If PicRateW >= PicrateH Then
-                            PicrateH = PicRateW
-                            PicRateW = PicRateW
+                            PicrateH = 1 / PicRateW
+                            PicRateW = 1 / PicRateW
                         Else
-                            PicrateH = PicrateH
-                            PicRateW = PicrateH
+                            PicRateW = 1 / PicrateH
+                            PicrateH = 1 / PicrateH
                         End If
                     ElseIf PicrateH < 1 And PicRateW > 1 Then
                         PicrateH = 1 / PicRateW
@@ -241,11 +241,11 @@ Partial Public Class ElleVanOdrp
 
                         If PicrateH < 1 And PicRateW < 1 Then
                             If PicRateW >= PicrateH Then
-                                PicrateH = PicRateW
-                                PicRateW = PicRateW
+                                PicrateH = 1 / PicRateW
+                                PicRateW = 1 / PicRateW
                             Else
-                                PicrateH = PicrateH
-                                PicRateW = PicrateH
+                                PicRateW = 1 / PicrateH
+                                PicrateH = 1 / PicrateH
                             End If
                         ElseIf PicrateH < 1 And PicRateW > 1 Then
                             PicrateH = 1 / PicRateW

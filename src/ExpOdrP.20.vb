@@ -120,13 +120,13 @@ Partial Public Class ExpOdrP
                 ' means that side already fits.
                 PicrateH = PicHeight / ((LinhTwip * 5) / 20)
                 PicRateW = PicWidth / 179.55
-                ' When both sides fit, both factors take the larger of the two ratios, so width
+                ' When both sides fit, both factors take 1 / the larger of the two ratios, so width
                 ' and height are scaled by the same amount.
                 If PicrateH < 1 And PicRateW < 1 Then
                     If PicRateW >= PicrateH Then
-                        PicrateH = PicRateW : PicRateW = PicRateW
+                        PicrateH = 1 / PicRateW : PicRateW = 1 / PicRateW
                     Else
-                        PicrateH = PicrateH : PicRateW = PicrateH
+                        PicRateW = 1 / PicrateH : PicrateH = 1 / PicrateH
                     End If
                 Else
                     ' This branch runs when only the width overflows. The width becomes 0.95 *
@@ -183,9 +183,9 @@ Partial Public Class ExpOdrP
                     PicRateW = PicWidth / 179.55
                     If PicrateH < 1 And PicRateW < 1 Then
                         If PicRateW >= PicrateH Then
-                            PicrateH = PicRateW : PicRateW = PicRateW
+                            PicrateH = 1 / PicRateW : PicRateW = 1 / PicRateW
                         Else
-                            PicrateH = PicrateH : PicRateW = PicrateH
+                            PicRateW = 1 / PicrateH : PicrateH = 1 / PicrateH
                         End If
                     Else
                         If PicrateH < 1 And PicRateW > 1 Then
@@ -220,9 +220,9 @@ Partial Public Class ExpOdrP
                         PicRateW = PicWidth / 179.55
                         If PicrateH < 1 And PicRateW < 1 Then
                             If PicRateW >= PicrateH Then
-                                PicrateH = PicRateW : PicRateW = PicRateW
+                                PicrateH = 1 / PicRateW : PicRateW = 1 / PicRateW
                             Else
-                                PicrateH = PicrateH : PicRateW = PicrateH
+                                PicRateW = 1 / PicrateH : PicrateH = 1 / PicrateH
                             End If
                         Else
                             If PicrateH < 1 And PicRateW > 1 Then

@@ -54,12 +54,12 @@ Partial Public Class ExpPkInvP
 
         If PicrateH < 1 And PicRateW < 1 Then
             If PicRateW >= PicrateH Then
-                PicrateH = PicRateW
-                PicRateW = PicRateW
+                PicrateH = 1 / PicRateW
+                PicRateW = 1 / PicRateW
 
             Else
-                PicrateH = PicrateH
-                PicRateW = PicrateH
+                PicRateW = 1 / PicrateH
+                PicrateH = 1 / PicrateH
 
             End If
         Else

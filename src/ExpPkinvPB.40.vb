@@ -39,11 +39,11 @@ Partial Public Class ExpPkinvPB
         ' inverse of the larger ratio, and one side loses a further 5%.
         If PicrateH < 1 And PicRateW < 1 Then
             If PicRateW >= PicrateH Then
-                PicrateH = PicRateW
-                PicRateW = PicRateW
+                PicrateH = 1 / PicRateW
+                PicRateW = 1 / PicRateW
             Else
-                PicrateH = PicrateH
-                PicRateW = PicrateH
+                PicRateW = 1 / PicrateH
+                PicrateH = 1 / PicrateH
             End If
         ElseIf PicrateH < 1 And PicRateW > 1 Then
             PicrateH = 1 / PicRateW
