@@ -165,7 +165,7 @@ Partial Public Class ExpPiQtPrt
                             ExpTableStru.Fld2Nbr = "NUM4"
                         Else
                             If Trim(Mid(FLD3, 1, 3)) = "000" Then
-                                ExpTableStru.Fld2Nbr = "NUM5"
+                                ExpTableStru.Fld2Nbr = "NUM3"
                             Else
                                 If Trim(Mid(FLD3, 1, 2)) = "00" Then
                                     ExpTableStru.Fld2Nbr = "NUM2"
@@ -191,7 +191,7 @@ Partial Public Class ExpPiQtPrt
                             ExpTableStru.Fld3Nbr = "NUM4"
                         Else
                             If Trim(Mid(FLD4, 1, 3)) = "000" Then
-                                ExpTableStru.Fld3Nbr = "NUM5"
+                                ExpTableStru.Fld3Nbr = "NUM3"
                             Else
                                 If Trim(Mid(FLD4, 1, 2)) = "00" Then
                                     ExpTableStru.Fld3Nbr = "NUM2"
@@ -499,7 +499,7 @@ Partial Public Class ExpPiQtPrt
                             ExpTableStru.Fld2Nbr = "NUM4"
                         Else
                             If Trim(Mid(FLD3, 1, 3)) = "000" Then
-                                ExpTableStru.Fld2Nbr = "NUM5"
+                                ExpTableStru.Fld2Nbr = "NUM3"
                             Else
                                 If Trim(Mid(FLD3, 1, 2)) = "00" Then
                                     ExpTableStru.Fld2Nbr = "NUM2"
@@ -524,7 +524,7 @@ Partial Public Class ExpPiQtPrt
                             ExpTableStru.Fld3Nbr = "NUM4"
                         Else
                             If Trim(Mid(FLD4, 1, 3)) = "000" Then
-                                ExpTableStru.Fld3Nbr = "NUM5"
+                                ExpTableStru.Fld3Nbr = "NUM3"
                             Else
                                 If Trim(Mid(FLD4, 1, 2)) = "00" Then
                                     ExpTableStru.Fld3Nbr = "NUM2"

@@ -87,7 +87,7 @@ Partial Public Class ExpPiQtPrt
           ExpTableStru.Fld2Nbr = "NUM4" '--APP
         Else
           If Trim(Mid(FLD2, 1, 3)) = "000" Then
-            ExpTableStru.Fld2Nbr = "NUM5" '--APP
+            ExpTableStru.Fld2Nbr = "NUM3" '--APP
           Else
             If Trim(Mid(FLD2, 1, 2)) = "00" Then
               ExpTableStru.Fld2Nbr = "NUM2" '--APP
@@ -113,7 +113,7 @@ Partial Public Class ExpPiQtPrt
           ExpTableStru.Fld3Nbr = "NUM4" '--APP
         Else
           If Trim(Mid(FLD3, 1, 3)) = "000" Then
-            ExpTableStru.Fld3Nbr = "NUM5" '--APP
+            ExpTableStru.Fld3Nbr = "NUM3" '--APP
           Else
             If Trim(Mid(FLD3, 1, 2)) = "00" Then
               ExpTableStru.Fld3Nbr = "NUM2" '--APP

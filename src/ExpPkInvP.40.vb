@@ -142,7 +142,7 @@ Partial Public Class ExpPkInvP
                         ExpTableStru.Fld2Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD7, 1, 3)) = "000" Then
-                            ExpTableStru.Fld2Nbr = "NUM5"
+                            ExpTableStru.Fld2Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD7, 1, 2)) = "00" Then
                                 ExpTableStru.Fld2Nbr = "NUM2"
@@ -171,7 +171,7 @@ Partial Public Class ExpPkInvP
                         ExpTableStru.Fld3Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD8, 1, 3)) = "000" Then
-                            ExpTableStru.Fld3Nbr = "NUM5"
+                            ExpTableStru.Fld3Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD8, 1, 2)) = "00" Then
                                 ExpTableStru.Fld3Nbr = "NUM2"

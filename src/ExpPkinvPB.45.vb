@@ -181,7 +181,7 @@ Partial Public Class ExpPkinvPB
                         Fld2Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD7, 1, 3)) = "000" Then
-                            Fld2Nbr = "NUM5"
+                            Fld2Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD7, 1, 2)) = "00" Then
                                 Fld2Nbr = "NUM2"
@@ -208,7 +208,7 @@ Partial Public Class ExpPkinvPB
                         Fld3Nbr = "NUM4"
                     Else
                         If Trim(Mid(FLD8, 1, 3)) = "000" Then
-                            Fld3Nbr = "NUM5"
+                            Fld3Nbr = "NUM3"
                         Else
                             If Trim(Mid(FLD8, 1, 2)) = "00" Then
                                 Fld3Nbr = "NUM2"
