@@ -116,7 +116,7 @@ r1:
                                 FLD8 = ""
                             Else
                                 If ProSinMdl01.CaseType = "ST" Then
-                                    If Rs1.Fields("PICST").Value <> 0 Then
+                                    If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                         ' Decimal choice: OptDci0 gives none, OptDci1 one, OptDci3
                                         ' three, OptDci4 four, and anything else two. For 3.14159
                                         ' these give "3", "3.1", "3.142", "3.1416" and "3.14". The
@@ -137,7 +137,7 @@ r1:
                                         FLD8 = ""
                                     End If
                                 Else
-                                    If Rs1.Fields("CST").Value <> 0 Then
+                                    If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                         If OptDci0.Checked Then
                                             FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                         ElseIf OptDci1.Checked Then
@@ -213,7 +213,7 @@ r1:
                                 FLD8 = ""
                             Else
                                 If ProSinMdl01.CaseType = "ST" Then
-                                    If Rs1.Fields("PICST").Value <> 0 Then
+                                    If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                         If OptDci0.Checked Then
                                             FLD8 = Format(Rs1.Fields("PICST").Value, "##########")
                                         ElseIf OptDci1.Checked Then
@@ -229,7 +229,7 @@ r1:
                                         FLD8 = ""
                                     End If
                                 Else
-                                    If Rs1.Fields("CST").Value <> 0 Then
+                                    If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                         If OptDci0.Checked Then
                                             FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                         ElseIf OptDci1.Checked Then
@@ -293,7 +293,7 @@ RP2:
                     ' quantity, price and packing. For example, TtlLin 4 with BndLin 1 gives
                     ' description rows 1 to 3 and the brand line on row 4.
                     If BndLin = 1 Then
-                        FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                        FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "") & " " & Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
                         If OptPSRec2.Checked Then
                             FLD5 = ""
                         Else
@@ -305,7 +305,7 @@ RP2:
                             FLD8 = ""
                         Else
                             If ProSinMdl01.CaseType = "ST" Then
-                                If Rs1.Fields("PICST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("PICST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -321,7 +321,7 @@ RP2:
                                     FLD8 = ""
                                 End If
                             Else
-                                If Rs1.Fields("CST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -348,14 +348,14 @@ RP2:
                     ' BndLin 2 splits the text: brand and MODELA go on this row, and MODELB and
                     ' year go on the next row, which carries the totals.
                     If BndLin = 2 Then
-                        FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value)
+                        FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "")
                     End If
                 End If
                 ' Reached only when BndLin is 2 or more, since xxi never passes TtlLin. With
                 ' TtlLin 5 and BndLin 2 this is row 5, after description rows 1 to 3 and brand row
                 ' 4.
                 If xxi = (TtlLin - BndLin + 2) Then
-                    FLD4 = Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                    FLD4 = Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
                     If OptPSRec2.Checked Then
                         FLD5 = ""
                     Else
@@ -366,7 +366,7 @@ RP2:
                     If CSTPON = "B" Then
                         FLD8 = ""
                     Else
-                        If Rs1.Fields("CST").Value <> 0 Then
+                        If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                             If OptDci0.Checked Then
                                 FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                             ElseIf OptDci1.Checked Then
@@ -591,7 +591,7 @@ r1BB:
                             FLD8 = ""
                         Else
                             If ProSinMdl01.CaseType = "ST" Then
-                                If Rs1.Fields("PICST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("PICST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -607,7 +607,7 @@ r1BB:
                                     FLD8 = ""
                                 End If
                             Else
-                                If Rs1.Fields("CST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -675,7 +675,7 @@ r1BB:
                             FLD8 = ""
                         Else
                             If ProSinMdl01.CaseType = "ST" Then
-                                If Rs1.Fields("PICST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("PICST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -691,7 +691,7 @@ r1BB:
                                     FLD8 = ""
                                 End If
                             Else
-                                If Rs1.Fields("CST").Value <> 0 Then
+                                If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                     If OptDci0.Checked Then
                                         FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                     ElseIf OptDci1.Checked Then
@@ -748,7 +748,7 @@ RP2T:
                 ' The brand rows follow the same split as the looped path: one combined line for
                 ' BndLin 1, and for BndLin 2 brand with MODELA, then MODELB with year.
                 If BndLin = 1 Then
-                    FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                    FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "") & " " & Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
                     If OptPSRec2.Checked Then
                         FLD5 = ""
                     Else
@@ -760,7 +760,7 @@ RP2T:
                         FLD8 = ""
                     Else
                         If ProSinMdl01.CaseType = "ST" Then
-                            If Rs1.Fields("PICST").Value <> 0 Then
+                            If Not IsDBNull(Rs1.Fields("PICST").Value) AndAlso Rs1.Fields("PICST").Value <> 0 Then
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs1.Fields("PICST").Value, "##########")
                                 ElseIf OptDci1.Checked Then
@@ -776,7 +776,7 @@ RP2T:
                                 FLD8 = ""
                             End If
                         Else
-                            If Rs1.Fields("CST").Value <> 0 Then
+                            If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                                 If OptDci0.Checked Then
                                     FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                                 ElseIf OptDci1.Checked Then
@@ -801,11 +801,11 @@ RP2T:
                     End If
                 End If
                 If BndLin = 2 Then
-                    FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value)
+                    FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "")
                 End If
             End If
             If xxi = (TtlLin - BndLin + 2) Then
-                FLD4 = Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                FLD4 = Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
                 If OptPSRec2.Checked Then
                     FLD5 = ""
                 Else
@@ -816,7 +816,7 @@ RP2T:
                 If CSTPON = "B" Then
                     FLD8 = ""
                 Else
-                    If Rs1.Fields("CST").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
                         If OptDci0.Checked Then
                             FLD8 = Format(Rs1.Fields("CST").Value, "##########")
                         ElseIf OptDci1.Checked Then
