@@ -337,7 +337,7 @@ Partial Public Class ExpPiQtPrt
             CmdAray2.Top = Text188.Top + ScrRate * 290
             CmdAray2.Height = ScrRate * 300
             CmdAray2.Width = ScrRate2 * 4800
-            CmdAray2.Left = ScrRate2 * 6400
+            CmdAray2.Left = ScrRate2 * 4800
             CmdAray2.Text = "點這裏一下回上一頁"
             '----------------------------
             Text169.Focus()

@@ -130,6 +130,7 @@ Partial Public Class ExpPkInvP
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD1, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
@@ -179,6 +180,7 @@ Partial Public Class ExpPkInvP
                         XFont = New Font("TIMES NEW ROMAN", 9)
                         Xsz = g.MeasureString(OURADD2, XFont)
                         If Xsz.Width <= 718.2 Then
+                            oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
                             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
                             oXL.Range(Range1).Font.Size = 9
