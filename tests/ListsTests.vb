@@ -1323,4 +1323,35 @@ Public Class ListsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub C07_SecondDealOnASharedCompanyNumber_KeepsItsNewPrice()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Dim docs = {New String() {"P001", "A-100", "2.5", "B-200", "10"}, New String() {"P002", "B-200", "9.9"}}
+            For Each doc In docs
+                t.Click(exp.CmdPiA0)
+                Dim f = t.Forms.ExpPiQtStm
+                f.Text30.Text = doc(0) : f.Text31.Text = "ACME"
+                t.Click(f.Cmd010)
+                f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+                t.Click(f.Cmd010)
+                For i = 1 To doc.Length - 1 Step 2
+                    f.TxtNbr0.Text = doc(i)
+                    t.Key(f.TxtNbr0, Keys.PageDown)
+                    t.Click(f.CmdHiLowRtn)
+                    f.Text11.Text = "X-1"                             ' both items share one company number
+                    f.Text18.Text = "10" : f.Text19.Text = "PCS" : f.Text111.Text = doc(i + 1) : f.Text120.Text = "ITEM " & doc(i)
+                    f.Text112.Text = "MEGA" : f.Text114.Text = "1"
+                    t.Click(f.Cmd120)
+                Next
+                f.TxtNbr0.Text = ""
+                t.Key(f.TxtNbr0, Keys.PageDown)
+            Next
+            PrintOrders(t, exp, "P001")
+            PrintOrders(t, exp, "P002")
+            Dim pup = TestSupport.Rows(OCstmDir & "ACME.MDB", "SELECT * FROM TABLE1").ToDictionary(Function(r) CStr(r("NBR")), Function(r) CDbl(r("PUP")))
+            Assert.Equal(9.9, pup("B-200"))                           ' the item just dealt keeps its new price
+        End Using
+    End Sub
+
 End Class

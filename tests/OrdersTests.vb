@@ -126,6 +126,59 @@ Public Class OrdersTests
         End Using
     End Sub
 
+    ' O01 with whole-number prices: a factory cost below one half prints as 0 and the order still prints.
+    <Fact>
+    Public Sub O01_WholeNumberPriceBelowOneHalf()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdPiA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "P001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            f.TxtNbr0.Text = "A-100"
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            t.Click(f.CmdHiLowRtn)
+            f.Text18.Text = "100" : f.Text19.Text = "PCS" : f.Text111.Text = "1" : f.Text120.Text = "RED WIDGET" : f.Text112.Text = "F01" : f.Text114.Text = "0.4"
+            t.Click(f.Cmd120)
+            f.TxtNbr0.Text = ""
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            t.Click(exp.CmdOdrA0)
+            Dim o = t.Forms.ExpOdrPrt
+            RowClick(o.DGd1, 0)
+            t.Click(o.CmdPrtSend)
+            t.Click(o.CmdToWord)
+            o.OptDci0.Checked = True
+            t.Answers.Enqueue("OK")
+            t.Click(o.CmdDo)
+            Dim f01 = File.ReadAllText(t.FilePath("PRINT001.txt"))
+            Assert.Contains("text=""A-100""", f01) : Assert.Contains("text=""0""", f01)
+        End Using
+    End Sub
+
+    ' O01: a discount box left empty is not saved into the numeric DSCNT column; the panel stays open until a number is typed.
+    <Fact>
+    Public Sub O01_EmptyDiscountBoxIsNotSaved()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            t.Click(exp.CmdOdrA0)
+            Dim o = t.Forms.ExpOdrPrt
+            RowClick(o.DGd1, 0)
+            t.Click(o.CmdPrtSend)
+            t.Click(o.CmdToWord)
+            CellClick(o.DGd3, 0, 0)
+            o.PanText3.Controls("Text7").Text = ""
+            t.Click(o.PanText3.Controls("BtnSave"))
+            Assert.True(o.PanText3.Visible)
+            o.PanText3.Controls("Text7").Text = "10"
+            t.Click(o.PanText3.Controls("BtnSave"))
+            Assert.False(o.PanText3.Visible)
+            Assert.Equal("10", CStr(o.DGd3.Item(4, 0).Value))
+        End Using
+    End Sub
+
     ' O02: CmdOdrA1 -> ExpOdrP (ODPRNT), F02 marked for an English order; and for the ELLEVAN build -> ElleVanOdrp:
     ' a workbook per factory.
     <Fact>

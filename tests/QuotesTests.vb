@@ -326,6 +326,26 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' P14 with the freight box left blank (rate box filled): the margin sheet is still made, freight counted as 0.
+    <Fact>
+    Public Sub P14_BlankFreight_StillMakesTheSheet()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd05)
+            Dim p = t.Forms.ExpPiQtP
+            p.OptDocKind6.Checked = True
+            t.Click(p.CmdDocKind)
+            If p.CmdPrtSend.Visible Then t.Click(p.CmdPrtSend)
+            p.Text51.Text = ""
+            t.Click(p.CmdDo)
+            Assert.Contains("官式發票成本利潤分析表", BookText(t.FilePath("C:\EXCEL-PFT\P001.XLSX")))
+            t.Click(p.CmdEnd)
+        End Using
+    End Sub
+
     ' A customer's workbook: item number, description, quantity, unit, price; no title row.
     Private Shared Function CustomerBook(ByVal t As TestSupport, Optional ByVal lines As Integer = 2) As String
         Dim p = t.FilePath("ACME-ORDER.xlsx")

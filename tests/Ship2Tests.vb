@@ -435,6 +435,21 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' Deductions are taken off the total all together: 830 - 10 - 20 (OTAMT added the second to sixth deductions).
+    <Fact>
+    Public Sub L08_JalrinexExcelSubtractsEveryDeduction()
+        Using t = Start(Combined())
+            Dim f = OpenCombination(t, t.LoginExp())
+            t.Click(f.Cmd017)
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend)
+            o.Text893.Text = "DISCOUNT" : o.Text894.Text = "10"
+            o.Text895.Text = "COMMISSION" : o.Text896.Text = "20"
+            t.Click(o.CmdAray0)
+            AssertHasAll(SheetText(OpenSheet(o)), "FINAL TOTAL:  FOB TAIWAN........  US$800.00")
+        End Using
+    End Sub
+
     ' A CMBMORE file from before OLN21 to OLN50 were added (新增 20050712) is upgraded when the combined shipment opens it,
     ' so the JALRINEX export can save those lines (AdoCmbMore had no upgrade step for them).
     <Fact>
@@ -516,6 +531,27 @@ Public Class Ship2Tests
             t.Click(o.CmdAray0)
             Dim row = Rows(t, OperDir & "PIMORE2.MDB", "PIRECORD").Single(Function(r) CStr(r("PINUMBER")) = "P001")
             Assert.Equal({"KAOHSIUNG", "HONG KONG"}, {CStr(row("B4TO2")), CStr(row("AFTO2"))})
+        End Using
+    End Sub
+
+    ' 開始轉EXCEL(套用國泰): the Cathay sheet insures the invoice value plus the percentage, 830 + 20 % = 996.
+    <Fact>
+    Public Sub L10_CathayInsuranceSheetAddsThePercentage_Rt()
+        Using t = Start(Combined())
+            Dim exp = t.LoginExp()
+            CaseType = "RT"
+            Dim xl As New Excel.Application()
+            xl.Workbooks.Add().SaveAs(t.FilePath(DistDir & "SHIPPING\BLANKINSU.XLSX"))
+            t.Click(exp.CmdPkg2A4)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd05)
+            ClickRow(t, f.DGd1, "P001")
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend)
+            o.Text813.Text = "830" : o.Text814.Text = "20"
+            t.Click(o.CmdAray4)
+            Dim sheet = xl.Workbooks.Open(t.FilePath("C:\EXCELINSU\" & ExpTableStru.PKTRN & ExpTableStru.PINO & ".XLSX")).Worksheets(1)
+            Assert.Equal("996.00", CStr(sheet.Range("O14").Value))
         End Using
     End Sub
 
