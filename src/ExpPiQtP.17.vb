@@ -79,6 +79,7 @@ Partial Public Class ExpPiQtP
         oXL.Range(RANGE1).RowHeight = LINH
         ' OptWord1 picks the DES fields, otherwise the DESP fields. Every row of the entry makes
         ' the same choice, so one entry never mixes the two sets.
+        If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
         If OptWord1.Checked Then
             ' The description goes into the cell's note, not its value; column B gets no value in
             ' this method.
@@ -154,6 +155,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                     End If
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES2").Value)
                     Else
@@ -191,6 +193,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                     End If
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES3").Value)
                     Else
@@ -225,6 +228,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                     End If
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES4").Value)
                     Else
@@ -259,6 +263,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                     End If
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES5").Value)
                     Else
@@ -293,6 +298,7 @@ Partial Public Class ExpPiQtP
                         oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
                     End If
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES6").Value)
                     Else
@@ -322,6 +328,7 @@ Partial Public Class ExpPiQtP
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES7").Value)
                     Else
@@ -349,6 +356,7 @@ Partial Public Class ExpPiQtP
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES8").Value)
                     Else
@@ -376,6 +384,7 @@ Partial Public Class ExpPiQtP
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES9").Value)
                     Else
@@ -404,6 +413,7 @@ Partial Public Class ExpPiQtP
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).Cells.Borders(XlBordersIndex.xlEdgeLeft).LineStyle = Excel.XlLineStyle.xlContinuous
                     oXL.Range(RANGE1).RowHeight = LINH
+                    If oXL.Range(Range1).Comment Is Nothing Then oXL.Range(Range1).AddComment()
                     If OptWord1.Checked Then
                         oXL.Range(Range1).Comment.Text(Text:=Rs1.Fields("DES10").Value)
                     Else

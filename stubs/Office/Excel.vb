@@ -650,12 +650,20 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>The note of the top-left cell (made on first use).</summary>
+        ''' <summary>The note of the top-left cell; Nothing until AddComment makes one.</summary>
         Public ReadOnly Property Comment As Comment
             Get
+                If GetProp("Comment") Is Nothing Then Return Nothing
                 Return New Comment(New Range(_sheet, Row1, Col1, Row1, Col1))
             End Get
         End Property
+
+        ''' <summary>Gives the top-left cell an empty note.</summary>
+        Public Function AddComment() As Comment
+            Dim cell As New Range(_sheet, Row1, Col1, Row1, Col1)
+            cell.SetProp("Comment", "")
+            Return New Comment(cell)
+        End Function
     End Class
 
     <DefaultMember("Item")>
