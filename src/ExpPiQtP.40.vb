@@ -33,8 +33,8 @@ Partial Public Class ExpPiQtP
             ' final height comes from the last column that assigns one.
             oXL.Range(Range1).RowHeight = g.MeasureString("序號", XFont).Height * 1.6
             oXL.Range(Range1).Value = "序號"
-        ElseIf FldChr1 >= g.MeasureString("Rec", XFont).Width * 15 / 129.17118 Then
-            oXL.Range(Range1).RowHeight = g.MeasureString("Rec", XFont).Height * 1.6
+        ElseIf FldChr1 >= g.MeasureString("Rec.", XFont).Width * 15 / 129.17118 Then
+            oXL.Range(Range1).RowHeight = g.MeasureString("Rec.", XFont).Height * 1.6
             oXL.Range(Range1).Value = "Rec."
         Else
             oXL.Range(Range1).RowHeight = g.MeasureString("#", XFont).Height * 1.6
@@ -169,7 +169,7 @@ Partial Public Class ExpPiQtP
             oXL.Range(Range1).Value = "產品說明"
         Else
             XFont = New Font("標楷體", FONTSZ)
-            Xsz = g.MeasureString("品    明", XFont)
+            Xsz = g.MeasureString("品   名", XFont)
             If FldChr4 >= Xsz.Width * 15 / 129.17118 Then
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = "品   名"
@@ -256,7 +256,7 @@ Partial Public Class ExpPiQtP
         oXL.Range(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
         XFont = New Font("標楷體", FONTSZ)
-        Xsz = g.MeasureString("包裝/材積NW/GW", XFont)
+        Xsz = g.MeasureString("包裝/材積/NW/GW", XFont)
         If FldChr9 + FldChr10 >= Xsz.Width * 15 / 129.17118 Then
             oXL.Range(Range1).RowHeight = Xsz.Height
             oXL.Range(Range1).Value = "包裝/材積/NW/GW"
