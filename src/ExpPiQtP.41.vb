@@ -247,7 +247,7 @@ Partial Public Class ExpPiQtP
 
         CmdReturn.Visible = True
         If MAUT = "3" Or MAUT = "4" Then
-            CmdPrtSend.Top = CmdPrtSend.Top
+            CmdReturn.Top = CmdPrtSend.Top
         Else
         End If
         CmdReturn.Left = FramPrtKind.Left + CmdPrtSend.Width + CmdPrtMore.Width
