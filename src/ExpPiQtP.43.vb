@@ -121,7 +121,7 @@ Partial Public Class ExpPiQtP
                     ElseIf MCAC = "1" Then
                         MQUP = System.Math.Round(MPIC / MQRAT * (1 + MPFT / 100), 5)
                     ElseIf MCAC = "4" Then
-                        MQUP = System.Math.Round((MPIC / MQRAT + MFRT * MMEA) * (1 - MPFT / 100 - MINS), 5)
+                        MQUP = System.Math.Round((MPIC / MQRAT + MFRT * MMEA) / (1 - MPFT / 100 - MINS), 5)
                     ElseIf MCAC = "3" Then
                         ' MPFT is a percentage but MINS is used as a plain fraction. With cost 10,
                         ' MFRT 2, MEA 1.5, MPFT 20 and MINS 0.011, this gives (10 + 3) * 1.2 *
@@ -303,11 +303,11 @@ Partial Public Class ExpPiQtP
                     ' Brand and model text under 240 fits on one line. Longer text is split into
                     ' BRAND+MODELA and MODELB+YEA, and the wider half sets column E.
                     If Not IsDBNull(Rs1.Fields("BRAND").Value) Or Not IsDBNull(Rs1.Fields("MODELA").Value) Then
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value) & Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELA").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & Trim(Convert.ToString(Rs1.Fields("YEA").Value)), XFont)
                         Text65.Text = Xsz.Width * 15
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELA").Value)), XFont)
                         Text619.Text = Xsz.Width * 15
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & Trim(Convert.ToString(Rs1.Fields("YEA").Value)), XFont)
                         Text620.Text = Xsz.Width * 15
                     Else
                         Text65.Text = 0
@@ -332,9 +332,9 @@ Partial Public Class ExpPiQtP
                 If CDbl(Text66.Text) > FldLen6 Then FldLen6 = CDbl(Text66.Text)
                 ' The pack column is measured only when both QNTY and PACK are present and
                 ' non-zero.
-                If Not IsDBNull(Rs1.Fields("QNTY").Value) And _
-                   Not IsDBNull(Rs1.Fields("PACK").Value) And _
-                               Rs1.Fields("QNTY").Value <> 0 And _
+                If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso _
+                   Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso _
+                               Rs1.Fields("QNTY").Value <> 0 AndAlso _
                                 Rs1.Fields("PACK").Value <> 0 Then
                     Xsz = g.MeasureString(Format(Rs1.Fields("QNTY").Value, "#####") & "/" & _
                                  Format(Rs1.Fields("PACK").Value, "#0.0##"), XFont)
@@ -361,10 +361,10 @@ Partial Public Class ExpPiQtP
                        FldLen6 + FldLen7 + FldLen8 + FldLen9 + FldLen10 + _
                        FldLen11
             ' The spare width is left over from 11400 after the columns and a 32 reserve. Example:
-            ' a 9000 total gives (11400 - 9000 - 32) / 15 = 157.87, and a value below 1.6 shrinks
+            ' a 9000 total gives (11400 - 9000 - 32) / 15 = 157.87, and a value below 1 shrinks
             ' the font instead.
             DifLen = (11400 - TtlWidth - 32) / 15
-            If DifLen >= 1.6 Then
+            If DifLen >= 1 Then
                 If OptNbr10.Checked = False And OptNbr0.Checked = False And _
                    OptNbr1.Checked = False And OptNbr2.Checked = False And _
                    OptNbr3.Checked = False Then
@@ -496,7 +496,7 @@ Partial Public Class ExpPiQtP
                 ElseIf MCAC = "1" Then
                     MQUP = System.Math.Round(MPIC / MQRAT * (1 + MPFT / 100), 5)
                 ElseIf MCAC = "4" Then
-                    MQUP = System.Math.Round((MPIC / MQRAT + MFRT * MMEA) * (1 - MPFT / 100 - MINS), 5)
+                    MQUP = System.Math.Round((MPIC / MQRAT + MFRT * MMEA) / (1 - MPFT / 100 - MINS), 5)
                 ElseIf MCAC = "3" Then
                     MQUP = System.Math.Round((MPIC / MQRAT + MFRT * MMEA) * (1 + MPFT / 100) * (1 + MINS), 5)
                 Else
@@ -563,7 +563,7 @@ Partial Public Class ExpPiQtP
             For xx = 1 To 10
                 DESVAR1 = "DESP" & Format(xx, "##")
                 If xx > 1 Then
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And _
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso _
                        Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         TtlLin = TtlLin + 1
                     End If
@@ -571,11 +571,11 @@ Partial Public Class ExpPiQtP
             Next xx
             If OptBnd1.Checked = True Then
                 If Not IsDBNull(Rs1.Fields("BRAND").Value) Then
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value) & Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELA").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & Trim(Convert.ToString(Rs1.Fields("YEA").Value)), XFont)
                     Text65.Text = Xsz.Width * 15
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & Trim(Convert.ToString(Rs1.Fields("MODELA").Value)), XFont)
                     Text619.Text = Xsz.Width * 15
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & Trim(Convert.ToString(Rs1.Fields("YEA").Value)), XFont)
                     Text620.Text = Xsz.Width * 15
                 Else
                     Text65.Text = 0
@@ -590,6 +590,8 @@ Partial Public Class ExpPiQtP
                     Else
                         BndLin = 2
                     End If
+                Else
+                    BndLin = 0
                 End If
             Else
                 BndLin = 0
