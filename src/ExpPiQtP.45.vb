@@ -110,14 +110,14 @@ Partial Public Class ExpPiQtP
             NBRATLE1 = "REFER P/I NO."
             NBRATLE2 = "Refer P/I"
             NBRATLE3 = "P/I No."
-            NBRBTLE1 = "REFER MAKER NO>"
+            NBRBTLE1 = "REFER MAKER NO."
             NBRBTLE2 = "Refer Maker"
             NBRBTLE3 = "Maker No."
         ElseIf OptNbr7.Checked = True Then
             NBRATLE1 = "REFER OEM NO."
             NBRATLE2 = "Refer Oem"
             NBRATLE3 = "Oem No."
-            NBRBTLE1 = "REFER OUR NO>"
+            NBRBTLE1 = "REFER OUR NO."
             NBRBTLE2 = "Refer Our"
             NBRBTLE3 = "Our No."
         ElseIf OptNbr8.Checked = True Then
