@@ -140,7 +140,7 @@ Partial Public Class ExpPiQtP
                 FLD6 = Rs1.Fields("FCTY").Value
                 ' Prints quantity over pack only when both are nonzero. For example, QNTY 12 and
                 ' PACK 3 give "12/3.0", and PACK 2.5 gives "12/2.5".
-                If IsDBNull(Rs1.Fields("QNTY").Value) = False And Rs1.Fields("QNTY").Value <> 0 And IsDBNull(Rs1.Fields("PACK").Value) = False And Rs1.Fields("PACK").Value <> 0 Then
+                If IsDBNull(Rs1.Fields("QNTY").Value) = False AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso IsDBNull(Rs1.Fields("PACK").Value) = False AndAlso Rs1.Fields("PACK").Value <> 0 Then
                     FLD7 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.0##")
                 Else
                     FLD7 = ""
@@ -171,7 +171,7 @@ Partial Public Class ExpPiQtP
                 DESVAR1 = "DESP" & Format(xxi, "##")
                 ' An empty or null DESPn clears columns A to D only. FLD5 to FLD11 stay as the
                 ' previous call left them.
-                If IsDBNull(Rs1.Fields(DESVAR1).Value) = False And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     If xxi < TtlLin Then
                         FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD6 = ""
@@ -183,7 +183,7 @@ Partial Public Class ExpPiQtP
                     Else
                         FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD6 = Rs1.Fields("FCTY").Value
-                        If IsDBNull(Rs1.Fields("QNTY").Value) = False And Rs1.Fields("QNTY").Value <> 0 And IsDBNull(Rs1.Fields("PACK").Value) = False And Rs1.Fields("PACK").Value <> 0 Then
+                        If IsDBNull(Rs1.Fields("QNTY").Value) = False AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso IsDBNull(Rs1.Fields("PACK").Value) = False AndAlso Rs1.Fields("PACK").Value <> 0 Then
                             FLD7 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.0##")
                         Else
                             FLD7 = ""
@@ -205,7 +205,7 @@ Partial Public Class ExpPiQtP
                 FLD3 = ""
                 FLD4 = ""
                 DESVAR1 = "DESP" & Format(xxi, "##")
-                If IsDBNull(Rs1.Fields(DESVAR1).Value) = False And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If IsDBNull(Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                     FLD6 = ""
                     FLD7 = ""
@@ -227,10 +227,10 @@ Partial Public Class ExpPiQtP
                     ' One brand row puts brand, both models and year on one line, and it is the
                     ' item's last row, so prices go here too.
                     If BndLin = 1 Then
-                        FLD5 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " _
-                        & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                        FLD5 = Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & " " & Trim(Convert.ToString(Rs1.Fields("MODELA").Value)) & " " _
+                        & Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & " " & Trim(Convert.ToString(Rs1.Fields("YEA").Value))
                         FLD6 = Rs1.Fields("FCTY").Value
-                        If IsDBNull(Rs1.Fields("QNTY").Value) = False And Rs1.Fields("QNTY").Value <> 0 And IsDBNull(Rs1.Fields("PACK").Value) = False And Rs1.Fields("PACK").Value <> 0 Then
+                        If IsDBNull(Rs1.Fields("QNTY").Value) = False AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso IsDBNull(Rs1.Fields("PACK").Value) = False AndAlso Rs1.Fields("PACK").Value <> 0 Then
                             FLD7 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.0##")
                         Else
                             FLD7 = ""
@@ -243,7 +243,7 @@ Partial Public Class ExpPiQtP
                     ' Two brand rows split the text. This first row has brand and MODELA without
                     ' prices.
                     If BndLin = 2 Then
-                        FLD5 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value)
+                        FLD5 = Trim(Convert.ToString(Rs1.Fields("BRAND").Value)) & " " & Trim(Convert.ToString(Rs1.Fields("MODELA").Value))
                         FLD6 = ""
                         FLD7 = ""
                         FLD8 = ""
@@ -255,9 +255,9 @@ Partial Public Class ExpPiQtP
                 ' The second brand row is the item's last row and takes MODELB, year and the
                 ' prices.
                 If xxi = (TtlLin - BndLin) + 2 Then
-                    FLD5 = Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+                    FLD5 = Trim(Convert.ToString(Rs1.Fields("MODELB").Value)) & " " & Trim(Convert.ToString(Rs1.Fields("YEA").Value))
                     FLD6 = Rs1.Fields("FCTY").Value
-                    If IsDBNull(Rs1.Fields("QNTY").Value) = False And Rs1.Fields("QNTY").Value <> 0 And IsDBNull(Rs1.Fields("PACK").Value) = False And Rs1.Fields("PACK").Value <> 0 Then
+                    If IsDBNull(Rs1.Fields("QNTY").Value) = False AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso IsDBNull(Rs1.Fields("PACK").Value) = False AndAlso Rs1.Fields("PACK").Value <> 0 Then
                         FLD7 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.0##")
                     Else
                         FLD7 = ""
