@@ -79,7 +79,10 @@ Partial Public Class ExpPiQtP
         Dim I As Double
         ' Repeats the measuring pass until DifLen is 1 or more.
         While DifLen < 1
+            XFont = New System.Drawing.Font(FONTNME, FONTSZ)
             BTL1WIDTH = 0
+            FldLen10 = 0
+            FldLen11 = 0
             FldLen1 = 0
             FldLen2 = 0
             FldLen3 = 0
@@ -326,6 +329,7 @@ Partial Public Class ExpPiQtP
                     FONTNME = "SMALL FONTS"
                 End If
                 FONTSZ = FONTSZ - 1
+                DifLen = 70 / 75
             End If
         End While
         ' Each Excel column width is its measured width plus one equal share EaMLen.
@@ -340,7 +344,7 @@ Partial Public Class ExpPiQtP
         FldChr4 = FldLen4 + EaMLen 'QTY
         FldChr5 = FldLen5 + EaMLen 'MEA
         FldChr6 = FldLen6 + EaMLen 'BLANK SPACE
-        FldChr7 = FldLen9 + EaMLen 'NW RATE
+        FldChr7 = FldLen7 + EaMLen 'NW RATE
         FldChr8 = FldLen8 + EaMLen ' GW/1 CTN
         FldChr9 = FldLen9 + EaMLen 'CFT 
         FldChr10 = FldLen10 + EaMLen 'TOTAL NW
@@ -519,6 +523,7 @@ Partial Public Class ExpPiQtP
             oBook.SaveAs("C:\EXCEL-MEA\" & PINO & ".XLS")
         End If
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
         Call ControlHide()
         CmdEnd.Visible = True
