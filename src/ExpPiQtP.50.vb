@@ -259,6 +259,7 @@ Partial Public Class ExpPiQtP
             Else
                 ' Below 9 points the face switches to SMALL FONTS. The font is rebuilt only while
                 ' the size stays above 0.
+                EaMLen = 0
                 If FONTSZ <= 8 Then FONTNME = "SMALL FONTS"
                 FONTSZ = FONTSZ - 1
                 If FONTSZ > 0 Then XFont = New System.Drawing.Font(FONTNME, FONTSZ)
@@ -479,6 +480,7 @@ Partial Public Class ExpPiQtP
         End If
 
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
         '-----------------------------------------------------------------------
         ControlHide()
