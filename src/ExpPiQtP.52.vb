@@ -146,12 +146,12 @@ Partial Public Class ExpPiQtP
             oXL(Range1).Cells.Borders(9).LineStyle = 9
             oXL(Range1).Cells.Borders(8).LineStyle = 9
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
-            Xsz = g.MeasureString(NBRATLE1, XFont)
+            Xsz = g.MeasureString(NBRBTLE1, XFont)
             If FldChr3 >= Xsz.Height Then
                 oXL(Range1).RowHeight = Xsz.Height
                 oXL(Range1).Value = NBRBTLE1
             Else
-                Xsz = g.MeasureString(NBRATLE2, XFont)
+                Xsz = g.MeasureString(NBRBTLE2, XFont)
                 If FldChr3 >= Xsz.Height Then
                     oXL(Range1).RowHeight = Xsz.Height
                     oXL(Range1).Value = NBRBTLE2
