@@ -174,12 +174,12 @@ Partial Public Class ExpPiQtP
             oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.Constants.xlNone
 
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
-            Xsz = g.MeasureString(NBRATLE1, XFont)
+            Xsz = g.MeasureString(NBRBTLE1, XFont)
             If FldChr3 >= Xsz.Height Then
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = NBRBTLE1
             Else
-                Xsz = g.MeasureString(NBRATLE2, XFont)
+                Xsz = g.MeasureString(NBRBTLE2, XFont)
                 If FldChr3 >= Xsz.Height Then
                     oXL.Range(Range1).RowHeight = Xsz.Height
                     oXL.Range(Range1).Value = NBRBTLE2
@@ -397,7 +397,7 @@ Partial Public Class ExpPiQtP
             oXL.Range(Range1).RowHeight = Xsz.Height
             oXL.Range(Range1).Value = "S. TOTAL/GW"
         Else
-            Xsz = g.MeasureString("S.TOTAL/NW", XFont)
+            Xsz = g.MeasureString("S.TOTAL/GW", XFont)
             If FldChr11 >= Xsz.Height Then
                 oXL.Range(Range1).RowHeight = Xsz.Height
                 oXL.Range(Range1).Value = "S.TOTAL/GW"
