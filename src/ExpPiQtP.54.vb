@@ -104,7 +104,7 @@ ZZZ:
                 Fld2Nbr = "NUM4"
 
             ElseIf Trim(Mid(FLD2, 1, 3)) = "000" Then
-                Fld2Nbr = "NUM5"
+                Fld2Nbr = "NUM3"
 
             ElseIf Trim(Mid(FLD2, 1, 2)) = "00" Then
                 Fld2Nbr = "NUM2"
@@ -135,7 +135,7 @@ ZZZ:
                 Fld3Nbr = "NUM4"
 
             ElseIf Trim(Mid(FLD3, 1, 3)) = "000" Then
-                Fld3Nbr = "NUM5"
+                Fld3Nbr = "NUM3"
 
             ElseIf Trim(Mid(FLD3, 1, 2)) = "00" Then
                 Fld3Nbr = "NUM2"
@@ -170,7 +170,7 @@ ZZZ:
 
             ' A null or zero PACK or QNTY leaves the cell empty and the total unchanged, which
             ' also keeps zero out of the divisor.
-            If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                 ' Line share is PACK / QNTY * QTY, with PACK rounded to two decimals and QNTY to a
                 ' whole number before dividing. For example, PACK 0.36, QNTY 12 and QTY 30 give
                 ' 0.03 * 30 = "0.90". Column F shows PACK to three decimals, so the cell and this
@@ -183,14 +183,14 @@ ZZZ:
                 FLD9 = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("NW").Value) And Rs1.Fields("NW").Value <> 0 And Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("NW").Value) AndAlso Rs1.Fields("NW").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 Then
                 FLD10 = Microsoft.VisualBasic.Format((Microsoft.VisualBasic.Format(Rs1.Fields("NW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
                 TTNW = Microsoft.VisualBasic.Format(TTNW + ((Microsoft.VisualBasic.Format(Rs1.Fields("NW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
             Else
                 FLD10 = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("GW").Value) And Rs1.Fields("GW").Value <> 0 And Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("GW").Value) AndAlso Rs1.Fields("GW").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 Then
                 FLD11 = Microsoft.VisualBasic.Format((Microsoft.VisualBasic.Format(Rs1.Fields("GW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value, "###,##0.00")
                 TTGW = Microsoft.VisualBasic.Format(TTGW + ((Microsoft.VisualBasic.Format(Rs1.Fields("GW").Value, "##0.00") / Microsoft.VisualBasic.Format(Rs1.Fields("QNTY").Value, "#####")) * Rs1.Fields("QTY").Value), "###,##0.00")
             Else
