@@ -608,7 +608,7 @@ Partial Public Class ExpPiQtP
                 Next X
                 If PRTFORM = "CNPIEXCEL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "PIFBND" _
                 Or PRTFORM = "PIENQEXCEL" Or PRTFORM = "PIPFTEXCEL" Or PRTFORM = "PIMEAGW" _
-                Or PRTFORM = "PIPICTURE" Or PRTFORM = "QTBIG" Or PRTFORM = "QTCATALOG" Then
+                Or PRTFORM = "PIPICTURE" Or PRTFORM = "PIBIG" Then
                     If PRTFORM = "PIMEAGW" Then
                         OptPrtKind0.Text = "印材積重量表"
                     Else
