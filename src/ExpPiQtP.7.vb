@@ -209,13 +209,13 @@ Partial Public Class ExpPiQtP
         End If
     End Sub
 
-    Private Sub OptBnd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptBnd2.Click
-        OptBnd2.Checked = True
+    Private Sub OptBnd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptBnd1.Click
+        OptBnd1.Checked = True
         OptBnd2.Checked = False
     End Sub
     Private Sub OptBnd2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptBnd2.Click
         OptBnd2.Checked = True
-        OptBnd2.Checked = False
+        OptBnd1.Checked = False
     End Sub
     Private Sub OptKind1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptKind1.Click
         OptKind1.Checked = True
@@ -239,7 +239,7 @@ Partial Public Class ExpPiQtP
             AAAA = "請於下列方塊中輸入 UNDER VALUE 的 % ! 如 80, 12.5...ETC.  0 代表依照自己一項一項輸入的價錢 !! 不會做任何運算 !!!!"
             Dim BBBB As Object = "列印 UNDER VALUE PROFORMA INVOICE 資料表", CCCC As Object = ""
             ' The dialog position is scaled by ScrRate and ScrRate2, like the rest of the layout.
-            Dim DDDD As Object = InputBox(AAAA, BBBB, CCCC, QuareTecMdl01.ScrRate * 2500, QuareTecMdl01.ScrRate2 * 2500)
+            Dim DDDD As Object = InputBox(AAAA, BBBB, CCCC, QuareTecMdl01.ScrRate2 * 2500, QuareTecMdl01.ScrRate * 2500)
             If Trim(DDDD) = "" Then
                 PCNT = 0
             Else
