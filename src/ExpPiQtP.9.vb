@@ -557,11 +557,12 @@ Partial Public Class ExpPiQtP
                             End If
                         Next
 
-                        ' On failure, focus goes to the first amount line, Text111. T1 is left
-                        ' unchanged there.
+                        ' On failure, focus goes to the first amount line, Text111, and T1 is
+                        ' set to match it.
                         If ChkNumeric1 = "N" Then
                             MsgBox("金額的地方要輸數字 !!!")
                             Text111.Focus()
+                            T1 = 11
                         Else
                             ' PircdChg is reached only after every amount field has passed.
                             T1 = 0
@@ -610,7 +611,9 @@ Partial Public Class ExpPiQtP
                     If ChkNumeric1 = "N" Then
                         MsgBox("金額的地方要輸數字 !!!")
                         Text111.Focus()
+                        T1 = 11
                     Else
+                        Text10.Focus()
                         T1 = 0
                     End If
                 End If
@@ -676,7 +679,7 @@ Partial Public Class ExpPiQtP
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    If T1 > 47 Then
+                    If T1 > 29 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
@@ -737,7 +740,7 @@ Partial Public Class ExpPiQtP
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    If T1 > 67 Then
+                    If T1 > 49 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
@@ -796,7 +799,7 @@ Partial Public Class ExpPiQtP
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    If T1 > 87 Then
+                    If T1 > 69 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
