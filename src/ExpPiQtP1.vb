@@ -81,7 +81,7 @@ Partial Public Class ExpPiQtP
             ElseIf Trim(Mid$(FLD2, 1, 4)) = "0000" Then
                 ExpTableStru.Fld2Nbr = "NUM4"
             ElseIf Trim(Mid$(FLD2, 1, 3)) = "000" Then
-                ExpTableStru.Fld2Nbr = "NUM5"
+                ExpTableStru.Fld2Nbr = "NUM3"
             ElseIf Trim(Mid$(FLD2, 1, 2)) = "00" Then
                 ExpTableStru.Fld2Nbr = "NUM2"
             ElseIf Trim(Mid$(FLD2, 1, 1)) = "0" Then
@@ -99,7 +99,7 @@ Partial Public Class ExpPiQtP
             ElseIf Trim(Mid$(FLD3, 1, 4)) = "0000" Then
                 ExpTableStru.Fld3Nbr = "NUM4"
             ElseIf Trim(Mid$(FLD3, 1, 3)) = "000" Then
-                ExpTableStru.Fld3Nbr = "NUM5"
+                ExpTableStru.Fld3Nbr = "NUM3"
             ElseIf Trim(Mid$(FLD3, 1, 2)) = "00" Then
                 ExpTableStru.Fld3Nbr = "NUM2"
             ElseIf Trim(Mid$(FLD3, 1, 1)) = "0" Then
