@@ -297,6 +297,7 @@ Partial Public Class ExpPiQtPrt
                 MsgBox("這張 PI 或 報價單都沒有工廠代碼, 無法詢價 !!!")
                 ControlHide()
                 PrtDocKind()
+                Exit Sub
             End If
         End If
         '--------------------------------------------------------
