@@ -221,12 +221,6 @@ Partial Public Class ExpPiQtPrt
                     Rs12.Close()
                     RsOp12 = "N"
                 End If
-                OURCO = ""
-                OURADD1 = ""
-                OURADD2 = ""
-                OURTEL = ""
-                OURFAX = ""
-                OUREMAIL = ""
                 SignJpgName = ""
                 If ExpTableStru.PRTFORM = "PICPI" Or ExpTableStru.PRTFORM = "PICQT" Then
 
