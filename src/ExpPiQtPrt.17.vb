@@ -36,7 +36,7 @@ Partial Public Class ExpPiQtPrt
                 PicWidth = oImage.Width * 15
                 ' The BMP branch offsets the picture by PicLeft. The PNG and JPG branches scale it
                 ' by the stored width and height rates instead.
-                Printer.PaintPicture(oImage, 400, 350, 400 + PicLeft * 15 + PicWidth, 350 + PicHeight)
+                Printer.PaintPicture(oImage, 400 + PicLeft * 15, 350, PicWidth, PicHeight)
             Else
                 If Trim(Dir("C:\TOPEXP\CompanyLogo.png")) <> "" Then
                     Dim oImage As New System.Drawing.Bitmap("C:\TOPEXP\CompanyLogo.png")
@@ -431,7 +431,7 @@ Partial Public Class ExpPiQtPrt
                     Printer.Print("YOUR ORDER NO.: " & ExpTableStru.MCSODR)
                 End If
                 Printer.CurrentX = 11173 - (g.MeasureString("YOUR ORDER NO.: " & (ExpTableStru.MCSODR), XFont).Width * 15) - 545
-                CX = Printer.CurrentX + (g.MeasureString("YOUR ORDER NO: ", XFont).Width * 15)
+                CX = Printer.CurrentX + (g.MeasureString("YOUR ORDER NO.: ", XFont).Width * 15)
                 TX = CX + (g.MeasureString(ExpTableStru.MCSODR, XFont).Width * 15) + 200
                 If TOPRINT = "Y" Then
                     Printer.Line(CX, CY + 230, TX, CY + 230)
@@ -707,7 +707,7 @@ Partial Public Class ExpPiQtPrt
                 Printer.CurrentX = 300 + (10773 - g.MeasureString(PIQTTLE, XFont).Width * 15) / 2
                 Printer.CurrentY = CY
                 CX = Printer.CurrentX - 80
-                TX = CX + g.MeasureString(PIQTTLE, XFont).Height * 15 + 100
+                TX = CX + g.MeasureString(PIQTTLE, XFont).Width * 15 + 100
                 If TOPRINT = "Y" Then
                     Printer.Line(CX, CY, TX, CY)
                 End If
