@@ -40,17 +40,21 @@ Partial Public Class ExpPiQtPrt
         End If
         PicHeight = TmpPic.Height * 15
         PicWidth = TmpPic.Width * 15
-        PicrateH = (PicHeight / (LinhTwip * 8)) * NewLinH
-        ' In that example both scales are 0.625, drawing 1875 x 937.5 twips.
-        PicRateW = (PicWidth / (CacalWidth / 2)) * NewLinH
+        If NewLinH >= 1 Then
+            PicrateH = (CacalWidth / 2) / PicWidth
+        Else
+            PicrateH = (LinhTwip * 8) / PicHeight
+        End If
+        ' In that example both scales are 1.6, drawing 4800 x 2400 twips.
+        PicRateW = PicrateH
         TopSpace = TopLine + ((LinhTwip * 8 - PicHeight * PicrateH) / 2)
         If TopSpace < 5 Then TopSpace = 0
-        ' Centres within half of CacalWidth after a fixed offset: 5386.5 + (4800 - 1875)/2 = 6849.
+        ' Centres within half of CacalWidth after a fixed offset: 5386.5 + (4800 - 4800)/2 = 5386.5.
         ' Offsets under 5 twips become 0.
         LeftSpace = 5386.5 + ((CacalWidth / 2 - PicWidth * PicRateW) / 2)
         If LeftSpace < 5 Then LeftSpace = 0
         Printer.CurrentX = LeftSpace
-        Printer.CurrentY = OldCY
+        Printer.CurrentY = OldCY + TopSpace
         Printer.PaintPicture(TmpPic, Printer.CurrentX, Printer.CurrentY, TmpPic.Width * 15 * PicRateW, TmpPic.Height * 15 * PicrateH)
 
     End Sub
