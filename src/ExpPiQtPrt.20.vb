@@ -142,7 +142,7 @@ Partial Public Class ExpPiQtPrt
                     XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                     OMK = "TOTAL:  " & ExpTableStru.MPTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00")
                     Printer.CurrentX = FldPnt8 - EaMLen - 2 - (g.MeasureString(OMK, XFont).Width * 15)
-                    Printer.CurrentY = CY + 30
+                    Printer.CurrentY = CY + 50
                     If TOPRINT = "Y" Then Printer.Print("TOTAL:  " & ExpTableStru.MPTERM & ".......  " & ExpTableStru.MDLR & Format(TAMT, "##,###,##0.00"))
                 End If
 
@@ -151,11 +151,11 @@ Partial Public Class ExpPiQtPrt
             End If
 
             ' Charge rows keep the label in Text15..Text110 and the amount six controls on, so G19
-            ' = 5 pairs Text15 with Text111. A row with a blank label is skipped. A filled label
-            ' with a blank or non-numeric amount makes CDbl throw.
+            ' = 5 pairs Text15 with Text111. A row with a blank label is skipped. A blank amount
+            ' (a stored 0 shows as spaces) prints as 0.00; a non-numeric amount makes CDbl throw.
             For G19 = 5 To 10
                 If Trim(Me.Controls.Item("Text1" & G19).Text) <> "" Then
-                    VOTP1 = Trim(Me.Controls.Item("Text1" & G19).Text & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls.Item("Text1" & (G19 + 6)).Text), "##,###,##0.00")))
+                    VOTP1 = Trim(Me.Controls.Item("Text1" & G19).Text & "..... + " & ExpTableStru.MDLR & Trim(Format(If(Trim(Me.Controls.Item("Text1" & (G19 + 6)).Text) = "", 0, CDbl(Me.Controls.Item("Text1" & (G19 + 6)).Text)), "##,###,##0.00")))
 
                     XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                     ' VOTP1 holds the widest charge or discount line, so the rule above the final
@@ -188,6 +188,8 @@ Partial Public Class ExpPiQtPrt
                                 TOPRINT = "Y"
                             End If
                         End If
+                        CX = 300
+                        CY = 400
                         MTIT = "2"
                         Call EngTitle()
                         XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
@@ -205,7 +207,7 @@ Partial Public Class ExpPiQtPrt
             For G19 = 17 To 22
                 If Trim(Me.Controls.Item("Text1" & G19).Text) <> "" Then
                     XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
-                    VOTP1 = Trim(Me.Controls.Item("Text1" & G19).Text & "..... - " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls.Item("Text1" & (G19 + 6)).Text), "##,###,##0.00")))
+                    VOTP1 = Trim(Me.Controls.Item("Text1" & G19).Text & "..... - " & ExpTableStru.MDLR & Trim(Format(If(Trim(Me.Controls.Item("Text1" & (G19 + 6)).Text) = "", 0, CDbl(Me.Controls.Item("Text1" & (G19 + 6)).Text)), "##,###,##0.00")))
 
                     If g.MeasureString(VOTP1, XFont).Width * 15 > VMAXLENG Then VMAXLENG = g.MeasureString(VOTP1, XFont).Width * 15
 
@@ -235,6 +237,8 @@ Partial Public Class ExpPiQtPrt
                             End If
                         End If
 
+                        CX = 300
+                        CY = 400
                         MTIT = "2"
                         Call EngTitle()
 
@@ -434,6 +438,8 @@ Partial Public Class ExpPiQtPrt
                             TOPRINT = "Y"
                         End If
                     End If
+                    CX = 300
+                    CY = 400
                     MTIT = "2"
                     Call EngTitle()
 
@@ -497,6 +503,8 @@ Partial Public Class ExpPiQtPrt
                                 TOPRINT = "Y"
                             End If
                         End If
+                        CX = 300
+                        CY = 400
                         MTIT = "2"
                         Call EngTitle()
                         XFont = New Drawing.Font("TIMES NEW ROMAN", FONTSZ)
@@ -561,30 +569,28 @@ Partial Public Class ExpPiQtPrt
                             TOPRINT = "Y"
                         End If
                     End If
+                    CX = 300
+                    CY = 400
                     MTIT = "2"
                     Call EngTitle()
 
                     Printer.FontName = "TIMES NEW ROMAN"
                     Printer.CurrentX = FldPnt1
                     Printer.CurrentY = CY
-                    ' On this break the heading and its spacing are only added while TOPRINT is
-                    ' "Y".
-                    If TOPRINT = "Y" Then
-
-                        Printer.CurrentX = FldPnt1
-                        Printer.CurrentY = CY + (LINH * 0.1)
-                        If TOPRINT = "Y" Then Printer.Print("")
-                        PAGEREST = PAGEREST - LINH - (LINH * 0.1)
-                        CY = CY + LINH + (LINH * 0.1)
-                        Printer.CurrentX = FldPnt1
-                        Printer.CurrentY = CY
-                        Printer.FontUnderline = True
-                        If TOPRINT = "Y" Then Printer.Print("REMARKS")
-                        Printer.FontUnderline = False
-                        PAGEREST = PAGEREST - LINH
-                        CY = CY + LINH
-
-                    End If
+                    ' On this break the heading's spacing is reserved whether or not the page
+                    ' prints.
+                    Printer.CurrentX = FldPnt1
+                    Printer.CurrentY = CY + (LINH * 0.1)
+                    If TOPRINT = "Y" Then Printer.Print("")
+                    PAGEREST = PAGEREST - LINH - (LINH * 0.1)
+                    CY = CY + LINH + (LINH * 0.1)
+                    Printer.CurrentX = FldPnt1
+                    Printer.CurrentY = CY
+                    Printer.FontUnderline = True
+                    If TOPRINT = "Y" Then Printer.Print("REMARKS")
+                    Printer.FontUnderline = False
+                    PAGEREST = PAGEREST - LINH
+                    CY = CY + LINH
                     PAGEREST = PAGEREST - LINH
                     CY = CY + LINH
                 End If
@@ -623,6 +629,8 @@ Partial Public Class ExpPiQtPrt
                                 TOPRINT = "Y"
                             End If
                         End If
+                        CX = 300
+                        CY = 400
                         MTIT = "2"
                         Call EngTitle()
 
