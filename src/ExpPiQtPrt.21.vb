@@ -71,7 +71,7 @@ Partial Public Class ExpPiQtPrt
                 Printer.CurrentX = 10166.5 - 4480
                 Printer.CurrentY = CY + 400
 
-                Printer.PaintPicture(DimPic, Printer.CurrentX, Printer.CurrentY, PicLeft + (PicWidth * PicRateW), Printer.CurrentY + (PicHeight * PicrateH))
+                Printer.PaintPicture(DimPic, Printer.CurrentX + PicLeft, Printer.CurrentY, PicWidth * PicRateW, PicHeight * PicrateH)
 
             End If
         Else
@@ -160,13 +160,13 @@ Partial Public Class ExpPiQtPrt
                 CY = CY + LINH
             End If
             ' Labels come from "Text1" & w, so w = 5 reads Text15 and w = 10 reads Text110.
-            ' Amounts come from Text111 to Text116. A filled label with a blank or non-numeric
+            ' Amounts come from Text111 to Text116. A blank amount prints as 0.00; a non-numeric
             ' amount makes CDbl throw.
             For w = 5 To 10
                 If Trim(Controls("Text1" & w).Text) <> "" Then
                     ' "##,###,##0.00" prints 1234.5 as 1,234.50. The outer Trim drops spaces at
                     ' either end of the whole line.
-                    VOTP1 = Trim(Controls("Text1" & w).Text & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Controls("Text1" & CInt(w + 6)).Text), "##,###,##0.00")))
+                    VOTP1 = Trim(Controls("Text1" & w).Text & "..... + " & ExpTableStru.MDLR & Trim(Format(If(Trim(Controls("Text1" & CInt(w + 6)).Text) = "", 0, CDbl(Controls("Text1" & CInt(w + 6)).Text)), "##,###,##0.00")))
                     xFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                     ' Measured before the space check, so a line that moves to the next page still
                     ' widens the rule.
@@ -677,8 +677,8 @@ Partial Public Class ExpPiQtPrt
                     Printer.FontName = "TIMES NEW ROMAN"
                     Printer.CurrentX = FldPnt1
                     Printer.CurrentY = CY
-                    ' On the new page the gap and heading, and their space, are taken only when
-                    ' the page is printed. One further line is taken afterwards in both cases.
+                    ' On the new page the gap and heading are drawn only when the page is printed,
+                    ' but their space is taken either way. One further line is taken afterwards.
                     If TOPRINT = "Y" Then
                         Printer.CurrentX = FldPnt1
                         Printer.CurrentY = CY + LINH * 0.1
@@ -696,6 +696,9 @@ Partial Public Class ExpPiQtPrt
                         Printer.FontUnderline = False
                         PAGEREST = PAGEREST - LINH
                         CY = CY + LINH                      '*** 161007
+                    Else
+                        PAGEREST = PAGEREST - LINH - (LINH * 0.1) - LINH
+                        CY = CY + LINH + (LINH * 0.1) + LINH
                     End If
                     PAGEREST = PAGEREST - LINH
                     CY = CY + LINH
