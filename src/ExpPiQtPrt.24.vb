@@ -249,7 +249,7 @@ Partial Public Class ExpPiQtPrt
                                 End If
                             End If
                         End If
-                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1)) And Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(ProSinMdl01.Rs1.Fields(DESVAR1)) AndAlso Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) <> "" Then
                             FLD4 = Trim(ProSinMdl01.Rs1.Fields(DESVAR1).Value) : FLD5 = "" : FLD6 = "" : FLD7 = "" : FLD8 = "" : FLD9 = "" : FLD10 = ""
                         End If
                     End If
