@@ -36,7 +36,7 @@ Partial Public Class ExpPiQtPrt
                     ' The amount is worked from the price already rounded for printing, so it
                     ' matches the printed price times QTY. For example, 1.2345 at one decimal
                     ' prints as 1.2, and 10 units give 12.00, not 12.35.
-                    SAMT = Format$(CDbl(Format$(Rs1.Fields("UPUDR").Value, "##########")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
+                    SAMT = Format$(CDbl(Format$(Rs1.Fields("UPUDR").Value, "#########0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
                 ElseIf OptDci1.Checked Then
                     FLD8 = Format$(Rs1.Fields("UPUDR").Value, "#######0.0")
                     SAMT = Format$(CDbl(Format$(Rs1.Fields("UPUDR").Value, "#######0.0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
@@ -53,7 +53,7 @@ Partial Public Class ExpPiQtPrt
             Else
                 If OptDci0.Checked Then
                     FLD8 = Format$(Rs1.Fields("QUP").Value, "##########")
-                    SAMT = Format$(CDbl(Format$(Rs1.Fields("QUP").Value, "##########")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
+                    SAMT = Format$(CDbl(Format$(Rs1.Fields("QUP").Value, "#########0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
                 ElseIf OptDci1.Checked Then
                     FLD8 = Format$(Rs1.Fields("QUP").Value, "#######0.0")
                     SAMT = Format$(CDbl(Format$(Rs1.Fields("QUP").Value, "#######0.0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
@@ -87,7 +87,7 @@ Partial Public Class ExpPiQtPrt
         If ExpTableStru.PRTFORM = "CNPIPRT" Then
             If OptDci0.Checked Then
                 FLD8 = Format$(Rs1.Fields("UPBRANCH").Value, "##########")
-                SAMT = Format$(CDbl(Format$(Rs1.Fields("UPBRANCH").Value, "##########")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
+                SAMT = Format$(CDbl(Format$(Rs1.Fields("UPBRANCH").Value, "#########0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
             ElseIf OptDci1.Checked Then
                 FLD8 = Format$(Rs1.Fields("UPBRANCH").Value, "#######0.0")
                 SAMT = Format$(CDbl(Format$(Rs1.Fields("UPBRANCH").Value, "#######0.0")) * Rs1.Fields("QTY").Value, "#,###,##0.00")
