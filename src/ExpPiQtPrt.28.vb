@@ -31,7 +31,7 @@ Partial Public Class ExpPiQtPrt
         ElseIf OptNbr1.Checked = True Then
             NBRATLE1 = "原廠編號" : NBRATLE2 = "OEM Number" : NBRATLE3 = "Oem No."
         ElseIf OptNbr2.Checked = True Then
-            NBRATLE1 = "公司編號" : NBRATLE2 = "公司編號" : NBRATLE3 = "Our No."
+            NBRATLE1 = "公司編號" : NBRATLE2 = "Our Number" : NBRATLE3 = "Our No."
         ElseIf OptNbr3.Checked = True Then
             NBRATLE1 = "工廠編號" : NBRATLE2 = "Maker Number" : NBRATLE3 = "Maker No."
         ElseIf OptNbr10.Checked = True Then
