@@ -201,8 +201,8 @@ Partial Public Class ExpPiQtPrt
                         TAMT = TAMT + 0
                     End If
 
-                    FLD12 = Format(CDbl(OPFT), "#0.00")
-                    FLD13 = Format(CDbl(SAMT), "######0.00")
+                    FLD12 = If(OPFT = "", "", Format(CDbl(OPFT), "#0.00"))
+                    FLD13 = If(SAMT = "", "", Format(CDbl(SAMT), "######0.00"))
                 End If
                 ' Right-aligns the text so it ends at FldChr1 + FldLen1. The measured width is
                 ' scaled by 15, which turns 96-dpi pixels into twips (1440 / 96). Example: FldChr1
@@ -310,6 +310,7 @@ Partial Public Class ExpPiQtPrt
             Printer.Line(FldPnt12, CY, FldPnt12, (CY + LINH), True, False)
             Printer.Line(FldPnt13, CY, FldPnt13, (CY + LINH), True, False)
 
+            INum = 1
             If INum = 1 Then
                     FLD1 = Format(Rs1.Fields("ITMREC").Value, "####") + "."
                     If OptNbr10.Checked = True Then
@@ -431,8 +432,8 @@ Partial Public Class ExpPiQtPrt
                         TAMT = TAMT + 0
                     End If
 
-                    FLD12 = Format(CDbl(OPFT), "#0.00")
-                    FLD13 = Format(CDbl(SAMT), "######0.00")
+                    FLD12 = If(OPFT = "", "", Format(CDbl(OPFT), "#0.00"))
+                    FLD13 = If(SAMT = "", "", Format(CDbl(SAMT), "######0.00"))
             End If
 
             Printer.CurrentX = (FldChr1 + FldLen1) - g.MeasureString(FLD1, XFont).Width * 15
