@@ -175,7 +175,7 @@ Partial Public Class ExpPiQtPrt
 						FLD9 = ""
 						' Packing prints as QNTY/PACK only when both are present and nonzero. For
 						' example, 24 and 1.5 give "24/1.500".
-						If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+						If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 							FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 						Else
 							FLD10 = ""
@@ -210,7 +210,7 @@ Partial Public Class ExpPiQtPrt
 							DESVAR1 = "DESP" & Format(xxi, "##")
 						End If
 						
-						If Not IsDBNull(Rs1.Fields(DESVAR1)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+						If Not IsDBNull(Rs1.Fields(DESVAR1)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
 							If xxi < TtlLin Then
 								FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
 								FLD5 = ""
@@ -278,7 +278,7 @@ Partial Public Class ExpPiQtPrt
 									End If
 								End If
 								FLD9 = ""
-								If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+								If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 									FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 								Else
 									FLD10 = ""
@@ -302,7 +302,7 @@ Partial Public Class ExpPiQtPrt
 							DESVAR1 = "DESP" & Format(xxi, "##")
 						End If
 						
-						If Not IsDBNull(Rs1.Fields(DESVAR1)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+						If Not IsDBNull(Rs1.Fields(DESVAR1)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
 							FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
 							FLD5 = ""
 							FLD6 = ""
@@ -322,7 +322,7 @@ Partial Public Class ExpPiQtPrt
 								' With BndLin 1 the single trailing row joins brand, both models
 								' and year. Because it is the last row, it also carries the
 								' figures.
-								FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+								FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "") & " " & Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
 								If OptPSRec2.Checked = True Then
 									FLD5 = ""
 								Else
@@ -380,7 +380,7 @@ Partial Public Class ExpPiQtPrt
 									End If
 								End If
 								FLD9 = ""
-								If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+								If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 									FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 								Else
 									FLD10 = ""
@@ -390,7 +390,7 @@ Partial Public Class ExpPiQtPrt
 							' With BndLin 2 only brand and MODELA go on this row. MODELB, YEA and
 							' the figures follow on the next row.
 							If BndLin = 2 Then
-								FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value)
+								FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "")
 							End If
 						End If
 						
@@ -398,7 +398,7 @@ Partial Public Class ExpPiQtPrt
 						If xxi = (TtlLin - BndLin) + 2 Then
 							' With BndLin 2 this row is the last one, TtlLin, so it carries the
 							' figures.
-							FLD4 = Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+							FLD4 = Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
 							If OptPSRec2.Checked = True Then
 								FLD5 = ""
 							Else
@@ -409,20 +409,20 @@ Partial Public Class ExpPiQtPrt
 							If CSTPON = "B" Then
 								FLD8 = ""
 							Else
-								If Rs1.Fields("CST").Value <> 0 Then
+								If Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value <> 0 Then
 									If OptDci0.Checked = True Then
-										FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+										FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "##########")
 									Else
 										If OptDci1.Checked = True Then
-											FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+											FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "#######0.0")
 										Else
 											If OptDci3.Checked = True Then
-												FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+												FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "#####0.000")
 											Else
 												If OptDci4.Checked = True Then
-													FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
+													FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "####0.0000")
 												Else
-													FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
+													FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "######0.00")
 												End If
 											End If
 										End If
@@ -432,7 +432,7 @@ Partial Public Class ExpPiQtPrt
 								End If
 							End If
 							FLD9 = ""
-							If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+							If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 								FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 							Else
 								FLD10 = ""
@@ -664,7 +664,7 @@ Partial Public Class ExpPiQtPrt
 					End If
 					
 					FLD9 = ""
-					If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+					If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 						FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 					Else
 						FLD10 = ""
@@ -692,7 +692,7 @@ Partial Public Class ExpPiQtPrt
 						DESVAR1 = "DESP" & Format(xxi, "##")
 					End If
 					
-					If Not IsDBNull(Rs1.Fields(DESVAR1)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+					If Not IsDBNull(Rs1.Fields(DESVAR1)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
 						If xxi < TtlLin Then
 							FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
 							FLD5 = ""
@@ -761,7 +761,7 @@ Partial Public Class ExpPiQtPrt
 							End If
 							
 							FLD9 = ""
-							If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+							If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 								FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 							Else
 								FLD10 = ""
@@ -781,7 +781,7 @@ Partial Public Class ExpPiQtPrt
 						DESVAR1 = "DESP" & Format(xxi, "##")
 					End If
 					
-					If Not IsDBNull(Rs1.Fields(DESVAR1)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+					If Not IsDBNull(Rs1.Fields(DESVAR1)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
 						FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
 						FLD5 = ""
 						FLD6 = ""
@@ -801,7 +801,7 @@ Partial Public Class ExpPiQtPrt
 					' BndLin 2 it gets brand and MODELA only.
 					If xxi = (TtlLin - BndLin) + 1 Then
 						If BndLin = 1 Then
-							FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value) & " " & Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+							FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "") & " " & Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
 							If OptPSRec2.Checked = True Then
 								FLD5 = ""
 							Else
@@ -859,7 +859,7 @@ Partial Public Class ExpPiQtPrt
 								End If
 							End If
 							FLD9 = ""
-							If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+							If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 								FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 							Else
 								FLD10 = ""
@@ -867,7 +867,7 @@ Partial Public Class ExpPiQtPrt
 						End If
 						
 						If BndLin = 2 Then
-							FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value)
+							FLD4 = Trim(Rs1.Fields("BRAND").Value) & " " & Trim(Rs1.Fields("MODELA").Value & "")
 						End If
 					End If
 					
@@ -875,7 +875,7 @@ Partial Public Class ExpPiQtPrt
 					If xxi = (TtlLin - BndLin) + 2 Then
 						' With BndLin 2 this is the last row of the item, so the figures are
 						' printed here.
-						FLD4 = Trim(Rs1.Fields("MODELB").Value) & " " & Trim(Rs1.Fields("YEA").Value)
+						FLD4 = Trim(Rs1.Fields("MODELB").Value & "") & " " & Trim(Rs1.Fields("YEA").Value & "")
 						If OptPSRec2.Checked = True Then
 							FLD5 = ""
 						Else
@@ -886,20 +886,20 @@ Partial Public Class ExpPiQtPrt
 						If CSTPON = "B" Then
 							FLD8 = ""
 						Else
-							If Rs1.Fields("CST").Value <> 0 Then
+							If Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value <> 0 Then
 								If OptDci0.Checked = True Then
-									FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+									FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "##########")
 								Else
 									If OptDci1.Checked = True Then
-										FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+										FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "#######0.0")
 									Else
 										If OptDci3.Checked = True Then
-											FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+											FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "#####0.000")
 										Else
 											If OptDci4.Checked = True Then
-												FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
+												FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "####0.0000")
 											Else
-												FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
+												FLD8 = Format(Rs1.Fields(If(CaseType = "ST", "PICST", "CST")).Value, "######0.00")
 											End If
 										End If
 									End If
@@ -909,7 +909,7 @@ Partial Public Class ExpPiQtPrt
 							End If
 						End If
 						FLD9 = ""
-						If Not IsDBNull(Rs1.Fields("QNTY")) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK")) And Rs1.Fields("PACK").Value <> 0 Then
+						If Not IsDBNull(Rs1.Fields("QNTY")) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK")) AndAlso Rs1.Fields("PACK").Value <> 0 Then
 							FLD10 = Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
 						Else
 							FLD10 = ""
