@@ -17,7 +17,7 @@ Partial Public Class ExpPiQtPrt
         ' example, 1000 + 2 × 50 = 1100 and a 40-wide heading gives 600, so the heading is printed
         ' at FldPnt1 + Int(500 / 2) = FldPnt1 + 250.
         If (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("序號", XFont).Width * 15) Then
-            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("REC.", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt1 + Int((FldLen1 + (2 * EaMLen) - (g.MeasureString("序號", XFont).Width * 15)) / 2)
             Printer.Print("序號")
         Else
             If (FldLen1 + (EaMLen * 2)) >= (g.MeasureString("Rec.", XFont).Width * 15) Then
@@ -135,7 +135,7 @@ Partial Public Class ExpPiQtPrt
         End If
         Printer.CurrentY = CY + 30
         If (FldLen4 + (EaMLen * 2)) >= (g.MeasureString("產品說明", XFont).Width * 15) Then
-            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("DESCRIPTION", XFont).Width * 15)) / 2)
+            Printer.CurrentX = FldPnt4 + Int((FldLen4 + (2 * EaMLen) - (g.MeasureString("產品說明", XFont).Width * 15)) / 2)
             Printer.Print("產品說明")
         Else
             If (FldLen4 + (EaMLen * 2)) >= (g.MeasureString("Description", XFont).Width * 15) Then
