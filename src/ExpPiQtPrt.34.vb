@@ -247,11 +247,12 @@ Partial Public Class ExpPiQtPrt
 
         CmdPrtSend.Visible = True
 
-        ' Only levels "3" and "4" place the buttons below the sort-order frame; other levels leave
-        ' Top unchanged.
+        ' Levels "3" and "4" place the buttons below the sort-order frame; other levels place them
+        ' below the cost frame.
         If MAUT = "3" Or MAUT = "4" Then
             CmdPrtSend.Top = FramIndex.Top + FramIndex.Height + ScrRate * 100
         Else
+            CmdPrtSend.Top = FramPrtKind.Top + FramPrtKind.Height + ScrRate * 100
         End If
 
         CmdPrtSend.Left = FramDci.Left
@@ -273,6 +274,7 @@ Partial Public Class ExpPiQtPrt
         If MAUT = "3" Or MAUT = "4" Then
             CmdReturn.Top = CmdPrtSend.Top
         Else
+            CmdReturn.Top = CmdPrtSend.Top
         End If
         ' CmdPrtSend starts at the cost frame's left edge, so this puts CmdReturn right after
         ' CmdPrtMore.
