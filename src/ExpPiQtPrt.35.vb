@@ -272,7 +272,7 @@ Partial Public Class ExpPiQtPrt
             Rs2 = New ADODB.Recordset
             Rs2.CursorLocation = 2
             Rs2.Index = "PINUMBER"
-            Rs2.Open(SqlString2, Conn2, 1, 3, 512)
+            Rs2.Open(TempsqlStr, Conn2, 1, 3, 512)
             RsOp2 = "Y"
 
         End If
