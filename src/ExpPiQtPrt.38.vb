@@ -39,7 +39,7 @@ Partial Public Class ExpPiQtPrt
 
             ' Each right-hand label ends near 9673 twips because its measured width is subtracted
             ' from that edge.
-            Printer.CurrentX = 9673 - (g.MeasureString("VALOR COMSION: ", XFont).Width * 15)
+            Printer.CurrentX = 9673 - (g.MeasureString("VALOR COMISION: ", XFont).Width * 15)
             Printer.CurrentY = CY
             Printer.FontSize = 10
             Printer.Print("VALOR COMISION: " & ExpTableStru.MPFT)
@@ -117,9 +117,9 @@ Partial Public Class ExpPiQtPrt
             Printer.CurrentX = 400
             Printer.CurrentY = CY
             Printer.Print("OUR REF: " & ExpTableStru.PINO)
-            ' The underline start comes from 567 plus the label width, less 45 twips, not from the
-            ' 400 print margin.
-            CX = (567 + (g.MeasureString("OUR REF: ", XFont).Width * 15)) - 45
+            ' The underline start comes from the 400 print margin plus the label width, so it sits
+            ' under the value.
+            CX = 400 + (g.MeasureString("OUR REF: ", XFont).Width * 15)
 
             TX = g.MeasureString(ExpTableStru.PINO, XFont).Width * 15 + CX + 90
 
