@@ -229,6 +229,7 @@ Partial Public Class ExpPiQtPrt
                 ' At 8 points or less, the font switches to SMALL FONTS before shrinking further.
                 If FONTSZ <= 8 Then FONTNME = "SMALL FONTS"
                 FONTSZ = FONTSZ - 1
+                DifLen = 0.9333333333333333
             End If
         Loop
         FldChr1 = FldLen1 + EaMLen : FldChr2 = FldLen2 + EaMLen
@@ -237,7 +238,7 @@ Partial Public Class ExpPiQtPrt
             FldChr3 = FldLen3 + EaMLen Else FldChr3 = 0
         FldChr4 = FldLen4 + EaMLen
         FldChr5 = FldLen5 + EaMLen : FldChr6 = FldLen6 + EaMLen
-        FldChr7 = FldLen9 + EaMLen : FldChr8 = FldLen8 + EaMLen : FldChr9 = FldLen9 + EaMLen
+        FldChr7 = FldLen7 + EaMLen : FldChr8 = FldLen8 + EaMLen : FldChr9 = FldLen9 + EaMLen
         FldChr10 = FldLen10 + EaMLen : FldChr11 = FldLen11 + EaMLen
 
         ' Usable page height depends on Version and on the A4/Letter option.
@@ -349,6 +350,7 @@ Partial Public Class ExpPiQtPrt
         End If
 
         oBook.Close()
+        oXL.Quit()
         oXL = Nothing
 
         ControlHide()
