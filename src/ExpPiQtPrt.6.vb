@@ -223,9 +223,9 @@ Partial Public Class ExpPiQtPrt
         End If
     End Sub
 
-    Private Sub OptBnd1_Click(sender As Object, e As System.EventArgs) Handles OptBnd2.Click
+    Private Sub OptBnd1_Click(sender As Object, e As System.EventArgs) Handles OptBnd1.Click
 
-        OptBnd2.Checked = True
+        OptBnd1.Checked = True
         OptBnd2.Checked = False
 
     End Sub
@@ -233,7 +233,7 @@ Partial Public Class ExpPiQtPrt
     Private Sub OptBnd2_Click(sender As Object, e As System.EventArgs) Handles OptBnd2.Click
 
         OptBnd2.Checked = True
-        OptBnd2.Checked = False
+        OptBnd1.Checked = False
 
     End Sub
 
@@ -262,7 +262,7 @@ Partial Public Class ExpPiQtPrt
                 Dim PICINP = ""
                 ' The box position uses the same screen factors as the layout code, ScrRate for
                 ' vertical and ScrRate2 for horizontal.
-                Dim m = InputBox(T11A, T21A, PICINP, ScrRate * 2500, ScrRate2 * 2500)
+                Dim m = InputBox(T11A, T21A, PICINP, ScrRate2 * 2500, ScrRate * 2500)
                 ' A blank entry or a non-numeric one gives PCNT = 0, which per the prompt means
                 ' the item prices are used as entered with no calculation. An entry of "12.5"
                 ' gives PCNT = 12.5.
