@@ -151,6 +151,7 @@ Partial Public Class ExpPiQtPrt
                         If ChkNumeric1 = "N" Then
                             MsgBox("金額的地方要輸數字 !!!")
                             Text111.Focus()
+                            T1 = 11
                         Else
                             T1 = 0
                             Call PircdChg()
@@ -179,8 +180,8 @@ Partial Public Class ExpPiQtPrt
                 End If
 
                 If e.KeyCode = Keys.PageDown Then
-                    ' Page Down runs the same amount check as Enter. On success it only resets T1
-                    ' to 0 and does not call PircdChg.
+                    ' Page Down runs the same amount check as Enter. On success it moves focus to
+                    ' Text10, resets T1 to 0 and does not call PircdChg.
                     For ee = 11 To 16
                         If Not IsNumeric(Me.Controls("Text1" & ee).Text) Then
                             If Trim(Me.Controls("Text1" & ee).Text) = "" Then
@@ -200,7 +201,9 @@ Partial Public Class ExpPiQtPrt
                     If ChkNumeric1 = "N" Then
                         MsgBox("金額的地方要輸數字 !!!")
                         Text111.Focus()
+                        T1 = 11
                     Else
+                        Text10.Focus()
                         T1 = 0
                     End If
                 End If
@@ -253,9 +256,7 @@ Partial Public Class ExpPiQtPrt
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    ' Up steps back only from Text148 (T1 = 48). From any other field on this page
-                    ' it returns to Text129.
-                    If T1 > 47 Then
+                    If T1 > 29 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
@@ -309,9 +310,7 @@ Partial Public Class ExpPiQtPrt
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    If T1 > 67 Then
-                        ' Up steps back only from Text168 (T1 = 68). From any other field on this
-                        ' page it returns to Text149.
+                    If T1 > 49 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
@@ -366,202 +365,7 @@ Partial Public Class ExpPiQtPrt
                 End If
 
                 If e.KeyCode = Keys.Up Then
-                    ' Up steps back only from Text188 (T1 = 88). From any other field on this page
-                    ' it returns to Text169.
-                    If T1 > 87 Then
-                        Me.Controls("Text1" & T1 - 1).Focus()
-                        T1 = T1 - 1
-                    Else
-                        Text169.Focus()
-                        T1 = 69
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Down Then
-                    If T1 < 88 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text188.Focus()
-                        T1 = 88
-                    End If
-                End If
-                If e.KeyCode = Keys.PageDown Then
-
-                End If
-            End If
-
-            ' This block runs in the same key event after the OTEXPN = "1" block above. It sees T1
-            ' as that block left it.
-            If OTEXPN = "1" Then
-                If e.KeyCode = Keys.Enter Then
-                    If T1 < 28 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        For gb = 11 To 16
-                            If Not IsNumeric(Me.Controls("Text1" & gb).Text) Then
-                                If Trim(Me.Controls("Text1" & gb).Text) = "" Then
-
-                                Else
-                                    ChkNumeric1 = "N"
-                                End If
-                            End If
-                            If Not IsNumeric(Me.Controls("Text1" & gb + 12).Text) Then
-                                If Trim(Me.Controls("Text1" & gb + 12).Text) = "" Then
-
-                                Else
-                                    ChkNumeric1 = "N"
-                                End If
-                            End If
-                        Next
-                        If ChkNumeric1 = "N" Then
-                            MsgBox("金額的地方要輸數字 !!!")
-                            Text111.Focus()
-                        Else
-                            T1 = 0
-                            Call PircdChg()
-                        End If
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Up Then
-                    If T1 > 0 Then
-                        Me.Controls("Text1" & T1 - 1).Focus()
-                        T1 = T1 - 1
-                    Else
-                        Text10.Focus()
-                        T1 = 0
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Down Then
-                    If T1 < 28 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text128.Focus()
-                        T1 = 28
-                    End If
-                End If
-
-                If e.KeyCode = Keys.PageDown Then
-                    For gm = 11 To 16
-                        If Not IsNumeric(Me.Controls("Text1" & gm).Text) Then
-                            If Trim(Me.Controls("Text1" & gm).Text) = "" Then
-
-                            Else
-                                ChkNumeric1 = "N"
-                            End If
-                        End If
-                        If Not IsNumeric(Me.Controls("Text1" & gm + 12).Text) Then
-                            If Trim(Me.Controls("Text1" & gm + 12).Text) = "" Then
-
-                            Else
-                                ChkNumeric1 = "N"
-                            End If
-                        End If
-                    Next
-                    If ChkNumeric1 = "N" Then
-                        MsgBox("金額的地方要輸數字 !!!")
-                        Text111.Focus()
-                    Else
-                        T1 = 0
-                    End If
-                End If
-            End If
-
-            ' This block runs in the same key event after the OTEXPN = "2" block above. It sees T1
-            ' as that block left it.
-            If OTEXPN = "2" Then
-                If e.KeyCode = Keys.Enter Then
-                    If T1 < 48 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text129.Focus()
-                        T1 = 29
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Up Then
-                    If T1 > 47 Then
-                        Me.Controls("Text1" & T1 - 1).Focus()
-                        T1 = T1 - 1
-                    Else
-                        Text129.Focus()
-                        T1 = 29
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Down Then
-                    If T1 < 48 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text148.Focus()
-                        T1 = 48
-                    End If
-                End If
-
-                If e.KeyCode = Keys.PageDown Then
-
-                End If
-            End If
-
-            ' This block runs in the same key event after the OTEXPN = "3" block above. It sees T1
-            ' as that block left it.
-            If OTEXPN = "3" Then
-                If e.KeyCode = Keys.Enter Then
-                    If T1 < 68 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text149.Focus()
-                        T1 = 49
-                    End If
-
-                End If
-
-                If e.KeyCode = Keys.Up Then
-                    If T1 > 67 Then
-                        Me.Controls("Text1" & T1 - 1).Focus()
-                        T1 = T1 - 1
-                    Else
-                        Text149.Focus()
-                        T1 = 49
-                    End If
-                End If
-
-                If e.KeyCode = Keys.Down Then
-                    If T1 < 68 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text168.Focus()
-                        T1 = 68
-                    End If
-                End If
-                If e.KeyCode = Keys.PageDown Then
-                End If
-            End If
-            ' This block runs in the same key event after the OTEXPN = "4" block above. It sees T1
-            ' as that block left it.
-            If OTEXPN = "4" Then
-                If e.KeyCode = Keys.Enter Then
-                    If T1 < 88 Then
-                        Me.Controls("Text1" & T1 + 1).Focus()
-                        T1 = T1 + 1
-                    Else
-                        Text169.Focus()
-                        T1 = 69
-
-                    End If
-
-                End If
-
-                If e.KeyCode = Keys.Up Then
-                    If T1 > 87 Then
+                    If T1 > 69 Then
                         Me.Controls("Text1" & T1 - 1).Focus()
                         T1 = T1 - 1
                     Else
