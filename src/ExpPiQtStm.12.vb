@@ -199,9 +199,9 @@ Partial Public Class ExpPiQtStm
         If TPiQtItemQty > 0 Then
             Rs1.Requery()
             Rs1.Index = "ITMREC"
-            Rs1.MoveLast()
-            ' This walks from the highest ITMREC back to the first.
-            Do While Not (Rs1.BOF)
+            Rs1.MoveFirst()
+            ' This walks from the lowest ITMREC up to the last.
+            Do While Not (Rs1.EOF)
 
                 Text = "計算金額材積重量中, 請稍待 !!!!!!!!"
                 ' Null fields are replaced so that the sums and Trim calls below do not meet
@@ -217,12 +217,12 @@ Partial Public Class ExpPiQtStm
                     End If
                 Next
 
-                ' Only when MPUMK is blank and the numbering has gaps, the backward walk renumbers
-                ' ITMREC from the record count downward, so the order is kept and the items end up
+                ' Only when MPUMK is blank and the numbering has gaps, the forward walk renumbers
+                ' ITMREC from 1 upward, so the order is kept and the items end up
                 ' numbered 1 to N. For example, ITMREC 2, 5, 9 become 1, 2, 3.
                 If IsDBNull(MPUMK) Or Trim(MPUMK) = "" Then
                     If Piqtrecequal = "N" Then
-                        Rs1.Fields("ITMREC").Value = TPiQtItemQty
+                        Rs1.Fields("ITMREC").Value = Rs1.RecordCount - TPiQtItemQty + 1
                         Rs1.Update()
                         TPiQtItemQty = TPiQtItemQty - 1
                     End If
@@ -266,9 +266,9 @@ Partial Public Class ExpPiQtStm
                 Else
                     MMTGW = MMTGW + 0
                 End If
-                Rs1.MovePrevious()
+                Rs1.MoveNext()
             Loop
-            ' The loop leaves the cursor at BOF, so it is put back on the last record.
+            ' The loop leaves the cursor at EOF, so it is put back on the last record.
             Rs1.MoveLast()
         Else
 
