@@ -48,9 +48,8 @@ Partial Public Class ExpPiQtStm
                 If e.KeyCode = Keys.Enter Then
                     ' Looks up an invoice number to start the list page. Seek needs Index, so each
                     ' retry runs Requery and sets Index again. An exact match is tried first.
-                    ' Otherwise, BeforeEQ plus MoveNext or AfterEQ plus MovePrevious takes a
-                    ' neighbouring number, so a partial entry still opens the list near that
-                    ' number.
+                    ' Otherwise, BeforeEQ plus MoveNext or AfterEQ takes a neighbouring number,
+                    ' so a partial entry still opens the list near that number.
                     If T1 = 4 Then
                         If Trim(TxtNbr4.Text) <> "" Then
                             Rs2.Requery()
@@ -79,7 +78,6 @@ Partial Public Class ExpPiQtStm
                                     Rs2.Index = "PINUMBER"
                                     Rs2.Seek(Trim(TxtNbr4.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                     If Not Rs2.EOF Then
-                                        Rs2.MovePrevious()
                                         If Not Rs2.BOF Then
                                             PageBeginItem = Rs2.Fields("PINUMBER").Value
                                         Else
@@ -155,7 +153,6 @@ Partial Public Class ExpPiQtStm
                                         End If
                                         Rs1.Seek(Trim(TxtNbr5.Text), ADODB.SeekEnum.adSeekAfterEQ)
                                         If Not Rs1.EOF Then
-                                            Rs1.MovePrevious()
                                             If Not Rs1.BOF Then
                                                 PageBeginItem = Rs1.Fields("ITMREC").Value
                                             Else
