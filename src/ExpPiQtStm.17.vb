@@ -103,7 +103,7 @@ Partial Public Class ExpPiQtStm
                         ' Null or zero values become "0", not "", in this branch. Every numeric
                         ' box here is later read back with CDbl, and CDbl("") raises an error. For
                         ' example, HUP 12.5 shows as "12.5000", and a null HUP shows as "0".
-                        If Not IsDBNull(Rs3!HUP) And Rs3!HUP <> 0 Then
+                        If Not IsDBNull(Rs3!HUP) AndAlso Rs3!HUP <> 0 Then
                             Text41.Text = Format(Rs3!HUP, "####0.0000")
                         Else
                             Text41.Text = 0
@@ -115,7 +115,7 @@ Partial Public Class ExpPiQtStm
                             ' date fields unchanged.
                             Text42.Text = 0
                         End If
-                        If Not IsDBNull(Rs3!HQRAT) And Rs3!HQRAT <> 0 Then
+                        If Not IsDBNull(Rs3!HQRAT) AndAlso Rs3!HQRAT <> 0 Then
                             Text43.Text = Format(Rs3!HQRAT, "#0.0000")
                         Else
                             Text43.Text = 0
@@ -125,7 +125,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text44.Text = ""
                         End If
-                        If Not IsDBNull(Rs3!HCOST) And Rs3!HCOST <> 0 Then
+                        If Not IsDBNull(Rs3!HCOST) AndAlso Rs3!HCOST <> 0 Then
                             Text45.Text = Format(Rs3!HCOST, "#####0.000")
                         Else
                             Text45.Text = 0
@@ -140,7 +140,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text47.Text = ""
                         End If
-                        If Not IsDBNull(Rs3!LUP) And Rs3!LUP <> 0 Then
+                        If Not IsDBNull(Rs3!LUP) AndAlso Rs3!LUP <> 0 Then
                             Text48.Text = Format(Rs3!LUP, "####0.0000")
                         Else
                             Text48.Text = 0
@@ -150,7 +150,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text49.Text = 0
                         End If
-                        If Not IsDBNull(Rs3!LQRAT) And Rs3!LQRAT <> 0 Then
+                        If Not IsDBNull(Rs3!LQRAT) AndAlso Rs3!LQRAT <> 0 Then
                             Text410.Text = Format(Rs3!LQRAT, "#0.0000")
                         Else
                             Text410.Text = 0
@@ -160,7 +160,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text411.Text = ""
                         End If
-                        If Not IsDBNull(Rs3!LCOST) And Rs3!LCOST <> 0 Then
+                        If Not IsDBNull(Rs3!LCOST) AndAlso Rs3!LCOST <> 0 Then
                             Text412.Text = Format(Rs3!LCOST, "#####0.000")
                         Else
                             Text412.Text = 0
@@ -175,7 +175,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text414.Text = ""
                         End If
-                        If Not IsDBNull(Rs3!PUP) And Rs3!PUP <> 0 Then
+                        If Not IsDBNull(Rs3!PUP) AndAlso Rs3!PUP <> 0 Then
                             Text415.Text = Format(Rs3!PUP, "####0.0000")
                         Else
                             Text415.Text = 0
@@ -185,7 +185,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text416.Text = 0
                         End If
-                        If Not IsDBNull(Rs3!PQRAT) And Rs3!PQRAT <> 0 Then
+                        If Not IsDBNull(Rs3!PQRAT) AndAlso Rs3!PQRAT <> 0 Then
                             Text417.Text = Format(Rs3!PQRAT, "#0.0000")
                         Else
                             Text417.Text = 0
@@ -195,7 +195,7 @@ Partial Public Class ExpPiQtStm
                         Else
                             Text418.Text = ""
                         End If
-                        If Not IsDBNull(Rs3!PCOST) And Rs3!PCOST <> 0 Then
+                        If Not IsDBNull(Rs3!PCOST) AndAlso Rs3!PCOST <> 0 Then
                             Text419.Text = Format(Rs3!PCOST, "#####0.000")
                         Else
                             Text419.Text = 0
@@ -354,14 +354,14 @@ Partial Public Class ExpPiQtStm
                         ' MQUP and MPIC hold display strings with trailing zeros trimmed, while
                         ' OPUP and OPIC keep the raw numbers. For example, PUP 3 becomes "3.0" and
                         ' 12.5 becomes "12.5".
-                        If Not IsDBNull(Rs3!PUP) And Rs3!PUP <> 0 Then
+                        If Not IsDBNull(Rs3!PUP) AndAlso Rs3!PUP <> 0 Then
                             ExpTableStru.MQUP = Format(Rs3!PUP, "####0.0###")
                             OPUP = Rs3!PUP
                         Else
                             ExpTableStru.MQUP = ""
                             OPUP = 0
                         End If
-                        If Not IsDBNull(Rs3!PCOST.Value) And Rs3!PCOST <> 0 Then
+                        If Not IsDBNull(Rs3!PCOST.Value) AndAlso Rs3!PCOST <> 0 Then
                             ExpTableStru.MPIC = Format(Rs3!PCOST, "#####0.0##")
                             OPIC = Rs3!PCOST
                         Else
@@ -369,7 +369,7 @@ Partial Public Class ExpPiQtStm
                             OPIC = 0
                         End If
 
-                        If Not IsDBNull(Rs3!PPINO.Value) And Trim(Rs3!PPINO.Value) <> "" Then
+                        If Not IsDBNull(Rs3!PPINO.Value) AndAlso Trim(Rs3!PPINO.Value) <> "" Then
                             ExpOdrToHistory.CSPI = Rs3!PPINO
                         Else
                             ExpOdrToHistory.CSPI = ""
@@ -377,7 +377,7 @@ Partial Public Class ExpPiQtStm
 
                         ' Factory data is read only when the customer row names a factory in
                         ' PFCTY. Rs8 is searched by the item number, not by the factory code.
-                        If Not IsDBNull(Rs3!PFCTY) And Trim(Rs3!PFCTY.Value) <> "" Then
+                        If Not IsDBNull(Rs3!PFCTY) AndAlso Trim(Rs3!PFCTY.Value) <> "" Then
                             ExpTableStru.MFA = Trim(Rs3!PFCTY.Value)
                             OMFA = Trim(Rs3!PFCTY.Value)
                             'Connection
@@ -502,11 +502,11 @@ Partial Public Class ExpPiQtStm
                             ExpTableStru.OPFT = 0
                         End If
 
-                        ' ExpTableStru.MNBR is assigned further down in this method. This seek
-                        ' therefore uses the value it held when the method was entered.
+                        ' This seek finds this item's own customer row again by its NBR
+                        ' (ChkNbr), so the write-back lands on that row.
                         Rs3.Requery()
                         Rs3.Index = "NBR"
-                        Rs3.Seek(ExpTableStru.MNBR, SeekEnum.adSeekFirstEQ)
+                        Rs3.Seek(ChkNbr, SeekEnum.adSeekFirstEQ)
                         If Not Rs3.EOF Then
                             ' The copied history and the master's company number are saved
                             ' together in one Update. CDbl works here only because this branch
@@ -1016,6 +1016,7 @@ Partial Public Class ExpPiQtStm
                         ExpTableStru.MCFT = ""
                         ExpTableStru.MNW = ""
                         ExpTableStru.MGW = ""
+                        ExpTableStru.OPFT = 0
                     End If
                 End If
             Else
