@@ -133,6 +133,16 @@ Partial Public Class ExpPiQtStm
                     Rs3.Index = "OURNBR"
                     Rs3.Seek(MDBCHKON, 1)
                     If Not Rs3.EOF Then
+                        For TmpSystemBlank1 = 0 To Rs3.Fields.Count - 1
+                            If IsDBNull(Rs3.Fields(TmpSystemBlank1).Value) Then
+                                If Rs3.Fields(TmpSystemBlank1).Type = 202 Then
+                                    Rs3.Fields(TmpSystemBlank1).Value = ""
+                                Else
+                                    Rs3.Fields(TmpSystemBlank1).Value = 0
+                                End If
+                                Rs3.Update()
+                            End If
+                        Next
                         PIN = Rs3.Fields("PINBR").Value
                         If Not IsDBNull(Rs3.Fields("HCRY").Value) Then
                             Text40.Text = Rs3.Fields("HCRY").Value
@@ -163,9 +173,9 @@ Partial Public Class ExpPiQtStm
                             Text44.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("HCOST").Value) And Rs3.Fields("HCOST").Value <> 0 Then
-                            ' The value of HFCRY is appended straight after the number, so 12.5
-                            ' becomes "12.500" followed by that text.
-                            Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000") & Rs3.Fields("HFCRY").Value
+                            ' Only the number is shown, so 12.5 becomes "12.500"; the box is
+                            ' read back through CDbl below.
+                            Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000")
                         Else
                             Text45.Text = 0
                         End If
@@ -190,7 +200,7 @@ Partial Public Class ExpPiQtStm
                             Text49.Text = 0
                         End If
                         If Not IsDBNull(Rs3.Fields("LQRAT").Value) And Rs3.Fields("LQRAT").Value <> 0 Then
-                            Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000") & Rs3.Fields("LFCRY").Value
+                            Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000")
                         Else
                             Text410.Text = 0
                         End If
@@ -200,7 +210,7 @@ Partial Public Class ExpPiQtStm
                             Text411.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("LCOST").Value) And Rs3.Fields("LCOST").Value <> 0 Then
-                            Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000") & Rs3.Fields("LFCRY").Value
+                            Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000")
                         Else
                             Text412.Text = 0
                         End If
@@ -235,7 +245,7 @@ Partial Public Class ExpPiQtStm
                             Text418.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("PCOST").Value) And Rs3.Fields("PCOST").Value <> 0 Then
-                            Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000") & Rs3.Fields("PFCRY").Value
+                            Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000")
                         Else
                             Text419.Text = 0
                         End If
@@ -673,11 +683,11 @@ Partial Public Class ExpPiQtStm
 
                         Rs3.Requery()
                         Rs3.Index = "NBR"
-                        ' Writes the history just shown back to the row found by MNBR under index
-                        ' NBR, setting OURNBR to the master number. Amounts go through CDbl, which
+                        ' Writes the history just shown back to this item's own row (ChkNbr) under
+                        ' index NBR, setting OURNBR to the master number. Amounts go through CDbl, which
                         ' throws on text that is not a number, so each box read here has to hold
                         ' one.
-                        Rs3.Seek(MNBR)
+                        Rs3.Seek(ChkNbr)
                         If Not Rs3.EOF Then
                             Rs3.Fields("OURNBR").Value = MDBCHKON
                             Rs3.Fields("HCRY").Value = Text40.Text
@@ -1718,7 +1728,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("HUP").Value) And Rs4.Fields("HUP").Value <> 0 Then
                             Text422.Text = Format(Rs4.Fields("HUP").Value, "####0.0000")
                         Else
-                            Text422.Text = ""
+                            Text422.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("HUDTE").Value) Then
                             Text423.Text = Rs4.Fields("HUDTE").Value
@@ -1728,7 +1738,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("HQRAT").Value) And Rs4.Fields("HQRAT").Value <> 0 Then
                             Text424.Text = Format(Rs4.Fields("HQRAT").Value, "#0.0000")
                         Else
-                            Text424.Text = ""
+                            Text424.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("HFCTY").Value) Then
                             Text425.Text = Rs4.Fields("HFCTY").Value
@@ -1740,7 +1750,7 @@ Partial Public Class ExpPiQtStm
                             ' after the number. 12.5 shows as "12.500".
                             Text426.Text = Format(Rs4.Fields("HCOST").Value, "#####0.000")
                         Else
-                            Text426.Text = ""
+                            Text426.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("HCDTE").Value) Then
                             Text427.Text = Rs4.Fields("HCDTE").Value
@@ -1755,7 +1765,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("LUP").Value) And Rs4.Fields("LUP").Value <> 0 Then
                             Text429.Text = Format(Rs4.Fields("LUP").Value, "####0.0000")
                         Else
-                            Text429.Text = ""
+                            Text429.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("LUDTE").Value) Then
                             Text430.Text = Rs4.Fields("LUDTE").Value
@@ -1765,7 +1775,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("LQRAT").Value) And Rs4.Fields("LQRAT").Value <> 0 Then
                             Text431.Text = Format(Rs4.Fields("LQRAT").Value, "#0.0000")
                         Else
-                            Text431.Text = ""
+                            Text431.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("LFCTY").Value) Then
                             Text432.Text = Rs4.Fields("LFCTY").Value
@@ -1775,7 +1785,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("LCOST").Value) And Rs4.Fields("LCOST").Value <> 0 Then
                             Text433.Text = Format(Rs4.Fields("LCOST").Value, "#####0.000")
                         Else
-                            Text433.Text = ""
+                            Text433.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("LCDTE").Value) Then
                             Text434.Text = Rs4.Fields("LCDTE").Value
@@ -1790,7 +1800,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("PUP").Value) And Rs4.Fields("PUP").Value <> 0 Then
                             Text436.Text = Format(Rs4.Fields("PUP").Value, "####0.0000")
                         Else
-                            Text436.Text = ""
+                            Text436.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("PUDTE").Value) Then
                             Text437.Text = Rs4.Fields("PUDTE").Value
@@ -1800,7 +1810,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("PQRAT").Value) And Rs4.Fields("PQRAT").Value <> 0 Then
                             Text438.Text = Format(Rs4.Fields("PQRAT").Value, "#0.0000")
                         Else
-                            Text438.Text = ""
+                            Text438.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("PFCTY").Value) Then
                             Text439.Text = Rs4.Fields("PFCTY").Value
@@ -1810,7 +1820,7 @@ Partial Public Class ExpPiQtStm
                         If Not IsDBNull(Rs4.Fields("PCOST").Value) And Rs4.Fields("PCOST").Value <> 0 Then
                             Text440.Text = Format(Rs4.Fields("PCOST").Value, "#####0.000")
                         Else
-                            Text440.Text = ""
+                            Text440.Text = 0
                         End If
                         If Not IsDBNull(Rs4.Fields("PCDTE").Value) Then
                             Text441.Text = Rs4.Fields("PCDTE").Value
