@@ -394,10 +394,10 @@ Partial Class ExpPiQtStm
 
         Label55.Visible = True
         Label55.Top = ScrRate * 5500
-        Label56.Left = ScrRate2 * 4000
-        Label56.Height = ScrRate * 280
-        Label56.Width = ScrRate2 * 2000
-        Label56.Text = "客戶檔調出之最近廠/價:"
+        Label55.Left = ScrRate2 * 4000
+        Label55.Height = ScrRate * 280
+        Label55.Width = ScrRate2 * 2000
+        Label55.Text = "客戶檔調出之最近廠/價:"
 
         Label57.Visible = True
         Label57.Top = ScrRate * 5780
