@@ -526,9 +526,9 @@ Partial Public Class ExpPiQtStm
                             If Not IsDBNull(Rs8.Fields("LDTE").Value) Then Text484.Text = Rs8.Fields("LDTE").Value Else Text484.Text = ""
                             If Not IsDBNull(Rs8.Fields("NOWPRC").Value) And Rs8.Fields("NOWPRC").Value <> 0 Then Text485.Text = Format(Rs8.Fields("NOWPRC").Value, "#####0.000") & Rs8.Fields("PCRY").Value Else Text485.Text = ""
                             If Not IsDBNull(Rs8.Fields("PDTE").Value) Then Text486.Text = Rs8.Fields("PDTE").Value Else Text486.Text = ""
-                        Else : For ii = 78 To 86 : Panel4.Controls("Text4" & ii).Text = "" : Next
+                        Else : For ii = 81 To 86 : Panel4.Controls("Text4" & ii).Text = "" : Next : Text480.Text = "工廠檔無此項"
                         End If
-                    Else : For ii = 78 To 86 : Panel4.Controls("Text4" & ii).Text = "" : Next
+                    Else : For ii = 81 To 86 : Panel4.Controls("Text4" & ii).Text = "" : Next : Text480.Text = "工廠檔無此項"
                     End If
                     '將記錄值還有置換值及工廠關閉
                     If RsOp8 = "Y" Then
