@@ -128,7 +128,7 @@ LINE9:  'Find Record
         Else
             PiQtMfaDlr = ""
         End If
-        If Trim(Rs8.Fields("PCRY").Value) <> "" Then
+        If Trim(Rs8.Fields("CFTCBM").Value) <> "" Then
             PiQtMFaMea = Trim(Rs8.Fields("CFTCBM").Value) '物料单位
         Else
             PiQtMFaMea = ""
@@ -282,7 +282,7 @@ LINE2:  'Not Find
         Else
             PiQtMfaDlr = ""
         End If
-        If Trim(Rs8.Fields("PCRY").Value) <> "" Then
+        If Trim(Rs8.Fields("CFTCBM").Value) <> "" Then
             PiQtMFaMea = Trim(Rs8.Fields("CFTCBM").Value) '物料单位
         Else
             PiQtMFaMea = ""
