@@ -368,6 +368,7 @@ Partial Public Class ExpPiQtStm
         Text142.Top = Text141.Top + ScrRate * 277
         Text142.Width = ScrRate2 * 3890
         If Trim(Text142.Text) = "TextBox1" Then
+            Text142.Text = ""
         End If
         Label143.Visible = True
         Label143.Height = ScrRate * 277
