@@ -158,7 +158,7 @@ r1:
                             ' Packing text appears only when QNTY and PACK are both present and
                             ' non-zero. On this one-row path it holds only the carton count and
                             ' pack; for example, QNTY 20 and PACK 0.125 give "20/0.125".
-                            If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                            If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                                 FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000")
                             Else
                                 FLD10 = ""
@@ -189,7 +189,7 @@ r1:
                     ' reads DES10. The record must therefore expose a description field for every
                     ' row up to TtlLin - BndLin.
                     If OptWord1.Checked Then DESVAR1 = "DES" & Format(xxi, "##") Else DESVAR1 = "DESP" & Format(xxi, "##")
-                    If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         ' Only the item's last row carries the totals; earlier description rows
                         ' get blanks.
                         If xxi < TtlLin Then
@@ -247,7 +247,7 @@ r1:
                                 End If
                             End If
                             FLD9 = ""
-                            If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                            If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                                 ' The full packing text is count/pack/net weight/gross weight. For
                                 ' example, QNTY 20, PACK 0.125, NW 12.5 and GW 13 give
                                 ' "20/0.125/12.50/13.00".
@@ -268,7 +268,7 @@ RP2:
                     FLD3 = ""
 
                     If OptWord1.Checked Then DESVAR1 = "DES" & Format(xxi, "##") Else DESVAR1 = "DESP" & Format(xxi, "##")
-                    If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD5 = ""
                         FLD6 = ""
@@ -339,7 +339,7 @@ RP2:
                             End If
                         End If
                         FLD9 = ""
-                        If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                        If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                             FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
                         Else
                             FLD10 = ""
@@ -366,24 +366,24 @@ RP2:
                     If CSTPON = "B" Then
                         FLD8 = ""
                     Else
-                        If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
+                        If Not IsDBNull(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value) AndAlso Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value <> 0 Then
                             If OptDci0.Checked Then
-                                FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+                                FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "##########")
                             ElseIf OptDci1.Checked Then
-                                FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+                                FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "#######0.0")
                             ElseIf OptDci3.Checked Then
-                                FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+                                FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "#####0.000")
                             ElseIf OptDci4.Checked Then
-                                FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
+                                FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "####0.0000")
                             Else
-                                FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
+                                FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "######0.00")
                             End If
                         Else
                             FLD8 = ""
                         End If
                     End If
                     FLD9 = ""
-                    If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                         FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
                     Else
                         FLD10 = ""
@@ -625,7 +625,7 @@ r1BB:
                             End If
                         End If
                         FLD9 = ""
-                        If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                        If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                             ' Unlike the looped one-row case, the packing text here also includes
                             ' net and gross weight.
                             FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
@@ -653,7 +653,7 @@ r1BB:
                 FLD3 = ""
 
                 If OptWord1.Checked Then DESVAR1 = "DES" & Format(xxi, "##") Else DESVAR1 = "DESP" & Format(xxi, "##")
-                If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     If xxi < TtlLin Then
                         FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD5 = ""
@@ -709,7 +709,7 @@ r1BB:
                             End If
                         End If
                         FLD9 = ""
-                        If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                        If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                             FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
                         Else
                             FLD10 = ""
@@ -726,7 +726,7 @@ RP2T:
                 FLD3 = ""
 
                 If OptWord1.Checked Then DESVAR1 = "DES" & Format(xxi, "##") Else DESVAR1 = "DESP" & Format(xxi, "##")
-                If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                If (Not IsDBNull(Rs1.Fields(DESVAR1).Value)) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                     FLD4 = Trim(Rs1.Fields(DESVAR1).Value)
                     FLD5 = ""
                     FLD6 = ""
@@ -794,7 +794,7 @@ RP2T:
                         End If
                     End If
                     FLD9 = ""
-                    If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                         FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
                     Else
                         FLD10 = ""
@@ -816,24 +816,24 @@ RP2T:
                 If CSTPON = "B" Then
                     FLD8 = ""
                 Else
-                    If Not IsDBNull(Rs1.Fields("CST").Value) AndAlso Rs1.Fields("CST").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value) AndAlso Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value <> 0 Then
                         If OptDci0.Checked Then
-                            FLD8 = Format(Rs1.Fields("CST").Value, "##########")
+                            FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "##########")
                         ElseIf OptDci1.Checked Then
-                            FLD8 = Format(Rs1.Fields("CST").Value, "#######0.0")
+                            FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "#######0.0")
                         ElseIf OptDci3.Checked Then
-                            FLD8 = Format(Rs1.Fields("CST").Value, "#####0.000")
+                            FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "#####0.000")
                         ElseIf OptDci4.Checked Then
-                            FLD8 = Format(Rs1.Fields("CST").Value, "####0.0000")
+                            FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "####0.0000")
                         Else
-                            FLD8 = Format(Rs1.Fields("CST").Value, "######0.00")
+                            FLD8 = Format(Rs1.Fields(If(ProSinMdl01.CaseType = "ST", "PICST", "CST")).Value, "######0.00")
                         End If
                     Else
                         FLD8 = ""
                     End If
                 End If
                 FLD9 = ""
-                If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("PACK").Value <> 0 Then
+                If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("PACK").Value <> 0 Then
                     FLD10 = "" & Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000") & "/" & Format(Rs1.Fields("NW").Value, "##0.00") & "/" & Format(Rs1.Fields("GW").Value, "##0.00")
                 Else
                     FLD10 = ""
