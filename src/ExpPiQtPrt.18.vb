@@ -515,10 +515,11 @@ Partial Class ExpPiQtPrt
                 Do While BTLOK <= 0
                     BTL1WIDTH = 0
                     BTLLEN = 0
+                    Dim BtlFont As New Font("TIMES NEW ROMAN", CSng(FONTSZ2))
                     Rs1.MoveFirst()
                     Do While Not Rs1.EOF
                         If IsDBNull(Rs1.Fields("BTL1").Value) = False And Trim(Rs1.Fields("BTL1").Value) <> "" Then
-                            Xsz = g.MeasureString(Rs1.Fields("BTL1").Value, XFont)
+                            Xsz = g.MeasureString(Rs1.Fields("BTL1").Value, BtlFont)
                             BTLLEN = Xsz.Width * 15
                         Else
                             BTLLEN = 0
@@ -711,6 +712,8 @@ Partial Class ExpPiQtPrt
                             Else
                                 BndLin = 2
                             End If
+                        Else
+                            BndLin = 0
                         End If
                     Else
                         BndLin = 0
@@ -724,10 +727,7 @@ Partial Class ExpPiQtPrt
                     Else
                         NcmLin = 0
                     End If
-                Else
-                    NcmLin = 0
-                End If
-                If CaseType = "ELLEVAN" And Trim(Text59.Text) = "Y" Then
+                ElseIf CaseType = "ELLEVAN" And Trim(Text59.Text) = "Y" Then
                     If Trim(Rs1.Fields("NCMNBR").Value) <> "" Then
                         NcmLin = 1
                     Else
@@ -858,7 +858,7 @@ Partial Class ExpPiQtPrt
                                 PAGEREST = PAGEREST - LINH
                             End If
                         End If
-                        If OMK2 <> "" Then
+                        If II = 1 And OMK2 <> "" Then
                             CY = CY
                             LINH = 300
                             Printer.CurrentX = FldPnt1
