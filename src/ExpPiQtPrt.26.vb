@@ -33,12 +33,12 @@ Partial Public Class ExpPiQtPrt
 
         ' A zero MQRAT makes every row skip the profit calculation, because each calculation is
         ' guarded by MQRAT <> 0.
-        If Trim(Text52.Text) <> 0 Then
+        If Trim(Text52.Text) <> "" Then
             MQRAT = CDbl(Text52.Text)
         Else
             MQRAT = 0
         End If
-        If Trim(Text52.Text) <> 0 Then
+        If Trim(Text51.Text) <> "" Then
             MFRT = CDbl(Text51.Text)
         Else
             MFRT = 0
@@ -53,12 +53,13 @@ Partial Public Class ExpPiQtPrt
         Else
             OpenRs1()
         End If
-        ' Starts at 11 points. Each pass that leaves less than 24 units of spare width drops the
+        ' Starts at 11 points. Each pass that leaves less than 15 units of spare width drops the
         ' font by one point and measures everything again.
         FONTSZ = 11
         DifLen = 0
-        ' Repeats until the spare width DifLen is at least 15. All widths and running totals are
-        ' reset at the top of each pass, so only the last pass counts.
+        ' Repeats until the spare width DifLen is at least 15, or the font cannot shrink further.
+        ' All widths and running totals are reset at the top of each pass, so only the last pass
+        ' counts.
         Do While DifLen < 15
 
             FldLen1 = 0
@@ -117,7 +118,7 @@ Partial Public Class ExpPiQtPrt
                 ' decimals the product is also rounded to 2.
                 If MPIC <> 0 And MQUP <> 0 And MQRAT <> 0 Then
                     If OptDci0.Checked = True Then
-                        OTAMT = OTAMT + (Format(Rs1.Fields("QUP").Value, "##########") * Rs1.Fields("QTY").Value)
+                        OTAMT = OTAMT + (Format(Rs1.Fields("QUP").Value, "#########0") * Rs1.Fields("QTY").Value)
                     Else
                         If OptDci1.Checked = True Then
                             OTAMT = OTAMT + (Format(Rs1.Fields("QUP").Value, "#######0.0") * Rs1.Fields("QTY").Value)
@@ -287,7 +288,8 @@ Partial Public Class ExpPiQtPrt
                 Text66.Text = g.MeasureString(Format(Rs1.Fields("OPICST").Value, "#####0.000"), XFont).Width * 15
                 If Text66.Text > FldLen6 Then FldLen6 = CDbl(Text66.Text)
                 Text67.Text = g.MeasureString(Rs1.Fields("PPINO").Value, XFont).Width * 15
-                If Text67.Text > FldLen7 Then FldLen7 = CDbl(Text67.Text) Else FldLen7 = g.MeasureString("報單號碼", XFont).Width * 15
+                If Text67.Text > FldLen7 Then FldLen7 = CDbl(Text67.Text)
+                If FldLen7 < g.MeasureString("報單號碼", XFont).Width * 15 Then FldLen7 = g.MeasureString("報單號碼", XFont).Width * 15
                 If OptDci0.Checked = True Then
                     Text68.Text = g.MeasureString(Format(Rs1.Fields("QUP").Value, "##########"), XFont).Width * 15
                 Else
@@ -324,7 +326,7 @@ Partial Public Class ExpPiQtPrt
             ' 10773 is the printable table width. The spare width left after the columns, less 30,
             ' is shared out as padding.
             DifLen = 10773 - TtlWidth - 30
-            If DifLen >= 24 Then
+            If DifLen >= 15 Then
                 If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And OptNbr2.Checked = False And OptNbr3.Checked = False Then
                     ' EaMLen is half the spare width per column, placed on both sides of each
                     ' column. The divisor is 13 with two number columns and 12 with one or none.
@@ -334,7 +336,8 @@ Partial Public Class ExpPiQtPrt
                     EaMLen = Int(((DifLen) / 12) / 2)
                 End If
             Else
-                FONTSZ = FONTSZ - 1
+                EaMLen = 0
+                If FONTSZ > 1 Then FONTSZ = FONTSZ - 1 Else Exit Do
             End If
         Loop
 
@@ -555,8 +558,8 @@ Partial Public Class ExpPiQtPrt
             Printer.FontSize = FONTSZ
             Printer.FontBold = True
             ' Overall margin is TAMT / OTAMT * 100, rounded to 4 places. OTAMT is zero when no row
-            ' had nonzero cost, price and rate.
-            Printer.Print("P/I 可分析總額: " & OTAMT & "------可分析利潤: " & TAMT & " -----" & System.Math.Round(TAMT / OTAMT * 100, 4) & "%")
+            ' had nonzero cost, price and rate, and the margin then prints as 0.
+            Printer.Print("P/I 可分析總額: " & OTAMT & "------可分析利潤: " & TAMT & " -----" & If(OTAMT <> 0, System.Math.Round(TAMT / OTAMT * 100, 4), 0) & "%")
             Printer.EndDoc()
             CmdEnd.Visible = True
             CmdEnd.Text = "印好了, 請點一下這裏 !!"
