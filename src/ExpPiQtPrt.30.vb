@@ -119,9 +119,9 @@ Partial Public Class ExpPiQtPrt
                 Loop
                 If OptBnd1.Checked Then
                     If Not IsDBNull(Rs1.Fields("BRAND").Value) Then
-                        Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value) + Trim(Rs1.Fields("MODELB").Value) + Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'NAME
-                        Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value), XFont).Width * 15 'NAME
-                        Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) + Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'NAME
+                        Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value & "") + Trim(Rs1.Fields("MODELB").Value & "") + Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'NAME
+                        Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value & ""), XFont).Width * 15 'NAME
+                        Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") + Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'NAME
                     Else
                         Text64.Text = 0
                         Text610.Text = 0
@@ -354,9 +354,9 @@ Partial Public Class ExpPiQtPrt
                             Loop
                             If OptBnd1.Checked Then
                                 If Not IsDBNull(Rs1.Fields("BRAND").Value) Then
-                                    Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value) + Trim(Rs1.Fields("MODELB").Value) + Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'NAME
-                                    Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value), XFont).Width * 15 'NAME
-                                    Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) + Trim(Rs1.Fields("YEA").Value), XFont).Width * 15 'NAME
+                                    Text64.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value & "") + Trim(Rs1.Fields("MODELB").Value & "") + Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'NAME
+                                    Text610.Text = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) + Trim(Rs1.Fields("MODELA").Value & ""), XFont).Width * 15 'NAME
+                                    Text611.Text = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") + Trim(Rs1.Fields("YEA").Value & ""), XFont).Width * 15 'NAME
                                 Else
                                     Text64.Text = 0
                                     Text610.Text = 0
@@ -370,6 +370,8 @@ Partial Public Class ExpPiQtPrt
                                     Else
                                         BndLin = 2
                                     End If
+                                Else
+                                    BndLin = 0
                                 End If
                             Else
                                 BndLin = 0
