@@ -302,12 +302,12 @@ Partial Public Class ExpPiQtPrt
                 Next XFIL
                 If OptBnd1.Checked = True Then
                     If Not IsDBNull(Rs1.Fields("BRAND").Value) Or Not IsDBNull(Rs1.Fields("MODELA").Value) Then
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value) _
-                                            & Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & Trim(Rs1.Fields("MODELA").Value & "") _
+                                            & Trim(Rs1.Fields("MODELB").Value & "") & Trim(Rs1.Fields("YEA").Value & ""), XFont)
                         Text65.Text = Xsz.Width * 15
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value & "") & Trim(Rs1.Fields("MODELA").Value & ""), XFont)
                         Text619.Text = Xsz.Width * 15
-                        Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                        Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") & Trim(Rs1.Fields("YEA").Value & ""), XFont)
                         Text620.Text = Xsz.Width * 15
                     Else
                         Text65.Text = 0
@@ -333,8 +333,8 @@ Partial Public Class ExpPiQtPrt
                 Xsz = g.MeasureString(Rs1.Fields("FCTY").Value, XFont)
                 Text66.Text = Xsz.Width * 15
                 If CDbl(Text66.Text) > FldLen6 Then FldLen6 = CDbl(Text66.Text) 'LEGNTH OF 'FCTY.
-                If Not IsDBNull(Rs1.Fields("QNTY").Value) And Not IsDBNull(Rs1.Fields("PACK").Value) _
-                And Rs1.Fields("QNTY").Value <> 0 And Rs1.Fields("PACK").Value <> 0 Then
+                If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) _
+                AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Rs1.Fields("PACK").Value <> 0 Then
                     Xsz = g.MeasureString(Format(Rs1.Fields("QNTY").Value, "#####") & "/" & _
                                         Format(Rs1.Fields("PACK").Value, "#0.0##"), XFont)
                     Text67.Text = (Xsz.Width * 15) + (150 / 45)
@@ -362,14 +362,14 @@ Partial Public Class ExpPiQtPrt
             DifLen = (11400 - TtlWidth - 32) / 15
             ' The slack is shared out as padding on both sides of each column. Example: 91.2 over
             ' 10 gaps gives 91.2 / 10 / 2 / 15 = 0.304 per side.
-            If DifLen >= 1.6 Then
+            If DifLen >= 1.0 Then
                 ' When none of OptNbr10 and OptNbr0 to OptNbr3 is checked, two number columns are
                 ' printed. This test picks between the two divisors.
                 If OptNbr10.Checked = False And OptNbr0.Checked = False And OptNbr1.Checked = False And _
                 OptNbr2.Checked = False And OptNbr3.Checked = False Then
-                    EaMLen = (DifLen / 10) / 2 / 15
-                Else
                     EaMLen = (DifLen / 11) / 2 / 15
+                Else
+                    EaMLen = (DifLen / 10) / 2 / 15
                 End If
             Else
                 ' There is too little room at this size, so the next pass measures everything
@@ -600,12 +600,12 @@ Partial Public Class ExpPiQtPrt
             If OptBnd1.Checked = True Then
                 If Not IsDBNull(Rs1.Fields("BRAND").Value) _
                 Then
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value) _
-                                          & Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value & "") _
+                                          & Trim(Rs1.Fields("MODELB").Value & "") & Trim(Rs1.Fields("YEA").Value & ""), XFont)
                     Text65.Text = Xsz.Width * 15
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Rs1.Fields("BRAND").Value) & Trim(Rs1.Fields("MODELA").Value & ""), XFont)
                     Text619.Text = Xsz.Width * 15
-                    Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value) & Trim(Rs1.Fields("YEA").Value), XFont)
+                    Xsz = g.MeasureString(Trim(Rs1.Fields("MODELB").Value & "") & Trim(Rs1.Fields("YEA").Value & ""), XFont)
                     Text620.Text = Xsz.Width * 15
                 Else
                     Text65.Text = 0
@@ -620,6 +620,8 @@ Partial Public Class ExpPiQtPrt
                     Else
                         BndLin = 2
                     End If
+                Else
+                    BndLin = 0
                 End If
             Else
                 BndLin = 0
