@@ -215,7 +215,7 @@ Partial Public Class ExpPiQtPrt
                     FLD6 = Rs1!FCTY
                     ' Box/pack prints only when QNTY and PACK are both present and nonzero. QNTY
                     ' 12 with PACK 2.5 gives "12/2.5", and PACK 3 gives "12/3.0".
-                    If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                    If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                         FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                     Else
                         FLD7 = ""
@@ -245,7 +245,7 @@ Partial Public Class ExpPiQtPrt
                     DESVAR1 = "DESP" + Format(xxi, "##")
                     ' A null or blank DESPn assigns nothing, so FLD5 to FLD11 keep what the
                     ' previous row left in them. FLD1 to FLD4 are still cleared above.
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         If xxi < TtlLin Then
                             FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                             FLD6 = ""
@@ -258,7 +258,7 @@ Partial Public Class ExpPiQtPrt
                             ' Last description row, so maker, box/pack and prices print beside it.
                             FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                             FLD6 = Rs1!FCTY
-                            If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                            If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                                 FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                             Else
                                 FLD7 = ""
@@ -279,7 +279,7 @@ Partial Public Class ExpPiQtPrt
                     FLD3 = ""
                     FLD4 = ""
                     DESVAR1 = "DESP" + Format(xxi, "##")
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD6 = ""
                         FLD7 = ""
@@ -302,7 +302,7 @@ Partial Public Class ExpPiQtPrt
                         If BndLin = 1 Then
                             FLD5 = Trim(Rs1!BRAND) & " " & Trim(Rs1!MODELA) & " " & Trim(Rs1!MODELB) & " " & Trim(Rs1!YEA)
                             FLD6 = Rs1!FCTY
-                            If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                            If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                                 FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                             Else
                                 FLD7 = ""
@@ -325,7 +325,7 @@ Partial Public Class ExpPiQtPrt
                     If xxi = (TtlLin - BndLin) + 2 Then
                         FLD5 = Trim(Rs1!MODELB) & " " & Trim(Rs1!YEA)
                         FLD6 = Rs1!FCTY
-                        If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                        If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                             FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                         Else
                             FLD7 = ""
@@ -544,7 +544,7 @@ Partial Public Class ExpPiQtPrt
                 FLD5 = Trim(Rs1!DESP1)
                 If TtlLin <= 1 Then
                     FLD6 = Rs1!FCTY
-                    If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                    If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                         FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                     Else
                         FLD7 = ""
@@ -571,7 +571,7 @@ Partial Public Class ExpPiQtPrt
                     DESVAR1 = "DESP" + Format(xxi, "##")
                     ' A null or blank DESPn leaves FLD5 to FLD11 holding the previous row's values
                     ' here too.
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         If xxi < TtlLin Then
                             FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                             FLD6 = ""
@@ -583,7 +583,7 @@ Partial Public Class ExpPiQtPrt
                         Else
                             FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                             FLD6 = Rs1!FCTY
-                            If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                            If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                                 FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                             Else
                                 FLD7 = ""
@@ -602,7 +602,7 @@ Partial Public Class ExpPiQtPrt
                     FLD3 = ""
                     FLD4 = ""
                     DESVAR1 = "DESP" + Format(xxi, "##")
-                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                    If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                         FLD5 = Trim(Rs1.Fields(DESVAR1).Value)
                         FLD6 = ""
                         FLD7 = ""
@@ -623,7 +623,7 @@ Partial Public Class ExpPiQtPrt
                         If BndLin = 1 Then
                             FLD5 = Trim(Rs1!BRAND) & " " & Trim(Rs1!MODELA) & " " & Trim(Rs1!MODELB) & " " & Trim(Rs1!YEA)
                             FLD6 = Rs1!FCTY
-                            If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                            If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                                 FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                             Else
                                 FLD7 = ""
@@ -646,7 +646,7 @@ Partial Public Class ExpPiQtPrt
                     If xxi = (TtlLin - BndLin) + 2 Then
                         FLD5 = Trim(Rs1!MODELB) & " " & Trim(Rs1!YEA)
                         FLD6 = Rs1!FCTY
-                        If (Not IsDBNull(Rs1!QNTY) And Rs1!QNTY <> 0 And Not IsDBNull(Rs1!PACK) And Rs1!PACK <> 0) Then
+                        If (Not IsDBNull(Rs1!QNTY) AndAlso Rs1!QNTY <> 0 AndAlso Not IsDBNull(Rs1!PACK) AndAlso Rs1!PACK <> 0) Then
                             FLD7 = (Format(Rs1!QNTY, "#####") + "/" + Format(Rs1!PACK, "#0.0##"))
                         Else
                             FLD7 = ""
