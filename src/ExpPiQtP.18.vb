@@ -386,7 +386,7 @@ Partial Public Class ExpPiQtP
                     ' Gross weight is spread per unit and scaled to QTY. For example, GW 20, QNTY
                     ' 10 and QTY 35 give 70. Rows with a null or zero QNTY add nothing, which
                     ' avoids dividing by zero.
-                    If Not IsDBNull(Rs1.Fields("QNTY").Value) And Rs1.Fields("QNTY").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 Then
                         TTGW = TTGW + ((Rs1.Fields("GW").Value / Rs1.Fields("QNTY").Value) * Rs1.Fields("QTY").Value)
                     End If
                     If PRTFORM = "CNPIEXCEL" Then
@@ -479,7 +479,7 @@ Partial Public Class ExpPiQtP
                 Else
                     ' Other forms use column 8 for QNTY/PACK text, for example "12/0.085". The
                     ' width is measured only when both values are present and non-zero.
-                    If Not IsDBNull(Rs1.Fields("QNTY").Value) And Not IsDBNull(Rs1.Fields("PACK").Value) And Rs1.Fields("QNTY").Value <> 0 And Rs1.Fields("PACK").Value <> 0 Then
+                    If Not IsDBNull(Rs1.Fields("QNTY").Value) AndAlso Not IsDBNull(Rs1.Fields("PACK").Value) AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Rs1.Fields("PACK").Value <> 0 Then
                         Text68.Text = ((g.MeasureString(Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000"), XFont).Width * 15))
                         If CDbl(Text68.Text) > FldLen8 Then FldLen8 = CDbl(Text68.Text)
                     End If
@@ -694,7 +694,7 @@ Partial Public Class ExpPiQtP
                         DESVAR1 = "DESP" & Format(k, "##")
                     End If
                     If k > 1 Then
-                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If Not IsDBNull(Rs1.Fields(DESVAR1).Value) AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If

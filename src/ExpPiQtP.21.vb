@@ -523,7 +523,7 @@ Partial Public Class ExpPiQtP
                 Else
                     ' For quotation forms, column 8 is sized to the text "QNTY/PACK", for example
                     ' "12/0.500". It is measured only when both values are present and nonzero.
-                    If IsDBNull(Rs1.Fields("QNTY").Value) = False And IsDBNull(Rs1.Fields("PACK").Value) = False And Rs1.Fields("QNTY").Value <> 0 And Rs1.Fields("PACK").Value <> 0 Then
+                    If IsDBNull(Rs1.Fields("QNTY").Value) = False AndAlso IsDBNull(Rs1.Fields("PACK").Value) = False AndAlso Rs1.Fields("QNTY").Value <> 0 AndAlso Rs1.Fields("PACK").Value <> 0 Then
                         Text68.Text = g.MeasureString(Format(Rs1.Fields("QNTY").Value, "#####") & "/" & Format(Rs1.Fields("PACK").Value, "#0.000"), XFont).Width * 15 * 1.1
                         If CDbl(Text68.Text) > FldLen8 Then
                             FldLen8 = CDbl(Text68.Text)
@@ -811,7 +811,7 @@ Partial Public Class ExpPiQtP
                         DESVAR1 = "DESP" + Format(I, "##")
                     End If
                     If I > 1 Then
-                        If IsDBNull(Rs1.Fields(DESVAR1).Value) = False And Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
+                        If IsDBNull(Rs1.Fields(DESVAR1).Value) = False AndAlso Trim(Rs1.Fields(DESVAR1).Value) <> "" Then
                             TtlLin = TtlLin + 1
                         End If
                     End If
@@ -851,6 +851,8 @@ Partial Public Class ExpPiQtP
                             Else
                                 BndLin = 2
                             End If
+                        Else
+                            BndLin = 0
                         End If
                     Else
                         BndLin = 0
