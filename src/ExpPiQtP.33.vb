@@ -130,7 +130,7 @@ Partial Public Class ExpPiQtP
 					' QTY. With 3 or 4 decimals the product is rounded again to 2. Example: QUP
 					' 1.23456 and QTY 100 give 123.50 with 3 decimals and 123 with the default 2.
 					If OptDci0.Checked = True Then
-						OTAMT = OTAMT + CDbl(Format(Rs1.Fields("QUP").Value, "##########")) * Rs1.Fields("QTY").Value
+						OTAMT = OTAMT + CDbl(Format(Rs1.Fields("QUP").Value, "#########0")) * Rs1.Fields("QTY").Value
 					ElseIf OptDci1.Checked = True Then
 						OTAMT = OTAMT + CDbl(Format(Rs1.Fields("QUP").Value, "#######0.0")) * Rs1.Fields("QTY").Value
 					ElseIf OptDci3.Checked = True Then
@@ -615,7 +615,7 @@ Partial Public Class ExpPiQtP
 			End If
 		Loop
 		' This is the grand total row. If no line passed the rate check, OTAMT is 0 and the
-		' percentage comes out as NaN or infinity.
+		' percentage shows as 0.
 		RowTrn = RowTrn + 1
 		Range1 = "A" & RowTrn : Range2 = "M" & RowTrn      'LineTotal
 		oXL.Range(Range1, Range2).Merge()
@@ -625,7 +625,7 @@ Partial Public Class ExpPiQtP
 		oXL.Range(Range1).Font.Size = 12
 		oXL.Range(Range1, Range2).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
 		oXL.Range(Range1).RowHeight = 30.5702
-		oXL.Range(Range1).Value = "P/I 可分析總額: " & OTAMT & "------可分析利潤: " & TAMT & " -----" & Math.Round(((TAMT / OTAMT) * 100), 4) & "%"
+		oXL.Range(Range1).Value = "P/I 可分析總額: " & OTAMT & "------可分析利潤: " & TAMT & " -----" & If(OTAMT <> 0, Math.Round(((TAMT / OTAMT) * 100), 4), 0) & "%"
 
 		Me.Text = "EXCEL 現正與印表機溝通 !!   "
 		oSheet.PageSetup.PaperSize = 9      '=9 A4
