@@ -559,6 +559,7 @@ Partial Public Class ExpPiQtP
                             oBook.SaveAs("C:\EXCEL-ENQ\" & ExpTableStru.PINO & "\" & ExpTableStru.MFA & ".xls")
                         End If
                         oBook.Close()
+                        oXL.Quit()
                         oXL = Nothing
                         XlsOpen = "N"
                         ' Clearing TMPSTR makes the next supplier open a new Excel application and
