@@ -32,8 +32,8 @@ Partial Public Class ExpPiQtStm
                         Rs2.Requery(ExecuteOptionEnum.adOptionUnspecified)
                         Rs2.Index = "PINUMBER"
                         ' An exact match is tried first. Failing that, a BeforeEQ seek plus
-                        ' MoveNext gives the next higher key, and an AfterEQ seek plus
-                        ' MovePrevious gives the next lower one.
+                        ' MoveNext gives the next higher key, and an AfterEQ seek gives the
+                        ' first key at or above the entry.
                         Rs2.Seek(Trim(Me.TxtNbr4.Text), SeekEnum.adSeekFirstEQ)
                         If Rs2.EOF = False Then
                             PageBeginItem = Rs2.Fields("PINUMBER").Value
@@ -48,7 +48,7 @@ Partial Public Class ExpPiQtStm
                                 Else
                                     ' The bracket tags show which step failed: [1] means the
                                     ' AfterEQ seek found nothing, [2] means MoveNext ran past the
-                                    ' end, and [3] means MovePrevious reached the start.
+                                    ' end, and [3] means no record was current.
                                     MsgBox("找不到此種系列的編號 [2] ! 請再試別的 !! ")
                                     ' Leaves PageBeginItem at its previous value, so the redisplay
                                     ' is the same as before the failed lookup.
@@ -59,7 +59,6 @@ Partial Public Class ExpPiQtStm
                                 Rs2.Index = "PINUMBER"
                                 Rs2.Seek(Trim(Me.TxtNbr4.Text), SeekEnum.adSeekAfterEQ)
                                 If Rs2.EOF = False Then
-                                    Rs2.MovePrevious()
                                     If Rs2.BOF = False Then
                                         PageBeginItem = Rs2.Fields("PINUMBER").Value
                                     Else
@@ -136,7 +135,6 @@ Partial Public Class ExpPiQtStm
                                     End If
                                     Rs1.Seek(Trim(Me.TxtNbr5.Text), SeekEnum.adSeekAfterEQ)
                                     If Rs1.EOF = False Then
-                                        Rs1.MovePrevious()
                                         If Rs1.BOF = False Then
                                             PageBeginItem = Rs1.Fields("ITMREC").Value
                                         Else
