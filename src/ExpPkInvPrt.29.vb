@@ -42,8 +42,12 @@ Partial Public Class ExpPkInvPrt
         End If
         PicHeight = lmg.Height * 15
         PicWidth = lmg.Width * 15
-        PicrateH = (PicHeight / (LinhTwip * 8)) * NewTyle
-        PicRateW = (PicWidth / (CacalWidth / 2)) * NewTyle
+        If NewTyle >= 1 Then
+            PicrateH = (CacalWidth / 2) / PicWidth
+        Else
+            PicrateH = (LinhTwip * 8) / PicHeight
+        End If
+        PicRateW = PicrateH
         TopSpace = (TopLine + ((LinhTwip * 8 - (PicHeight * PicrateH)) / 2))
         ' Offsets under 5 twips, including negative ones from a picture larger than the frame,
         ' become 0.
@@ -53,8 +57,8 @@ Partial Public Class ExpPkInvPrt
         LeftSpace = 5386.5 + ((CacalWidth / 2 - PicWidth * PicRateW) / 2)
         If LeftSpace < 5 Then LeftSpace = 0
         Printer.CurrentX = LeftSpace
-        ' Drawing starts at OldCY, not at the current CY.
-        Printer.CurrentY = OldCY
+        ' Drawing starts TopSpace below OldCY, not at the current CY.
+        Printer.CurrentY = OldCY + TopSpace
         Printer.PaintPicture(lmg, Printer.CurrentX, Printer.CurrentY, lmg.Width * 15 * PicRateW, lmg.Height * 15 * PicrateH)
     End Sub
 
