@@ -217,9 +217,9 @@ Partial Public Class ReportTutor
             If TPiQtItemQty > 0 Then
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
-                Rs1.MoveLast()
-                ' Walks backward by ITMREC from the last record until BOF.
-                While Not Rs1.BOF
+                Rs1.MoveFirst()
+                ' Walks forward by ITMREC from the first record until EOF.
+                While Not Rs1.EOF
                     Text = "計算金額材積重量中, 請稍待 !!!!!!!!"
                     ' Nulls become "" for adVarChar and adVarWChar fields and 0 for every other field type, so
                     ' the arithmetic below never meets DBNull.
@@ -234,11 +234,11 @@ Partial Public Class ReportTutor
                         End If
                     Next Tstr6
 
-                    ' When MPUMK is empty and numbering has gaps, records are renumbered downward
-                    ' from the count. ITMREC 2, 5, 9 become 1, 2, 3.
+                    ' When MPUMK is empty and numbering has gaps, records are renumbered upward
+                    ' from 1. ITMREC 2, 5, 9 become 1, 2, 3.
                     If IsDBNull(MPUMK) Or Trim(MPUMK) = "" Then
                         If Piqtrecequal = "N" Then
-                            Rs1.Fields("ITMREC").Value = TPiQtItemQty
+                            Rs1.Fields("ITMREC").Value = Rs1.RecordCount - TPiQtItemQty + 1
                             Rs1.Update()
                             TPiQtItemQty = TPiQtItemQty - 1
                         End If
@@ -283,9 +283,9 @@ Partial Public Class ReportTutor
                     Else
                         MMTGW = MMTGW + 0
                     End If
-                    Rs1.MovePrevious()
+                    Rs1.MoveNext()
                 End While
-                ' The loop ends at BOF, so the cursor is put back on the last record.
+                ' The loop ends at EOF, so the cursor is put back on the last record.
                 Rs1.MoveLast() '065
             Else
             End If
