@@ -92,11 +92,17 @@ Public Class QuotesTests
         If p.CmdDo.Visible Then t.Click(p.CmdDo)
         If p.CmdAray0.Visible Then t.Click(p.CmdAray0)
         t.Answers.Clear()
+        Dim text = PrintedText(t)
+        t.Click(p.CmdEnd)                                         ' back to the modify screen
+        Return text
+    End Function
+
+    ' The text of every page printed so far; the print files are removed, so the next print starts anew.
+    Private Shared Function PrintedText(ByVal t As TestSupport) As String
         Dim text = String.Join(vbLf, Directory.GetFiles(t.DataDir, "PRINT*.txt").OrderBy(Function(x) x).Select(Function(x) File.ReadAllText(x)))
         For Each x In Directory.GetFiles(t.DataDir, "PRINT*.txt")
             File.Delete(x)
         Next
-        t.Click(p.CmdEnd)                                         ' back to the modify screen
         Return text
     End Function
 
@@ -199,6 +205,37 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' Q01 for an item whose customer row carries another company number than the master, while another customer row
+    ' carries the master's (with a cost in a foreign currency): the master wins, the history is taken over onto the
+    ' item's own row and the line is saved.
+    <Fact>
+    Public Sub Q01_CustomerRowWithOtherCompanyNumber_TakesTheMastersHistory()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim cstm = ProSinMdl01.OCstmDir & "ACME.MDB"
+            Dim rs = t.OpenTable(t.FilePath(cstm), "TABLE1")
+            rs.MoveFirst()
+            Do While Not rs.EOF
+                If Trim(CStr(rs.Fields("NBR").Value)) = "A-100" Then
+                    rs.Fields("OURNBR").Value = "OLD-1"
+                Else
+                    rs.Fields("OURNBR").Value = "A-100"
+                    rs.Fields("HCOST").Value = 12
+                    rs.Fields("HFCRY").Value = "NT$"
+                End If
+                rs.Update()
+                rs.MoveNext()
+            Loop
+            rs.Close()
+            t.Messages.Clear()
+            MakeQuotation(t, "Q002", "ACME", {TwoLines(0)})
+            Assert.Contains("不一樣 ! 必須以總檔為準", String.Join("|", t.Messages))
+            Assert.Equal({"1/A-100/100"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q002.MDB", "SELECT ITMREC, NBR, QTY FROM TABLE1 ORDER BY ITMREC"))
+            Assert.Equal({"A-100/A-100", "B-200/A-100"}, Rows(t, cstm, "SELECT NBR, OURNBR FROM TABLE1 ORDER BY NBR"))
+        End Using
+    End Sub
+
     ' Q02 (P02 runs the same screens on a P/I), then Q03 and Q05 printed from the modified quotation.
     <Fact>
     Public Sub Q02_Q03_Q05_ModifyAndPrintQuotation()
@@ -232,6 +269,94 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' Q02 on a quotation whose line numbers have gaps (2, 5, 9, as a file left by an older version can have them):
+    ' the modify screen renumbers the lines 1, 2, 3 in their order and its total counts every line.
+    <Fact>
+    Public Sub Q02_LineNumbersWithGaps_AreRenumberedInOrder()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", {TwoLines(0), TwoLines(1), New String() {"C-300", "5", "7", "GREEN THING", "F01", "3"}})
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB"), "TABLE1")
+            rs.MoveFirst()
+            For Each n In {2, 5, 9}
+                rs.Fields("ITMREC").Value = n
+                rs.Update()
+                rs.MoveNext()
+            Next
+            rs.Close()
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            Assert.Equal({"1/A-100", "2/B-200", "3/C-300"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR FROM TABLE1 ORDER BY ITMREC"))
+            Assert.Contains("US$485.00", f.LblExp3.Text)          ' 100*2.5 + 20*10 + 5*7
+        End Using
+    End Sub
+
+    ' Q05 with a line that has no factory cost: the line has no margin to show, and the sheet still prints it and the
+    ' totals under it.
+    <Fact>
+    Public Sub Q05_LineWithoutCost_StillPrintsTheProfitSheet()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q002", "ACME", {New String() {"A-100", "100", "2.5", "RED WIDGET", "F01", "50"},
+                                              New String() {"E-500", "10", "4", "WHITE BOARD", "", ""}})
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            Dim pft = PrintDoc(t, f, 2)
+            Assert.Contains("text=""E-500""", pft)
+            Assert.Contains("可分析利潤", pft)
+        End Using
+    End Sub
+
+    ' Q04 with the brand option: a line without a brand that follows a branded one takes no brand row.
+    <Fact>
+    Public Sub Q04_BrandOption_UnbrandedLineTakesNoBrandRow()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q003", "ACME", {New String() {"A-100", "100", "2.5", "RED WIDGET", "F01", "50"},
+                                              New String() {"B-200", "20", "10", "BLUE GADGET", "F01", "200"}})
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            GridClick(f.DGd1, 0)                                  ' line 1 gets a brand
+            f.Text14.Text = "ACME"
+            t.Click(f.Cmd120)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            p.OptDocKind1.Checked = True
+            t.Click(p.CmdDocKind)
+            p.OptBnd1.Checked = True
+            t.Answers.Enqueue("Y") : t.Answers.Enqueue("Y") : t.Answers.Enqueue("OK")
+            t.Click(p.CmdPrtSend)
+            If p.CmdDo.Visible Then t.Click(p.CmdDo)
+            If p.CmdAray0.Visible Then t.Click(p.CmdAray0)
+            Dim text = PrintedText(t)
+            Dim rowOf = Function(s As String) System.Text.RegularExpressions.Regex.Match(text, "y=(\d+)[^\n]*text=""" & System.Text.RegularExpressions.Regex.Escape(s) & """").Groups(1).Value
+            Assert.Contains("text=""ACME", text)                 ' line 1: its brand row
+            Assert.NotEqual("", rowOf("2."))
+            Assert.Equal(rowOf("2."), rowOf("20"))               ' line 2: one row, its quantity beside its number
+        End Using
+    End Sub
+
+    ' Q03 with a BMP company logo (SIGNFILE record COMPANYLOGO, left offset 10 pixels): the logo is moved right by
+    ' the offset and printed at its own size (100 x 50 pixels = 1500 x 750 twips), not stretched.
+    <Fact>
+    Public Sub Q03_BmpLogo_IsShiftedByItsOffsetNotStretched()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            ProSinMdl01.SignPictureFile()
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\SIGNFILE.MDB"), "TABLE1")
+            rs.AddNew()
+            rs.Fields("ITMREC").Value = 1 : rs.Fields("PICNAME").Value = "COMPANYLOGO"
+            rs.Fields("PICPLEFT").Value = 10 : rs.Fields("PICPTOP").Value = 0
+            rs.Fields("PICPRATEWIDTH").Value = 1 : rs.Fields("PICPRATEHEIGHT").Value = 1
+            rs.Update()
+            rs.Close()
+            Using logo As New Drawing.Bitmap(100, 50)
+                logo.Save(t.FilePath("C:\TOPEXP\COMPANYLOGO.bmp"), Drawing.Imaging.ImageFormat.Bmp)
+            End Using
+            Dim f = OpenModify(t, exp.CmdQtA1, 0)
+            Dim quote = PrintDoc(t, f, 0)
+            Assert.Contains("PICTURE x=550 y=350 width=1500 height=750 pixels=100x50", quote)
+        End Using
+    End Sub
+
     ' P01, then the P/I print documents; the inquiry (P04) and the FOR/FOB/CIF sheet (P06) run the same code as
     ' the quotation's Q04 and Q06.
     <Fact>
@@ -260,6 +385,147 @@ Public Class QuotesTests
             Assert.Contains("FOR:  NT$", spp)
             ProSinMdl01.CaseType = "ELBEFEN"                      ' P08 is the ELBEFEN build's
             Assert.Contains("TOTAL:  .......  450.00", PrintDoc(t, t.Forms.ExpPiQtStm, 5))
+        End Using
+    End Sub
+
+    ' P03: on the print screen's P/I fields (first page), Enter moves on by one field, not two.
+    <Fact>
+    Public Sub P03_EnterOnThePrintFields_MovesOneField()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.CmdPrtSend)                                 ' the P/I fields to check before printing
+            Dim field = GetType(ExpPiQtPrt).GetField("T1", All)
+            Assert.Equal(0.0, CDbl(field.GetValue(p)))
+            t.Key(p.Text10, Keys.Enter)
+            Assert.Equal(1.0, CDbl(field.GetValue(p)))
+            t.Key(p.Text11, Keys.Enter)
+            Assert.Equal(2.0, CDbl(field.GetValue(p)))
+        End Using
+    End Sub
+
+    ' P03 with a charge label whose amount box is left blank (the screen saves it as 0 and shows a stored 0 as
+    ' spaces): the P/I still prints, the charge as 0.00.
+    <Fact>
+    Public Sub P03_ChargeWithBlankAmount_StillPrints()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Answers.Enqueue("OK")                               ' the print dialog
+            t.Click(p.CmdPrtSend)
+            p.Text15.Text = "INSURANCE"
+            p.Text111.Text = ""
+            t.Click(p.CmdAray0)
+            t.Answers.Clear()
+            Dim pi = PrintedText(t)
+            Assert.Contains("TOTAL:  .......  450.00", pi)
+            Assert.Contains("text=""INSURANCE ", pi)                  ' the label as the screen pads it
+            Assert.Contains("..... + 0.00""", pi)
+        End Using
+    End Sub
+
+    ' P05 with the freight box left blank (rate box filled): the margin analysis still prints, freight counted
+    ' as 0 (the print-screen twin of P14_BlankFreight_StillMakesTheSheet).
+    <Fact>
+    Public Sub P05_BlankFreight_StillPrints()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            p.OptDocKind2.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Answers.Enqueue("OK")                               ' the print dialog
+            t.Click(p.CmdPrtSend)
+            p.Text51.Text = ""
+            t.Click(p.CmdDo)
+            t.Answers.Clear()
+            Dim pft = PrintedText(t)
+            Assert.Contains("官式發票成本利潤分析表", pft)
+            Assert.Contains("text=""B-200""", pft)
+        End Using
+    End Sub
+
+    ' A whole-number price under 0.5 with the no-decimal option: the P/I (P03) and its margin analysis (P05)
+    ' still print, the line's amount and analysable total counted as 0.
+    <Fact>
+    Public Sub P03_P05_WholeNumberPriceUnderOneHalf_Prints()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", {New String() {"A-100", "100", "0.3", "RED WIDGET", "F01", "5"}})
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Answers.Enqueue("OK")                               ' the print dialog
+            t.Click(p.CmdPrtSend)
+            p.OptDci0.Checked = True
+            t.Click(p.CmdAray0)
+            t.Answers.Clear()
+            Assert.Contains("text=""RED WIDGET""", PrintedText(t))
+            t.Click(p.CmdEnd)
+            t.Click(t.Forms.ExpPiQtStm.Cmd04)
+            p = t.Forms.ExpPiQtPrt
+            p.OptDocKind2.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Answers.Enqueue("OK")
+            t.Click(p.CmdPrtSend)
+            p.OptDci0.Checked = True
+            t.Click(p.CmdDo)
+            t.Answers.Clear()
+            Dim pft = PrintedText(t)
+            Assert.Contains("官式發票成本利潤分析表", pft)
+            Assert.Contains("P/I 可分析總額: 0", pft)
+        End Using
+    End Sub
+
+    ' P03 with a signature picture (C:\JALMETRO\PIQTSIGN.BMP, 200 x 100 pixels, the 8-line block's shape or
+    ' wider): the picture is scaled to fill the block at its own aspect ratio, 4800 x 2400 twips.
+    <Fact>
+    Public Sub P03_SignaturePicture_KeepsItsShape()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            Using bmp As New Drawing.Bitmap(200, 100)
+                bmp.Save(t.FilePath("C:\JALMETRO\PIQTSIGN.BMP"), Drawing.Imaging.ImageFormat.Bmp)
+            End Using
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim pi = PrintDoc(t, OpenModify(t, exp.CmdPiA1, 0), 0)
+            Assert.Contains("width=4800 height=2400 pixels=200x100", pi)
+        End Using
+    End Sub
+
+    ' P04 in the ST build takes only lines with a quantity: a P/I whose lines all have quantity 0 has no factory to
+    ' ask. The user is told and sent back to the document choice; a yes to "print all" must not follow and stop on
+    ' the empty inquiry list.
+    <Fact>
+    Public Sub P04_NoLineWithQuantity_ReturnsToTheDocumentChoice()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", {New String() {"A-100", "0", "2.5", "RED WIDGET", "F01", "50"}})
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            ProSinMdl01.CaseType = "ST"
+            t.Click(f.Cmd04)
+            Dim p = t.Forms.ExpPiQtPrt
+            DirectCast(p.FramDocKind.Controls("OptDocKind1"), RadioButton).Checked = True
+            t.Click(p.CmdDocKind)
+            t.Answers.Enqueue("Y") : t.Answers.Enqueue("Y")
+            t.Click(p.CmdPrtSend)
+            t.Answers.Clear()
+            Assert.Contains("這張 PI 或 報價單都沒有工廠代碼, 無法詢價 !!!", t.Messages)
+            Assert.DoesNotContain("你確定要將全部工廠詢價單一次印完 ?", t.Messages)
+            Assert.True(p.FramDocKind.Visible)
         End Using
     End Sub
 
@@ -304,6 +570,77 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' Q10 (RT) for a quotation with the default cost code 4, margin 20 and insurance 0.01: the CIF price is the landed
+    ' cost divided by 1 - margin - insurance (as the FOB price, the print and the entry screen work it out), so it is
+    ' above the FOB price, not below the cost. Cost 50 at rate 30: FOB 1.6667 / 0.8 = 2.08, CIF 1.6667 / 0.79 = 2.11.
+    <Fact>
+    Public Sub Q10_CostCode4WithInsurance_CifIsAboveFob()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            f.Text310.Text = "0.01" : f.Text312.Text = "20"
+            t.Click(f.Cmd010)
+            EnterLine(t, f, TwoLines(0))
+            f.TxtNbr0.Text = ""
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Dim q = OpenModify(t, exp.CmdQtA1, 0)
+            ProSinMdl01.CaseType = "RT"
+            Dim sheet = ExcelDoc(t, q, 3)
+            Assert.Contains("1.|100|A-100|RED WIDGET|F01|50.00|2.08|2.11|211.00", sheet)
+            Assert.Contains("CIF: US$ 211.00", sheet)
+        End Using
+    End Sub
+
+    ' Q08 in the ST build with brand lines (brand and model A on one row, model B on the last row): the last row's
+    ' price is the P/I cost PICST, as on every other row that carries the totals, not the factory cost CST. Two
+    ' items of one factory: the first is written by the looped path, the second row by row.
+    <Fact>
+    Public Sub Q08_StBrandLines_LastRowShowsThePiCost()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            For Each nbr In {"A-100", "B-200"}
+                f.TxtNbr0.Text = nbr
+                t.Key(f.TxtNbr0, Keys.PageDown)
+                t.Click(f.CmdHiLowRtn)
+                f.Text18.Text = "100" : f.Text19.Text = "PCS" : f.Text111.Text = "2.5" : f.Text120.Text = "WIDGET"
+                f.Text112.Text = "F01" : f.Text113.Text = "7" : f.Text114.Text = "5"      ' P/I cost 7, factory cost 5
+                f.Text14.Text = "ACMEBRAND" : f.Text15.Text = "MODEL-A" : f.Text16.Text = "MODEL-B"
+                t.Click(f.Cmd120)
+            Next
+            f.TxtNbr0.Text = ""
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.Equal({"1/7/5/MODEL-B", "2/7/5/MODEL-B"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, PICST, CST, MODELB FROM TABLE1 ORDER BY ITMREC"))
+            f = OpenModify(t, exp.CmdQtA1, 0)
+            ProSinMdl01.CaseType = "ST"
+            t.Click(f.Cmd05)
+            Dim x = t.Forms.ExpPiQtP
+            x.OptDocKind1.Checked = True
+            t.Click(x.CmdDocKind)
+            t.Click(x.OptBnd1)
+            t.Click(x.OptKind2)
+            t.Answers.Enqueue("Y")                                ' show the costs
+            t.Click(x.CmdPrtSend)
+            x.DGd3.CurrentCell = x.DGd3.Item(1, 0)
+            GetType(Control).GetMethod("OnMouseDoubleClick", All).Invoke(x.DGd3, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+            t.Click(x.CmdDo)
+            Dim lines = BookText(t.FilePath("C:\EXCEL-ENQ\Q001\F01.xlsx")).Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Equal({"MODEL-B|100|PCS|7.00", "MODEL-B|100|PCS|7.00"}, lines.Where(Function(l) l.StartsWith("MODEL-B")).ToArray())
+            t.Click(x.CmdEnd)
+        End Using
+    End Sub
+
     ' The P/I's Excel documents; P09 and P16 share their code with Q07 and Q13 (P16 below, P13 covers P09's).
     <Fact>
     Public Sub P09_P18_PiToExcel()
@@ -342,6 +679,29 @@ Public Class QuotesTests
             p.Text51.Text = ""
             t.Click(p.CmdDo)
             Assert.Contains("官式發票成本利潤分析表", BookText(t.FilePath("C:\EXCEL-PFT\P001.XLSX")))
+            t.Click(p.CmdEnd)
+        End Using
+    End Sub
+
+    ' The brand choice on the P/I Excel screen (P09): "no brand" clicked stays chosen, and "brand" clicked after it
+    ' too (ExpPiQtP.7: the first option's handler was wired to the second option, and both cleared it).
+    <Fact>
+    Public Sub P09_BrandOptionClicked_StaysChosen()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "4"
+            MakePi(t, "P001", "ACME", TwoLines)
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            t.Click(f.Cmd05)
+            Dim p = t.Forms.ExpPiQtP
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.OptBnd2)
+            Assert.True(p.OptBnd2.Checked)
+            Assert.False(p.OptBnd1.Checked)
+            t.Click(p.OptBnd1)
+            Assert.True(p.OptBnd1.Checked)
+            Assert.False(p.OptBnd2.Checked)
             t.Click(p.CmdEnd)
         End Using
     End Sub
