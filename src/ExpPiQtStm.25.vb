@@ -125,6 +125,8 @@ Partial Public Class ExpPiQtStm
         ' The text boxes are converted to numbers and multiplied; e.g. 50, 40 and 30 give LWH
         ' 60000 in the entered unit cubed.
         LWH = Text70.Text * Text71.Text * Text72.Text
+        ' Dimensions entered for one piece are scaled up to the whole carton.
+        If Trim(Text74.Text) = "2" Then LWH = LWH * Text75.Text
         ' Text116 receives the carton quantity that is used as the divisor below.
         Text116.Text = Text75.Text
         ' Only "1" means centimetres; any other unit entry is taken as inches. Likewise below,
@@ -417,7 +419,7 @@ Partial Public Class ExpPiQtStm
         Text711.Text = PiQtMFaMea
         Cmd23.Visible = True
         Cmd23.Top = Label20.Top + ScrRate * 600
-        Cmd23.Left = ScrRate * 5000
+        Cmd23.Left = Label20.Left
         Cmd23.Height = ScrRate * 400
         Cmd23.Width = ScrRate2 * 3000
         Cmd23.Text = "改好材機種類後請點此按紐"
@@ -460,6 +462,7 @@ Partial Public Class ExpPiQtStm
         ' Only the 1-to-2 and 2-to-1 pairs set this text; 35.315 is cubic feet per cubic metre.
         If PiQtMFaMea = "1" And Trim(Text711.Text) = "2" Then OptItem1.Text = "2. 將材積[CFT] 除[/]以 35.315  換成 CBM"
         If PiQtMFaMea = "2" And Trim(Text711.Text) = "1" Then OptItem1.Text = "2. 將材積[CBM] 乘[*]以 35.315  換成 CFT"
+        OptItem1.Visible = (PiQtMFaMea = "1" And Trim(Text711.Text) = "2") Or (PiQtMFaMea = "2" And Trim(Text711.Text) = "1")
         OptItem2.Text = "3. 不做任何轉換動作 !! "
         OptItem0.Checked = True
         Cmd25.Visible = True
