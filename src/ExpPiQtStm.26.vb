@@ -15,7 +15,7 @@ Partial Public Class ExpPiQtStm
                 Text187.Text = "材積" + Text711.Text + ". CBM"
 
                 If ExpTableStru.FRTCAC = "1" Then
-                    ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * ExpTableStru.CftToCbmRate
+                    ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * ExpTableStru.CbmToCftRate
                 Else
                     ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * 1
                 End If
@@ -80,7 +80,7 @@ Partial Public Class ExpPiQtStm
                 If ExpTableStru.FRTCAC = "1" Then
                     ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * 1
                 Else
-                    ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * ExpTableStru.CbmToCftRate
+                    ExpTableStru.PiQtUseMfrt = ExpTableStru.MFRT * ExpTableStru.CftToCbmRate
                 End If
             End If
         End If
@@ -176,6 +176,7 @@ Partial Public Class ExpPiQtStm
                 PicItem.AutoSize = True
                 PicItem.SizeMode = PictureBoxSizeMode.Zoom
                 PicItem.Image = picStru
+                PICTOPON = "Y"
             Else
                 ' When no picture is found, the hidden controls come back so editing can go on.
                 MsgBox("此公司編號沒有圖片 !!!")
@@ -214,6 +215,9 @@ Partial Public Class ExpPiQtStm
             If Err.Number = 5 Then
                 MsgBox("此編號含有不能儲存為圖片檔案的符號 ! ")
             End If
+        Else
+            MsgBox("此公司編號沒有圖片 !!!")
+            PicItem_Click(sender, e)
         End If
     End Sub
 
@@ -224,6 +228,10 @@ Partial Public Class ExpPiQtStm
     Private Sub PicItem_Click(sender As Object, e As EventArgs) Handles PicItem.Click
         Me.Text = "官票資料添加, 修改, 刪項, 插項, 印表"
         PicItem.Visible = False
+        If PicItem.Image IsNot Nothing Then
+            PicItem.Image.Dispose()
+            PicItem.Image = Nothing
+        End If
         For f = 0 To 43
             Me.Controls("Text1" & f).Visible = True
             Me.Controls("Label1" & f).Visible = True
