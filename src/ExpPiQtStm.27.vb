@@ -142,6 +142,7 @@ Partial Public Class ExpPiQtStm
                 Else
                     GG1 = "CFT"
                 End If
+                If Not IsNumeric(Me.Text113.Text) Then Exit Sub
                 ' Worked numbers: cost 300, rate 1, exchange rate 30, profit 20, freight 50,
                 ' volume 0.2 give formula 1 = 10 * 1.2 = 12.00, formula 2 = 12 + 50 * 0.2 = 22.00,
                 ' formula 3 = (10 + 10) * 1.2 = 24.00, and formula 4 = 20 / 0.8 = 25.00.
