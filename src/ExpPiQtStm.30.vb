@@ -545,6 +545,8 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                         End If
+                        ExpTableStru.MQUP = Rs1.Fields("QUP").Value
+                        ExpTableStru.MUP = Rs1.Fields("UP").Value
                     End If
                     If ExpTableStru.MDCI = "2" Then
                         Rs1.Fields("UP").Value = CDbl(Format(ExpTableStru.MUP, "####0.00"))
@@ -663,6 +665,8 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                         End If
+                        ExpTableStru.MQUP = Rs1.Fields("QUP").Value
+                        ExpTableStru.MUP = Rs1.Fields("UP").Value
                     End If
                 End If
             Else
