@@ -31,7 +31,7 @@ Partial Public Class ExpPiQtStm
         ' Cleared first so each repaint replaces the page instead of appending fifteen more rows.
         DGd1.Rows.Clear()
         Top = 0
-        Left = Left + ScrRate2 * 50
+        Left = ScrRate2 * 50
         Height = ScrRate * 7200
         Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
