@@ -150,12 +150,13 @@ Partial Public Class ExpPiQtStm
                 If Trim(Rs1.Fields("CFTCBM").Value) <> "" Then
                     PiQtMFaMea = Rs1.Fields("CFTCBM").Value
                     ' The rate is 1 when CFTCBM and FRTCAC are both "2" or both not "2". It is
-                    ' 0.02857142857142857 (1/35) when they differ.
+                    ' CbmToCftRate for a CBM item and 0.02857142857142857 (1/35) for a CFT item when
+                    ' they differ.
                     If Rs1.Fields("CFTCBM").Value = "2" Then
                         If FRTCAC = "2" Then
                             PiQtMeaRate = 1
                         Else
-                            PiQtMeaRate = 0.02857142857142857
+                            PiQtMeaRate = CbmToCftRate
                         End If
                     Else
                         If FRTCAC = "2" Then
@@ -192,7 +193,7 @@ Partial Public Class ExpPiQtStm
                             If MCAC = "3" Then 'STANDARD(4)
                                 ' Freight is added to the divisor here, so the margin is measured
                                 ' against cost plus freight.
-                                SPFT = Math.Round(((MQUP / (1 + MINS) - PiQtUseMfrt * MMEA - MPIC / MQRAT) * 100) / ((MPIC * PiQtMfaRate) / MQRAT + PiQtUseMfrt * MMEA), 2) & "%"
+                                SPFT = Math.Round(((MQUP / (1 + MINS) - PiQtUseMfrt * MMEA - (MPIC * PiQtMfaRate) / MQRAT) * 100) / ((MPIC * PiQtMfaRate) / MQRAT + PiQtUseMfrt * MMEA), 2) & "%"
                             Else
                                 ' Any other MCAC value gives margin on the selling price. Example:
                                 ' MQUP 12, MINS 0, no freight, cost 10 gives (12 - 10) / 12 * 100
