@@ -347,7 +347,7 @@ Partial Public Class ExpPiQtStm
                         OPFT = ((((((MQUP) / (1 + MINS)) - ((PiQtUseMfrt * MMEA))) - ((MPIC * PiQtMfaRate) / MQRAT))) * 100) / ((MPIC * PiQtMfaRate) / MQRAT)
                     Else
                         If MCAC = "3" Then
-                            OPFT = ((((((MQUP) / (1 + MINS)) - ((PiQtUseMfrt * MMEA))) - ((MPIC) / MQRAT))) * 100) / (((MPIC * PiQtMfaRate) / MQRAT) + ((PiQtUseMfrt * MMEA)))
+                            OPFT = ((((((MQUP) / (1 + MINS)) - ((PiQtUseMfrt * MMEA))) - ((MPIC * PiQtMfaRate) / MQRAT))) * 100) / (((MPIC * PiQtMfaRate) / MQRAT) + ((PiQtUseMfrt * MMEA)))
                         Else
                             OPFT = (((MQUP * (1 - MINS)) - (((MPIC * PiQtMfaRate) / MQRAT) + (PiQtUseMfrt * MMEA))) / MQUP) * 100
                         End If
@@ -548,16 +548,16 @@ Partial Public Class ExpPiQtStm
             End If
         End If
 
-        ' This check runs only for HKS and only when MFA is non-blank at this point. The message
+        ' This check runs only for HKS and only for an item with a factory. The message
         ' only warns, and loading continues.
         If CaseType = "HKS" Then
-            If Trim(MFA) <> "" Then
+            If Trim(Rs1.Fields("FCTY").Value) <> "" Then
                 RsAuto.Requery()
                 RsAuto.Index = "NBR"
                 RsAuto.Seek(ONBR) '---原廠編號 搜尋
                 If RsAuto.EOF = False Then
                     If Trim(RsAuto.Fields("OURNBR").Value) <> Trim(OON) Then
-                        MsgBox("工廠 " & MFA & " 的 [原廠編號] " & ONBR & " 所對應的 [ 公司編號} " & OON & " 與總資料庫不同 !! 總資料庫所對應的是 " & RsAuto.Fields("OURNBR").Value)
+                        MsgBox("工廠 " & Trim(Rs1.Fields("FCTY").Value) & " 的 [原廠編號] " & ONBR & " 所對應的 [ 公司編號} " & OON & " 與總資料庫不同 !! 總資料庫所對應的是 " & RsAuto.Fields("OURNBR").Value)
                     End If
                 End If
             End If
