@@ -180,7 +180,6 @@ Partial Public Class ExpPiQtStm
                 ' checks the key on the other side instead.
                 RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                 If Not (RsQtst.EOF) Then
-                    RsQtst.MovePrevious()
                     If Not (RsQtst.BOF) Then
                         If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -215,7 +214,6 @@ Partial Public Class ExpPiQtStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not (RsQtst.EOF) Then
-                        RsQtst.MovePrevious()
                         If Not (RsQtst.BOF) Then
                             If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -253,7 +251,6 @@ Partial Public Class ExpPiQtStm
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not (RsQtst.EOF) Then
-                        RsQtst.MovePrevious()
                         If Not (RsQtst.BOF) Then
                             If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
@@ -290,7 +287,6 @@ Partial Public Class ExpPiQtStm
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not (RsQtst.EOF) Then
 
-                        RsQtst.MovePrevious()
                         If Not (RsQtst.BOF) Then
                             If Mid(RsQtst.Fields("PINBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
