@@ -74,6 +74,10 @@ Partial Public Class ExpPiQtStm
                             Exit Do
                         End If
                         RsOdst.MoveNext()
+                        If RsOdst.EOF Then
+                            RsOdst.MovePrevious()
+                            Exit Do
+                        End If
                     Loop
                 End If
             Else
@@ -265,9 +269,9 @@ Partial Public Class ExpPiQtStm
         End If
         Dim AA15() As String = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
 
-        ' A sixteenth record is read but not added to the grid. Its key and ITMREC become the
-        ' page-end markers, so the next page can start from the record after row fifteen. With no
-        ' record left, the markers hold the last record and the cursor is left at EOF.
+        ' One more record is read only to learn whether the data ends on this page. The fifteenth
+        ' record's key and ITMREC become the page-end markers, so the next page starts from the
+        ' record after row fifteen. With no record left, the cursor is left at EOF.
         RsOdst.MoveNext()
         If RsOdst.EOF = True Then
             RsOdst.MovePrevious()
@@ -277,6 +281,7 @@ Partial Public Class ExpPiQtStm
             StatuEndRecNo = RsOdst.Fields("ITMREC").Value
             RsOdst.MoveNext()
         Else
+            RsOdst.MovePrevious()
             ProSinMdl01.GG = "1"
             FieldValueAdd()
             StatuPageEndItem = RsOdst.Fields(ProSinMdl01.IndexField).Value
