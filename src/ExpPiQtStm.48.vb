@@ -146,7 +146,6 @@ Partial Public Class ExpPiQtStm
             Else
                 RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                 If Not RsOdst.EOF Then
-                    RsOdst.MovePrevious()
                     If Not RsOdst.BOF Then
                         If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
@@ -178,7 +177,6 @@ Partial Public Class ExpPiQtStm
                 Else
                     RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
                             If Mid(RsOdst.Fields("OURNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
@@ -199,7 +197,7 @@ Partial Public Class ExpPiQtStm
                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                 HaveFind = "Y"
             Else
-                RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekAfterEQ)
+                RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekBeforeEQ)
                 If Not RsOdst.EOF Then
                     RsOdst.MoveNext()
                     If Not RsOdst.EOF Then
@@ -211,7 +209,6 @@ Partial Public Class ExpPiQtStm
                 Else
                     RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
                             If Mid(RsOdst.Fields("FCTYNBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
@@ -243,7 +240,6 @@ Partial Public Class ExpPiQtStm
                 Else
                     RsOdst.Seek(Trim(MNBR), ADODB.SeekEnum.adSeekAfterEQ)
                     If Not RsOdst.EOF Then
-                        RsOdst.MovePrevious()
                         If Not RsOdst.BOF Then
                             If Mid(RsOdst.Fields("PINBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
