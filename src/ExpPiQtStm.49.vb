@@ -46,17 +46,17 @@ Partial Public Class ExpPiQtStm
                 FramKind.Controls("OptKind" & i).Text = "公式 " & (i + 1)
             Next
             ' Only "4", "3" and "1" pick their own formula; any other MCAC value, including empty,
-            ' falls through to OptKind2.
+            ' falls through to OptKind1.
             If MCAC = "4" Then
-                Optkind4.Checked = True
+                OptKind3.Checked = True
             Else
                 If MCAC = "3" Then
-                    OptKind3.Checked = True
+                    OptKind2.Checked = True
                 Else
                     If MCAC = "1" Then
-                        OptKind1.Checked = True
+                        OptKind0.Checked = True
                     Else
-                        OptKind2.Checked = True
+                        OptKind1.Checked = True
                     End If
                 End If
             End If
