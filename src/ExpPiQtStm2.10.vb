@@ -151,7 +151,7 @@ Partial Class ExpPiQtStm2
             ' The index is set again after Requery so Seek searches by DLR.
             Rs100.Index = "DLR"
 
-            Rs100.Seek(Text36.Text)
+            Rs100.Seek(Trim(Text36.Text))
             ' If the currency is not in the table, Text37 and Text38 keep their previous rates.
             If Not Rs100.EOF Then
                 Text37.Text = Rs100.Fields("RATE").Value
