@@ -210,8 +210,12 @@ Partial Public Class ExpPiQtStm2
             RsOp9 = "Y"
             ' WksRec takes the ITMREC of the last row in ITMREC order. The index then switches to
             ' NBRFCTY for later lookups.
-            Rs9.MoveLast()
-            WksRec = Rs9.Fields("ITMREC").Value
+            If Rs9.RecordCount > 0 Then
+                Rs9.MoveLast()
+                WksRec = Rs9.Fields("ITMREC").Value
+            Else
+                WksRec = 0
+            End If
             Rs9.Requery()
             Rs9.Index = "NBRFCTY"
         End If
