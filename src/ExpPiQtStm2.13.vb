@@ -14,7 +14,7 @@ Partial Public Class ExpPiQtStm2
 
 
     ''' <summary>
-    ''' First jumps the list to a typed number when T1 is 4 or 5. Then it acts on the mode in Para:
+    ''' When T1 is 4 or 5 and a number is typed, it jumps the list to that number and stops. Otherwise it acts on the mode in Para:
     ''' return to menu, ask for a factory code, or run the price lookup.
     ''' </summary>
     Private Sub Cmd115_Click(sender As System.Object, e As System.EventArgs) Handles Cmd115.Click
@@ -76,6 +76,7 @@ Partial Public Class ExpPiQtStm2
                         ' unchanged PageBeginItem.
                         DGd1.Rows.Clear()
                         PiQtRcdShow()
+                        Exit Sub
                     End If
                 End If
 
@@ -154,6 +155,7 @@ Partial Public Class ExpPiQtStm2
                             DGd1.Rows.Clear()
                             LodrQtItemShow()
                         End If
+                        Exit Sub
                     End If
                 End If
 
