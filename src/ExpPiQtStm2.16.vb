@@ -103,7 +103,7 @@ Partial Public Class ExpPiQtStm2
                         ' Missing or zero numbers and dates become 0, not "", in this branch. The
                         ' same boxes are written back with CDbl further down, and CDbl("") would
                         ' fail.
-                        If IsDBNull(Rs3!HUP) = False And Rs3!HUP <> 0 Then
+                        If IsDBNull(Rs3!HUP) = False AndAlso Rs3!HUP <> 0 Then
                             ' The write-back reads these formatted boxes, so stored prices and
                             ' rates keep 4 decimals and costs keep 3. For example, 1.23456 becomes
                             ' 1.2346.
@@ -116,7 +116,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text42.Text = 0
                         End If
-                        If IsDBNull(Rs3!HQRAT) = False And Rs3!HQRAT <> 0 Then
+                        If IsDBNull(Rs3!HQRAT) = False AndAlso Rs3!HQRAT <> 0 Then
                             Text43.Text = Format(Rs3!HQRAT, "#0.0000")
                         Else
                             Text43.Text = 0
@@ -126,7 +126,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text44.Text = ""
                         End If
-                        If IsDBNull(Rs3!HCOST) = False And Rs3!HCOST <> 0 Then
+                        If IsDBNull(Rs3!HCOST) = False AndAlso Rs3!HCOST <> 0 Then
                             Text45.Text = Format(Rs3!HCOST, "#####0.000")
                         Else
                             Text45.Text = 0
@@ -141,7 +141,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text47.Text = ""
                         End If
-                        If IsDBNull(Rs3!LUP) = False And Rs3!LUP <> 0 Then
+                        If IsDBNull(Rs3!LUP) = False AndAlso Rs3!LUP <> 0 Then
                             Text48.Text = Format(Rs3!LUP, "####0.0000")
                         Else
                             Text48.Text = 0
@@ -151,7 +151,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text49.Text = 0
                         End If
-                        If IsDBNull(Rs3!LQRAT) = False And Rs3!LQRAT <> 0 Then
+                        If IsDBNull(Rs3!LQRAT) = False AndAlso Rs3!LQRAT <> 0 Then
                             Text410.Text = Format(Rs3!LQRAT, "#0.0000")
                         Else
                             Text410.Text = 0
@@ -161,7 +161,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text411.Text = ""
                         End If
-                        If IsDBNull(Rs3!LCOST) = False And Rs3!LCOST <> 0 Then
+                        If IsDBNull(Rs3!LCOST) = False AndAlso Rs3!LCOST <> 0 Then
                             Text412.Text = Format(Rs3!LCOST, "#####0.000")
                         Else
                             Text412.Text = 0
@@ -176,7 +176,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text414.Text = ""
                         End If
-                        If IsDBNull(Rs3!PUP) = False And Rs3!PUP <> 0 Then
+                        If IsDBNull(Rs3!PUP) = False AndAlso Rs3!PUP <> 0 Then
                             Text415.Text = Format(Rs3!PUP, "####0.0000")
                         Else
                             Text415.Text = 0
@@ -186,7 +186,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text416.Text = 0
                         End If
-                        If IsDBNull(Rs3!PQRAT) = False And Rs3!PQRAT <> 0 Then
+                        If IsDBNull(Rs3!PQRAT) = False AndAlso Rs3!PQRAT <> 0 Then
                             Text417.Text = Format(Rs3!PQRAT, "#0.0000")
                         Else
                             Text417.Text = 0
@@ -196,7 +196,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Text418.Text = ""
                         End If
-                        If IsDBNull(Rs3!PCOST) = False And Rs3!PCOST <> 0 Then
+                        If IsDBNull(Rs3!PCOST) = False AndAlso Rs3!PCOST <> 0 Then
                             Text419.Text = Format(Rs3!PCOST, "#####0.000")
                         Else
                             Text419.Text = 0
@@ -340,14 +340,14 @@ Partial Public Class ExpPiQtStm2
                         End If
                         ' MQUP is the display text, with 1 to 4 decimals (12.5 shows "12.5"). OPUP
                         ' keeps the raw PUP value. Both are empty/0 when PUP is missing or zero.
-                        If IsDBNull(Rs3!PUP) = False And Rs3!PUP <> 0 Then
+                        If IsDBNull(Rs3!PUP) = False AndAlso Rs3!PUP <> 0 Then
                             MQUP = Format(Rs3!PUP, "####0.0###")
                             OPUP = Rs3!PUP
                         Else
                             MQUP = ""
                             OPUP = 0
                         End If
-                        If IsDBNull(Rs3!PCOST.Value) = False And Rs3!PCOST <> 0 Then
+                        If IsDBNull(Rs3!PCOST.Value) = False AndAlso Rs3!PCOST <> 0 Then
                             MPIC = Format(Rs3!PCOST, "#####0.0##")
                             OPIC = Rs3!PCOST
                         Else
@@ -356,7 +356,7 @@ Partial Public Class ExpPiQtStm2
                         End If
 
                         ' A blank PPINO is treated like a missing one.
-                        If IsDBNull(Rs3!PPINO.Value) = False And Trim(Rs3!PPINO) <> "" Then
+                        If IsDBNull(Rs3!PPINO.Value) = False AndAlso Trim(Rs3!PPINO) <> "" Then
                             CSPI = Rs3!PPINO
                         Else
                             CSPI = ""
@@ -364,7 +364,7 @@ Partial Public Class ExpPiQtStm2
                         ' Factory packing data and the margin are worked out only when the row
                         ' names a price factory. Otherwise the packing fields are cleared and OPFT
                         ' is 0.
-                        If IsDBNull(Rs3!PFCTY) = False And Trim(Rs3!PFCTY) <> "" Then
+                        If IsDBNull(Rs3!PFCTY) = False AndAlso Trim(Rs3!PFCTY) <> "" Then
                             MFA = Trim(Rs3!PFCTY)
                             OMFA = Trim(Rs3!PFCTY)
                             ' Rs8 is opened by ConnFctyTbl and closed right after it is read.
@@ -381,12 +381,12 @@ Partial Public Class ExpPiQtStm2
                                 Else
                                     FNBR = ""
                                 End If
-                                If IsDBNull(Rs8!NOWPRC) = False And Rs8!NOWPRC <> 0 Then
+                                If IsDBNull(Rs8!NOWPRC) = False AndAlso Rs8!NOWPRC <> 0 Then
                                     MC = Format(Rs8!NOWPRC, "#####0.0##")
                                 Else
                                     MC = ""
                                 End If
-                                If IsDBNull(Rs8!MEA) = False And Rs8!MEA <> 0 Then
+                                If IsDBNull(Rs8!MEA) = False AndAlso Rs8!MEA <> 0 Then
                                     ' FRTCAC "2" keeps up to 5 decimals of MEA, and the other
                                     ' setting keeps up to 4. For example, 0.012341 gives "0.01234"
                                     ' against "0.0123".
@@ -398,23 +398,23 @@ Partial Public Class ExpPiQtStm2
                                 Else
                                     MMEA = ""
                                 End If
-                                If IsDBNull(Rs8!QNTY) = False And Rs8!QNTY <> 0 Then
+                                If IsDBNull(Rs8!QNTY) = False AndAlso Rs8!QNTY <> 0 Then
                                     ' The quantity is shown as a whole number with no decimals.
                                     MPQ = Format(Rs8!QNTY, "#####")
                                 Else
                                     MPQ = ""
                                 End If
-                                If IsDBNull(Rs8!PACK) = False And Rs8!PACK <> 0 Then
+                                If IsDBNull(Rs8!PACK) = False AndAlso Rs8!PACK <> 0 Then
                                     MCFT = Format(Rs8!PACK, "##0.00")
                                 Else
                                     MCFT = ""
                                 End If
-                                If IsDBNull(Rs8!NW) = False And Rs8!NW <> 0 Then
+                                If IsDBNull(Rs8!NW) = False AndAlso Rs8!NW <> 0 Then
                                     MNW = Format(Rs8!NW, "##0.00")
                                 Else
                                     MNW = ""
                                 End If
-                                If IsDBNull(Rs8!GW) = False And Rs8!GW <> 0 Then
+                                If IsDBNull(Rs8!GW) = False AndAlso Rs8!GW <> 0 Then
                                     MGW = Format(Rs8!GW, "##0.00")
                                 Else
                                     MGW = ""
@@ -484,11 +484,10 @@ Partial Public Class ExpPiQtStm2
                             OPFT = 0
                         End If
 
-                        ' MNBR is reassigned only later in this method, so this seek uses the
-                        ' value MNBR already holds when this runs.
+                        ' Seek the conflicting customer row again by the NBR kept in ChkNbr.
                         Rs3.Requery()
                         Rs3.Index = "NBR"
-                        Rs3.Seek(MNBR)
+                        Rs3.Seek(ChkNbr)
                         If Rs3.EOF = False Then
                             ' The master's company number and the history loaded above are written
                             ' into this row.
@@ -652,7 +651,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text40.Text = ""
                     End If
-                    If IsDBNull(Rs3!HUP) = False And Rs3!HUP <> 0 Then
+                    If IsDBNull(Rs3!HUP) = False AndAlso Rs3!HUP <> 0 Then
                         Text41.Text = Format(Rs3!HUP, "####0.0000")
                     Else
                         Text41.Text = ""
@@ -662,7 +661,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text42.Text = ""
                     End If
-                    If IsDBNull(Rs3!HQRAT) = False And Rs3!HQRAT <> 0 Then
+                    If IsDBNull(Rs3!HQRAT) = False AndAlso Rs3!HQRAT <> 0 Then
                         Text43.Text = Format(Rs3!HQRAT, "#0.0000")
                     Else
                         Text43.Text = ""
@@ -672,7 +671,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text44.Text = ""
                     End If
-                    If IsDBNull(Rs3!HCOST) = False And Rs3!HCOST <> 0 Then
+                    If IsDBNull(Rs3!HCOST) = False AndAlso Rs3!HCOST <> 0 Then
                         Text45.Text = Format(Rs3!HCOST, "#####0.000")
                     Else
                         Text45.Text = ""
@@ -687,7 +686,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text47.Text = ""
                     End If
-                    If IsDBNull(Rs3!LUP) = False And Rs3!LUP <> 0 Then
+                    If IsDBNull(Rs3!LUP) = False AndAlso Rs3!LUP <> 0 Then
                         Text48.Text = Format(Rs3!LUP, "####0.0000")
                     Else
                         Text48.Text = ""
@@ -697,7 +696,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text49.Text = ""
                     End If
-                    If IsDBNull(Rs3!LQRAT) = False And Rs3!LQRAT <> 0 Then
+                    If IsDBNull(Rs3!LQRAT) = False AndAlso Rs3!LQRAT <> 0 Then
                         Text410.Text = Format(Rs3!LQRAT, "#0.0000")
                     Else
                         Text410.Text = ""
@@ -707,7 +706,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text411.Text = ""
                     End If
-                    If IsDBNull(Rs3!LCOST) = False And Rs3!LCOST <> 0 Then
+                    If IsDBNull(Rs3!LCOST) = False AndAlso Rs3!LCOST <> 0 Then
                         Text412.Text = Format(Rs3!LCOST, "#####0.000")
                     Else
                         Text412.Text = ""
@@ -722,7 +721,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text414.Text = ""
                     End If
-                    If IsDBNull(Rs3!PUP) = False And Rs3!PUP <> 0 Then
+                    If IsDBNull(Rs3!PUP) = False AndAlso Rs3!PUP <> 0 Then
                         Text415.Text = Format(Rs3!PUP, "####0.0000")
                     Else
                         Text415.Text = ""
@@ -732,7 +731,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text416.Text = ""
                     End If
-                    If IsDBNull(Rs3!PQRAT) = False And Rs3!PQRAT <> 0 Then
+                    If IsDBNull(Rs3!PQRAT) = False AndAlso Rs3!PQRAT <> 0 Then
                         Text417.Text = Format(Rs3!PQRAT, "#0.0000")
                     Else
                         Text417.Text = ""
@@ -742,7 +741,7 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Text418.Text = ""
                     End If
-                    If IsDBNull(Rs3!PCOST) = False And Rs3!PCOST <> 0 Then
+                    If IsDBNull(Rs3!PCOST) = False AndAlso Rs3!PCOST <> 0 Then
                         Text419.Text = Format(Rs3!PCOST, "#####0.000")
                     Else
                         Text419.Text = ""
@@ -882,26 +881,26 @@ Partial Public Class ExpPiQtStm2
                         End If
                     End If
 
-                    If IsDBNull(Rs3!PUP) = False And Rs3!PUP <> 0 Then
+                    If IsDBNull(Rs3!PUP) = False AndAlso Rs3!PUP <> 0 Then
                         MQUP = Format(Rs3!PUP, "####0.0###")
                         OPUP = Rs3!PUP
                     Else
                         MQUP = ""
                         OPUP = 0
                     End If
-                    If IsDBNull(Rs3!PCOST) = False And Rs3!PCOST <> 0 Then
+                    If IsDBNull(Rs3!PCOST) = False AndAlso Rs3!PCOST <> 0 Then
                         MPIC = Format(Rs3!PCOST, "#####0.0##")
                         OPIC = Rs3!PCOST
                     Else
                         MPIC = ""
                         OPIC = 0
                     End If
-                    If IsDBNull(Rs3!PPINO) = False And Trim(Rs3!PPINO) <> "" Then
+                    If IsDBNull(Rs3!PPINO) = False AndAlso Trim(Rs3!PPINO) <> "" Then
                         CSPI = Rs3!PPINO
                     Else
                         CSPI = ""
                     End If
-                    If IsDBNull(Rs3!PFCTY) = False And Trim(Rs3!PFCTY) <> "" Then
+                    If IsDBNull(Rs3!PFCTY) = False AndAlso Trim(Rs3!PFCTY) <> "" Then
                         MFA = Rs3!PFCTY
                         OMFA = Rs3!PFCTY
                         ConnFctyTbl()
@@ -914,12 +913,12 @@ Partial Public Class ExpPiQtStm2
                             Else
                                 FNBR = ""
                             End If
-                            If IsDBNull(Rs8!NOWPRC) = False And Rs8!NOWPRC <> 0 Then
+                            If IsDBNull(Rs8!NOWPRC) = False AndAlso Rs8!NOWPRC <> 0 Then
                                 MC = Format(Rs8!NOWPRC, "#####0.0##")
                             Else
                                 MC = ""
                             End If
-                            If IsDBNull(Rs8!MEA) = False And Rs8!MEA <> 0 Then
+                            If IsDBNull(Rs8!MEA) = False AndAlso Rs8!MEA <> 0 Then
                                 If FRTCAC = "2" Then
                                     MMEA = Format(Rs8!MEA, "0.0####")
                                 Else
@@ -928,22 +927,22 @@ Partial Public Class ExpPiQtStm2
                             Else
                                 MMEA = ""
                             End If
-                            If IsDBNull(Rs8!QNTY) = False And Rs8!QNTY <> 0 Then
+                            If IsDBNull(Rs8!QNTY) = False AndAlso Rs8!QNTY <> 0 Then
                                 MPQ = Format(Rs8!QNTY, "#####")
                             Else
                                 MPQ = ""
                             End If
-                            If IsDBNull(Rs8!PACK) = False And Rs8!PACK <> 0 Then
+                            If IsDBNull(Rs8!PACK) = False AndAlso Rs8!PACK <> 0 Then
                                 MCFT = Format(Rs8!PACK, "##0.00")
                             Else
                                 MCFT = ""
                             End If
-                            If IsDBNull(Rs8!NW) = False And Rs8!NW <> 0 Then
+                            If IsDBNull(Rs8!NW) = False AndAlso Rs8!NW <> 0 Then
                                 MNW = Format(Rs8!NW, "##0.00")
                             Else
                                 MNW = ""
                             End If
-                            If IsDBNull(Rs8!GW) = False And Rs8!GW <> 0 Then
+                            If IsDBNull(Rs8!GW) = False AndAlso Rs8!GW <> 0 Then
                                 MGW = Format(Rs8!GW, "##0.00")
                             Else
                                 MGW = ""
@@ -961,6 +960,7 @@ Partial Public Class ExpPiQtStm2
                         End If
                         If Trim(MPIC) = "" Then
                             OPFT = 0
+                            MPIC = 0
                         End If
                         If Trim(MQUP) = "" Then
                             MQUP = 0
@@ -994,6 +994,7 @@ Partial Public Class ExpPiQtStm2
                         MCFT = ""
                         MNW = ""
                         MGW = ""
+                        OPFT = 0
                     End If
                 End If
             Else
@@ -1088,6 +1089,7 @@ Partial Public Class ExpPiQtStm2
             MCFT = ""
             MNW = ""
             MGW = ""
+            OPFT = 0
             MMOUP = 0
             LastOdrNo = ""
         End If
