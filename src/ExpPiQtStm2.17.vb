@@ -128,8 +128,18 @@ Partial Public Class ExpPiQtStm2
                     Rs3.Seek(MDBCHKON)
                     If Rs3.EOF = False Then
                         ' This is the row found by the master company number, not the ChkNbr row
-                        ' the fill loop just cleaned. Its fields can still be DBNull, which is why
-                        ' every read below checks for it.
+                        ' the fill loop just cleaned. It gets the same null fill before it is
+                        ' read.
+                        For j As Integer = 0 To Rs3.Fields.Count - 1
+                            If IsDBNull(Rs3.Fields(j).Value) Then
+                                If Rs3.Fields(j).Type = 202 Then
+                                    Rs3.Fields(j).Value = ""
+                                Else
+                                    Rs3.Fields(j).Value = 0
+                                End If
+                                Rs3.Update()
+                            End If
+                        Next j
                         PIN = Rs3.Fields("PINBR").Value
                         ''0708
                         If Not IsDBNull(Rs3.Fields("HCRY").Value) Then
@@ -166,7 +176,7 @@ Partial Public Class ExpPiQtStm2
                             Text44.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("HCOST").Value) And Rs3.Fields("HCOST").Value <> 0 Then
-                            Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000") & Rs3.Fields("HFCRY").Value
+                            Text45.Text = Format(Rs3.Fields("HCOST").Value, "#####0.000")
                         Else
                             Text45.Text = 0
                         End If
@@ -194,7 +204,7 @@ Partial Public Class ExpPiQtStm2
                             Text49.Text = 0
                         End If
                         If Not IsDBNull(Rs3.Fields("LQRAT").Value) And Rs3.Fields("LQRAT").Value <> 0 Then
-                            Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000") & Rs3.Fields("LFCRY").Value
+                            Text410.Text = Format(Rs3.Fields("LQRAT").Value, "#0.0000")
                         Else
                             Text410.Text = 0
                         End If
@@ -205,7 +215,7 @@ Partial Public Class ExpPiQtStm2
                             Text411.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("LCOST").Value) And Rs3.Fields("LCOST").Value <> 0 Then
-                            Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000") & Rs3.Fields("LFCRY").Value
+                            Text412.Text = Format(Rs3.Fields("LCOST").Value, "#####0.000")
                         Else
                             Text412.Text = 0
                         End If
@@ -242,7 +252,7 @@ Partial Public Class ExpPiQtStm2
                             Text418.Text = ""
                         End If
                         If Not IsDBNull(Rs3.Fields("PCOST").Value) And Rs3.Fields("PCOST").Value <> 0 Then
-                            Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000") & Rs3.Fields("PFCRY").Value
+                            Text419.Text = Format(Rs3.Fields("PCOST").Value, "#####0.000")
                         Else
                             Text419.Text = 0
                         End If
@@ -1330,6 +1340,7 @@ Partial Public Class ExpPiQtStm2
                         ''0714
                         If Trim(MPIC) = "" Then
                             OPFT = 0
+                            MPIC = 0
                         End If
                         If Trim(MQUP) = "" Then
                             MQUP = 0
@@ -1661,7 +1672,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("HUP").Value) And Rs4.Fields("HUP").Value <> 0 Then
                                 Text422.Text = Format(Rs4.Fields("HUP").Value, "####0.0000")
                             Else
-                                Text422.Text = ""
+                                Text422.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("HUDTE").Value) Then
@@ -1672,7 +1683,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("HQRAT").Value) And Rs4.Fields("HQRAT").Value <> 0 Then
                                 Text424.Text = Format(Rs4.Fields("HQRAT").Value, "#0.0000")
                             Else
-                                Text424.Text = ""
+                                Text424.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("HFCTY").Value) Then
@@ -1682,10 +1693,10 @@ Partial Public Class ExpPiQtStm2
                             End If
                             If Not IsDBNull(Rs4.Fields("HCOST").Value) And Rs4.Fields("HCOST").Value <> 0 Then
                                 ' Country costs are shown without a currency suffix, unlike the
-                                ' customer cost boxes.
+                                ' customer cost boxes of a matching row.
                                 Text426.Text = Format(Rs4.Fields("HCOST").Value, "#####0.000")
                             Else
-                                Text426.Text = ""
+                                Text426.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("HCDTE").Value) Then
@@ -1702,7 +1713,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("LUP").Value) And Rs4.Fields("LUP").Value <> 0 Then
                                 Text429.Text = Format(Rs4.Fields("LUP").Value, "####0.0000")
                             Else
-                                Text429.Text = ""
+                                Text429.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("LUDTE").Value) Then
@@ -1714,7 +1725,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("LQRAT").Value) And Rs4.Fields("LQRAT").Value <> 0 Then
                                 Text431.Text = Format(Rs4.Fields("LQRAT").Value, "#0.0000")
                             Else
-                                Text431.Text = ""
+                                Text431.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("LFCTY").Value) Then
@@ -1725,7 +1736,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("LCOST").Value) And Rs4.Fields("LCOST").Value <> 0 Then
                                 Text433.Text = Format(Rs4.Fields("LCOST").Value, "#####0.000")
                             Else
-                                Text433.Text = ""
+                                Text433.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("LCDTE").Value) Then
@@ -1742,7 +1753,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("PUP").Value) And Rs4.Fields("PUP").Value <> 0 Then
                                 Text436.Text = Format(Rs4.Fields("PUP").Value, "####0.0000")
                             Else
-                                Text436.Text = ""
+                                Text436.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("PUDTE").Value) Then
@@ -1753,7 +1764,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("PQRAT").Value) And Rs4.Fields("PQRAT").Value <> 0 Then
                                 Text438.Text = Format(Rs4.Fields("PQRAT").Value, "#0.0000")
                             Else
-                                Text438.Text = ""
+                                Text438.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("PFCTY").Value) Then
@@ -1764,7 +1775,7 @@ Partial Public Class ExpPiQtStm2
                             If Not IsDBNull(Rs4.Fields("PCOST").Value) And Rs4.Fields("PCOST").Value <> 0 Then
                                 Text440.Text = Format(Rs4.Fields("PCOST").Value, "#####0.000")
                             Else
-                                Text440.Text = ""
+                                Text440.Text = 0
                             End If
                             ''0708
                             If Not IsDBNull(Rs4.Fields("PCDTE").Value) Then
