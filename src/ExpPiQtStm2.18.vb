@@ -418,8 +418,8 @@ Partial Public Class ExpPiQtStm2
         Label54.Height = ProSinMdl01.ScrRate * 280
         Label54.Width = ProSinMdl01.ScrRate2 * 3800
         Label54.Text = "品名:" & Text120.Text
-        Label55.Visible = True
-        Label55.Top = ProSinMdl01.ScrRate * (6890 - 1390)
+        Label56.Visible = True
+        Label56.Top = ProSinMdl01.ScrRate * (6890 - 1390)
         Label56.Left = ProSinMdl01.ScrRate2 * 4000
         Label56.Height = ProSinMdl01.ScrRate * 280
         Label56.Width = ProSinMdl01.ScrRate2 * 2000
