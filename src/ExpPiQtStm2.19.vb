@@ -687,7 +687,7 @@ Partial Public Class ExpPiQtStm2
                         MfaDlr = ""
                     End If
                     ' This must agree with the close test at the end of slot three.
-                    If RsAuto.Fields("FCTY3").Value <> RsAuto.Fields("FCTY4").Value Then
+                    If Trim(RsAuto.Fields("FCTY3").Value) <> Trim(RsAuto.Fields("FCTY4").Value) Then
                         ConnFctyTbl()
                     End If
                     Rs8.Requery()
