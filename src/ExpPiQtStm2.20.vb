@@ -119,7 +119,7 @@ Partial Public Class ExpPiQtStm2
                 Else
                     FNBR = ""
                 End If
-                If Trim(Text113.Text) = "" Then
+                If Trim(Text114.Text) = "" Then
                     If IsDBNull(Rs8.Fields("NOWPRC").Value) = False And
                         Not (Rs8.Fields("NOWPRC").Value = 0) Then
                         ' NOWPRC 12.5 is shown as "12.5", and 3 is shown as "3.0". A zero price
@@ -134,7 +134,7 @@ Partial Public Class ExpPiQtStm2
                 Else
                     PiQtMfaDlr = ""
                 End If
-                If Trim(Rs8.Fields("PCRY").Value) <> "" Then
+                If Trim(Rs8.Fields("CFTCBM").Value) <> "" Then
                     PiQtMFaMea = Trim(Rs8.Fields("CFTCBM").Value)
                 Else
                     PiQtMFaMea = ""
