@@ -123,9 +123,17 @@ Partial Public Class ExpPiQtStm2
         If Trim(Text73.Text) = "" Then Text73.Text = "1"
         If Trim(Text75.Text) = "" Then Text75.Text = "1"
         If Trim(Text76.Text) = "" Then Text76.Text = "1"
+        If IsNumeric(Text75.Text) = False OrElse Text75.Text = 0 Then
+            MsgBox("一箱數量要填大於 0 的數字 !!!")
+            T1 = 5
+            Text75.Focus()
+            Exit Sub
+        End If
         ' Multiplying the three text values converts each to a number. For example, 50 x 40 x 30
         ' gives an LWH of 60000, in cubic centimetres or cubic inches depending on Text73.
         LWH = (Text70.Text * Text71.Text * Text72.Text)
+        ' When Text74 is "2" the sizes are for one piece, so the carton volume is that times the quantity.
+        If Trim(Text74.Text) = "2" Then LWH = LWH * Text75.Text
         ''= Creation Date: 2006/10/30 ; Description : 將輸入的數字先換成CM , 與一箱數量也帶入做平均
         Text116.Text = Text75.Text
         ' Only "1" means CM. Any other entry in Text73 is treated as INCH. In the same way, any
@@ -440,6 +448,7 @@ Partial Public Class ExpPiQtStm2
         OptItem0.Text = "1. 只改材機種類, 不用換算 !!!"
         If PiQtMFaMea = "1" And Trim(Text711.Text) = "2" Then OptItem1.Text = "2. 將材積[CFT] 除[/]以 35.315  換成 CBM"
         If PiQtMFaMea = "2" And Trim(Text711.Text) = "1" Then OptItem1.Text = "2. 將材積[CBM] 乘[*]以 35.315  換成 CFT"
+        OptItem1.Visible = (PiQtMFaMea = "1" And Trim(Text711.Text) = "2") Or (PiQtMFaMea = "2" And Trim(Text711.Text) = "1")
         OptItem2.Text = "3. 不做任何轉換動作 !! "
         OptItem0.Checked = True
         Cmd25.Visible = True
