@@ -38,7 +38,7 @@ Partial Public Class ExpPiQtStm2
                 ' When FRTCAC is "1", MFRT is used unchanged for a CFT unit. For any other FRTCAC
                 ' it is used unchanged for a CBM unit, and the remaining combination is scaled.
                 If FRTCAC = "1" Then
-                    PiQtUseMfrt = MFRT * CftToCbmRate
+                    PiQtUseMfrt = MFRT * CbmToCftRate
                 Else
                     PiQtUseMfrt = MFRT * 1
                 End If
@@ -110,7 +110,7 @@ Partial Public Class ExpPiQtStm2
                 If FRTCAC = "1" Then
                     PiQtUseMfrt = MFRT * 1
                 Else
-                    PiQtUseMfrt = MFRT * CbmToCftRate
+                    PiQtUseMfrt = MFRT * CftToCbmRate
                 End If
             End If
         End If
@@ -224,6 +224,8 @@ Partial Public Class ExpPiQtStm2
                     End If
                 End If
             End If
+        Else
+            PicItem_Click(sender, e)
         End If
     End Sub
     ''' <summary>
@@ -233,6 +235,7 @@ Partial Public Class ExpPiQtStm2
     Private Sub PicItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicItem.Click
         Text = "官票資料添加, 修改, 刪項, 插項, 印表"
         PicItem.Visible = False
+        If PicItem.Image IsNot Nothing Then PicItem.Image.Dispose() : PicItem.Image = Nothing
         For C1 = 0 To 43
             Controls("Text1" & C1).Visible = True
             Controls("Label1" & C1).Visible = True
