@@ -136,6 +136,8 @@ Partial Public Class ExpPiQtStm2
                 Else
                     GG1 = "CFT"
                 End If
+                Dim PiCost1 As Double = 0
+                If IsNumeric(Text113.Text) = True Then PiCost1 = CDbl(Text113.Text)
                 ' The four worked prices are built from the values currently in the fields. With
                 ' Text113 = 100, PiQtMfaRate = 1, MQRAT = 30 and DD1 = 20, formula 1 gives 100 * 1
                 ' / 30 * 1.2 = 4.00. With freight 90 and BB1 = 0.05, formula 2 adds 4.5 to give
@@ -147,14 +149,14 @@ Partial Public Class ExpPiQtStm2
                     " 3.	系統計算利潤的方式有四種, 以此筆資料來解說如下: " & vbCrLf & _
                     "我們輸入的匯率為 " & MQRAT & " 產品的報價成本是 " & PiQtMfaDlr & Text113.Text & " 1 " & GG1 & " 的海運費是 " & PiQtUseMfrt & " 產品的材積是 " & BB1 & GG1 & " . 各公式計算的結果會產生不同的價錢. 利潤是 " & Text110.Text & " %.  * 表示 [乘], / 表示 [除以]" & vbCrLf & _
                     " [公式 1 ] 報價 = (PI成本 / 匯率) * (1 + 利潤%)" & vbCrLf & _
-                    "            (" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") * (1 + " & DD1 / 100 & ")" & " = " & Format((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) * (1 + DD1 / 100), "######0.00") & vbCrLf & _
+                    "            (" & PiCost1 & " * " & PiQtMfaRate & "/" & MQRAT & ") * (1 + " & DD1 / 100 & ")" & " = " & Format((PiCost1 * PiQtMfaRate / MQRAT) * (1 + DD1 / 100), "######0.00") & vbCrLf & _
                     " [公式 2 ] 報價 = (PI成本 / 匯率) * (1 + 利潤%) + (1" & GG1 & "海運費*單位材積) " & vbCrLf & _
-                    "            (" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") * (1 + " & DD1 / 100 & ")" & " + (" & PiQtUseMfrt & "*" & BB1 & ") = " & Format((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) * (1 + DD1 / 100) + (PiQtUseMfrt * BB1), "######0.00") & vbCrLf & _
+                    "            (" & PiCost1 & " * " & PiQtMfaRate & "/" & MQRAT & ") * (1 + " & DD1 / 100 & ")" & " + (" & PiQtUseMfrt & "*" & BB1 & ") = " & Format((PiCost1 * PiQtMfaRate / MQRAT) * (1 + DD1 / 100) + (PiQtUseMfrt * BB1), "######0.00") & vbCrLf & _
                     " [公式 3 ] 報價 = (PI成本 / 匯率 + 1" & GG1 & "海運費*單位材積) * (1 + 利潤%)" & vbCrLf & _
-                    "            " & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ") *" & (1 + DD1 / 100) & " = " & Format(((CDbl(Text113.Text) * PiQtMfaRate / MQRAT) + PiQtUseMfrt * BB1) * (1 + DD1 / 100), "######0.00") & vbCrLf & _
+                    "            " & PiCost1 & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ") *" & (1 + DD1 / 100) & " = " & Format(((PiCost1 * PiQtMfaRate / MQRAT) + PiQtUseMfrt * BB1) * (1 + DD1 / 100), "######0.00") & vbCrLf & _
                     " [公式 4 ]報價 = [(PI成本 / 匯率 + 1" & GG1 & "海運費*單位材積)] / (1 - 利潤%)" & vbCrLf & _
-                    "            [(" & CDbl(Text113.Text) & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ")] /" & (1 - DD1 / 100) & " = " & _
-                    Format((CDbl(Text113.Text) * PiQtMfaRate / MQRAT + PiQtUseMfrt * BB1) / (1 - DD1 / 100), "######0.00") & vbCrLf & _
+                    "            [(" & PiCost1 & " * " & PiQtMfaRate & "/" & MQRAT & ") + (" & PiQtUseMfrt & "*" & BB1 & ")] /" & (1 - DD1 / 100) & " = " & _
+                    Format((PiCost1 * PiQtMfaRate / MQRAT + PiQtUseMfrt * BB1) / (1 - DD1 / 100), "######0.00") & vbCrLf & _
                     " ")
             Else
                 ' This runs when the profit is 0. If Text111 is also non-numeric, no help string
