@@ -71,6 +71,8 @@ Partial Public Class ExpPiQtStm2
                 ProSinMdl01.RsOp1 = ""
             End If
             If ProSinMdl01.RsOp2 = "Y" Then
+                ProSinMdl01.Rs2.Close()
+                ProSinMdl01.RsOp2 = ""
             End If
             If ProSinMdl01.RsOp3 = "Y" Then
                 ProSinMdl01.Rs3.Close()
@@ -152,7 +154,7 @@ Partial Public Class ExpPiQtStm2
             If ProSinMdl01.Para = "QTAM" Or ProSinMdl01.Para = "QTAD" Or ProSinMdl01.Para = "QTR" Or _
                    ProSinMdl01.Para = "QTPRC" Then
                 TempMdb = ProSinMdl01.OperDir + "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then AdoQtrcFile()
             End If
             If ProSinMdl01.Para = "ODPRNT" Or ProSinMdl01.Para = "ODEXCEL" Then
