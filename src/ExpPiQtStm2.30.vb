@@ -427,7 +427,7 @@ Partial Public Class ExpPiQtStm2
                                 Rs1.Fields("UP").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
                                 Rs1.Fields("QUP").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                                 If Para = "ODAD" Or Para = "ODAM" Then
-                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MUP), "####0.0000"))
+                                    Rs1.Fields("UPINV").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                                     Rs1.Fields("UPCBC").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                                     Rs1.Fields("UPUDR").Value = CDbl(Format(CDbl(MQUP), "####0.0000"))
                                 End If
