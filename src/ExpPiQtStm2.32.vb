@@ -372,7 +372,7 @@ Partial Public Class ExpPiQtStm2
             End If
 
             ' A null or zero UNDER price shows as an empty box.
-            If Not IsDBNull(Rs1.Fields("UPUDR")) And Rs1.Fields("UPUDR").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("UPUDR")) AndAlso Rs1.Fields("UPUDR").Value <> 0 Then
                 Text224.Text = Rs1.Fields("UPUDR").Value
             Else
                 Text224.Text = ""
@@ -385,7 +385,7 @@ Partial Public Class ExpPiQtStm2
                     Text225.Text = ""
                 End If
             Else
-                If Not IsDBNull(Rs1.Fields("BRCN")) And Rs1.Fields("BRCN").Value <> 0 Then
+                If Not IsDBNull(Rs1.Fields("BRCN")) AndAlso Rs1.Fields("BRCN").Value <> 0 Then
                     Text225.Text = Rs1.Fields("BRCN").Value
                 Else
                     Text225.Text = ""
