@@ -176,7 +176,7 @@ Partial Public Class ExpPiQtStm2
             If Para = "QTAM" Or Para = "QTAD" Or Para = "QTR" Or _
             Para = "QTPRC" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then
                     Call AdoQtrcFile() '系統自動新開檔案
                 End If
