@@ -38,9 +38,8 @@ Partial Public Class ExpPiQtStm2
         ' Clearing first makes a repeated call replace the page rather than append 15 more rows.
         DGd1.Rows.Clear()
         Me.Top = 0
-        ' This adds to the current Left rather than setting it, so each call moves the form a
-        ' further ScrRate2 * 50 to the right.
-        Me.Left = Me.Left + ScrRate2 * 50
+        ' This sets Left outright, so each call places the form at ScrRate2 * 50 from the left.
+        Me.Left = ScrRate2 * 50
         Me.Height = ScrRate * 7200
         Me.Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
