@@ -190,7 +190,7 @@ Partial Public Class ExpPiQtStm2
                                 ' With MCAC "3", the divisor is the cost base plus freight, so the
                                 ' margin is taken over cost and freight together rather than over
                                 ' cost alone.
-                                SPFT = Math.Round((((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA)), 2) & "%"
+                                SPFT = Math.Round((((MQUP / (1 + MINS)) - (PiQtUseMfrt * MMEA) - (MPIC * PiQtMfaRate / MQRAT)) * 100) / ((MPIC * PiQtMfaRate / MQRAT) + (PiQtUseMfrt * MMEA)), 2) & "%"
                             Else
                                 ' Any other MCAC takes the margin over the selling price. For
                                 ' example, MQUP 100, MINS 0.1, cost 60 and freight 10 give (90 -
