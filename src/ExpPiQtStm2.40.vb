@@ -138,22 +138,24 @@ ContRec:
                 Rs1.MoveNext()
                 ChgBgnRec = ChgBgnRec + 1
             Loop
-            ' Moving a line up: the moved line takes ToRec, and if the line just before it in the
-            ' index also holds ToRec it is bumped to ToRec+1, so the moved line sorts ahead of it.
+            ' Moving a line up: the lines from ToRec to FromRec-1 each move one place down, and the
+            ' moved line then takes ToRec.
             If ToRec < FromRec Then
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
                 Rs1.Seek(FromRec)
                 If Rs1.EOF = False Then
-                    Rs1.Fields("ITMREC").Value = ToRec
-                    Rs1.Update()
-                    Rs1.MovePrevious()
-                    If Rs1.BOF = False Then
-                        If Rs1.Fields("ITMREC").Value = ToRec Then
-                            Rs1.Fields("ITMREC").Value = ToRec + 1
+                    Dim MovedMark As Object = Rs1.Bookmark
+                    For ShiftRec As Integer = CInt(FromRec) - 1 To CInt(ToRec) Step -1
+                        Rs1.Seek(ShiftRec)
+                        If Rs1.EOF = False Then
+                            Rs1.Fields("ITMREC").Value = ShiftRec + 1
                             Rs1.Update()
                         End If
-                    End If
+                    Next
+                    Rs1.Bookmark = MovedMark
+                    Rs1.Fields("ITMREC").Value = ToRec
+                    Rs1.Update()
                 End If
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
@@ -171,22 +173,24 @@ ContRec:
                 LodrQtItemShow()
                 Exit Sub
             End If
-            ' Moving a line down mirrors the upward case, but the line checked for a ToRec clash
-            ' is the one after the moved line.
+            ' Moving a line down mirrors the upward case: the lines from FromRec+1 to ToRec each
+            ' move one place up, and the moved line then takes ToRec.
             If ToRec > FromRec Then
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
                 Rs1.Seek(FromRec)
                 If Rs1.EOF = False Then
-                    Rs1.Fields("ITMREC").Value = ToRec
-                    Rs1.Update()
-                    Rs1.MoveNext()
-                    If Rs1.EOF = False Then
-                        If Rs1.Fields("ITMREC").Value = ToRec Then
-                            Rs1.Fields("ITMREC").Value = ToRec + 1
+                    Dim MovedMark As Object = Rs1.Bookmark
+                    For ShiftRec As Integer = CInt(FromRec) + 1 To CInt(ToRec)
+                        Rs1.Seek(ShiftRec)
+                        If Rs1.EOF = False Then
+                            Rs1.Fields("ITMREC").Value = ShiftRec - 1
                             Rs1.Update()
                         End If
-                    End If
+                    Next
+                    Rs1.Bookmark = MovedMark
+                    Rs1.Fields("ITMREC").Value = ToRec
+                    Rs1.Update()
                 End If
                 Rs1.Requery()
                 Rs1.Index = "ITMREC"
@@ -264,7 +268,7 @@ ContRec:
             ' Deleting a line is refused once any line of the order has TSHQTY > 0, meaning it has
             ' already shipped. The screen then falls back to AM mode.
             VOTP1 = ""
-            Rs1.MoveFirst()
+            If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
             While Rs1.EOF = False
                 If Rs1.Fields("TSHQTY").Value > 0 Then
                     VOTP1 = "NOTZERO"
