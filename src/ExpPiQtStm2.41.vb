@@ -113,7 +113,7 @@ Partial Public Class ExpPiQtStm2
                     Do While YBY1 = True
                         ' This is the exact start row of the current page, so the loop steps back
                         ' from it.
-                        If RsQtst.Fields(IndexField).Value = StatuPageBeginItem And RsQtst.Fields("ITMREC").Value = StatuBeginRecNo Then
+                        If RsQtst.EOF = False AndAlso (RsQtst.Fields(IndexField).Value = StatuPageBeginItem And RsQtst.Fields("ITMREC").Value = StatuBeginRecNo) Then
                             DD = 1
                             Do While DD <= 15
                                 RsQtst.MovePrevious()
@@ -138,7 +138,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             ' If the key runs out before the record number matches, paging falls
                             ' back to the first row with that key.
-                            If RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
+                            If RsQtst.EOF = True OrElse RsQtst.Fields(IndexField).Value <> StatuPageBeginItem Then
                                 RsQtst.Seek(StatuPageBeginItem)
                                 DD = 1
                                 Do While DD <= 15
@@ -179,7 +179,7 @@ Partial Public Class ExpPiQtStm2
                 If RsOdst.EOF = False Then
                     YBY1 = True
                     Do While YBY1 = True
-                        If RsOdst.Fields(IndexField).Value = StatuPageBeginItem And RsOdst.Fields("ITMREC").Value = StatuBeginRecNo Then
+                        If RsOdst.EOF = False AndAlso (RsOdst.Fields(IndexField).Value = StatuPageBeginItem And RsOdst.Fields("ITMREC").Value = StatuBeginRecNo) Then
                             DD = 1
                             Do While DD <= 15
                                 RsOdst.MovePrevious()
@@ -198,7 +198,7 @@ Partial Public Class ExpPiQtStm2
                             YBY1 = False
                             Exit Do
                         Else
-                            If RsOdst.Fields(IndexField).Value <> StatuPageBeginItem Then
+                            If RsOdst.EOF = True OrElse RsOdst.Fields(IndexField).Value <> StatuPageBeginItem Then
                                 RsOdst.Seek(StatuPageBeginItem)
                                 DD = 1
                                 Do While DD <= 15
