@@ -23,18 +23,19 @@ Partial Public Class ExpPiQtStm2
                         ' Index keys can repeat, so a page end is identified by key plus ITMREC.
                         ' Walk the records sharing the key until both match; the record after that
                         ' one begins the next page.
-                        If RsQtst.Fields(IndexField).Value = StatuPageEndItem And RsQtst.Fields("ITMREC").Value = StatuEndRecNo Then
+                        If Not RsQtst.EOF AndAlso (RsQtst.Fields(IndexField).Value = StatuPageEndItem And RsQtst.Fields("ITMREC").Value = StatuEndRecNo) Then
                             RsQtst.MoveNext()
                             If Not RsQtst.EOF Then
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             Else
                                 ' The page-end record was the last one, so step back from EOF to
-                                ' the third record from the end and show the tail again rather
+                                ' the third record from the end (or the first) and show the tail again rather
                                 ' than an empty page.
                                 RsQtst.MovePrevious()
-                                RsQtst.MovePrevious()
-                                RsQtst.MovePrevious()
+                                If Not RsQtst.BOF Then RsQtst.MovePrevious()
+                                If Not RsQtst.BOF Then RsQtst.MovePrevious()
+                                If RsQtst.BOF Then RsQtst.MoveFirst()
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             End If
@@ -43,7 +44,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             ' The records sharing the end key ran out without an ITMREC match, so
                             ' restart the page at the first record that still has that key.
-                            If RsQtst.Fields(IndexField).Value <> StatuPageEndItem Then
+                            If RsQtst.EOF OrElse RsQtst.Fields(IndexField).Value <> StatuPageEndItem Then
                                 RsQtst.Seek(StatuPageEndItem)
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
@@ -70,7 +71,7 @@ Partial Public Class ExpPiQtStm2
                 If Not RsOdst.EOF Then
                     YBY = True
                     Do While YBY
-                        If RsOdst.Fields(IndexField).Value = StatuPageEndItem And RsOdst.Fields("ITMREC").Value = StatuEndRecNo Then
+                        If Not RsOdst.EOF AndAlso (RsOdst.Fields(IndexField).Value = StatuPageEndItem And RsOdst.Fields("ITMREC").Value = StatuEndRecNo) Then
                             RsOdst.MoveNext()
                             If Not RsOdst.EOF Then
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
@@ -85,7 +86,7 @@ Partial Public Class ExpPiQtStm2
                             YBY = False
                             Exit Do
                         Else
-                            If RsOdst.Fields(IndexField).Value <> StatuPageEndItem Then
+                            If RsOdst.EOF OrElse RsOdst.Fields(IndexField).Value <> StatuPageEndItem Then
                                 RsOdst.Seek(StatuPageEndItem)
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
