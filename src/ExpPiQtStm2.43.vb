@@ -106,7 +106,7 @@ Partial Public Class ExpPiQtStm2
                 Text325.Text = ProSinMdl01.Rs2.Fields("SHMK5").Value
                 Text326.Text = ProSinMdl01.Rs2.Fields("SHMK6").Value
                 Text327.Text = ProSinMdl01.Rs2.Fields("SHMK7").Value
-                Text338.Text = ProSinMdl01.Rs2.Fields("SHMK8").Value
+                Text328.Text = ProSinMdl01.Rs2.Fields("SHMK8").Value
                 Text329.Text = ProSinMdl01.Rs2.Fields("SHMK9").Value
                 Text330.Text = ProSinMdl01.Rs2.Fields("SHMK10").Value
                 Text331.Text = ProSinMdl01.Rs2.Fields("OTMKA").Value
