@@ -53,6 +53,10 @@ Partial Public Class ExpPiQtStm2
         FF1 = "C:\PIPKGS\" & ExpTableStru.PKNO & "OLD.MDB"
         FF2 = "C:\PIPKGS\" & ExpTableStru.PKNO & ".MDB"
         Me.Text = "系統正在壓縮 資料 檔 !!!!!!  請等待 !!!!"
+        Dim JE As Object
+        JE = CreateObject("JRO.JetEngine")
+        JE.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FF1 & ";Jet OLEDB:Database Password=" & PSWD, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FF2 & ";Jet OLEDB:Engine Type=5;Jet OLEDB:Database Password=" & PSWD)
+        JE = Nothing
         Kill("C:\PIPKGS\" & ExpTableStru.PKNO & "OLD.MDB")
         MsgBox("E-MAIL 的封包已經存到 C:\PIPKGS 的目錄 ! 檔名: " & ExpTableStru.PKNO & ".MDB")
         CloseRsConn()
