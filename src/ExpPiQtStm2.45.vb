@@ -22,7 +22,7 @@ Partial Public Class ExpPiQtStm2
                 If Rs1(AA).Type = 202 Then
                     Rs1(AA).Value = ""
                 Else
-                    Rs1(AA).Value = ""
+                    Rs1(AA).Value = 0
                 End If
                 Rs1.Update()
             End If
@@ -634,9 +634,9 @@ Partial Public Class ExpPiQtStm2
         End If
         If CaseType = "HKS" Then
 
-            ' The warning runs only if MFA is non-empty here. The factory branch above always
-            ' leaves it empty.
-            If Trim(ExpTableStru.MFA) <> "" Then
+            ' The warning runs only if the item has a factory set. The factory branch above
+            ' leaves MFA empty, so the item's own factory field is used here.
+            If Trim(Rs1.Fields("FCTY").Value) <> "" Then
 
                 RsAuto.Requery()
                 RsAuto.Index = "NBR"
@@ -646,7 +646,7 @@ Partial Public Class ExpPiQtStm2
                     ' company number other than OON. The message shows both numbers.
                     If Trim(RsAuto.Fields("OURNBR").Value) <> Trim(ExpTableStru.OON) Then
 
-                        MsgBox("工廠 " & ExpTableStru.MFA & " 的 [原廠編號] " & ExpTableStru.ONBR & " 所對應的 [ 公司編號} " & ExpTableStru.OON & " 與總資料庫不同 !! 總資料庫所對應的是 " & RsAuto.Fields("OURNBR").Value)
+                        MsgBox("工廠 " & Trim(Rs1.Fields("FCTY").Value) & " 的 [原廠編號] " & ExpTableStru.ONBR & " 所對應的 [ 公司編號} " & ExpTableStru.OON & " 與總資料庫不同 !! 總資料庫所對應的是 " & RsAuto.Fields("OURNBR").Value)
 
                     End If
                 End If
