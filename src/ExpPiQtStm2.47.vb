@@ -91,6 +91,12 @@ Partial Public Class ExpPiQtStm2
                             YBY = False : Exit Do
                         Else
                             RsQtst.MoveNext()
+                            If RsQtst.EOF Then
+                                RsQtst.MoveFirst()
+                                StatuPageBeginItem = RsQtst.Fields(IndexField).Value '客戶公司編號
+                                StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
+                                YBY = False : Exit Do
+                            End If
                         End If
                     Loop
                 End If
