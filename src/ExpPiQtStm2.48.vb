@@ -42,7 +42,7 @@ Partial Public Class ExpPiQtStm2
                     If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
                         ' Scans only rows sharing the starting IndexField value and stops at the
                         ' first row whose customer and country both match.
-                        Do While Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
+                        Do While Not RsQtst.EOF AndAlso Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
                             If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                 FindCstm = "Y"
                                 FindCnty = "Y"
@@ -62,7 +62,7 @@ Partial Public Class ExpPiQtStm2
                             RsQtst.Seek(StatuPageBeginItem)
                             StatuPageBeginItem = RsQtst(IndexField).Value
                             StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
-                            Do While Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
+                            Do While Not RsQtst.EOF AndAlso Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
                                 If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                     FindCstm = "Y"
                                     StatuPageBeginItem = RsQtst(IndexField).Value
@@ -76,12 +76,22 @@ Partial Public Class ExpPiQtStm2
 
                     Else
 
-                        ' With only a country entered, no scan runs; FindCnty stays empty and the
-                        ' country warning below always shows.
+                        ' With only a country entered, the scan stops at the first row of that
+                        ' country under the matched number.
                         If Trim(TxtCstm.Text) <> "" Then
-                            Do While Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
+                            Do While Not RsQtst.EOF AndAlso Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
                                 If Trim(RsQtst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                     FindCstm = "Y"
+                                    StatuPageBeginItem = RsQtst(IndexField).Value
+                                    StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
+                                    Exit Do
+                                End If
+                                RsQtst.MoveNext()
+                            Loop
+                        Else
+                            Do While Not RsQtst.EOF AndAlso Not (RsQtst(IndexField).Value <> StatuPageBeginItem)
+                                If Trim(RsQtst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
+                                    FindCnty = "Y"
                                     StatuPageBeginItem = RsQtst(IndexField).Value
                                     StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                                     Exit Do
@@ -154,7 +164,6 @@ Partial Public Class ExpPiQtStm2
             Else
                 RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                 If Not RsQtst.EOF Then
-                    RsQtst.MovePrevious()
                     If Not RsQtst.BOF Then
                         If Mid(RsQtst.Fields("NBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                             StatuPageBeginItem = RsQtst(IndexField).Value
@@ -187,7 +196,6 @@ Partial Public Class ExpPiQtStm2
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
                             If Mid(RsQtst.Fields("OURNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst(IndexField).Value
@@ -225,7 +233,6 @@ Partial Public Class ExpPiQtStm2
                 Else
                     RsQtst.Seek(Trim(ExpTableStru.MNBR), SeekEnum.adSeekAfterEQ)
                     If Not RsQtst.EOF Then
-                        RsQtst.MovePrevious()
                         If Not RsQtst.BOF Then
                             If Mid(RsQtst.Fields("FCTYNBR").Value, 1, Len(Trim(ExpTableStru.MNBR))) = ExpTableStru.MNBR Then
                                 StatuPageBeginItem = RsQtst(IndexField).Value
