@@ -285,6 +285,7 @@ Partial Public Class ExpPiQtStm2
             StatuEndRecNo = RsOdst("ITMREC").Value
             RsOdst.MoveNext()
         Else
+            RsOdst.MovePrevious()
             GG = "1"
             FieldValueAdd()
             StatuPageEndItem = RsOdst(IndexField).Value
