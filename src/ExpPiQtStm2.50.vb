@@ -50,7 +50,7 @@ Partial Public Class ExpPiQtStm2
                         ' With both filters, an exact customer-and-country match is tried first. A
                         ' customer-only match is the fallback.
                         If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
-                            Do While True
+                            Do While Not RsOdst.EOF
                                 ' The scan stops at the first record whose IndexField differs, so
                                 ' only the found item's group is searched.
                                 If RsOdst.Fields(IndexField).Value = StatuPageBeginItem Then
@@ -75,7 +75,7 @@ Partial Public Class ExpPiQtStm2
                                 RsOdst.Seek(StatuPageBeginItem, SeekEnum.adSeekFirstEQ)
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
-                                Do While True
+                                Do While Not RsOdst.EOF
                                     If RsOdst.Fields(IndexField).Value = StatuPageBeginItem Then
                                         If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                             FindCstm = "Y"
@@ -92,10 +92,25 @@ Partial Public Class ExpPiQtStm2
                             End If
                         Else
                             If Trim(TxtCstm.Text) <> "" Then
-                                Do While True
+                                Do While Not RsOdst.EOF
                                     If RsOdst.Fields(IndexField).Value = StatuPageBeginItem Then
                                         If Trim(RsOdst.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                             FindCstm = "Y"
+                                            StatuPageBeginItem = RsOdst.Fields(IndexField).Value
+                                            StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
+                                            Exit Do
+                                        Else
+                                            RsOdst.MoveNext()
+                                        End If
+                                    Else
+                                        Exit Do
+                                    End If
+                                Loop
+                            Else
+                                Do While Not RsOdst.EOF
+                                    If RsOdst.Fields(IndexField).Value = StatuPageBeginItem Then
+                                        If Trim(RsOdst.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
+                                            FindCnty = "Y"
                                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                             StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                                             Exit Do
@@ -156,7 +171,6 @@ Partial Public Class ExpPiQtStm2
             Else
                 RsOdst.Seek(Trim(MNBR), SeekEnum.adSeekAfterEQ)
                 If Not RsOdst.EOF Then
-                    RsOdst.MovePrevious()
                     If Not RsOdst.BOF Then
                         If Mid(RsOdst.Fields("NBR").Value, 1, Len(Trim(MNBR))) = MNBR Then
                             StatuPageBeginItem = RsOdst.Fields(IndexField).Value : HaveFind = "Y"
