@@ -62,7 +62,7 @@ Partial Public Class ExpPiQtStm2
 			ElseIf MCAC = "3" Then
 				OptKind3.Checked = True
 			ElseIf MCAC = "1" Then
-				OptKind1.Checked = False
+				OptKind1.Checked = True
 			Else
 				OptKind2.Checked = True
 			End If
