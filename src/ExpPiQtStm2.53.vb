@@ -12,7 +12,7 @@ Partial Public Class ExpPiQtStm2
 
         DGd1.Rows.Clear()
         Me.Top = 0
-        Me.Left = Me.Left + ScrRate2 * 50
+        Me.Left = ScrRate2 * 50
         Me.Height = ScrRate * 7200
         Me.Width = ScrRate2 * 9600
         ' Cmd10..Cmd12 sit side by side, each 3200 wide, so the three together span 9600, the form
@@ -97,8 +97,8 @@ Partial Public Class ExpPiQtStm2
         Rs8.Index = "NBR"
         ' Copies the factory file's current price, date and packing data into the current Rs9
         ' record before the page is read, so the first grid row shows refreshed values. The lookup
-        ' key is MNBR, not the record's NBR.
-        Rs8.Seek(MNBR)
+        ' key is the record's own NBR.
+        Rs8.Seek(Rs9.Fields("NBR").Value)
         If Not Rs8.EOF Then
             Rs9.Fields("NOWPRC").Value = Rs8.Fields("NOWPRC").Value
             Rs9.Fields("FCTYNBR").Value = Rs8.Fields("FCTYNBR").Value
@@ -495,8 +495,8 @@ Partial Public Class ExpPiQtStm2
                     ' the worksheet fields keep their previous contents.
                     Rs9.Seek(MNBR)
                     If Rs9.EOF = False Then
-                        Text80.Text = MFA
-                        WkFa = MFA
+                        Text80.Text = Trim(Rs9.Fields("FCTY").Value)
+                        WkFa = Trim(Rs9.Fields("FCTY").Value)
                         Text81.Text = 0
                         WkPft = 0
                         Text82.Text = Rs9.Fields("NOWPRC").Value
