@@ -295,7 +295,7 @@ Partial Public Class ExpPiQtStm2
                         Text88.Text = CDbl(Format(CDbl(MUP), "####0.0"))
                     Else
                         If MDCI = "0" Then
-                            Text88.Text = CDbl(Format(CDbl(MUP), "#####"))
+                            Text88.Text = CDbl(Format(CDbl(MUP), "####0"))
                         Else
                             Text88.Text = CDbl(Format(CDbl(MUP), "####0.000"))
                         End If
