@@ -194,7 +194,7 @@ Partial Public Class ExpPiQtStm2
     Private Sub CmdSave_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
         ' The rates are compared as numbers, so "0" and "0.00" are both rejected. Or does not
         ' short-circuit, so every condition is evaluated.
-        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Trim(Text37.Text) = 0 Or Trim(Text38.Text) = 0 Then
+        If Trim(Text30.Text) = "" Or Trim(Text31.Text) = "" Or Trim(Text32.Text) = "" Or Val(Trim(Text37.Text)) = 0 Or Val(Trim(Text38.Text)) = 0 Then
             MsgBox("輸入規則不合 !! 1. 官票, 報價號碼不得空白  2. 客戶, 國家檔名不能空白  3. 兩種匯率不能為 0 !! 您得重新輸入 !!")
         Else
             ' WildChrChk works through shared values: WCStr goes in, and WCChk and NewStr come
