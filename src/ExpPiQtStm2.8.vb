@@ -59,9 +59,9 @@ Partial Public Class ExpPiQtStm2
             Rs2.Update()
             If HH1 <> "Y" Then
                 If Trim(Text30.Text) <> "" Then
-                    ' The number is stored upper-cased and untrimmed. The file name below uses the
+                    ' The number is stored upper-cased and trimmed. The file name below uses the
                     ' trimmed text as typed.
-                    Rs2.Fields("PINUMBER").Value = UCase(Text30.Text)
+                    Rs2.Fields("PINUMBER").Value = UCase(Trim(Text30.Text))
                 Else
                     Rs2.Fields("PINUMBER").Value = "NOPINO"
                 End If
