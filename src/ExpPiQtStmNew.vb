@@ -88,6 +88,8 @@ Partial Public Class ExpPiQtStmNew
             End If
 
             If RsOp2 = "Y" Then
+                Rs2.close()
+                RsOp2 = ""
             End If
 
             If RsOp3 = "Y" Then
