@@ -28,7 +28,7 @@ Partial Public Class ExpPkInvP
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Rs4 is opened only for these forms. Pass 2 and the invoice totals use Rs4 for the forms
         ' in their own lists, so a form added to those lists needs an entry here too.
-        If PRTFORM = "PRCADJ" Or PRTFORM = "INPRNT" Or PRTFORM = "NCMINV" Or PRTFORM = "INMAIL" Or PRTFORM = "INEXCEL" Or PRTFORM = "PIPRT" Or PRTFORM = "PIMAIL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "QTPRT" Or PRTFORM = "QTMAIL" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PRCPRT" Or PRTFORM = "PRCMAIL" Or PRTFORM = "PRCEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "HKSINV" Or PRTFORM = "SASOINV" Or PRTFORM = "NTURMK" Or PRTFORM = "RTMEXICO" Or PRTFORM = "NCMPI" Or PRTFORM = "MEXICOPI" Then
+        If PRTFORM = "PIPFT" Or PRTFORM = "PRCADJ" Or PRTFORM = "INPRNT" Or PRTFORM = "NCMINV" Or PRTFORM = "INMAIL" Or PRTFORM = "INEXCEL" Or PRTFORM = "PIPRT" Or PRTFORM = "PIMAIL" Or PRTFORM = "PIEXCEL" Or PRTFORM = "QTPRT" Or PRTFORM = "QTMAIL" Or PRTFORM = "QTEXCEL" Or PRTFORM = "PRCPRT" Or PRTFORM = "PRCMAIL" Or PRTFORM = "PRCEXCEL" Or PRTFORM = "PIFBND" Or PRTFORM = "HKSINV" Or PRTFORM = "SASOINV" Or PRTFORM = "NTURMK" Or PRTFORM = "RTMEXICO" Or PRTFORM = "NCMPI" Or PRTFORM = "MEXICOPI" Then
             MTN = "Y"
             Me.Text = " *********  系統開啟檔案 [4] ************"
             OpenRs4()
