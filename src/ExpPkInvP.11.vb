@@ -48,7 +48,7 @@ Partial Public Class ExpPkInvP
                 ' in no list adds to no total. No spelling appears in two groups, so a line adds
                 ' to at most one box.
                 If rs1.Fields("UNIT").Value = "PC" Or rs1.Fields("UNIT").Value = "PCS" Or rs1.Fields("UNIT").Value = "PCE" _
-                   Or rs1.Fields("UNIT").Value = "PIEZA" Or rs1.Fields("UNIT").Value = "PZA" Then
+                   Or rs1.Fields("UNIT").Value = "PIEZA" Or rs1.Fields("UNIT").Value = "PZA" Or rs1.Fields("UNIT").Value = "PZAS" Then
                     ' Count box Text4n is paired with label box Text4(30+n), so Text40 goes with
                     ' Text430 and Text412 with Text442. The label is written only when a line of
                     ' that group is found.
