@@ -105,7 +105,7 @@ Partial Public Class ExpPkInvP
             WrongUnitMrk = "N"
         End If
         If Trim(Rs3.Fields("UNIT").Value) = "DRU" Or Trim(Rs3.Fields("UNIT").Value) = "DRUMS" Or _
-                      Trim(Rs3.Fields("UNIT").Value) = "DRUS" Then
+                      Trim(Rs3.Fields("UNIT").Value) = "DRUS" Or Trim(Rs3.Fields("UNIT").Value) = "DRUM" Then
             WrongUnitMrk = "N"
         End If
         ' A blank unit, or any spelling missing from every list, reaches here still "Y".
