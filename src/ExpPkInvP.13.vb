@@ -4,12 +4,13 @@ Partial Public Class ExpPkInvP
 
     Public Sub MexicoQty()
 
-        ' Clears the totals Text40 to Text417 so that repeated runs don't add up. The unit labels
-        ' Text430 to Text447 are not cleared, so a label filled by an earlier run stays even when
-        ' its total is now zero.
+        ' Clears the totals Text40 to Text417 so that repeated runs don't add up, and the unit
+        ' labels Text430 to Text447 so that a label filled by an earlier run does not stay
+        ' beside a total that is now zero.
         For i As Integer = 0 To 17
 
             Me.Controls("Text4" + CStr(i)).Text = "0"
+            Me.Controls("Text4" + CStr(30 + i)).Text = ""
 
         Next
 
