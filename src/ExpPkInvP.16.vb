@@ -56,7 +56,7 @@ Partial Public Class ExpPkInvP
             ' For these packing-list style forms in RT mode, Enter and Down step to the next of
             ' the six fields and Up steps back. Up from Text50 wraps to Text55.
             If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
-                If T1 < 5 Then
+                If T1 <= 5 Then
                     If e.KeyCode = Keys.Enter Then
                         If T1 < 5 Then
                             ' The + binds tighter than &, so with T1 = 2 this looks up "Text53",
@@ -151,7 +151,7 @@ Partial Public Class ExpPkInvP
             ' Outside RT mode, navigation covers only Text50 to Text52. Up from Text50 wraps to
             ' Text52.
             If ExpTableStru.PRTFORM = "PKPRNT" Or ExpTableStru.PRTFORM = "WTPRNT" Or ExpTableStru.PRTFORM = "PKMAIL" Or ExpTableStru.PRTFORM = "PKEXCEL" Or ExpTableStru.PRTFORM = "HKSPK" Or ExpTableStru.PRTFORM = "SASOPK" Or ExpTableStru.PRTFORM = "MEXICOPK" Then
-                If T1 < 2 Then
+                If T1 <= 2 Then
                     If e.KeyCode = Keys.Enter Then
                         If T1 < 2 Then
                             Me.Controls("Text5" & T1 + 1).Focus()
