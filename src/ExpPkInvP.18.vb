@@ -121,7 +121,7 @@ Partial Public Class ExpPkInvP
                     Label15.Top = Label14.Top
                     Label15.Width = ScrRate2 * 750
                     Label15.Height = ScrRate * 280
-                    Label15.Left = Text822.Left + Text822.Width + ScrRate * 100
+                    Label15.Left = Text822.Left + Text822.Width + ScrRate2 * 100
                     Label15.Text = "開船日"
                     Text823.Visible = True
                     Text823.Top = Label15.Top
