@@ -100,34 +100,33 @@ Partial Public Class ExpPkInvP
 
             ' A description that still reads "TextBox1" is stored as "", the same as a blank one.
             If Trim(Text877.Text) <> "" And Trim(Text877.Text) <> "TextBox1" Then Rs2.Fields("OTPI1").Value = Text877.Text Else Rs2.Fields("OTPI1").Value = ""
-            ' CDbl runs on the raw text, so every amount box must hold a number. A blank or
-            ' non-numeric entry throws here, and neither Update is reached.
-            If CDbl(Text878.Text) <> 0 Then Rs2.Fields("OTPIA1").Value = CDbl(Text878.Text) Else Rs2.Fields("OTPIA1").Value = 0
+            ' An amount box that is blank or does not hold a number is stored as 0.
+            If AmtVal(Text878.Text) <> 0 Then Rs2.Fields("OTPIA1").Value = AmtVal(Text878.Text) Else Rs2.Fields("OTPIA1").Value = 0
             If Trim(Text879.Text) <> "" And Trim(Text879.Text) <> "TextBox1" Then Rs2.Fields("OTPI2").Value = Text879.Text Else Rs2.Fields("OTPI2").Value = ""
-            If CDbl(Text880.Text) <> 0 Then Rs2.Fields("OTPIA2").Value = CDbl(Text880.Text) Else Rs2.Fields("OTPIA2").Value = 0
+            If AmtVal(Text880.Text) <> 0 Then Rs2.Fields("OTPIA2").Value = AmtVal(Text880.Text) Else Rs2.Fields("OTPIA2").Value = 0
             If Trim(Text881.Text) <> "" And Trim(Text881.Text) <> "TextBox1" Then Rs2.Fields("OTPI3").Value = Text881.Text Else Rs2.Fields("OTPI3").Value = ""
-            If CDbl(Text882.Text) <> 0 Then Rs2.Fields("OTPIA3").Value = CDbl(Text882.Text) Else Rs2.Fields("OTPIA3").Value = 0
+            If AmtVal(Text882.Text) <> 0 Then Rs2.Fields("OTPIA3").Value = AmtVal(Text882.Text) Else Rs2.Fields("OTPIA3").Value = 0
 
             If Trim(Text883.Text) <> "" And Trim(Text883.Text) <> "TextBox1" Then Rs2.Fields("OTPI4").Value = Text883.Text Else Rs2.Fields("OTPI4").Value = ""
-            If CDbl(Text884.Text) <> 0 Then Rs2.Fields("OTPIA4").Value = CDbl(Text884.Text) Else Rs2.Fields("OTPIA4").Value = 0
+            If AmtVal(Text884.Text) <> 0 Then Rs2.Fields("OTPIA4").Value = AmtVal(Text884.Text) Else Rs2.Fields("OTPIA4").Value = 0
             If Trim(Text885.Text) <> "" And Trim(Text885.Text) <> "TextBox1" Then Rs2.Fields("OTPI5").Value = Text885.Text Else Rs2.Fields("OTPI5").Value = ""
-            If CDbl(Text886.Text) <> 0 Then Rs2.Fields("OTPIA5").Value = CDbl(Text886.Text) Else Rs2.Fields("OTPIA5").Value = 0
+            If AmtVal(Text886.Text) <> 0 Then Rs2.Fields("OTPIA5").Value = AmtVal(Text886.Text) Else Rs2.Fields("OTPIA5").Value = 0
             If Trim(Text887.Text) <> "" And Trim(Text887.Text) <> "TextBox1" Then Rs2.Fields("OTPI6").Value = Text887.Text Else Rs2.Fields("OTPI6").Value = ""
-            If CDbl(Text888.Text) <> 0 Then Rs2.Fields("OTPIA6").Value = CDbl(Text888.Text) Else Rs2.Fields("OTPIA6").Value = 0
+            If AmtVal(Text888.Text) <> 0 Then Rs2.Fields("OTPIA6").Value = AmtVal(Text888.Text) Else Rs2.Fields("OTPIA6").Value = 0
 
             If Trim(Text889.Text) <> "" And Trim(Text889.Text) <> "TextBox1" Then Rs2.Fields("OTDI1").Value = Text889.Text Else Rs2.Fields("OTDI1").Value = ""
-            If CDbl(Text890.Text) <> 0 Then Rs2.Fields("OTDIA1").Value = CDbl(Text890.Text) Else Rs2.Fields("OTDIA1").Value = 0
+            If AmtVal(Text890.Text) <> 0 Then Rs2.Fields("OTDIA1").Value = AmtVal(Text890.Text) Else Rs2.Fields("OTDIA1").Value = 0
             If Trim(Text891.Text) <> "" And Trim(Text891.Text) <> "TextBox1" Then Rs2.Fields("OTDI2").Value = Text891.Text Else Rs2.Fields("OTDI2").Value = ""
-            If CDbl(Text892.Text) <> 0 Then Rs2.Fields("OTDIA2").Value = CDbl(Text892.Text) Else Rs2.Fields("OTDIA2").Value = 0
+            If AmtVal(Text892.Text) <> 0 Then Rs2.Fields("OTDIA2").Value = AmtVal(Text892.Text) Else Rs2.Fields("OTDIA2").Value = 0
             If Trim(Text893.Text) <> "" And Trim(Text893.Text) <> "TextBox1" Then Rs2.Fields("OTDI3").Value = Text893.Text Else Rs2.Fields("OTDI3").Value = ""
-            If CDbl(Text894.Text) <> 0 Then Rs2.Fields("OTDIA3").Value = CDbl(Text894.Text) Else Rs2.Fields("OTDIA3").Value = 0
+            If AmtVal(Text894.Text) <> 0 Then Rs2.Fields("OTDIA3").Value = AmtVal(Text894.Text) Else Rs2.Fields("OTDIA3").Value = 0
 
             If Trim(Text895.Text) <> "" And Trim(Text895.Text) <> "TextBox1" Then Rs2.Fields("OTDI4").Value = Text895.Text Else Rs2.Fields("OTDI4").Value = ""
-            If CDbl(Text896.Text) <> 0 Then Rs2.Fields("OTDIA4").Value = CDbl(Text896.Text) Else Rs2.Fields("OTDIA4").Value = 0
+            If AmtVal(Text896.Text) <> 0 Then Rs2.Fields("OTDIA4").Value = AmtVal(Text896.Text) Else Rs2.Fields("OTDIA4").Value = 0
             If Trim(Text897.Text) <> "" And Trim(Text897.Text) <> "TextBox1" Then Rs2.Fields("OTDI5").Value = Text897.Text Else Rs2.Fields("OTDI5").Value = ""
-            If CDbl(Text898.Text) <> 0 Then Rs2.Fields("OTDIA5").Value = CDbl(Text898.Text) Else Rs2.Fields("OTDIA5").Value = 0
+            If AmtVal(Text898.Text) <> 0 Then Rs2.Fields("OTDIA5").Value = AmtVal(Text898.Text) Else Rs2.Fields("OTDIA5").Value = 0
             If Trim(Text899.Text) <> "" And Trim(Text899.Text) <> "TextBox1" Then Rs2.Fields("OTDI6").Value = Text899.Text Else Rs2.Fields("OTDI6").Value = ""
-            If CDbl(Text8100.Text) <> 0 Then Rs2.Fields("OTDIA6").Value = CDbl(Text8100.Text) Else Rs2.Fields("OTDIA6").Value = 0
+            If AmtVal(Text8100.Text) <> 0 Then Rs2.Fields("OTDIA6").Value = AmtVal(Text8100.Text) Else Rs2.Fields("OTDIA6").Value = 0
 
         End If
 
@@ -210,5 +209,10 @@ Partial Public Class ExpPkInvP
         RsOp2 = "N"
         Call OurNameChk()
     End Sub
+
+    Private Function AmtVal(ByVal s As String) As Double
+        If IsNumeric(s) Then Return CDbl(s)
+        Return 0
+    End Function
 
 End Class
