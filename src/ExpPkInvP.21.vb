@@ -185,7 +185,7 @@ Partial Public Class ExpPkInvP
                             ' so "0" is prefixed below 42 to build the field name: m=33 gives
                             ' "OTMK01" and m=42 gives "OTMK10". A blank or null mark clears its
                             ' box, so no stale text is left behind.
-                            If Not IsDBNull(Rs9.Fields(ExpTableStru.SHMRK)) And Trim(Rs9.Fields(ExpTableStru.SHMRK).Value) <> "" Then
+                            If Not IsDBNull(Rs9.Fields(ExpTableStru.SHMRK).Value) AndAlso Trim(Rs9.Fields(ExpTableStru.SHMRK).Value) <> "" Then
                                 Me.Controls("Text8" & m).Text = Rs9.Fields(ExpTableStru.SHMRK).Value
                             Else
                                 Me.Controls("Text8" & m).Text = ""
