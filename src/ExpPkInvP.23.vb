@@ -330,10 +330,11 @@ Partial Public Class ExpPkInvP
                         T1 = 32
                     End If
                 End If
-                ' F5 sets T1 to 101 without moving focus, so later keys are checked as field 101
-                ' wherever the cursor is. It only fills Text8101 when CaseType is RT. The length
+                ' F5 moves focus to Text8101 and sets T1 to 101, so later keys are checked as
+                ' field 101. It only fills Text8101 when CaseType is RT. The length
                 ' check for the old T1 has already run above.
                 If e.KeyCode = Keys.F5 Then
+                    Text8101.Focus()
                     T1 = 101
                     If CaseType = "RT" Then
                         ' AndAlso matters here: Trim on a DBNull value throws, so the null test
