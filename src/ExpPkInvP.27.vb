@@ -71,7 +71,7 @@ Partial Public Class ExpPkInvP
                 If CaseType <> "RT" Then
                     ' A BATCH of 0 gets the long-arrow header. A nonzero batch gets the short
                     ' header with PKNO and the batch in brackets.
-                    If IsDBNull(Rs4.Fields("BATCH")) Or Rs4.Fields("BATCH").Value = 0 Then
+                    If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " <<<<<"
                     Else
                         Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " [" & Rs4.Fields("PKNO").Value & "(" & Rs4.Fields("BATCH").Value & ")] <<"
@@ -81,7 +81,7 @@ Partial Public Class ExpPkInvP
                     Rs4.MoveFirst()
                 Else
                     ' For RT the first header never includes PKNO or the batch.
-                    Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + ")] <<"
+                    Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " <<"
                     Rs4.Update()
                     Rs4.MoveFirst()
                 End If
@@ -94,7 +94,7 @@ Partial Public Class ExpPkInvP
             While Rs4.EOF = False
                 Call InvUnit()
 
-                If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
                     ' Every width is a MeasureString result multiplied by 15. The limits 3600,
                     ' 11000, 11400 and 11700 in this method are in the same unit.
                     BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15
@@ -546,16 +546,16 @@ Partial Public Class ExpPkInvP
                         ' The amount is measured with thousands separators, while TAMT adds it
                         ' rounded to cents. Example: quantity 100 at a price of 12.35 is measured
                         ' as "1,235.00" and adds 1235.00 to TAMT.
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * ExpTableStru.MQUP, "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(ExpTableStru.MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 Else
                     If OptKind3.Checked = True Then
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * ExpTableStru.MQUP, "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(ExpTableStru.MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     Else
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * ExpTableStru.MQUP, "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(ExpTableStru.MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 End If
                 If CDbl(Text68.Text) > FldLen8 Then FldLen8 = CDbl(Text68.Text)
@@ -584,7 +584,7 @@ Partial Public Class ExpPkInvP
                         If (Rs4.Fields("PINO").Value <> ExpTableStru.OPINO) Then
                             ExpTableStru.OPINO = Rs4.Fields("PINO").Value
                             ExpTableStru.PINO = Rs4.Fields("PINO").Value
-                            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                                 Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " <<<<<"
                             Else
                                 If CaseType = "RT" Then
@@ -607,7 +607,7 @@ Partial Public Class ExpPkInvP
                         If (Rs4.Fields("PINO").Value <> ExpTableStru.OPINO) Then
                             ExpTableStru.OPINO = Rs4.Fields("PINO").Value
                             ExpTableStru.PINO = Rs4.Fields("PINO").Value
-                            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                                 Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " <<<<<"
                             Else
                                 Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & ExpTableStru.OPINO + " [" & Rs4.Fields("PKNO").Value & "(" & Rs4.Fields("BATCH").Value & ") ] <<"
@@ -650,11 +650,10 @@ Partial Public Class ExpPkInvP
                         EaMLen = Int(DifLen / 6)
                     End If
                 End If
-                ' Only a DifLen below 15 starts another pass. When DifLen is 15 or more the loop
-                ' ends after this pass, so a decrement made here stays in FONTSZ without the rows
-                ' being measured again at that size.
+                ' A share under 20 lowers the font, and the rows are measured again at that size.
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If
@@ -664,8 +663,21 @@ Partial Public Class ExpPkInvP
                 FONTSZ = FONTSZ - 1
             End If
         Loop
-        ' BTL1WIDTH comes from the last pass, measured at FONTSZ in the regular style. Titles up
+        ' BTL1WIDTH is measured again here at FONTSZ2 in the bold style. Titles up
         ' to 11000 keep FONTSZ2 at 11.
+        If Rs4.RecordCount > 0 Then
+            Using TtlFont As New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ2, Drawing.FontStyle.Bold)
+                BTL1WIDTH = 0
+                Rs4.MoveFirst()
+                While Rs4.EOF = False
+                    If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
+                        BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, TtlFont).Width * 15
+                        If BTLLEN > BTL1WIDTH Then BTL1WIDTH = BTLLEN
+                    End If
+                    Rs4.MoveNext()
+                End While
+            End Using
+        End If
         If BTL1WIDTH <= 11000 Then
             FONTSZ2 = FONTSZ2
         Else
@@ -681,7 +693,7 @@ Partial Public Class ExpPkInvP
                     BTLLEN = 0
                     Rs4.MoveFirst()
                     While Rs4.EOF = False
-                        If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
                             BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15
                         Else
                             BTLLEN = 0
@@ -703,5 +715,10 @@ Partial Public Class ExpPkInvP
             End If
         End If
     End Sub
+
+    Private Function PriceValue(ByVal price As String) As Double
+        If price = "" Then Return 0
+        Return CDbl(price)
+    End Function
 
 End Class
