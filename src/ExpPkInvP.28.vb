@@ -108,10 +108,12 @@ Partial Public Class ExpPkInvP
         Text = "重新整理 P/I 的順序 !!![22222]"
         Rs10.Requery()
         Rs10.Index = "INORDER"
-        Rs10.MoveFirst()
+        If Not (Rs10.BOF = True And Rs10.EOF = True) Then
+            Rs10.MoveFirst()
 
-        PINO = Trim(Rs10.Fields("PIODNB").Value)
-        Rs10.MoveFirst()
+            PINO = Trim(Rs10.Fields("PIODNB").Value)
+            Rs10.MoveFirst()
+        End If
         While Rs10.EOF = False
             PINO2 = Rs10.Fields("PIODNB").Value
             Rs7.Requery()
