@@ -322,11 +322,10 @@ Partial Public Class ExpPkInvP
                         ' therefore print with up to two decimals (12.25 stays 12.25), and whole
                         ' numbers print with none.
                         If Not InStr(1, Str(Rs8.Fields("UNITQ").Value), ".") = 0 Then
-                            ' With OptKind1 checked, the formatted entry uses CUNIT and replaces
-                            ' the raw quantity in Text4<REC> itself. Text4<REC+30> is left
-                            ' unchanged.
+                            ' With OptKind1 checked, the formatted entry uses CUNIT instead of
+                            ' UNIT and goes into Text4<REC+30> like the other entries.
                             If OptKind1.Checked = True Then
-                                Me.Controls("Text4" & ExpTableStru.REC).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
+                                Me.Controls("Text4" & (ExpTableStru.REC + 30)).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
                             Else
                                 Me.Controls("Text4" & (ExpTableStru.REC + 30)).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("UNIT").Value & ","
                             End If
@@ -349,7 +348,7 @@ Partial Public Class ExpPkInvP
                             End If
                         Else
                             If OptKind1.Checked = True Then
-                                Me.Controls("Text4" & ExpTableStru.REC).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("CUNIT").Value & ","
+                                Me.Controls("Text4" & (ExpTableStru.REC + 30)).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("CUNIT").Value & ","
                             Else
                                 Me.Controls("Text4" & (ExpTableStru.REC + 30)).Text = Format(CDbl(Me.Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("UNIT").Value & ","
                             End If
