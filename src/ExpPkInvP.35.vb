@@ -49,6 +49,7 @@ Partial Public Class ExpPkInvP
         '--When only six product column , it may be less than 8
         PicHeight = PicHerd.Height * 0.75
         PicWidth = PicHerd.Width * 0.75
+        PicHerd.Dispose()
         PicrateH = PicHeight / (LinhTwip * 8 / 20)
         PicRateW = PicWidth / (CacalWidth / 2 / 20)
 
@@ -64,8 +65,8 @@ Partial Public Class ExpPkInvP
             End If
         Else
             If PicrateH < 1 And PicRateW > 1 Then
-                PicRateW = 1 / PicrateH
-                PicrateH = 1 / PicrateH / 1.05
+                PicrateH = 1 / PicRateW / 1.05
+                PicRateW = 1 / PicRateW
             Else
                 If PicrateH > 1 And PicRateW < 1 Then
                     PicRateW = 1 / PicrateH
@@ -93,7 +94,7 @@ Partial Public Class ExpPkInvP
             TopSpace = 0
         End If
 
-        LeftSpace = ((CacalWidth / 2) / 20) + ((PicWidth * PicRateW) / 2) / 20
+        LeftSpace = ((CacalWidth / 2) / 20) + (((CacalWidth / 2) / 20) - (PicWidth * PicRateW)) / 2
         If LeftSpace < 5 Then
             LeftSpace = 0
         End If
@@ -106,6 +107,7 @@ Partial Public Class ExpPkInvP
             PicHerd = New Bitmap(PicFileName)
             PicHeight = PicHerd.Height
             PicWidth = PicHerd.Width
+            PicHerd.Dispose()
             Exit Sub
         End If
         ' A negative remainder would make the row shorter than one line, so it is clamped to zero.
