@@ -17,7 +17,7 @@ Partial Public Class ExpPkInvP
         DifLen = 0
         ' DifLen starts at 0, so at least one full measuring pass always runs. Each pass that
         ' finds too little spare width lowers FONTSZ by one and measures every row again.
-        Do While DifLen < 25 ' 有可能小於 26 一般是小於 0 (負數) 才是 !! -152(會印5個品名)
+        Do While DifLen < 26 ' 有可能小於 26 一般是小於 0 (負數) 才是 !! -152(會印5個品名)
 
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
 
@@ -544,6 +544,15 @@ Partial Public Class ExpPkInvP
                     ' size.
                     If EaMLen < 10 Then ' 如果長度太小會閃退 !!
                         FONTSZ = FONTSZ - 1
+                        DifLen = 0
+                        If FONTSZ < 6 Then
+                            MsgBox("欄位太多或太長了 !! 無法印表 !!! [你可能選了印兩種編號, 品名又有一行到 30 個字元 ! ]")
+                            Rs1.Close()
+                            Conn1.Close()
+                            RsOp1 = "N"
+                            TOOLONG = "Y"
+                            Exit Do
+                        End If
                     Else
                         EaMLen = EaMLen
                     End If
