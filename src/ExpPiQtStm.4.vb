@@ -40,7 +40,7 @@ Partial Public Class ExpPiQtStm
             If RsOp1 = "Y" Then
                 Rs1.Close() : RsOp1 = "" : End If
             If RsOp2 = "Y" Then
-            End If
+                Rs2.Close() : RsOp2 = "" : End If
             If RsOp3 = "Y" Then
                 Rs3.Close() : RsOp3 = "" : End If
             If RsOp4 = "Y" Then
