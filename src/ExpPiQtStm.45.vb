@@ -102,6 +102,10 @@ Partial Public Class ExpPiQtStm
                                 Exit Do
                             Else
                                 .MoveNext()
+                                If .EOF Then
+                                    .MovePrevious()
+                                    Exit Do
+                                End If
                             End If
                         Loop
                     End If
@@ -312,9 +316,8 @@ Partial Public Class ExpPiQtStm
         Dim PPP() As String = {Txt0.Text, Txt1.Text, Txt2.Text, Txt3.Text, Txt4.Text, Txt5.Text, _
                                Txt6.Text, Txt7.Text, Txt8.Text, Txt9.Text, Txt10.Text, Txt11.Text, Txt12.Text, Txt13.Text, Txt14.Text, Txt15.Text, Txt16.Text}
 
-        ' The sixteenth position is read only to record the page end; it is not added to the grid.
-        ' If the data ends on this page, the page end is the last record and the cursor is left at
-        ' EOF again.
+        ' One more record is read only to learn whether the data ends on this page; the page end is
+        ' the fifteenth record. If the data ends here, the cursor is left at EOF again.
         RsQtst.MoveNext()
         If RsQtst.EOF = True Then
             RsQtst.MovePrevious()
@@ -324,6 +327,7 @@ Partial Public Class ExpPiQtStm
             StatuEndRecNo = RsQtst.Fields("ITMREC").Value
             RsQtst.MoveNext()
         Else
+            RsQtst.MovePrevious()
             GG = "1"
             FieldValueAdd()
             StatuPageEndItem = RsQtst.Fields(IndexField).Value
