@@ -61,14 +61,14 @@ Partial Public Class ExpPiQtStm
 
 
     ''' <summary>
-    ''' One handler serves all fourteen fields. T1 is the field index 0 to 13, set only by the
-    ''' KeyPress handlers, and arrow keys raise no KeyPress.
+    ''' One handler serves all fourteen fields. T1 is the field index 0 to 13, set by the
+    ''' KeyPress handlers and again here from the sender, since arrow keys raise no KeyPress.
     ''' </summary>
     Private Sub Text80_KeyDown(sender As Object, e As KeyEventArgs) Handles _
     Text80.KeyDown, Text81.KeyDown, Text82.KeyDown, Text83.KeyDown, Text84.KeyDown, _
     Text85.KeyDown, Text86.KeyDown, Text87.KeyDown, Text88.KeyDown, Text89.KeyDown, Text810.KeyDown, Text811.KeyDown, Text812.KeyDown, Text813.KeyDown
 
-        T1 = T1
+        T1 = CInt(Mid(CType(sender, System.Windows.Forms.Control).Name, 6))
 
         If Para3 = "AD" Then
             If e.KeyCode = 13 Or e.KeyCode = Keys.Down Then
