@@ -1135,9 +1135,9 @@ Partial Public Class ExpPkInvP
         ' A second short layout. Like "1", it writes the company name on the row set at the top of
         ' the method and leaves PIQTTLE unchanged.
         If MTIT = "2" Then
+            XFont = New Font("TIMES NEW ROMAN", 20)
+            Xsz = g.MeasureString(OURCO, XFont)
             If Xsz.Width <= 718.2 Then
-                XFont = New Font("TIMES NEW ROMAN", 20)
-                Xsz = g.MeasureString("W", XFont)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
@@ -1147,7 +1147,7 @@ Partial Public Class ExpPkInvP
                 PAGEREST = PAGEREST - Xsz.Height
             Else
                 XFont = New Font("TIMES NEW ROMAN", 18)
-                Xsz = g.MeasureString("W", XFont)
+                Xsz = g.MeasureString(OURCO, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
@@ -1158,7 +1158,7 @@ Partial Public Class ExpPkInvP
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New Font("TIMES NEW ROMAN", 14)
-                    Xsz = g.MeasureString("W", XFont)
+                    Xsz = g.MeasureString(OURCO, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -1169,7 +1169,7 @@ Partial Public Class ExpPkInvP
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New Font("TIMES NEW ROMAN", 12)
-                        Xsz = g.MeasureString("W", XFont)
+                        Xsz = g.MeasureString(OURCO, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
