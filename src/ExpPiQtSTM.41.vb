@@ -291,8 +291,7 @@ Partial Public Class ExpPiQtStm
                 Text325.Text = Rs2.Fields("SHMK5").Value
                 Text326.Text = Rs2.Fields("SHMK6").Value
                 Text327.Text = Rs2.Fields("SHMK7").Value
-                ' SHMK8 is shown in Text338.
-                Text338.Text = Rs2.Fields("SHMK8").Value
+                Text328.Text = Rs2.Fields("SHMK8").Value
                 Text329.Text = Rs2.Fields("SHMK9").Value
                 Text330.Text = Rs2.Fields("SHMK10").Value
                 Text331.Text = Rs2.Fields("OTMKA").Value
