@@ -153,7 +153,7 @@ Partial Public Class ExpPiQtStm
         If Para = "ODAD" Or Para = "ODAM" Then '按刪除
 
             VOTP1 = ""
-            Rs1.MoveFirst()
+            If Not (Rs1.BOF And Rs1.EOF) Then Rs1.MoveFirst()
             While Rs1.EOF = False
 
                 If Rs1.Fields("TSHQTY").Value > 0 Then
