@@ -75,6 +75,7 @@ Partial Public Class ExpPiQtStm
                             ' Still on the saved index value but not the saved ITMREC, so the next
                             ' duplicate is checked.
                             RsQtst.MoveNext()
+                            If RsQtst.EOF Then Exit Do
                         End If
                     Loop
                 Else
@@ -134,6 +135,7 @@ Partial Public Class ExpPiQtStm
                             Exit Do
                         Else
                             RsOdst.MoveNext()
+                            If RsOdst.EOF Then Exit Do
                         End If
                     Loop
                 Else
@@ -233,8 +235,9 @@ Partial Public Class ExpPiQtStm
                                 ' the last page shows the final three rows. With ten rows, it
                                 ' starts at row 8.
                                 RsQtst.MovePrevious()
-                                RsQtst.MovePrevious()
-                                RsQtst.MovePrevious()
+                                If Not RsQtst.BOF Then RsQtst.MovePrevious()
+                                If Not RsQtst.BOF Then RsQtst.MovePrevious()
+                                If RsQtst.BOF Then RsQtst.MoveFirst()
                                 StatuPageBeginItem = RsQtst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsQtst.Fields("ITMREC").Value
                             End If
@@ -250,6 +253,7 @@ Partial Public Class ExpPiQtStm
                             Exit Do
                         Else
                             RsQtst.MoveNext()
+                            If RsQtst.EOF Then Exit Do
                         End If
                     Loop
                 Else
@@ -276,8 +280,9 @@ Partial Public Class ExpPiQtStm
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             Else
                                 RsOdst.MovePrevious()
-                                RsOdst.MovePrevious()
-                                RsOdst.MovePrevious()
+                                If Not RsOdst.BOF Then RsOdst.MovePrevious()
+                                If Not RsOdst.BOF Then RsOdst.MovePrevious()
+                                If RsOdst.BOF Then RsOdst.MoveFirst()
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             End If
@@ -291,6 +296,7 @@ Partial Public Class ExpPiQtStm
                             Exit Do
                         Else
                             RsOdst.MoveNext()
+                            If RsOdst.EOF Then Exit Do
                         End If
                     Loop
                 Else
