@@ -394,7 +394,7 @@ Partial Public Class ExpPiQtStm
                     Else : Text470.Text = "" : ExpTableStru.MfaDlr = ""
                     End If
                     'fcty 2 and 1 same then only visible not read
-                    If RsAuto.Fields("FCTY3").Value <> RsAuto.Fields("FCTY4").Value Then ConnFctyTbl()
+                    If Trim(RsAuto.Fields("FCTY3").Value) <> Trim(RsAuto.Fields("FCTY4").Value) Then ConnFctyTbl()
                     '取回資料
                     Rs8.Requery() : Rs8.Index = "NBR" : Rs8.Seek(Trim(TxtNbr0.Text))
                     If Not Rs8.EOF Then
