@@ -94,7 +94,7 @@ LINE9:  'Find Record
                 If FRTCAC = "2" Then
                     PiQtMeaRate = 1
                 Else
-                    PiQtMeaRate = 1 / 35
+                    PiQtMeaRate = CbmToCftRate
                 End If
             Else
                 If FRTCAC = "2" Then
@@ -106,8 +106,8 @@ LINE9:  'Find Record
         Else
             PiQtMFaMea = "" : PiQtMeaRate = 1
         End If
-        ' For example, MFRT 70 with a mismatched unit gives 70 * 1/35 = 2. With matching units it
-        ' stays 70.
+        ' For example, MFRT 70 per CBM for an item in CFT gives 70 * 1/35 = 2, and 2 per CFT for an
+        ' item in CBM gives 2 * 35.315 = 70.63. With matching units it stays as it is.
         PiQtUseMfrt = MFRT * PiQtMeaRate  '转换汇率
         '-----------标准专工号----------------------
         If IsDBNull(Rs8.Fields("FCTYNBR").Value) = False Then
@@ -250,7 +250,7 @@ LINE2:  'Not Find
                 If FRTCAC = "2" Then
                     PiQtMeaRate = 1
                 Else
-                    PiQtMeaRate = 1 / 35
+                    PiQtMeaRate = CbmToCftRate
                 End If
             Else
                 If FRTCAC = "2" Then
