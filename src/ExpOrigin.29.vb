@@ -130,9 +130,11 @@ Partial Public Class ExpOrigin
         Me.Text = "重新整理 P/I 的順序 !!![22222]"
         Rs10.Requery()
         Rs10.Index = "INORDER"
-        Rs10.MoveFirst()
-        PINO = Trim(Rs10.Fields("PIODNB").Value)
-        Rs10.MoveFirst()
+        If Not (Rs10.BOF = True And Rs10.EOF = True) Then
+            Rs10.MoveFirst()
+            PINO = Trim(Rs10.Fields("PIODNB").Value)
+            Rs10.MoveFirst()
+        End If
         ' REC = 1 means the next copied line is the order's first. An order with no lines in Rs7
         ' gets no marker line.
         REC = 1

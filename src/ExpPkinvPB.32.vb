@@ -102,9 +102,11 @@ Partial Public Class ExpPkinvPB
         Me.Text = "重新整理 P/I 的順序 !!![22222]"
         Rs10.Requery()
         Rs10.Index = "INORDER"
-        Rs10.MoveFirst()
-        PINO = Trim(Rs10.Fields("PIODNB").Value)
-        Rs10.MoveFirst()
+        If Not (Rs10.BOF = True And Rs10.EOF = True) Then
+            Rs10.MoveFirst()
+            PINO = Trim(Rs10.Fields("PIODNB").Value)
+            Rs10.MoveFirst()
+        End If
         Do While Not Rs10.EOF
             PINO2 = Rs10.Fields("PIODNB").Value
             Rs7.Requery()
