@@ -664,6 +664,8 @@ Partial Public Class ExpOdrP
                                         Else
                                             BndLin = 2
                                         End If
+                                    Else
+                                        BndLin = 0
                                     End If
                                 Else
                                     BndLin = 0

@@ -268,6 +268,8 @@ Partial Public Class ExpPkInvP
                             Else
                                 BndLin = 2
                             End If
+                        Else
+                            BndLin = 0
                         End If
                     Else
                         BndLin = 0

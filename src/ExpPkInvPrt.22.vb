@@ -478,7 +478,7 @@ Partial Public Class ExpPkInvPrt
                 End If
                 ' A gap under 20 counts as too tight and sends the loop round again at a smaller
                 ' font.
-                If EaMLen < 20 Then FONTSZ = FONTSZ - 0.5 Else EaMLen = EaMLen
+                If EaMLen < 20 Then FONTSZ = FONTSZ - 0.5 : DifLen = 0 Else EaMLen = EaMLen
             Else
                 FONTSZ = FONTSZ - 0.5
             End If
@@ -625,6 +625,7 @@ Partial Public Class ExpPkInvPrt
                                 Else
                                     Text64.Text = 0 : Text610.Text = 0 : Text611.Text = 0
                                 End If
+                                BndLin = 0
                                 If Text64.Text > 0 Then If CDbl(Text64.Text) < FldLen4 Then BndLin = 1 Else BndLin = 2
                             Else
                                 BndLin = 0

@@ -182,6 +182,8 @@ Partial Public Class ExpPkInvPrt
                             Else
                                 BndLin = 2
                             End If
+                        Else
+                            BndLin = 0
                         End If
                     Else
                         BndLin = 0
