@@ -312,6 +312,7 @@ Partial Public Class ExpPkInvP
                 ' A share under 20 lowers the font by one point.
                 If EaMLen < 20 Then
                     FONTSZ -= 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If

@@ -16,9 +16,9 @@ Partial Public Class ExpPkInvPrt
     Sub PkFldLen()
         FONTSZ = 11
         ' Starting DifLen at 0 forces at least one measuring pass. The loop ends once DifLen
-        ' reaches 25 or the font limit exits it.
+        ' reaches 26 or the font limit exits it.
         DifLen = 0
-        Do While DifLen < 25
+        Do While DifLen < 26
             ' The maxima must restart on every pass, or widths measured at the larger font would
             ' survive into the smaller one.
             FldLen1 = 0 : FldLen2 = 0 : FldLen3 = 0 : FldLen4 = 0 : FldLen5 = 0 : FldLen6 = 0 : FldLen7 = 0 : FldLen8 = 0 : FldLen9 = 0 : FldLen10 = 0 : FldLen11 = 0 : FldLen12 = 0 : FldLen13 = 0 : FldLen14 = 0 : FldLen15 = 0 : FldLen16 = 0 : FldLen17 = 0 : FldLen18 = 0 : FldLen19 = 0

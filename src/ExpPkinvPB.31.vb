@@ -16,9 +16,8 @@ Partial Public Class ExpPkinvPB
         FONTSZ2 = 11
         DifLen = 0
         ' Each pass remeasures every record at FONTSZ and drops one point until the leftover width
-        ' reaches 15. The loop exits as soon as DifLen is 15 or more, even in a pass that also
-        ' lowered FONTSZ because EaMLen was under 20. FONTSZ can then end one point below the size
-        ' that was measured.
+        ' reaches 15. A pass that lowers FONTSZ because EaMLen was under 20 sets DifLen to 0, so
+        ' the smaller size is measured again.
         While DifLen < 15
             If XFont IsNot Nothing Then XFont.Dispose()
             XFont = New Font("TIMES NEW ROMAN", FONTSZ)
@@ -606,6 +605,7 @@ Partial Public Class ExpPkinvPB
                 End If
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If

@@ -481,10 +481,18 @@ Partial Public Class ExpPkinvPB
                         EaMLen = Int(DifLen / 10)
                     End If
 
-                    ' A share under 10 drops the font one size, but DifLen is at least 26 here, so
-                    ' the loop still ends and the smaller FONTSZ is not measured again.
+                    ' A share under 10 drops the font one size, and the rows are measured again.
                     If EaMLen < 10 Then
                         FONTSZ = FONTSZ - 1
+                        DifLen = 0
+                        If FONTSZ < 6 Then
+                            MsgBox("欄位太多或太長了 !! 無法印表 !!! [你可能選了印兩種編號, 品名又有一行到 30 個字元 ! ]")
+                            Rs1.Close()
+                            Conn1.Close()
+                            RsOp1 = "N"
+                            TOOLONG = "Y"
+                            Exit Do
+                        End If
                     Else
                         EaMLen = EaMLen
                     End If

@@ -410,11 +410,11 @@ Partial Public Class ExpPkinvPB
                 Else
                     EaMLen = Int(DifLen / 6)
                 End If
-                ' Each share must be at least 20 twips, or the font drops a point. The While tests
-                ' only DifLen, so a pass that leaves 15 or more ends the loop even if this branch
-                ' has just lowered FONTSZ. The widths then stay as measured at the larger size.
+                ' Each share must be at least 20 twips, or the font drops a point and the rows are
+                ' measured again.
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else : EaMLen = EaMLen
                 End If
             Else
