@@ -65,7 +65,7 @@ Partial Public Class ExpPiQtStm
             Rs2.Open(TempsqlStr, TempConn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdTableDirect)
             RsOp2 = "Y"
         End If
-        ' The seek uses the trimmed number, but the stored number below is upper-cased and not
+        ' The seek uses the trimmed number, and the stored number below is upper-cased and
         ' trimmed.
         Rs2.Seek(Trim(Text30.Text), SeekEnum.adSeekFirstEQ)
         ' EOF after the seek means no record has this number, so only then is a new one added.
@@ -82,7 +82,7 @@ Partial Public Class ExpPiQtStm
                 End If
             Next
             If Trim(Text30.Text) <> "" Then
-                Rs2.Fields("PINUMBER").Value = UCase(Text30.Text)
+                Rs2.Fields("PINUMBER").Value = UCase(Trim(Text30.Text))
             Else
                 Rs2.Fields("PINUMBER").Value = "NOPINO"
             End If

@@ -58,7 +58,7 @@ Partial Public Class ExpPiQtStm
 
             If HH1 <> "Y" Then
                 If Trim(Text30.Text) <> "" Then
-                    Rs2.Fields("PINUMBER").Value = UCase(Text30.Text)
+                    Rs2.Fields("PINUMBER").Value = UCase(Trim(Text30.Text))
                 Else
                     Rs2.Fields("PINUMBER").Value = "NOPINO"
                 End If
