@@ -81,13 +81,13 @@ Partial Public Class ExpPkInvP
 			For as1 = 1 To 6
 				' Each charge is a label/amount pair of controls. When as1 = 1 it reads Text877
 				' and Text878, and when as1 = 6 it reads Text887 and Text888. A blank label skips
-				' the row. A non-numeric amount makes CDbl throw.
+				' the row. A blank or non-numeric amount shows 0.
 				If Trim(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 76)).Text) <> "" Then
 					' The STA, STB and STM cases print the amount without the "+" sign.
 					If ProSinMdl01.CaseType = "STA" Or ProSinMdl01.CaseType = "STB" Or ProSinMdl01.CaseType = "STM" Then
-						VOTP1 = Trim(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 76)).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 77)).Text), "##,###,##0.00"))
+						VOTP1 = Trim(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 76)).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(AmtVal(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 77)).Text), "##,###,##0.00"))
 					Else
-						VOTP1 = Trim(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 76)).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 77)).Text), "##,###,##0.00"))
+						VOTP1 = Trim(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 76)).Text) & "..... + " & ExpTableStru.MDLR & Trim(Format(AmtVal(Me.Controls("Text8" & CStr(as1 * 2 - 1 + 77)).Text), "##,###,##0.00"))
 					End If
 					If g.MeasureString(CStr(VOTP1), XFont).Width * 15 > LX1 Then LX1 = g.MeasureString(CStr(VOTP1), XFont).Width * 15
 					If PAGEREST > (LINH * 1.5) Then
@@ -140,9 +140,9 @@ Partial Public Class ExpPkInvP
 				If Trim(Me.Controls("Text8" & CStr(dj * 2 - 1 + 88)).Text) <> "" Then
 					' The STA, STB and STM cases print the amount without the "-" sign.
 					If ProSinMdl01.CaseType = "STA" Or ProSinMdl01.CaseType = "STB" Or ProSinMdl01.CaseType = "STM" Then
-						VOTP1 = Trim(Me.Controls("Text8" & CStr(dj * 2 - 1 + 88)).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & CStr(dj * 2 - 1 + 89)).Text), "##,###,##0.00"))
+						VOTP1 = Trim(Me.Controls("Text8" & CStr(dj * 2 - 1 + 88)).Text) & "....... " & ExpTableStru.MDLR & Trim(Format(AmtVal(Me.Controls("Text8" & CStr(dj * 2 - 1 + 89)).Text), "##,###,##0.00"))
 					Else
-						VOTP1 = Trim(Me.Controls("Text8" & CStr(dj * 2 - 1 + 88)).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(CDbl(Me.Controls("Text8" & CStr(dj * 2 - 1 + 89)).Text), "##,###,##0.00"))
+						VOTP1 = Trim(Me.Controls("Text8" & CStr(dj * 2 - 1 + 88)).Text) & "..... - " & ExpTableStru.MDLR & Trim(Format(AmtVal(Me.Controls("Text8" & CStr(dj * 2 - 1 + 89)).Text), "##,###,##0.00"))
 					End If
 					If g.MeasureString(CStr(VOTP1), XFont).Width * 15 > LX1 Then LX1 = g.MeasureString(CStr(VOTP1), XFont).Width * 15
 					If PAGEREST > (LINH * 1.5) Then
