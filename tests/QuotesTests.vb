@@ -189,6 +189,25 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' A quotation number typed with spaces around it is stored trimmed, the same as the file it names.
+    <Fact>
+    Public Sub Q01_NumberTypedWithSpaces_IsStoredTrimmed()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = " Q001 " : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            EnterLine(t, f, TwoLines(0))
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.True(Visible("EXPALL"))
+            Assert.Equal({"Q001/ACME"}, Rows(t, "C:\TOPEXP\OPERATE\QTRECORD.MDB", "SELECT PINUMBER, TLE FROM QTRECORD"))
+            Assert.Equal({"1/A-100/100"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR, QTY FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
     ' A new quotation whose rate box is left blank is refused with the rule message, not stopped by a cast error.
     <Fact>
     Public Sub Q01_BlankRate_IsRefusedWithTheRuleMessage()
@@ -233,6 +252,72 @@ Public Class QuotesTests
             Assert.Contains("不一樣 ! 必須以總檔為準", String.Join("|", t.Messages))
             Assert.Equal({"1/A-100/100"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q002.MDB", "SELECT ITMREC, NBR, QTY FROM TABLE1 ORDER BY ITMREC"))
             Assert.Equal({"A-100/A-100", "B-200/A-100"}, Rows(t, cstm, "SELECT NBR, OURNBR FROM TABLE1 ORDER BY NBR"))
+        End Using
+    End Sub
+
+    ' Q01's quotation history (CmdOdQtSt0) for a number that only begins the first stored item number: that item is
+    ' found and shown, with no "not found" message.
+    <Fact>
+    Public Sub Q01_HistoryForTheStartOfTheFirstNumber_FindsIt()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q002" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            f.TxtNbr0.Text = "A-1"
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            t.Click(f.CmdHiLowRtn)
+            t.Messages.Clear()
+            t.Click(f.CmdOdQtSt0)
+            Assert.DoesNotContain(t.Messages, Function(m) m.Contains("找不到"))
+            Assert.Equal("A-100", CStr(f.DGd1.Rows(0).Cells(1).Value))
+        End Using
+    End Sub
+
+    ' Q01 with freight per CFT (10) and cost code 2, on a second line of a known item: F1 on the profit field while
+    ' the cost is blank shows the help without a crash; the carton panel with dimensions of one piece (50 x 40 x 30
+    ' cm, 12 a carton) gives 0.06 CBM a piece and 0.72 a carton; the volume unit is changed to CBM (Cmd21, "2", Cmd23,
+    ' option 1 "relabel only", Cmd25), so the freight per CBM is 10 * 35.315. Cost 300 (10 US$ at rate 30) and 10 %
+    ' profit price the line at 11 + 353.15 * 0.06 = 32.19.
+    <Fact>
+    Public Sub Q01_PieceVolumeAndCbmUnit_PriceTheFreightPerPiece()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q001" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            f.Text39.Text = "10" : f.Text313.Text = "2"
+            t.Click(f.Cmd010)
+            EnterLine(t, f, TwoLines(0))                          ' the item and its factory are known from here on
+            f.TxtNbr0.Text = "A-100"
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            t.Click(f.CmdHiLowRtn)
+            f.Text18.Text = "100" : f.Text19.Text = "PCS" : f.Text120.Text = "RED WIDGET"
+            f.Text110.Text = "10" : f.Text111.Text = "" : f.Text113.Text = ""
+            t.Click(f.Text110)
+            t.Key(f.Text110, Keys.F1)                             ' the help while the cost is still blank
+            f.Text113.Text = "300"
+            t.Click(f.Cmd119)                                     ' 50 x 40 x 30 cm for one piece, 12 a carton, in CBM
+            f.Text70.Text = "50" : f.Text71.Text = "40" : f.Text72.Text = "30"
+            f.Text73.Text = "1" : f.Text74.Text = "2" : f.Text75.Text = "12" : f.Text76.Text = "2"
+            t.Click(f.Cmd118)
+            Assert.Equal({"0.06", "12", "0.72"}, {f.Text115.Text, f.Text116.Text, f.Text117.Text})
+            t.Click(f.Cmd21)
+            f.Text711.Text = "2"
+            t.Click(f.Cmd23)
+            f.OptItem0.Checked = True
+            t.Click(f.Cmd25)
+            t.Click(f.Cmd120)
+            f.TxtNbr0.Text = ""
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.Equal({"1/A-100/1/0/2.5", "2/A-100/2/0.06/32.19"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT ITMREC, NBR, CFTCBM, MEA, QUP FROM TABLE1 ORDER BY ITMREC"))
         End Using
     End Sub
 
@@ -942,6 +1027,31 @@ Public Class QuotesTests
             f.TextPcnt.Text = "10"
             t.Click(f.CmdPrt)
             Assert.Equal({"0", "7"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT QUP FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
+    ' Q17 on a quotation whose stored formula is 3: the recalculation screen opens with formula 3 checked, and a run
+    ' from the factory cost prices by formula 3, cost / rate * (1 + percent).
+    <Fact>
+    Public Sub Q17_StoredFormula_IsTheOneChecked()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\QTRECORD.MDB"), "QTRECORD")
+            rs.Fields("QCAC").Value = "3"
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdQtA8)
+            Dim f = t.Forms.ExpPiQtStm
+            GridClick(f.DGd1, 0)
+            Assert.True(f.OptKind2.Checked)
+            Assert.Equal("公式 3", f.OptKind2.Text)
+            f.OptIndex2.Checked = True
+            f.OptDes0.Checked = True
+            f.TextPcnt.Text = "10"
+            t.Click(f.CmdPrt)
+            Assert.Equal({"1.83", "7.33"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB", "SELECT QUP FROM TABLE1 ORDER BY ITMREC"))
         End Using
     End Sub
     ' Q18 (P22 copies a P/I the same way), Q19 and P23; missing or unknown numbers are refused first.

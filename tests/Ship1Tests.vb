@@ -447,6 +447,25 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A charge whose amount box the user cleared: the invoice is still made.
+    <Fact>
+    Public Sub K10_ChargeWithBlankAmount_StillMakesTheInvoice()
+        Using t As New TestSupport(PkData)
+            t.Click(OpenPk(t, Login(t)).Cmd05)
+            Dim p = t.Forms.ExpPkInvP
+            p.OptDocKind5.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.CmdPrtSend)
+            p.Text80.Text = "ACME TRADING"
+            p.Text877.Text = "FREIGHT" : p.Text878.Text = ""
+            t.Click(p.CmdAray0)
+            Dim sheet = SheetText(p)
+            Assert.Contains("5: A=INVOICE", sheet)
+            Assert.Contains("A=FREIGHT..... + US$0.00", sheet)
+            Assert.Contains("A=TOTAL:  .......  US$325.00", sheet)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K11_ShippingProformaToExcel()
         Using t As New TestSupport(PkData)
