@@ -546,16 +546,16 @@ Partial Public Class ExpPkInvP
                         ' The amount is measured with thousands separators, while TAMT adds it
                         ' rounded to cents. Example: quantity 100 at a price of 12.35 is measured
                         ' as "1,235.00" and adds 1235.00 to TAMT.
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * AmtVal(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(AmtVal(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 Else
                     If OptKind3.Checked = True Then
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * AmtVal(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(AmtVal(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     Else
-                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * PriceValue(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(PriceValue(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format(Rs4.Fields("PSHQTY").Value * AmtVal(ExpTableStru.MQUP), "#,###,##0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(AmtVal(ExpTableStru.MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 End If
                 If CDbl(Text68.Text) > FldLen8 Then FldLen8 = CDbl(Text68.Text)
@@ -715,10 +715,5 @@ Partial Public Class ExpPkInvP
             End If
         End If
     End Sub
-
-    Private Function PriceValue(ByVal price As String) As Double
-        If price = "" Then Return 0
-        Return CDbl(price)
-    End Function
 
 End Class
