@@ -87,7 +87,7 @@ Partial Public Class ExpPkInvP
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
-        If FldChr2 >= (g.MeasureString("Odr Rec", XFont).Width * 15 / 129.17118) Then
+        If FldChr2 >= (g.MeasureString("Odr Rec.", XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = (g.MeasureString("Odr Rec.", XFont).Height * 1.6)
             oXL.Range(Range1).Value = "Odr Rec."
         ElseIf FldChr2 >= (g.MeasureString("Rec", XFont).Width * 15 / 129.17118) Then
@@ -358,7 +358,7 @@ Partial Public Class ExpPkInvP
             oXL.Range(Range1).Value = "Qty"
         End If
         ' When PRTFORM is "ADVFA" the row ends at the merged quantity cell. Columns H to K are not
-        ' written, and PAGEREST is not reduced for this row.
+        ' written, but PAGEREST is still reduced for this row.
         If ExpTableStru.PRTFORM <> "ADVFA" Then
             Range1 = "H" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3
@@ -431,7 +431,7 @@ Partial Public Class ExpPkInvP
             ' In the "RT" case with OptRmk0 checked, column J carries remarks instead of the
             ' measurement heading.
             If ProSinMdl01.CaseType = "RT" And OptRmk0.Checked Then
-                If FldChr10 >= (g.MeasureString("REMARK", XFont).Width * 15 / 129.17118) Then
+                If FldChr10 >= (g.MeasureString("REMARKS", XFont).Width * 15 / 129.17118) Then
                     oXL.Range(Range1).RowHeight = (g.MeasureString("REMARKS", XFont).Height * 1.6)
                     oXL.Range(Range1).Value = "REMARKS"
                 ElseIf FldChr10 >= (g.MeasureString("Remarks", XFont).Width * 15 / 129.17118) Then
@@ -506,10 +506,10 @@ Partial Public Class ExpPkInvP
                 oXL.Range(Range1).RowHeight = (g.MeasureString("Odr", XFont).Height * 1.6)
                 oXL.Range(Range1).Value = "Odr"
             End If
-            ' Takes one heading row out of the space left on the page. It uses Xsz and the same
-            ' 1.6 factor as the row heights above, but it runs only on the non-"ADVFA" path.
-            PAGEREST = PAGEREST - (Xsz.Height * 1.6)
         End If
+        ' Takes one heading row out of the space left on the page. It uses Xsz and the same
+        ' 1.6 factor as the row heights above, on both paths.
+        PAGEREST = PAGEREST - (Xsz.Height * 1.6)
 
     End Sub
 
