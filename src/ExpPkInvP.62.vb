@@ -270,7 +270,7 @@ Partial Public Class ExpPkInvP
             oXL.Range("A" & RowTrn, "Q" & RowTrn).Font.Size = 10
             oXL.Range("A" & RowTrn, "Q" & RowTrn).VerticalAlignment = 3
             oXL.Range("A" & RowTrn, "Q" & RowTrn).HorizontalAlignment = 2
-            oXL.Range(Range1).Value = "SHIPPER PER: " & Text826.Text
+            oXL.Range(Range1).Value = "SHIPPER PER: " & Text824.Text
             PAGEREST -= LINH
             RowTrn += 1
             Range1 = "A" & CStr(RowTrn)
