@@ -13,9 +13,10 @@ Partial Public Class ExpPkInvP
         Call OpenRs3()
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Rs4 (the invoice lines) is opened only for these print forms, and MTN is marked "Y" for
-        ' them. The gates at the Rs4 update and at the totals also accept PIPFT, which this list
-        ' leaves out, so keep the three lists in step.
-        If ExpTableStru.PRTFORM = "PRCADJ" _
+        ' them. The gates at the Rs4 update and at the totals accept the same forms, so keep the
+        ' three lists in step.
+        If ExpTableStru.PRTFORM = "PIPFT" _
+            Or ExpTableStru.PRTFORM = "PRCADJ" _
             Or ExpTableStru.PRTFORM = "AUSTRALIAINV" _
             Or ExpTableStru.PRTFORM = "INPRNT" _
             Or ExpTableStru.PRTFORM = "NCMINV" _
@@ -861,7 +862,7 @@ Partial Public Class ExpPkInvP
                         If IsDBNull(Rs1.Fields("UPBRANCH").Value) Then
                             Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                         Else
-                            Rs1.Fields("UPBRANCH").Value = 0
+                            Rs1.Fields("UPBRANCH").Value = Rs1.Fields("UPBRANCH").Value
                         End If
                         Rs1.Fields("CSREC2").Value = Rs3.Fields("CSREC2").Value
                     End If
