@@ -18,7 +18,7 @@ Partial Public Class ExpPkInvPSpecial
         Next
 
         ' Starts at the first row so the totals cover every line, wherever the cursor was left.
-        Rs4.MoveFirst()
+        If Not (Rs4.BOF And Rs4.EOF) Then Rs4.MoveFirst()
 
         Do While Rs4.EOF = False
             Text = " ***********************************  重整墨西哥數量  ************"
