@@ -110,9 +110,8 @@ Partial Public Class ExpPkInvPSpecial
                 End If
                 Exit Sub
             End If
-            ' These are separate Ifs, not ElseIf, so a T1 changed by one block is tested again by
-            ' the blocks below during the same key press. Reordering or merging them changes where
-            ' focus ends.
+            ' These blocks form one If/ElseIf chain, so only the block matching T1 at the start of
+            ' the key press runs.
             If T1 = 0 Or T1 = 1 Or T1 = 2 Then
                 If e.KeyCode = Keys.Enter Then
                     Text53.Focus()
@@ -128,8 +127,7 @@ Partial Public Class ExpPkInvPSpecial
                     Text54.Focus()
                     T1 = 4
                 End If
-            End If
-            If T1 = 3 Then
+            ElseIf T1 = 3 Then
                 If e.KeyCode = Keys.Enter Then
                     Text54.Focus()
                     T1 = 4
@@ -144,8 +142,7 @@ Partial Public Class ExpPkInvPSpecial
                     Text50.Focus()
                     T1 = 0
                 End If
-            End If
-            If T1 = 4 Then
+            ElseIf T1 = 4 Then
                 If e.KeyCode = Keys.Enter Then
                     Text55.Focus()
                     T1 = 5
@@ -160,8 +157,7 @@ Partial Public Class ExpPkInvPSpecial
                     Text53.Focus()
                     T1 = 3
                 End If
-            End If
-            If T1 = 5 Then
+            ElseIf T1 = 5 Then
                 If e.KeyCode = Keys.Enter Then
                     Text50.Focus()
                     T1 = 0
