@@ -10,20 +10,22 @@ Partial Public Class ExpPkInvPSpecial
     Private Sub Text70_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Text78.KeyDown, Text77.KeyDown, _
         Text76.KeyDown, Text75.KeyDown, Text74.KeyDown, Text73.KeyDown, _
         Text72.KeyDown, Text71.KeyDown, Text70.KeyDown
-        T1 = T1
+        For i As Integer = 0 To 5
+            If Me.Controls("Text7" & i) Is sender Then T1 = i
+        Next
         If e.KeyCode = Keys.Enter Then
             ' T1 is the index of the focused field in Text7, 0 to 5. Enter and Down step to the
             ' next field and wrap from the last one (5) back to Text70.
-            If T1 < 5 Then Text7(T1 + 1).Focus()
+            If T1 < 5 Then Me.Controls("Text7" & T1 + 1).Focus()
             If T1 = 5 Then Text70.Focus()
         End If
         If e.KeyCode = Keys.Down Then
-            If T1 < 5 Then Text7(T1 + 1).Focus()
+            If T1 < 5 Then Me.Controls("Text7" & T1 + 1).Focus()
             If T1 = 5 Then Text70.Focus()
         End If
 
         If e.KeyCode = Keys.Up Then
-            If T1 > 0 Then Text7(T1 - 1).Focus()
+            If T1 > 0 Then Me.Controls("Text7" & T1 - 1).Focus()
             ' Up does not wrap: at index 0 focus stays on Text70.
             If T1 = 0 Then Text70.Focus()
         End If
