@@ -293,9 +293,9 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI1").Value = ""
             End If
 
-            ' The box text is converted to a number for this test, so each amount box must hold a
-            ' numeric value. A value of 0, such as "0" or "0.00", stores 0.
-            If Text878.Text <> 0 Then
+            ' The box text is converted to a number for this test, so each non-blank amount box must
+            ' hold a numeric value. A blank box or a value of 0, such as "0" or "0.00", stores 0.
+            If Trim(Text878.Text) <> "" AndAlso Text878.Text <> 0 Then
                 Rs2.Fields("OTPIA1").Value = CDbl(Text878.Text)
             Else
                 Rs2.Fields("OTPIA1").Value = 0
@@ -307,7 +307,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI2").Value = ""
             End If
 
-            If Text880.Text <> 0 Then
+            If Trim(Text880.Text) <> "" AndAlso Text880.Text <> 0 Then
                 Rs2.Fields("OTPIA2").Value = CDbl(Text880.Text)
             Else
                 Rs2.Fields("OTPIA2").Value = 0
@@ -319,7 +319,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI3").Value = ""
             End If
 
-            If Text882.Text <> 0 Then
+            If Trim(Text882.Text) <> "" AndAlso Text882.Text <> 0 Then
                 Rs2.Fields("OTPIA3").Value = CDbl(Text882.Text)
             Else
                 Rs2.Fields("OTPIA3").Value = 0
@@ -331,7 +331,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI4").Value = ""
             End If
 
-            If Text884.Text <> 0 Then
+            If Trim(Text884.Text) <> "" AndAlso Text884.Text <> 0 Then
                 Rs2.Fields("OTPIA4").Value = CDbl(Text884.Text)
             Else
                 Rs2.Fields("OTPIA4").Value = 0
@@ -343,7 +343,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI5").Value = ""
             End If
 
-            If Text886.Text <> 0 Then
+            If Trim(Text886.Text) <> "" AndAlso Text886.Text <> 0 Then
                 Rs2.Fields("OTPIA5").Value = CDbl(Text886.Text)
             Else
                 Rs2.Fields("OTPIA5").Value = 0
@@ -355,7 +355,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTPI6").Value = ""
             End If
 
-            If Text888.Text <> 0 Then
+            If Trim(Text888.Text) <> "" AndAlso Text888.Text <> 0 Then
                 Rs2.Fields("OTPIA6").Value = CDbl(Text888.Text)
             Else
                 Rs2.Fields("OTPIA6").Value = 0
@@ -369,7 +369,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI1").Value = ""
             End If
 
-            If Text890.Text <> 0 Then
+            If Trim(Text890.Text) <> "" AndAlso Text890.Text <> 0 Then
                 Rs2.Fields("OTDIA1").Value = CDbl(Text890.Text)
             Else
                 Rs2.Fields("OTDIA1").Value = 0
@@ -381,7 +381,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI2").Value = ""
             End If
 
-            If Text892.Text <> 0 Then
+            If Trim(Text892.Text) <> "" AndAlso Text892.Text <> 0 Then
                 Rs2.Fields("OTDIA2").Value = CDbl(Text892.Text)
             Else
                 Rs2.Fields("OTDIA2").Value = 0
@@ -393,7 +393,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI3").Value = ""
             End If
 
-            If Text894.Text <> 0 Then
+            If Trim(Text894.Text) <> "" AndAlso Text894.Text <> 0 Then
                 Rs2.Fields("OTDIA3").Value = CDbl(Text894.Text)
             Else
                 Rs2.Fields("OTDIA3").Value = 0
@@ -405,7 +405,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI4").Value = ""
             End If
 
-            If Text896.Text <> 0 Then
+            If Trim(Text896.Text) <> "" AndAlso Text896.Text <> 0 Then
                 Rs2.Fields("OTDIA4").Value = CDbl(Text896.Text)
             Else
                 Rs2.Fields("OTDIA4").Value = 0
@@ -417,7 +417,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI5").Value = ""
             End If
 
-            If Text898.Text <> 0 Then
+            If Trim(Text898.Text) <> "" AndAlso Text898.Text <> 0 Then
                 Rs2.Fields("OTDIA5").Value = CDbl(Text898.Text)
             Else
                 Rs2.Fields("OTDIA5").Value = 0
@@ -429,7 +429,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs2.Fields("OTDI6").Value = ""
             End If
 
-            If Text8100.Text <> 0 Then
+            If Trim(Text8100.Text) <> "" AndAlso Text8100.Text <> 0 Then
                 Rs2.Fields("OTDIA6").Value = CDbl(Text8100.Text)
             Else
                 Rs2.Fields("OTDIA6").Value = 0
