@@ -298,13 +298,14 @@ Partial Public Class ExpPkInvPSpecial
 
                 If e.KeyCode = Keys.F5 Then
                     ' T1 is set to 101 on every F5, even when CaseType is not "RT" and nothing is
-                    ' filled in. Focus is not moved, so the next key checks Text8101 while the
-                    ' caret stays in the current box.
+                    ' filled in. Focus moves to Text8101 with it, so the next key checks the box
+                    ' that holds the caret.
+                    TEXT8101.Focus()
                     T1 = 101
                     If CaseType = "RT" Then
                         ' Only a non-blank TLE is looked up. A null or blank TLE clears Text8101
                         ' without a message.
-                        If Not IsDBNull(Rs2.Fields("TLE").Value) And Trim(Rs2.Fields("TLE").Value) <> "" Then
+                        If Not IsDBNull(Rs2.Fields("TLE").Value) AndAlso Trim(Rs2.Fields("TLE").Value) <> "" Then
                             OpenRs29()
                             Rs29.Requery()
                             ' Seek searches on the current Index, so Index must be set before it.
@@ -317,11 +318,11 @@ Partial Public Class ExpPkInvPSpecial
                             If Rs29.EOF Or Rs29.BOF Then
                                 TEXT8101.Text = ""
                             Else
-                                If IsDBNull(Rs29.Fields("ADDE").Value) Or Trim(Rs29.Fields("ADDE").Value) = "" Then
+                                If IsDBNull(Rs29.Fields("ADDE").Value) OrElse Trim(Rs29.Fields("ADDE").Value) = "" Then
                                     TEXT8101.Text = ""
                                     MsgBox("該客戶名錄地址3沒有值")
                                 Else
-                                    If IsDBNull(Rs29.Fields("ADDF").Value) Or Trim(Rs29.Fields("ADDF").Value) = "" Then
+                                    If IsDBNull(Rs29.Fields("ADDF").Value) OrElse Trim(Rs29.Fields("ADDF").Value) = "" Then
                                         TEXT8101.Text = Rs29.Fields("ADDE").Value
                                     Else
                                         ' ADDE and ADDF are joined with no separator. A blank ADDF
