@@ -15,8 +15,8 @@ Partial Public Class ExpPkInvPSpecial
         ' DifLen 0 forces at least one measuring pass.
         DifLen = 0
         ' Each pass rebuilds every column width at the current FONTSZ. The loop ends on the first
-        ' pass whose spare width DifLen is 15 or more. FONTSZ has no lower bound here, and a size
-        ' of 0 or less makes the Font constructor throw.
+        ' pass whose spare width DifLen is 15 or more with each share EaMLen at least 20. FONTSZ has
+        ' no lower bound here, and a size of 0 or less makes the Font constructor throw.
         While DifLen < 15
             XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
             'Reduce Font
@@ -67,7 +67,7 @@ Partial Public Class ExpPkInvPSpecial
                 OPINO = Rs4.Fields("PINO").Value
                 ' Outside RT the heading shows PKNO(BATCH) only when BATCH is set and nonzero.
                 If CaseType <> "RT" Then
-                    If IsDBNull(Rs4.Fields("BATCH")) Or Rs4.Fields("BATCH").Value = 0 Then
+                    If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                         Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                     Else
                         Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & OPINO & " [" & Rs4.Fields("PKNO").Value & "(" & Rs4.Fields("BATCH").Value & ")] <<"
@@ -76,7 +76,7 @@ Partial Public Class ExpPkInvPSpecial
                     Rs4.MoveFirst()
                 Else
                     ' The RT heading carries the order number only, never the batch.
-                    Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & OPINO & ")] <<"
+                    Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & OPINO & " <<"
                     Rs4.Update()
                     Rs4.MoveFirst()
                 End If
@@ -86,7 +86,7 @@ Partial Public Class ExpPkInvPSpecial
             While Not Rs4.EOF
                 InvUnit()
                 ' Blank or null bottom titles count as width 0.
-                If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
                     ' The factor 15 scales the measured width into the units of the 114 * 100 line
                     ' budget. For example, text measured at 200 counts as 3000.
                     BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15
@@ -527,7 +527,7 @@ Partial Public Class ExpPkInvPSpecial
                         ' MQUP keeps the price as formatted text, so the amount below uses the
                         ' printed price and not the stored one. For example, 1.2345 at 2 decimals
                         ' prints 1.23, and 100 units come to 123.00.
-                        MQUP = Format(Rs4.Fields("UPCBC").Value, "##########")
+                        MQUP = Format(Rs4.Fields("UPCBC").Value, "#########0")
                     ElseIf OptDci1.Checked = True Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
                         MQUP = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -545,7 +545,7 @@ Partial Public Class ExpPkInvPSpecial
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                            MQUP = Format(Rs4.Fields("QUP").Value, "##########")
+                            MQUP = Format(Rs4.Fields("QUP").Value, "#########0")
                         ElseIf OptDci1.Checked = True Then
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
                             MQUP = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -563,7 +563,7 @@ Partial Public Class ExpPkInvPSpecial
                         If Optkind4.Checked = True Then
                             If OptDci0.Checked = True Then
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "##########"), XFont).Width * 15
-                                MQUP = Format(Rs4.Fields("UPUDR").Value, "##########")
+                                MQUP = Format(Rs4.Fields("UPUDR").Value, "#########0")
                             ElseIf OptDci1.Checked = True Then
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width * 15
                                 MQUP = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -581,7 +581,7 @@ Partial Public Class ExpPkInvPSpecial
                             If PRTFORM = "SKINVSP" Then
                                 If OptDci0.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPBRANCH").Value, "##########"), XFont).Width * 15
-                                    MQUP = Format(Rs4.Fields("UPBRANCH").Value, "##########")
+                                    MQUP = Format(Rs4.Fields("UPBRANCH").Value, "#########0")
                                 ElseIf OptDci1.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPBRANCH").Value, "#######0.0"), XFont).Width * 15
                                     MQUP = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0")
@@ -598,7 +598,7 @@ Partial Public Class ExpPkInvPSpecial
                             Else
                                 If OptDci0.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                                    MQUP = Format(Rs4.Fields("UPINV").Value, "##########")
+                                    MQUP = Format(Rs4.Fields("UPINV").Value, "#########0")
                                 ElseIf OptDci1.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15
                                     MQUP = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -666,7 +666,7 @@ Partial Public Class ExpPkInvPSpecial
                         If Rs4.Fields("PINO").Value <> OPINO Then
                             OPINO = Rs4.Fields("PINO").Value
                             PINO = Rs4.Fields("PINO").Value
-                            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                                 Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                             Else
                                 ' RT omits the batch even when one is set.
@@ -689,7 +689,7 @@ Partial Public Class ExpPkInvPSpecial
                         If Rs4.Fields("PINO").Value <> OPINO Then
                             OPINO = Rs4.Fields("PINO").Value
                             PINO = Rs4.Fields("PINO").Value
-                            If IsDBNull(Rs4.Fields("BATCH").Value) Or Rs4.Fields("BATCH").Value = 0 Then
+                            If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                                 Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                             Else
                                 Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & OPINO & " [" & Rs4.Fields("PKNO").Value & "(" & Rs4.Fields("BATCH").Value & ") ] <<"
@@ -698,7 +698,7 @@ Partial Public Class ExpPkInvPSpecial
                         Else
                             OPINO = Rs4.Fields("PINO").Value
                             PINO = Rs4.Fields("PINO").Value
-                            If OldBatch <> Rs4.Fields("BATCH").Value Then
+                            If (OldBatch & "") <> (Rs4.Fields("BATCH").Value & "") Then
                                 Rs4.Fields("OTL1").Value = ">> ORDER [PEDIDO] NO. " & OPINO & " [" & Rs4.Fields("PKNO").Value & "(" & Rs4.Fields("BATCH").Value & ")] <<"
                                 Rs4.Update()
                             End If
@@ -727,10 +727,11 @@ Partial Public Class ExpPkInvPSpecial
                         EaMLen = Int(DifLen / 6)
                     End If
                 End If
-                ' If DifLen is already 15 or more, the loop still ends after this pass. FONTSZ can
-                ' then finish one point below the size that was just measured.
+                ' When the share is under 20, DifLen is reset so that the smaller size is
+                ' measured in another pass.
                 If EaMLen < 20 Then
                     FONTSZ = FONTSZ - 1
+                    DifLen = 0
                 Else
                     EaMLen = EaMLen
                 End If
@@ -757,7 +758,7 @@ Partial Public Class ExpPkInvPSpecial
                     ' first row. Rows exist here, since a title wider than 11000 was found.
                     Rs4.MoveFirst()
                     While Not Rs4.EOF
-                        If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then
+                        If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then
                             BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15
                         Else
                             BTLLEN = 0
