@@ -134,15 +134,15 @@ Partial Public Class ExpPkInvPSpecial
                         Else
                             ' Each remark is cut to its first 70 or 90 characters so it fits on
                             ' one merged row.
-                            If IsDBNull(QuareTecMdl01.Rs4.Fields("OTL1").Value) = False And QuareTecMdl01.Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(QuareTecMdl01.Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
+                            If IsDBNull(QuareTecMdl01.Rs4.Fields("OTL1").Value) = False AndAlso QuareTecMdl01.Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(QuareTecMdl01.Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
                         End If
                     Else
-                        If IsDBNull(QuareTecMdl01.Rs4.Fields("OTL1").Value) = False And QuareTecMdl01.Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(QuareTecMdl01.Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
+                        If IsDBNull(QuareTecMdl01.Rs4.Fields("OTL1").Value) = False AndAlso QuareTecMdl01.Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(QuareTecMdl01.Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
                     End If
                     If QuareTecMdl01.CaseType = "STA" Or QuareTecMdl01.CaseType = "STB" Or QuareTecMdl01.CaseType = "STM" Then
                         ' BTL1 and BTL2 are printed only for the ST case types.
-                        If IsDBNull(QuareTecMdl01.Rs4.Fields("BTL1").Value) = False And QuareTecMdl01.Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(QuareTecMdl01.Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
-                        If IsDBNull(QuareTecMdl01.Rs4.Fields("BTL2").Value) = False And QuareTecMdl01.Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(QuareTecMdl01.Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
+                        If IsDBNull(QuareTecMdl01.Rs4.Fields("BTL1").Value) = False AndAlso QuareTecMdl01.Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(QuareTecMdl01.Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
+                        If IsDBNull(QuareTecMdl01.Rs4.Fields("BTL2").Value) = False AndAlso QuareTecMdl01.Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(QuareTecMdl01.Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
                     Else
                         OMK = ""
                         OMK2 = ""
@@ -152,7 +152,7 @@ Partial Public Class ExpPkInvPSpecial
                             DESVAR1 = "SDES" & Format(I, "##")
                             ' For SKINVSP only SDES2 can add a line. The first description is
                             ' already counted because TtlLin starts at 1.
-                            If I > 1 Then If IsDBNull(QuareTecMdl01.Rs4.Fields(DESVAR1).Value) = False And Trim(QuareTecMdl01.Rs4.Fields(DESVAR1).Value) <> "" Then TtlLin = TtlLin + 1
+                            If I > 1 Then If IsDBNull(QuareTecMdl01.Rs4.Fields(DESVAR1).Value) = False AndAlso Trim(QuareTecMdl01.Rs4.Fields(DESVAR1).Value) <> "" Then TtlLin = TtlLin + 1
                         Next
                     Else
                         For I = 1 To 10
@@ -197,7 +197,7 @@ Partial Public Class ExpPkInvPSpecial
                             Else
                                 Text64.Text = 0 : Text610.Text = 0 : Text611.Text = 0
                             End If
-                            If CDbl(Text64.Text) > 0 Then If CDbl(Text64.Text) < FldLen4 Then BndLin = 1 Else BndLin = 2
+                            If CDbl(Text64.Text) > 0 Then If CDbl(Text64.Text) < FldLen4 Then BndLin = 1 Else BndLin = 2 Else BndLin = 0
                         Else
                             BndLin = 0
                         End If
