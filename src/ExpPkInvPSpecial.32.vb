@@ -319,7 +319,7 @@ Partial Public Class ExpPkInvPSpecial
                         ' raw field value. That way the amount FLD10 = MQUP × PSHQTY agrees with
                         ' the printed unit price. Example: UPCBC 1.256 with two decimals shows
                         ' "1.26", and 100 pieces give 126.00, not 125.60.
-                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked = True Then
                             FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -343,7 +343,7 @@ Partial Public Class ExpPkInvPSpecial
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -367,7 +367,7 @@ Partial Public Class ExpPkInvPSpecial
                         If Optkind4.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -391,7 +391,7 @@ Partial Public Class ExpPkInvPSpecial
                             If ExpTableStru.PRTFORM = "SKINVSP" Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0")
@@ -414,7 +414,7 @@ Partial Public Class ExpPkInvPSpecial
                             Else
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -504,7 +504,7 @@ Partial Public Class ExpPkInvPSpecial
                     End If
                 End If
                 ' A row is filled only when its description field is neither null nor blank.
-                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     ' Rows before the last carry description text only, with quantity, unit, price
                     ' and amount cleared. The item's last row (xxi = TtlLin) adds the price block.
                     If xxi < TtlLin Then
@@ -537,7 +537,7 @@ Partial Public Class ExpPkInvPSpecial
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -561,7 +561,7 @@ Partial Public Class ExpPkInvPSpecial
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -585,7 +585,7 @@ Partial Public Class ExpPkInvPSpecial
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -609,7 +609,7 @@ Partial Public Class ExpPkInvPSpecial
                                     If ExpTableStru.PRTFORM = "SKINVSP" Then
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0")
@@ -632,7 +632,7 @@ Partial Public Class ExpPkInvPSpecial
                                     Else
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -719,7 +719,7 @@ Partial Public Class ExpPkInvPSpecial
                     End If
                 End If
 
-                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then
                     FLD4 = Rs4.Fields(DESVAR1).Value
                     If Trim(Mid(FLD4, 1, 1)) = "=" Then FLD4 = "-" & Mid(FLD4, 2, 29)
                     FLD5 = "" : FLD6 = "" : FLD7 = ""
@@ -764,7 +764,7 @@ Partial Public Class ExpPkInvPSpecial
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -788,7 +788,7 @@ Partial Public Class ExpPkInvPSpecial
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -812,7 +812,7 @@ Partial Public Class ExpPkInvPSpecial
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -836,7 +836,7 @@ Partial Public Class ExpPkInvPSpecial
                                     If ExpTableStru.PRTFORM = "SKINVSP" Then
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0")
@@ -859,7 +859,7 @@ Partial Public Class ExpPkInvPSpecial
                                     Else
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -903,6 +903,7 @@ Partial Public Class ExpPkInvPSpecial
                         Else
                             FLD4 = Trim(Rs4.Fields("BRAND").Value) + " " + Trim(Rs4.Fields("MODELA").Value)
                         End If
+                        If Trim(Mid(FLD4, 1, 1)) = "=" Then FLD4 = "-" & Mid(FLD4, 2, 29)
                     End If
                 End If
 
@@ -933,7 +934,7 @@ Partial Public Class ExpPkInvPSpecial
                     If OptKind1.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -957,7 +958,7 @@ Partial Public Class ExpPkInvPSpecial
                         If OptKind3.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -981,7 +982,7 @@ Partial Public Class ExpPkInvPSpecial
                             If Optkind4.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -1005,7 +1006,7 @@ Partial Public Class ExpPkInvPSpecial
                                 If ExpTableStru.PRTFORM = "SKINVSP" Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPBRANCH").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPBRANCH").Value, "#######0.0")
@@ -1028,7 +1029,7 @@ Partial Public Class ExpPkInvPSpecial
                                 Else
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -1610,12 +1611,10 @@ Partial Public Class ExpPkInvPSpecial
 
                 Rect += 1
                 PAGEREST -= LINH
-            End If
-        Else
-            ' Runs on an item's second row whenever the remark-row condition above is false.
-            ' Column B of that row receives FldRmkNbr and gets a bottom border, even when more
-            ' rows follow.
-            If xxi = 2 Then
+            ElseIf xxi = 2 Then
+                ' Runs on the second row of a multi-row item when the remark-row condition above
+                ' holds. Column B of that row receives FldRmkNbr and gets a bottom border, even
+                ' when more rows follow.
                 Range1 = "B" & RowTrn
                 oXL.Range(Range1).HorizontalAlignment = 2
 
