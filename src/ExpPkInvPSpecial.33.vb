@@ -258,7 +258,7 @@ Partial Public Class ExpPkInvPSpecial
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE1, XFont).Height * 1.6
             oXL.Range(Range1).Value = NBRATLE1
 
-        ElseIf FldChr2 + EaMLen >= (g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118) Then
+        ElseIf FldChr2 >= (g.MeasureString(NBRATLE2, XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString(NBRATLE2, XFont).Height * 1.6
             oXL.Range(Range1).Value = NBRATLE2
 
