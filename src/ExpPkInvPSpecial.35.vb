@@ -290,9 +290,9 @@ Partial Public Class ExpPkInvPSpecial
                         Controls("Text4" & ExpTableStru.REC).Text = Rs8.Fields("UNITQ").Value
                         ' print unit
                         If InStr(1, Str(Rs8.Fields("UNITQ").Value), ".") Then
-                            ' With OptKind1 checked, the CUNIT label is written into the quantity
-                            ' box itself; otherwise the UNIT label goes into the label box.
-                            If OptKind1.Checked = True Then Controls("Text4" & ExpTableStru.REC).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & "," Else Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("UNIT").Value & ","
+                            ' With OptKind1 checked, the CUNIT label goes into the label box;
+                            ' otherwise the UNIT label goes into the label box.
+                            If OptKind1.Checked = True Then Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & "," Else Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "######.##") & Rs8.Fields("UNIT").Value & ","
                             ' For the Mexican forms, known synonyms are relabelled PZAS, JGOS or
                             ' ROLLO and decimals are dropped. KIT and KITS count as JGOS here. Any
                             ' other unit keeps the label set on the line above.
@@ -302,7 +302,7 @@ Partial Public Class ExpPkInvPSpecial
                                 If Rs8.Fields("UNIT").Value = "ROLL" Or Rs8.Fields("UNIT").Value = "ROLLS" Or Rs8.Fields("UNIT").Value = "ROL" Or Rs8.Fields("UNIT").Value = "ROLS" Or Rs8.Fields("UNIT").Value = "ROLS." Or Rs8.Fields("UNIT").Value = "ROLLO" Then Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & "ROLLO,"
                             End If
                         Else
-                            If OptKind1.Checked = True Then Controls("Text4" & ExpTableStru.REC).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("CUNIT").Value & "," Else Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("UNIT").Value & ","
+                            If OptKind1.Checked = True Then Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("CUNIT").Value & "," Else Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & Rs8.Fields("UNIT").Value & ","
                             If ExpTableStru.PRTFORM = "RTMEXICO" Or ExpTableStru.PRTFORM = "MEXICOPI" Then
                                 If Rs8.Fields("UNIT").Value = "PC" Or Rs8.Fields("UNIT").Value = "PCS" Or Rs8.Fields("UNIT").Value = "PCE" Or Rs8.Fields("UNIT").Value = "PIEZA" Or Rs8.Fields("UNIT").Value = "PZA" Or Rs8.Fields("UNIT").Value = "PZAS" Then Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & "PZAS,"
                                 If Rs8.Fields("UNIT").Value = "SETS" Or Rs8.Fields("UNIT").Value = "SET" Or Rs8.Fields("UNIT").Value = "JGO" Or Rs8.Fields("UNIT").Value = "JUEGO" Or Rs8.Fields("UNIT").Value = "JGO." Or Rs8.Fields("UNIT").Value = "JGOS" Or Rs8.Fields("UNIT").Value = "JGOS." Or Rs8.Fields("UNIT").Value = "KIT" Or Rs8.Fields("UNIT").Value = "KITS" Then Controls("Text4" & ExpTableStru.REC + 30).Text = Format(CDbl(Controls("Text4" & ExpTableStru.REC).Text), "########") & "JGOS,"
@@ -502,9 +502,10 @@ Partial Public Class ExpPkInvPSpecial
             UpLtrRs.MoveFirst()
             WordX1 = Trim(UpLtrRs.Fields(X1).Value)
             ' An empty word drops the whole group together with its scale word, so a zero group
-            ' leaves no "THOUSAND" or "HUNDRED" behind.
+            ' leaves no "THOUSAND" or "HUNDRED" behind, except that "THOUSAND" stays after a
+            ' non-zero hundred-thousands digit.
             If WordX1 <> "" Then
-                WordX1 = " " & Trim(UpLtrRs.Fields(X1).Value) & " MILLON"
+                WordX1 = " " & Trim(UpLtrRs.Fields(X1).Value) & " MILLION"
             Else
                 WordX1 = Space(0)
             End If
@@ -518,7 +519,7 @@ Partial Public Class ExpPkInvPSpecial
             If WordX3 <> "" Then
                 WordX3 = " " & Trim(UpLtrRs.Fields(X3).Value) & " THOUSAND"
             Else
-                WordX3 = Space(0)
+                If WordX2 <> "" Then WordX3 = " THOUSAND" Else WordX3 = Space(0)
             End If
             WordX4 = Trim(UpLtrRs.Fields(X4).Value)
             If WordX4 <> "" Then
