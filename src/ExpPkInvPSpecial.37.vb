@@ -566,13 +566,13 @@ Partial Public Class ExpPkInvPSpecial
             PAGEREST = PAGEREST - Xsz.Height
         End If
 
-        ' This layout is the same as "1" except for three things. The title size fallback measures
-        ' "W" instead of OURCO. The number label is set to the 1 alignment. The date row is 1.5
-        ' times the 10 pt height, and PAGEREST is reduced by that same amount.
+        ' This layout is the same as "1" except for two things. The number label is set to the 1
+        ' alignment. The date row is 1.5 times the 10 pt height, and PAGEREST is reduced by that
+        ' same amount.
         If MTIT = "2" Then
+            XFont = New System.Drawing.Font("TIMES NEW ROMAN", 20)   'Title Company
+            Xsz = g.MeasureString(OURCO, XFont)
             If Xsz.Width <= 718.2 Then
-                XFont = New System.Drawing.Font("TIMES NEW ROMAN", 20)   'Title Company
-                Xsz = g.MeasureString("W", XFont)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
@@ -582,7 +582,7 @@ Partial Public Class ExpPkInvPSpecial
                 PAGEREST = PAGEREST - Xsz.Height
             Else
                 XFont = New System.Drawing.Font("TIMES NEW ROMAN", 18)   'Title Company
-                Xsz = g.MeasureString("W", XFont)
+                Xsz = g.MeasureString(" " & OURCO & " ", XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
@@ -593,7 +593,7 @@ Partial Public Class ExpPkInvPSpecial
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 14)   'Title Company
-                    Xsz = g.MeasureString("W", XFont)
+                    Xsz = g.MeasureString(" " & OURCO & " ", XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -604,7 +604,7 @@ Partial Public Class ExpPkInvPSpecial
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New System.Drawing.Font("TIMES NEW ROMAN", 12)   'Title Company
-                        Xsz = g.MeasureString("W", XFont)
+                        Xsz = g.MeasureString(" " & OURCO & " ", XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3
