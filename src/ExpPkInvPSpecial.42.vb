@@ -424,7 +424,6 @@ Partial Public Class ExpPkInvPSpecial
                     FLD6 = ""
                     FLD7 = ""
                     FLD8 = ""
-                    FLD9 = ""
 
                     FLD10 = ""
                     FLD11 = ""
