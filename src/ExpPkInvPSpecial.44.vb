@@ -85,7 +85,7 @@ Partial Public Class ExpPkInvPSpecial
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
-        If FldChr2 >= (g.MeasureString("Odr Rec", XFont).Width * 15 / 129.17118) Then
+        If FldChr2 >= (g.MeasureString("Odr Rec.", XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = g.MeasureString("Odr Rec.", XFont).Height * 1.6
             oXL.Range(Range1).Value = "Odr Rec."
         Else
@@ -399,7 +399,7 @@ Partial Public Class ExpPkInvPSpecial
             ' Column J shows remarks only when the case type is "RT" and OptRmk0 is checked. In
             ' every other case it shows the measurement column.
             If ProSinMdl01.CaseType = "RT" And OptRmk0.Checked Then
-                If FldChr10 >= (g.MeasureString("REMARK", XFont).Width * 15 / 129.17118) Then
+                If FldChr10 >= (g.MeasureString("REMARKS", XFont).Width * 15 / 129.17118) Then
                     oXL.Range(Range1).RowHeight = g.MeasureString("REMARKS", XFont).Height * 1.6
                     oXL.Range(Range1).Value = "REMARKS"
                 Else
