@@ -633,13 +633,14 @@ Partial Public Class ExpPkInvPSpecial
         'FOR NEW GETUPLTR
         Call OpenUpLtrFile()
         ' Only the first record is read. Each key from ms1 to ms6 names a field of that record. A
-        ' blank value leaves its segment, and its scale word, out of the sentence.
+        ' blank value leaves its segment, and its scale word, out of the sentence; THOUSAND stays
+        ' after a non-blank hundred-thousands word.
         UpLtrRs.MoveFirst()
         ' For 1234567.5, the keys read here and below are M01, M02, M34, M05 and M67, each
         ' followed by its scale word.
         NM11 = Trim(UpLtrRs.Fields(ms1).Value)
         If NM11 <> "" Then
-            NM11 = " " & Trim(UpLtrRs.Fields(ms1).Value) & " MILLON"
+            NM11 = " " & Trim(UpLtrRs.Fields(ms1).Value) & " MILLION"
         Else
             NM11 = Space(0)
         End If
@@ -653,7 +654,7 @@ Partial Public Class ExpPkInvPSpecial
         If NM33 <> "" Then
             NM33 = " " & Trim(UpLtrRs.Fields(ms3).Value) & " THOUSAND"
         Else
-            NM33 = Space(0)
+            If NM22 <> "" Then NM33 = " THOUSAND" Else NM33 = Space(0)
         End If
         NM44 = Trim(UpLtrRs.Fields(ms4).Value)
         If NM44 <> "" Then
@@ -667,9 +668,9 @@ Partial Public Class ExpPkInvPSpecial
         Else
             NM55 = Space(0)
         End If
-        NM66 = Trim(UpLtrRs.Fields(ms1).Value)
+        NM66 = Trim(UpLtrRs.Fields(ms6).Value)
         If NM66 <> "" Then
-            NM66 = "AND " & Trim(UpLtrRs.Fields(ms1).Value) & " CENTS"
+            NM66 = " AND " & Trim(UpLtrRs.Fields(ms6).Value) & " CENTS"
         Else
             NM66 = Space(0)
         End If
@@ -867,7 +868,7 @@ Partial Public Class ExpPkInvPSpecial
                     End If
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
-                    Range2 = "J" & RowTrn
+                    Range2 = "K" & RowTrn
 
                     XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                     oXL.Range(Range1, Range2).Merge()
