@@ -77,6 +77,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
+        End If
             Rs15.Close()
             Rs15 = Nothing
             RsOp15 = "N"
@@ -89,7 +90,6 @@ Partial Public Class ExpPkInvPSpecial
 
             Conn18.Close()
             Conn18 = Nothing
-        End If
     End Sub
 
     ''' <summary>
@@ -154,6 +154,7 @@ Partial Public Class ExpPkInvPSpecial
                 Rs15.MoveNext()
                 NowTfrRec = NowTfrRec + 1
             Loop
+        End If
             Rs15.Close()
             Rs15 = Nothing
             RsOp15 = "N"
@@ -166,7 +167,6 @@ Partial Public Class ExpPkInvPSpecial
 
             Conn18.Close()
             Conn18 = Nothing
-        End If
     End Sub
 
 End Class
