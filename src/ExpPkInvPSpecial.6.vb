@@ -15,9 +15,9 @@ Partial Public Class ExpPkInvPSpecial
             ' chosen or prompted for.
             If FromAorB = "B" Then
                 PKNO = PKNO
-                ' Only the first character of PKNO is taken as the batch. For example, PKNO "3" &
+                ' The characters of PKNO before PINO are taken as the batch. For example, PKNO "3" &
                 ' PINO gives PKTRN "3".
-                PKTRN = Mid(PKNO, 1, 1)
+                PKTRN = Mid(PKNO, 1, Len(PKNO) - Len(PINO))
             Else
                 Call PkBthChoose()
                 ' 決定批號
