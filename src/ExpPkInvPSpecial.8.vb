@@ -306,9 +306,9 @@ Partial Public Class ExpPkInvPSpecial
             End If
             ' The form caption is used as a status line while Rs1 is opened.
             Text = " *********  系統開啟檔案 [1] ************" : OpenRs1()
-            ' A batch is treated as empty when Rs1 holds one record whose Q is 0. When PIQT is
+            ' A batch is treated as empty when Rs1 holds no record, or one whose Q is 0. When PIQT is
             ' "CMB", the form only closes and EXPALL is not reopened.
-            If Rs1.RecordCount = 1 And Rs1.Fields("Q").Value = 0 Then
+            If Rs1.RecordCount = 0 OrElse (Rs1.RecordCount = 1 AndAlso Rs1.Fields("Q").Value = 0) Then
                 CloseRsConn()
                 MsgBox("此批裝箱單沒有任何資料 !!!!!!!") : Me.Close()
                 If PIQT = "CMB" Then
