@@ -22,7 +22,7 @@ Partial Public Class ExpPkInvPSpecial
         Call OpenRs3()
         Me.Text = " *****************  系統開啟檔案 [3] ********************"
         ' Only these forms open Rs4 and set MTN to "Y".
-        If PRTFORM = "PRCADJ" OrElse PRTFORM = "INPRNT" OrElse PRTFORM = "NCMINV" OrElse PRTFORM = "INMAIL" OrElse PRTFORM = "INEXCEL" OrElse PRTFORM = "PIPRT" OrElse PRTFORM = "PIMAIL" OrElse PRTFORM = "PIEXCEL" OrElse PRTFORM = "QTPRT" OrElse PRTFORM = "QTMAIL" OrElse PRTFORM = "QTEXCEL" OrElse PRTFORM = "PRCPRT" OrElse PRTFORM = "PRCMAIL" OrElse PRTFORM = "PRCEXCEL" OrElse PRTFORM = "PIFBND" OrElse PRTFORM = "HKSINV" OrElse PRTFORM = "SKINVSP" OrElse PRTFORM = "NTURMK" OrElse PRTFORM = "RTMEXICO" OrElse PRTFORM = "NCMPI" OrElse PRTFORM = "MEXICOPI" Then
+        If PRTFORM = "PIPFT" OrElse PRTFORM = "PRCADJ" OrElse PRTFORM = "INPRNT" OrElse PRTFORM = "NCMINV" OrElse PRTFORM = "INMAIL" OrElse PRTFORM = "INEXCEL" OrElse PRTFORM = "PIPRT" OrElse PRTFORM = "PIMAIL" OrElse PRTFORM = "PIEXCEL" OrElse PRTFORM = "QTPRT" OrElse PRTFORM = "QTMAIL" OrElse PRTFORM = "QTEXCEL" OrElse PRTFORM = "PRCPRT" OrElse PRTFORM = "PRCMAIL" OrElse PRTFORM = "PRCEXCEL" OrElse PRTFORM = "PIFBND" OrElse PRTFORM = "HKSINV" OrElse PRTFORM = "SKINVSP" OrElse PRTFORM = "NTURMK" OrElse PRTFORM = "RTMEXICO" OrElse PRTFORM = "NCMPI" OrElse PRTFORM = "MEXICOPI" Then
             MTN = "Y"
             Me.Text = " *********  系統開啟檔案 [4] ************"
             Call OpenRs4()
