@@ -698,6 +698,12 @@ Partial Public Class ExpPkInvPrt
                     OptIndex0.Text = "PI 序號"
                     OptIndex1.Text = "客戶原始序號"
                     OptIndex2.Text = "1,2,3,4..順序"
+                Else
+                    FramIndex.Visible = False
+                    FramIndex.Top = FrameRmk.Top + FrameRmk.Height + ScrRate * 50
+                    FramIndex.Left = FrameRmk.Left
+                    FramIndex.Width = FrameRmk.Width
+                    FramIndex.Height = ScrRate * 450
                 End If
 
                 FramPaper.Visible = True
@@ -1258,7 +1264,7 @@ Partial Public Class ExpPkInvPrt
                 Else
                     OptKind2.Text = "押 匯 價"
                 End If
-                OptKind2.Visible = True
+                OptKind3.Visible = True
                 OptKind3.Top = OptKind2.Top + ScrRate * 275
                 OptKind3.Left = ScrRate2 * 50
                 OptKind3.Height = ScrRate * 250
