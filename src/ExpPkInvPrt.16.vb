@@ -260,7 +260,7 @@ Partial Public Class ExpPkInvPrt
                     Text832.MaxLength = 51
 
                     Label140.Visible = True
-                    Label140.Top = Text831.Top + Text831.Height
+                    Label140.Top = Text832.Top + Text832.Height
                     Label140.Left = ScrRate2 * 0
                     Label140.Height = ScrRate * 280
                     Label140.Width = ScrRate2 * 1500
