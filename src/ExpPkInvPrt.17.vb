@@ -262,10 +262,10 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI1").Value = ""
             End If
-            ' The box text is converted to a number for this comparison, so it must hold something
-            ' numeric; any text equal to zero, such as "0.00", stores 0. OTPIA1 to OTPIA6 are
+            ' The box text is converted to a number for this comparison when it is numeric; blank
+            ' or non-numeric text, and any text equal to zero, such as "0.00", stores 0. OTPIA1 to OTPIA6 are
             ' charges added to the total and OTDIA1 to OTDIA6 are deductions taken from it.
-            If Text878.Text <> 0 Then
+            If IsNumeric(Text878.Text) AndAlso CDbl(Text878.Text) <> 0 Then
                 Rs2.Fields("OTPIA1").Value = CDbl(Text878.Text)
             Else
                 Rs2.Fields("OTPIA1").Value = 0
@@ -275,7 +275,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI2").Value = ""
             End If
-            If Text880.Text <> 0 Then
+            If IsNumeric(Text880.Text) AndAlso CDbl(Text880.Text) <> 0 Then
                 Rs2.Fields("OTPIA2").Value = CDbl(Text880.Text)
             Else
                 Rs2.Fields("OTPIA2").Value = 0
@@ -285,7 +285,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI3").Value = ""
             End If
-            If Text882.Text <> 0 Then
+            If IsNumeric(Text882.Text) AndAlso CDbl(Text882.Text) <> 0 Then
                 Rs2.Fields("OTPIA3").Value = CDbl(Text882.Text)
             Else
                 Rs2.Fields("OTPIA3").Value = 0
@@ -295,7 +295,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI4").Value = ""
             End If
-            If Text884.Text <> 0 Then
+            If IsNumeric(Text884.Text) AndAlso CDbl(Text884.Text) <> 0 Then
                 Rs2.Fields("OTPIA4").Value = CDbl(Text884.Text)
             Else
                 Rs2.Fields("OTPIA4").Value = 0
@@ -305,7 +305,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI5").Value = ""
             End If
-            If Text886.Text <> 0 Then
+            If IsNumeric(Text886.Text) AndAlso CDbl(Text886.Text) <> 0 Then
                 Rs2.Fields("OTPIA5").Value = CDbl(Text886.Text)
             Else
                 Rs2.Fields("OTPIA5").Value = 0
@@ -315,7 +315,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTPI6").Value = ""
             End If
-            If Text888.Text <> 0 Then
+            If IsNumeric(Text888.Text) AndAlso CDbl(Text888.Text) <> 0 Then
                 Rs2.Fields("OTPIA6").Value = CDbl(Text888.Text)
             Else
                 Rs2.Fields("OTPIA6").Value = 0
@@ -325,7 +325,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI1").Value = ""
             End If
-            If Text890.Text <> 0 Then
+            If IsNumeric(Text890.Text) AndAlso CDbl(Text890.Text) <> 0 Then
                 Rs2.Fields("OTDIA1").Value = CDbl(Text890.Text)
             Else
                 Rs2.Fields("OTDIA1").Value = 0
@@ -335,7 +335,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI2").Value = ""
             End If
-            If Text892.Text <> 0 Then
+            If IsNumeric(Text892.Text) AndAlso CDbl(Text892.Text) <> 0 Then
                 Rs2.Fields("OTDIA2").Value = CDbl(Text892.Text)
             Else
                 Rs2.Fields("OTDIA2").Value = 0
@@ -345,7 +345,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI3").Value = ""
             End If
-            If Text894.Text <> 0 Then
+            If IsNumeric(Text894.Text) AndAlso CDbl(Text894.Text) <> 0 Then
                 Rs2.Fields("OTDIA3").Value = CDbl(Text894.Text)
             Else
                 Rs2.Fields("OTDIA3").Value = 0
@@ -355,7 +355,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI4").Value = ""
             End If
-            If Text896.Text <> 0 Then
+            If IsNumeric(Text896.Text) AndAlso CDbl(Text896.Text) <> 0 Then
                 Rs2.Fields("OTDIA4").Value = CDbl(Text896.Text)
             Else
                 Rs2.Fields("OTDIA4").Value = 0
@@ -365,7 +365,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI5").Value = ""
             End If
-            If Text898.Text <> 0 Then
+            If IsNumeric(Text898.Text) AndAlso CDbl(Text898.Text) <> 0 Then
                 Rs2.Fields("OTDIA5").Value = CDbl(Text898.Text)
             Else
                 Rs2.Fields("OTDIA5").Value = 0
@@ -375,7 +375,7 @@ Partial Public Class ExpPkInvPrt
             Else
                 Rs2.Fields("OTDI6").Value = ""
             End If
-            If Text8100.Text <> 0 Then
+            If IsNumeric(Text8100.Text) AndAlso CDbl(Text8100.Text) <> 0 Then
                 Rs2.Fields("OTDIA6").Value = CDbl(Text8100.Text)
             Else
                 Rs2.Fields("OTDIA6").Value = 0
