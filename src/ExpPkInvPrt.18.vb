@@ -158,7 +158,7 @@ Partial Public Class ExpPkInvPrt
                     ' mark boxes keep their old text.
                     Rs9.Requery()
                     Rs9.Index = "SNME"
-                    Rs9.Seek(ExpTableStru.MCSTM, SeekEnum.adSeekAfterEQ)
+                    Rs9.Seek(ExpTableStru.MCSTM, SeekEnum.adSeekFirstEQ)
                     If Rs9.EOF = False Then
                         ' For NTURMK the company line is replaced by the OTNAME pair of the MCSTM
                         ' record.
