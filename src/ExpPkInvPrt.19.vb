@@ -245,13 +245,14 @@ Partial Public Class ExpPkInvPrt
 
                 ' F5 fills Text8101 with the customer's address, only when CaseType is "RT".
                 If e.KeyCode = Keys.F5 Then
-                    ' T1 becomes 101, matching Text8101, whichever field had focus and even when
-                    ' CaseType is not "RT".
+                    ' Focus moves to Text8101 and T1 becomes 101 with it, whichever field had focus
+                    ' and even when CaseType is not "RT".
+                    Text8101.Focus()
                     T1 = 101
                     If CaseType = "RT" Then
                         ' A null or blank TLE clears the address box without opening the customer
                         ' list.
-                        If Not IsDBNull(Rs2.Fields("TLE").Value) And
+                        If Not IsDBNull(Rs2.Fields("TLE").Value) AndAlso
                             Trim(Rs2.Fields("TLE").Value) <> "" Then
                             OpenRs29()
                             ' Requery before Seek so the lookup runs against freshly fetched rows.
