@@ -225,6 +225,7 @@ Partial Public Class ExpPkInvPrt
                     PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                     CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                 Else
+                    XFont = New Font("TIMES NEW ROMAN", 11)
                     If g.MeasureString(OURTEL & OURFAX & MUNINBR, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300
                         Printer.CurrentY = CY
@@ -249,6 +250,7 @@ Partial Public Class ExpPkInvPrt
                         PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                         CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                     Else
+                        XFont = New Font("TIMES NEW ROMAN", 10)
                         If g.MeasureString(OURTEL & OURFAX & MUNINBR, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300
                             Printer.CurrentY = CY
@@ -273,6 +275,7 @@ Partial Public Class ExpPkInvPrt
                             PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                             CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                         Else
+                            XFont = New Font("TIMES NEW ROMAN", 9)
                             If g.MeasureString(OURTEL & OURFAX & MUNINBR, XFont).Width * 15 <= 10773 Then
                                 Printer.CurrentX = 300
                                 Printer.CurrentY = CY
@@ -302,8 +305,8 @@ Partial Public Class ExpPkInvPrt
                 End If
                 NoTitleHigh = NoTitleHigh + g.MeasureString(OURTEL, XFont).Height * 15
             Else
-                ' Outside the Mexico forms, the contact line is measured with the font left in
-                ' XFont by the OURADD2 step.
+                ' Outside the Mexico forms, the contact line is first measured with the font left
+                ' in XFont by the OURADD2 step.
                 If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                     Printer.CurrentX = 300
                     Printer.CurrentY = CY
@@ -326,6 +329,7 @@ Partial Public Class ExpPkInvPrt
                     PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                     CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                 Else
+                    XFont = New Font("TIMES NEW ROMAN", 11)
                     If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 300
                         Printer.CurrentY = CY
@@ -348,6 +352,7 @@ Partial Public Class ExpPkInvPrt
                         PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                         CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                     Else
+                        XFont = New Font("TIMES NEW ROMAN", 10)
                         If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 300
                             Printer.CurrentY = CY
@@ -370,6 +375,7 @@ Partial Public Class ExpPkInvPrt
                             PAGEREST = PAGEREST - 10 - g.MeasureString(OURTEL, XFont).Height * 15
                             CY = 10 + CY + g.MeasureString(OURTEL, XFont).Height * 15
                         Else
+                            XFont = New Font("TIMES NEW ROMAN", 9)
                             If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                                 Printer.CurrentX = 300
                                 Printer.CurrentY = CY
@@ -481,7 +487,7 @@ Partial Public Class ExpPkInvPrt
                         TX = CX + g.MeasureString(ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ", XFont).Width * 15
                     Else
                         Printer.Print("INVOICE NO. : " & ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ")
-                        CX = 100 + g.MeasureString("INVOICE NO : ", XFont).Width * 15 - 45
+                        CX = 100 + g.MeasureString("INVOICE NO. : ", XFont).Width * 15 - 45
                         TX = CX + g.MeasureString(ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ", XFont).Width * 15
                     End If
 
@@ -549,7 +555,9 @@ Partial Public Class ExpPkInvPrt
                 If ProSinMdl01.CaseType = "RT" Then '2010/6/18搬移位置
                     Printer.CurrentX = 11173 - g.MeasureString("REF NO. : " & Text55.Text, XFont).Width * 15 - 545
                     Printer.CurrentY = CY
-                    Printer.Print("REF NO.:" & Trim(Text55.Text))
+                    If TOPRINT = "Y" Then
+                        Printer.Print("REF NO.:" & Trim(Text55.Text))
+                    End If
 
                     ' The reference underline starts where the value alone would be right-aligned
                     ' and runs 200 past its measured width.
@@ -678,7 +686,9 @@ Partial Public Class ExpPkInvPrt
 
                     Printer.CurrentX = 11173 - g.MeasureString("REF NO. : " & Text55.Text, XFont).Width * 15 - 545
                     Printer.CurrentY = CY
-                    Printer.Print("REF NO.: " & Trim(Text55.Text))
+                    If TOPRINT = "Y" Then
+                        Printer.Print("REF NO.: " & Trim(Text55.Text))
+                    End If
                     CX = 11173 - g.MeasureString(Text55.Text, XFont).Width * 15 - 545
                     TX = g.MeasureString(Text55.Text, XFont).Width * 15 + CX + 200
                     Printer.DrawWidth = 2
@@ -836,6 +846,7 @@ Partial Public Class ExpPkInvPrt
             CY = CY + 100
             PAGEREST = PAGEREST - 100
 
+            XFont = New Font("TIMES NEW ROMAN", 15)
             If g.MeasureString(PIQTTLE, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - g.MeasureString(PIQTTLE, XFont).Width * 15) / 2
                 Printer.CurrentY = CY
@@ -866,6 +877,7 @@ Partial Public Class ExpPkInvPrt
 
             Printer.FontBold = False
             Printer.FontSize = 10
+            XFont = New Font("TIMES NEW ROMAN", 10)
             Printer.CurrentX = 400
             Printer.CurrentY = CY
 
@@ -889,7 +901,7 @@ Partial Public Class ExpPkInvPrt
 
                     Else
                         Printer.Print("INVOICE NO. : " & ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ")
-                        CX = 567 + g.MeasureString("PACKING NO. : ", XFont).Width * 15 - 45
+                        CX = 567 + g.MeasureString("INVOICE NO. : ", XFont).Width * 15 - 45
                         TX = CX + g.MeasureString(ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ", XFont).Width * 15 + 90
                     End If
 
@@ -995,6 +1007,7 @@ Partial Public Class ExpPkInvPrt
             CY = CY + 100
             PAGEREST = PAGEREST - 100
 
+            XFont = New Font("TIMES NEW ROMAN", 15)
             If g.MeasureString(PIQTTLE, XFont).Width * 15 <= 10773 Then
                 Printer.CurrentX = 300 + (10773 - g.MeasureString(PIQTTLE, XFont).Width * 15) / 2
                 Printer.CurrentY = CY
@@ -1023,6 +1036,7 @@ Partial Public Class ExpPkInvPrt
 
             Printer.FontBold = False
             Printer.FontSize = 10
+            XFont = New Font("TIMES NEW ROMAN", 10)
             Printer.CurrentX = 400
             Printer.CurrentY = CY
 
@@ -1046,7 +1060,7 @@ Partial Public Class ExpPkInvPrt
                     Else
 
                         Printer.Print("INVOICE NO. : " & ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ")
-                        CX = 567 + g.MeasureString("PACKING NO. : ", XFont).Width * 15 - 45 '2011/06/28
+                        CX = 567 + g.MeasureString("INVOICE NO. : ", XFont).Width * 15 - 45 '2011/06/28
                         TX = CX + g.MeasureString(ExpTableStru.MACODR & " [" & ExpTableStru.PKTRN & "] ", XFont).Width * 15 + 90
                     End If
 
