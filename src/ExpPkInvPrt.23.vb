@@ -104,10 +104,10 @@ Partial Public Class ExpPkInvPrt
             For BN As Integer = 1 To 6
                 ' Added charges come in label and amount pairs. BN = 1 reads Text877 and Text878,
                 ' BN = 3 reads Text881 and Text882 (3*2-1+76 = 81), and BN = 6 reads Text887 and
-                ' Text888. A blank label skips the row. A filled label with a blank or non-numeric
-                ' amount makes CDbl throw.
+                ' Text888. A blank label skips the row. A blank or non-numeric amount prints 0.00, as
+                ' it is saved.
                 If Trim(Me.Controls("Text8" & (BN * 2 - 1 + 76)).Text) <> "" Then
-                    VOTP1 = Trim(Me.Controls("Text8" & (BN * 2 - 1 + 76)).Text) & "..... + " & MDLR & Trim(Format(CDbl(Me.Controls("Text8" & (BN * 2 - 1 + 77)).Text), "##,###,##0.00"))
+                    VOTP1 = Trim(Me.Controls("Text8" & (BN * 2 - 1 + 76)).Text) & "..... + " & MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & (BN * 2 - 1 + 77)).Text), CDbl(Me.Controls("Text8" & (BN * 2 - 1 + 77)).Text), 0), "##,###,##0.00"))
                     ' MaxLen keeps the widest charge line so the single rule above the grand total
                     ' spans every charge line.
                     If g.MeasureString(VOTP1, XFont).Width * 15 > MaxLen Then MaxLen = g.MeasureString(VOTP1, XFont).Width * 15
@@ -160,7 +160,7 @@ Partial Public Class ExpPkInvPrt
                 ' for BN = 6. The "+" and "-" are printed text only; no amount here is added to or
                 ' taken from TAMT.
                 If Trim(Me.Controls("Text8" & (BN * 2 - 1 + 88)).Text) <> "" Then
-                    VOTP1 = Trim(Me.Controls("Text8" & (BN * 2 - 1 + 88)).Text) & "..... - " & MDLR & Trim(Format(CDbl(Me.Controls("Text8" & (BN * 2 - 1 + 89)).Text), "##,###,##0.00"))
+                    VOTP1 = Trim(Me.Controls("Text8" & (BN * 2 - 1 + 88)).Text) & "..... - " & MDLR & Trim(Format(If(IsNumeric(Me.Controls("Text8" & (BN * 2 - 1 + 89)).Text), CDbl(Me.Controls("Text8" & (BN * 2 - 1 + 89)).Text), 0), "##,###,##0.00"))
                     If g.MeasureString(VOTP1, XFont).Width * 15 > MaxLen Then MaxLen = g.MeasureString(VOTP1, XFont).Width * 15
                     If PAGEREST > LINH Then
                         Printer.CurrentX = FldPnt8 - EaMLen - 2 - g.MeasureString(VOTP1, XFont).Width * 15
@@ -380,7 +380,7 @@ Partial Public Class ExpPkInvPrt
         InvP2()
         If HavePic = "Y" Then
             ' The image needs at least eight lines left. Otherwise a new page is started first;
-            ' here no heading is printed and TOPRINT keeps the value it had on the previous page.
+            ' its heading is printed and TOPRINT follows the page selection.
             If PAGEREST >= LINH * 8 Then
                 ' OldCY holds CY as it was before CaculatePictureSize is called.
                 OldCY = CY
@@ -394,6 +394,23 @@ Partial Public Class ExpPkInvPrt
                 End If
                 Pag = Pag + 1
                 PAGEREST = PAGEHIGH
+                If OptPage1.Checked = True Then
+                    If Pag >= CDbl(Text57.Text) Then
+                        TOPRINT = "Y"
+                    Else
+                        TOPRINT = "N"
+                    End If
+                ElseIf OptPage2.Checked = True Then
+                    If Pag = CDbl(Text57.Text) Then
+                        TOPRINT = "Y"
+                    Else
+                        TOPRINT = "N"
+                    End If
+                Else
+                    TOPRINT = "Y"
+                End If
+                MTIT = "2"
+                EngTitle()
                 OldCY = CY
                 CaculatePictureSize()
             End If
