@@ -372,7 +372,7 @@ Partial Public Class ExpPkInvPrt
                     ' PSHQTY 100 the amount is 124.00 rather than 123.60. The string is converted
                     ' back to a number implicitly, and the amount is grouped: 1234.5 prints as
                     ' "1,234.50".
-                    FLD10 = Format(ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
+                    FLD10 = Format(IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
                 End If
             Else
                 FLD5 = "" : FLD6 = "" : FLD7 = Space(6) : FLD8 = "" : FLD9 = Space(6) : FLD10 = ""
@@ -410,7 +410,11 @@ Partial Public Class ExpPkInvPrt
                         DESVAR1 = "DESP" & Format(xxi, "##")
                     Else
                         If OptDes1.Checked Then
-                            DESVAR1 = "DESE" & Format(xxi, "##")
+                            If ExpTableStru.PRTFORM = "SASOINV" Then
+                                DESVAR1 = "SDES" & Format(xxi, "##")
+                            Else
+                                DESVAR1 = "DESE" & Format(xxi, "##")
+                            End If
                         Else
                             If OptDes2.Checked Then
                                 DESVAR1 = "DESC" & Format(xxi, "##")
@@ -521,7 +525,7 @@ Partial Public Class ExpPkInvPrt
                             FLD9 = "" : FLD10 = ""
                         Else
                             FLD9 = ExpTableStru.MDLR
-                            FLD10 = Format(ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
+                            FLD10 = Format(IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
                         End If
                     End If
                 End If
@@ -554,7 +558,11 @@ Partial Public Class ExpPkInvPrt
                         DESVAR1 = "DESP" & Format(xxi, "##")
                     Else
                         If OptDes1.Checked Then
-                            DESVAR1 = "DESE" & Format(xxi, "##")
+                            If ExpTableStru.PRTFORM = "SASOINV" Then
+                                DESVAR1 = "SDES" & Format(xxi, "##")
+                            Else
+                                DESVAR1 = "DESE" & Format(xxi, "##")
+                            End If
                         Else
                             If OptDes2.Checked Then
                                 DESVAR1 = "DESC" & Format(xxi, "##")
@@ -681,7 +689,7 @@ Partial Public Class ExpPkInvPrt
                             FLD9 = "" : FLD10 = ""
                         Else
                             FLD9 = ExpTableStru.MDLR
-                            FLD10 = Format(ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
+                            FLD10 = Format(IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
                         End If
                     End If
                     ' With BndLin = 2 the first brand row holds only BRAND and MODELA, and the
@@ -705,7 +713,7 @@ Partial Public Class ExpPkInvPrt
                 If xxi = TtlLin - BndLin + 2 Then
                     If ProSinMdl01.CaseType = "SAYO" Or (ProSinMdl01.CaseType = "SOIKON" And ExpTableStru.PRTFORM = "PIFBND") Then
                         If Trim(ProSinMdl01.Rs4.Fields!FBND.Value) <> "" Then
-                            FLD4 = "[" & Trim(ProSinMdl01.Rs4.Fields!FBND.Value) & "] BRAND"
+                            FLD4 = ""
                         Else
                             FLD4 = ""
                         End If
@@ -804,7 +812,7 @@ Partial Public Class ExpPkInvPrt
                         FLD9 = "" : FLD10 = ""
                     Else
                         FLD9 = ExpTableStru.MDLR
-                        FLD10 = Format(ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
+                        FLD10 = Format(IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields!PSHQTY.Value, "#,###,##0.00")
                     End If
                 End If
             End If
