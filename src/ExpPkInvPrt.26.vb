@@ -8,11 +8,7 @@ Partial Public Class ExpPkInvPrt
     ''' Calls must therefore run with xxi rising from 1 to TtlLin on the same record.
     ''' </summary>
     Sub FldKind2Ncm()
-        ' Both options are set on every call, before anything reads them. The number branch below
-        ' therefore takes the OptNbr6 path unless OptNbr21 or one of OptNbr1 to OptNbr5 is also
-        ' checked. OptRmk0 is always true when the remark tests run.
-        OptNbr6.Checked = True
-        OptRmk0.Checked = True
+        ' The number branch below and the remark tests use the options as the user set them.
 
         Printer.FontBold = False
 
@@ -226,7 +222,7 @@ Partial Public Class ExpPkInvPrt
 
             If ProSinMdl01.CaseType = "RT" Then
                 ' For case type RT this replaces whatever the number branch put in FLD3 with CCDE.
-                ' OptRmk0 is set at the start of the Sub, so this always applies to RT records.
+                ' This applies to RT records only while OptRmk0 is checked.
                 If OptRmk0.Checked = True Then
                     FLD3 = ProSinMdl01.Rs4.Fields("CCDE").Value
                 End If
@@ -392,7 +388,7 @@ Partial Public Class ExpPkInvPrt
                     ' "2.35", and a quantity of 10 then gives "23.50" rather than 23.46. The text
                     ' is turned back into a number by implicit conversion, so MQUP must be set on
                     ' this same call before this line.
-                    FLD10 = Format((ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00") 'Mod: 02/03/2010
+                    FLD10 = Format((IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00") 'Mod: 02/03/2010
                 End If
 
             Else
@@ -443,7 +439,7 @@ Partial Public Class ExpPkInvPrt
                         DESVAR1 = "DESP" & Format$(xxi, "##")
                     Else
                         If OptDes1.Checked = True Then
-                            DESVAR1 = "DESE" & Format$(xxi, "##")
+                            DESVAR1 = IIf(ExpTableStru.PRTFORM = "SASOINV", "SDES", "DESE") & Format$(xxi, "##")
                         Else
                             If OptDes2.Checked = True Then
                                 DESVAR1 = "DESC" & Format$(xxi, "##") 'Mod 22/02/10
@@ -587,7 +583,7 @@ Partial Public Class ExpPkInvPrt
                             FLD10 = ""
                         Else
                             FLD9 = ExpTableStru.MDLR
-                            FLD10 = Format((ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
+                            FLD10 = Format((IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
                         End If
                     End If
                 End If
@@ -624,7 +620,7 @@ Partial Public Class ExpPkInvPrt
                         DESVAR1 = "DESP" & Format$(xxi, "##")
                     Else
                         If OptDes1.Checked = True Then
-                            DESVAR1 = "DESE" & Format$(xxi, "##")
+                            DESVAR1 = IIf(ExpTableStru.PRTFORM = "SASOINV", "SDES", "DESE") & Format$(xxi, "##")
                         Else
                             If OptDes2.Checked = True Then
                                 DESVAR1 = "DESC" & Format$(xxi, "##") 'Mod: 22/02/2010
@@ -783,7 +779,7 @@ Partial Public Class ExpPkInvPrt
                             FLD10 = ""
                         Else
                             FLD9 = ExpTableStru.MDLR
-                            FLD10 = Format((ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
+                            FLD10 = Format((IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
                         End If
 
                     End If
@@ -932,7 +928,7 @@ Partial Public Class ExpPkInvPrt
                         FLD10 = ""
                     Else
                         FLD9 = ExpTableStru.MDLR
-                        FLD10 = Format((ExpTableStru.MQUP * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
+                        FLD10 = Format((IIf(ExpTableStru.MQUP = "", 0, ExpTableStru.MQUP) * ProSinMdl01.Rs4.Fields("PSHQTY").Value), "######0.00")
                     End If
 
                 End If
