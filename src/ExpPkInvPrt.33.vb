@@ -261,6 +261,11 @@ Partial Public Class ExpPkInvPrt
                             End If
                         End If
                     End If
+                Else
+                    FLD9 = ""
+                    FLD10 = "" : FLD11 = "" : FLD12 = "" : FLD13 = ""
+                    FLD14 = "" : FLD15 = "" : FLD16 = "" : FLD17 = ""
+                    FLD18 = "" : FLD19 = ""
                 End If
 
             End If
@@ -288,6 +293,11 @@ Partial Public Class ExpPkInvPrt
                     FLD10 = "" : FLD11 = "" : FLD12 = ""
                     FLD13 = "" : FLD14 = "" : FLD15 = "" : FLD16 = ""
                     FLD17 = "" : FLD18 = "" : FLD19 = ""
+                Else
+                    FLD9 = ""
+                    FLD10 = "" : FLD11 = "" : FLD12 = "" : FLD13 = ""
+                    FLD14 = "" : FLD15 = "" : FLD16 = "" : FLD17 = ""
+                    FLD18 = "" : FLD19 = ""
                 End If
 
             End If
