@@ -773,7 +773,7 @@ Partial Public Class ExpPkInvP
                     End If
                     RowTrn = RowTrn + 1
                     Range1 = "A" & RowTrn
-                    Range2 = "J" & RowTrn
+                    Range2 = "K" & RowTrn
                     XFont = New Font("TIMES NEW ROMAN", 10)
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 4
