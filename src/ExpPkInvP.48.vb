@@ -435,7 +435,6 @@ Partial Public Class ExpPkInvP
                     FLD6 = ""
                     FLD7 = ""
                     FLD8 = ""
-                    FLD9 = ""
                     FLD10 = ""
                     FLD11 = ""
                     FLD12 = ""
