@@ -367,11 +367,11 @@ Partial Public Class ExpPkInvP
         oSheet.Range("J1").ColumnWidth = FldChr10
         HAVEPRT = "Y"
         Rect = 1 : Pag = 1
-        Rs4.MoveFirst()
+        If Not (Rs4.BOF And Rs4.EOF) Then Rs4.MoveFirst()
         Do While Not Rs4.EOF
             Me.Text = " 資料庫共有 " & Rs4.RecordCount & " 筆資料,  目前轉到第  " & Rs4.AbsolutePosition & " 筆 !!"
             TtlLin = 1
-            If Not IsDBNull(Rs4.Fields("OTL1").Value) And Rs4.Fields("OTL1").Value <> "" Then
+            If Not IsDBNull(Rs4.Fields("OTL1").Value) AndAlso Rs4.Fields("OTL1").Value <> "" Then
                 ' Banners are cut to 70 characters.
                 OMK = Mid(Rs4.Fields("OTL1").Value, 1, 70)
             Else
