@@ -140,7 +140,7 @@ Partial Public Class ExpPkInvP
                 End If
             End If
             If TtlLin <= 1 Then
-                If ExpTableStru.PRTFORM = "QTEXCEL" Then
+                If ExpTableStru.PRTFORM = "QTPRT" Then
                     FLD5 = ""
                 Else
                     ' The quantity is shown without decimals. With only "#" placeholders, a zero
