@@ -47,7 +47,7 @@ Partial Public Class ExpPkInvPrt
                 ' The first record of each order carries a header line in OTL1. PINO 1234 with
                 ' BATCH 2 gives ">>>>> ORDER [PEDIDO] NO. 1234[2] <<<<<"; a null or zero BATCH
                 ' drops the bracket.
-                If IsDBNull(Rs4.Fields("BATCH")) Or Rs4.Fields("BATCH").Value = 0 Then
+                If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                 Else
                     Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -59,7 +59,7 @@ Partial Public Class ExpPkInvPrt
                 ' The factor 15 matches twips per pixel at 96 dpi, so measured widths compare with
                 ' the twip positions used for drawing. BTL1 widths are kept apart from the columns
                 ' and decide FONTSZ2 for the remark lines after the fit.
-                If Not IsDBNull(Rs4.Fields("BTL1")) And Trim(Rs4.Fields("BTL1").Value) <> "" Then BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15 Else BTLLEN = 0
+                If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, XFont).Width * 15 Else BTLLEN = 0
                 If BTLLEN > BTL1WIDTH Then BTL1WIDTH = BTLLEN
                 If ProSinMdl01.CaseType = "ELLEVAN" And Trim(UCase(MCSTM)) = "R001" Then
                     Text61.Text = (g.MeasureString("(" & Rs4.Fields("SRCN").Value & ")", XFont).Width * 15 + g.MeasureString(Rs4.Fields("CSREC2").Value & "", XFont).Width * 15)
@@ -308,9 +308,9 @@ Partial Public Class ExpPkInvPrt
                 Else
                     If OptBnd1.Checked = True Then
                         If Not IsDBNull(Rs4.Fields("BRAND")) Then
-                            Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value) & Trim(Rs4.Fields("MODELA").Value) & Trim(Rs4.Fields("MODELB").Value) & Trim(Rs4.Fields("YEA").Value), XFont).Width * 15
-                            Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value) & Trim(Rs4.Fields("MODELA").Value), XFont).Width * 15
-                            Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value) & Trim(Rs4.Fields("YEA").Value), XFont).Width * 15
+                            Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & "") & Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
+                            Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & ""), XFont).Width * 15
+                            Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
                         Else
                             Text64.Text = 0 : Text610.Text = 0 : Text611.Text = 0
                         End If
@@ -421,18 +421,18 @@ Partial Public Class ExpPkInvPrt
                 If CDbl(Text67.Text) > FldLen7 Then FldLen7 = CDbl(Text67.Text)
                 If OptKind1.Checked = True Then
                     If Not IsDBNull(Rs4.Fields("UPCBC")) Then
-                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * MQUP), "######0.00"), XFont).Width * 15
+                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * IIf(MQUP = "", 0, MQUP)), "######0.00"), XFont).Width * 15
                         ' Each row amount is rounded to two decimals before it is added, so TAMT
                         ' is the sum of the rounded amounts.
-                        TAMT = TAMT + CDbl(Format(MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        TAMT = TAMT + CDbl(Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 Else
                     If OptKind3.Checked = True Then
-                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * MQUP), "######0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * IIf(MQUP = "", 0, MQUP)), "######0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     Else
-                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * MQUP), "######0.00"), XFont).Width * 15
-                        TAMT = TAMT + CDbl(Format(MQUP * Rs4.Fields("PSHQTY").Value, "#######0.00"))
+                        Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * IIf(MQUP = "", 0, MQUP)), "######0.00"), XFont).Width * 15
+                        TAMT = TAMT + CDbl(Format(IIf(MQUP = "", 0, MQUP) * Rs4.Fields("PSHQTY").Value, "#######0.00"))
                     End If
                 End If
                 If CDbl(Text68.Text) > FldLen8 Then FldLen8 = CDbl(Text68.Text)
@@ -446,7 +446,7 @@ Partial Public Class ExpPkInvPrt
                     ' current index order.
                     If Rs4.Fields("PINO").Value <> OPINO Then
                         OPINO = Rs4.Fields("PINO").Value : PINO = Rs4.Fields("PINO").Value
-                        If IsDBNull(Rs4.Fields("BATCH")) Or Rs4.Fields("BATCH").Value = 0 Then
+                        If IsDBNull(Rs4.Fields("BATCH").Value) OrElse Rs4.Fields("BATCH").Value = 0 Then
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & " <<<<<"
                         Else
                             Rs4.Fields("OTL1").Value = ">>>>> ORDER [PEDIDO] NO. " & OPINO & "[" & Rs4.Fields("BATCH").Value & "] <<<<<"
@@ -496,7 +496,7 @@ Partial Public Class ExpPkInvPrt
                     BTL1WIDTH = 0 : BTLLEN = 0 : Rs4.MoveFirst()
                     BtlFont = New Font("TIMES NEW ROMAN", FONTSZ2, FontStyle.Bold)
                     While Not Rs4.EOF
-                        If Not IsDBNull(Rs4.Fields("BTL1").Value) And Trim(Rs4.Fields("BTL1").Value) <> "" Then BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, BtlFont).Width * 15 Else BTLLEN = 0
+                        If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Trim(Rs4.Fields("BTL1").Value) <> "" Then BTLLEN = g.MeasureString(Rs4.Fields("BTL1").Value, BtlFont).Width * 15 Else BTLLEN = 0
                         If BTLLEN > BTL1WIDTH Then BTL1WIDTH = BTLLEN
                         Rs4.MoveNext()
                     End While
@@ -585,8 +585,8 @@ Partial Public Class ExpPkInvPrt
                     ' OTL1 is cut to 70 characters, and BTL1 and BTL2 to 90.
                     If Not IsDBNull(Rs4.Fields("OTL1")) And Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
                     If ProSinMdl01.CaseType = "STA" Or ProSinMdl01.CaseType = "STB" Or ProSinMdl01.CaseType = "STM" Then
-                        If Not IsDBNull(Rs4.Fields("BTL1")) And Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
-                        If Not IsDBNull(Rs4.Fields("BTL2")) And Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
+                        If Not IsDBNull(Rs4.Fields("BTL1")) AndAlso Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
+                        If Not IsDBNull(Rs4.Fields("BTL2")) AndAlso Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
                     Else
                         OMK = "" : OMK2 = ""
                     End If
@@ -600,7 +600,7 @@ Partial Public Class ExpPkInvPrt
                         Else
                             DESVAR1 = "DES" & Format(f, "##")
                         End If
-                        If f > 1 Then If Not IsDBNull(Rs4.Fields(DESVAR1)) And Trim(Rs4.Fields(DESVAR1).Value) <> "" Then TtlLin = TtlLin + 1
+                        If f > 1 Then If Not IsDBNull(Rs4.Fields(DESVAR1).Value) AndAlso Trim(Rs4.Fields(DESVAR1).Value) <> "" Then TtlLin = TtlLin + 1
                     Next
                     If ProSinMdl01.CaseType = "ELBEFEN" Or (ProSinMdl01.CaseType = "VELNETRO" And PRTFORM = "PIFBND") Then
                         If OptBnd1.Checked = True Then
@@ -619,14 +619,14 @@ Partial Public Class ExpPkInvPrt
                         Else
                             If OptBnd1.Checked = True Then
                                 If Not IsDBNull(Rs4.Fields("BRAND")) Then
-                                    Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value) & Trim(Rs4.Fields("MODELA").Value) & Trim(Rs4.Fields("MODELB").Value) & Trim(Rs4.Fields("YEA").Value), XFont).Width * 15
-                                    Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value) & Trim(Rs4.Fields("MODELA").Value), XFont).Width * 15
-                                    Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value) & Trim(Rs4.Fields("YEA").Value), XFont).Width * 15
+                                    Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & "") & Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
+                                    Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & ""), XFont).Width * 15
+                                    Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
                                 Else
                                     Text64.Text = 0 : Text610.Text = 0 : Text611.Text = 0
                                 End If
                                 BndLin = 0
-                                If Text64.Text > 0 Then If CDbl(Text64.Text) < FldLen4 Then BndLin = 1 Else BndLin = 2
+                                If Text64.Text > 0 Then If CDbl(Text64.Text) <= FldLen4 Then BndLin = 1 Else BndLin = 2
                             Else
                                 BndLin = 0
                             End If
@@ -648,7 +648,7 @@ Partial Public Class ExpPkInvPrt
                     End If
                     TtlLin = TtlLin + NcmLin
                     If ProSinMdl01.CaseType = "ELLEVAN" And Text511.Text = "Y" Then
-                        If Trim(Rs4.Fields("NCMNBR").Value) <> "" Then NcmLin = 1 Else NcmLin = 0
+                        If Trim(Rs4.Fields("NCMNBR").Value & "") <> "" Then NcmLin = 1 Else NcmLin = 0
                     Else
                         NcmLin = 0
                     End If
@@ -713,12 +713,12 @@ Partial Public Class ExpPkInvPrt
                                     CY = CY + LINH
                                     Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY : Printer.DrawWidth = 4
                                     If TOPRINT = "Y" Then Printer.Line(FldPnt1, CY, FldPnt1, CY + LINH) : Printer.Line(FldPnt8, CY, FldPnt8, CY + LINH)
-                                    Printer.CurrentX = ((FldPnt8 - FldPnt1 - 10 - (g.MeasureString(Text820.Text, XFont).Width * 15)) / 2) : Printer.CurrentY = CY
+                                    Printer.CurrentX = ((FldPnt8 - FldPnt1 - 10 - (g.MeasureString(Text821.Text, XFont).Width * 15)) / 2) : Printer.CurrentY = CY
                                     If TOPRINT = "Y" Then Printer.Print(Text821.Text)
                                     Printer.DrawWidth = 2
                                     Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY + LINH
                                     If TOPRINT = "Y" Then Printer.Line(FldPnt1, CY + LINH, FldPnt8, CY + LINH)
-                                    PAGEREST = PAGEREST - 250
+                                    PAGEREST = PAGEREST - LINH
                                 Else
                                     Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY : Printer.DrawWidth = 2
                                     If TOPRINT = "Y" Then Printer.Line(FldPnt1, CY + LINH, FldPnt8, CY + LINH)
@@ -806,7 +806,7 @@ Partial Public Class ExpPkInvPrt
                                         CY = CY + LINH : PAGEREST = PAGEREST - LINH
                                     End If
                                 End If
-                                If OMK2 <> "" Then
+                                If e = 1 And OMK2 <> "" Then
                                     LINH = 300
                                     Printer.CurrentX = FldPnt1 : Printer.CurrentY = CY : Printer.DrawWidth = 4
                                     If TOPRINT = "Y" Then Printer.Line(FldPnt1, CY, FldPnt1, CY + LINH) : Printer.Line(FldPnt8, CY, FldPnt8, CY + LINH)
