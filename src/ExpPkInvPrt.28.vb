@@ -245,7 +245,7 @@ Partial Public Class ExpPkInvPrt
                         If Not InStr(1, Str(Rs8.Fields("UNITQ").Value), ".") = 0 Then
                             '*** 130129 change KG to KGS To GROSS
                             If OptKind1.Checked = True Then
-                                Me.Controls("Text4" & i1).Text = Format(CDbl(Me.Controls("Text4" & i1).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
+                                Me.Controls("Text4" & i1 + 30).Text = Format(CDbl(Me.Controls("Text4" & i1).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
                             Else
                                 ' Because + binds tighter than &, the index is added before
                                 ' concatenating: i1 = 2 names Text432, the label box for quantity
@@ -260,7 +260,7 @@ Partial Public Class ExpPkInvPrt
                         Else
                             '*** 130129 change KG to KGS To GROSS
                             If OptKind1.Checked = True Then
-                                Me.Controls("Text4" & i1).Text = Format(CDbl(Me.Controls("Text4" & i1).Text), "########") & Rs8.Fields("CUNIT").Value & ","
+                                Me.Controls("Text4" & i1 + 30).Text = Format(CDbl(Me.Controls("Text4" & i1).Text), "########") & Rs8.Fields("CUNIT").Value & ","
                             Else
                                 Me.Controls("Text4" & i1 + 30).Text = Format(CDbl(Me.Controls("Text4" & i1).Text), "########") & Rs8.Fields("UNIT").Value & ","
                             End If
