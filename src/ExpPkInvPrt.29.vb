@@ -83,8 +83,8 @@ Partial Public Class ExpPkInvPrt
         End If
         PicHeight = lmg.Height * 15
         PicWidth = lmg.Width * 15
-        PicrateH = (PicHeight / (LinhTwip * 8)) * NewTyle
-        PicRateW = (PicWidth / (CacalWidth / 2)) * NewTyle
+        PicrateH = Math.Min(CDbl((LinhTwip * 8) / PicHeight), CDbl((CacalWidth / 2) / PicWidth))
+        PicRateW = PicrateH
         TopSpace = (TopLine + ((LinhTwip * 8 - (PicHeight * PicrateH)) / 2))
         If TopSpace < 5 Then TopSpace = 0
         LeftSpace = 5386.5 + ((CacalWidth / 2 - PicWidth * PicRateW) / 2)
