@@ -826,6 +826,25 @@ Partial Public Class ExpPkInvPrt
                 End If
                 Pag = Pag + 1
                 PAGEREST = PAGEHIGH
+                If OptPage1.Checked = True Then
+                    If Pag >= Text57.Text Then
+                        TOPRINT = "Y"
+                    Else
+                        TOPRINT = "N"
+                    End If
+                Else
+                    If OptPage2.Checked = True Then
+                        If Pag = Text57.Text Then
+                            TOPRINT = "Y"
+                        Else
+                            TOPRINT = "N"
+                        End If
+                    Else
+                        TOPRINT = "Y"
+                    End If
+                End If
+                MTIT = "2"
+                EngTitle()
                 OldCY = CY
                 CaculatePictureSize()
             End If
