@@ -599,7 +599,7 @@ Partial Public Class ExpPkInvP
         OOO4 = Trim(UpLtrRs.Fields(PPPP2).Value)
         If OOO4 <> "" Then : OOO4 = " " & Trim(UpLtrRs.Fields(PPPP2).Value) : Else : OOO4 = Space(0) : End If
         OOO5 = Trim(UpLtrRs.Fields(PPP5).Value)
-        If OOO5 <> "" Then : OOO5 = "AND " & Trim(UpLtrRs.Fields(PPP5).Value) & " CENTS" : Else : OOO5 = Space(0) : End If
+        If OOO5 <> "" Then : OOO5 = " AND " & Trim(UpLtrRs.Fields(PPP5).Value) & " CENTS" : Else : OOO5 = Space(0) : End If
         UpLtrRs.Close()
         UpLtrConn.Close()
         VOTP1 = "SAY TOTAL: " & OOO & OOO1 & OOO2 & OOO3 & OOO4 & OOO5 & " " & Trim(Text51.Text) & " ONLY."

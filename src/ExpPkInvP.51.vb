@@ -466,7 +466,7 @@ SRPPK010:
         End If
         VN4 = Trim(UpLtrRs.Fields(Trim(T7)).Value)
         If VN4 <> "" Then
-            VN4 = "AND " & Trim(UpLtrRs.Fields(Trim(T7)).Value) & " CENTS"
+            VN4 = " AND " & Trim(UpLtrRs.Fields(Trim(T7)).Value) & " CENTS"
         Else
             VN4 = Space(0)
         End If

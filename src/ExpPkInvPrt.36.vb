@@ -661,7 +661,7 @@ Partial Public Class ExpPkInvPrt
         If a4 = "" Then
             a4 = Space(0)
         Else
-            a4 = "AND " & Trim(ExpOdrToHistory.UpLtrRs.Fields(c1).Value) & " CENTS"
+            a4 = " AND " & Trim(ExpOdrToHistory.UpLtrRs.Fields(c1).Value) & " CENTS"
         End If
         ' The recordset and its connection are both closed here, so no word lookups can come after
         ' this point in the method.

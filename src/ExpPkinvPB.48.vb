@@ -507,7 +507,7 @@ Partial Public Class ExpPkinvPB
         End If
         CEN = VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT6).Value)
         If CEN <> "" Then
-            CEN = "AND " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT6).Value) & " CENTS"
+            CEN = " AND " & VB.Trim(ExpOdrToHistory.UpLtrRs.Fields(FMT6).Value) & " CENTS"
         Else
             CEN = VB.Space(0)
         End If
