@@ -415,10 +415,9 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI1").Value = "" 
 				End If
-				If Trim(Text882.Text) <> "" Then
-					' CDbl raises an error on text that is not a number. The save then stops at
-					' this line and the Update below is never reached. The shipping-order and
-					' insurance blocks check IsNumeric first and store 0 instead.
+				If IsNumeric(Text882.Text) Then
+					' A blank box or text that is not a number stores 0, as in the shipping-order
+					' and insurance blocks.
 					Rs2.Fields("OTPIA1").Value = CDbl(Text882.Text) 
 				Else
 					Rs2.Fields("OTPIA1").Value = 0 
@@ -428,7 +427,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI2").Value = "" 
 				End If
-				If Trim(Text884.Text) <> "" Then
+				If IsNumeric(Text884.Text) Then
 					Rs2.Fields("OTPIA2").Value = CDbl(Text884.Text) 
 				Else
 					Rs2.Fields("OTPIA2").Value = 0 
@@ -438,7 +437,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI3").Value = "" 
 				End If
-				If Trim(Text886.Text) <> "" Then
+				If IsNumeric(Text886.Text) Then
 					Rs2.Fields("OTPIA3").Value = CDbl(Text886.Text) 
 				Else
 					Rs2.Fields("OTPIA3").Value = 0 
@@ -448,7 +447,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI4").Value = "" 
 				End If
-				If Trim(Text888.Text) <> "" Then
+				If IsNumeric(Text888.Text) Then
 					Rs2.Fields("OTPIA4").Value = CDbl(Text888.Text) 
 				Else
 					Rs2.Fields("OTPIA4").Value = 0 
@@ -458,7 +457,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI5").Value = "" 
 				End If
-				If Trim(Text890.Text) <> "" Then
+				If IsNumeric(Text890.Text) Then
 					Rs2.Fields("OTPIA5").Value = CDbl(Text890.Text) 
 				Else
 					Rs2.Fields("OTPIA5").Value = 0 
@@ -468,7 +467,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI6").Value = "" 
 				End If
-				If Trim(Text892.Text) <> "" Then
+				If IsNumeric(Text892.Text) Then
 					Rs2.Fields("OTPIA6").Value = CDbl(Text892.Text) 
 				Else
 					Rs2.Fields("OTPIA6").Value = 0 
@@ -481,7 +480,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI1").Value = "" 
 				End If
-				If Trim(Text894.Text) <> "" Then
+				If IsNumeric(Text894.Text) Then
 					Rs2.Fields("OTDIA1").Value = CDbl(Text894.Text) 
 				Else
 					Rs2.Fields("OTDIA1").Value = 0 
@@ -491,7 +490,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI2").Value = "" 
 				End If
-				If Trim(Text896.Text) <> "" Then
+				If IsNumeric(Text896.Text) Then
 					Rs2.Fields("OTDIA2").Value = CDbl(Text896.Text) 
 				Else
 					Rs2.Fields("OTDIA2").Value = 0 
@@ -501,7 +500,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI3").Value = "" 
 				End If
-				If Trim(Text898.Text) <> "" Then
+				If IsNumeric(Text898.Text) Then
 					Rs2.Fields("OTDIA3").Value = CDbl(Text898.Text) 
 				Else
 					Rs2.Fields("OTDIA3").Value = 0 
@@ -511,7 +510,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI4").Value = "" 
 				End If
-				If Trim(Text8100.Text) <> "" Then
+				If IsNumeric(Text8100.Text) Then
 					Rs2.Fields("OTDIA4").Value = CDbl(Text8100.Text) 
 				Else
 					Rs2.Fields("OTDIA4").Value = 0 
@@ -521,7 +520,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI5").Value = "" 
 				End If
-				If Trim(Text8102.Text) <> "" Then
+				If IsNumeric(Text8102.Text) Then
 					Rs2.Fields("OTDIA5").Value = CDbl(Text8102.Text) 
 				Else
 					Rs2.Fields("OTDIA5").Value = 0 
@@ -531,7 +530,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI6").Value = "" 
 				End If
-				If Trim(Text8104.Text) <> "" Then
+				If IsNumeric(Text8104.Text) Then
 					Rs2.Fields("OTDIA6").Value = CDbl(Text8104.Text) 
 				Else
 					Rs2.Fields("OTDIA6").Value = 0 
@@ -645,7 +644,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI1").Value = "" 
 				End If
-				If Trim(Text882.Text) <> "" Then
+				If IsNumeric(Text882.Text) Then
 					Rs2.Fields("OTPIA1").Value = CDbl(Text882.Text) 
 				Else
 					Rs2.Fields("OTPIA1").Value = 0 
@@ -655,7 +654,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI2").Value = "" 
 				End If
-				If Trim(Text884.Text) <> "" Then
+				If IsNumeric(Text884.Text) Then
 					Rs2.Fields("OTPIA2").Value = CDbl(Text884.Text) 
 				Else
 					Rs2.Fields("OTPIA2").Value = 0 
@@ -665,7 +664,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI3").Value = "" 
 				End If
-				If Trim(Text886.Text) <> "" Then
+				If IsNumeric(Text886.Text) Then
 					Rs2.Fields("OTPIA3").Value = CDbl(Text886.Text) 
 				Else
 					Rs2.Fields("OTPIA3").Value = 0 
@@ -675,7 +674,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI4").Value = "" 
 				End If
-				If Trim(Text888.Text) <> "" Then
+				If IsNumeric(Text888.Text) Then
 					Rs2.Fields("OTPIA4").Value = CDbl(Text888.Text) 
 				Else
 					Rs2.Fields("OTPIA4").Value = 0 
@@ -685,7 +684,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI5").Value = "" 
 				End If
-				If Trim(Text890.Text) <> "" Then
+				If IsNumeric(Text890.Text) Then
 					Rs2.Fields("OTPIA5").Value = CDbl(Text890.Text) 
 				Else
 					Rs2.Fields("OTPIA5").Value = 0 
@@ -695,7 +694,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTPI6").Value = "" 
 				End If
-				If Trim(Text892.Text) <> "" Then
+				If IsNumeric(Text892.Text) Then
 					Rs2.Fields("OTPIA6").Value = CDbl(Text892.Text) 
 				Else
 					Rs2.Fields("OTPIA6").Value = 0 
@@ -706,7 +705,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI1").Value = "" 
 				End If
-				If Trim(Text894.Text) <> "" Then
+				If IsNumeric(Text894.Text) Then
 					Rs2.Fields("OTDIA1").Value = CDbl(Text894.Text) 
 				Else
 					Rs2.Fields("OTDIA1").Value = 0 
@@ -716,7 +715,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI2").Value = "" 
 				End If
-				If Trim(Text896.Text) <> "" Then
+				If IsNumeric(Text896.Text) Then
 					Rs2.Fields("OTDIA2").Value = CDbl(Text896.Text) 
 				Else
 					Rs2.Fields("OTDIA2").Value = 0 
@@ -726,7 +725,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI3").Value = "" 
 				End If
-				If Trim(Text898.Text) <> "" Then
+				If IsNumeric(Text898.Text) Then
 					Rs2.Fields("OTDIA3").Value = CDbl(Text898.Text) 
 				Else
 					Rs2.Fields("OTDIA3").Value = 0 
@@ -736,7 +735,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI4").Value = "" 
 				End If
-				If Trim(Text8100.Text) <> "" Then
+				If IsNumeric(Text8100.Text) Then
 					Rs2.Fields("OTDIA4").Value = CDbl(Text8100.Text) 
 				Else
 					Rs2.Fields("OTDIA4").Value = 0 
@@ -746,7 +745,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI5").Value = "" 
 				End If
-				If Trim(Text8102.Text) <> "" Then
+				If IsNumeric(Text8102.Text) Then
 					Rs2.Fields("OTDIA5").Value = CDbl(Text8102.Text) 
 				Else
 					Rs2.Fields("OTDIA5").Value = 0 
@@ -756,7 +755,7 @@ Partial Public Class ExpOrigin
 				Else
 					Rs2.Fields("OTDI6").Value = "" 
 				End If
-				If Trim(Text8104.Text) <> "" Then
+				If IsNumeric(Text8104.Text) Then
 					Rs2.Fields("OTDIA6").Value = CDbl(Text8104.Text) 
 				Else
 					Rs2.Fields("OTDIA6").Value = 0 
