@@ -323,7 +323,11 @@ Partial Public Class ExpPkInvP
         CmdSameNo0.Top = FramDocKind.Top + FramDocKind.Height + 50 * ScrRate
         CmdSameNo0.Height = 400 * ScrRate
         CmdSameNo0.Width = FramDocKind.Width
-        CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE [不一樣] 時, 請點此一下 !!"
+        If ExpTableStru.FADATA = "Y" Then
+            CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE [不一樣] 時, 請點此一下 !!"
+        Else
+            CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE 要 [一樣] 時, 請點此一下 !!"
+        End If
 
         CmdSameNo1.Visible = True
         CmdSameNo1.Left = FramDocKind.Left

@@ -230,7 +230,7 @@ Partial Public Class ExpPkInvPrt
         ' and CmdEnd share the next row at half width each.
         CmdSameNo0.Visible = True : CmdSameNo0.Left = FramDocKind.Left : CmdSameNo0.Top = FramDocKind.Top + FramDocKind.Height + ScrRate * 50
         CmdSameNo0.Height = ScrRate * 400 : CmdSameNo0.Width = FramDocKind.Width
-        CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE [不一樣] 時, 請點此一下 !!"
+        If FADATA = "Y" Then CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE [不一樣] 時, 請點此一下 !!" Else CmdSameNo0.Text = "如果裝箱單的附註條件與 INVOICE 要 [一樣] 時, 請點此一下 !!"
 
         CmdSameNo1.Visible = True : CmdSameNo1.Left = FramDocKind.Left : CmdSameNo1.Top = FramDocKind.Top + FramDocKind.Height + CmdSameNo0.Height + ScrRate * 50
         CmdSameNo1.Height = ScrRate * 400 : CmdSameNo1.Width = FramDocKind.Width
