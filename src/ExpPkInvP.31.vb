@@ -391,7 +391,7 @@ Partial Public Class ExpPkInvP
                 If OptKind1.Checked = True Then
                     If OptDci0.Checked = True Then
                         FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                        ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked = True Then
                             FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -416,7 +416,7 @@ Partial Public Class ExpPkInvP
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4("QUP").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -440,7 +440,7 @@ Partial Public Class ExpPkInvP
                         If Optkind4.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -464,7 +464,7 @@ Partial Public Class ExpPkInvP
                             If ExpTableStru.PRTFORM = "SASOINV" Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4("UPBRANCH").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("UPBRANCH").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("UPBRANCH").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4("UPBRANCH").Value, "#######0.0")
@@ -487,7 +487,7 @@ Partial Public Class ExpPkInvP
                             Else
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -624,7 +624,7 @@ Partial Public Class ExpPkInvP
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -648,7 +648,7 @@ Partial Public Class ExpPkInvP
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -672,7 +672,7 @@ Partial Public Class ExpPkInvP
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -696,7 +696,7 @@ Partial Public Class ExpPkInvP
                                     If ExpTableStru.PRTFORM = "SASOINV" Then
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4("UPBRANCH").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPBRANCH").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4("UPBRANCH").Value, "#######0.0")
@@ -719,7 +719,7 @@ Partial Public Class ExpPkInvP
                                     Else
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -871,7 +871,7 @@ Partial Public Class ExpPkInvP
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -895,7 +895,7 @@ Partial Public Class ExpPkInvP
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4("QUP").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -919,7 +919,7 @@ Partial Public Class ExpPkInvP
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -943,7 +943,7 @@ Partial Public Class ExpPkInvP
                                     If ExpTableStru.PRTFORM = "SASOINV" Then
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4("UPBRANCH").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPBRANCH").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4("UPBRANCH").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4("UPBRANCH").Value, "#######0.0")
@@ -967,7 +967,7 @@ Partial Public Class ExpPkInvP
                                     Else
                                         If OptDci0.Checked = True Then
                                             FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                            ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                         Else
                                             If OptDci1.Checked = True Then
                                                 FLD8 = Format(Rs4("UPINV").Value, "#######0.0")
@@ -1014,6 +1014,9 @@ Partial Public Class ExpPkInvP
                             FLD4 = Trim(Rs4("BRAND").Value) & " " & _
                             Trim(Rs4("MODELA").Value)
                         End If
+                        If Trim(Mid(FLD4, 1, 1)) = "=" Then
+                            FLD4 = "-" & Mid(FLD4, 2, 29)
+                        End If
                     End If
                 End If
                 ' With BndLin = 2 this is the item's last row, so it gets MODELB and YEA plus all
@@ -1051,7 +1054,7 @@ Partial Public Class ExpPkInvP
                     If OptKind1.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4("UPCBC").Value, "##########")
-                            ExpTableStru.MQUP = CDbl(Format(Rs4("UPCBC").Value, "##########"))
+                            ExpTableStru.MQUP = Val(Format(Rs4("UPCBC").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4("UPCBC").Value, "#######0.0")
@@ -1075,7 +1078,7 @@ Partial Public Class ExpPkInvP
                         If OptKind3.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4("QUP").Value, "##########")
-                                ExpTableStru.MQUP = CDbl(Format(Rs4("QUP").Value, "##########"))
+                                ExpTableStru.MQUP = Val(Format(Rs4("QUP").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4("QUP").Value, "#######0.0")
@@ -1099,7 +1102,7 @@ Partial Public Class ExpPkInvP
                             If Optkind4.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4("UPUDR").Value, "##########")
-                                    ExpTableStru.MQUP = CDbl(Format(Rs4("UPUDR").Value, "##########"))
+                                    ExpTableStru.MQUP = Val(Format(Rs4("UPUDR").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4("UPUDR").Value, "#######0.0")
@@ -1123,7 +1126,7 @@ Partial Public Class ExpPkInvP
                                 If ExpTableStru.PRTFORM = "SASOINV" Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4("UPBRANCH").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPBRANCH").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPBRANCH").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4("UPBRANCH").Value, "#######0.0")
@@ -1147,7 +1150,7 @@ Partial Public Class ExpPkInvP
                                 Else
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4("UPINV").Value, "##########")
-                                        ExpTableStru.MQUP = CDbl(Format(Rs4("UPINV").Value, "##########"))
+                                        ExpTableStru.MQUP = Val(Format(Rs4("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4("UPINV").Value, "#######0.0")

@@ -265,7 +265,7 @@ Partial Public Class ExpPkinvPB
                 If OptKind1.Checked = True Then
                     If OptDci0.Checked = True Then
                         Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "##########"), XFont).Width * 15
-                        MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                        MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                     Else
                         If OptDci1.Checked = True Then
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("UPCBC").Value, "#######0.0"), XFont).Width * 15
@@ -289,7 +289,7 @@ Partial Public Class ExpPkinvPB
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "##########"), XFont).Width * 15
-                            MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                            MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("QUP").Value, "#######0.0"), XFont).Width * 15
@@ -313,7 +313,7 @@ Partial Public Class ExpPkinvPB
                         If OptKind4.Checked = True Then
                             If OptDci0.Checked = True Then
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "##########"), XFont).Width * 15
-                                MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPUDR").Value, "#######0.0"), XFont).Width * 15
@@ -336,7 +336,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If OptDci0.Checked = True Then
                                 Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "##########"), XFont).Width * 15
-                                MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     Text67.Text = g.MeasureString(Format(Rs4.Fields("UPINV").Value, "#######0.0"), XFont).Width * 15

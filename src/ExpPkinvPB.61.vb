@@ -202,7 +202,7 @@ Partial Public Class ExpPkinvPB
                     If OptKind3.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                            MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                            MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -226,7 +226,7 @@ Partial Public Class ExpPkinvPB
                         If Optkind4.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -249,7 +249,7 @@ Partial Public Class ExpPkinvPB
                         Else
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -348,7 +348,7 @@ Partial Public Class ExpPkinvPB
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                                MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -372,7 +372,7 @@ Partial Public Class ExpPkinvPB
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                    MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -396,7 +396,7 @@ Partial Public Class ExpPkinvPB
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                        MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -419,7 +419,7 @@ Partial Public Class ExpPkinvPB
                                 Else
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                        MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                        MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -511,7 +511,7 @@ Partial Public Class ExpPkinvPB
                         If OptKind1.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                                MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -535,7 +535,7 @@ Partial Public Class ExpPkinvPB
                             If OptKind3.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                    MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                    MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -559,7 +559,7 @@ Partial Public Class ExpPkinvPB
                                 If Optkind4.Checked = True Then
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                        MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                        MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -582,7 +582,7 @@ Partial Public Class ExpPkinvPB
                                 Else
                                     If OptDci0.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                        MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                        MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                     Else
                                         If OptDci1.Checked = True Then
                                             FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
@@ -639,7 +639,7 @@ Partial Public Class ExpPkinvPB
                     If OptKind1.Checked = True Then
                         If OptDci0.Checked = True Then
                             FLD8 = Format(Rs4.Fields("UPCBC").Value, "##########")
-                            MQUP = CDbl(Format(Rs4.Fields("UPCBC").Value, "##########"))
+                            MQUP = Val(Format(Rs4.Fields("UPCBC").Value, "##########"))
                         Else
                             If OptDci1.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("UPCBC").Value, "#######0.0")
@@ -663,7 +663,7 @@ Partial Public Class ExpPkinvPB
                         If OptKind3.Checked = True Then
                             If OptDci0.Checked = True Then
                                 FLD8 = Format(Rs4.Fields("QUP").Value, "##########")
-                                MQUP = CDbl(Format(Rs4.Fields("QUP").Value, "##########"))
+                                MQUP = Val(Format(Rs4.Fields("QUP").Value, "##########"))
                             Else
                                 If OptDci1.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("QUP").Value, "#######0.0")
@@ -687,7 +687,7 @@ Partial Public Class ExpPkinvPB
                             If Optkind4.Checked = True Then
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPUDR").Value, "##########")
-                                    MQUP = CDbl(Format(Rs4.Fields("UPUDR").Value, "##########"))
+                                    MQUP = Val(Format(Rs4.Fields("UPUDR").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPUDR").Value, "#######0.0")
@@ -710,7 +710,7 @@ Partial Public Class ExpPkinvPB
                             Else
                                 If OptDci0.Checked = True Then
                                     FLD8 = Format(Rs4.Fields("UPINV").Value, "##########")
-                                    MQUP = CDbl(Format(Rs4.Fields("UPINV").Value, "##########"))
+                                    MQUP = Val(Format(Rs4.Fields("UPINV").Value, "##########"))
                                 Else
                                     If OptDci1.Checked = True Then
                                         FLD8 = Format(Rs4.Fields("UPINV").Value, "#######0.0")
