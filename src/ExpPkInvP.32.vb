@@ -229,15 +229,13 @@ Partial Public Class ExpPkInvP
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = 3
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 9
         oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = 9
-        ' Column B tests its first label against FldChr2 alone.
+        ' Column B tests each label against FldChr2.
         If FldChr2 >= (g.MeasureString(NBRATLE1, XFont).Width * 15 / 129.17118) Then
             oXL.Range(Range1).RowHeight = (g.MeasureString(NBRATLE1, _
                                           XFont).Height * 1.6)
             oXL.Range(Range1).Value = NBRATLE1
         Else
-            ' The second label may also use EaMLen of extra width on top of FldChr2, which the
-            ' first label may not.
-            If (FldChr2 + EaMLen) >= (g.MeasureString(NBRATLE2, _
+            If FldChr2 >= (g.MeasureString(NBRATLE2, _
                                      XFont).Width * 15 / 129.17118) Then
                 oXL.Range(Range1).RowHeight = (g.MeasureString(NBRATLE2, _
                                             XFont).Height * 1.6)
