@@ -41,7 +41,7 @@ Partial Public Class ExpPkInvPrt
                 ' except BOT and DRUM, which are trimmed. No spelling appears in two lists, so a
                 ' line adds to at most one bucket. A line whose unit matches no list still counts
                 ' toward weight, volume and packages, but toward no quantity box.
-                If Rs1.Fields("UNIT").Value = "PC" Or Rs1.Fields("UNIT").Value = "PCS" Or Rs1.Fields("UNIT").Value = "PCE" Or Rs1.Fields("UNIT").Value = "PIEZA" Or Rs1.Fields("UNIT").Value = "PZA" Then
+                If Rs1.Fields("UNIT").Value = "PC" Or Rs1.Fields("UNIT").Value = "PCS" Or Rs1.Fields("UNIT").Value = "PCE" Or Rs1.Fields("UNIT").Value = "PIEZA" Or Rs1.Fields("UNIT").Value = "PZA" Or Rs1.Fields("UNIT").Value = "PZAS" Then
                     ' The running sum is kept in the text box itself and read back with CDbl, so
                     ' the box must hold a number when this runs.
                     Text40.Text = CDbl(Text40.Text) + Rs1.Fields("Q").Value
