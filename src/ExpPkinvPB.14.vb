@@ -738,12 +738,11 @@ Partial Public Class ExpPkinvPB
                             Rs1.Fields("QUP").Value = Rs3.Fields("QUP").Value
                             Rs1.Fields("UPCBC").Value = Rs3.Fields("UPCBC").Value
                             Rs1.Fields("UPINV").Value = Rs3.Fields("UPINV").Value
-                            ' On this pass only a null UPBRANCH takes QUP; any other value is set
-                            ' to 0.
+                            ' On this pass only a null UPBRANCH takes QUP; any other value is kept.
                             If IsDBNull(Rs1.Fields("UPBRANCH").Value) Then
                                 Rs1.Fields("UPBRANCH").Value = Rs3.Fields("QUP").Value
                             Else
-                                Rs1.Fields("UPBRANCH").Value = 0
+                                Rs1.Fields("UPBRANCH").Value = Rs1.Fields("UPBRANCH").Value
                             End If
 
                             Rs1.Fields("CSREC2").Value = Rs3.Fields("CSREC2").Value
