@@ -518,7 +518,6 @@ Partial Public Class ExpPkinvPB
                     FLD6 = ""
                     FLD7 = ""
                     FLD8 = ""
-                    FLD9 = ""
                     FLD10 = ""
                     FLD11 = ""
                     FLD12 = ""
