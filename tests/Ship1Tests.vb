@@ -141,13 +141,14 @@ Partial Public Class Ship1Tests
 
     ' PKAM, Cmd04 (資料印表) opens ExpPkInvPrt; document k chosen, the shipping mark typed, the print dialog answered OK.
     ' Returns the non-empty texts the Printer stand-in recorded, one a line.
-    Private Shared Function PrintDoc(ByVal t As TestSupport, ByVal exp As EXPALL, ByVal k As Integer) As String
+    Private Shared Function PrintDoc(ByVal t As TestSupport, ByVal exp As EXPALL, ByVal k As Integer, Optional ByVal choose As Action(Of ExpPkInvPrt) = Nothing) As String
         t.Click(OpenPk(t, exp).Cmd04)
         Dim p = t.Forms.ExpPkInvPrt
         DirectCast(p.FramDocKind.Controls("OptDocKind" & k), RadioButton).Checked = True
         t.Click(p.CmdDocKind)
         t.Click(p.CmdPrtSend)
         p.Text80.Text = "ACME TRADING"
+        If choose IsNot Nothing Then choose(p)
         t.Answers.Enqueue("OK")
         t.Click(p.CmdAray0)
         Dim printed = Directory.GetFiles(t.DataDir, "PRINT*.txt").Single()
@@ -155,13 +156,14 @@ Partial Public Class Ship1Tests
     End Function
 
     ' PKAM, Cmd05 (轉EXCEL) opens ExpPkInvP; document k chosen and made. Returns the form (its workbook stays open).
-    Private Shared Function ExcelDoc(ByVal t As TestSupport, ByVal exp As EXPALL, ByVal k As Integer) As ExpPkInvP
+    Private Shared Function ExcelDoc(ByVal t As TestSupport, ByVal exp As EXPALL, ByVal k As Integer, Optional ByVal choose As Action(Of ExpPkInvP) = Nothing) As ExpPkInvP
         t.Click(OpenPk(t, exp).Cmd05)
         Dim p = t.Forms.ExpPkInvP
         DirectCast(p.FramDocKind.Controls("OptDocKind" & k), RadioButton).Checked = True
         t.Click(p.CmdDocKind)
         t.Click(p.CmdPrtSend)
         p.Text80.Text = "ACME TRADING"
+        If choose IsNot Nothing Then choose(p)
         t.Click(p.CmdAray0)
         Return p
     End Function
@@ -321,6 +323,25 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' Packing lines in PZAS (a spelling ChkWrongUnit accepts), checked against the packing data (CmdSameNo1), count
+    ' in the pieces total like PZA.
+    <Fact>
+    Public Sub K03_PzasLinesCountInThePiecesTotal()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath(PkMdb), "TABLE1")
+            Do Until rs.EOF
+                rs.Fields("UNIT").Value = "PZAS" : rs.Update() : rs.MoveNext()
+            Loop
+            rs.Close()
+            t.Click(OpenPk(t, Login(t)).Cmd04)
+            Dim p = t.Forms.ExpPkInvPrt
+            p.OptDocKind0.Checked = True
+            t.Click(p.CmdSameNo1)
+            t.Click(p.CmdDocKind)
+            Assert.Equal("130", p.Text40.Text)
+        End Using
+    End Sub
+
 
     ' On the packing-list print screen Up from the third shipping-mark box goes back to the second.
     <Fact>
@@ -349,6 +370,20 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' The commercial invoice's print options show all four price choices, the preset 成交價 among them (old:
+    ' ExpPkInvPrt.14 made OptKind2 visible a second time and left OptKind3 hidden).
+    <Fact>
+    Public Sub K04_InvoicePrintOptionsShowThePresetPriceChoice()
+        Using t As New TestSupport(PkData)
+            t.Click(OpenPk(t, Login(t)).Cmd04)
+            Dim p = t.Forms.ExpPkInvPrt
+            p.OptDocKind1.Checked = True
+            t.Click(p.CmdDocKind)
+            Assert.True(p.OptKind3.Checked)
+            Assert.True(p.OptKind3.Visible)
+        End Using
+    End Sub
+
     ' An invoice total of 100,000 is printed in words as ONE HUNDRED THOUSAND, not ONE HUNDRED.
     <Fact>
     Public Sub K04_PrintCommercialInvoiceOfOneHundredThousand()
@@ -358,6 +393,29 @@ Partial Public Class Ship1Tests
             Dim text = PrintDoc(t, Login(t), 1)
             Assert.Contains("TOTAL:  .......  US$100,000.00", text)
             Assert.Contains("SAY TOTAL: U. S. DOLLARS ONE HUNDRED THOUSAND ONLY.", text)
+        End Using
+    End Sub
+
+    ' An item priced 0 on an invoice printed without decimals: it prints an amount of 0.00 and the total is the other item's (30 at 3, the price shown without decimals).
+    <Fact>
+    Public Sub K04_PrintCommercialInvoiceWithoutDecimalsAndAFreeItem()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            rs.Fields("QUP").Value = 0 : rs.Fields("UPCBC").Value = 0 : rs.Fields("UPINV").Value = 0 : rs.Update() : rs.Close()
+            Dim text = PrintDoc(t, Login(t), 1, Sub(p) p.OptDci0.Checked = True)
+            Assert.Contains("TOTAL:  .......  US$90.00", text)
+        End Using
+    End Sub
+
+    ' A charge whose amount box the user cleared on the invoice print screen: the invoice is still saved and printed.
+    <Fact>
+    Public Sub K04_ClearedChargeAmount_StillPrintsTheInvoice()
+        Using t As New TestSupport(PkData)
+            Dim printed = PrintDoc(t, Login(t), 1, Sub(p)
+                                                       p.Text877.Text = "FREIGHT" : p.Text878.Text = ""
+                                                   End Sub)
+            Assert.Contains("FREIGHT..... + US$0.00", printed)
+            Assert.Contains("TOTAL:  .......  US$325.00", printed)
         End Using
     End Sub
 
@@ -436,6 +494,25 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' Brand lines on and a second description line: the sheet shows that line's text.
+    <Fact>
+    Public Sub K09_PackingListWithBrandLines_KeepsTheSecondDescriptionLine()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            Do While Not rs.EOF
+                If Trim(CStr(rs.Fields("NBR").Value)) = "A100" Then
+                    rs.Fields("DESP2").Value = "BLUE STEEL" : rs.Fields("BRAND").Value = "ACME"
+                    rs.Update()
+                End If
+                rs.MoveNext()
+            Loop
+            rs.Close()
+            Dim sheet = SheetText(ExcelDoc(t, Login(t), 4, Sub(p) p.OptBnd1.Checked = True))
+            Assert.Contains("E=WIDGET A100", sheet)
+            Assert.Contains("E=BLUE STEEL", sheet)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K10_CommercialInvoiceToExcel()
         Using t As New TestSupport(PkData)
@@ -463,6 +540,18 @@ Partial Public Class Ship1Tests
             Assert.Contains("5: A=INVOICE", sheet)
             Assert.Contains("A=FREIGHT..... + US$0.00", sheet)
             Assert.Contains("A=TOTAL:  .......  US$325.00", sheet)
+        End Using
+    End Sub
+
+    ' A free item (price 0) on an invoice to Excel whose prices are shown without decimals: the invoice is still made.
+    <Fact>
+    Public Sub K10_FreeItemWithNoDecimals_StillMakesTheInvoice()
+        Using t As New TestSupport(PkData)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
+            rs.Fields("QUP").Value = 0 : rs.Fields("UPCBC").Value = 0 : rs.Fields("UPINV").Value = 0 : rs.Update() : rs.Close()
+            Dim sheet = SheetText(ExcelDoc(t, Login(t), 5, Sub(p) p.OptDci0.Checked = True))
+            Assert.Contains("5: A=INVOICE", sheet)
+            Assert.Contains("A=TOTAL:  .......  US$90.00", sheet)
         End Using
     End Sub
 
@@ -498,6 +587,24 @@ Partial Public Class Ship1Tests
             Assert.Contains("C=PI001 | D=A100 | E=A100 | F=A100 | I=WIDGET A100 | K=100 | M=TAIWAN", sheet)
             Assert.Contains("C=PI001 | D=B200 | E=B200 | F=B200 | I=WIDGET B200 | K=30 | M=TAIWAN", sheet)
             Assert.Contains("18: K=130", sheet)
+        End Using
+    End Sub
+
+    ' The Australian invoice's shipper line carries the vessel typed in Text824, as the Australian packing list's does
+    ' (old: ExpPkInvP.62 AustraliaTitle wrote the destination, Text826, on the invoice's shipper line).
+    <Fact>
+    Public Sub K13_AustraliaInvoiceToExcel_ShipperLineShowsTheVessel_SoikonBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "SOIKON"
+            t.Click(OpenPk(t, exp).Cmd05)
+            Dim p = t.Forms.ExpPkInvP
+            p.OptDocKind1.Checked = True
+            t.Click(p.CmdDocKind)
+            p.Text824.Text = "EVER GIVEN" : p.Text825.Text = "KEELUNG" : p.Text826.Text = "SYDNEY"
+            t.Click(p.CmdPrtSend)
+            Dim sheet = SheetText(p)
+            Assert.Contains("A=SHIPPER PER: EVER GIVEN" & Environment.NewLine, sheet)
         End Using
     End Sub
 
@@ -1141,6 +1248,27 @@ Partial Public Class Ship1Tests
             Assert.Contains("| C=A100 | E=WIDGET A100 | F=@10 | G=PCS | H=@8.00 | I=@9.00 | J=@1.20 | K=2.50 | L=250.00 | M=FA1", sheet)
             Assert.Contains("| C=B200 | E=WIDGET B200 | F=@10 | G=PCS | H=@8.00 | I=@9.00 | J=@1.20 | K=2.50 | L=75.00 | M=FA1", sheet)
             Assert.Contains("MEA:      15.60CFT          US$325.00", sheet)
+        End Using
+    End Sub
+
+    ' The HKS packing list to Excel keeps each packing line's branch price (set from the P/I's price on the first pass).
+    <Fact>
+    Public Sub K24_PackingListToExcelKeepsTheBranchPrice_HksBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "HKS"
+            t.Click(exp.CmdPkgA11)
+            Dim f = t.Forms.ExpPkStm1
+            t.Answers.Enqueue("1")
+            ClickRow(f.DGd1, 0)
+            t.Click(f.Cmd05)
+            Dim p = t.Forms.ExpPkInvP
+            p.OptDocKind8.Checked = True
+            t.Click(p.CmdDocKind)
+            t.Click(p.CmdPrtSend)
+            t.Click(p.CmdAray0)
+            Dim up = t.Query(t.FilePath(PkMdb), "SELECT UPBRANCH FROM TABLE1 ORDER BY ITMREC").Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r("UPBRANCH"))).ToArray()
+            Assert.Equal({2.5, 2.5}, up)
         End Using
     End Sub
 
