@@ -1,4 +1,0 @@
-Partial Class ExpPiQtStmNew
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class ExpPkinvPB
-    Inherits System.Windows.Forms.Form
-
-End Class
