@@ -262,7 +262,7 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' An older factory file without NAME2, ADD3 and ADD4 is upgraded to hold the whole fourth address line (ExpTableStru.18
+    ' An older factory file without NAME2, ADD3 and ADD4 is upgraded to hold the whole fourth address line (ExpTableStru.AdoFaList
     ' made ADD4 3 characters wide, so the save failed).
     <Fact>
     Public Sub F06_OlderFactoryFile_IsUpgradedToHoldTheWholeFourthAddressLine()
@@ -826,7 +826,7 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' A user whose record holds an empty (Null) right is amended (ExpMix.18: the Null fill called Update on another recordset).
+    ' A user whose record holds an empty (Null) right is amended (ExpMix.UserAddAmendProcedures: the Null fill called Update on another recordset).
     <Fact>
     Public Sub Y01_AmendUserWithANullRight_IsStored()
         Using t As New TestSupport()

@@ -769,7 +769,7 @@ Public Class QuotesTests
     End Sub
 
     ' The brand choice on the P/I Excel screen (P09): "no brand" clicked stays chosen, and "brand" clicked after it
-    ' too (ExpPiQtP.7: the first option's handler was wired to the second option, and both cleared it).
+    ' too (ExpPiQtP.PrintOptions: the first option's handler was wired to the second option, and both cleared it).
     <Fact>
     Public Sub P09_BrandOptionClicked_StaysChosen()
         Using t As New TestSupport()

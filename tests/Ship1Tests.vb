@@ -215,7 +215,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' K01 with letters typed into the record-number box: the box is read as not filled (old: CDbl threw on Enter,
-    ' ExpPkStm1.8 PiItemFind1st/PiItemFind); the number typed next adds the line as usual.
+    ' ExpPkStm1 PiItemFind1st/PiItemFind); the number typed next adds the line as usual.
     <Fact>
     Public Sub K01_LettersInTheRecordNumberBoxAreNotANumber()
         Using t As New TestSupport(PiData)
@@ -274,7 +274,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' Deleting every line: the last delete leaves no line, and the screen ends with the program's own notice
-    ' (old: ExpPkStm1.21 PkItemAmd called MoveFirst on the empty lines and threw).
+    ' (old: ExpPkStm1.PkItemAmd called MoveFirst on the empty lines and threw).
     <Fact>
     Public Sub K02_DeletingTheLastLineEndsWithNoLinesLeft()
         Using t As New TestSupport(PkData)
@@ -371,7 +371,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' The commercial invoice's print options show all four price choices, the preset 成交價 among them (old:
-    ' ExpPkInvPrt.14 made OptKind2 visible a second time and left OptKind3 hidden).
+    ' ExpPkInvPrt.PkInvPrtKind made OptKind2 visible a second time and left OptKind3 hidden).
     <Fact>
     Public Sub K04_InvoicePrintOptionsShowThePresetPriceChoice()
         Using t As New TestSupport(PkData)
@@ -591,7 +591,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' The Australian invoice's shipper line carries the vessel typed in Text824, as the Australian packing list's does
-    ' (old: ExpPkInvP.62 AustraliaTitle wrote the destination, Text826, on the invoice's shipper line).
+    ' (old: ExpPkInvP.AustraliaTitle wrote the destination, Text826, on the invoice's shipper line).
     <Fact>
     Public Sub K13_AustraliaInvoiceToExcel_ShipperLineShowsTheVessel_SoikonBuild()
         Using t As New TestSupport(PkData)
@@ -701,7 +701,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' A new batch has no packing line yet: the size button (放大編輯) switches the list's size instead of failing on
-    ' the empty list (PkFromPi2.8).
+    ' the empty list (PkFromPi2.Rs1Buttons).
     <Fact>
     Public Sub K15_SizeButtonOnANewEmptyBatch()
         Using t As New TestSupport(PiData)
@@ -717,7 +717,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' Once a P/I is chosen its list is emptied; a further click on the empty list does nothing (PkFromPi2.4).
+    ' Once a P/I is chosen its list is emptied; a further click on the empty list does nothing (PkFromPi2.PkBthChooseAndShowNowPkPi).
     <Fact>
     Public Sub K15_ClickOnTheEmptiedPiList()
         Using t As New TestSupport(PiData)
@@ -752,7 +752,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' A P/I line number the P/I lacks, typed after a line was found, is refused (old: PkStmOneScreen.11 PiItemFind kept
+    ' A P/I line number the P/I lacks, typed after a line was found, is refused (old: PkStmOneScreen.PiItemFind kept
     ' the last find's result and loaded that line again without a word).
     <Fact>
     Public Sub K16_ALineNumberThePiLacksIsNotFound()
@@ -772,7 +772,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' Deleting the only line: the screen ends with the program's own notice (old: PkStmOneScreen.28 PkItemAmd nested
+    ' Deleting the only line: the screen ends with the program's own notice (old: PkStmOneScreen.PkItemAmd nested
     ' that branch under the rows-left test, so the screen stayed on a list with no lines and said nothing).
     <Fact>
     Public Sub K16_DeletingTheOnlyLineEndsWithNoLinesLeft()
@@ -815,7 +815,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' A carton count typed with the per-carton quantity left blank still fills the carton range (PkStmOneScreen2.12):
+    ' A carton count typed with the per-carton quantity left blank still fills the carton range (PkStmOneScreen2.PiItemFind):
     ' the blank quantity is left for the user to type instead of being turned into a number.
     <Fact>
     Public Sub K17_CartonCountWithABlankQuantityFillsTheCartonRange()
@@ -834,7 +834,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' Letters typed in the item-number box find no item (PkStmOneScreen2.9).
+    ' Letters typed in the item-number box find no item (PkStmOneScreen2.DGd1_CellMouseClick).
     <Fact>
     Public Sub K17_LettersInTheItemNumberBoxAreNotANumber()
         Using t As New TestSupport(PiData)
@@ -850,7 +850,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' Deleting the packing list's only line says the list is empty and closes the screen (PkStmOneScreen2.20).
+    ' Deleting the packing list's only line says the list is empty and closes the screen (PkStmOneScreen2.PkItemAmd).
     <Fact>
     Public Sub K17_DeletingTheOnlyLineClosesTheEmptyPackingList()
         Using t As New TestSupport(PiData)
@@ -896,7 +896,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' The RT screen's part-number search takes the number typed with a space before it
-    ' (PkStmOneScreen2RT.10/.11/.12 sought the untrimmed text and reported the item missing).
+    ' (PkStmOneScreen2RT.Text2Events/PiItemFindForRd0/PiItemFind sought the untrimmed text and reported the item missing).
     <Fact>
     Public Sub K16_APartNumberTypedWithASpaceIsFound_RtBuild()
         Using t As New TestSupport(PiData)
@@ -918,7 +918,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' Deleting the only line of an RT packing list says the list is empty and hands back to the menu
-    ' (PkStmOneScreen2RT.20 reached that branch only while lines were left).
+    ' (PkStmOneScreen2RT.PkItemAmd reached that branch only while lines were left).
     <Fact>
     Public Sub K16_DeletingTheOnlyLineClosesTheEmptyList_RtBuild()
         Using t As New TestSupport(PiData)
@@ -1043,7 +1043,7 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' K20's JALRINEX screen of a two-line invoice: the next page at its end starts at the first line again
-    ' (ExpStJalrinexInv.22 stepped three lines back from the end, past the first, and read no line).
+    ' (ExpStJalrinexInv.Cmd10To13Clicks stepped three lines back from the end, past the first, and read no line).
     <Fact>
     Public Sub K20_NextPageAtTheEndOfATwoLineInvoice_StBuild()
         Using t As New TestSupport(PkData)
@@ -1064,7 +1064,7 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
-    ' K20's packing-list batch typed as text is refused like a skipped one (ExpStJalrinexInv.5: CDbl threw).
+    ' K20's packing-list batch typed as text is refused like a skipped one (ExpStJalrinexInv.ChooseAndCmd4Clicks: CDbl threw).
     <Fact>
     Public Sub K20_ABatchTypedAsTextFallsBackToTheLastBatch_StBuild()
         Using t As New TestSupport(PkData)

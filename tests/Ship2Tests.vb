@@ -597,7 +597,7 @@ Public Class Ship2Tests
 
     ' L16 (有裝箱明細的出貨通知, ExpPkStmA PKBTHMEA) on a record whose order has no packing list for the batch named:
     ' the batch table stays empty, and the count ends with the program's own "nothing to count" message and the menu
-    ' (ExpPkStmA.6.vb: MoveFirst on the empty batch table raised error 3021 before that branch was reached).
+    ' (ExpPkStmA.DoBthMeaShpOdrStat.vb: MoveFirst on the empty batch table raised error 3021 before that branch was reached).
     <Fact>
     Public Sub L16_AdviceWithoutAnyPackingListHasNothingToCount()
         Using t = Start(Base())
@@ -614,7 +614,7 @@ Public Class Ship2Tests
     End Sub
 
     ' L16 with the lead P/I typed again with a trailing space: the save finds the record stored trimmed and updates it
-    ' (ExpPkStmA.30 BthMeaRcrdSave appended a second record for the same P/I and batch).
+    ' (ExpPkStmA.BthMeaRcrdSave appended a second record for the same P/I and batch).
     <Fact>
     Public Sub L16_SavingTheSameLeadPiAgainWithASpaceKeepsOneRecord()
         Using t = Start(Base())
@@ -632,7 +632,7 @@ Public Class Ship2Tests
     End Sub
 
     ' L16 with the lead P/I also in slot 27: the save fills slot 27's date from the P/I as it fills slot 1's
-    ' (ExpTableStru.34 made DT27 a 2-character text column, so the save failed on the slot's date).
+    ' (ExpTableStru.AdoPkBthMeaRcFile made DT27 a 2-character text column, so the save failed on the slot's date).
     <Fact>
     Public Sub L16_SlotTwentySevenGetsThePiDateAsSlotOneDoes()
         Using t = Start(Base())
@@ -765,7 +765,7 @@ Public Class Ship2Tests
     End Sub
 
     ' L15 (SASO 船務作業[合併], ExpPkStmA CMB): SASO裝箱單轉EXCEL[合併] on the saved combination returns to the
-    ' screen's own menu, and 結束 then goes back to EXPALL (ExpPkStmA.23.vb: the form was closed, so disposed, and
+    ' screen's own menu, and 結束 then goes back to EXPALL (ExpPkStmA.LodQtRcdSeek.vb: the form was closed, so disposed, and
     ' then shown again, which throws).
     <Fact>
     Public Sub L15_SasoPackingListToExcelOfTheCombinationReturnsToTheMenu_Hks()
