@@ -1,4 +1,4 @@
-' Tests of issue 11 (payables and receivables, jobs R01-R12), driven the way the EXPALL menu drives them, on
+' Tests of payables and receivables (jobs R01-R12), driven the way the EXPALL menu drives them, on
 ' shipments the program itself makes (P/I, packing list, invoice, combined shipment through the shipping screens).
 Imports System.Reflection
 Imports System.Linq

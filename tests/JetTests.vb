@@ -1,4 +1,4 @@
-' Tests of issue 3 (the Jet replacement in stubs/Jet): the Jet rules the jobs rest on, each through a program path that
+' Tests of the Jet replacement in stubs/Jet: the Jet rules the jobs rest on, each through a program path that
 ' depends on it, on databases the program's own table-building code makes. (From a fresh folder to the default user's
 ' login through the USERLIST seek is StartTests' DefaultUserLogsInWithoutPassword; a quotation added, modified and
 ' deleted, read back after a restart, is QuotesTests'.)

@@ -1,5 +1,5 @@
-' Tests of issues 7 and 12 (factories, customers, master product file; statistics and system settings)
-' and issue 15's classes in the lists area, driven the way the EXPALL menu drives them.
+' Tests of factories, customers, the master product file, statistics and system settings
+' and the other classes in the lists area, driven the way the EXPALL menu drives them.
 Imports System.Linq
 Imports PELNEREX
 Imports PELNEREX.ProSinMdl01
@@ -92,7 +92,7 @@ Public Class ListsTests
         Return -1
     End Function
 
-    ' ---------------------------------------------------------------- Factories (issue 7, F01-F11)
+    ' ---------------------------------------------------------------- Factories (F01-F11)
 
     <Fact>
     Public Sub F01_AddFactory_IsStored()
@@ -433,7 +433,7 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' ---------------------------------------------------------------- Customers (issue 7, C01-C05)
+    ' ---------------------------------------------------------------- Customers (C01-C05)
 
     <Fact>
     Public Sub C01_AddCustomer_IsStored()
@@ -511,7 +511,7 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' ---------------------------------------------------------------- Master product file (issue 7, G01-G05)
+    ' ---------------------------------------------------------------- Master product file (G01-G05)
 
     <Fact>
     Public Sub G01_ModifyMasterProduct()
@@ -622,7 +622,7 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' ---------------------------------------------------------------- System (issue 12)
+    ' ---------------------------------------------------------------- System
 
     <Fact>
     Public Sub Y03_RepairMasterFile_KeepsItsRows()

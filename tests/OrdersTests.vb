@@ -1,4 +1,4 @@
-' Tests of issue 8 (orders to factories, JOBS.md §3.4): the EXPALL 訂單 buttons driven the way a user drives them,
+' Tests of orders to factories: the EXPALL 訂單 buttons driven the way a user drives them,
 ' on a P/I with lines from two factories entered through the P/I screen (CmdPiA0 -> ExpPiQtStm), results read back
 ' from the Printer stand-in's PRINTnnn.txt, the Excel stand-in's workbooks and the program's databases.
 Imports System.IO

@@ -1,4 +1,4 @@
-' Quotation and proforma-invoice jobs (JOBS.md 3.1 Q01-Q19, 3.2 P01-P23), driven from EXPALL after login the way a
+' Quotation and proforma-invoice jobs (Q01-Q19, P01-P23), driven from EXPALL after login the way a
 ' user runs them: ExpPiQtStm (add, modify, record, recalculation), ExpPiQtPrt (print documents, read back from the
 ' Printer stand-in's PRINTnnn.txt), ExpPiQtP (Excel documents, read back from the Excel stand-in's workbook),
 ' ExpMix (copy and conversion) and ExpExcelToAdo (customer Excel import).

@@ -1,4 +1,4 @@
-' Tests of issue 9 (shipping 1: packing lists, jobs K01-K24), driven the way the EXPALL menu drives them, on a P/I the
+' Tests of shipping 1 (packing lists, jobs K01-K24), driven the way the EXPALL menu drives them, on a P/I the
 ' program itself makes (entered, ordered from its factory, packed), reading back the packing files, the Printer stand-in's
 ' print file and the workbook the Excel stand-in holds.
 Imports System.Data

@@ -1,4 +1,4 @@
-' Tests of issue 10 (船務2 shipping 2: combined shipments and negotiation documents, jobs L01-L16), driven the
+' Tests of 船務2 shipping 2 (combined shipments and negotiation documents, jobs L01-L16), driven the
 ' way the EXPALL menu drives them: the same globals, the same handlers, on data the program itself makes (two
 ' P/Is and their batch-1 packing lists, made once through the P/I and packing-list screens and copied into each
 ' test's fresh data folder), with the results read back from the databases, the Printer stand-in's print files

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports PELNEREX
 
-' The start (issue 5): from Sub Main through the mode choice, trial check and login to EXPALL's and CMBALL's menus, and out.
+' The start: from Sub Main through the mode choice, trial check and login to EXPALL's and CMBALL's menus, and out.
 Public Class StartTests
     Const About2 As String = "C:\TOPEXP\OPERATE\ALLDATA\ABOUT2.MDB"
 

@@ -1,4 +1,4 @@
-' Tests of issue 13 (licence screens, tutorials) and issue 14 (the manufacturing edition CMBALL and
+' Tests of the licence screens, the tutorials and the manufacturing edition (CMBALL and
 ' its forms), driven the way the menus drive them, on data the program itself makes.
 Imports System.IO
 Imports System.Linq
