@@ -635,7 +635,7 @@ Txt15.Text, Txt16.Text}
                  TXTV10, TXTV11, TXTV12, TXTV13, TXTV14}
         Dim RowValues As String()
         For Each RowValues In VDATA
-            Dgd1.Rows.Add(CType(RowValues, String()))
+            Dgd1.Rows.Add(RowValues)
         Next
         ' Row heights can only be set after the rows are added, and the rows run from index 0 to
         ' 14.

@@ -1074,7 +1074,7 @@ Public Class QuotesTests
             For Each pass In {"QTCOPY Q001 Q002", "QTTOPI Q002 P100", "PITOQT P100 Q003"}
                 Dim a = pass.Split(" "c)
                 If a(0) = "PITOQT" Then ProSinMdl01.CaseType = "RT"   ' P23 is the RT build's
-                t.Click(If(a(0) = "QTCOPY", exp.CmdQtA9, If(a(0) = "QTTOPI", exp.CmdQtA10, DirectCast(exp.CMdPiA10, Control))))
+                t.Click(If(a(0) = "QTCOPY", exp.CmdQtA9, If(a(0) = "QTTOPI", exp.CmdQtA10, exp.CMdPiA10)))
                 m = t.Forms.ExpMix
                 m.TextQtNo.Text = If(a(0) = "PITOQT", a(2), a(1))
                 m.TextPiNo.Text = If(a(0) = "PITOQT", a(1), a(2))
