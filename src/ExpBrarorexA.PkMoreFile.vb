@@ -400,7 +400,7 @@ Partial Module ExpBrarorexA
                 Dim colShipOut As New ADOX.Column
                 colShipOut.Name = "SHIPOUTDATE"
                 colShipOut.Type = ADOX.DataTypeEnum.adDate
-                colShipOut.Attributes = 2 'ADOX.ColumnAttributesEnum.adColNullable
+                colShipOut.Attributes = ADOX.ColumnAttributesEnum.adColNullable
                 Cat.Tables("PIRECORD").Columns.Append(colShipOut)
                 Cat.Tables("PIRECORD").Columns("SHIPOUTDATE").Properties("Jet OLEDB:allow zero length").Value = -1
             End If

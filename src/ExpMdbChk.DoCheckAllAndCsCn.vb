@@ -75,7 +75,7 @@ Partial Public Class ExpMdbChk
                 If RsQtst.RecordCount > 0 Then
                     RsQtst.MoveFirst()
                     MNBR = RsQtst.Fields(TmpFlds).value
-                    RsQtst.Seek(MNBR, 2)                           '2= AdSeekLastEQ
+                    RsQtst.Seek(MNBR, ADODB.SeekEnum.adSeekLastEQ)
                     FindOrNo = "YES"
                 Else
                     FindOrNo = "NO"
@@ -193,7 +193,7 @@ Partial Public Class ExpMdbChk
                 If RsQtst.RecordCount > 0 Then
                     RsQtst.MoveFirst()
                     MNBR = RsQtst.Fields(TmpFlds).value
-                    RsQtst.Seek(MNBR, 2)
+                    RsQtst.Seek(MNBR, ADODB.SeekEnum.adSeekLastEQ)
                     FindOrNo = "YES"
                 Else
                     FindOrNo = "NO"

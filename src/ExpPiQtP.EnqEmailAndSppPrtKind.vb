@@ -274,7 +274,7 @@ Partial Public Class ExpPiQtP
             Conn19 = New ADODB.Connection
             Rs19 = New ADODB.Recordset
             Conn19.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb19 & "Jet OLEDB:Database Password=" & PSWD & ";")
-            Rs19.CursorLocation = 2
+            Rs19.CursorLocation = ADODB.CursorLocationEnum.adUseServer
             Rs19.Index = "CODE"
             Rs19.Open(SqlString19, Conn19, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
             RsOp19 = "Y"
@@ -285,7 +285,7 @@ Partial Public Class ExpPiQtP
                 Conn12 = New ADODB.Connection
                 Rs12 = New ADODB.Recordset
                 Conn12.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & Mdb12 & "Jet OLEDB:Database Password=" & PSWD & ";")
-                Rs12.CursorLocation = 2
+                Rs12.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 Rs12.Index = "CODE"
                 Rs12.Open(SqlString12, Conn12, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 RsOp12 = "Y"
@@ -294,7 +294,7 @@ Partial Public Class ExpPiQtP
                 TempsqlStr = "FCTYLIST"
                 CheckDbConnecting()
                 Rs12 = New ADODB.RecordsetClass
-                Rs12.CursorLocation = 2
+                Rs12.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                 Rs12.Index = "CODE"
                 Rs12.Open(TempsqlStr, TempConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 RsOp12 = "Y"
@@ -323,7 +323,7 @@ Partial Public Class ExpPiQtP
                         Rs12.Seek(MFA)
                         Rs19.AddNew()
                         For DyNum = 0 To Rs19.Fields.Count - 1
-                            If Rs19.Fields(DyNum).Type = 202 Then
+                            If Rs19.Fields(DyNum).Type = ADODB.DataTypeEnum.adVarWChar Then
                                 Rs19.Fields(DyNum).Value = ""
                             Else
                                 Rs19.Fields(DyNum).Value = 0

@@ -135,7 +135,7 @@ Partial Public Class ExpPiQtStm
                     If Not Rs3.EOF Then
                         For TmpSystemBlank1 = 0 To Rs3.Fields.Count - 1
                             If IsDBNull(Rs3.Fields(TmpSystemBlank1).Value) Then
-                                If Rs3.Fields(TmpSystemBlank1).Type = 202 Then
+                                If Rs3.Fields(TmpSystemBlank1).Type = ADODB.DataTypeEnum.adVarWChar Then
                                     Rs3.Fields(TmpSystemBlank1).Value = ""
                                 Else
                                     Rs3.Fields(TmpSystemBlank1).Value = 0

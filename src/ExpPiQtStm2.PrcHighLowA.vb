@@ -132,7 +132,7 @@ Partial Public Class ExpPiQtStm2
                         ' read.
                         For j As Integer = 0 To Rs3.Fields.Count - 1
                             If IsDBNull(Rs3.Fields(j).Value) Then
-                                If Rs3.Fields(j).Type = 202 Then
+                                If Rs3.Fields(j).Type = ADODB.DataTypeEnum.adVarWChar Then
                                     Rs3.Fields(j).Value = ""
                                 Else
                                     Rs3.Fields(j).Value = 0

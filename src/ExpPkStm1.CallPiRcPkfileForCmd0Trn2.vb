@@ -274,7 +274,7 @@ Partial Public Class ExpPkStm1
             ' DBNull never reaches them.
             For X As Integer = 0 To Rs2.Fields.Count - 1
                 If IsDBNull(Rs2.Fields(X).Value) Then
-                    If Rs2.Fields(X).Type = 202 Then
+                    If Rs2.Fields(X).Type = ADODB.DataTypeEnum.adVarWChar Then
                         Rs2.Fields(X).Value = ""
                     Else
                         Rs2.Fields(X).Value = 0

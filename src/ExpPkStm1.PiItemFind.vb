@@ -1928,7 +1928,7 @@ Partial Public Class ExpPkStm1
                 ' quantity arithmetic below from failing on DBNull.
                 For RC1 As Integer = 0 To Rs5.Fields.Count - 1
                     If IsDBNull(Rs5.Fields(RC1).Value) = True Then
-                        If Rs5.Fields(RC1).Type = 202 Then
+                        If Rs5.Fields(RC1).Type = ADODB.DataTypeEnum.adVarWChar Then
                             Rs5.Fields(RC1).Value = ""
                         Else
                             Rs5.Fields(RC1).Value = 0

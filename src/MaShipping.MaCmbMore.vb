@@ -325,7 +325,7 @@ Module MaShipping
                 Cat.Tables("PIRECORD").Columns("ACODR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 Cat.Tables("PIRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
                 Cat.Tables("PIRECORD").Columns("INSUR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Rs10.Open(SqlString10, Cat.ActiveConnection, 1, 3, 512)
+                Rs10.Open(SqlString10, Cat.ActiveConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 Do While Rs10.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not Rs10.EOF
                     Rs10.Fields("ACODR").Value = Rs10.Fields("ACODR0").Value
                     Rs10.Fields("INSUR").Value = Rs10.Fields("INSUR0").Value

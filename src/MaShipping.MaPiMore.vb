@@ -331,7 +331,7 @@ Partial Module MaShipping
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("ACODR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns.Append("INSUR", ADOX.DataTypeEnum.adDouble, 8)
                 ProSinMdl01.Cat.Tables("PIRECORD").Columns("INSUR").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                ProSinMdl01.Rs10.Open(ProSinMdl01.SqlString10, ProSinMdl01.CatConn, 1, 3, 512)
+                ProSinMdl01.Rs10.Open(ProSinMdl01.SqlString10, ProSinMdl01.CatConn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
                 Do While ProSinMdl01.Rs10.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not ProSinMdl01.Rs10.EOF
                     ProSinMdl01.Rs10.Fields("ACODR").Value = ProSinMdl01.Rs10.Fields("ACODRX").Value
                     ProSinMdl01.Rs10.Fields("INSUR").Value = ProSinMdl01.Rs10.Fields("INSURX").Value

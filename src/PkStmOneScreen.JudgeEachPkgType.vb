@@ -75,12 +75,12 @@ SKIPPKTYPENM:
                                     Rs1.MovePrevious()
                                     If Rs1.BOF Then Rs1.MoveFirst() : Exit Do
                                 Loop
-                                Rs1.Seek(ChkPkNowRec, 1)
+                                Rs1.Seek(ChkPkNowRec, ADODB.SeekEnum.adSeekFirstEQ)
                             End If
                         Else
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
-                            Rs1.Seek(ChkPkNowRec, 1)
+                            Rs1.Seek(ChkPkNowRec, ADODB.SeekEnum.adSeekFirstEQ)
                             Rs1.Fields("CTN").Value = "2O2"
                             Rs1.Fields("PKTYPE").Value = ""
                             Rs1.Update()

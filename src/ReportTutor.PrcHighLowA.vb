@@ -478,7 +478,7 @@ Partial Public Class ReportTutor
                                 ' type get 0, and each fill is saved.
                                 For n As Integer = 0 To Rs5.Fields.Count - 1
                                     If IsDBNull(Rs5.Fields(n).Value) Then
-                                        If Rs5.Fields(n).Type = 202 Then
+                                        If Rs5.Fields(n).Type = ADODB.DataTypeEnum.adVarWChar Then
                                             Rs5.Fields(n).Value = ""
                                         Else
                                             Rs5.Fields(n).Value = 0
@@ -1203,7 +1203,7 @@ Partial Public Class ReportTutor
                         If Not Rs5.EOF Then
                             For n As Integer = 0 To Rs5.Fields.Count - 1
                                 If IsDBNull(Rs5.Fields(n).Value) Then
-                                    If Rs5.Fields(n).Type = 202 Then
+                                    If Rs5.Fields(n).Type = ADODB.DataTypeEnum.adVarWChar Then
                                         Rs5.Fields(n).Value = ""
                                     Else
                                         Rs5.Fields(n).Value = 0

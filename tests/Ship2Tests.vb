@@ -209,7 +209,7 @@ Public Class Ship2Tests
         Dim conn As New ADODB.Connection
         conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & mdb & ";")
         Dim rs As New ADODB.Recordset
-        rs.Open(table, conn, 1, 3, 512)
+        rs.Open(table, conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTableDirect)
         Dim list As New List(Of Dictionary(Of String, Object))
         Do While Not rs.EOF
             Dim d As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)

@@ -262,7 +262,7 @@ Namespace ADOX
             End Get
         End Property
 
-        Public Sub Append(ByVal Item As Object, Optional ByVal Type As Object = 202, Optional ByVal DefinedSize As Integer = 0)
+        Public Sub Append(ByVal Item As Object, Optional ByVal Type As Object = DataTypeEnum.adVarWChar, Optional ByVal DefinedSize As Integer = 0)
             Dim c = TryCast(Item, Column)
             If c Is Nothing Then
                 If Item Is Nothing OrElse Trim(CStr(Item)) = "" Then Throw BadArgument()
