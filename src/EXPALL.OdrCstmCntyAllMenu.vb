@@ -66,14 +66,19 @@ Partial Public Class EXPALL
     End Sub
 
     Private Sub CmdOdrA4_Click(sender As Object, e As EventArgs) Handles CmdOdrA4.Click
-        ' This button checks neither login nor menu rights; only CaseType "RT" lets it open
-        ' anything.
-        If CaseType = "RT" Then
-            Para = "ODCHOP"
-            ' Both Para and ExpTableStru.PRTFORM carry "ODCHOP" here, while the other print
-            ' buttons set only Para.
-            ExpTableStru.PRTFORM = "ODCHOP"
-            ExpOdrPrt.Show()
+        ' Only CaseType "RT" lets this button open anything.
+        If PwdOk = "Y" Then
+            If Trim(Menu3(4)) = "Y" Then
+                If CaseType = "RT" Then
+                    Para = "ODCHOP"
+                    ' Both Para and ExpTableStru.PRTFORM carry "ODCHOP" here, while the other print
+                    ' buttons set only Para.
+                    ExpTableStru.PRTFORM = "ODCHOP"
+                    ExpOdrPrt.Show()
+                End If
+            Else
+                MsgBox("你沒有權力使用此功能")
+            End If
         End If
     End Sub
 

@@ -255,6 +255,29 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' 訂單選項印表 (CmdOdrA4, RT) 如其他印表鈕: 未登入不開, 無 R034 權限只顯示訊息.
+    <Fact> Public Sub OrderOptionPrintButtonChecksLoginAndTheRight()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            ProSinMdl01.CaseType = "RT"
+            t.Click(exp.CmdOdrA4)
+            Assert.False(t.Forms.ExpOdrPrt.Visible)
+            t.Restart()
+            t.LoginExp()
+            Dim rs = t.OpenTable(ExpTableStru.AlldtaDir & "EXPALL.MDB", "USERLIST")
+            rs.MoveFirst()
+            rs.Fields("R034").Value = "N"
+            rs.Update()
+            rs.Close()
+            t.Restart()
+            exp = t.LoginExp()
+            ProSinMdl01.CaseType = "RT"
+            t.Click(exp.CmdOdrA4)
+            Assert.Equal("你沒有權力使用此功能", t.Messages.Last())
+            Assert.False(t.Forms.ExpOdrPrt.Visible)
+        End Using
+    End Sub
+
     <Fact> Public Sub WebKeyCheckFailsOfflineAndChangesNothing()
         Using t As New TestSupport()
             Dim exp = t.StartExp()
