@@ -24,20 +24,9 @@ Partial Public Class ExpAcnt1
             If Rs2.EOF = True Then
                 MsgBox("NOT FOUND !!")
             Else
-                PINO = Trim(Rs2.Fields("PINUMBER").Value) : OPINO = Trim(PINO) : OPINO2 = Trim(PINO) : PPINO = Trim(PINO)
-                MODR = Trim(Rs2.Fields("ODRNBR").Value)
-                MCSODR = Rs2.Fields("CSODR").Value
-                MCSTM = Rs2.Fields("TLE").Value
-                MCNTY = Rs2.Fields("COUNTRY").Value
-                MQDLR = Rs2.Fields("QDLR").Value
-                MQRAT = Rs2.Fields("RATE").Value : MQRAT = Rs2.Fields("QRAT").Value
-                MPUMK = Rs2.Fields("PUMRK").Value
-                MPTERM = Rs2.Fields("PTERM").Value : MPFT = Rs2.Fields("QPFT").Value
-                MDCI = Rs2.Fields("AM").Value : MCAC = Rs2.Fields("QCAC").Value : MFRT = Rs2.Fields("FREIGHT").Value
                 ' Every null field is overwritten with a default and saved back to the quote
                 ' record by Update. Text fields get an empty string, date fields get today, and
-                ' all other fields get zero. The fields read above this loop are read before the
-                ' sweep, so they can still hold DBNull.
+                ' all other fields get zero.
                 For I = 0 To Rs2.Fields.Count - 1
                     If IsDBNull(Rs2.Fields(I).Value) Then
                         If Rs2.Fields(I).Type = DataTypeEnum.adVarWChar Then
@@ -52,6 +41,17 @@ Partial Public Class ExpAcnt1
                     End If
                 Next
                 Rs2.Update()
+                ' Read after the null fill and Update, so an empty column gives its default, not DBNull.
+                PINO = Trim(Rs2.Fields("PINUMBER").Value) : OPINO = Trim(PINO) : OPINO2 = Trim(PINO) : PPINO = Trim(PINO)
+                MODR = Trim(Rs2.Fields("ODRNBR").Value)
+                MCSODR = Rs2.Fields("CSODR").Value
+                MCSTM = Rs2.Fields("TLE").Value
+                MCNTY = Rs2.Fields("COUNTRY").Value
+                MQDLR = Rs2.Fields("QDLR").Value
+                MQRAT = Rs2.Fields("RATE").Value : MQRAT = Rs2.Fields("QRAT").Value
+                MPUMK = Rs2.Fields("PUMRK").Value
+                MPTERM = Rs2.Fields("PTERM").Value : MPFT = Rs2.Fields("QPFT").Value
+                MDCI = Rs2.Fields("AM").Value : MCAC = Rs2.Fields("QCAC").Value : MFRT = Rs2.Fields("FREIGHT").Value
                 If IsDBNull(Rs2.Fields("PUMRK").Value) = False Then
                     MPUMK = Rs2.Fields("PUMRK").Value
                 Else

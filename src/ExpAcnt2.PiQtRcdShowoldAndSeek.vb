@@ -252,7 +252,22 @@ Partial Public Class ExpAcnt2
             If Rs2.EOF Then
                 MsgBox("NOT FOUND !!")
             Else
-                ' These values are read before the null fill below, so they can still get DBNull.
+                For J As Integer = 0 To Rs2.Fields.Count - 1
+                    If IsDBNull(Rs2.Fields(J).Value) Then
+                        If Rs2.Fields(J).Type = 202 Then
+                            Rs2.Fields(J).Value = ""
+                        Else
+                            ' 7 is the ADODB date type; a null date becomes today.
+                            If Rs2.Fields(J).Type = 7 Then
+                                Rs2.Fields(J).Value = Today()
+                            Else
+                                Rs2.Fields(J).Value = 0
+                            End If
+                        End If
+                    End If
+                Next J
+                Rs2.Update()
+                ' Read after the null fill and Update, so an empty column gives its default, not DBNull.
                 PINO = Trim(Rs2.Fields("PINUMBER").Value)
                 OPINO = Trim(PINO)
                 OPINO2 = Trim(PINO)
@@ -271,21 +286,6 @@ Partial Public Class ExpAcnt2
                 MDCI = (Rs2.Fields("AM").Value)
                 MCAC = (Rs2.Fields("QCAC").Value)
                 MFRT = (Rs2.Fields("FREIGHT").Value)
-                For J As Integer = 0 To Rs2.Fields.Count - 1
-                    If IsDBNull(Rs2.Fields(J).Value) Then
-                        If Rs2.Fields(J).Type = 202 Then
-                            Rs2.Fields(J).Value = ""
-                        Else
-                            ' 7 is the ADODB date type; a null date becomes today.
-                            If Rs2.Fields(J).Type = 7 Then
-                                Rs2.Fields(J).Value = Today()
-                            Else
-                                Rs2.Fields(J).Value = 0
-                            End If
-                        End If
-                    End If
-                Next J
-                Rs2.Update()
                 If Not IsDBNull(Rs2.Fields("PUMRK").Value) Then
                     MPUMK = Rs2.Fields("PUMRK").Value
                 Else

@@ -162,6 +162,15 @@ Partial Public Class ExpAcnt2
 
                             Rs3.Fields("FCTY").Value = Trim(Rs3.Fields("FCTY").Value)
                             Rs3.Update()
+                            ' The item row's PSHQTY is cleared too, so the second pass adds each
+                            ' line's quantity to it from zero.
+                            If PRTFORM = "CAC" Or PRTFORM = "PAY" Then
+                                Rs4.Seek(New Object() {Trim(PINO), PiRec})
+                                If Rs4.EOF = False Then
+                                    Rs4.Fields("PSHQTY").Value = 0
+                                    Rs4.Update()
+                                End If
+                            End If
                         Else
                             ' A record number past the end of the order file stops the whole run.
                             ' Lines handled before this one have already been written to the

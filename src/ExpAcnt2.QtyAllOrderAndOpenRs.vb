@@ -89,7 +89,8 @@ Partial Public Class ExpAcnt2
         End If
         ' Trim drops each part's trailing space, so 10 pieces and 2 sets give "10PCS,2SETS,".
         ' Empty units add nothing.
-        Text2(30).Text = Trim(Text2(15).Text) & Trim(Text2(16).Text) & Trim(Text2(17).Text) & Trim(Text2(18).Text) & Trim(Text2(19).Text) & Trim(Text2(20).Text) & Trim(Text2(21).Text)
+        ' A gross total above zero, which has no box of its own, is added to the summary directly.
+        Text2(30).Text = Trim(Text2(15).Text) & Trim(Text2(16).Text) & Trim(Text2(17).Text) & Trim(Text2(18).Text) & Trim(Text2(19).Text) & If(TQtyGross > 0, TQtyGross & "GROSS,", "") & Trim(Text2(20).Text) & Trim(Text2(21).Text)
     End Sub
     ''' <summary>
     ''' Sets PAIDMRK to "J" when SORM is "1", otherwise "S", but only if the mark is blank. An

@@ -110,7 +110,7 @@ Partial Public Class ExpAcntToExcel
     ' Each Null field of the current record is written back as "" for adVarWChar and 0 for other
     ' types. Update then saves that to the record, not just to the display.
     For Lti = 0 To Rs27.Fields.Count - 1
-      If IsDBNull(Rs27.Fields(Lti)) Then '判斷多項欄位值是否為DBNull
+      If IsDBNull(Rs27.Fields(Lti).Value) Then '判斷多項欄位值是否為DBNull
         Select Case Rs27.Fields(Lti).Type '如果是Null，則根據不同的數據類型進行不同的處理，否則保留原值
           Case ADODB.DataTypeEnum.adVarWChar
             Rs27.Fields(Lti).Value = ""

@@ -98,7 +98,8 @@ Partial Public Class ExpAcntToExcel
         End If
         ' Trim removes each trailing space, so 10 pieces and 5 sets give "10PCS,5SETS,", and the
         ' trailing comma is kept.
-        Text2(30).Text = Trim(Text2(15).Text) & Trim(Text2(16).Text) & Trim(Text2(17).Text) & Trim(Text2(18).Text) & Trim(Text2(19).Text) & Trim(Text2(20).Text) & Trim(Text2(21).Text)
+        ' A gross total above zero, which has no box of its own, is added to the summary directly.
+        Text2(30).Text = Trim(Text2(15).Text) & Trim(Text2(16).Text) & Trim(Text2(17).Text) & Trim(Text2(18).Text) & Trim(Text2(19).Text) & If(TQtyGross > 0, TQtyGross & "GROSS,", "") & Trim(Text2(20).Text) & Trim(Text2(21).Text)
     End Sub
 
 

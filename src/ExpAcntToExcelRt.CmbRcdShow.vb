@@ -111,7 +111,7 @@ Partial Public Class ExpAcntToExcelRt
         End If
 
         For Lti = 0 To Rs27.Fields.Count - 1
-            If IsDBNull(Rs27.Fields(Lti)) Then
+            If IsDBNull(Rs27.Fields(Lti).Value) Then
                 If Rs27.Fields(Lti).Type = DataTypeEnum.adVarWChar Then
                     Rs27.Fields(Lti).Value = ""
                 Else

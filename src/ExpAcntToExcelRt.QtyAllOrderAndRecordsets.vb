@@ -91,7 +91,8 @@ Partial Public Class ExpAcntToExcelRt
             Text3(21).Text = ""
         End If
         ' Trim drops the trailing space but keeps the comma, e.g. "10PCS,5SETS,".
-        Text2(30).Text = Trim(Text2(15).Text) + Trim(Text2(16).Text) + Trim(Text2(17).Text) + Trim(Text2(18).Text) + Trim(Text2(19).Text) + Trim(Text2(20).Text) + Trim(Text2(21).Text)
+        ' A gross total above zero, which has no box of its own, is added to the summary directly.
+        Text2(30).Text = Trim(Text2(15).Text) + Trim(Text2(16).Text) + Trim(Text2(17).Text) + Trim(Text2(18).Text) + Trim(Text2(19).Text) + If(TQtyGross > 0, TQtyGross & "GROSS,", "") + Trim(Text2(20).Text) + Trim(Text2(21).Text)
         '//////////////////////////////
     End Sub
     Public Sub DOSORM()

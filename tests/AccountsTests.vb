@@ -819,4 +819,31 @@ Public Class AccountsTests
             Assert.Equal({"BETA;;320.00"}, GridRows(f.DgdARBALL02).Select(Function(r) r.TrimEnd(";"c)))
         End Using
     End Sub
+
+    ' An order record's column emptied to Null, as an older or imported order file holds it.
+    Private Shared Sub EmptyOrderColumn(ByVal pino As String, ByVal column As String)
+        Dim conn As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        conn.Open("Provider=microsoft.jet.oledb.4.0; Data Source=" & OperDir & "PIRECORD.MDB;Jet OLEDB:Database Password=" & PSWD & ";")
+        rs.Open("SELECT * FROM PIRECORD", conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
+        Do While Not rs.EOF
+            If Trim(CStr(rs.Fields("PINUMBER").Value)) = pino Then
+                rs.Fields(column).Value = DBNull.Value
+                rs.Update()
+            End If
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        conn.Close()
+    End Sub
+
+    <Fact>
+    Public Sub R01_FactoryPayables_OrderWithAnEmptyCustomerOrderNumber_Opens()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            EmptyOrderColumn("P001", "CSODR")
+            Dim a = OpenPayables(t, exp.CmdPayA0, "P001")
+            Assert.Contains("總貨款: 270.00 應稅: 14.00 總應付: 284.00", a.Text)
+        End Using
+    End Sub
 End Class
