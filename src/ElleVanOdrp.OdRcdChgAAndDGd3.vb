@@ -291,6 +291,18 @@ Partial Public Class ElleVanOdrp
             Rs6.Seek(EE)
             If Not Rs6.EOF Then
 
+                ' Nulls are filled as for column 2 below, so the panel never receives DBNull.
+                For I As Integer = 0 To Rs6.Fields.Count - 1 Step 1
+                    If IsDBNull(Rs6.Fields(I).Value) Then
+                        If Rs6.Fields(I).Type = 202 Then
+                            Rs6.Fields(I).Value = ""
+                        Else
+                            Rs6.Fields(I).Value = 0
+                        End If
+                        Rs6.Update()
+                    End If
+                Next
+
                 PanTex3ConTrolAdd()
 
             End If

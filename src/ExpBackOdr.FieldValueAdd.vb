@@ -330,8 +330,8 @@ Partial Public Class ExpBackOdr
         Label20.Left = ScrRate2 * 1000
         Label20.Height = ScrRate * 300
         Label20.Width = ScrRate2 * 3000
-        ' The old quantity shown here comes from whichever record Rs1 is on at this moment.
-        Label20.Text = "原先到貨數量 " & Rs1.Fields("TSHQTY").Value & " !! 要改成 :"
+        ' The old quantity shown here is the clicked line's shipped quantity, already in Text20.
+        Label20.Text = "原先到貨數量 " & Text20.Text & " !! 要改成 :"
 
         Text20.Visible = True
         Text20.Top = Label20.Top
@@ -376,10 +376,10 @@ Partial Public Class ExpBackOdr
 
             If Not Rs1.EOF Then
 
-                ' The record is still there, so the view restarts from the entered quantity text
+                ' The record is still there, so the view restarts from its ITMREC key in Text29
                 ' instead of the beginning.
                 BeginShow = "N"
-                PageBeginItem = Text20.Text
+                PageBeginItem = Text29.Text
                 VsOdrQtyShow()
 
             Else

@@ -24,6 +24,17 @@ Partial Public Class ExpOdrP
             Rs6.Index = "CODE"
             Rs6.Seek(EE)
             If Rs6.EOF = False Then
+                ' Nulls are filled as in the branches below, so the panel never receives DBNull.
+                For X = 0 To Rs6.Fields.Count - 1
+                    If IsDBNull(Rs6.Fields(X).Value) = True Then
+                        If Rs6.Fields(X).Type = 202 Then
+                            Rs6.Fields(X).Value = ""
+                        Else
+                            Rs6.Fields(X).Value = 0
+                        End If
+                        Rs6.Update()
+                    End If
+                Next
                 PanTex3ConTrolAdd()
             End If
         End If

@@ -15,6 +15,17 @@ Partial Public Class ExpOdrPrt
             Rs6.Index = "CODE"
             Rs6.Seek(EE)
             If Not Rs6.EOF Then
+                ' Nulls are filled as in the branches below, so the panel never receives DBNull.
+                For F As Integer = 0 To Rs6.Fields.Count - 1
+                    If IsDBNull(Rs6.Fields(F).Value) Then
+                        If Rs6.Fields(F).Type = 202 Then
+                            Rs6.Fields(F).Value = ""
+                        Else
+                            Rs6.Fields(F).Value = 0
+                        End If
+                        Rs6.Update()
+                    End If
+                Next
                 PanTex3ConTrolAdd()
             End If
         End If

@@ -421,7 +421,7 @@ Public Class OrdersTests
             RowClick(b.DGd1, 1)
             b.Text20.Text = "15"
             t.Click(b.CmdSave)
-            Assert.Contains("2;2;B-200;;20;15;5;F02", GridRows(b.DGd1)(1))
+            Assert.Contains("2;2;B-200;;20;15;5;F02", GridRows(b.DGd1)(0))
             t.Click(b.CmdReturn0)
             Assert.True(exp.Visible)
             Assert.Equal({"1;0", "2;15", "3;0"}, Rows(OPIDIR & "S001.MDB", "SELECT ITMREC,TSHQTY FROM TABLE1 ORDER BY ITMREC"))
@@ -461,6 +461,78 @@ Public Class OrdersTests
             RowClick(t.Forms.ExpBackOdr.DGd1, 0)
             Assert.Equal("這張 P/I 不是 副 P/I 也不是 樣品 P/I, 不能從這裡做 !!", t.Messages.Last())
             Assert.True(exp.Visible)
+        End Using
+    End Sub
+
+    ' O09: saving a shipped quantity redraws the list from the changed line, whatever number was typed.
+    <Fact>
+    Public Sub O09_SavedQuantity_ListStartsAtTheChangedLine()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "S001", "S")
+            t.Click(exp.CmdOdrA8)
+            Dim b = t.Forms.ExpBackOdr
+            RowClick(b.DGd1, 0)
+            RowClick(b.DGd1, 0)
+            b.Text20.Text = "2"
+            t.Click(b.CmdSave)
+            Assert.StartsWith("1;1;A-100;;100;2;98;F01", GridRows(b.DGd1)(0))
+        End Using
+    End Sub
+
+    ' O01/O02: clicking a factory code whose order header has a Null column (here the currency) opens its edit panel
+    ' in both order Excel builds and in the order print, the blank currency shown as the default.
+    <Fact>
+    Public Sub O02_NullColumnInOrderHeader_FactoryPanelOpens()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            For Each ellevan In {False, True}
+                If ellevan Then CaseType = "ELLEVAN"
+                t.Click(exp.CmdOdrA1)
+                Dim f As Form = If(ellevan, CType(t.Forms.ElleVanOdrp, Form), t.Forms.ExpOdrP)
+                RowClick(Ctl(f, "DGd1"), 0)
+                t.Click(Ctl(f, "CmdPrtSend"))
+                t.Click(Ctl(f, "CmdToWord"))
+                Dim rs = t.OpenTable(OOdrAcntDir & "P001.MDB", "TABLE1")
+                rs.Fields("CDLR").Value = DBNull.Value : rs.Update() : rs.Close()
+                CellClick(Ctl(f, "DGd3"), 0, 0)
+                Dim pan = DirectCast(Ctl(f, "PanText3"), Panel)
+                Assert.True(pan.Visible)
+                Assert.Equal("F01", pan.Controls("Text0").Text)
+                Assert.Equal("NT$", pan.Controls("Text6").Text)
+                t.Click(Ctl(f, "CmdEnd"))
+            Next
+            t.Click(exp.CmdOdrA0)
+            Dim o = t.Forms.ExpOdrPrt
+            RowClick(o.DGd1, 0)
+            t.Click(o.CmdPrtSend)
+            t.Click(o.CmdToWord)
+            Dim r = t.OpenTable(OOdrAcntDir & "P001.MDB", "TABLE1")
+            r.Fields("CDLR").Value = DBNull.Value : r.Update() : r.Close()
+            CellClick(o.DGd3, 0, 0)
+            Assert.Equal("NT$", o.PanText3.Controls("Text6").Text)
+        End Using
+    End Sub
+
+    ' O09: the prompt quotes the clicked line's arrived quantity, not that of the last line read into the list.
+    <Fact>
+    Public Sub O09_PromptShowsTheClickedLinesQuantity()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "S001", "S")
+            Dim rs = t.OpenTable(OPIDIR & "S001.MDB", "TABLE1")
+            Do While Not rs.EOF
+                If CInt(rs.Fields("ITMREC").Value) = 3 Then rs.Fields("TSHQTY").Value = 5 : rs.Update()
+                rs.MoveNext()
+            Loop
+            rs.Close()
+            t.Click(exp.CmdOdrA8)
+            Dim b = t.Forms.ExpBackOdr
+            RowClick(b.DGd1, 0)
+            RowClick(b.DGd1, 0)
+            Assert.Equal("0", b.Text20.Text)
+            Assert.Equal("原先到貨數量 0 !! 要改成 :", b.Label20.Text)
         End Using
     End Sub
 End Class
