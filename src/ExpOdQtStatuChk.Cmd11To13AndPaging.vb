@@ -28,17 +28,19 @@ Partial Public Class ExpOdQtStatuChk
                 Do While YBY
                     ' A page edge is known by its key value and ITMREC together, since one key can
                     ' span many rows; walk the rows of that key until both match.
-                    If Rs1.Fields(IndexField).Value = PageEndItem And Rs1.Fields("ITMREC").Value = EndRecNo Then
+                    If Not Rs1.EOF AndAlso (Rs1.Fields(IndexField).Value = PageEndItem And Rs1.Fields("ITMREC").Value = EndRecNo) Then
                         Rs1.MoveNext()
                         If Rs1.EOF = False Then
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             BeginRecNo = Rs1.Fields("ITMREC").Value
                         Else
                             ' Past the last row, back up three rows so the final page still starts
-                            ' inside the data: with rows 1 to N, the page starts at row N-2.
+                            ' inside the data: with rows 1 to N, the page starts at row N-2 (or at
+                            ' the first row when there are fewer than three).
                             Rs1.MovePrevious()
-                            Rs1.MovePrevious()
-                            Rs1.MovePrevious()
+                            If Not Rs1.BOF Then Rs1.MovePrevious()
+                            If Not Rs1.BOF Then Rs1.MovePrevious()
+                            If Rs1.BOF Then Rs1.MoveFirst()
 
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             BeginRecNo = Rs1.Fields("ITMREC").Value
@@ -48,7 +50,7 @@ Partial Public Class ExpOdQtStatuChk
                     Else
                         ' The key's rows ended before the saved ITMREC turned up, so that row is
                         ' gone; restart from the first row of the key.
-                        If Rs1.Fields(IndexField).Value <> PageEndItem Then
+                        If Rs1.EOF OrElse Rs1.Fields(IndexField).Value <> PageEndItem Then
                             Rs1.Seek(PageEndItem, SeekEnum.adSeekFirstEQ)
                             PageBeginItem = Rs1.Fields(IndexField).Value
                             BeginRecNo = Rs1.Fields("ITMREC").Value
@@ -141,7 +143,7 @@ Partial Public Class ExpOdQtStatuChk
             YBY1 = True
             Do While YBY1
                 ' Same matching as page down, but on the page's first row instead of its last.
-                If Rs1.Fields(IndexField).Value = PageBeginItem And Rs1.Fields("ITMREC").Value = BeginRecNo Then
+                If Not Rs1.EOF AndAlso (Rs1.Fields(IndexField).Value = PageBeginItem And Rs1.Fields("ITMREC").Value = BeginRecNo) Then
                     DD = 1
                     ' Step back at most 15 rows. Hitting BOF steps forward once, so the page stops
                     ' at the first record, and DD = 16 ends the loop.
@@ -164,7 +166,7 @@ Partial Public Class ExpOdQtStatuChk
                 Else
                     ' The saved first row is gone, so count the 15 rows back from the first row of
                     ' its key instead.
-                    If Rs1.Fields(IndexField).Value <> PageBeginItem Then
+                    If Rs1.EOF OrElse Rs1.Fields(IndexField).Value <> PageBeginItem Then
                         Rs1.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
                         DD = 1
                         Do While DD <= 15
@@ -212,22 +214,23 @@ Partial Public Class ExpOdQtStatuChk
             YBY = True
             Do While YBY
                 ' These steps match Cmd11 line for line; change both together.
-                If Rs1.Fields(IndexField).Value = PageEndItem And Rs1.Fields("ITMREC").Value = EndRecNo Then
+                If Not Rs1.EOF AndAlso (Rs1.Fields(IndexField).Value = PageEndItem And Rs1.Fields("ITMREC").Value = EndRecNo) Then
                     Rs1.MoveNext()
                     If Rs1.EOF = False Then
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         BeginRecNo = Rs1.Fields("ITMREC").Value
                     Else
                         Rs1.MovePrevious()
-                        Rs1.MovePrevious()
-                        Rs1.MovePrevious()
+                        If Not Rs1.BOF Then Rs1.MovePrevious()
+                        If Not Rs1.BOF Then Rs1.MovePrevious()
+                        If Rs1.BOF Then Rs1.MoveFirst()
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         BeginRecNo = Rs1.Fields("ITMREC").Value
                     End If
                     YBY = False
                     Exit Do
                 Else
-                    If Rs1.Fields(IndexField).Value <> PageEndItem Then
+                    If Rs1.EOF OrElse Rs1.Fields(IndexField).Value <> PageEndItem Then
                         Rs1.Seek(PageEndItem, SeekEnum.adSeekFirstEQ)
                         PageBeginItem = Rs1.Fields(IndexField).Value
                         BeginRecNo = Rs1.Fields("ITMREC").Value

@@ -154,8 +154,8 @@ Partial Public Class ExpOdQtStatuChk
     End Sub
     ''' <summary>
     ''' Runs the same four passes, but each seek uses a composite key of trimmed number, customer
-    ''' and country. After stepping to a neighbouring row, only the number prefix is compared, so
-    ''' that row's customer and country are not checked.
+    ''' and country. After stepping to a neighbouring row, that row is taken only when its number
+    ''' starts with the typed one and its customer and country are the ones typed.
     ''' </summary>
     Public Sub TxtNbr1CstmCntySeek()
         Rs1.Requery()
@@ -171,7 +171,7 @@ Partial Public Class ExpOdQtStatuChk
             If Not Rs1.EOF Then
                 Rs1.MoveNext()
                 If Not Rs1.EOF Then
-                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                    If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                         PageBeginItem = Rs1(IndexField).Value
                         HaveFind = "Y"
                     End If
@@ -181,7 +181,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MovePrevious()
                     If Not Rs1.BOF Then
-                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("NBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -204,7 +204,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -214,7 +214,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("OURNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -237,7 +237,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
 
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
@@ -248,7 +248,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("FCTYNBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If
@@ -271,7 +271,7 @@ Partial Public Class ExpOdQtStatuChk
                 If Not Rs1.EOF Then
                     Rs1.MoveNext()
                     If Not Rs1.EOF Then
-                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                        If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                             PageBeginItem = Rs1(IndexField).Value
                             HaveFind = "Y"
                         End If
@@ -281,7 +281,7 @@ Partial Public Class ExpOdQtStatuChk
                     If Not Rs1.EOF Then
                         Rs1.MovePrevious()
                         If Not Rs1.BOF Then
-                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text Then
+                            If Mid(Rs1.Fields("PINBR").Value, 1, Len(Trim(TxtNbr1.Text))) = TxtNbr1.Text And Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                 PageBeginItem = Rs1(IndexField).Value
                                 HaveFind = "Y"
                             End If

@@ -50,9 +50,9 @@ Partial Public Class ExpOdQtStatuChk
                                     If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
                                         ' Under the current index, records with the same key sit
                                         ' together. The walk stops at the first record with
-                                        ' another key, or at the first match, which leaves the
-                                        ' start point on that record.
-                                        Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                        ' another key or at the end of the list, or at the first
+                                        ' match, which leaves the start point on that record.
+                                        Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                             If Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                                 FindCstm = "Y"
                                                 FindCnty = "Y"
@@ -70,7 +70,7 @@ Partial Public Class ExpOdQtStatuChk
                                             Rs1.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
                                             PageBeginItem = Rs1.Fields(IndexField).Value
                                             BeginRecNo = Rs1.Fields("ITMREC").Value
-                                            Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                            Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                                 If Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                                     FindCnty = "Y"
                                                     PageBeginItem = Rs1.Fields(IndexField).Value
@@ -81,9 +81,9 @@ Partial Public Class ExpOdQtStatuChk
                                             Loop
                                         End If
                                     ElseIf Trim(TxtCstm.Text) <> "" Then
-                                        Do While Rs1.Fields(IndexField).Value = PageBeginItem
-                                            If Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
-                                                FindCnty = "Y"
+                                        Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
+                                            If Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
+                                                FindCstm = "Y"
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                                 BeginRecNo = Rs1.Fields("ITMREC").Value
                                                 Exit Do
@@ -91,7 +91,7 @@ Partial Public Class ExpOdQtStatuChk
                                             Rs1.MoveNext()
                                         Loop
                                     ElseIf Trim(TxtCnty.Text) <> "" Then
-                                        Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                        Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                             If Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                                 FindCnty = "Y"
                                                 PageBeginItem = Rs1.Fields(IndexField).Value
@@ -122,7 +122,7 @@ Partial Public Class ExpOdQtStatuChk
                                     PageBeginItem = Rs1.Fields(IndexField).Value
                                     BeginRecNo = Rs1.Fields("ITMREC").Value
                                     If Trim(TxtCstm.Text) <> "" And Trim(TxtCnty.Text) <> "" Then
-                                        Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                        Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                             If Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) And Trim(Rs1.Fields("COUNTRY").Value) = Trim(TxtCnty.Text) Then
                                                 FindCstm = "Y"
                                                 FindCnty = "Y"
@@ -140,7 +140,7 @@ Partial Public Class ExpOdQtStatuChk
                                             Rs1.Seek(PageBeginItem, SeekEnum.adSeekFirstEQ)
                                             PageBeginItem = Rs1.Fields(IndexField).Value
                                             BeginRecNo = Rs1.Fields("ITMREC").Value
-                                            Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                            Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                                 If Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                                     FindCstm = "Y"
                                                     PageBeginItem = Rs1.Fields(IndexField).Value
@@ -151,7 +151,7 @@ Partial Public Class ExpOdQtStatuChk
                                             Loop
                                         End If
                                     ElseIf Trim(TxtCstm.Text) <> "" Then
-                                        Do While Rs1.Fields(IndexField).Value = PageBeginItem
+                                        Do While Not Rs1.EOF AndAlso Rs1.Fields(IndexField).Value = PageBeginItem
                                             If Trim(Rs1.Fields("CSTM").Value) = Trim(TxtCstm.Text) Then
                                                 FindCstm = "Y"
                                                 PageBeginItem = Rs1.Fields(IndexField).Value

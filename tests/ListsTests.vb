@@ -1354,4 +1354,124 @@ Public Class ListsTests
         End Using
     End Sub
 
+    ' ---------------------------------------------------------------- Deal history search and paging (G07)
+
+    ' Opens the deal history (EXPALL CmdAllA5 -> ExpOdQtStatuChk) and shows its first page.
+    Private Shared Function DealHistory(ByVal t As TestSupport, ByVal exp As EXPALL) As ExpOdQtStatuChk
+        t.Click(exp.CmdAllA5)
+        Dim f = t.Forms.ExpOdQtStatuChk
+        t.Click(f.Cmd03)
+        Return f
+    End Function
+
+    ' Adds to the deal history a copy of the first stored row of the number, dated days later (earlier when days is
+    ' negative, which sorts it after the row in the number-date order), with its own ITMREC.
+    Private Shared Sub CopyDealRow(ByVal t As TestSupport, ByVal nbr As String, ByVal itmrec As Double, ByVal days As Integer)
+        Dim rs = t.OpenTable(OperDir & "ODSTATU.MDB", "ODSTATU")
+        Do While CStr(rs.Fields("OURNBR").Value) <> nbr
+            rs.MoveNext()
+        Loop
+        Dim first = Enumerable.Range(0, rs.Fields.Count).ToDictionary(Function(i) rs.Fields(i).Name, Function(i) rs.Fields(i).Value)
+        rs.AddNew()
+        For Each kv In first : rs.Fields(kv.Key).Value = kv.Value : Next
+        rs.Fields("ITMREC").Value = itmrec
+        rs.Fields("NODRDTE").Value = Today.AddDays(days)
+        rs.Update()
+        rs.Close()
+    End Sub
+
+    ' Deletes the first stored deal history row whose field holds the value.
+    Private Shared Sub DeleteDealRow(ByVal t As TestSupport, ByVal field As String, ByVal value As Object)
+        Dim rs = t.OpenTable(OperDir & "ODSTATU.MDB", "ODSTATU")
+        Do While rs.Fields(field).Value <> value
+            rs.MoveNext()
+        Loop
+        rs.Delete()
+        rs.Close()
+    End Sub
+
+    ' In the number-country order, a search by number with only a customer entered finds that customer's rows.
+    <Fact>
+    Public Sub G07_SearchByNumberAndCustomer_InCountryOrder_FindsTheCustomer()
+        Using t = WithDeals()
+            Dim f = DealHistory(t, t.LoginExp())
+            f.TxtCstm.Text = "ACME"
+            t.Click(f.Cmd13)
+            f.TxtNbr1.Text = "A-100"
+            t.Key(f.TxtNbr1, Keys.Enter)
+            Assert.DoesNotContain(t.Messages, Function(m) m.Contains("沒有買過"))
+            Assert.Equal("A-100", f.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
+    ' A search for the last number with a customer who never bought it says so and shows that number.
+    <Fact>
+    Public Sub G07_SearchForTheLastNumberWithACustomerWhoNeverBoughtIt_SaysSo()
+        Using t = WithDeals()
+            Dim f = DealHistory(t, t.LoginExp())
+            f.TxtCstm.Text = "OTHER"
+            f.TxtNbr1.Text = "B-200"
+            t.Key(f.TxtNbr1, Keys.Enter)
+            Assert.Contains("此編號該客戶沒有買過 !!!!", t.Messages)
+            Assert.Equal("B-200", f.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
+    ' The page's last row (an older second B-200, the last number) is deleted before the next page is asked for: the
+    ' next page starts at the B-200 row left.
+    <Fact>
+    Public Sub G07_NextPage_AfterThePagesLastRowWasDeleted_StartsAtItsNumber()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            CopyDealRow(t, "B-200", 91, -1)
+            Dim f = DealHistory(t, exp)
+            DeleteDealRow(t, "ITMREC", 91)
+            t.Click(f.Cmd11)
+            Assert.Equal("B-200", f.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
+    ' The same through the PageDown key on the grid.
+    <Fact>
+    Public Sub G07_PageDownKey_AfterThePagesLastRowWasDeleted_StartsAtItsNumber()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            CopyDealRow(t, "B-200", 91, -1)
+            Dim f = DealHistory(t, exp)
+            DeleteDealRow(t, "ITMREC", 91)
+            t.Key(f.DGd1, Keys.PageDown)
+            Assert.Equal("B-200", f.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
+    ' Three B-200 rows (two older copies): the next page starts at the first of them; that row is deleted, and the
+    ' previous page then starts at the first row of the list.
+    <Fact>
+    Public Sub G07_PageUpKey_AfterThePagesFirstRowWasDeleted_GoesBackToTheFirstRow()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            CopyDealRow(t, "B-200", 91, -1)
+            CopyDealRow(t, "B-200", 92, -2)
+            Dim f = DealHistory(t, exp)
+            t.Click(f.Cmd11)
+            Assert.Equal("B-200", f.DGd1.Rows(0).Cells(0).Value)
+            DeleteDealRow(t, "OURNBR", "B-200")
+            t.Key(f.DGd1, Keys.PageUp)
+            Assert.Equal("A-100", f.DGd1.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
+
+    ' With only two deal lines, the next page stays on the first.
+    <Fact>
+    Public Sub G07_NextPage_WithTwoLines_StartsAtTheFirst()
+        Using t = WithDeals()
+            Dim exp = t.LoginExp()
+            DeleteDealRow(t, "OURNBR", "A-100")
+            Dim f = DealHistory(t, exp)
+            t.Click(f.Cmd11)
+            Assert.Equal("A-100", f.DGd1.Rows(0).Cells(0).Value)
+            Assert.Equal("B-200", f.DGd1.Rows(1).Cells(0).Value)
+        End Using
+    End Sub
+
 End Class
