@@ -217,6 +217,7 @@ Module AllStkStm
         With tbl
             .ParentCatalog = Cat : .Name = TblName
             .Columns.Append("ITMREC", ADOX.DataTypeEnum.adDouble, 5)         '5
+            .Columns.Append("CSREC", ADOX.DataTypeEnum.adDouble, 5)
             .Columns.Append("OURNBR", ADOX.DataTypeEnum.adVarWChar, 22)     '22
             .Columns.Append("NBR", ADOX.DataTypeEnum.adVarWChar, 22)        '22
             .Columns.Append("PRONBR", ADOX.DataTypeEnum.adVarWChar, 22)     '22
@@ -251,6 +252,7 @@ Module AllStkStm
             .Columns.Append("DESP9", ADOX.DataTypeEnum.adVarWChar, 30)
 
             .Columns.Append("SRCN", ADOX.DataTypeEnum.adDouble, 4)
+            .Columns.Append("BRCN", ADOX.DataTypeEnum.adDouble, 4)
             .Columns.Append("QTY", ADOX.DataTypeEnum.adDouble, 7)          '7
             .Columns.Append("ODRQ", ADOX.DataTypeEnum.adDouble, 7)         '7
             .Columns.Append("STK", ADOX.DataTypeEnum.adDouble, 7)          '7

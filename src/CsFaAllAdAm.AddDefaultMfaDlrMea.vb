@@ -88,7 +88,7 @@ Partial Public Class CsFaAllAdAm
             If RsOp7 = "Y" Then Rs7.Close() : Conn7.Close() : RsOp7 = ""
             If RsOp8 = "Y" Then Rs8.Close() : Conn8.Close() : RsOp8 = ""
             If RsOp9 = "Y" Then Rs9.Close() : Conn9.Close() : RsOp9 = ""
-            If RsOp10 = "Y" Then RsAuto.Close() : Conn10.Close() : RsOp10 = ""
+            If RsOp10 = "Y" Then Rs10.Close() : Conn10.Close() : RsOp10 = ""
             If RsOp12 = "Y" Then Rs12.Close() : Conn12.Close() : RsOp12 = ""
         Else
             If RsOpAuto = "Y" Then RsAuto.Close() : RsOpAuto = ""
@@ -101,7 +101,7 @@ Partial Public Class CsFaAllAdAm
             If RsOp7 = "Y" Then Rs7.Close() : RsOp7 = ""
             If RsOp8 = "Y" Then Rs8.Close() : RsOp8 = ""
             If RsOp9 = "Y" Then Rs9.Close() : RsOp9 = ""
-            If RsOp10 = "Y" Then RsAuto.Close() : RsOp10 = ""
+            If RsOp10 = "Y" Then Rs10.Close() : RsOp10 = ""
             If RsOp12 = "Y" Then Rs12.Close() : RsOp12 = ""
         End If
     End Sub

@@ -73,8 +73,11 @@ Partial Public Class ExpFileRepair
                         RsAuto.Fields("FCTY1").Value = Trim(MFANEW)
                         RsAuto.Update()
                     Else
-                        ' In this branch the field is not written here.
+                        ' The spaced file is merged into the trimmed one and deleted, so the field
+                        ' takes the trimmed name too.
                         MfaCombineData()
+                        RsAuto.Fields("FCTY1").Value = Trim(MFANEW)
+                        RsAuto.Update()
                     End If
                 End If
             End If
@@ -121,6 +124,8 @@ Partial Public Class ExpFileRepair
                         RsAuto.Update()
                     Else
                         MfaCombineData()
+                        RsAuto.Fields("FCTY2").Value = Trim(MFANEW)
+                        RsAuto.Update()
                     End If
                 End If
             End If
@@ -165,6 +170,8 @@ Partial Public Class ExpFileRepair
                         RsAuto.Update()
                     Else
                         MfaCombineData()
+                        RsAuto.Fields("FCTY3").Value = Trim(MFANEW)
+                        RsAuto.Update()
                     End If
                 End If
             End If
@@ -209,6 +216,8 @@ Partial Public Class ExpFileRepair
                         RsAuto.Update()
                     Else
                         MfaCombineData()
+                        RsAuto.Fields("FCTY4").Value = Trim(MFANEW)
+                        RsAuto.Update()
                     End If
                 End If
             End If

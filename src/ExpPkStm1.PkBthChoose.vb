@@ -565,9 +565,9 @@ Partial Public Class ExpPkStm1
                                         Rs15.Update()
                                     End If
                                 Next
-                                ' The factory subtotals are only ever added to here, never
-                                ' cleared. Running this routine again on the same batch adds every
-                                ' line's cartons, volume, weight and amount a second time.
+                                ' The factory subtotals are only added to here. They start from
+                                ' nothing on each run, because CallPkMeaFile above (OLDNEW "BGN")
+                                ' makes the summary file anew before this loop.
                                 Rs15.Fields("SUBPKG").Value = Rs1.Fields("CTN1").Value + Rs15.Fields("SUBPKG").Value
                                 Rs15.Fields("SUBMEA").Value = Rs1.Fields("TMEA").Value + Rs15.Fields("SUBMEA").Value
                                 Rs15.Fields("SUBTGW").Value = Rs1.Fields("TGW").Value + Rs15.Fields("SUBTGW").Value
