@@ -35,7 +35,7 @@ Partial Public Class ExpMix
 
             ' A null CSREC falls back to the same RecordCount numbering that ITMREC uses.
             If Rs4.Fields(F).Name = "CSREC" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("CSREC").Value = Rs4.Fields("CSREC").Value
                 Else
                     Rs1.Fields("CSREC").Value = Rs1.RecordCount
@@ -43,7 +43,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs4.Fields(F).Name = "NBR" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     ' Mid runs before Trim, so leading spaces count toward the 22 characters. For
                     ' example, 3 spaces plus a 21-character number keeps the spaces and 19
                     ' characters, which trims to 19. A 30-character value with no spaces keeps its
@@ -52,137 +52,137 @@ Partial Public Class ExpMix
                 End If
             End If
             If Rs4.Fields(F).Name = "OURNBR" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("OURNBR").Value = Trim(Mid(Rs4.Fields("OURNBR").Value, 1, 22))
                 End If
             End If
             If Rs4.Fields(F).Name = "PINBR" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("PINBR").Value = Trim(Mid(Rs4.Fields("PINBR").Value, 1, 22))
                 End If
             End If
             If Rs4.Fields(F).Name = "BRAND" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("BRAND").Value = Trim(Rs4.Fields("BRAND").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "MODELA" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("MODELA").Value = Trim(Rs4.Fields("MODELA").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "MODELB" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("MODELB").Value = Trim(Rs4.Fields("MODELB").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "YEA" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("YEA").Value = Trim(Rs4.Fields("YEA").Value)
                 End If
             End If
 
 
             If Rs4.Fields(F).Name = "DES1" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES1").Value = Trim(Rs4.Fields("DES1").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES2" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES2").Value = Trim(Rs4.Fields("DES2").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES3" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES3").Value = Trim(Rs4.Fields("DES3").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES4" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES4").Value = Trim(Rs4.Fields("DES4").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES5" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES5").Value = Trim(Rs4.Fields("DES5").Value)
                 End If
             End If
 
 
             If Rs4.Fields(F).Name = "DES6" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES6").Value = Trim(Rs4.Fields("DES6").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES7" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES7").Value = Trim(Rs4.Fields("DES7").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES8" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES8").Value = Trim(Rs4.Fields("DES8").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES9" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES9").Value = Trim(Rs4.Fields("DES9").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DES10" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DES10").Value = Trim(Rs4.Fields("DES10").Value)
                 End If
             End If
 
             If Rs4.Fields(F).Name = "DESP1" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP1").Value = Trim(Rs4.Fields("DESP1").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP2" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP2").Value = Trim(Rs4.Fields("DESP2").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP3" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP3").Value = Trim(Rs4.Fields("DESP3").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP4" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP4").Value = Trim(Rs4.Fields("DESP4").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP5" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP5").Value = Trim(Rs4.Fields("DESP5").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP6" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP6").Value = Trim(Rs4.Fields("DESP6").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP7" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP7").Value = Trim(Rs4.Fields("DESP7").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP8" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP8").Value = Trim(Rs4.Fields("DESP8").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP9" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP9").Value = Trim(Rs4.Fields("DESP9").Value)
                 End If
             End If
             If Rs4.Fields(F).Name = "DESP10" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("DESP10").Value = Trim(Rs4.Fields("DESP10").Value)
                 End If
             End If
@@ -190,30 +190,30 @@ Partial Public Class ExpMix
             ' QTY and the other numeric columns are assigned without Trim, so each value keeps its
             ' field type.
             If Rs4.Fields(F).Name = "QTY" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("QTY").Value = Rs4.Fields("QTY").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "QNTY" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("QNTY").Value = Rs4.Fields("QNTY").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "PACK" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("PACK").Value = Rs4.Fields("PACK").Value
                 End If
             End If
             If Rs4.Fields(F).Name = "NW" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("NW").Value = Rs4.Fields("NW").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "GW" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("GW").Value = Rs4.Fields("GW").Value
                 End If
             End If
@@ -221,49 +221,49 @@ Partial Public Class ExpMix
             ' UNIT and CUNIT are trimmed as text, so trailing padding from the source is not
             ' carried into Rs1.
             If Rs4.Fields(F).Name = "UNIT" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("UNIT").Value = Trim(Rs4.Fields("UNIT").Value)
                 End If
             End If
 
             If Rs4.Fields(F).Name = "CUNIT" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("CUNIT").Value = Trim(Rs4.Fields("CUNIT").Value)
                 End If
             End If
 
             If Rs4.Fields(F).Name = "USD" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("USD").Value = Trim(Rs4.Fields("USD").Value)
                 End If
             End If
 
             If Rs4.Fields(F).Name = "QUP" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("QUP").Value = Rs4.Fields("QUP").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "UP" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("UP").Value = Rs4.Fields("UP").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "CST" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("CST").Value = Rs4.Fields("CST").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "PICST" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("PICST").Value = Rs4.Fields("PICST").Value
                 End If
             End If
 
             If Rs4.Fields(F).Name = "FCTY" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     ' A blank or all-space factory name is skipped, so Rs1 keeps its existing
                     ' FCTY. WCStr must be set before WildChrChk is called, and the result comes
                     ' back through WCChk and NewStr. Only "R" makes NewStr the stored value.
@@ -279,17 +279,17 @@ Partial Public Class ExpMix
                 End If
             End If
             If Rs4.Fields(F).Name = "FCTYNBR" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("FCTYNBR").Value = Trim(Mid(Rs4.Fields("FCTYNBR").Value, 1, 22))
                 End If
             End If
             If Rs4.Fields(F).Name = "MEA" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("MEA").Value = Rs4.Fields("MEA").Value
                 End If
             End If
             If Rs4.Fields(F).Name = "FBND" Then
-                If IsDBNull(Rs4.Fields(F)) <> True Then
+                If IsDBNull(Rs4.Fields(F).Value) <> True Then
                     Rs1.Fields("FBND").Value = Rs4.Fields("FBND").Value
                 End If
             End If
@@ -304,7 +304,7 @@ Partial Public Class ExpMix
             ' whatever Rs1 already held.
             If PIQT <> "PITOQT" And PIQT <> "QTTOPI" Then
                 If Rs4.Fields(F).Name = "DSCNT" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DSCNT").Value = Rs4.Fields("DSCNT").Value
                     End If
                 End If
@@ -313,23 +313,23 @@ Partial Public Class ExpMix
                 ' MEMK and the OTR columns are trimmed text. DSCNT above is copied without Trim
                 ' because it is a numeric column.
                 If Rs4.Fields(F).Name = "MEMK" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("MEMK").Value = Trim(Rs4.Fields("MEMK").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "OTRA" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("OTRA").Value = Trim(Rs4.Fields("OTRA").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "OTRB" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("OTRB").Value = Trim(Rs4.Fields("OTRB").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "OTRC" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("OTRC").Value = Trim(Rs4.Fields("OTRC").Value)
                     End If
                 End If
@@ -337,201 +337,201 @@ Partial Public Class ExpMix
                 ' For other modes, CODENBR and CBCNBR come from the source's own columns, cut to
                 ' 22 characters and trimmed.
                 If Rs4.Fields(F).Name = "CODENBR" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("CODENBR").Value = Trim(Mid(Rs4.Fields("CODENBR").Value, 1, 22))
                     End If
                 End If
                 If Rs4.Fields(F).Name = "CBCNBR" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("CBCNBR").Value = Trim(Mid(Rs4.Fields("CBCNBR").Value, 1, 22))
                     End If
                 End If
                 If Rs4.Fields(F).Name = "CODEMDL" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("CODEMDL").Value = Trim(Rs4.Fields("CODEMDL").Value)
                     End If
                 End If
 
 
                 If Rs4.Fields(F).Name = "DESE1" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE1").Value = Trim(Rs4.Fields("DESE1").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE2" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE2").Value = Trim(Rs4.Fields("DESE2").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE3" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE3").Value = Trim(Rs4.Fields("DESE3").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE4" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE4").Value = Trim(Rs4.Fields("DESE4").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE5" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE5").Value = Trim(Rs4.Fields("DESE5").Value)
                     End If
                 End If
 
 
                 If Rs4.Fields(F).Name = "DESE6" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE6").Value = Trim(Rs4.Fields("DESE6").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE7" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE7").Value = Trim(Rs4.Fields("DESE7").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE8" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE8").Value = Trim(Rs4.Fields("DESE8").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE9" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE9").Value = Trim(Rs4.Fields("DESE9").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESE10" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESE10").Value = Trim(Rs4.Fields("DESE10").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "DESC1" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC1").Value = Trim(Rs4.Fields("DESC1").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC2" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC2").Value = Trim(Rs4.Fields("DESC2").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC3" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC3").Value = Trim(Rs4.Fields("DESC3").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC4" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC4").Value = Trim(Rs4.Fields("DESC4").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC5" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC5").Value = Trim(Rs4.Fields("DESC5").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC6" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC6").Value = Trim(Rs4.Fields("DESC6").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC7" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC7").Value = Trim(Rs4.Fields("DESC7").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC8" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC8").Value = Trim(Rs4.Fields("DESC8").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC9" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC9").Value = Trim(Rs4.Fields("DESC9").Value)
                     End If
                 End If
                 If Rs4.Fields(F).Name = "DESC10" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("DESC10").Value = Trim(Rs4.Fields("DESC10").Value)
                     End If
                 End If
 
 
                 If Rs4.Fields(F).Name = "BRCN" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("BRCN").Value = Rs4.Fields("BRCN").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "BTL1" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("BTL1").Value = Trim(Rs4.Fields("BTL1").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "BTL2" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("BTL2").Value = Trim(Rs4.Fields("BTL2").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "ORCN" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("ORCN").Value = Rs4.Fields("ORCN").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "OTL1" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("OTL1").Value = Trim(Rs4.Fields("OTL1").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "OTL2" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("OTL2").Value = Trim(Rs4.Fields("OTL2").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "HSCODE" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("HSCODE").Value = Trim(Rs4.Fields("HSCODE").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "UPCBC" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("UPCBC").Value = Rs4.Fields("UPCBC").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "UPINV" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("UPINV").Value = Rs4.Fields("UPINV").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "UPOTR" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("UPOTR").Value = Rs4.Fields("UPOTR").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "UPUDR" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("UPUDR").Value = Rs4.Fields("UPUDR").Value
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "CMB" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("CMB").Value = Trim(Rs4.Fields("CMB").Value)
                     End If
                 End If
 
                 If Rs4.Fields(F).Name = "UPBRANCH" Then
-                    If IsDBNull(Rs4.Fields(F)) <> True Then
+                    If IsDBNull(Rs4.Fields(F).Value) <> True Then
                         Rs1.Fields("UPBRANCH").Value = Rs4.Fields("UPBRANCH").Value
                     End If
                 End If

@@ -31,7 +31,7 @@ Partial Public Class ExpMix
             ' source query without changing the literal drops that value silently instead of
             ' raising an error.
             If Rs5.Fields(ArrFld).Name = "TLE" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TLE").Value = Rs5.Fields("TLE").Value
                 Else
                     Rs3.Fields("TLE").Value = "NONAME"
@@ -39,7 +39,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "COUNTRY" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("COUNTRY").Value = Rs5.Fields("COUNTRY").Value
                 Else
                     Rs3.Fields("COUNTRY").Value = "NOCOUNTRY"
@@ -47,7 +47,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "DATE" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("DATE").Value = Rs5.Fields("DATE").Value
                 Else
                     Rs3.Fields("DATE").Value = ""
@@ -55,7 +55,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "TERMS" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERMS").Value = Rs5.Fields("TERMS").Value
                 Else
                     Rs3.Fields("TERMS").Value = ""
@@ -63,7 +63,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "PTERM" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("PTERM").Value = Rs5.Fields("PTERM").Value
                 Else
                     Rs3.Fields("PTERM").Value = ""
@@ -71,7 +71,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "QDLR" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("QDLR").Value = Rs5.Fields("QDLR").Value
                 Else
                     Rs3.Fields("QDLR").Value = ""
@@ -82,7 +82,7 @@ Partial Public Class ExpMix
             ' while the text columns use an empty string. A changed fallback must stay compatible
             ' with the column's type in Rs3.
             If Rs5.Fields(ArrFld).Name = "RATE" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("RATE").Value = Rs5.Fields("RATE").Value
                 Else
                     Rs3.Fields("RATE").Value = 0
@@ -90,7 +90,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "QRAT" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("QRAT").Value = Rs5.Fields("QRAT").Value
                 Else
                     Rs3.Fields("QRAT").Value = 0
@@ -98,7 +98,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "FREIGHT" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("FREIGHT").Value = Rs5.Fields("FREIGHT").Value
                 Else
                     Rs3.Fields("FREIGHT").Value = 0
@@ -106,7 +106,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "INSUR" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("INSUR").Value = Rs5.Fields("INSUR").Value
                 Else
                     Rs3.Fields("INSUR").Value = 0
@@ -116,7 +116,7 @@ Partial Public Class ExpMix
             ' AM and QCAC get the text values "2" and "4" as fallbacks rather than 0 or an empty
             ' string. Any code reading these columns on converted records can meet those values.
             If Rs5.Fields(ArrFld).Name = "AM" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("AM").Value = Rs5.Fields("AM").Value
                 Else
                     Rs3.Fields("AM").Value = "2"
@@ -124,7 +124,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "QPFT" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("QPFT").Value = Rs5.Fields("QPFT").Value
                 Else
                     Rs3.Fields("QPFT").Value = 0
@@ -132,7 +132,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "QCAC" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("QCAC").Value = Rs5.Fields("QCAC").Value
                 Else
                     Rs3.Fields("QCAC").Value = "4"
@@ -140,7 +140,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "MAKER" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("MAKER").Value = Rs5.Fields("MAKER").Value
                 Else
                     Rs3.Fields("MAKER").Value = ""
@@ -148,7 +148,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "KEYIN" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("KEYIN").Value = Rs5.Fields("KEYIN").Value
                 Else
                     Rs3.Fields("KEYIN").Value = ""
@@ -159,7 +159,7 @@ Partial Public Class ExpMix
             ' by column. A new customer column needs its own branch here, or it stays empty on the
             ' invoice.
             If Rs5.Fields(ArrFld).Name = "CUSTOMER" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("CUSTOMER").Value = Rs5.Fields("CUSTOMER").Value
                 Else
                     Rs3.Fields("CUSTOMER").Value = ""
@@ -167,7 +167,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "LCCSTM" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("LCCSTM").Value = Rs5.Fields("LCCSTM").Value
                 Else
                     Rs3.Fields("LCCSTM").Value = ""
@@ -175,7 +175,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "ADDRESS" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("ADDRESS").Value = Rs5.Fields("ADDRESS").Value
                 Else
                     Rs3.Fields("ADDRESS").Value = ""
@@ -183,7 +183,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "LCADA" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("LCADA").Value = Rs5.Fields("LCADA").Value
                 Else
                     Rs3.Fields("LCADA").Value = ""
@@ -191,7 +191,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "CITY" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("CITY").Value = Rs5.Fields("CITY").Value
                 Else
                     Rs3.Fields("CITY").Value = ""
@@ -199,7 +199,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "LCADB" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("LCADB").Value = Rs5.Fields("LCADB").Value
                 Else
                     Rs3.Fields("LCADB").Value = ""
@@ -215,7 +215,7 @@ Partial Public Class ExpMix
             ' Raising the count of terms or marks in the quotation table does nothing here until
             ' matching branches are added.
             If Rs5.Fields(ArrFld).Name = "TERM1" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERM1").Value = Rs5.Fields("TERM1").Value
                 Else
                     Rs3.Fields("TERM1").Value = ""
@@ -223,7 +223,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "TERM2" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERM2").Value = Rs5.Fields("TERM2").Value
                 Else
                     Rs3.Fields("TERM2").Value = ""
@@ -231,7 +231,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "TERM3" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERM3").Value = Rs5.Fields("TERM3").Value
                 Else
                     Rs3.Fields("TERM3").Value = ""
@@ -239,7 +239,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "TERM4" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERM4").Value = Rs5.Fields("TERM4").Value
                 Else
                     Rs3.Fields("TERM4").Value = ""
@@ -247,7 +247,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "TERM5" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TERM5").Value = Rs5.Fields("TERM5").Value
                 Else
                     Rs3.Fields("TERM5").Value = ""
@@ -257,7 +257,7 @@ Partial Public Class ExpMix
             ' This copy does not survive, because the remark is cleared at the end of the same
             ' pass.
             If Rs5.Fields(ArrFld).Name = "PUMRK" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("PUMRK").Value = Rs5.Fields("PUMRK").Value
                 Else
                     Rs3.Fields("PUMRK").Value = ""
@@ -265,7 +265,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK1" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK1").Value = Rs5.Fields("SHMK1").Value
                 Else
                     Rs3.Fields("SHMK1").Value = ""
@@ -273,7 +273,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK2" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK2").Value = Rs5.Fields("SHMK2").Value
                 Else
                     Rs3.Fields("SHMK2").Value = ""
@@ -281,7 +281,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK3" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK3").Value = Rs5.Fields("SHMK3").Value
                 Else
                     Rs3.Fields("SHMK3").Value = ""
@@ -289,7 +289,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK4" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK4").Value = Rs5.Fields("SHMK4").Value
                 Else
                     Rs3.Fields("SHMK4").Value = ""
@@ -297,7 +297,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK5" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK5").Value = Rs5.Fields("SHMK5").Value
                 Else
                     Rs3.Fields("SHMK5").Value = ""
@@ -305,7 +305,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK6" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK6").Value = Rs5.Fields("SHMK6").Value
                 Else
                     Rs3.Fields("SHMK6").Value = ""
@@ -313,7 +313,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK7" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK7").Value = Rs5.Fields("SHMK7").Value
                 Else
                     Rs3.Fields("SHMK7").Value = ""
@@ -321,7 +321,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK8" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK8").Value = Rs5.Fields("SHMK8").Value
                 Else
                     Rs3.Fields("SHMK8").Value = ""
@@ -329,7 +329,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK9" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK9").Value = Rs5.Fields("SHMK9").Value
                 Else
                     Rs3.Fields("SHMK9").Value = ""
@@ -337,7 +337,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SHMK10" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SHMK10").Value = Rs5.Fields("SHMK10").Value
                 Else
                     Rs3.Fields("SHMK10").Value = ""
@@ -345,7 +345,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK1" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK1").Value = Rs5.Fields("SDMK1").Value
                 Else
                     Rs3.Fields("SDMK1").Value = ""
@@ -353,7 +353,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK2" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK2").Value = Rs5.Fields("SDMK2").Value
                 Else
                     Rs3.Fields("SDMK2").Value = ""
@@ -361,7 +361,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK3" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK3").Value = Rs5.Fields("SDMK3").Value
                 Else
                     Rs3.Fields("SDMK3").Value = ""
@@ -369,7 +369,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK4" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK4").Value = Rs5.Fields("SDMK4").Value
                 Else
                     Rs3.Fields("SDMK4").Value = ""
@@ -377,7 +377,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK5" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK5").Value = Rs5.Fields("SDMK5").Value
                 Else
                     Rs3.Fields("SDMK5").Value = ""
@@ -385,7 +385,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK6" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK6").Value = Rs5.Fields("SDMK6").Value
                 Else
                     Rs3.Fields("SDMK6").Value = ""
@@ -393,7 +393,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK7" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK7").Value = Rs5.Fields("SDMK7").Value
                 Else
                     Rs3.Fields("SDMK7").Value = ""
@@ -401,7 +401,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK8" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK8").Value = Rs5.Fields("SDMK8").Value
                 Else
                     Rs3.Fields("SDMK8").Value = ""
@@ -409,7 +409,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK9" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK9").Value = Rs5.Fields("SDMK9").Value
                 Else
                     Rs3.Fields("SDMK9").Value = ""
@@ -417,7 +417,7 @@ Partial Public Class ExpMix
             End If
 
             If Rs5.Fields(ArrFld).Name = "SDMK10" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("SDMK10").Value = Rs5.Fields("SDMK10").Value
                 Else
                     Rs3.Fields("SDMK10").Value = ""
@@ -428,25 +428,25 @@ Partial Public Class ExpMix
             ' branch is not taken, Rs3 keeps whatever value it already held for them, rather than
             ' receiving a blank or zero default.
             If Rs5.Fields(ArrFld).Name = "ODRNBR" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("ODRNBR").Value = Rs5.Fields("ODRNBR").Value
                 End If
             End If
 
             If Rs5.Fields(ArrFld).Name = "CSODR" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("CSODR").Value = Rs5.Fields("CSODR").Value
                 End If
             End If
 
             If Rs5.Fields(ArrFld).Name = "HEAD" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("HEAD").Value = Rs5.Fields("HEAD").Value
                 End If
             End If
 
             If Rs5.Fields(ArrFld).Name = "TODRNBR" Then
-                If Not IsDBNull(Rs5.Fields(ArrFld)) Then
+                If Not IsDBNull(Rs5.Fields(ArrFld).Value) Then
                     Rs3.Fields("TODRNBR").Value = Rs5.Fields("TODRNBR").Value
                 End If
             End If

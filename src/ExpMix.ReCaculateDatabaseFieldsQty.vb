@@ -24,8 +24,8 @@ Partial Public Class ExpMix
         ' The settings live in the first DISTLIST row; an empty table makes MoveFirst fail before
         ' anything is saved.
         Rs.MoveFirst()
-        ' Non-numeric text leaves both TaxRate and Mtax unchanged, yet the message and close below
-        ' still run.
+        ' Non-numeric text leaves both TaxRate and Mtax unchanged, and the form stays open with
+        ' that text, so nothing is reported as changed.
         If IsNumeric(Text20.Text) Then
             Rs.Fields("TaxRate").Value = CDbl(Text20.Text)
             Rs.Update()
@@ -38,9 +38,11 @@ Partial Public Class ExpMix
         Rs = Nothing
         Conn = Nothing
 
-        MsgBox("系統的稅率已經改成 " & Text20.Text & " 了 !!!!")
-        Me.Close()
-        EXPALL.Show()
+        If IsNumeric(Text20.Text) Then
+            MsgBox("系統的稅率已經改成 " & Text20.Text & " 了 !!!!")
+            Me.Close()
+            EXPALL.Show()
+        End If
 
     End Sub
     ''' <summary>

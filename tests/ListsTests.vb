@@ -712,6 +712,10 @@ Public Class ListsTests
             t.Click(exp.CmdMtnA3)
             Dim m = t.Forms.ExpMix
             t.Click(m.Cmd41)
+            m.Text20.Text = "ABC"
+            t.Click(m.CmdSave)
+            Assert.DoesNotContain(t.Messages, Function(x) x.Contains("ABC"))
+            Assert.True(m.Visible)
             m.Text20.Text = "0.07"
             t.Click(m.CmdSave)
             Assert.Contains("系統的稅率已經改成 0.07 了 !!!!", t.Messages)
