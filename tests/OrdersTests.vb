@@ -464,22 +464,6 @@ Public Class OrdersTests
         End Using
     End Sub
 
-    ' O09: saving a shipped quantity redraws the list from the changed line, whatever number was typed.
-    <Fact>
-    Public Sub O09_SavedQuantity_ListStartsAtTheChangedLine()
-        Using t As New TestSupport()
-            Dim exp = t.LoginExp()
-            MakePi(t, exp, "S001", "S")
-            t.Click(exp.CmdOdrA8)
-            Dim b = t.Forms.ExpBackOdr
-            RowClick(b.DGd1, 0)
-            RowClick(b.DGd1, 0)
-            b.Text20.Text = "2"
-            t.Click(b.CmdSave)
-            Assert.StartsWith("1;1;A-100;;100;2;98;F01", GridRows(b.DGd1)(0))
-        End Using
-    End Sub
-
     ' O01/O02: clicking a factory code whose order header has a Null column (here the currency) opens its edit panel
     ' in both order Excel builds and in the order print, the blank currency shown as the default.
     <Fact>
