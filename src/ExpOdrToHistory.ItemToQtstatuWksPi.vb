@@ -7,8 +7,8 @@ Imports Microsoft.Win32
 Partial Module ExpOdrToHistory
     ''' <summary>
     ''' Writes the item line at the current position of Rs11, together with the order header values
-    ''' from ExpTableStru, into QTSTATU. It adds a record when the table is empty and otherwise
-    ''' updates the current record.
+    ''' from ExpTableStru, into QTSTATU, keyed by ExpTableStru.PINO and the line's ITMREC. It adds a
+    ''' record when none matches and otherwise updates the matching record.
     ''' </summary>
     Sub ItemToQtstatuWksPi()
         '--- .FADD_ITM_ISP had added the itemfile lines !! ---
@@ -48,9 +48,9 @@ err_trap:
         On Error GoTo 0
         ProSinMdl01.RsQtst.Requery()
         ProSinMdl01.RsQtst.Index = "PINUMBER"
-        ' After Requery the cursor sits on the first record in PINUMBER order, so EOF is true only
-        ' when the table has no rows. Otherwise the Else branch overwrites whichever record is
-        ' current.
+        ' Two-part key: P/I number plus the item line's ITMREC (stored in ORCN). EOF afterwards
+        ' means no match, and the Else branch overwrites only the matching record.
+        ProSinMdl01.RsQtst.Seek(New Object(1) {ExpTableStru.PINO, ProSinMdl01.Rs11.Fields("ITMREC").Value})
         If ProSinMdl01.RsQtst.EOF = True Then
             ProSinMdl01.RsQtst.AddNew()
             ' New ITMREC is the highest existing one plus one, e.g. 57 gives 58, and an empty

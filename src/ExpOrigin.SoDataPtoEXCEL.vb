@@ -507,7 +507,7 @@ Partial Public Class ExpOrigin
             oXL.Range(Range1).Cells.Borders(7).LineStyle = 1
             oXL.Range(Range1).Value = ""
             XFont = New Font("TIMES NEW ROMAN", 11)
-            Range1 = "A" & RowTrn : Range2 = "E" & RowTrn
+            Range1 = "B" & RowTrn : Range2 = "E" & RowTrn
             oXL.Range(Range1, Range2).Merge()
             oXL.Range(Range1).HorizontalAlignment = 1
             oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"

@@ -197,7 +197,8 @@ Partial Public Class ExpPiQtPrt
     ' Columns A and E get a left edge, and column K a right edge, in a line style different from
     ' the inner right edges.
     oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = 9
-    Dim CurLin As Double
+    ' El is the record's line that PiMeaGwToExcel is writing; its last line gets a bottom edge.
+    Dim CurLin As Double = El
     If CurLin = TtlLin Then oXL.Range(Range1).Cells.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = 1
     oXL.Range(Range1).RowHeight = 15.2851
     oXL.Range(Range1).Value = FLD1

@@ -6,6 +6,10 @@ Imports Microsoft.VisualBasic.PowerPacks
 Partial Public Class ExpPiQtPrt
     Inherits System.Windows.Forms.Form
 
+    ' While the goods lines are written, the line of the current record (1 to TtlLin), which
+    ' PiMeaGwFldExcel reads.
+    Dim El As Double
+
     Sub PiMeaGwToExcel()
 
         ' Dir returns an empty string when the folder is missing, so the export folder is created
@@ -52,7 +56,6 @@ Partial Public Class ExpPiQtPrt
         '*****************CALCULATE FONT WIDTH ***********************
         FONTSZ2 = 11 : FONTSZ = 11 : FONTNME = "TIMES NEW ROMAN" : XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
         DifLen = 0
-        Dim El As Double
         ' Each pass measures every record at the current font and shrinks the font until the
         ' columns fit with spare space. The loop ends once DifLen reaches 1 or more.
         Do While DifLen < 1

@@ -122,7 +122,7 @@ Partial Public Class ExpPiQtStm
         ' Null replacements are written back through Update, so this changes the stored record,
         ' not only the display.
         For I = 0 To RsQtst.Fields.Count - 1
-            If IsDBNull(RsQtst.Fields(I)) = True Then
+            If IsDBNull(RsQtst.Fields(I).Value) = True Then
                 If RsQtst.Fields(I).Type = 202 Then '202=string
                     RsQtst.Fields(I).Value = ""
                 Else

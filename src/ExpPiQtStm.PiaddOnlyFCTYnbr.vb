@@ -44,33 +44,33 @@ Partial Public Class ExpPiQtStm
             '帶出對話盒供原廠編號輸入
             LOdrQtNbrAdd()
         Else
-            TxtNbr0.Text = Rs18.Fields("NBR").Value
-            TxtNbr1.Text = Rs18.Fields("OURNBR").Value
-            TxtNbr2.Text = Rs18.Fields("NBR").Value
+            TxtNbr0.Text = Rs18.Fields("NBR").Value & ""
+            TxtNbr1.Text = Rs18.Fields("OURNBR").Value & ""
+            TxtNbr2.Text = Rs18.Fields("NBR").Value & ""
             TxtNbr3.Text = Rs18.Fields("FCTYNBR").Value
             Text13.Text = Rs18.Fields("FCTYNBR").Value
-            Text14.Text = Rs18.Fields("BRAND").Value
-            Text15.Text = Rs18.Fields("MODELA").Value
-            Text16.Text = Rs18.Fields("MODELB").Value
-            Text17.Text = Rs18.Fields("YEA").Value
-            Text19.Text = Rs18.Fields("UNIT").Value
-            Text112.Text = Rs18.Fields("FCTY").Value
-            Text114.Text = Rs18.Fields("NOWPRC").Value
-            Text115.Text = Rs18.Fields("MEA").Value
-            Text116.Text = Rs18.Fields("QNTY").Value
-            Text117.Text = Rs18.Fields("PACK").Value
-            Text118.Text = Rs18.Fields("NW").Value
-            Text119.Text = Rs18.Fields("GW").Value
-            Text120.Text = Rs18.Fields("DES1").Value
-            Text121.Text = Rs18.Fields("DES2").Value
-            Text122.Text = Rs18.Fields("DES3").Value
-            Text123.Text = Rs18.Fields("DES4").Value
-            Text124.Text = Rs18.Fields("DES5").Value
-            Text125.Text = Rs18.Fields("DES6").Value
-            Text126.Text = Rs18.Fields("DES7").Value
-            Text127.Text = Rs18.Fields("DES8").Value
-            Text128.Text = Rs18.Fields("DES9").Value
-            Text129.Text = Rs18.Fields("DES10").Value
+            Text14.Text = Rs18.Fields("BRAND").Value & ""
+            Text15.Text = Rs18.Fields("MODELA").Value & ""
+            Text16.Text = Rs18.Fields("MODELB").Value & ""
+            Text17.Text = Rs18.Fields("YEA").Value & ""
+            Text19.Text = Rs18.Fields("UNIT").Value & ""
+            Text112.Text = Rs18.Fields("FCTY").Value & ""
+            Text114.Text = Rs18.Fields("NOWPRC").Value & ""
+            Text115.Text = Rs18.Fields("MEA").Value & ""
+            Text116.Text = Rs18.Fields("QNTY").Value & ""
+            Text117.Text = Rs18.Fields("PACK").Value & ""
+            Text118.Text = Rs18.Fields("NW").Value & ""
+            Text119.Text = Rs18.Fields("GW").Value & ""
+            Text120.Text = Rs18.Fields("DES1").Value & ""
+            Text121.Text = Rs18.Fields("DES2").Value & ""
+            Text122.Text = Rs18.Fields("DES3").Value & ""
+            Text123.Text = Rs18.Fields("DES4").Value & ""
+            Text124.Text = Rs18.Fields("DES5").Value & ""
+            Text125.Text = Rs18.Fields("DES6").Value & ""
+            Text126.Text = Rs18.Fields("DES7").Value & ""
+            Text127.Text = Rs18.Fields("DES8").Value & ""
+            Text128.Text = Rs18.Fields("DES9").Value & ""
+            Text129.Text = Rs18.Fields("DES10").Value & ""
 
             ' 新增並計算上將及歷史資料
             PrcHighLowA()

@@ -21,9 +21,9 @@ Partial Public Class ExpPiQtStm2
 
         If Para = "ODAD" Or Para = "QTAD" Or Para = "ODAM" Or Para = "QTAM" _
                     Or Para = "PIR" Or Para = "QTR" Or Para = "QTPRC" Or Para = "PIPRC" Then
-            ' The work runs only when Para2 is AM, DL, IN, PR or ODQTRCD. Any other Para2 does
+            ' The work runs only when Para2 is AD, AM, DL, IN, PR or ODQTRCD. Any other Para2 does
             ' nothing.
-            If Para2 <> "AM" And Para2 <> "DL" And Para2 <> "IN" And Para2 <> "PR" And Para2 <> "ODQTRCD" Then
+            If Para2 <> "AD" And Para2 <> "AM" And Para2 <> "DL" And Para2 <> "IN" And Para2 <> "PR" And Para2 <> "ODQTRCD" Then
             Else
                 If T1 = 4 Then
                     If Trim(TxtNbr4.Text) <> "" Then

@@ -113,7 +113,7 @@ Partial Public Class ExpPiQtStm2
 
         '---
         For fld As Double = 0 To RsQtst.Fields.Count - 1
-            If IsDBNull(RsQtst.Fields(fld)) Then
+            If IsDBNull(RsQtst.Fields(fld).Value) Then
                 If RsQtst.Fields(fld).Type = DataTypeEnum.adVarWChar Then
                     RsQtst.Fields(fld).Value = ""
                 Else : RsQtst.Fields(fld).Value = 0

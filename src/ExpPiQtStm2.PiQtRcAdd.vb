@@ -51,7 +51,7 @@ Partial Public Class ExpPiQtStm2
             End If
             If ProSinMdl01.Para = "QTAD" Then
                 TempMdb = OperDir & "QTRECORD.MDB"
-                TempsqlStr = "PIRECORD"
+                TempsqlStr = "QTRECORD"
                 If Trim(Dir(TempMdb)) = "" Then
                     AdoQtrcFile()
                 End If

@@ -24,6 +24,7 @@ Partial Public Class ExpPkInvP
 
         '前置處理 各欄位的大小
         Call AustraliaPkFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
 
         ' AustraliaPkFldLen sets TOOLONG to "Y". When it does, the export stops before Excel is
         ' started.

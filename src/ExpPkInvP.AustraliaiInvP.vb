@@ -20,6 +20,7 @@ Partial Public Class ExpPkInvP
         Next K2
 
         Call AustraliaInvFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
         ' When the field-length step flags TOOLONG as "Y", Excel is never started.
         If TOOLONG = "Y" Then
             Call CloseRsConn()

@@ -409,10 +409,10 @@ Partial Public Class ExpPkInvP
                     End If
                 End If
             End If
-            ' The space taken by this row comes out of the remaining page space, using the same
-            ' 1.2 factor as the row heights. This happens only outside ADVFA.
-            PAGEREST = PAGEREST - (Xsz.Height * 1.2)
         End If
+        ' The space taken by this row comes out of the remaining page space, using the same
+        ' 1.2 factor as the row heights, in every layout.
+        PAGEREST = PAGEREST - (Xsz.Height * 1.2)
         '----------------
     End Sub
 End Class

@@ -24,6 +24,7 @@ Partial Public Class ExpPkInvP
             MexicoQtyPk()
         End If
         ExcelPkFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
         ' A field set too long for the page stops the export before any workbook exists, and it
         ' closes the recordset first.
         If TOOLONG = "Y" Then

@@ -17,6 +17,7 @@ Partial Public Class ExpPkInvP
             Controls.Item("Text1" & O).Visible = False
         Next
         ExcelPkFldLenHks()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
 
         If TOOLONG = "Y" Then
             CloseRsConn()

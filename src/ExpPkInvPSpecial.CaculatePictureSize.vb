@@ -71,7 +71,7 @@ Partial Public Class ExpPkInvPSpecial
         ' Centres the picture vertically in the box. Offsets under 5 are dropped.
         TopSpace = TopLine + ((((LinhTwip * 8) / 20) - (ProSinMdl01.PicHeight * PicrateH)) / 2)
         If TopSpace < 5 Then TopSpace = 0
-        LeftSpace = ((CacalWidth / 2) / 20) + ((ProSinMdl01.PicWidth * PicRateW) / 2) / 20
+        LeftSpace = ((CacalWidth / 2) / 20) + (((CacalWidth / 2) / 20) - (ProSinMdl01.PicWidth * PicRateW)) / 2
         If LeftSpace < 5 Then LeftSpace = 0
 
         ' The picture is both linked to its file and saved in the workbook.

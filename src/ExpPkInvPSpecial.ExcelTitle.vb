@@ -971,11 +971,10 @@ Partial Public Class ExpPkInvPSpecial
         End If
 
         If MTIT = "2" Then
-            ' Each branch sets the row height from a measured "W", so the company row's height
-            ' depends only on the point size, not on the length of OURCO.
+            ' The company name is tried at 20, 18, 14 and then 12 points, as in MTIT "1".
+            XFont = New Font("TIMES NEW ROMAN", 20)
+            Xsz = g.MeasureString(OURCO, XFont)
             If Xsz.Width <= 718.2 Then
-                XFont = New Font("TIMES NEW ROMAN", 20)
-                Xsz = g.MeasureString("W", XFont)
                 oXL.Range(Range1, Range2).Merge()
                 oXL.Range(Range1).HorizontalAlignment = 3
                 oXL.Range(Range1).Font.Name = "TIMES NEW ROMAN"
@@ -985,7 +984,7 @@ Partial Public Class ExpPkInvPSpecial
                 PAGEREST = PAGEREST - Xsz.Height
             Else
                 XFont = New Font("TIMES NEW ROMAN", 18)
-                Xsz = g.MeasureString("W", XFont)
+                Xsz = g.MeasureString(OURCO, XFont)
                 If Xsz.Width <= 718.2 Then
                     oXL.Range(Range1, Range2).Merge()
                     oXL.Range(Range1).HorizontalAlignment = 3
@@ -996,7 +995,7 @@ Partial Public Class ExpPkInvPSpecial
                     PAGEREST = PAGEREST - Xsz.Height
                 Else
                     XFont = New Font("TIMES NEW ROMAN", 14)
-                    Xsz = g.MeasureString("W", XFont)
+                    Xsz = g.MeasureString(OURCO, XFont)
                     If Xsz.Width <= 718.2 Then
                         oXL.Range(Range1, Range2).Merge()
                         oXL.Range(Range1).HorizontalAlignment = 3
@@ -1007,7 +1006,7 @@ Partial Public Class ExpPkInvPSpecial
                         PAGEREST = PAGEREST - Xsz.Height
                     Else
                         XFont = New Font("TIMES NEW ROMAN", 12)
-                        Xsz = g.MeasureString("W", XFont)
+                        Xsz = g.MeasureString(OURCO, XFont)
                         If Xsz.Width <= 718.2 Then
                             oXL.Range(Range1, Range2).Merge()
                             oXL.Range(Range1).HorizontalAlignment = 3

@@ -23,6 +23,7 @@ Partial Public Class ExpPkInvPSpecial
         End If
 
         Call SkExcelPkFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
 
         ' When TOOLONG is "Y" no workbook is created; the recordset is closed and control goes
         ' back to the packing statement.

@@ -3,13 +3,13 @@ Partial Public Class ExpPkInvPrt
     Inherits Form
 
     ''' <summary>
-    ''' Builds the printed columns for one line of the current invoice item in Rs4, then adds a
+    ''' Builds the printed columns for line xxi of the current invoice item in Rs4, then adds a
     ''' goods record for that item to Rs21. FLD1 to FLD10, NBRLINE and DESVAR1 are form-level. Any
     ''' branch that skips one of them leaves the value from the previous call, so the order in which
     ''' lines are processed decides what a skipped column shows.
     ''' </summary>
     Public Sub FldKind2noPRT()
-        Dim cccx As Double
+        Dim cccx As Double = xxi
         ' The first printed line of an item holds the serial, the chosen reference numbers and the
         ' first description line. Quantity and prices go on it only when the item has a single
         ' line.

@@ -307,7 +307,7 @@ Partial Public Class ExpPkInvPrt
                     End If
                 Else
                     If OptBnd1.Checked = True Then
-                        If Not IsDBNull(Rs4.Fields("BRAND")) Then
+                        If Not IsDBNull(Rs4.Fields("BRAND").Value) Then
                             Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & "") & Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
                             Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & ""), XFont).Width * 15
                             Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
@@ -420,7 +420,7 @@ Partial Public Class ExpPkInvPrt
                 End If
                 If CDbl(Text67.Text) > FldLen7 Then FldLen7 = CDbl(Text67.Text)
                 If OptKind1.Checked = True Then
-                    If Not IsDBNull(Rs4.Fields("UPCBC")) Then
+                    If Not IsDBNull(Rs4.Fields("UPCBC").Value) Then
                         Text68.Text = g.MeasureString(Format((Rs4.Fields("PSHQTY").Value * IIf(MQUP = "", 0, MQUP)), "######0.00"), XFont).Width * 15
                         ' Each row amount is rounded to two decimals before it is added, so TAMT
                         ' is the sum of the rounded amounts.
@@ -583,10 +583,10 @@ Partial Public Class ExpPkInvPrt
                     ' split brand and an NCMNBR give 1 + 2 + 2 + 1 = 6.
                     TtlLin = 1
                     ' OTL1 is cut to 70 characters, and BTL1 and BTL2 to 90.
-                    If Not IsDBNull(Rs4.Fields("OTL1")) And Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
+                    If Not IsDBNull(Rs4.Fields("OTL1").Value) AndAlso Rs4.Fields("OTL1").Value <> "" Then OMK3 = Mid(Rs4.Fields("OTL1").Value, 1, 70) Else OMK3 = ""
                     If ProSinMdl01.CaseType = "STA" Or ProSinMdl01.CaseType = "STB" Or ProSinMdl01.CaseType = "STM" Then
-                        If Not IsDBNull(Rs4.Fields("BTL1")) AndAlso Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
-                        If Not IsDBNull(Rs4.Fields("BTL2")) AndAlso Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
+                        If Not IsDBNull(Rs4.Fields("BTL1").Value) AndAlso Rs4.Fields("BTL1").Value <> "" Then OMK = Mid(Rs4.Fields("BTL1").Value, 1, 90) Else OMK = ""
+                        If Not IsDBNull(Rs4.Fields("BTL2").Value) AndAlso Rs4.Fields("BTL2").Value <> "" Then OMK2 = Mid(Rs4.Fields("BTL2").Value, 1, 90) Else OMK2 = ""
                     Else
                         OMK = "" : OMK2 = ""
                     End If
@@ -604,7 +604,7 @@ Partial Public Class ExpPkInvPrt
                     Next
                     If ProSinMdl01.CaseType = "ELBEFEN" Or (ProSinMdl01.CaseType = "VELNETRO" And PRTFORM = "PIFBND") Then
                         If OptBnd1.Checked = True Then
-                            If Not IsDBNull(Rs4.Fields("FBND")) Then
+                            If Not IsDBNull(Rs4.Fields("FBND").Value) Then
                                 Text64.Text = g.MeasureString(Trim(Rs4.Fields("FBND").Value) & "BRAND: ", XFont).Width * 15
                             Else
                                 Text64.Text = 0
@@ -618,7 +618,7 @@ Partial Public Class ExpPkInvPrt
                             BndLin = 0
                         Else
                             If OptBnd1.Checked = True Then
-                                If Not IsDBNull(Rs4.Fields("BRAND")) Then
+                                If Not IsDBNull(Rs4.Fields("BRAND").Value) Then
                                     Text64.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & "") & Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15
                                     Text610.Text = g.MeasureString(Trim(Rs4.Fields("BRAND").Value & "") & Trim(Rs4.Fields("MODELA").Value & ""), XFont).Width * 15
                                     Text611.Text = g.MeasureString(Trim(Rs4.Fields("MODELB").Value & "") & Trim(Rs4.Fields("YEA").Value & ""), XFont).Width * 15

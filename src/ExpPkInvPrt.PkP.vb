@@ -19,6 +19,7 @@ Partial Public Class ExpPkInvPrt
         ' PkFldLen sets the FldLen widths and EaMLen used below. It may set TOOLONG to "Y", which
         ' stops printing here.
         Call PkFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
 
         If TOOLONG = "Y" Then
             ' With PIQT "CMB" this returns without closing anything. Otherwise the recordset and

@@ -17,6 +17,8 @@ Partial Public Class ExpPkStmA
     Sub AdviseToPrint()
         If FSTPRT = "Y" Then
             On Error GoTo L0
+            ' A cancelled print dialog raises 32755, the cancel error that the check below looks for.
+            If PDialog1.ShowDialog() <> DialogResult.OK Then Err.Raise(32755)
 L0:
             ' Error 32755 sends the form to the cancel screen below instead of printing. Any other
             ' outcome sets FSTPRT to "N", so later calls skip this check.

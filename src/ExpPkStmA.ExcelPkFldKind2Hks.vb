@@ -194,7 +194,7 @@ Partial Public Class ExpPkStmA
                 End If
                 ' When this description column is null or blank, FLD9 onward are not reassigned.
                 ' They keep whatever the previous call left in them.
-                If Not IsDBNull(Rs19.Fields(DESVAR1).Value) And Trim(Rs19.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs19.Fields(DESVAR1).Value) AndAlso Trim(Rs19.Fields(DESVAR1).Value) <> "" Then
                     ' Only the final row, i = TtlLin, also gets the totals. Earlier description
                     ' rows leave every numeric column blank.
                     If i < TtlLin Then
@@ -212,7 +212,7 @@ Partial Public Class ExpPkStmA
                         FLD20 = ""
                         FLD21 = ""
                     Else
-                        FLD9 = Rs19.Fields(DESVAR1)
+                        FLD9 = Rs19.Fields(DESVAR1).Value
                         FLD10 = Rs19.Fields("A1").Value
                         FLD11 = Format(Rs19.Fields("SQ").Value, "#######")
                         If OptDes2.Checked = True Then
@@ -276,7 +276,7 @@ Partial Public Class ExpPkStmA
                         End If
                     End If
                 End If
-                If Not IsDBNull(Rs19.Fields(DESVAR1).Value) And Trim(Rs19.Fields(DESVAR1).Value) <> "" Then
+                If Not IsDBNull(Rs19.Fields(DESVAR1).Value) AndAlso Trim(Rs19.Fields(DESVAR1).Value) <> "" Then
                     FLD9 = Mid(Rs19.Fields(DESVAR1).Value, 1, 22)
                     FLD5 = ""
                     FLD6 = ""

@@ -63,7 +63,7 @@ Partial Public Class ExpPkinvPB
         If TopSpace < 5 Then
             TopSpace = 0
         End If
-        LeftSpace = CacalWidth / 2 / 20 + (PicWidth * PicRateW / 2 / 20)
+        LeftSpace = CacalWidth / 2 / 20 + (CacalWidth / 2 / 20 - PicWidth * PicRateW) / 2
         If LeftSpace < 5 Then
             LeftSpace = 0
         End If

@@ -456,7 +456,6 @@ Partial Public Class ExpPkinvPB
                     End If
                 End If
             End If
-        Else
             ' K欄 Title
             Range1 = "K" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3
@@ -492,9 +491,9 @@ Partial Public Class ExpPkinvPB
                     End If
                 End If
             End If
-            ' This runs only in the ADVFA layout. It takes away from PAGEREST the same 1.6
-            ' multiple, applied to Xsz.Height, that the row heights use.
-            PAGEREST -= (Xsz.Height * 1.6)
         End If
+        ' This runs in every layout. It takes away from PAGEREST the same 1.6 multiple, applied
+        ' to Xsz.Height, that the row heights use.
+        PAGEREST -= (Xsz.Height * 1.6)
     End Sub
 End Class

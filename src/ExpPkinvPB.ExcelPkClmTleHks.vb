@@ -254,8 +254,7 @@ Partial Public Class ExpPkinvPB
             oXL.Range(Range1).RowHeight = g.MeasureString("Qty", XFont).Height * 1.2
             oXL.Range(Range1).Value = "Qty"
         End If
-        ' The "ADVFA" form writes no weight, measurement, price, total or maker captions, and it
-        ' also skips the PAGEREST charge at the end.
+        ' The "ADVFA" form writes no weight, measurement, price, total or maker captions.
         If ExpTableStru.PRTFORM <> "ADVFA" Then
             Range1 = "H" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3
@@ -394,9 +393,9 @@ Partial Public Class ExpPkinvPB
                 oXL.Range(Range1).RowHeight = g.MeasureString("fcty", XFont).Height * 1.2
                 oXL.Range(Range1).Value = "fcty"
             End If
-            ' The header row is charged against PAGEREST once, with the same 1.2 factor used for
-            ' the row heights. This happens only on the path where PRTFORM is not "ADVFA".
-            PAGEREST -= Xsz.Height * 1.2
         End If
+        ' The header row is charged against PAGEREST once, with the same 1.2 factor used for
+        ' the row heights, on both paths.
+        PAGEREST -= Xsz.Height * 1.2
     End Sub
 End Class

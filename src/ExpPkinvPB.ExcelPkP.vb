@@ -22,6 +22,7 @@ Partial Public Class ExpPkinvPB
         ' -------- FIND MAX. FIELD LENTH ----------- 
         ' ===============================================
         ExcelPkFldLen()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
         '----------------------------------------------------
         If TOOLONG = "Y" Then
             ' When a field is too long, the method returns before any Excel object is created, so

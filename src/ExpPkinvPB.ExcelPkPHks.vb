@@ -17,6 +17,7 @@ Partial Public Class ExpPkinvPB
         Next
 
         ExcelPkFldLenHks()
+        If ExpTableStru.AUTOOPEN = "X" Then Exit Sub
 
         ' Stop before Excel is started when the field lengths are too long, and close the
         ' recordset.

@@ -218,10 +218,11 @@ Partial Public Class ExpStJalrinexInv
                             Else
                                 ' Here the end row is the last record. From EOF, three steps back
                                 ' reach the third row from the end. For example, with 40 rows the
-                                ' cursor goes EOF, 40, 39, 38, and the page starts at row 38.
-                                Rs1.MovePrevious()
-                                Rs1.MovePrevious()
-                                Rs1.MovePrevious()
+                                ' cursor goes EOF, 40, 39, 38, and the page starts at row 38. With
+                                ' fewer than three rows the steps stop at BOF and the page starts at
+                                ' the first row.
+                                Rs1.Move(-3)
+                                If Rs1.BOF Then Rs1.MoveFirst()
                                 PageBeginItem = Rs1.Fields(IndexField).Value
                                 BeginRecNo = Rs1.Fields("ITMREC").Value
                             End If

@@ -239,19 +239,19 @@ Partial Public Class ExpStJalrinexInv
 
     Private Sub Text153_Click(sender As Object, e As EventArgs) Handles Text153.Click
 
-        T1 = 13
+        T1 = 53
     End Sub
     Private Sub Text154_Click(sender As Object, e As EventArgs) Handles Text154.Click
 
-        T1 = 14
+        T1 = 54
     End Sub
     Private Sub Text155_Click(sender As Object, e As EventArgs) Handles Text155.Click
 
-        T1 = 15
+        T1 = 55
     End Sub
     Private Sub Text156_Click(sender As Object, e As EventArgs) Handles Text156.Click
 
-        T1 = 16
+        T1 = 56
     End Sub
     Private Sub Text157_Click(sender As Object, e As EventArgs) Handles Text157.Click
 
@@ -412,7 +412,7 @@ Partial Public Class ExpStJalrinexInv
     ''' One handler serves every listed field. It moves by T1, not by sender, so a key press acts
     ''' from the index T1 already holds, whichever box raised the event.
     ''' </summary>
-    Private Sub Text10_KeyDown(sender As Object, e As KeyEventArgs) Handles Text199.KeyDown, Text198.KeyDown, Text197.KeyDown, Text196.KeyDown, Text195.KeyDown, Text194.KeyDown, Text193.KeyDown, Text192.KeyDown, Text191.KeyDown, Text190.KeyDown, Text189.KeyDown, Text188.KeyDown, Text187.KeyDown, Text186.KeyDown, Text185.KeyDown, Text184.KeyDown, Text183.KeyDown, Text182.KeyDown, Text181.KeyDown, Text180.KeyDown, Text179.KeyDown, Text178.KeyDown, Text177.KeyDown, Text176.KeyDown, Text175.KeyDown, Text174.KeyDown, Text173.KeyDown, Text172.KeyDown, Text171.KeyDown, Text170.KeyDown, Text169.KeyDown, Text168.KeyDown, Text167.KeyDown, Text166.KeyDown, Text165.KeyDown, Text164.KeyDown, Text163.KeyDown, Text162.KeyDown, Text161.KeyDown, Text160.KeyDown, Text149.KeyDown, Text148.KeyDown, Text147.KeyDown, Text146.KeyDown, Text145.KeyDown, Text144.KeyDown, Text143.KeyDown, Text142.KeyDown, Text141.KeyDown, Text140.KeyDown, Text139.KeyDown, Text138.KeyDown, Text137.KeyDown, Text136.KeyDown, Text135.KeyDown, Text134.KeyDown, Text133.KeyDown, Text132.KeyDown, Text131.KeyDown, Text130.KeyDown, Text129.KeyDown, Text128.KeyDown, Text127.KeyDown, Text126.KeyDown, Text125.KeyDown, Text124.KeyDown, Text123.KeyDown, Text122.KeyDown, Text121.KeyDown, Text120.KeyDown, Text119.KeyDown, Text118.KeyDown, Text117.KeyDown, Text116.KeyDown, Text115.KeyDown, Text114.KeyDown, Text113.KeyDown, Text112.KeyDown, Text111.KeyDown, Text110.KeyDown, Text19.KeyDown, Text18.KeyDown, Text17.KeyDown, Text16.KeyDown, Text15.KeyDown, Text14.KeyDown, Text13.KeyDown, Text59.KeyDown, Text58.KeyDown, Text57.KeyDown, Text56.KeyDown, Text55.KeyDown, Text54.KeyDown, Text53.KeyDown, Text52.KeyDown, Text51.KeyDown, Text50.KeyDown, Text12.KeyDown, Text11.KeyDown, Text10.KeyDown
+    Private Sub Text10_KeyDown(sender As Object, e As KeyEventArgs) Handles Text199.KeyDown, Text198.KeyDown, Text197.KeyDown, Text196.KeyDown, Text195.KeyDown, Text194.KeyDown, Text193.KeyDown, Text192.KeyDown, Text191.KeyDown, Text190.KeyDown, Text189.KeyDown, Text188.KeyDown, Text187.KeyDown, Text186.KeyDown, Text185.KeyDown, Text184.KeyDown, Text183.KeyDown, Text182.KeyDown, Text181.KeyDown, Text180.KeyDown, Text179.KeyDown, Text178.KeyDown, Text177.KeyDown, Text176.KeyDown, Text175.KeyDown, Text174.KeyDown, Text173.KeyDown, Text172.KeyDown, Text171.KeyDown, Text170.KeyDown, Text169.KeyDown, Text168.KeyDown, Text167.KeyDown, Text166.KeyDown, Text165.KeyDown, Text164.KeyDown, Text163.KeyDown, Text162.KeyDown, Text161.KeyDown, Text160.KeyDown, Text149.KeyDown, Text148.KeyDown, Text147.KeyDown, Text146.KeyDown, Text145.KeyDown, Text144.KeyDown, Text143.KeyDown, Text142.KeyDown, Text141.KeyDown, Text140.KeyDown, Text139.KeyDown, Text138.KeyDown, Text137.KeyDown, Text136.KeyDown, Text135.KeyDown, Text134.KeyDown, Text133.KeyDown, Text132.KeyDown, Text131.KeyDown, Text130.KeyDown, Text129.KeyDown, Text128.KeyDown, Text127.KeyDown, Text126.KeyDown, Text125.KeyDown, Text124.KeyDown, Text123.KeyDown, Text122.KeyDown, Text121.KeyDown, Text120.KeyDown, Text119.KeyDown, Text118.KeyDown, Text117.KeyDown, Text116.KeyDown, Text115.KeyDown, Text114.KeyDown, Text113.KeyDown, Text112.KeyDown, Text111.KeyDown, Text110.KeyDown, Text19.KeyDown, Text18.KeyDown, Text17.KeyDown, Text16.KeyDown, Text15.KeyDown, Text14.KeyDown, Text13.KeyDown, Text159.KeyDown, Text158.KeyDown, Text157.KeyDown, Text156.KeyDown, Text155.KeyDown, Text154.KeyDown, Text153.KeyDown, Text152.KeyDown, Text151.KeyDown, Text150.KeyDown, Text12.KeyDown, Text11.KeyDown, Text10.KeyDown
 
         T1 = T1
         ' Combined-record mode covers indices 0 to 89. The mode checks in this handler are

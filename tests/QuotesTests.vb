@@ -321,6 +321,38 @@ Public Class QuotesTests
         End Using
     End Sub
 
+    ' Q01 by factory item number (box 3 only, then the factory code) for an item whose factory row leaves a
+    ' description line empty (Null): the row fills the item screen and the line is saved.
+    <Fact>
+    Public Sub Q01_FactoryItemNumberWithEmptyDescriptionLine_FillsTheLine()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakeQuotation(t, "Q001", "ACME", {TwoLines(0)})
+            Dim rs = t.OpenTable(t.FilePath(ProSinMdl01.OFctyDir & "F01.MDB"), "TABLE1")
+            rs.MoveFirst()
+            rs.Fields("FCTYNBR").Value = "FX-1"
+            rs.Fields("DES2").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q002" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            f.TxtNbr0.Text = "" : f.TxtNbr3.Text = "FX-1"
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            f.Text80.Text = "F01"
+            t.Key(f.Text80, Keys.Enter)
+            t.Click(f.CmdHiLowRtn)
+            f.Text18.Text = "10"
+            t.Click(f.Cmd120)
+            f.TxtNbr0.Text = ""
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.Equal({"1/A-100/FX-1/RED WIDGET/10"}, Rows(t, "C:\TOPEXP\OPERATE\QT-FILE\Q002.MDB", "SELECT ITMREC, NBR, FCTYNBR, DES1, QTY FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
     ' Q02 (P02 runs the same screens on a P/I), then Q03 and Q05 printed from the modified quotation.
     <Fact>
     Public Sub Q02_Q03_Q05_ModifyAndPrintQuotation()

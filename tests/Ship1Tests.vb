@@ -1081,6 +1081,25 @@ Partial Public Class Ship1Tests
         End Using
     End Sub
 
+    ' A new combination (合併, CmdPkg2A7 under ST: ExpStJalrinexInv CMB): Enter in the boxes Text153 to Text156 of the
+    ' right column goes on to the next box (their clicks set the box number to 13-16, and the boxes took no keys).
+    <Fact>
+    Public Sub CombinationEntry_EnterInTheRightColumnGoesToTheNextBox_StBuild()
+        Using t As New TestSupport(PkData)
+            Dim exp = Login(t)
+            CaseType = "STA"
+            t.Click(exp.CmdPkg2A7)
+            Dim f = t.Forms.ExpStJalrinexInv
+            t.Click(f.Cmd00)
+            Dim boxes = {f.Text153, f.Text154, f.Text155, f.Text156, f.Text157}
+            For i = 0 To 3
+                t.Click(boxes(i)) : boxes(i).Focus()
+                t.Key(boxes(i), Keys.Enter)
+                Assert.Same(boxes(i + 1), f.ActiveControl)
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub K21_CopyPiWithItsPackingList_StBuild()
         Using t As New TestSupport(PkData)
@@ -1186,9 +1205,14 @@ Partial Public Class Ship1Tests
     End Sub
 
     ' An invoice total of 1,100,000: the amount in words reads MILLION and keeps THOUSAND after the hundred-thousands word.
+    ' The signature picture (C:\TOPEXP\PKINSIGN.PNG) sits in the middle of the right half of the 11400-twip (570-point)
+    ' sheet width: its centre at 427.5 points.
     <Fact>
     Public Sub K22_TotalOfOneMillionOneHundredThousandInWords_StBuild()
         Using t As New TestSupport(PkData)
+            Using pic As New System.Drawing.Bitmap(200, 100)
+                pic.Save(t.FilePath("C:\TOPEXP\PKINSIGN.PNG"), System.Drawing.Imaging.ImageFormat.Png)
+            End Using
             Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\PI-FILE\PI001.MDB"), "TABLE1")
             rs.Fields("QUP").Value = 10999.25 : rs.Fields("UPCBC").Value = 10999.25 : rs.Fields("UPINV").Value = 10999.25 : rs.Update() : rs.Close()
             Dim exp = Login(t)

@@ -495,6 +495,27 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' The S/O to Excel (開始轉EXCEL) writes every note line in the value columns B:E with column A left as the label cell.
+    <Fact>
+    Public Sub L09_ShippingOrderToExcelKeepsTheNoteLinesInColumnB_Rt()
+        Using t = Start(Combined())
+            Dim exp = t.LoginExp()
+            CaseType = "RT"
+            t.Click(exp.CmdPkg2A4)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd04)
+            ClickRow(t, f.DGd1, "P001")
+            Dim o = t.Forms.ExpOrigin
+            t.Click(o.CmdDocKind) : t.Click(o.CmdPrtSend)
+            o.Text852.Text = "NOTE 52" : o.Text853.Text = "NOTE 53" : o.Text854.Text = "NOTE 54"
+            t.Click(o.CmdAray3)
+            Dim sheet = OpenSheet(o)
+            Dim rows = Enumerable.Range(1, 400).Where(Function(r) CStr(sheet.Range("B" & r).Value) Like "NOTE 5#").ToArray()
+            Assert.Equal({"NOTE 52", "NOTE 53", "NOTE 54"}, rows.Select(Function(r) CStr(sheet.Range("B" & r).Value)).ToArray())
+            Assert.All(rows, Sub(r) Assert.Equal("", CStr(sheet.Range("A" & r).Value)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L10_PrintsTheCombinedInsuranceApplication_Rt()
         Using t = Start(Combined())
@@ -648,6 +669,20 @@ Public Class Ship2Tests
         End Using
     End Sub
 
+    ' L16 saved with PageDown from the box at position 50 (Text150) as from the first box.
+    <Fact>
+    Public Sub L16_PageDownInBoxFiftySavesTheRecord()
+        Using t = Start(Base())
+            t.Click(t.LoginExp().CmdPkg2A10)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd00)
+            f.Text10.Text = "P001" : f.Text11.Text = "1" : f.Text12.Text = "0"
+            t.Key(f.Text150, Keys.PageDown)
+            Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\PKMEA\BTHODR\MEARCRD.MDB", "TABLE1")
+            Assert.Equal({"P001"}, rc.Select(Function(r) CStr(r("PI01"))).ToArray())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub L11_RecalculatesTheNegotiationPricesOfTheStCombination()
         Using t = Start(Combined())
@@ -792,6 +827,21 @@ Public Class Ship2Tests
             f.Text13.Text = "P003"
             t.Key(f.Text13, Keys.PageDown)
             Assert.Contains("為首的 P/I 編號, 批次 及 部門 不得空白 !!  此筆沒存檔 !!", t.Messages)
+            Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\CMBRCRD.MDB", "CMBRCRD").Single()
+            Assert.Equal({"P001", "P002"}, {rc("PI01"), rc("PI02")})
+        End Using
+    End Sub
+
+    ' PageDown saves the combination from any of its ninety boxes, here the department box of slot 17 (Text150).
+    <Fact>
+    Public Sub PageDownInBoxFiftySavesTheCombination()
+        Using t = Start(Base())
+            t.Click(t.LoginExp().CmdPkg2A5)
+            Dim f = t.Forms.ExpPkStm2
+            t.Click(f.Cmd00)
+            f.Text10.Text = "P001" : f.Text11.Text = "1" : f.Text12.Text = "0"
+            f.Text13.Text = "P002" : f.Text14.Text = "1" : f.Text15.Text = "0"
+            t.Key(f.Text150, Keys.PageDown)
             Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\CMBRCRD.MDB", "CMBRCRD").Single()
             Assert.Equal({"P001", "P002"}, {rc("PI01"), rc("PI02")})
         End Using
