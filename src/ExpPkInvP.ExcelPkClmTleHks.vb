@@ -260,7 +260,7 @@ Partial Public Class ExpPkInvP
         '--------------
         If ExpTableStru.PRTFORM <> "ADVFA" Then
             ' On the ADVFA form the header ends after quantity. Columns H to M are not written
-            ' there, and PAGEREST is not reduced.
+            ' there.
             Range1 = "H" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3 '置中
             oXL.Range(Range1).Font.Name = "標楷體"

@@ -318,7 +318,7 @@ Partial Public Class ExpPkInvPSpecial
                 End If
             End If
         End If
-        ' When PRTFORM is "ADVFA", columns H to K are not written and PAGEREST is not reduced.
+        ' When PRTFORM is "ADVFA", columns H to K are not written.
         If ExpTableStru.PRTFORM <> "ADVFA" Then
             Range1 = "H" & RowTrn
             oXL.Range(Range1).HorizontalAlignment = 3
@@ -486,10 +486,10 @@ Partial Public Class ExpPkInvPSpecial
                     End If
                 End If
             End If
-            ' PAGEREST is reduced by the header row's height, taken as Xsz.Height * 1.6. A height
-            ' of 15 takes 24 off the remaining page space.
-            PAGEREST = PAGEREST - (Xsz.Height * 1.6)
         End If
+        ' PAGEREST is reduced by the header row's height, taken as Xsz.Height * 1.6. A height
+        ' of 15 takes 24 off the remaining page space.
+        PAGEREST = PAGEREST - (Xsz.Height * 1.6)
 
     End Sub
 End Class

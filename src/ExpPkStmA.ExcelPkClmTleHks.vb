@@ -307,11 +307,11 @@ Partial Public Class ExpPkStmA
             ' The carton-count header is always written as is, with no width check. Its left and
             ' right edges close the frame on the right side of the table.
             oXL.Range(Range1).Value = "箱數"
-            ' The header row is charged against the remaining page height as one line of XFont:
-            ' the height of "W" times 1.2, the same factor used for the row heights above. This
-            ' sits inside the non-ADVFA branch, so for ADVFA PAGEREST is not reduced here.
-            PAGEREST = PAGEREST - (g.MeasureString("W", XFont).Height * 1.2)   '留給表頭用(不包含OTHER)
         End If
+        ' The header row is charged against the remaining page height as one line of XFont:
+        ' the height of "W" times 1.2, the same factor used for the row heights above, in every
+        ' layout.
+        PAGEREST = PAGEREST - (g.MeasureString("W", XFont).Height * 1.2)   '留給表頭用(不包含OTHER)
     End Sub
 
 #End Region
