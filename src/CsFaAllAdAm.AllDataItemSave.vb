@@ -14,11 +14,9 @@ Partial Public Class CsFaAllAdAm
         ExpTableStru.MNBR = Trim(Text40.Text)
         ExpTableStru.MON = Trim(Text41.Text)
         ' Both sides are trimmed, so a change in leading or trailing spaces alone does not count
-        ' as a new factory number.
+        ' as a new factory number. An error on either path is routed to L0.
+        On Error GoTo L0
         If Trim(ExpTableStru.MNBR) <> Trim(ExpTableStru.ONBR) Then
-            ' The error handler is armed only on this path. When the factory number is unchanged,
-            ' no On Error statement has run in this method, so an error on the lower path is not
-            ' routed to L0.
             On Error GoTo L0
             ' Requery reloads the table before each Seek, so the lookup sees records saved since
             ' the last read. Seek searches the current index, so Index is set right before every
@@ -739,16 +737,18 @@ Partial Public Class CsFaAllAdAm
                 Loop
             End If
         End If
-' Reached either by an error on the changed-number path or by falling through from the unchanged
-' path. With no error raised, Err.Number is 0 and neither branch fires.
+' Reached by an error on either path, or by falling through from the unchanged path. With
+' no error raised, Err.Number is 0 and no branch fires.
 L0:
         ' For this error number the raw error is shown and ExpOdrToHistory.RecLockRsAuto is
-        ' called. The pending edits are not retried here.
+        ' called. Any other error is shown as well. The pending edits are not retried here.
         If Err.Number = -2147217887 Then
             MsgBox(Err.Number & "  " & Err.Description)
             ExpOdrToHistory.RecLockRsAuto()
         ElseIf Err.Number = 3219 Then
             MsgBox(Err.Number & "  " & Err.Description & " UPDATE 動作未完成 !!!")
+        ElseIf Err.Number <> 0 Then
+            MsgBox(Err.Number & "  " & Err.Description)
         End If
 L1:
         ' Only "OURNBR" keeps the company-number view. Any other IndexField value, including an

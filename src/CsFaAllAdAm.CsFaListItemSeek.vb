@@ -192,7 +192,7 @@ Partial Public Class CsFaAllAdAm
         End If
         If QuareTecMdl01.Para = "FALIST" Then
             ' A blank entry skips the search and runs a cleanup instead. Only the first record in
-            ' CODE order is deleted, and its content is not checked first.
+            ' CODE order is looked at, and it is deleted only when its CODE is blank.
             If Trim(TxtNbr0.Text) = "" Then
                 Rs1.Requery()
                 ' The index is set before MoveFirst, so "first" means first by CODE.
@@ -200,8 +200,10 @@ Partial Public Class CsFaAllAdAm
                 ' This needs at least one record in the table. ADO raises an error on MoveFirst
                 ' when the recordset is empty.
                 Rs1.MoveFirst()
-                Rs1.Delete(AffectEnum.adAffectCurrent)
-                Rs1.Update()
+                If Trim(Rs1.Fields("CODE").Value) = "" Then
+                    Rs1.Delete(AffectEnum.adAffectCurrent)
+                    Rs1.Update()
+                End If
                 BeginShow = "Y"
                 FctyListItemShow()
             Else

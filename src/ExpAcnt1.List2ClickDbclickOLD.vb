@@ -211,6 +211,7 @@ Partial Public Class ExpAcnt1
                        - Rs5.Fields("PDCNTAMT").Value _
                        - Rs5.Fields("ADVREST").Value _
                        - Rs5.Fields("ADVUSED").Value _
+                       - Rs5.Fields("PPAIDAMT").Value _
                        - Rs5.Fields("OTINA").Value _
                        - Rs5.Fields("OTINB").Value _
                        + Rs5.Fields("OTOUTA").Value _
@@ -228,6 +229,7 @@ Partial Public Class ExpAcnt1
                        - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value _
                        - Rs5.Fields("ADVREST").Value _
                        - Rs5.Fields("ADVUSED").Value _
+                       - Rs5.Fields("PPAIDAMT").Value _
                        - Rs5.Fields("OTINA").Value _
                        - Rs5.Fields("OTINB").Value _
                        + Rs5.Fields("OTOUTA").Value _

@@ -200,10 +200,10 @@ Partial Public Class ExpAcnt1Rt
             ' TXJN "Y" or "y" means tax is paid separately, so UNTAXAMT is left out of both
             ' totals. Any other value adds the tax in. Text129 shows the same choice.
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                ' MBEPAY is shipment minus discount, advances and deductions, plus subsidies. In
-                ' this branch PPAIDAMT is shown as received but is not subtracted.
+                ' MBEPAY is shipment minus discount, advances, the amount already received
+                ' (PPAIDAMT) and deductions, plus subsidies.
                 MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value -
-                         Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value +
+                         Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value +
                          Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
                 ' BRDPAY is the same sum without ADVREST and ADVUSED. It is not clamped at zero.
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value -
@@ -212,7 +212,7 @@ Partial Public Class ExpAcnt1Rt
                 ' Example: PSHAMT 10000, PDCNTAMT 500, UNTAXAMT 475, ADVREST 2000, ADVUSED 1000,
                 ' OTINA 300, OTOUTA 200, others 0. MBEPAY = 6875 and BRDPAY = 9875.
                 MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value -
-                         Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value -
+                         Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value -
                          Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value -
                          Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value +
@@ -328,7 +328,7 @@ Partial Public Class ExpAcnt1Rt
             MINVNEA = Format(NINVNEA, "###,###,##0.0")
             NINVTXA = Rs5.Fields("UNTAXAMT").Value
             MINVTXA = Format(NINVTXA, "###,###,##0.0")
-            ' In this branch PPAIDAMT, the amount already received, is subtracted from MBEPAY.
+            ' As in the first branch, PPAIDAMT, the amount already received, is subtracted from MBEPAY.
             ' BRDPAY still excludes it.
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
                 MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value -

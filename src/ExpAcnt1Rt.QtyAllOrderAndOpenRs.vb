@@ -95,7 +95,8 @@ Partial Public Class ExpAcnt1Rt
 
         ' Trim strips only the trailing space from each part, so 10 pieces and 5 sets print as
         ' "10PCS,5SETS," with a comma at the end.
-        Text230.Text = Trim(Text215.Text) & Trim(Text216.Text) & Trim(Text217.Text) & Trim(Text218.Text) & Trim(Text219.Text) & Trim(Text220.Text) & Trim(Text221.Text)
+        ' A gross total above zero, which has no box of its own, is added to the summary directly.
+        Text230.Text = Trim(Text215.Text) & Trim(Text216.Text) & Trim(Text217.Text) & Trim(Text218.Text) & Trim(Text219.Text) & If(TQtyGross > 0, TQtyGross & "GROSS,", "") & Trim(Text220.Text) & Trim(Text221.Text)
 
     End Sub
     ''' <summary>

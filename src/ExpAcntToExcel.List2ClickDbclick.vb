@@ -241,17 +241,16 @@ Partial Public Class ExpAcntToExcel
             ' "Y" or "y" after trimming means tax is paid separately, matching the "應稅分開付" caption
             ' at 455. Any other value adds tax into the balance.
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                ' Tax paid separately, so UNTAXAMT is left out. PPAIDAMT is not subtracted on this
-                ' path. Example: 10000 - 500 discount - 1000 prepaid - 0 used - 200 deduction +
-                ' 300 allowance = 8600. BRDPAY skips both prepayment terms: 10000 - 500 - 200 +
-                ' 300 = 9600.
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                ' Tax paid separately, so UNTAXAMT is left out. Example: 10000 - 500 discount - 1000
+                ' prepaid - 0 used - 0 already paid - 200 deduction + 300 allowance = 8600. BRDPAY
+                ' skips the prepayment and paid terms: 10000 - 500 - 200 + 300 = 9600.
+                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
 
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
             Else
                 ' Tax paid with the shipment, so UNTAXAMT is added. Using the numbers above with
                 ' 500 tax, MBEPAY = 9100 and BRDPAY = 10100.
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
 
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
             End If
@@ -390,8 +389,8 @@ Partial Public Class ExpAcntToExcel
             NINVTXA = Rs5.Fields("UNTAXAMT").Value
             MINVTXA = Format(NINVTXA, "###,###,##0.0")
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                ' Unlike the SORM "2" branch, this also subtracts PPAIDAMT. With 2000 already
-                ' paid, the 8600 example becomes 6600.
+                ' Like the SORM "2" branch, this subtracts PPAIDAMT. With 2000 already paid, the
+                ' 8600 example becomes 6600.
                 MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
 
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value

@@ -197,17 +197,17 @@ Partial Public Class ExpAcntToExcelRt
             ' When TXJN is Y or y, UNTAXAMT is left out of both sums. Text1(29) labels this case
             ' as tax paid separately.
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                ' Unlike the other branch, PPAIDAMT is not subtracted here. Example: PSHAMT 1000,
-                ' PDCNTAMT 50, ADVREST 100, ADVUSED 0, OTINA 20, OTINB 0, OTOUTA 10, OTOUTB 0
-                ' gives 1000-50-100-0-20-0+10+0 = 840.
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                ' As in the other branch, PPAIDAMT is subtracted. Example: PSHAMT 1000, PDCNTAMT 50,
+                ' ADVREST 100, ADVUSED 0, PPAIDAMT 0, OTINA 20, OTINB 0, OTOUTA 10, OTOUTB 0
+                ' gives 1000-50-100-0-0-20-0+10+0 = 840.
+                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
                 ' BRDPAY is the same sum without the advance terms. With the example numbers it is
                 ' 940.
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
             Else
                 ' Tax is added back when it is paid together. With UNTAXAMT 47.5 the example gives
                 ' 887.5.
-                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
+                MBEPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("ADVREST").Value - Rs5.Fields("ADVUSED").Value - Rs5.Fields("PPAIDAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
                 BRDPAY = Rs5.Fields("PSHAMT").Value - Rs5.Fields("PDCNTAMT").Value + Rs5.Fields("UNTAXAMT").Value - Rs5.Fields("OTINA").Value - Rs5.Fields("OTINB").Value + Rs5.Fields("OTOUTA").Value + Rs5.Fields("OTOUTB").Value
             End If
             ' A zero or negative result shows as 0. For example, -200 after deductions becomes 0.
@@ -320,7 +320,7 @@ Partial Public Class ExpAcntToExcelRt
             NINVTXA = NzAmt(Rs5.Fields("UNTAXAMT").Value)
             MINVTXA = Format(NINVTXA, "###,###,##0.0")
             If Trim(TXJN) = "Y" Or Trim(TXJN) = "y" Then
-                ' Here payments already received (PPAIDAMT) are subtracted, along with the same
+                ' Payments already received (PPAIDAMT) are subtracted here too, along with the same
                 ' terms as the other branch.
                 MBEPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("ADVREST").Value) - NzAmt(Rs5.Fields("ADVUSED").Value) - NzAmt(Rs5.Fields("PPAIDAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)
                 BRDPAY = NzAmt(Rs5.Fields("PSHAMT").Value) - NzAmt(Rs5.Fields("PDCNTAMT").Value) - NzAmt(Rs5.Fields("OTINA").Value) - NzAmt(Rs5.Fields("OTINB").Value) + NzAmt(Rs5.Fields("OTOUTA").Value) + NzAmt(Rs5.Fields("OTOUTB").Value)

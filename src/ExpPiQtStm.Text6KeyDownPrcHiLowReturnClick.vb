@@ -30,9 +30,11 @@ LINE9:  'Find Record
         If Rs8.EOF = True Then GoTo LINE2
         '处理空值 2010/11/09-----------------------------
         Dim K As Integer
-        ' This loop writes back to the table. Text fields (type 202) with null become "" and all
-        ' other fields become 0, and Update saves each change. The Trim comparisons below depend
-        ' on this, because Trim of a DBNull value throws.
+        Dim Filled As Boolean = False
+        ' This loop fills the record for the reads below only. Text fields (type 202) with null
+        ' become "" and all other fields become 0; CancelUpdate at LINE3 drops the fill, so the
+        ' table keeps its nulls. The Trim comparisons below depend on this, because Trim of a
+        ' DBNull value throws.
         For K = 0 To Rs8.Fields.Count - 1
             If IsDBNull(Rs8.Fields(K).Value) = True Then
                 If Rs8.Fields(K).Type = 202 Then
@@ -40,7 +42,7 @@ LINE9:  'Find Record
                 Else
                     Rs8.Fields(K).Value = 0
                 End If
-                Rs8.Update()
+                Filled = True
             End If
         Next K
         '------------------------------------------------
@@ -198,7 +200,7 @@ LINE2:  'Not Find
                 Else
                     Rs8.Fields(K).Value = 0
                 End If
-                Rs8.Update()
+                Filled = True
             End If
         Next K
         '------------------------------------------------
@@ -328,6 +330,7 @@ LINE2:  'Not Find
         Text118.Text = MNW  '净重
         Text119.Text = MGW  '毛重
 LINE3:
+        If Filled Then Rs8.CancelUpdate()
         ' For LOCAL and AZURE only the recordset is closed and Conn8 stays open. RsOp8 "N" marks
         ' the recordset as closed in both cases.
         If GoVer <> "LOCAL" And GoVer <> "AZURE" Then

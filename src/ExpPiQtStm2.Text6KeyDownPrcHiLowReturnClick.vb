@@ -31,10 +31,11 @@ Partial Public Class ExpPiQtStm2
             DD1 = Trim(TxtNbr0.Text)
             Rs8.Seek(Trim(Trim(TxtNbr0.Text)), ADODB.SeekEnum.adSeekFirstEQ)
             If Rs8.EOF = False Then
-                ' Every null field of the matched record is overwritten in the table itself (text
-                ' fields become "", all other types 0) and saved one field at a time. The later
-                ' reads of QNTY, PCRY, CFTCBM and PQRAT rely on this, because they compare values
-                ' with no null check.
+                ' Every null field of the matched record is filled for the reads below (text
+                ' fields become "", all other types 0); CancelUpdate drops the fill, so the table
+                ' keeps its nulls. The later reads of QNTY, PCRY, CFTCBM and PQRAT rely on this,
+                ' because they compare values with no null check.
+                Dim Filled As Boolean = False
                 For I As Integer = 0 To Rs8.Fields.Count - 1
                     If IsDBNull(Rs8.Fields(I).Value) = True Then
                         If Rs8.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
@@ -42,7 +43,7 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Rs8.Fields(I).Value = 0
                         End If
-                        Rs8.Update()
+                        Filled = True
                     End If
                 Next I
                 If IsDBNull(Rs8.Fields("LENGTH").Value) = False Then
@@ -188,6 +189,7 @@ Partial Public Class ExpPiQtStm2
                 Text117.Text = MCFT
                 Text118.Text = MNW
                 Text119.Text = MGW
+                If Filled Then Rs8.CancelUpdate()
             End If
             ' For LOCAL and AZURE only the recordset is closed. Every other GoVer also closes
             ' Conn8. RsOp8 "N" records the closed state.

@@ -78,7 +78,7 @@ Partial Public Class FrmA000Stm
         DGd1.Height = (ScrRate * 4050)   ' 高
         DGd1.Width = (Me.Width - 20)  '寬
         DGd1.Top = Cmd1(0).Top + Cmd1(0).Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' There are 17 columns, one per text box Txt0 to Txt16, because each row is copied from
         ' those boxes in that order.
         DGd1.ColumnCount = 17

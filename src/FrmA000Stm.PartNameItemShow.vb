@@ -78,7 +78,7 @@ Partial Public Class FrmA000Stm
         DGd1.Width = Me.Width - 20
         ' The grid starts directly under the button row.
         DGd1.Top = Cmd2(0).Top + Cmd2(0).Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True
         DGd1.AllowUserToAddRows = False

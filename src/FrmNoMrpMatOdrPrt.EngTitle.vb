@@ -117,7 +117,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     Printer.FontSize = 11 : Printer.Print(OUREMAIL)
                     PAGEREST = PAGEREST - 10 - (g.MeasureString("OURTEL", XFont).Height * 15)
                     CY = 10 + CY + (g.MeasureString("OURTEL", XFont).Height * 15)
-                Else
+                Else : Printer.FontSize = 10 : XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                     If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                         Printer.CurrentX = 567
                         Printer.CurrentY = CY
@@ -130,7 +130,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         Printer.FontSize = 10 : Printer.Print(OUREMAIL)
                         PAGEREST = PAGEREST - 10 - (g.MeasureString("OURTEL", XFont).Height * 15)
                         CY = 10 + CY + (g.MeasureString("OURTEL", XFont).Height * 15)
-                    Else
+                    Else : Printer.FontSize = 9 : XFont = New System.Drawing.Font("TIMES NEW ROMAN", 9)
                         If g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15 <= 10773 Then
                             Printer.CurrentX = 567
                             Printer.CurrentY = CY
@@ -138,7 +138,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                             Printer.CurrentX = 567 + (g.MeasureString(OURTEL, XFont).Width * 15) + ((10773 - (g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15)) / 3)
                             Printer.CurrentY = CY
                             Printer.FontSize = 9 : Printer.Print(OURFAX)
-                            Printer.CurrentX = 567 + ((g.MeasureString(OURTEL & OURFAX, XFont).Width * 15) + ((10773 - (g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15)) / 3))
+                            Printer.CurrentX = 567 + ((g.MeasureString(OURTEL & OURFAX, XFont).Width * 15) + ((10773 - (g.MeasureString(OURTEL & OURFAX & OUREMAIL, XFont).Width * 15)) / 3 * 2))
                             Printer.CurrentY = CY
                             Printer.FontSize = 9 : Printer.Print(OUREMAIL)
                             PAGEREST = PAGEREST - 10 - (g.MeasureString("OURTEL", XFont).Height * 15)
@@ -178,7 +178,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             ' below the order number when MTIT is "2".
             LINH = 300
 
-            Printer.FontBold = False : Printer.FontName = "標楷體" : Printer.FontSize = 11
+            Printer.FontBold = False : Printer.FontName = "標楷體" : Printer.FontSize = 11 : XFont = New System.Drawing.Font("標楷體", 11)
             ' All widths are Object, so the comparisons below are late bound. Each starts at 0,
             ' which makes DEFLEN the maximum of the measured widths.
             Dim DEFLEN As Object = 0, DLEN1 As Object = 0, DLEN2 As Object = 0, DLEN3 As Object = 0, DLEN4 As Object = 0, DLEN5 As Object = 0, _
@@ -201,7 +201,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
             DLEN15 = g.MeasureString("交貨:[,,],," & WAREHOUSE, XFont).Width * 15
             If DLEN15 > DEFLEN Then DEFLEN = DLEN15
 
-            Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 11
+            Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 11 : XFont = New System.Drawing.Font("TIMES NEW ROMAN", 11)
             ' SLEN1 starts at 0 and becomes the largest width of the shipping-mark label and of
             ' each line Text8(2) to Text8(11). When every mark is empty, it is the larger of the
             ' label width and 360.
@@ -311,7 +311,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 ' This is the second attempt, at size 10, used when the first block fails the
                 ' width test. It has the same rows and positions as the first.
                 Printer.FontBold = False
-                Printer.FontName = "標楷體" : Printer.FontSize = 10
+                Printer.FontName = "標楷體" : Printer.FontSize = 10 : XFont = New System.Drawing.Font("標楷體", 10)
                 ' The maxima are reset to 0 so that widths from the first attempt cannot survive
                 ' into the remeasurement.
                 DEFLEN = 0 : DLEN1 = 0 : DLEN2 = 0 : DLEN3 = 0 : DLEN4 = 0 : DLEN5 = 0 : DLEN6 = 0 : DLEN7 = 0 : _
@@ -329,7 +329,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                 If DLEN14 > DEFLEN Then DEFLEN = DLEN14
                 DLEN15 = g.MeasureString("交貨:[,,],," & WAREHOUSE, XFont).Width * 15
                 If DLEN15 > DEFLEN Then DEFLEN = DLEN15
-                Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 10
+                Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 10 : XFont = New System.Drawing.Font("TIMES NEW ROMAN", 10)
                 SLEN1 = 0
                 DLEN7 = g.MeasureString("裝船嘜頭:", XFont).Width * 15
                 If DLEN7 > SLEN1 Then SLEN1 = DLEN7
@@ -360,7 +360,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     Printer.FontName = "TIMES NEW ROMAN" : Printer.FontBold = True
                     Printer.Print(ExpTableStru.MFA)
                     Printer.CurrentX = 1400 : Printer.CurrentY = CY
-                    Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 11 : Printer.FontBold = False
+                    Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 10 : Printer.FontBold = False
                     Printer.Print("MRP NO. " & ExpTableStru.PINO)
                     Printer.CurrentX = X : Printer.CurrentY = CY
                     Printer.FontName = "標楷體" : Printer.FontBold = False
@@ -418,7 +418,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     ' here, none of the two-column rows is printed and CY stays where the title
                     ' left it.
                     Printer.FontBold = False
-                    Printer.FontName = "標楷體" : Printer.FontSize = 9
+                    Printer.FontName = "標楷體" : Printer.FontSize = 9 : XFont = New System.Drawing.Font("標楷體", 9)
                     DEFLEN = 0 : DLEN1 = 0 : DLEN2 = 0 : DLEN3 = 0 : DLEN4 = 0 : DLEN5 = 0 : DLEN6 = 0 : DLEN7 = 0 : _
                     DLEN8 = 0 : DLEN9 = 0 : DLEN10 = 0 : DLEN11 = 0 : DLEN12 = 0 : DLEN13 = 0 : DLEN14 = 0 : DLEN15 = 0 : _
                     DLEN16 = 0 : DLEN17 = 0 : DLEN18 = 0 : DLEN19 = 0 : DLEN20 = 0 : DLEN21 = 0 : DLEN22 = 0 : DLEN23 = 0
@@ -436,7 +436,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                     If DLEN15 > DEFLEN Then DEFLEN = DLEN15
                     ' In this attempt the right column is measured at FONTSZ instead of a fixed
                     ' size.
-                    Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = FONTSZ
+                    Printer.FontBold = False : Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = FONTSZ : XFont = New System.Drawing.Font("TIMES NEW ROMAN", FONTSZ)
                     SLEN1 = 0
                     DLEN7 = g.MeasureString("裝船嘜頭:", XFont).Width * 15
                     If DLEN7 > SLEN1 Then SLEN1 = DLEN7
@@ -467,7 +467,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         Printer.FontName = "TIMES NEW ROMAN" : Printer.FontBold = True
                         Printer.Print(ExpTableStru.MFA)
                         Printer.CurrentX = 1400 : Printer.CurrentY = CY
-                        Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 11 : Printer.FontBold = False
+                        Printer.FontName = "TIMES NEW ROMAN" : Printer.FontSize = 9 : Printer.FontBold = False
                         Printer.Print("MRP NO. " & ExpTableStru.PINO)
                         Printer.CurrentX = X : Printer.CurrentY = CY
                         Printer.FontName = "標楷體" : Printer.FontBold = False
@@ -477,7 +477,7 @@ Partial Public Class FrmNoMrpMatOdrPrt
                         Printer.Print(Text8(2).Text) : PAGEREST = PAGEREST - LINH : CY = CY + LINH
                         Printer.CurrentX = XX : Printer.CurrentY = CY
                         Printer.FontName = "標楷體" : Printer.FontBold = False
-                        Printer.Print("訂單號碼:  " & ExpTableStru.PINO & Space(10) & "訂貨日期:  " & Text8(0).Text)
+                        Printer.Print("訂單號碼:  " & PPINO & Space(10) & "訂貨日期:  " & Text8(0).Text)
                         Printer.CurrentX = X : Printer.CurrentY = CY
                         Printer.FontName = "TIMES NEW ROMAN" : Printer.FontBold = False
                         Printer.Print(Text8(3).Text) : PAGEREST = PAGEREST - LINH : CY = CY + LINH

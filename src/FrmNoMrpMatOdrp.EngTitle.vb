@@ -381,7 +381,9 @@ Partial Public Class FrmNoMrpMatOdrp
             oXL.Range(Range1).Font.Size = 11
             oXL.Range(Range1).Font.Bold = False
             oXL.Range(Range1).RowHeight = g.MeasureString("裝船嘜頭:", XFont).Height / 19.627
-            oXL.Range(Range1).Characters.Text = Text8(9).Text()
+            ' This spare row has no mark of its own: SHMK8 (Text8(9)) stands two rows up, and SHMK9 and
+            ' SHMK10 stand beside the delivery-place rows, as on the printed order.
+            oXL.Range(Range1).Characters.Text = ""
             PAGEREST = PAGEREST - g.MeasureString("裝船嘜頭:", XFont).Height / 19.627
             '
             XFont = New System.Drawing.Font("標楷體", FONTSZ) '中文字的 Font

@@ -132,68 +132,68 @@ Partial Module MfaBom
             Next : If DD1 = "" Then
                 ' Appending a column that already exists raises an error, which is passed over
                 ' here. The loop above is what keeps this block from running on an upgraded table.
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK01", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK01", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 ' Without Allow Zero Length, Jet refuses empty strings in a text column. Setting
                 ' it lets blank remarks be saved as "" rather than only as Null. It is set through
                 ' the table's column, after the append, so it applies to the stored column.
                 Cat.Tables.Item("TABLE1").Columns("RMK01").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK02", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK02", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK02").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK03", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK03", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK03").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK04", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK04", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK04").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK05", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK05", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK05").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK06", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK06", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK06").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK07", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK07", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK07").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK08", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK08", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK08").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK09", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK09", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK09").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK10", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK10", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK10").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK11", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK11", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK11").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK12", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK12", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK12").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK13", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK13", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK13").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK14", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK14", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK14").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK15", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK15", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK15").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK16", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK16", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK16").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK17", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK17", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK17").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK18", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK18", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK18").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK19", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK19", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK19").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK20", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK20", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK20").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK21", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK21", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK21").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK22", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK22", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK22").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK23", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK23", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK23").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK24", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK24", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK24").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK25", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK25", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK25").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK26", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK26", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK26").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK27", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK27", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK27").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK28", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK28", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK28").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK29", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK29", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK29").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK30", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK30", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("RMK30").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
             End If : AA = ""
             ' This is checked separately from the remark block. When that block ran, SCSTDLR is
@@ -202,11 +202,11 @@ Partial Module MfaBom
                 If Cat.Tables("TABLE1").Columns(y).Name = "SCSTDLR" Then AA = "HAVE"
             Next : If AA = "" Then
                 ' Three characters, the same width as in the new-table layout.
-                Cat.Tables.Item("TABLE1").Columns.Append("SCSTDLR", ADOX.DataTypeEnum.adVarWChar, 3)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "SCSTDLR", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 3, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("SCSTDLR").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
                 ' Added together with SCSTDLR, so the currency code and its rate are present or
                 ' absent as a pair.
-                Cat.Tables.Item("TABLE1").Columns.Append("DLRRATE", ADOX.DataTypeEnum.adDouble, 10)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "DLRRATE", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns("DRLRATE").Properties.Item("Jet OLEDB:Allow Zero Length").Value = True
             End If : AA = ""
             ' Closing the connection releases the database file, so other parts of the program can

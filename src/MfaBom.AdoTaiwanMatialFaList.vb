@@ -139,69 +139,69 @@ Partial Module MfaBom
             ' fail silently.
             If DD <> tbl.Columns.Count Then
                 ' The table name is written out here instead of using TblName, so both must change
-                ' together. Each remark column gets the same type and size as in the new table
-                ' definition above.
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK01", ADOX.DataTypeEnum.adVarWChar, 75)
+                ' together. Each remark column gets the same type, size and nullable attribute as
+                ' in the new table definition above.
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK01", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 ' A value of -1 turns on Jet's Allow Zero Length, so empty strings can be stored
                 ' in the added remark columns.
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK01").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK02", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK02", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK02").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK03", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK03", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK03").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK04", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK04", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK04").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK05", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK05", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK05").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK06", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK06", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK06").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK07", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK07", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK07").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK08", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK08", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK08").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK09", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK09", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK09").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK10", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK10", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK10").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK11", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK11", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK11").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK12", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK12", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK12").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK13", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK13", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK13").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK14", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK14", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK14").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK15", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK15", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK15").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK16", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK16", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK16").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK17", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK17", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK17").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK18", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK18", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK18").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK19", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK19", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK19").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK20", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK20", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK20").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK21", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK21", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK21").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK22", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK22", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK22").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK23", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK23", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK23").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK24", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK24", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK24").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK25", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK25", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK25").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK26", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK26", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK26").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK27", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK27", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK27").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK28", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK28", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK28").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK29", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK29", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK29").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables.Item("TABLE1").Columns.Append("RMK30", ADOX.DataTypeEnum.adVarWChar, 75)
+                Cat.Tables.Item("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK30", .Type = ADOX.DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
                 Cat.Tables.Item("TABLE1").Columns.Item("RMK30").Properties("Jet OLEDB:Allow Zero Length").Value = -1
             End If
             ' The same objects are released on both paths. The catalog connection is closed here,

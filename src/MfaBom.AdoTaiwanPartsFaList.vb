@@ -130,69 +130,69 @@ Partial Module MfaBom
             ' append and is passed over by Resume Next.
             If DD <> tbl.Columns.Count Then
                 ' The literal TABLE1 must stay the same as TblName set at the top.
-                Cat.Tables("TABLE1").Columns.Append("RMK01", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK01", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 ' A value of -1 turns the property on, so the column accepts empty strings as well
                 ' as Null.
                 Cat.Tables("TABLE1").Columns("RMK01").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK02", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK02", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK02").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK03", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK03", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK03").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK04", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK04", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK04").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK05", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK05", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK05").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK06", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK06", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK06").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK07", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK07", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK07").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK08", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK08", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK08").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK09", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK09", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK09").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK10", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK10", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK10").Properties("Jet OLEDB:Allow Zero Length").Value = -1
 
-                Cat.Tables("TABLE1").Columns.Append("RMK11", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK11", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK11").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK12", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK12", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK12").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK13", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK13", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK13").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK14", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK14", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK14").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK15", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK15", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK15").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK16", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK16", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK16").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK17", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK17", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK17").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK18", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK18", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK18").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK19", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK19", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK19").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK20", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK20", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK20").Properties("Jet OLEDB:Allow Zero Length").Value = -1
 
-                Cat.Tables("TABLE1").Columns.Append("RMK21", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK21", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK21").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK22", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK22", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK22").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK23", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK23", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK23").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK24", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK24", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK24").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK25", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK25", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK25").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK26", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK26", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK26").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK27", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK27", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK27").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK28", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK28", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK28").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK29", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK29", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK29").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("TABLE1").Columns.Append("RMK30", DataTypeEnum.adVarWChar, 75)
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "RMK30", .Type = DataTypeEnum.adVarWChar, .DefinedSize = 75, .Attributes = ColumnAttributesEnum.adColNullable})
                 Cat.Tables("TABLE1").Columns("RMK30").Properties("Jet OLEDB:Allow Zero Length").Value = -1
             End If
             ' The catalog and its connection are released on both paths so the file is not left

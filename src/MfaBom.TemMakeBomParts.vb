@@ -173,15 +173,10 @@ Partial Module MfaBom
                 End If
             Next
             If (FF1 <> "HAVE") Then
-                Cat.Tables("PARTSLIST").Columns.Append("MK01ACQ", ADOX.DataTypeEnum.adDouble, 10)
-                ' -1 is the True value for this Jet property.
-                Cat.Tables("PARTSLIST").Columns("MK01ACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("MK01STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("MK01STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("MK01ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("MK01ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("MK01CANINQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("MK01CANINQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "MK01ACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "MK01STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "MK01ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "MK01CANINQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
             End If
             FF1 = ""
             FF1 = ""
@@ -194,94 +189,50 @@ Partial Module MfaBom
             ' for each of M1 to M6 (2 + 6 × 7 = 44). A table that already has M0PACQ gets none of
             ' them, even if some later ones are missing.
             If (FF1 <> "HAVE") Then
-                Cat.Tables("PARTSLIST").Columns.Append("M0PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M0PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M0BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M0BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M1BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M1BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M2BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M2BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M3BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M3BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M4BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M4BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M5BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M5BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6MACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6MACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6STKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6STKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6ODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6ODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6LSTKQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6LSTKQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6LPHQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6LPHQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6PACQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6PACQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
-                Cat.Tables("PARTSLIST").Columns.Append("M6BEODRQ", ADOX.DataTypeEnum.adDouble, 10)
-                Cat.Tables("PARTSLIST").Columns("M6BEODRQ").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M0PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M0BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M1BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M2BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M3BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M4BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M5BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6MACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6STKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6ODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6LSTKQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6LPHQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6PACQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
+                Cat.Tables("PARTSLIST").Columns.Append(New ADOX.Column With {.Name = "M6BEODRQ", .Type = ADOX.DataTypeEnum.adDouble, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
             End If
             FF1 = ""
             FF1 = ""

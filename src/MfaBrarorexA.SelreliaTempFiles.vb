@@ -20,7 +20,7 @@ Partial Module MfaBrarorexA
         strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OFctyDir & "A000.MDB;"
         Cat = New ADOX.Catalog
         CatConn = New ADODB.Connection
-        Cat.ActiveConnection = "Provider=Microsoft.Jet.Oledb.4.0;data source=" & ProdTempDir & "TEMPLODRD.MDB;Jet OLEDB:Database Password=" & PSWD & ";" '...5
+        CatConn.Open("Provider=Microsoft.Jet.Oledb.4.0;data source=" & ProdTempDir & "TEMPLODRD.MDB;Jet OLEDB:Database Password=" & PSWD & ";") '...5
         Cat.ActiveConnection = CatConn
         'secondry table------------------------------------------------------------------------
         On Error Resume Next
@@ -143,10 +143,9 @@ Partial Module MfaBrarorexA
                 End If
             Next
             If AA <> "HAVE" Then
-                Cat.Tables("TABLE1").Columns.Append("MRPCLOSE", ADOX.DataTypeEnum.adDate, 10)
-                ' Older TABLE1s lack MRPCLOSE, so it is added here. The property value -1 turns on
-                ' "Jet OLEDB:Allow Zero Length" for the new column.
-                Cat.Tables("TABLE1").Columns("MRPCLOSE").Properties("Jet OLEDB:Allow Zero Length").Value = -1
+                ' Older TABLE1s lack MRPCLOSE, so it is added here, nullable like the columns of a
+                ' new table.
+                Cat.Tables("TABLE1").Columns.Append(New ADOX.Column With {.Name = "MRPCLOSE", .Type = ADOX.DataTypeEnum.adDate, .DefinedSize = 10, .Attributes = ADOX.ColumnAttributesEnum.adColNullable})
             End If
             ' AA is shared, so it is cleared here and the "HAVE" marker does not carry over to
             ' later checks.

@@ -58,6 +58,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -141,6 +142,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -223,6 +225,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -295,6 +298,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -373,6 +377,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -443,6 +448,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -521,6 +527,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR
@@ -591,6 +598,7 @@ Partial Public Class NetPath
                                 CloseDistFile()
                                 Close()
                                 EXPALL.Show()
+                                Exit Sub
                             End If
                         Else
                             CHODIR = CHODIR

@@ -16,7 +16,7 @@ Partial Public Class OldOrigin
     Public Sub PkInvChkQty()
 
         ' Only the four weight, volume and carton totals are reset here. The per-unit fields
-        ' Text40 to Text416 keep their current text and have quantities added to it, so each must
+        ' Text40 to Text417 keep their current text and have quantities added to it, so each must
         ' already hold a number, or CDbl fails.
         TTNW = 0    'Total NET WEIGHT    重量
         TTGW = 0    '總毛重
@@ -202,16 +202,12 @@ Partial Public Class OldOrigin
                     Text416.Text = CDbl(Text416.Text) + Rs1.Fields("Q").Value
                     Text446.Text = "NOS"
                 End If
-                ' ROLL, ROLLS, ROL and ROLS also match the block above that adds to Text44. So a
-                ' roll line adds to Text44 and also sets Text417 to 0 and clears Text447.
-                If Rs1.Fields("UNIT").Value = "ROLL" Or _
-                    Rs1.Fields("UNIT").Value = "ROLLS" Or _
-                    Rs1.Fields("UNIT").Value = "ROLLO" Or _
-                    Rs1.Fields("UNIT").Value = "ROLLOS" Or _
-                    Rs1.Fields("UNIT").Value = "ROL" Or _
-                    Rs1.Fields("UNIT").Value = "ROLS" Then
-                    Text417.Text = 0
-                    Text447.Text = ""
+                ' Only the ROLLO spellings are totaled here. Other roll codes are totaled in
+                ' Text44 by the ROLLS block above.
+                If Rs1.Fields("UNIT").Value = "ROLLO" Or _
+                    Rs1.Fields("UNIT").Value = "ROLLOS" Then
+                    Text417.Text = CDbl(Text417.Text) + Rs1.Fields("Q").Value
+                    Text447.Text = "ROLLO"
                 End If
                 ' Every non-remark path ends here. Without this MoveNext the loop would never
                 ' reach EOF.

@@ -267,11 +267,15 @@ Partial Public Class PkFromPi
     ''' </summary>
     Public Sub PkAmItemSeek()
         If TxtR1Show = "PKAM" Or TxtR1Show = "PKAD" Then
+            Dim hadRec As Boolean = Not (Rs1.BOF Or Rs1.EOF)
+            If hadRec Then PKREC = Rs1!ITMREC.Value
             Rs1.Requery()
             Rs1.Index = "ITMREC"
+            If hadRec Then Rs1.Seek(CDbl(PKREC))
 
-            ' EOF straight after Requery means there are no packing items. Otherwise the current
-            ' record's ITMREC is kept in PKREC for the later seeks.
+            ' Requery moves to the first record, so the chosen item is sought again by its
+            ' ITMREC. EOF here means there are no packing items or the chosen one is gone.
+            ' Otherwise the current record's ITMREC is kept in PKREC for the later seeks.
             If Rs1.EOF = True Then
                 MsgBox("NOT FOUND !!")
 

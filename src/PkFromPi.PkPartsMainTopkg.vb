@@ -33,10 +33,10 @@ Partial Public Class PkFromPi
         Next xzj
         If Para2 = "AD" Then
             ' QTYCHK is the number of cartons times the quantity per carton. Cartons 5 to 8 at
-            ' 12 each give (8 - 5 + 1) × 12 = 48. With no end carton the line is a single
-            ' carton, so QTYCHK is just the per-carton quantity. This runs after the loop
-            ' above, so all three boxes already hold numbers.
-            If Text11.Text <> 0 Then QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text Else QTYCHK = Text12.Text
+            ' 12 each give (8 - 5 + 1) × 12 = 48. With no end carton, or with only an end
+            ' carton, the line is a single carton, so QTYCHK is just the per-carton quantity.
+            ' This runs after the loop above, so all three boxes already hold numbers.
+            If Text11.Text <> 0 And Text10.Text <> 0 Then QTYCHK = (Text11.Text - Text10.Text + 1) * Text12.Text Else QTYCHK = Text12.Text
         End If
         ' Seek only works once Index is set. If no row matches, Rs5 ends at EOF and the field
         ' reads below raise an error. So RECN, plus MFA when the FCTY index is used, must name
@@ -263,8 +263,9 @@ Partial Public Class PkFromPi
                 Rs1.Fields("PK2").Value = Text11.Text
                 Rs1.Fields("S2").Value = "-"
                 Rs1.Fields("A1").Value = "@"
-                ' When only an end carton is given, PK1 repeats it.
-                If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                ' When only an end carton is given, PK1 and the start box repeat it, so the
+                ' line counts as one carton.
+                If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                 ' Cartons 1 to 10 at 24 each give CTN1 = 10 and Q = 240.
                 Rs1.Fields("Q").Value = (Text11.Text - Text10.Text + 1) * Text12.Text
                 Rs1.Fields("CTN1").Value = Text11.Text - Text10.Text + 1
@@ -605,7 +606,7 @@ Partial Public Class PkFromPi
                     Rs1.Fields("PK2").Value = Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                    If Text10.Text = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                     Rs1.Fields("CTN1").Value = Text11.Text - Text10.Text + 1
                     TTPKG += Text11.Text - Text10.Text + 1
                     If Para2 = "IN" Then

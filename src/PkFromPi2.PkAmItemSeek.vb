@@ -8,8 +8,12 @@ Partial Public Class PkFromPi2
     ''' </summary>
     Sub PkAmItemSeek()
         If TxtR1Show = "PKAM" Or TxtR1Show = "PKAD" Then
+            ' Requery moves to the first record, so the chosen item is sought again by its ITMREC.
+            Dim hadRec As Boolean = Not (Rs1.BOF Or Rs1.EOF)
+            If hadRec Then PKREC = Rs1.Fields("ITMREC").Value
             Rs1.Requery()
             Rs1.Index = "ITMREC"
+            If hadRec Then Rs1.Seek(CDbl(PKREC))
             If Rs1.EOF Then
                 MsgBox("Not FOUND !!")
                 Exit Sub

@@ -36,10 +36,10 @@ Partial Public Class PkFromPi2
 PKNext0:    TR% = TR% + 1
         Loop
         If Para2 = "AD" Then
-            If Text11.Text <> 0 Then
+            If Text11.Text <> 0 And Text10.Text <> 0 Then
                 ' Quantity for a carton range is (end - start + 1) * per-carton quantity. For
                 ' example, cartons 5 to 8 at 12 each give (8 - 5 + 1) * 12 = 48. With no end
-                ' carton it is the per-carton quantity alone.
+                ' carton, or only an end carton, it is the per-carton quantity alone.
                 QTYCHK = ((CDbl(Text11.Text) - CDbl(Text10.Text)) + 1) * CDbl(Text12.Text)
             Else
                 QTYCHK = Text12.Text
@@ -255,8 +255,9 @@ PKNext13:
                 Rs1.Fields("PK2").Value = Text11.Text
                 Rs1.Fields("S2").Value = "-"
                 Rs1.Fields("A1").Value = "@"
-                ' With only an end carton given, PK1 also takes the end number.
-                If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                ' With only an end carton given, PK1 and the start box also take the end number,
+                ' so the line counts as one carton.
+                If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                 ' CTN1 is the number of cartons and Q is CTN1 times SQ. For cartons 5 to 8 at 12
                 ' each, CTN1 = 4 and Q = 48. TTPKG grows by the same carton count.
                 Rs1.Fields("Q").Value = ((CDbl(Text11.Text) - CDbl(Text10.Text)) + 1) * CDbl(Text12.Text)
@@ -587,7 +588,7 @@ PKNext13:
                     Rs1.Fields("PK2").Value = Text11.Text
                     Rs1.Fields("S2").Value = "-"
                     Rs1.Fields("A1").Value = "@"
-                    If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text
+                    If CDbl(Text10.Text) = 0 Then Rs1.Fields("PK1").Value = Text11.Text : Text10.Text = Text11.Text
                     ' Carton counts follow the same rules as the packing line above. Here LASTPKG
                     ' changes only when a start carton is given.
                     Rs1.Fields("CTN1").Value = (CDbl(Text11.Text) - CDbl(Text10.Text)) + 1

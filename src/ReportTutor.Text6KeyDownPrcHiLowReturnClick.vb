@@ -33,9 +33,10 @@ Partial Public Class ReportTutor
             DD1 = Trim(TxtNbr0.Text)
             Rs8.Seek(Trim(Trim(TxtNbr0.Text)), ADODB.SeekEnum.adSeekFirstEQ)
             If Not Rs8.EOF Then
-                ' Every null field in the found record is written back as "" (wide text) or 0 (any
-                ' other type). Update saves this to the table. Later Trim and comparison calls
-                ' depend on it and would fail on DBNull.
+                ' Every null field in the found record is filled as "" (wide text) or 0 (any other
+                ' type) for the reads below only; CancelUpdate drops the fill, so the table keeps
+                ' its nulls. Later Trim and comparison calls depend on it and would fail on DBNull.
+                Dim Filled As Boolean = False
                 For i As Integer = 0 To Rs8.Fields.Count - 1
                     If IsDBNull(Rs8.Fields(i).Value) Then
                         If Rs8.Fields(i).Type = ADODB.DataTypeEnum.adVarWChar Then
@@ -43,7 +44,7 @@ Partial Public Class ReportTutor
                         Else
                             Rs8.Fields(i).Value = 0
                         End If
-                        Rs8.Update()
+                        Filled = True
                     End If
                 Next
                 If Not IsDBNull(Rs8.Fields("LENGTH").Value) Then
@@ -181,6 +182,7 @@ Partial Public Class ReportTutor
                 Text117.Text = MCFT
                 Text118.Text = MNW
                 Text119.Text = MGW
+                If Filled Then Rs8.CancelUpdate()
             End If
             ' The connection is closed only outside LOCAL and AZURE. RsOp8 = "N" marks the
             ' recordset as closed in both branches.

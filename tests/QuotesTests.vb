@@ -1140,4 +1140,36 @@ Public Class QuotesTests
             Assert.False(Visible("ExpMix"))
         End Using
     End Sub
+
+    ' The same lookup on the quotation screen (ExpPiQtStm): a second quotation's line for an item of factory F01.
+    <Fact>
+    Public Sub F68_QuotationPriceLookupOfAProductWithEmptyColumns_LeavesTheStoredProductUnchanged()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            QuotesTests.MakeQuotation(t, "Q001", "ACME", {New String() {"A-100", "100", "2.5", "RED WIDGET", "F01", "50"}})
+            t.Click(exp.CmdQtA0)
+            Dim f = t.Forms.ExpPiQtStm
+            f.Text30.Text = "Q002" : f.Text31.Text = "ACME"
+            t.Click(f.Cmd010)
+            f.Text32.Text = "USA" : f.Text37.Text = "30" : f.Text38.Text = "30"
+            t.Click(f.Cmd010)
+            f.TxtNbr0.Text = "A-100"
+            t.Key(f.TxtNbr0, Keys.PageDown)
+            Assert.Equal("F01", f.Text60.Text)
+            Dim mdb = ProSinMdl01.OFctyDir & "F01.MDB"
+            Dim rs = t.OpenTable(mdb, "TABLE1")
+            Do Until Trim(rs.Fields("NBR").Value) = "A-100"
+                rs.MoveNext()
+            Loop
+            rs.Fields("QDTE").Value = DBNull.Value
+            rs.Fields("QPRC").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            t.Click(f.CmdHiLowRtn)
+            Assert.Equal("50.0", f.Text114.Text)
+            Dim row = TestSupport.Rows(mdb, "SELECT QDTE, QPRC FROM TABLE1 WHERE NBR='A-100'").Single()
+            Assert.True(IsDBNull(row("QDTE")))
+            Assert.True(IsDBNull(row("QPRC")))
+        End Using
+    End Sub
 End Class

@@ -3,6 +3,7 @@
 Imports System.IO
 Imports System.Linq
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 Imports PELNEREX
 Imports PELNEREX.ProSinMdl01
 
@@ -785,6 +786,279 @@ Public Class TutorMfaTests
             Assert.Equal("材積2. CBM", rt.Text187.Text)
             ' Freight is quoted per CFT, so one CBM (35.315 CFT) costs 35.315 times as much.
             Assert.Equal(CDbl(ExpTableStru.MFRT) * ExpTableStru.CbmToCftRate, ExpTableStru.PiQtUseMfrt, 6)
+        End Using
+    End Sub
+
+    ' 修改資料 in the MEGA edition, the in-house number kept: with the measure box cleared and the retail price changed,
+    ' the save asks about the group as usual (Yes: the edited values) and stores the new price and a measure of 0
+    ' (the item added in the standard layout with a measure of 5).
+    <Fact>
+    Public Sub F52_MegaModifyWithTheMeasureBoxCleared_SavesThePriceAndMeasure0()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            MouseClick(ExpModule1.Cmd0(0))
+            ExpModule1.TxtNbr(0).Text = "P100"
+            t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+            ExpModule1.Text1(21).Text = "WIDGET"
+            ExpModule1.Text1(23).Text = "5"
+            ExpModule1.Text1(32).Text = "99"
+            t.Key(ExpModule1.Text1(21), Keys.PageDown)
+            CaseType = "MEGA"
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(t.Forms.FrmA000Stm.DGd1, 0)
+            ExpModule1.Text1(14).Text = ""
+            ExpModule1.Text1(31).Text = "150"
+            t.Answers.Enqueue("Y")
+            t.Key(ExpModule1.Text1(31), Keys.PageDown)
+            Dim got = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT MEA, RPRC FROM A000").Single()
+            Assert.Equal(0.0, CDbl(got("MEA")))
+            Assert.Equal(150.0, CDbl(got("RPRC")))
+        End Using
+    End Sub
+
+    ' The same in the standard layout (pack box cleared, retail price changed).
+    <Fact>
+    Public Sub F52_ModifyWithThePackBoxCleared_SavesThePriceAndPack0()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            MouseClick(ExpModule1.Cmd0(0))
+            ExpModule1.TxtNbr(0).Text = "P100"
+            t.Key(ExpModule1.TxtNbr(0), Keys.PageDown)
+            ExpModule1.Text1(21).Text = "WIDGET"
+            ExpModule1.Text1(25).Text = "12"
+            ExpModule1.Text1(32).Text = "99"
+            t.Key(ExpModule1.Text1(21), Keys.PageDown)
+            MouseClick(ExpModule1.Cmd0(1))
+            GridClick(t.Forms.FrmA000Stm.DGd1, 0)
+            ExpModule1.Text1(25).Text = ""
+            ExpModule1.Text1(32).Text = "150"
+            t.Answers.Enqueue("Y")
+            t.Key(ExpModule1.Text1(32), Keys.PageDown)
+            Dim got = TestSupport.Rows(ProdDir & "A000.MDB", "SELECT PACK, RPRC FROM A000").Single()
+            Assert.Equal(0.0, CDbl(got("PACK")))
+            Assert.Equal(150.0, CDbl(got("RPRC")))
+        End Using
+    End Sub
+
+    ' 修改資料 after the form was moved right: 下一頁 redraws the list with the grid at the form's own left edge.
+    <Fact>
+    Public Sub F53_ListRedrawnAfterTheFormMoved_KeepsTheGridAtTheFormsEdge()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            AddFinishedGood(t, "P100", "WIDGET", "99")
+            MouseClick(ExpModule1.Cmd0(1))
+            Dim frm = t.Forms.FrmA000Stm
+            frm.Left = 300
+            MouseClick(ExpModule1.Cmd1(1))
+            Assert.Equal(20, frm.DGd1.Left)
+        End Using
+    End Sub
+
+    ' 詞庫添修 (the parts-name list) opened after the form was moved right: its grid too sits at the form's own left
+    ' edge.
+    <Fact>
+    Public Sub F53_PartNameListAfterTheFormMoved_KeepsTheGridAtTheFormsEdge()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            t.Click(cmb.CmdMaStmA0)
+            Dim frm = t.Forms.FrmA000Stm
+            frm.Left = 300
+            MouseClick(ExpModule1.Cmd0(6))
+            Assert.Equal(20, frm.DGd1.Left)
+        End Using
+    End Sub
+
+    ' The temporary order-record file: SelreliaTempLodrcd makes TEMPLODRD.MDB and its TABLE1.
+    <Fact>
+    Public Sub F60_TempOrderRecordFile_IsMadeWithItsTable()
+        Using t As New TestSupport()
+            t.LoginCmb()
+            MfaBrarorexA.SelreliaTempLodrcd()
+            Dim rs = t.OpenTable(ProdTempDir & "TEMPLODRD.MDB", "TABLE1")
+            Assert.Equal(11, rs.Fields.Count)
+            rs.Close()
+        End Using
+    End Sub
+
+    ' One order MO001 of one material, entered from CMBALL as a user does.
+    Private Shared Sub OneLineOrderForPrint(ByVal t As TestSupport, ByVal cmb As CMBALL)
+        t.Click(cmb.CmdMaStmA3)
+        AddMaterial(t, "M001", "SCREW M3", "12.5")
+        MouseClick(ExpModule1.Cmd0(5))
+        AddOrder(t, cmb, "MO001", {({"M001", "100"})})
+        MouseClick(ExpModule1.CmdReturn(0))
+    End Sub
+
+    ' 印表: our company A000 (the print page's default) has a contact line too wide at 11 and at 10
+    ' points but not at 9: it is printed at 9, with the fax-to-e-mail gap as wide as the tel-to-fax gap.
+    <Fact>
+    Public Sub F55_ContactLineTooWideAt10Points_IsPrintedAt9WithEvenGaps()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            OneLineOrderForPrint(t, cmb)
+            t.Click(cmb.CmdMaPuA6)
+            Dim prt = t.Forms.FrmNoMrpMatOdrPrt
+            GridClick(prt.DGd1, 0)
+            MouseClick(FormControl(prt, "CmdPrtSend"))
+            MouseClick(FormControl(prt, "CmdToWord"))
+            Dim rs = t.OpenTable(LmfaDir & "CHPARTFA.MDB", "TABLE1")
+            rs.AddNew()
+            rs.Fields("CODE").Value = "A000"
+            rs.Fields("NAME").Value = "PELNEREX TRADING CO."
+            rs.Fields("ADD1").Value = "12 MINSHENG E. RD."
+            rs.Fields("ADD2").Value = "TAIPEI"
+            rs.Fields("TEL1").Value = "+886 (02) 2715-3000 EXT. 2345"
+            rs.Fields("FAX1").Value = "+886 (02) 2715-3001"
+            rs.Fields("EMAIL1").Value = "INTERNATIONAL.PURCHASING@PELNEREX.COM.TW"
+            rs.Update()
+            rs.Close()
+            t.Answers.Enqueue("OK")
+            MouseClick(ExpModule1.CmdDo)
+
+            Dim printed = File.ReadAllLines(Directory.GetFiles(t.DataDir, "PRINT*.txt").Single())
+            Dim item = Function(start As String) printed.Select(Function(l) Regex.Match(l, "^TEXT x=(\S+) .* size=(\S+) .* text=""" & Regex.Escape(start))).FirstOrDefault(Function(m) m.Success)
+            Dim tel = item("TEL: "), fax = item("FAX: "), mail = item("E-MAIL: ")
+            Assert.NotNull(tel)
+            Assert.Equal({"9", "9", "9"}, {tel.Groups(2).Value, fax.Groups(2).Value, mail.Groups(2).Value})
+            Dim g = DirectCast(prt.GetType().GetField("g", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(prt), Drawing.Graphics)
+            Dim f9 As New Drawing.Font("TIMES NEW ROMAN", 9)
+            Dim telW = g.MeasureString("TEL: +886 (02) 2715-3000 EXT. 2345", f9).Width * 15
+            Dim telFaxW = g.MeasureString("TEL: +886 (02) 2715-3000 EXT. 2345FAX: +886 (02) 2715-3001", f9).Width * 15
+            Dim gapBeforeFax = CDbl(fax.Groups(1).Value) - 567 - telW
+            Dim gapsBeforeMail = CDbl(mail.Groups(1).Value) - 567 - telFaxW
+            Assert.True(gapBeforeFax > 0)
+            Assert.InRange(gapsBeforeMail, 2 * gapBeforeFax - 1, 2 * gapBeforeFax + 1)
+        End Using
+    End Sub
+
+    ' 轉 EXCEL: the ten shipping-mark lines typed on the marks page each stand once in the header.
+    <Fact>
+    Public Sub F56_ExcelOrderHeader_HoldsEachShippingMarkLineOnce()
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            OneLineOrderForPrint(t, cmb)
+            t.Click(cmb.CmdMaPuA7)
+            Dim xl = t.Forms.FrmNoMrpMatOdrp
+            GridClick(xl.DGd1, 0)
+            MouseClick(FormControl(xl, "CmdPrtSend"))
+            For i As Integer = 2 To 11
+                ExpModule1.Text8(i).Text = "MARK LINE " & (i - 1)
+            Next
+            MouseClick(FormControl(xl, "CmdToWord"))
+            MouseClick(ExpModule1.CmdDo)
+
+            Dim cells As New List(Of String)
+            Using wb = NPOI.SS.UserModel.WorkbookFactory.Create(t.FilePath("C:\EXCEL-ODR\MO001\F001.XLSX"))
+                Dim sh = wb.GetSheetAt(0)
+                For r As Integer = 0 To sh.LastRowNum
+                    If sh.GetRow(r) Is Nothing Then Continue For
+                    For Each c In sh.GetRow(r).Cells
+                        cells.Add(c.ToString())
+                    Next
+                Next
+            End Using
+            For n As Integer = 1 To 10
+                Assert.Equal(1, cells.Where(Function(c) c = "MARK LINE " & n).Count())
+            Next
+        End Using
+    End Sub
+
+    ' The report tutorial's quotation line: the price lookup (CmdHiLowRtn) on a factory product whose date and number columns are empty
+    ' fills the boxes but leaves the stored product as it was.
+    <Fact>
+    Public Sub F68_PriceLookupOfAProductWithEmptyColumns_LeavesTheStoredProductUnchanged()
+        Using t As New TestSupport()
+            Dim exp = t.StartExp()
+            t.Click(exp.CmdBig)
+            t.Click(exp.CmdDoBig)
+            t.Click(exp.CmdRpt0)
+            Dim rt = t.Forms.ReportTutor
+            Dim nextLine As Control() = {rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd115, rt.CmdNextPage, rt.CmdHiLowRtn}
+            Dim steps As New List(Of Control) From {rt.CmdNextPage, rt.CmdNextStep, rt.CmdNextPage, rt.Cmd010, rt.CmdNextStep, rt.CmdNextPage,
+                rt.CmdSave, rt.CmdNextPage, rt.Cmd115, rt.CmdNextStep, rt.CmdNextStep, rt.CmdNextPage, rt.CmdHiLowRtn}
+            steps.AddRange(Enumerable.Repeat(Of Control)(rt.CmdNextStep, 6))
+            steps.AddRange(nextLine)
+            steps.AddRange(nextLine)
+            steps.AddRange({rt.CmdNextPage, rt.Cmd120, rt.CmdNextPage, rt.Cmd010, rt.CmdNextPage, rt.CmdSave, rt.CmdNextPage, rt.Cmd115,
+                rt.CmdNextPage})
+            For Each b In steps
+                MouseClick(b)
+            Next
+            ' The quotation's first line: factory AMPLE, product 07-0331-G1-0101, its quote date and price never set.
+            Assert.Equal("AMPLE", rt.Text60.Text)
+            Dim mdb = OFctyDir & "AMPLE.MDB"
+            Dim rs = t.OpenTable(mdb, "TABLE1")
+            Do Until Trim(rs.Fields("NBR").Value) = "07-0331-G1-0101"
+                rs.MoveNext()
+            Loop
+            rs.Fields("QDTE").Value = DBNull.Value
+            rs.Fields("QPRC").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            MouseClick(rt.CmdHiLowRtn)
+            Assert.Equal("100", rt.Text116.Text)
+            Dim row = TestSupport.Rows(mdb, "SELECT QDTE, QPRC FROM TABLE1 WHERE NBR='07-0331-G1-0101'").Single()
+            Assert.True(IsDBNull(row("QDTE")))
+            Assert.True(IsDBNull(row("QPRC")))
+        End Using
+    End Sub
+
+    ' 印表: supplier F001 is on file and the marks are typed on the marks page. The block is too wide
+    ' at 11 points; with long mark lines it fits at 10, with a long supplier line and no marks only
+    ' at 9. It is printed, its order-number and supplier rows at that size; so too after our own
+    ' contact line (A000, as in F55) was printed at 9.
+    <Theory>
+    <InlineData("CHIN YANG FASTENER CO., LTD.", "04-2359-1234", "04-2359-5678", "PELNEREX (DIAMOND)|KAOHSIUNG, TAIWAN|C/NO.: 1 - UP|MADE IN TAIWAN R.O.C", False, "10")>
+    <InlineData("CHIN YANG INDUSTRIAL CO., LTD.", "+886-4-2359-1234 EXT. 305", "+886-4-2359-5678", "", False, "9")>
+    <InlineData("CHIN YANG FASTENER CO., LTD.", "04-2359-1234", "04-2359-5678", "PELNEREX (DIAMOND)|KAOHSIUNG, TAIWAN|C/NO.: 1 - UP|MADE IN TAIWAN R.O.C", True, "10")>
+    Public Sub F55_OrderBlockTooWideAt11Points_IsPrintedSmaller(ByVal supplier As String, ByVal tel As String, ByVal fax As String, ByVal marks As String, ByVal ourContact As Boolean, ByVal size As String)
+        Using t As New TestSupport()
+            Dim cmb = t.LoginCmb()
+            OneLineOrderForPrint(t, cmb)
+            Dim rs = t.OpenTable(LmfaDir & "CHPARTFA.MDB", "TABLE1")
+            rs.AddNew()
+            rs.Fields("CODE").Value = "F001"
+            rs.Fields("NAME").Value = supplier
+            rs.Fields("ADD1").Value = "NO. 1250, SEC. 4, TAIWAN BLVD,"
+            rs.Fields("ADD2").Value = "XITUN DIST., TAICHUNG CITY"
+            rs.Fields("TEL1").Value = tel
+            rs.Fields("FAX1").Value = fax
+            rs.Fields("SCSTDLR").Value = "NT$"
+            rs.Update()
+            If ourContact Then
+                rs.AddNew()
+                rs.Fields("CODE").Value = "A000"
+                rs.Fields("NAME").Value = "PELNEREX TRADING CO."
+                rs.Fields("ADD1").Value = "12 MINSHENG E. RD."
+                rs.Fields("ADD2").Value = "TAIPEI"
+                rs.Fields("TEL1").Value = "+886 (02) 2715-3000 EXT. 2345"
+                rs.Fields("FAX1").Value = "+886 (02) 2715-3001"
+                rs.Fields("EMAIL1").Value = "INTERNATIONAL.PURCHASING@PELNEREX.COM.TW"
+                rs.Update()
+            End If
+            rs.Close()
+            t.Click(cmb.CmdMaPuA6)
+            Dim prt = t.Forms.FrmNoMrpMatOdrPrt
+            GridClick(prt.DGd1, 0)
+            MouseClick(FormControl(prt, "CmdPrtSend"))
+            Dim lines = marks.Split("|"c)
+            For i As Integer = 2 To 11
+                ExpModule1.Text8(i).Text = If(i - 2 < lines.Length, lines(i - 2), "")
+            Next
+            MouseClick(FormControl(prt, "CmdToWord"))
+            t.Answers.Enqueue("OK")
+            MouseClick(ExpModule1.CmdDo)
+
+            Dim printed = File.ReadAllLines(Directory.GetFiles(t.DataDir, "PRINT*.txt").Single())
+            Dim row = Function(text As String) printed.FirstOrDefault(Function(l) l.StartsWith("TEXT ") AndAlso l.Contains(" text=""" & text))
+            Dim order = row("訂單號碼:  MO001"), supplierRow = row("供應廠商:  " & supplier & " TEL:" & tel & " FAX:" & fax)
+            Assert.NotNull(order)
+            Assert.NotNull(supplierRow)
+            Assert.Contains(" size=" & size & " ", order)
+            Assert.Contains(" size=" & size & " ", supplierRow)
         End Using
     End Sub
 End Class
