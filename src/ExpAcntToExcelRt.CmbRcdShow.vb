@@ -8,6 +8,8 @@ Partial Public Class ExpAcntToExcelRt
     ''' </summary>
     Public Sub CmbRcdShow()
         ControlHide()
+        ' The old page's rows are cleared first so the new fifteen rows land at indexes 0 to 14.
+        DGd1.Rows.Clear()
         CmdReturn(0).Visible = True                                             '按鈕增加
         ' Vertical positions and heights scale by ScrRate, horizontal ones by ScrRate2, so the
         ' layout follows both screen ratios.
@@ -67,7 +69,7 @@ Partial Public Class ExpAcntToExcelRt
         DGd1.Width = Me.Width - 20
         ' The grid starts right under the button row.
         DGd1.Top = Cmd1(0).Top + Cmd1(0).Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Each row added below carries 17 values, filled into these columns in order.
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True
@@ -676,7 +678,7 @@ Partial Public Class ExpAcntToExcelRt
         DGd1.Width = Me.Width - 20
         ' The grid starts right at the bottom edge of the button row.
         DGd1.Top = Cmd1(0).Top + Cmd1(0).Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
 
         'First, we add columns (ALWAYS BEFORE the rows!!!)
         DGd1.ColumnCount = 17

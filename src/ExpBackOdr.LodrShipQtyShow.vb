@@ -75,7 +75,7 @@ Partial Public Class ExpBackOdr
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         DGd1.RowHeadersVisible = False
         ' Seventeen columns match the seventeen texts Txt0 to Txt16 copied into each row.
         DGd1.ColumnCount = 17

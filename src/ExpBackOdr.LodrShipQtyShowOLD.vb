@@ -11,6 +11,8 @@ Partial Public Class ExpBackOdr
     ''' </summary>
     Sub LodrShipQtyShowOLD()
         ControlHide()
+        ' Old rows are cleared so a new page replaces the previous one.
+        DGd1.Rows.Clear()
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 6000
         CmdReturn0.Left = ScrRate2 * 8500
@@ -65,7 +67,7 @@ Partial Public Class ExpBackOdr
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Columns 10 to 16 have empty headers but still receive the Txt10..Txt16 values.
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True

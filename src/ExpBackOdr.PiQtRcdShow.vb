@@ -83,7 +83,7 @@ Partial Public Class ExpBackOdr
         ' This places the grid directly under the button row. It depends on Cmd10 having been
         ' positioned above.
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
 
         ' Each row array below carries 17 values, one per column. Only columns 0 to 13 are named
         ' here, so columns 14 to 16 keep their default names.

@@ -134,7 +134,7 @@ Partial Public Class ExpBackOdr
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Seventeen columns, one for each text box from Txt0 to Txt16 that a row is copied from.
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True

@@ -528,33 +528,33 @@ Partial Public Class ExpMix
             End If
             ' CBCNBR takes the quotation's NBR, cut to 22 characters and trimmed like the other
             ' number columns.
-            ProSinMdl01.Rs1.Fields("CBCNBR").Value = Trim(Mid(ProSinMdl01.Rs4.Fields("NBR").Value, 1, 22))
+            ProSinMdl01.Rs1.Fields("CBCNBR").Value = Trim(Mid(ProSinMdl01.Rs4.Fields("NBR").Value & "", 1, 22))
 
             ' The quotation's DESP1 to DESP10 go into the invoice's DESE1 to DESE10, matched one
             ' to one by index.
-            ProSinMdl01.Rs1.Fields("DESE1").Value = Trim(ProSinMdl01.Rs4.Fields("DESP1").Value)
-            ProSinMdl01.Rs1.Fields("DESE2").Value = Trim(ProSinMdl01.Rs4.Fields("DESP2").Value)
-            ProSinMdl01.Rs1.Fields("DESE3").Value = Trim(ProSinMdl01.Rs4.Fields("DESP3").Value)
-            ProSinMdl01.Rs1.Fields("DESE4").Value = Trim(ProSinMdl01.Rs4.Fields("DESP4").Value)
-            ProSinMdl01.Rs1.Fields("DESE5").Value = Trim(ProSinMdl01.Rs4.Fields("DESP5").Value)
-            ProSinMdl01.Rs1.Fields("DESE6").Value = Trim(ProSinMdl01.Rs4.Fields("DESP6").Value)
-            ProSinMdl01.Rs1.Fields("DESE7").Value = Trim(ProSinMdl01.Rs4.Fields("DESP7").Value)
-            ProSinMdl01.Rs1.Fields("DESE8").Value = Trim(ProSinMdl01.Rs4.Fields("DESP8").Value)
-            ProSinMdl01.Rs1.Fields("DESE9").Value = Trim(ProSinMdl01.Rs4.Fields("DESP9").Value)
-            ProSinMdl01.Rs1.Fields("DESE10").Value = Trim(ProSinMdl01.Rs4.Fields("DESP10").Value)
+            ProSinMdl01.Rs1.Fields("DESE1").Value = Trim(ProSinMdl01.Rs4.Fields("DESP1").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE2").Value = Trim(ProSinMdl01.Rs4.Fields("DESP2").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE3").Value = Trim(ProSinMdl01.Rs4.Fields("DESP3").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE4").Value = Trim(ProSinMdl01.Rs4.Fields("DESP4").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE5").Value = Trim(ProSinMdl01.Rs4.Fields("DESP5").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE6").Value = Trim(ProSinMdl01.Rs4.Fields("DESP6").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE7").Value = Trim(ProSinMdl01.Rs4.Fields("DESP7").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE8").Value = Trim(ProSinMdl01.Rs4.Fields("DESP8").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE9").Value = Trim(ProSinMdl01.Rs4.Fields("DESP9").Value & "")
+            ProSinMdl01.Rs1.Fields("DESE10").Value = Trim(ProSinMdl01.Rs4.Fields("DESP10").Value & "")
 
             ' The quotation's DES1 to DES10 also go into DESC1 to DESC10. The same text therefore
             ' ends up in both DESn, copied in the loop, and DESCn.
-            ProSinMdl01.Rs1.Fields("DESC1").Value = Trim(ProSinMdl01.Rs4.Fields("DES1").Value)
-            ProSinMdl01.Rs1.Fields("DESC2").Value = Trim(ProSinMdl01.Rs4.Fields("DES2").Value)
-            ProSinMdl01.Rs1.Fields("DESC3").Value = Trim(ProSinMdl01.Rs4.Fields("DES3").Value)
-            ProSinMdl01.Rs1.Fields("DESC4").Value = Trim(ProSinMdl01.Rs4.Fields("DES4").Value)
-            ProSinMdl01.Rs1.Fields("DESC5").Value = Trim(ProSinMdl01.Rs4.Fields("DES5").Value)
-            ProSinMdl01.Rs1.Fields("DESC6").Value = Trim(ProSinMdl01.Rs4.Fields("DES6").Value)
-            ProSinMdl01.Rs1.Fields("DESC7").Value = Trim(ProSinMdl01.Rs4.Fields("DES7").Value)
-            ProSinMdl01.Rs1.Fields("DESC8").Value = Trim(ProSinMdl01.Rs4.Fields("DES8").Value)
-            ProSinMdl01.Rs1.Fields("DESC9").Value = Trim(ProSinMdl01.Rs4.Fields("DES9").Value)
-            ProSinMdl01.Rs1.Fields("DESC10").Value = Trim(ProSinMdl01.Rs4.Fields("DES10").Value)
+            ProSinMdl01.Rs1.Fields("DESC1").Value = Trim(ProSinMdl01.Rs4.Fields("DES1").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC2").Value = Trim(ProSinMdl01.Rs4.Fields("DES2").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC3").Value = Trim(ProSinMdl01.Rs4.Fields("DES3").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC4").Value = Trim(ProSinMdl01.Rs4.Fields("DES4").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC5").Value = Trim(ProSinMdl01.Rs4.Fields("DES5").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC6").Value = Trim(ProSinMdl01.Rs4.Fields("DES6").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC7").Value = Trim(ProSinMdl01.Rs4.Fields("DES7").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC8").Value = Trim(ProSinMdl01.Rs4.Fields("DES8").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC9").Value = Trim(ProSinMdl01.Rs4.Fields("DES9").Value & "")
+            ProSinMdl01.Rs1.Fields("DESC10").Value = Trim(ProSinMdl01.Rs4.Fields("DES10").Value & "")
             If Not IsDBNull(ProSinMdl01.Rs4.Fields("BRCN").Value) Then
                 ProSinMdl01.Rs1.Fields("BRCN").Value = ProSinMdl01.Rs4.Fields("BRCN").Value
             End If

@@ -571,33 +571,33 @@ Partial Public Class ExpMix
 
             ' CBCNBR takes the quotation's NBR, with the same 22-character cut as the other number
             ' columns.
-            Rs1.Fields("CBCNBR").Value = Trim(Mid(Rs4.Fields("NBR").Value, 1, 22))
+            Rs1.Fields("CBCNBR").Value = Trim(Mid(Rs4.Fields("NBR").Value & "", 1, 22))
 
             ' The quotation's DESP1 to DESP10 fill DESE1 to DESE10. The loop has already copied
             ' DESP1 to DESP10 into their same-named columns, so each text ends up in both places.
-            Rs1.Fields("DESE1").Value = Trim(Rs4.Fields("DESP1").Value)
-            Rs1.Fields("DESE2").Value = Trim(Rs4.Fields("DESP2").Value)
-            Rs1.Fields("DESE3").Value = Trim(Rs4.Fields("DESP3").Value)
-            Rs1.Fields("DESE4").Value = Trim(Rs4.Fields("DESP4").Value)
-            Rs1.Fields("DESE5").Value = Trim(Rs4.Fields("DESP5").Value)
-            Rs1.Fields("DESE6").Value = Trim(Rs4.Fields("DESP6").Value)
-            Rs1.Fields("DESE7").Value = Trim(Rs4.Fields("DESP7").Value)
-            Rs1.Fields("DESE8").Value = Trim(Rs4.Fields("DESP8").Value)
-            Rs1.Fields("DESE9").Value = Trim(Rs4.Fields("DESP9").Value)
-            Rs1.Fields("DESE10").Value = Trim(Rs4.Fields("DESP10").Value)
+            Rs1.Fields("DESE1").Value = Trim(Rs4.Fields("DESP1").Value & "")
+            Rs1.Fields("DESE2").Value = Trim(Rs4.Fields("DESP2").Value & "")
+            Rs1.Fields("DESE3").Value = Trim(Rs4.Fields("DESP3").Value & "")
+            Rs1.Fields("DESE4").Value = Trim(Rs4.Fields("DESP4").Value & "")
+            Rs1.Fields("DESE5").Value = Trim(Rs4.Fields("DESP5").Value & "")
+            Rs1.Fields("DESE6").Value = Trim(Rs4.Fields("DESP6").Value & "")
+            Rs1.Fields("DESE7").Value = Trim(Rs4.Fields("DESP7").Value & "")
+            Rs1.Fields("DESE8").Value = Trim(Rs4.Fields("DESP8").Value & "")
+            Rs1.Fields("DESE9").Value = Trim(Rs4.Fields("DESP9").Value & "")
+            Rs1.Fields("DESE10").Value = Trim(Rs4.Fields("DESP10").Value & "")
 
             ' DES1 to DES10 fill DESC1 to DESC10 in the same way, alongside the same-named copies
             ' made in the loop.
-            Rs1.Fields("DESC1").Value = Trim(Rs4.Fields("DES1").Value)
-            Rs1.Fields("DESC2").Value = Trim(Rs4.Fields("DES2").Value)
-            Rs1.Fields("DESC3").Value = Trim(Rs4.Fields("DES3").Value)
-            Rs1.Fields("DESC4").Value = Trim(Rs4.Fields("DES4").Value)
-            Rs1.Fields("DESC5").Value = Trim(Rs4.Fields("DES5").Value)
-            Rs1.Fields("DESC6").Value = Trim(Rs4.Fields("DES6").Value)
-            Rs1.Fields("DESC7").Value = Trim(Rs4.Fields("DES7").Value)
-            Rs1.Fields("DESC8").Value = Trim(Rs4.Fields("DES8").Value)
-            Rs1.Fields("DESC9").Value = Trim(Rs4.Fields("DES9").Value)
-            Rs1.Fields("DESC10").Value = Trim(Rs4.Fields("DES10").Value)
+            Rs1.Fields("DESC1").Value = Trim(Rs4.Fields("DES1").Value & "")
+            Rs1.Fields("DESC2").Value = Trim(Rs4.Fields("DES2").Value & "")
+            Rs1.Fields("DESC3").Value = Trim(Rs4.Fields("DES3").Value & "")
+            Rs1.Fields("DESC4").Value = Trim(Rs4.Fields("DES4").Value & "")
+            Rs1.Fields("DESC5").Value = Trim(Rs4.Fields("DES5").Value & "")
+            Rs1.Fields("DESC6").Value = Trim(Rs4.Fields("DES6").Value & "")
+            Rs1.Fields("DESC7").Value = Trim(Rs4.Fields("DES7").Value & "")
+            Rs1.Fields("DESC8").Value = Trim(Rs4.Fields("DES8").Value & "")
+            Rs1.Fields("DESC9").Value = Trim(Rs4.Fields("DES9").Value & "")
+            Rs1.Fields("DESC10").Value = Trim(Rs4.Fields("DES10").Value & "")
 
             ' BRCN, BTL1 and BTL2 were skipped by the loop for QTTOPI and are copied here
             ' unchanged.

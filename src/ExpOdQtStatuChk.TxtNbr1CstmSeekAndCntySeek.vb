@@ -231,7 +231,7 @@ Partial Public Class ExpOdQtStatuChk
         '----FUCTY-NBR & FUCTY CUST--
         If HaveFind = "N" Then
             Rs1.Requery
-            Rs1.Index = "FCTYNBRCSTM"
+            Rs1.Index = "FCTYNBRCNTY"
             Rs1.Seek(New Object() {Trim(TxtNbr1.Text), Trim(TxtCnty.Text)}, SeekEnum.adSeekFirstEQ)
             If Not Rs1.EOF Then
                 PageBeginItem = Rs1.Fields(IndexField).Value

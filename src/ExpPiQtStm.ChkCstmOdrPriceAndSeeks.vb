@@ -113,7 +113,7 @@ Partial Public Class ExpPiQtStm
         LblNbr1.Visible = True
         LblNbr1.AutoSize = True
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 0
+        LblNbr1.Left = ScrRate2 * 0
         LblNbr1.Height = ScrRate * 300
         ' The label is 6500 wide and the input box starts at 6500, so the box sits just after the
         ' label. For example, with ScrRate2 = 0.1 both values are 650.
@@ -122,7 +122,7 @@ Partial Public Class ExpPiQtStm
         '--------------------------
         TxtNbr4.Visible = True
         TxtNbr4.Top = ScrRate * 300
-        TxtNbr4.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr4.Left = ScrRate2 * 6500
         TxtNbr4.Height = ScrRate * 300
         TxtNbr4.Width = ScrRate2 * 2000
         TxtNbr4.Text = ""
@@ -139,7 +139,7 @@ Partial Public Class ExpPiQtStm
         ' This setting stays on LblNbr1, and RcrdItemSeek does not reset it.
         LblNbr1.RightToLeft = System.Windows.Forms.RightToLeft.Yes
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 0
+        LblNbr1.Left = ScrRate2 * 0
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         ' Insert mode takes precedence, so ItmOrCsRec is checked only when Para2 is not "IN".
@@ -155,7 +155,7 @@ Partial Public Class ExpPiQtStm
         '--------------------------
         TxtNbr5.Visible = True
         TxtNbr5.Top = ScrRate * 300
-        TxtNbr5.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr5.Left = ScrRate2 * 6500
         TxtNbr5.Height = ScrRate * 300
         TxtNbr5.Width = ScrRate2 * 2000
         TxtNbr5.Text = ""

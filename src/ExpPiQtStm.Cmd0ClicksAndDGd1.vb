@@ -288,8 +288,8 @@ Partial Public Class ExpPiQtStm
     Private Sub Cmd07_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd07.Click
         Label30.Visible = True
         ' Horizontal values scale by ScrRate2 and vertical ones by ScrRate; with ScrRate2 = 1,
-        ' Text80 starts at Me.Left + 2050, right after its label.
-        Label30.Left = Me.Left + (ScrRate2 * 1250)
+        ' Text80 starts at 2050, right after its label.
+        Label30.Left = (ScrRate2 * 1250)
         Label30.Top = ScrRate * 100
         Label30.Height = ScrRate * 300
         Label30.Width = ScrRate2 * 800
@@ -303,7 +303,7 @@ Partial Public Class ExpPiQtStm
         Text80.Text = ""
 
         Label31.Visible = True
-        Label31.Left = Me.Left + (ScrRate2 * 4000)
+        Label31.Left = (ScrRate2 * 4000)
         Label31.Top = ScrRate * 100
         Label31.Height = ScrRate * 300
         Label31.Width = ScrRate2 * 800
@@ -317,7 +317,7 @@ Partial Public Class ExpPiQtStm
         Text81.Text = ""
 
         Label32.Visible = True
-        Label32.Left = Me.Left + (ScrRate2 * 7000)
+        Label32.Left = (ScrRate2 * 7000)
         Label32.Top = ScrRate * 50
         Label32.Height = ScrRate * 500
         Label32.Width = ScrRate2 * 1800

@@ -17,8 +17,8 @@ Partial Public Class ExpPiQtStm
             Controls("Cmd1" & L).Visible = True
             Controls("Cmd1" & L).Top = 0 * ProSinMdl01.ScrRate
             ' Buttons sit side by side, 2400 scaled units apart. Cmd12 (L = 2) starts 4800 ×
-            ' ScrRate2 from Left.
-            Controls("Cmd1" & L).Left = Left + 0 * ProSinMdl01.ScrRate2 + L * ProSinMdl01.ScrRate2 * 2400
+            ' ScrRate2 from the form's left edge.
+            Controls("Cmd1" & L).Left = 0 * ProSinMdl01.ScrRate2 + L * ProSinMdl01.ScrRate2 * 2400
             Controls("Cmd1" & L).Height = 400 * ProSinMdl01.ScrRate
             Controls("Cmd1" & L).Width = 2400 * ProSinMdl01.ScrRate2
         Next L
@@ -29,7 +29,7 @@ Partial Public Class ExpPiQtStm
         DGd1.Height = 4050 * ProSinMdl01.ScrRate
         DGd1.Width = Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Left + 20
+        DGd1.Left = 20
         ' Seventeen columns match the seventeen values in each row array. Only the first thirteen
         ' get names here.
         DGd1.ColumnCount = 17
@@ -354,7 +354,7 @@ Partial Public Class ExpPiQtStm
        DGd1.Rows.Item(14)
         dgrRow15.Height = DGd1.Height / 16
         DGd1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
-        Label111.Visible = True : Label111.Top = DGd1.Bottom + 300 * ProSinMdl01.ScrRate : Label111.Left = Left + 200 * ProSinMdl01.ScrRate2 : Label111.Height = 300 * ProSinMdl01.ScrRate : Label111.Width = 5500 * ProSinMdl01.ScrRate2
+        Label111.Visible = True : Label111.Top = DGd1.Bottom + 300 * ProSinMdl01.ScrRate : Label111.Left = 200 * ProSinMdl01.ScrRate2 : Label111.Height = 300 * ProSinMdl01.ScrRate : Label111.Width = 5500 * ProSinMdl01.ScrRate2
         Label111.Text = "訂單記錄已調出如上, 你可於右邊的報價欄更改價錢 !!" : Text111.Visible = True : Text111.Top = Label111.Top : Text111.Left = Label111.Left + Label111.Width : Text111.Height = Label111.Height : Text111.Width = 1100 * ProSinMdl01.ScrRate2
         ' The price entry is limited to ten characters.
         Text111.MaxLength = 10

@@ -135,7 +135,7 @@ L0:
             ' Vertical sizes scale by ScrRate and horizontal ones by ScrRate2. With ScrRate 1 the
             ' rows sit at 100, 400, 700 and 1000, and the totals row below at 1300.
             Me.Controls("LblExp" & J).Top = ScrRate * 100 + ScrRate * 300 * J
-            Me.Controls("LblExp" & J).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & J).Left = ScrRate2 * 500
             Me.Controls("LblExp" & J).Height = ScrRate * 300
             Me.Controls("LblExp" & J).Width = ScrRate2 * 8500
         Next J
@@ -145,43 +145,43 @@ L0:
         LblExp3.Text = " "
         Label1101.Visible = True
         Label1101.Top = LblExp3.Top + ScrRate * 300
-        Label1101.Left = Me.Left + ScrRate2 * 500
+        Label1101.Left = ScrRate2 * 500
         Label1101.Height = ScrRate * 300
         Label1101.Width = ScrRate2 * 2700
         Label1102.Visible = True
         Label1102.Top = LblExp3.Top + ScrRate * 300
-        Label1102.Left = Me.Left + ScrRate2 * 3200
+        Label1102.Left = ScrRate2 * 3200
         Label1102.Height = ScrRate * 300
         Label1102.Width = ScrRate2 * 2700
         Label1107.Visible = True
         Label1107.Top = LblExp3.Top + ScrRate * 300
-        Label1107.Left = Me.Left + ScrRate2 * 5900
+        Label1107.Left = ScrRate2 * 5900
         Label1107.Height = ScrRate * 300
         Label1107.Width = ScrRate2 * 2700
         Label1100.Visible = True
         Label1100.Top = Label1101.Top + ScrRate * 600
-        Label1100.Left = Me.Left + ScrRate2 * 4000
+        Label1100.Left = ScrRate2 * 4000
         Label1100.Height = ScrRate * 300
         Label1100.Width = ScrRate2 * 3000
         Label1100.Text = "最後輸入的資料編號"
         Label1103.Visible = True
         Label1103.Top = Label1101.Top + ScrRate * 900
-        Label1103.Left = Me.Left + ScrRate2 * 500
+        Label1103.Left = ScrRate2 * 500
         Label1103.Height = ScrRate * 300
         Label1103.Width = ScrRate2 * 2150
         Label1104.Visible = True
         Label1104.Top = Label1101.Top + ScrRate * 900
-        Label1104.Left = Me.Left + ScrRate2 * 2650
+        Label1104.Left = ScrRate2 * 2650
         Label1104.Height = ScrRate * 300
         Label1104.Width = ScrRate2 * 2150
         Label1105.Visible = True
         Label1105.Top = Label1101.Top + ScrRate * 900
-        Label1105.Left = Me.Left + ScrRate2 * 4800
+        Label1105.Left = ScrRate2 * 4800
         Label1105.Height = ScrRate * 300
         Label1105.Width = ScrRate2 * 2150
         Label1106.Visible = True
         Label1106.Top = Label1101.Top + ScrRate * 900
-        Label1106.Left = Me.Left + ScrRate2 * 6950
+        Label1106.Left = ScrRate2 * 6950
         Label1106.Height = ScrRate * 300
         Label1106.Width = ScrRate2 * 2150
         Label1101.Text = "目前總金額: " & MQDLR & Format(MAMT, "##,###,##0.00")
@@ -216,7 +216,7 @@ L0:
             Me.Controls("LblNbr" & J).Visible = True
             Me.Controls("LblNbr" & J).AutoSize = True
             Me.Controls("LblNbr" & J).Top = ScrRate * 4000 + ScrRate * J * 300
-            Me.Controls("LblNbr" & J).Left = Me.Left + ScrRate2 * 1300
+            Me.Controls("LblNbr" & J).Left = ScrRate2 * 1300
             Me.Controls("LblNbr" & J).Height = ScrRate * 300
             Me.Controls("LblNbr" & J).Width = ScrRate2 * 3000
             Me.Controls("TxtNbr" & J).Visible = True
@@ -247,13 +247,13 @@ L0:
             CmdReturn0.Visible = True
         End If
         CmdReturn0.Top = ScrRate * 100
-        CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "回主畫面"
         Cmd115.Visible = True
         Cmd115.Top = LblNbr0.Top + ScrRate * 800
-        Cmd115.Left = Me.Left + ScrRate2 * 7500
+        Cmd115.Left = ScrRate2 * 7500
         Cmd115.Height = ScrRate * 400
         Cmd115.Width = ScrRate2 * 2000
         Cmd115.ForeColor = Color.Red
@@ -272,7 +272,7 @@ L0:
         If Para = "ODAM" Or Para = "QTAM" Then                   '修訂時不可以回頭執行工廠編號
             CmdReturn1.Visible = True
             CmdReturn1.Top = LblNbr0.Top
-            CmdReturn1.Left = Me.Left + ScrRate2 * 7500
+            CmdReturn1.Left = ScrRate2 * 7500
             CmdReturn1.Height = ScrRate * 500
             CmdReturn1.Width = ScrRate2 * 2000
             CmdReturn1.Text = "點此按鈕返回修改模式"

@@ -29,7 +29,7 @@ Partial Public Class ExpPiQtStm
         For K As Integer = 0 To 3 'command button Click index 0~3
             Me.Controls("Cmd1" & K).Visible = True
             Me.Controls("Cmd1" & K).Top = ScrRate * 0
-            Me.Controls("Cmd1" & K).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * K * 2400
+            Me.Controls("Cmd1" & K).Left = ScrRate2 * 0 + ScrRate2 * K * 2400
             Me.Controls("Cmd1" & K).Height = ScrRate * 400
             Me.Controls("Cmd1" & K).Width = ScrRate2 * 2400
         Next K
@@ -43,7 +43,7 @@ Partial Public Class ExpPiQtStm
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
 
         ' Seventeen columns take the seventeen values Txt0 to Txt16 in each row array, in that
         ' order.
@@ -377,7 +377,7 @@ Partial Public Class ExpPiQtStm
 
         Label111.Visible = True
         Label111.Top = DGd1.Bottom + ScrRate * 300
-        Label111.Left = Me.Left + ScrRate2 * 300
+        Label111.Left = ScrRate2 * 300
         Label111.Height = ScrRate * 300
         Label111.Width = ScrRate2 * 5500
         Label111.Text = "報價記錄已調出如上, 你可於右邊的報價欄更改價錢 !!"

@@ -71,7 +71,7 @@ Partial Public Class ExpPiQtStm
                         Rs2None = ""
                         CmdEnd.Visible = True
                         CmdEnd.Top = ScrRate * 3500
-                        CmdEnd.Left = Me.Left + ScrRate2 * 1000
+                        CmdEnd.Left = ScrRate2 * 1000
                         CmdEnd.Height = ScrRate * 600
                         CmdEnd.Width = ScrRate2 * 7600
                         CmdEnd.Text = "目前系統中沒有一份 P/I, 無 P/I 可修改 !!! 請點此結束 !!"
@@ -101,7 +101,7 @@ Partial Public Class ExpPiQtStm
                         Rs2None = ""
                         CmdEnd.Visible = True
                         CmdEnd.Top = ScrRate * 3500
-                        CmdEnd.Left = Me.Left + ScrRate2 * 1000
+                        CmdEnd.Left = ScrRate2 * 1000
                         CmdEnd.Height = ScrRate * 600
                         CmdEnd.Width = ScrRate2 * 7600
                         CmdEnd.Text = "目前系統中沒有一份 報價單, 無 報價單 可修改 !!! 請點此結束 !!"
@@ -154,14 +154,14 @@ Partial Public Class ExpPiQtStm
         For Kj = 0 To 12
             If Kj <= 10 Then
                 Me.Controls("LblExp" & Kj).Visible = True
-                Me.Controls("LblExp" & Kj).Left = Me.Left + ScrRate2 * 100
+                Me.Controls("LblExp" & Kj).Left = ScrRate2 * 100
                 Me.Controls("LblExp" & Kj).Top = ScrRate * 100 + ScrRate * Kj * 300
                 Me.Controls("LblExp" & Kj).Height = ScrRate * 300
                 Me.Controls("LblExp" & Kj).Width = ScrRate2 * 9400
             End If
             If Kj > 10 Then
                 Me.Controls("LblExp" & Kj).Visible = True
-                Me.Controls("LblExp" & Kj).Left = Me.Left + ScrRate2 * 500
+                Me.Controls("LblExp" & Kj).Left = ScrRate2 * 500
                 Me.Controls("LblExp" & Kj).Top = ScrRate * 500 + ScrRate * Kj * 300
                 Me.Controls("LblExp" & Kj).Height = ScrRate * 300
                 Me.Controls("LblExp" & Kj).Width = ScrRate2 * 1000
@@ -187,7 +187,7 @@ Partial Public Class ExpPiQtStm
         ' CmdEnd and Cmd010 share one row under Text31, each 4800 wide, at left offsets 0 and
         ' 4800.
         CmdEnd.Top = Text31.Top + ScrRate * 600
-        CmdEnd.Left = Me.Left + ScrRate2 * 0
+        CmdEnd.Left = ScrRate2 * 0
         CmdEnd.Width = ScrRate2 * 4800
         CmdEnd.Height = ScrRate * 400
         CmdEnd.Text = "如不要做就請點此返回主畫面 !!"
@@ -195,7 +195,7 @@ Partial Public Class ExpPiQtStm
         Cmd010.ForeColor = Color.Red
         Cmd010.Font = New Font("細明體", CSng(FontRate * 9), FontStyle.Bold)
         Cmd010.Top = Text31.Top + ScrRate * 600
-        Cmd010.Left = Me.Left + ScrRate2 * 4800
+        Cmd010.Left = ScrRate2 * 4800
         Cmd010.Width = ScrRate2 * 4800
         Cmd010.Height = ScrRate * 400
         Cmd010.Text = "請按 PageDown 鍵 或點此按紐 !!"

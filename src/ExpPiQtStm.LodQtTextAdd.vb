@@ -17,7 +17,7 @@ Partial Public Class ExpPiQtStm
             Me.Controls("LblExp" & j).Visible = True
             ' The two message lines stack 250 units apart from the top.
             Me.Controls("LblExp" & j).Top = ScrRate * 0 + ScrRate * j * 250 '第一個 LABLE
-            Me.Controls("LblExp" & j).Left = Me.Left + ScrRate2 * 0
+            Me.Controls("LblExp" & j).Left = ScrRate2 * 0
             Me.Controls("LblExp" & j).Height = ScrRate * 250
             Me.Controls("LblExp" & j).Width = ScrRate2 * 8000
         Next j
@@ -37,7 +37,7 @@ Partial Public Class ExpPiQtStm
         End If
         Cmd120.Visible = True
         Cmd120.Top = 0
-        Cmd120.Left = Me.Left + ScrRate2 * 8000
+        Cmd120.Left = ScrRate2 * 8000
         Cmd120.Height = ScrRate * 400
         Cmd120.Width = ScrRate2 * 1500
         Cmd120.ForeColor = Color.Red
@@ -164,12 +164,12 @@ Partial Public Class ExpPiQtStm
             If j < 20 Then
                 Me.Controls("Label1" & j).Visible = True
                 Me.Controls("Label1" & j).Height = ScrRate * 277
-                Me.Controls("Label1" & j).Left = Me.Left + ScrRate2 * 50
+                Me.Controls("Label1" & j).Left = ScrRate2 * 50
                 Me.Controls("Label1" & j).Top = LblExp1.Top + ScrRate * (100 + j * 277) '8
                 Me.Controls("Label1" & j).Width = ScrRate2 * 850
                 Me.Controls("Text1" & j).Visible = True
                 Me.Controls("Text1" & j).Height = ScrRate * 277
-                Me.Controls("Text1" & j).Left = Me.Left + ScrRate2 * 910
+                Me.Controls("Text1" & j).Left = ScrRate2 * 910
                 Me.Controls("Text1" & j).Top = LblExp1.Top + ScrRate * (100 + j * 277)
                 Me.Controls("Text1" & j).Width = ScrRate2 * MaxLen * 120
                 ' Because + binds tighter than &, this names Text1 followed by j + 70, so j = 0
@@ -290,7 +290,7 @@ Partial Public Class ExpPiQtStm
         Text189.Text = "此欄位請輸數字"
         Label140.Visible = True
         Label140.Height = ScrRate * 277
-        Label140.Left = Me.Left + ScrRate2 * 4850
+        Label140.Left = ScrRate2 * 4850
         Label140.Top = Label139.Top + ScrRate * 277
         ' ELLEVAN needs a wider caption and a longer customer sequence number of 15 characters,
         ' against 8 for the others.
@@ -299,7 +299,7 @@ Partial Public Class ExpPiQtStm
         Text140.Visible = True
         If CaseType = "ELLEVAN" Then Text140.MaxLength = 15 Else Text140.MaxLength = 8
         Text140.Height = ScrRate * 277
-        Text140.Left = Me.Left + ScrRate2 * 5710
+        Text140.Left = ScrRate2 * 5710
         Text140.Top = Label140.Top
         ' The width follows the MaxLength just chosen: 8 characters gives ScrRate2 * 960 + 30, and
         ' 15 gives ScrRate2 * 1800 + 30. CmdJalrinex is placed after Text140, so Text140 must be sized
@@ -315,7 +315,7 @@ Partial Public Class ExpPiQtStm
         End If
         Label141.Visible = True
         Label141.Height = ScrRate * 277
-        Label141.Left = Me.Left + ScrRate2 * 50
+        Label141.Left = ScrRate2 * 50
         Label141.Top = Label119.Top + ScrRate * 277
         Label141.Width = ScrRate2 * 850
         If CaseType = "HKS" Then
@@ -333,7 +333,7 @@ Partial Public Class ExpPiQtStm
         End If
         Text141.Visible = True
         Text141.Height = ScrRate * 277
-        Text141.Left = Me.Left + ScrRate2 * 910
+        Text141.Left = ScrRate2 * 910
         Text141.Top = Text119.Top + ScrRate * 277
         Text141.Width = ScrRate2 * 3890
         ' "TextBox1" is taken as an empty field, so it is never kept as data.
@@ -350,7 +350,7 @@ Partial Public Class ExpPiQtStm
         End If
         Label142.Visible = True
         Label142.Height = ScrRate * 277
-        Label142.Left = Me.Left + ScrRate2 * 50
+        Label142.Left = ScrRate2 * 50
         Label142.Top = Label141.Top + ScrRate * 277
         Label142.Width = ScrRate2 * 850
         ' RT and VELNETRO use this row for a 22-character barcode. Other case types use it for a
@@ -364,7 +364,7 @@ Partial Public Class ExpPiQtStm
         End If
         Text142.Visible = True
         Text142.Height = ScrRate * 277
-        Text142.Left = Me.Left + ScrRate2 * 910
+        Text142.Left = ScrRate2 * 910
         Text142.Top = Text141.Top + ScrRate * 277
         Text142.Width = ScrRate2 * 3890
         If Trim(Text142.Text) = "TextBox1" Then
@@ -372,13 +372,13 @@ Partial Public Class ExpPiQtStm
         End If
         Label143.Visible = True
         Label143.Height = ScrRate * 277
-        Label143.Left = Me.Left + ScrRate2 * 4850
+        Label143.Left = ScrRate2 * 4850
         Label143.Top = Label140.Top + ScrRate * 277
         Label143.Width = ScrRate2 * 850
         Label143.Text = "客戶特註"
         Text143.Visible = True
         Text143.Height = ScrRate * 277
-        Text143.Left = Me.Left + ScrRate2 * 5710
+        Text143.Left = ScrRate2 * 5710
         Text143.Top = Label143.Top
         Text143.Width = ScrRate2 * 3890
         If Trim(Text143.Text) = "TextBox1" Then Text143.Text = ""
@@ -409,7 +409,7 @@ Partial Public Class ExpPiQtStm
             CmdJalrinex.Text = " "
         End If
         ChkToDbs.Visible = True
-        ChkToDbs.Left = Me.Left + ScrRate2 * 3600
+        ChkToDbs.Left = ScrRate2 * 3600
         ChkToDbs.Top = Text142.Top + ScrRate * 300
         ChkToDbs.Width = ScrRate2 * 1800
         ChkToDbs.Height = ScrRate * 400
@@ -434,7 +434,7 @@ Partial Public Class ExpPiQtStm
             ChkToDbs.Enabled = False
         End If
         ChkToDes.Visible = True
-        ChkToDes.Left = Me.Left + ScrRate2 * 5400
+        ChkToDes.Left = ScrRate2 * 5400
         ChkToDes.Top = Text142.Top + ScrRate * 300
         ChkToDes.Width = ScrRate2 * 1800
         ChkToDes.Height = ScrRate * 400
@@ -462,21 +462,21 @@ Partial Public Class ExpPiQtStm
             ChkToDes.Enabled = False
         End If
         CmdPict.Visible = True
-        CmdPict.Left = Me.Left + ScrRate2 * 7200
+        CmdPict.Left = ScrRate2 * 7200
         CmdPict.Top = Text142.Top + ScrRate * 300
         CmdPict.Width = ScrRate2 * 900
         CmdPict.Height = ScrRate * 400
         CmdPict.Text = "圖片"
         If CaseType = "HKS" Then
             Cmd08.Visible = True
-            Cmd08.Left = Me.Left + ScrRate2 * 8100
+            Cmd08.Left = ScrRate2 * 8100
             Cmd08.Top = Text142.Top + ScrRate * 300
             Cmd08.Width = ScrRate2 * 1500
             Cmd08.Height = ScrRate * 400
             Cmd08.Text = "查詢工作底稿"
         Else
             CmdHelp.Visible = True
-            CmdHelp.Left = Me.Left + ScrRate2 * 8100
+            CmdHelp.Left = ScrRate2 * 8100
             CmdHelp.Top = Text142.Top + ScrRate * 300
             CmdHelp.Width = ScrRate2 * 1500
             CmdHelp.Height = ScrRate * 400
@@ -485,7 +485,7 @@ Partial Public Class ExpPiQtStm
         For es As Integer = 0 To 1
             Me.Controls("CmdOdQtSt" & es).Visible = True
             Me.Controls("CmdOdQtSt" & es).Top = Text142.Top + ScrRate * 300
-            Me.Controls("CmdOdQtSt" & es).Left = Me.Left + ScrRate2 * es * 1800
+            Me.Controls("CmdOdQtSt" & es).Left = ScrRate2 * es * 1800
             Me.Controls("CmdOdQtSt" & es).Height = ScrRate * 400
             Me.Controls("CmdOdQtSt" & es).Width = ScrRate2 * 1800
         Next

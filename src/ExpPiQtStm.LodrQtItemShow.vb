@@ -33,7 +33,7 @@ Partial Public Class ExpPiQtStm
         Me.Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 5700
-        CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "結束"
@@ -54,7 +54,7 @@ Partial Public Class ExpPiQtStm
         For Ctr = 0 To 3
             Me.Controls("LblExp" & Ctr).Visible = True
             Me.Controls("LblExp" & Ctr).Top = ScrRate * 5700 + ScrRate * 250 * Ctr
-            Me.Controls("LblExp" & Ctr).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & Ctr).Left = ScrRate2 * 500
             Me.Controls("LblExp" & Ctr).Height = ScrRate * 250
             Me.Controls("LblExp" & Ctr).Width = ScrRate2 * 8500
         Next
@@ -69,7 +69,7 @@ Partial Public Class ExpPiQtStm
             If MAUT = "4" Or MAUT = "3" Then
                 Cmd07.Visible = True
                 Cmd07.Top = ScrRate * 50
-                Cmd07.Left = Me.Left + ScrRate2 * 0
+                Cmd07.Left = ScrRate2 * 0
                 Cmd07.Height = ScrRate * 500
                 Cmd07.Width = ScrRate2 * 1200
                 Cmd07.Text = "從某一筆珊到某一筆"
@@ -101,7 +101,7 @@ Partial Public Class ExpPiQtStm
             Me.Controls("Cmd1" & Ctr).Top = ScrRate * 700
             ' Three buttons, each 3200 wide, placed side by side at 0, 3200 and 6400, spanning
             ' 9600 in total.
-            Me.Controls("Cmd1" & Ctr).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * Ctr * 3200
+            Me.Controls("Cmd1" & Ctr).Left = ScrRate2 * 0 + ScrRate2 * Ctr * 3200
             Me.Controls("Cmd1" & Ctr).Height = ScrRate * 500
             Me.Controls("Cmd1" & Ctr).Width = ScrRate2 * 3200
         Next
@@ -129,7 +129,7 @@ Partial Public Class ExpPiQtStm
         DGd1.Height = ScrRate * 4150
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         DGd1.RowHeadersVisible = False 'MULTIZONEADDNOTE20130103
         ' The column count must equal the length of the ARec arrays, because Rows.Add fills the
         ' cells by position.
@@ -200,7 +200,7 @@ Partial Public Class ExpPiQtStm
         ' Only the record under the cursor, the page's first row, has its nulls replaced: "" for
         ' adVarWChar fields, 0 for all others, each written back with Update.
         For xx = 0 To Rs1.Fields.Count - 1  'INFO131105B
-            If IsDBNull(Rs1.Fields(xx)) Then
+            If IsDBNull(Rs1.Fields(xx).Value) Then
                 If Rs1.Fields(xx).Type = DataTypeEnum.adVarWChar Then
                     Rs1.Fields(xx).Value = ""
                 Else
@@ -483,9 +483,9 @@ Txt15.Text, Txt16.Text}
             Me.Controls("Cmd0" & Ctr).Visible = True
             Me.Controls("Cmd0" & Ctr).Top = ScrRate * 5400
             If Ctr = 6 Then
-                Me.Controls("Cmd0" & Ctr).Left = Me.Left + ScrRate2 * Ctr * 9600 / 9
+                Me.Controls("Cmd0" & Ctr).Left = ScrRate2 * Ctr * 9600 / 9
             Else
-                Me.Controls("Cmd0" & Ctr).Left = Me.Left + ScrRate2 * Ctr * 9600 / 9
+                Me.Controls("Cmd0" & Ctr).Left = ScrRate2 * Ctr * 9600 / 9
             End If
             Me.Controls("Cmd0" & Ctr).Height = ScrRate * 300
             If Ctr = 6 Then

@@ -1058,7 +1058,7 @@ Partial Public Class ExpPiQtStm
                            If PIQT = "PI" Then
                               If Para2 = "AM" Then
                                  ComputerName = My.Computer.Name
-                                 INDTE = Format(Date.Now, "yyyyMMddHHmmSS")
+                                 INDTE = Format(Date.Now, "yyyyMMddHHmmss")
                                  AdoLogFile()
                                  Mdb10 = OperDir & "LOGRECORD.MDB;"
                                  Conn10 = New ADODB.Connection

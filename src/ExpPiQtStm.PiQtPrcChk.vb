@@ -12,7 +12,7 @@ Partial Public Class ExpPiQtStm
             LblExp10.Visible = True
             LblExp10.Font = New System.Drawing.Font("細明體", 11)
             LblExp10.Top = ScrRate * 500
-            LblExp10.Left = Left + ScrRate2 * 0
+            LblExp10.Left = ScrRate2 * 0
             LblExp10.Height = ScrRate * 300
             LblExp10.Width = ScrRate2 * 5000
             If Para = "QTPRC" Then LblExp10.Text = "您要將那張報價單重算單價, 請輸入報價單編號:"
@@ -29,7 +29,7 @@ Partial Public Class ExpPiQtStm
             TextQtNo.Enabled = False
             FramKind.Visible = True
             FramKind.Top = ScrRate * 1000
-            FramKind.Left = Left + ScrRate2 * 300
+            FramKind.Left = ScrRate2 * 300
             FramKind.Width = ScrRate2 * 6000
             FramKind.Height = ScrRate * 600
             FramKind.Text = "價錢之算法根據:"
@@ -40,7 +40,7 @@ Partial Public Class ExpPiQtStm
             For i As Integer = 0 To 3
                 FramKind.Controls("OptKind" & i).Visible = True
                 FramKind.Controls("OptKind" & i).Top = ScrRate * 200
-                FramKind.Controls("OptKind" & i).Left = Left + ScrRate2 * 500 + ScrRate2 * i * 1250
+                FramKind.Controls("OptKind" & i).Left = ScrRate2 * 500 + ScrRate2 * i * 1250
                 FramKind.Controls("OptKind" & i).Width = ScrRate2 * 1250
                 FramKind.Controls("OptKind" & i).Height = ScrRate * 250
                 FramKind.Controls("OptKind" & i).Text = "公式 " & (i + 1)
@@ -64,7 +64,7 @@ Partial Public Class ExpPiQtStm
             ' Each block is placed below the one above it: 1000, 1600, 2200, then the label at
             ' 3000 and the buttons at 3800, scaled by ScrRate.
             FramIndex.Top = FramKind.Top + ScrRate * 600
-            FramIndex.Left = Left + ScrRate2 * 300
+            FramIndex.Left = ScrRate2 * 300
             FramIndex.Width = ScrRate2 * 6000
             FramIndex.Height = ScrRate * 500
             FramIndex.Text = "計算之成本根據:"
@@ -73,7 +73,7 @@ Partial Public Class ExpPiQtStm
                 FramIndex.Controls("OptIndex" & i).Top = ScrRate * 200
                 ' Offset step 1800 with width 1500 leaves a 300 gap; the third button ends at
                 ' 5600, inside the frame.
-                FramIndex.Controls("OptIndex" & i).Left = Left + ScrRate2 * 500 + ScrRate2 * i * 1800
+                FramIndex.Controls("OptIndex" & i).Left = ScrRate2 * 500 + ScrRate2 * i * 1800
                 FramIndex.Controls("OptIndex" & i).Width = ScrRate2 * 1500
                 FramIndex.Controls("OptIndex" & i).Height = ScrRate * 250
             Next
@@ -83,14 +83,14 @@ Partial Public Class ExpPiQtStm
             OptIndex0.Checked = True
             FramDes.Visible = True
             FramDes.Top = FramIndex.Top + ScrRate * 600
-            FramDes.Left = Left + ScrRate2 * 300
+            FramDes.Left = ScrRate2 * 300
             FramDes.Width = ScrRate2 * 6000
             FramDes.Height = ScrRate * 500
             FramDes.Text = "重算之範圍:"
             For i As Integer = 0 To 1
                 FramDes.Controls("OptDes" & i).Visible = True
                 FramDes.Controls("OptDes" & i).Top = ScrRate * 200
-                FramDes.Controls("OptDes" & i).Left = Left + ScrRate2 * 500 + ScrRate2 * i * 2500
+                FramDes.Controls("OptDes" & i).Left = ScrRate2 * 500 + ScrRate2 * i * 2500
                 FramDes.Controls("OptDes" & i).Width = ScrRate2 * 2000
                 FramDes.Controls("OptDes" & i).Height = ScrRate * 250
             Next
@@ -99,7 +99,7 @@ Partial Public Class ExpPiQtStm
             OptDes0.Checked = True
             LblExp9.Visible = True
             LblExp9.Top = FramDes.Top + ScrRate * 800
-            LblExp9.Left = Left + ScrRate2 * 0
+            LblExp9.Left = ScrRate2 * 0
             LblExp9.Height = ScrRate * 300
             LblExp9.Width = ScrRate2 * 7000
             ' The one percentage box means two things: with the quote basis it is the percent of
@@ -120,7 +120,7 @@ Partial Public Class ExpPiQtStm
             CmdPrt.Text = "選好後請點此一下繼續做"
             CmdEnd.Visible = True
             CmdEnd.Top = LblExp9.Top + ScrRate * 800
-            CmdEnd.Left = Left + ScrRate2 * 4800
+            CmdEnd.Left = ScrRate2 * 4800
             CmdEnd.Height = ScrRate * 400
             CmdEnd.Width = ScrRate2 * 4800
             CmdEnd.Text = "結         束"

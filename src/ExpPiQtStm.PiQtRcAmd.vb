@@ -46,7 +46,7 @@ Partial Public Class ExpPiQtStm
             ' Before any edit, null fields are filled and saved with their own Update: adVarWChar
             ' fields get an empty string and every other type gets 0.
             For I = 0 To Rs2.Fields.Count - 1
-                If IsDBNull(Rs2.Fields(I)) Then
+                If IsDBNull(Rs2.Fields(I).Value) Then
                     If Rs2.Fields(I).Type = ADODB.DataTypeEnum.adVarWChar Then
                         Rs2.Fields(I).Value = ""
                     Else

@@ -108,7 +108,7 @@ Partial Public Class ExpPiQtStm
         Label320.Width = ScrRate2 * 4000 - Text320.Width
         Label331.Visible = True
         Label331.Top = Label320.Top
-        Label331.Left = Me.Left + ScrRate2 * 4800
+        Label331.Left = ScrRate2 * 4800
         Label331.Height = ScrRate * 300
         Label331.Width = Me.Left + ScrRate2 * 6800
         ' For "P", the box is hidden but still holds MPUMK, so the value stays in Text331.Text.
@@ -118,7 +118,7 @@ Partial Public Class ExpPiQtStm
         Else
             Text331.Visible = True
             Text331.Top = Label331.Top
-            Text331.Left = Me.Left + ScrRate2 * 7800
+            Text331.Left = ScrRate2 * 7800
             Text331.Height = ScrRate * 300
             Text331.Width = ScrRate2 * 200
             Text331.MaxLength = 1

@@ -36,7 +36,7 @@ Partial Public Class ExpPiQtStm
         Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 6000
-        CmdReturn0.Left = Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "結束"
@@ -47,7 +47,7 @@ Partial Public Class ExpPiQtStm
             ' breaks this lookup at run time, not at compile time.
             Controls("LblExp" & LL).Visible = True
             Controls("LblExp" & LL).Top = ScrRate * 6000 + ScrRate * 300 * LL
-            Controls("LblExp" & LL).Left = Left + ScrRate2 * 500
+            Controls("LblExp" & LL).Left = ScrRate2 * 500
             Controls("LblExp" & LL).Height = ScrRate * 300
             Controls("LblExp" & LL).Width = ScrRate2 * 8500
         Next LL
@@ -84,7 +84,7 @@ Partial Public Class ExpPiQtStm
             ' ScrRate2.
             Controls("Cmd1" & LL).Visible = True
             Controls("Cmd1" & LL).Top = ScrRate * 700
-            Controls("Cmd1" & LL).Left = Left + ScrRate2 * 0 + ScrRate2 * LL * 3200
+            Controls("Cmd1" & LL).Left = ScrRate2 * 0 + ScrRate2 * LL * 3200
             Controls("Cmd1" & LL).Height = ScrRate * 500
             Controls("Cmd1" & LL).Width = ScrRate2 * 3200
         Next LL
@@ -96,7 +96,7 @@ Partial Public Class ExpPiQtStm
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Each row array below holds 17 values, so this count has to stay 17 to match.
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True

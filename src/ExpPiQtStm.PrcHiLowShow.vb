@@ -386,7 +386,7 @@ Partial Class ExpPiQtStm
 
         Label54.Visible = True
         Label54.Top = ScrRate * 6620
-        Label54.Left = Me.Left + ScrRate2 * 100
+        Label54.Left = ScrRate2 * 100
         Label54.Height = ScrRate * 280
         Label54.Width = ScrRate2 * 3800
         Label54.Text = "品名:" + Text120.Text

@@ -195,7 +195,7 @@ Partial Public Class ExpPiQtStm
                             If CaseType = "HKS" Then 'HK 年間進口成本 :: Quantity PACK 1398.00/2,  =699.000  100000000 R220607...
                                 ' Both PACK and QNTY must be nonzero before dividing. Otherwise
                                 ' both boxes are blanked.
-                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY")) And Rs8.Fields("QNTY").Value <> 0 Then
+                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
                                     Text445.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text446.Text = " =" & Format(Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value, "##0.000")
                                 Else : Text445.Text = "" : Text446.Text = ""
@@ -279,7 +279,7 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                             If CaseType = "HKS" Then 'HK 年間進口成本 :: Quantity PACK 1398.00/2,  =699.000  100000000 R220607...
-                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY")) And Rs8.Fields("QNTY").Value <> 0 Then
+                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
                                     Text454.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text455.Text = " =" & Format(Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value, "##0.000")
                                 Else : Text454.Text = "" : Text455.Text = ""
@@ -356,7 +356,7 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                             If CaseType = "HKS" Then 'HK 年間進口成本 :: Quantity PACK 1398.00/2,  =699.000  100000000 R220607...
-                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY")) And Rs8.Fields("QNTY").Value <> 0 Then
+                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
                                     Text463.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text464.Text = " =" & Format(Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value, "##0.000")
                                 Else : Text463.Text = "" : Text464.Text = ""
@@ -433,7 +433,7 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                             If CaseType = "HKS" Then 'HK 年間進口成本 :: Quantity PACK 1398.00/2,  =699.000  100000000 R220607...
-                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY")) And Rs8.Fields("QNTY").Value <> 0 Then
+                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
                                     Text472.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text473.Text = " =" & Format(Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value, "##0.000")
                                 Else : Text472.Text = "" : Text473.Text = ""
@@ -510,7 +510,7 @@ Partial Public Class ExpPiQtStm
                                 End If
                             End If
                             If CaseType = "HKS" Then 'HK 年間進口成本 :: Quantity PACK 1398.00/2,  =699.000  100000000 R220607...
-                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY")) And Rs8.Fields("QNTY").Value <> 0 Then
+                                If Not IsDBNull(Rs8.Fields("PACK").Value) And Rs8.Fields("PACK").Value <> 0 And Not IsDBNull(Rs8.Fields("QNTY").Value) And Rs8.Fields("QNTY").Value <> 0 Then
                                     Text481.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text482.Text = " =" & Format(Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value, "##0.000")
                                 Else : Text481.Text = "" : Text482.Text = ""

@@ -31,7 +31,7 @@ Partial Public Class ExpPiQtStm
             ' row 3 sits 900 * ScrRate below Label126. Each text box starts right after its
             ' 2500-wide label.
             Controls("Label2" & T1).Top = Label126.Top + ScrRate * T1 * 300
-            Controls("Label2" & T1).Left = Me.Left + ScrRate2 * 5000
+            Controls("Label2" & T1).Left = ScrRate2 * 5000
             Controls("Label2" & T1).Width = ScrRate2 * 2500
             Controls("Label2" & T1).Height = ScrRate * 300
             Controls("Text7" & T1).Visible = True
@@ -253,7 +253,7 @@ Partial Public Class ExpPiQtStm
         Next T1
         Label20.Visible = True
         Label20.Top = ScrRate * 2000
-        Label20.Left = Me.Left + ScrRate2 * 5200
+        Label20.Left = ScrRate2 * 5200
         Label20.Height = ScrRate * 300
         Label20.Width = ScrRate2 * 1500
         Label20.Text = "要改成那一種幣別 !!!"
@@ -407,7 +407,7 @@ Partial Public Class ExpPiQtStm
 
         Label20.Visible = True
         Label20.Top = ScrRate * 2000
-        Label20.Left = Me.Left + ScrRate2 * 5200
+        Label20.Left = ScrRate2 * 5200
         Label20.Height = ScrRate * 300
         Label20.Width = ScrRate2 * 1500
         Label20.Text = "要改成那一種 1.CFT 2.CBM"

@@ -103,8 +103,8 @@ Partial Public Class ExpPiQtStm
 
                     If Text80.Text > 0 And Text81.Text > 0 Then
 
-                        ' The start must be below the end, so equal numbers delete nothing.
-                        If CDbl(Text81.Text) > CDbl(Text80.Text) Then
+                        ' The start must not be above the end, so equal numbers delete that one row.
+                        If CDbl(Text81.Text) >= CDbl(Text80.Text) Then
 
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"

@@ -32,7 +32,7 @@ Partial Public Class ExpPiQtStm
         DGd1.Height = ScrRate * 2400
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True
         DGd1.AllowUserToAddRows = False
@@ -389,7 +389,7 @@ Partial Public Class ExpPiQtStm
         DGd1.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders)
         LblExp3.Visible = True
         LblExp3.Top = ScrRate * 3700
-        LblExp3.Left = Me.Left + ScrRate2 * 0
+        LblExp3.Left = ScrRate2 * 0
         LblExp3.Height = ScrRate * 300
         LblExp3.Width = ScrRate2 * 9600
         ' The fourteen label and text box pairs form two columns of seven, 300 apart. For Idx 9
@@ -399,10 +399,10 @@ Partial Public Class ExpPiQtStm
             Me.Controls("Label3" & Idx).Visible = True
             If Idx <= 6 Then
                 Me.Controls("Label3" & Idx).Top = ScrRate * 4000 + Idx * ScrRate * 300
-                Me.Controls("Label3" & Idx).Left = Me.Left + ScrRate2 * 0
+                Me.Controls("Label3" & Idx).Left = ScrRate2 * 0
             Else
                 Me.Controls("Label3" & Idx).Top = ScrRate * 4000 + (Idx - 7) * ScrRate * 300
-                Me.Controls("Label3" & Idx).Left = Me.Left + ScrRate2 * 4800
+                Me.Controls("Label3" & Idx).Left = ScrRate2 * 4800
             End If
             Me.Controls("Label3" & Idx).Height = ScrRate * 300
             Me.Controls("Label3" & Idx).Width = ScrRate2 * 1000
@@ -531,7 +531,7 @@ Partial Public Class ExpPiQtStm
         Cmd09.Visible = True
         ' Cmd09 sits just below Label36, the last label of the left column.
         Cmd09.Top = Label36.Top + Label36.Height + ScrRate * 100
-        Cmd09.Left = Me.Left + ScrRate2 * 0
+        Cmd09.Left = ScrRate2 * 0
         Cmd09.Height = ScrRate * 400
         Cmd09.Width = ScrRate2 * 9600
         Cmd09.Text = "如果要將工作底稿的相同工廠的成本以此筆資採購價取代 !請點此一下"

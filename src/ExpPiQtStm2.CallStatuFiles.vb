@@ -137,14 +137,14 @@ aaa:
             ' Vertical positions and heights scale by ScrRate, horizontal ones by ScrRate2. For
             ' example, with ScrRate 0.2 this Top is 1200.
             CmdReturn1.Top = ScrRate * 6000
-            CmdReturn1.Left = Me.Left + ScrRate2 * 8000
+            CmdReturn1.Left = ScrRate2 * 8000
             CmdReturn1.Height = ScrRate * 500
             CmdReturn1.Width = ScrRate2 * 2000
             CmdReturn1.Text = "返回修改模式"
         Else
             CmdReturn0.Visible = True
             CmdReturn0.Top = ScrRate * 6000
-            CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+            CmdReturn0.Left = ScrRate2 * 8500
             CmdReturn0.Height = ScrRate * 500
             CmdReturn0.Width = ScrRate2 * 1100
             CmdReturn0.Text = "結束"
@@ -155,7 +155,7 @@ aaa:
         For ii As Integer = 0 To 2
             Me.Controls("LblExp" & ii).Visible = True
             Me.Controls("LblExp" & ii).Top = ScrRate * 5500 + ScrRate * 300 * ii
-            Me.Controls("LblExp" & ii).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & ii).Left = ScrRate2 * 500
             Me.Controls("LblExp" & ii).Height = ScrRate * 300
             Me.Controls("LblExp" & ii).Width = ScrRate2 * 8500
         Next
@@ -165,7 +165,7 @@ aaa:
         For ii As Integer = 0 To 2
             Me.Controls("Cmd1" & ii).Visible = True
             Me.Controls("Cmd1" & ii).Top = ScrRate * 700
-            Me.Controls("Cmd1" & ii).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * ii * 2400
+            Me.Controls("Cmd1" & ii).Left = ScrRate2 * 0 + ScrRate2 * ii * 2400
             Me.Controls("Cmd1" & ii).Height = ScrRate * 500
             Me.Controls("Cmd1" & ii).Width = ScrRate2 * 2400
         Next
@@ -179,7 +179,7 @@ aaa:
         ' The grid sits directly under the button row, so Cmd10 must be positioned before this
         ' line.
         DGd9.Top = Cmd10.Top + Cmd10.Height
-        DGd9.Left = Me.Left + 20
+        DGd9.Left = 20
         '------------------
 
         DGd9.GridColor = Drawing.Color.LightGreen

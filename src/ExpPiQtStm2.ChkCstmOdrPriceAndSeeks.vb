@@ -70,7 +70,7 @@ Partial Public Class ExpPiQtStm2
         LblNbr1.Visible = True
         LblNbr1.AutoSize = True
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 0
+        LblNbr1.Left = ScrRate2 * 0
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         LblNbr1.Text = "輸入原廠編號[產品編號]後, 按 ENTER 鍵 去搜尋產品檔 !"
@@ -78,8 +78,8 @@ Partial Public Class ExpPiQtStm2
         TxtNbr4.Visible = True
         TxtNbr4.Top = ScrRate * 300
         ' The box starts where the label's 6500-wide span ends. With ScrRate2 = 0.1, the label is
-        ' 650 wide and the box starts 650 from Me.Left.
-        TxtNbr4.Left = Me.Left + ScrRate2 * 6500
+        ' 650 wide and the box starts at 650.
+        TxtNbr4.Left = ScrRate2 * 6500
         TxtNbr4.Height = ScrRate * 300
         TxtNbr4.Width = ScrRate2 * 2000
         TxtNbr4.MaxLength = 22
@@ -94,14 +94,14 @@ Partial Public Class ExpPiQtStm2
         LblNbr1.Visible = True
         LblNbr1.AutoSize = True
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 0
+        LblNbr1.Left = ScrRate2 * 0
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         LblNbr1.Text = "請先輸入一個訂單號碼後, 按 ENTER 鍵 !  "
 
         TxtNbr4.Visible = True
         TxtNbr4.Top = ScrRate * 300
-        TxtNbr4.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr4.Left = ScrRate2 * 6500
         TxtNbr4.Height = ScrRate * 300
         TxtNbr4.Width = ScrRate2 * 2000
         ' The text is cleared here, unlike AllItemSeek, which keeps earlier text.
@@ -118,7 +118,7 @@ Partial Public Class ExpPiQtStm2
         LblNbr1.AutoSize = True
         LblNbr1.RightToLeft = System.Windows.Forms.RightToLeft.Yes
         LblNbr1.Top = ScrRate * 300
-        LblNbr1.Left = Me.Left + ScrRate2 * 0
+        LblNbr1.Left = ScrRate2 * 0
         LblNbr1.Height = ScrRate * 300
         LblNbr1.Width = ScrRate2 * 6500
         If Para2 = "IN" Then
@@ -133,7 +133,7 @@ Partial Public Class ExpPiQtStm2
 
         TxtNbr5.Visible = True
         TxtNbr5.Top = ScrRate * 300
-        TxtNbr5.Left = Me.Left + ScrRate2 * 6500
+        TxtNbr5.Left = ScrRate2 * 6500
         TxtNbr5.Height = ScrRate * 300
         TxtNbr5.Width = ScrRate2 * 2000
         TxtNbr5.Text = ""

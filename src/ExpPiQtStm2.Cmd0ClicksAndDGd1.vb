@@ -99,7 +99,7 @@ ContRec:
     Public Sub PiQtItemChange()
         Label21.Visible = True
         Label21.Top = Me.Top + ScrRate * 200
-        Label21.Left = Me.Left + ScrRate2 * 500
+        Label21.Left = ScrRate2 * 500
         Label21.Height = ScrRate * 300
         Label21.Width = ScrRate2 * 1000
         Label21.Text = "要從第 " & Text4100.Text & " 移到第幾筆 "
@@ -389,7 +389,7 @@ ContRec:
         ' This shows the from/to fields for deleting a range of lines. The range is acted on only
         ' when PageDown is pressed, as the prompt says.
         Label30.Visible = True
-        Label30.Left = Me.Left + ScrRate2 * 1250
+        Label30.Left = ScrRate2 * 1250
         Label30.Top = ScrRate * 100
         Label30.Height = ScrRate * 300
         Label30.Width = ScrRate2 * 800
@@ -401,7 +401,7 @@ ContRec:
         Text80.Width = ScrRate2 * 1000
         Text80.Text = ""
         Label31.Visible = True
-        Label31.Left = Me.Left + ScrRate2 * 4000
+        Label31.Left = ScrRate2 * 4000
         Label31.Top = ScrRate * 100
         Label31.Height = ScrRate * 300
         Label31.Width = ScrRate2 * 800
@@ -413,7 +413,7 @@ ContRec:
         Text81.Width = ScrRate2 * 1000
         Text81.Text = ""
         Label32.Visible = True
-        Label32.Left = Me.Left + ScrRate2 * 7000
+        Label32.Left = ScrRate2 * 7000
         Label32.Top = ScrRate * 50
         Label32.Height = ScrRate * 500
         Label32.Width = ScrRate2 * 1800

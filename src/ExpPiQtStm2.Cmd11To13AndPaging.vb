@@ -78,8 +78,9 @@ Partial Public Class ExpPiQtStm2
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             Else
                                 RsOdst.MovePrevious()
-                                RsOdst.MovePrevious()
-                                RsOdst.MovePrevious()
+                                If Not RsOdst.BOF Then RsOdst.MovePrevious()
+                                If Not RsOdst.BOF Then RsOdst.MovePrevious()
+                                If RsOdst.BOF Then RsOdst.MoveFirst()
                                 StatuPageBeginItem = RsOdst.Fields(IndexField).Value
                                 StatuBeginRecNo = RsOdst.Fields("ITMREC").Value
                             End If

@@ -18,10 +18,10 @@ Partial Public Class ExpPiQtStm2
         For ii = 0 To 3
             ' Cmd10 to Cmd13 are found by name ("Cmd1" & ii), so renaming them breaks this loop.
             ' They sit side by side, each 2400 units wide scaled by ScrRate2; for ii = 2, Left is
-            ' Me.Left + ScrRate2 * 4800.
+            ' ScrRate2 * 4800.
             Me.Controls("Cmd1" & ii).Visible = True
             Me.Controls("Cmd1" & ii).Top = ScrRate * 0
-            Me.Controls("Cmd1" & ii).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * ii * 2400
+            Me.Controls("Cmd1" & ii).Left = ScrRate2 * 0 + ScrRate2 * ii * 2400
             Me.Controls("Cmd1" & ii).Height = ScrRate * 400
             Me.Controls("Cmd1" & ii).Width = ScrRate2 * 2400
         Next
@@ -34,7 +34,7 @@ Partial Public Class ExpPiQtStm2
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Seventeen columns, one for each value in a row array (Txt0 to Txt16); only the first
         ' thirteen get header names.
         DGd1.ColumnCount = 17
@@ -352,7 +352,7 @@ Partial Public Class ExpPiQtStm2
         ' The note sits 300 units (scaled by ScrRate) below the grid. The price box sits to its
         ' right with the same top and height.
         Label111.Top = DGd1.Bottom + ScrRate * 300
-        Label111.Left = Me.Left + ScrRate2 * 200
+        Label111.Left = ScrRate2 * 200
         Label111.Height = ScrRate * 300
         Label111.Width = ScrRate2 * 5500
         Label111.Text = "訂單記錄已調出如上, 你可於右邊的報價欄更改價錢 !!"

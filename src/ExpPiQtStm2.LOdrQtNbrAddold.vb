@@ -32,45 +32,45 @@ Partial Public Class ExpPiQtStm2
         '===================================================================
         Label1101.Visible = True
         Label1101.Top = Me.Top + ScrRate * 300
-        Label1101.Left = Me.Left + ScrRate2 * 500
+        Label1101.Left = ScrRate2 * 500
         Label1101.Height = ScrRate * 300
         Label1101.Width = ScrRate2 * 2700
         Label1102.Visible = True
         Label1102.Top = Me.Top + ScrRate * 300
-        Label1102.Left = Me.Left + ScrRate2 * 3200
+        Label1102.Left = ScrRate2 * 3200
         Label1102.Height = ScrRate * 300
         Label1102.Width = ScrRate2 * 2700
         Label1107.Visible = True
         Label1107.Top = Me.Top + ScrRate * 300
-        Label1107.Left = Me.Left + ScrRate2 * 5900
+        Label1107.Left = ScrRate2 * 5900
         Label1107.Height = ScrRate * 300
         Label1107.Width = ScrRate2 * 2700
         Label1100.Visible = True
         ' These labels are placed relative to Label1101.Top, so Label1101 must be positioned
         ' first.
         Label1100.Top = Label1101.Top + ScrRate * 600
-        Label1100.Left = Me.Left + ScrRate2 * 4000
+        Label1100.Left = ScrRate2 * 4000
         Label1100.Height = ScrRate * 300
         Label1100.Width = ScrRate2 * 3000
         Label1100.Text = "最後輸入的資料編號"
         Label1103.Visible = True
         Label1103.Top = Label1101.Top + ScrRate * 900
-        Label1103.Left = Me.Left + ScrRate2 * 500
+        Label1103.Left = ScrRate2 * 500
         Label1103.Height = ScrRate * 300
         Label1103.Width = ScrRate2 * 2150
         Label1104.Visible = True
         Label1104.Top = Label1101.Top + ScrRate * 900
-        Label1104.Left = Me.Left + ScrRate2 * 2650
+        Label1104.Left = ScrRate2 * 2650
         Label1104.Height = ScrRate * 300
         Label1104.Width = ScrRate2 * 2150
         Label1105.Visible = True
         Label1105.Top = Label1101.Top + ScrRate * 900
-        Label1105.Left = Me.Left + ScrRate2 * 4800
+        Label1105.Left = ScrRate2 * 4800
         Label1105.Height = ScrRate * 300
         Label1105.Width = ScrRate2 * 2150
         Label1106.Visible = True
         Label1106.Top = Label1101.Top + ScrRate * 900
-        Label1106.Left = Me.Left + ScrRate2 * 6950
+        Label1106.Left = ScrRate2 * 6950
         Label1106.Height = ScrRate * 300
         Label1106.Width = ScrRate2 * 2150
         ' The total is prefixed with the currency code, e.g. MAMT 1234567.5 is shown as
@@ -107,7 +107,7 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("LblNbr" & K).Visible = True
             Me.Controls("LblNbr" & K).AutoSize = True
             Me.Controls("LblNbr" & K).Top = ScrRate * 5000 + ScrRate * K * 300
-            Me.Controls("LblNbr" & K).Left = Me.Left + ScrRate2 * 1300
+            Me.Controls("LblNbr" & K).Left = ScrRate2 * 1300
             Me.Controls("LblNbr" & K).Height = ScrRate * 300
             Me.Controls("LblNbr" & K).Width = ScrRate2 * 3000
             Me.Controls("TxtNbr" & K).Visible = True
@@ -136,7 +136,7 @@ Partial Public Class ExpPiQtStm2
             CmdReturn0.Visible = True
         End If
         CmdReturn0.Top = ScrRate * 100
-        CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "回主畫面"
@@ -144,7 +144,7 @@ Partial Public Class ExpPiQtStm2
         Cmd115.Visible = True
         ' These buttons are placed from LblNbr0.Top, so the loop above must run first.
         Cmd115.Top = LblNbr0.Top + ScrRate * 800
-        Cmd115.Left = Me.Left + ScrRate2 * 7500
+        Cmd115.Left = ScrRate2 * 7500
         Cmd115.Height = ScrRate * 400
         Cmd115.Width = ScrRate2 * 2000
         Cmd115.ForeColor = Color.Red
@@ -154,7 +154,7 @@ Partial Public Class ExpPiQtStm2
         If Para = "ODAM" Or Para = "QTAM" Then
             CmdReturn1.Visible = True
             CmdReturn1.Top = LblNbr0.Top
-            CmdReturn1.Left = Me.Left + ScrRate2 * 7500
+            CmdReturn1.Left = ScrRate2 * 7500
             CmdReturn1.Height = ScrRate * 500
             CmdReturn1.Width = ScrRate2 * 2000
             CmdReturn1.Text = "點此按鈕返回修改模式"

@@ -24,7 +24,7 @@ Partial Public Class ExpPiQtStm2
         For B = 0 To 3
             Me.Controls("Cmd1" & B).Visible = True
             Me.Controls("Cmd1" & B).Top = ScrRate * 0
-            Me.Controls("Cmd1" & B).Left = Me.Left + (ScrRate2 * 0) + (ScrRate2 * B * 2400)
+            Me.Controls("Cmd1" & B).Left = (ScrRate2 * 0) + (ScrRate2 * B * 2400)
             Me.Controls("Cmd1" & B).Height = ScrRate * 400
             Me.Controls("Cmd1" & B).Width = ScrRate2 * 2400
         Next
@@ -39,7 +39,7 @@ Partial Public Class ExpPiQtStm2
         DGd1.Height = ScrRate * 4050
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' Seventeen columns match the seventeen values in each row array. Only the first thirteen
         ' are given names.
         DGd1.ColumnCount = 17
@@ -337,7 +337,7 @@ Partial Public Class ExpPiQtStm2
 
         Label111.Visible = True
         Label111.Top = DGd1.Bottom + (ScrRate * 300)
-        Label111.Left = Me.Left + (ScrRate2 * 300)
+        Label111.Left = (ScrRate2 * 300)
         Label111.Height = ScrRate * 300
         Label111.Width = ScrRate2 * 5500
         Label111.Text = "報價記錄已調出如上, 你可於右邊的報價欄更改價錢 !!"

@@ -84,7 +84,7 @@ Partial Public Class ExpPiQtStm2
                         Rs2None = ""
                         CmdEnd.Visible = True
                         CmdEnd.Top = ProSinMdl01.ScrRate * 3500
-                        CmdEnd.Left = Me.Left + ProSinMdl01.ScrRate2 * 1000
+                        CmdEnd.Left = ProSinMdl01.ScrRate2 * 1000
                         CmdEnd.Height = ProSinMdl01.ScrRate * 600
                         CmdEnd.Width = ProSinMdl01.ScrRate2 * 7600
                         CmdEnd.Text = "目前系統中沒有一份 P/I, 無 P/I 可修改 !!! 請點此結束 !!"
@@ -118,7 +118,7 @@ Partial Public Class ExpPiQtStm2
                         Rs2None = ""
                         CmdEnd.Visible = True
                         CmdEnd.Top = ProSinMdl01.ScrRate * 3500
-                        CmdEnd.Left = Me.Left + ProSinMdl01.ScrRate2 * 1000
+                        CmdEnd.Left = ProSinMdl01.ScrRate2 * 1000
                         CmdEnd.Height = ProSinMdl01.ScrRate * 600
                         CmdEnd.Width = ProSinMdl01.ScrRate2 * 7600
                         CmdEnd.Text = "目前系統中沒有一份 報價單, 無 報價單 可修改 !!! 請點此結束 !!"
@@ -171,14 +171,14 @@ Partial Public Class ExpPiQtStm2
         For I As Double = 0 To 12
             If I <= 10 Then
                 Controls("LblExp" & I).Visible = True
-                Controls("LblExp" & I).Left = Me.Left + ProSinMdl01.ScrRate2 * 100
+                Controls("LblExp" & I).Left = ProSinMdl01.ScrRate2 * 100
                 Controls("LblExp" & I).Top = ProSinMdl01.ScrRate * 100 + ProSinMdl01.ScrRate * I * 300
                 Controls("LblExp" & I).Height = ProSinMdl01.ScrRate * 300
                 Controls("LblExp" & I).Width = ProSinMdl01.ScrRate2 * 9400
             End If
             If I > 10 Then
                 Controls("LblExp" & I).Visible = True
-                Controls("LblExp" & I).Left = Me.Left + ProSinMdl01.ScrRate2 * 500
+                Controls("LblExp" & I).Left = ProSinMdl01.ScrRate2 * 500
                 Controls("LblExp" & I).Top = ProSinMdl01.ScrRate * 500 + ProSinMdl01.ScrRate * I * 300
                 Controls("LblExp" & I).Height = ProSinMdl01.ScrRate * 300
                 Controls("LblExp" & I).Width = ProSinMdl01.ScrRate2 * 1000
@@ -206,7 +206,7 @@ Partial Public Class ExpPiQtStm2
         CmdEnd.ForeColor = Color.Blue
         ' CmdEnd and Cmd010 sit side by side under Text31. Each is 4800 wide, at lefts 0 and 4800.
         CmdEnd.Top = Text31.Top + ProSinMdl01.ScrRate * 600
-        CmdEnd.Left = Me.Left + ProSinMdl01.ScrRate2 * 0
+        CmdEnd.Left = ProSinMdl01.ScrRate2 * 0
         CmdEnd.Width = ProSinMdl01.ScrRate2 * 4800
         CmdEnd.Height = ProSinMdl01.ScrRate * 400
         CmdEnd.Text = "如不要做就請點此返回主畫面 !!"
@@ -215,7 +215,7 @@ Partial Public Class ExpPiQtStm2
         Cmd010.ForeColor = Color.Red
         Cmd010.Font = New Font("細明體", CSng(ProSinMdl01.FontRate * 9), FontStyle.Bold)
         Cmd010.Top = Text31.Top + ProSinMdl01.ScrRate * 600
-        Cmd010.Left = Me.Left + ProSinMdl01.ScrRate2 * 4800
+        Cmd010.Left = ProSinMdl01.ScrRate2 * 4800
         Cmd010.Width = ProSinMdl01.ScrRate2 * 4800
         Cmd010.Height = ProSinMdl01.ScrRate * 400
         Cmd010.Text = "請按 PageDown 鍵 或點此按紐 !!"

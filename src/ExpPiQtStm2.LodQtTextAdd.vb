@@ -19,7 +19,7 @@ Partial Public Class ExpPiQtStm2
             Controls("LblExp" & E).Visible = True
             ' The two prompt rows are 250 units apart, starting at the top of the form.
             Controls("LblExp" & E).Top = ScrRate * 0 + ScrRate * E * 250
-            Controls("LblExp" & E).Left = Me.Left + ScrRate2 * 0
+            Controls("LblExp" & E).Left = ScrRate2 * 0
             Controls("LblExp" & E).Height = ScrRate * 250
             Controls("LblExp" & E).Width = ScrRate2 * 8000
         Next
@@ -40,7 +40,7 @@ Partial Public Class ExpPiQtStm2
         End If
         Cmd120.Visible = True
         Cmd120.Top = 0
-        Cmd120.Left = Me.Left + ScrRate2 * 8000
+        Cmd120.Left = ScrRate2 * 8000
         Cmd120.Height = ScrRate * 400
         Cmd120.Width = ScrRate2 * 1500
         Cmd120.ForeColor = Color.Red
@@ -176,12 +176,12 @@ Partial Public Class ExpPiQtStm2
             If E < 20 Then
                 Controls("Label1" & E).Visible = True
                 Controls("Label1" & E).Height = ScrRate * 277
-                Controls("Label1" & E).Left = Me.Left + ScrRate2 * 50
+                Controls("Label1" & E).Left = ScrRate2 * 50
                 Controls("Label1" & E).Top = LblExp1.Top + ScrRate * (100 + E * 277)
                 Controls("Label1" & E).Width = ScrRate2 * 850
                 Controls("Text1" & E).Visible = True
                 Controls("Text1" & E).Height = ScrRate * 277
-                Controls("Text1" & E).Left = Me.Left + ScrRate2 * 910
+                Controls("Text1" & E).Left = ScrRate2 * 910
                 Controls("Text1" & E).Top = LblExp1.Top + ScrRate * (100 + E * 277)
                 ' Width is about 120 units per character; for example, 22 characters gives
                 ' ScrRate2 × 2640.
@@ -299,20 +299,20 @@ Partial Public Class ExpPiQtStm2
 
         Label140.Visible = True
         Label140.Height = ScrRate * 277
-        Label140.Left = Me.Left + ScrRate2 * 4850
+        Label140.Left = ScrRate2 * 4850
         Label140.Top = Label139.Top + ScrRate * 277
         Label140.Width = ScrRate2 * 850
         Label140.Text = "客單序號"
         Text140.Visible = True
         Text140.MaxLength = 8
         Text140.Height = ScrRate * 277
-        Text140.Left = Me.Left + ScrRate2 * 5710
+        Text140.Left = ScrRate2 * 5710
         Text140.Top = Label140.Top
         ' For example, MaxLength 8 gives ScrRate2 × 960 + 30.
         Text140.Width = ScrRate2 * Text140.MaxLength * 120 + 30
         Label141.Visible = True
         Label141.Height = ScrRate * 277
-        Label141.Left = Me.Left + ScrRate2 * 50
+        Label141.Left = ScrRate2 * 50
         Label141.Top = Label119.Top + ScrRate * 277
         Label141.Width = ScrRate2 * 850
         If CaseType = "HKS" Then
@@ -324,7 +324,7 @@ Partial Public Class ExpPiQtStm2
         End If
         Text141.Visible = True
         Text141.Height = ScrRate * 277
-        Text141.Left = Me.Left + ScrRate2 * 910
+        Text141.Left = ScrRate2 * 910
         Text141.Top = Text119.Top + ScrRate * 277
         Text141.Width = ScrRate2 * 3890
         ' Clears the leftover "TextBox1" placeholder text so it is not treated as input.
@@ -338,26 +338,26 @@ Partial Public Class ExpPiQtStm2
         End If
         Label142.Visible = True
         Label142.Height = ScrRate * 277
-        Label142.Left = Me.Left + ScrRate2 * 50
+        Label142.Left = ScrRate2 * 50
         Label142.Top = Label141.Top + ScrRate * 277
         Label142.Width = ScrRate2 * 850
         Label142.Text = "一般特註"
         Text142.Visible = True
         Text142.Height = ScrRate * 277
-        Text142.Left = Me.Left + ScrRate2 * 910
+        Text142.Left = ScrRate2 * 910
         Text142.Top = Text141.Top + ScrRate * 277
         Text142.Width = ScrRate2 * 3890
         If Trim(Text142.Text) = "TextBox1" Then Text142.Text = ""
         Text142.MaxLength = 30
         Label143.Visible = True
         Label143.Height = ScrRate * 277
-        Label143.Left = Me.Left + ScrRate2 * 4850
+        Label143.Left = ScrRate2 * 4850
         Label143.Top = Label140.Top + ScrRate * 277
         Label143.Width = ScrRate2 * 850
         Label143.Text = "客戶特註"
         Text143.Visible = True
         Text143.Height = ScrRate * 277
-        Text143.Left = Me.Left + ScrRate2 * 5710
+        Text143.Left = ScrRate2 * 5710
         Text143.Top = Label143.Top
         Text143.Width = ScrRate2 * 3890
         If Trim(Text143.Text) = "TextBox1" Then Text143.Text = ""
@@ -382,7 +382,7 @@ Partial Public Class ExpPiQtStm2
             CmdJalrinex.Text = " "
         End If
         ChkToDbs.Visible = True
-        ChkToDbs.Left = Me.Left + ScrRate2 * 3600
+        ChkToDbs.Left = ScrRate2 * 3600
         ChkToDbs.Top = Text142.Top + ScrRate * 300
         ChkToDbs.Width = ScrRate2 * 1800
         ChkToDbs.Height = ScrRate * 400
@@ -402,7 +402,7 @@ Partial Public Class ExpPiQtStm2
             ChkToDbs.Checked = True
         End If
         ChkToDes.Visible = True
-        ChkToDes.Left = Me.Left + ScrRate2 * 5400
+        ChkToDes.Left = ScrRate2 * 5400
         ChkToDes.Top = Text142.Top + ScrRate * 300
         ChkToDes.Width = ScrRate2 * 1800
         ChkToDes.Height = ScrRate * 400
@@ -424,14 +424,14 @@ Partial Public Class ExpPiQtStm2
             End If
         End If
         CmdPict.Visible = True
-        CmdPict.Left = Me.Left + ScrRate2 * 7200
+        CmdPict.Left = ScrRate2 * 7200
         CmdPict.Top = Text142.Top + ScrRate * 300
         CmdPict.Width = ScrRate2 * 900
         CmdPict.Height = ScrRate * 400
         CmdPict.Text = "圖片"
         If CaseType = "HKS" Then
             Cmd08.Visible = True
-            Cmd08.Left = Me.Left + ScrRate2 * 8100
+            Cmd08.Left = ScrRate2 * 8100
             Cmd08.Top = Text142.Top + ScrRate * 300
             Cmd08.Width = ScrRate2 * 1500
             Cmd08.Height = ScrRate * 400
@@ -441,7 +441,7 @@ Partial Public Class ExpPiQtStm2
         For ei = 0 To 1
             Controls("CmdOdQtSt" & ei).Visible = True
             Controls("CmdOdQtSt" & ei).Top = Text142.Top + ScrRate * 300
-            Controls("CmdOdQtSt" & ei).Left = Me.Left + ScrRate2 * ei * 1800
+            Controls("CmdOdQtSt" & ei).Left = ScrRate2 * ei * 1800
             Controls("CmdOdQtSt" & ei).Height = ScrRate * 400
             Controls("CmdOdQtSt" & ei).Width = ScrRate2 * 1800
         Next

@@ -16,7 +16,7 @@ Partial Public Class ExpPiQtStm2
         For i = 0 To 1
             Controls("LblExp" & i).Visible = True
             Controls("LblExp" & i).Top = ProSinMdl01.ScrRate * 0 + ProSinMdl01.ScrRate * i * 250 '上下位置
-            Controls("LblExp" & i).Left = Left + ProSinMdl01.ScrRate2 * 0 '距離左邊
+            Controls("LblExp" & i).Left = ProSinMdl01.ScrRate2 * 0 '距離左邊
             Controls("LblExp" & i).Height = ProSinMdl01.ScrRate * 250 '高度
             Controls("LblExp" & i).Width = ProSinMdl01.ScrRate2 * 8000 '寬度
         Next i
@@ -36,7 +36,7 @@ Partial Public Class ExpPiQtStm2
         End If
         Cmd120.Visible = True
         Cmd120.Top = 0 '上下位置
-        Cmd120.Left = Left + ProSinMdl01.ScrRate2 * 8000 '距離左邊
+        Cmd120.Left = ProSinMdl01.ScrRate2 * 8000 '距離左邊
         Cmd120.Height = ProSinMdl01.ScrRate * 400 '高度
         Cmd120.Width = ProSinMdl01.ScrRate2 * 1500 '寬度
         Cmd120.ForeColor = Color.Red
@@ -187,7 +187,7 @@ Partial Public Class ExpPiQtStm2
             If i < 20 Then
                 Controls("Label1" & i).Visible = True
                 Controls("Label1" & i).Height = ProSinMdl01.ScrRate * 277 '高度
-                Controls("Label1" & i).Left = Left + ProSinMdl01.ScrRate2 * 50  '距離左邊
+                Controls("Label1" & i).Left = ProSinMdl01.ScrRate2 * 50  '距離左邊
                 ' Rows are 277 apart, below a 100 gap under LblExp1. For example, row 3 sits at
                 ' ScrRate * 931.
                 Controls("Label1" & i).Top = LblExp1.Top + ProSinMdl01.ScrRate * (100 + i * 277) '上下位置
@@ -195,7 +195,7 @@ Partial Public Class ExpPiQtStm2
 
                 Controls("Text1" & i).Visible = True
                 Controls("Text1" & i).Height = ProSinMdl01.ScrRate * 277 '高度
-                Controls("Text1" & i).Left = Left + ProSinMdl01.ScrRate2 * 910
+                Controls("Text1" & i).Left = ProSinMdl01.ScrRate2 * 910
                 Controls("Text1" & i).Top = LblExp1.Top + ProSinMdl01.ScrRate * (100 + i * 277) '上下位置
                 ' The width grows with the field limit. For example, MaxLen 22 gives ScrRate2 *
                 ' 2640, and MaxLen 6 gives ScrRate2 * 720.
@@ -319,7 +319,7 @@ Partial Public Class ExpPiQtStm2
         Text189.Text = "此欄位請輸數字"
         Label140.Visible = True
         Label140.Height = ProSinMdl01.ScrRate * 277 '高度
-        Label140.Left = Left + ProSinMdl01.ScrRate2 * 4850 '距離左邊
+        Label140.Left = ProSinMdl01.ScrRate2 * 4850 '距離左邊
         ' Label140 starts one row below Label139, the last right-hand row. Label141 starts one row
         ' below Label119, the last left-hand row.
         Label140.Top = Label139.Top + ProSinMdl01.ScrRate * 277 '上下位置
@@ -328,13 +328,13 @@ Partial Public Class ExpPiQtStm2
         Text140.Visible = True
         Text140.MaxLength = 8
         Text140.Height = ProSinMdl01.ScrRate * 277 '高度
-        Text140.Left = Left + ProSinMdl01.ScrRate2 * 5710
+        Text140.Left = ProSinMdl01.ScrRate2 * 5710
         Text140.Top = Label140.Top '上下位置
         ' The extra 30 is added after scaling, so it does not change with ScrRate2.
         Text140.Width = ProSinMdl01.ScrRate2 * Text140.MaxLength * 120 + 30 '寬度
         Label141.Visible = True
         Label141.Height = ProSinMdl01.ScrRate * 277 '高度
-        Label141.Left = Left + ProSinMdl01.ScrRate2 * 50 '距離左邊
+        Label141.Left = ProSinMdl01.ScrRate2 * 50 '距離左邊
         Label141.Top = Label119.Top + ProSinMdl01.ScrRate * 277 '上下位置
         Label141.Width = ProSinMdl01.ScrRate2 * 850 '寬度
         If ProSinMdl01.CaseType = "HKS" Then
@@ -348,7 +348,7 @@ Partial Public Class ExpPiQtStm2
         End If
         Text141.Visible = True
         Text141.Height = ProSinMdl01.ScrRate * 277 '高度
-        Text141.Left = Left + ProSinMdl01.ScrRate2 * 910
+        Text141.Left = ProSinMdl01.ScrRate2 * 910
         Text141.Top = Text119.Top + ProSinMdl01.ScrRate * 277 '上下位置
         Text141.Width = ProSinMdl01.ScrRate2 * 3890 '寬度
         ' Clears the designer's default text but keeps any value already loaded into the box.
@@ -366,13 +366,13 @@ Partial Public Class ExpPiQtStm2
         End If
         Label142.Visible = True
         Label142.Height = ProSinMdl01.ScrRate * 277 '高度
-        Label142.Left = Left + ProSinMdl01.ScrRate2 * 50 '距離左邊
+        Label142.Left = ProSinMdl01.ScrRate2 * 50 '距離左邊
         Label142.Top = Label141.Top + ProSinMdl01.ScrRate * 277 '上下位置
         Label142.Width = ProSinMdl01.ScrRate2 * 850 '寬度
         Label142.Text = "一般特註"
         Text142.Visible = True
         Text142.Height = ProSinMdl01.ScrRate * 277 '高度
-        Text142.Left = Left + ProSinMdl01.ScrRate2 * 910
+        Text142.Left = ProSinMdl01.ScrRate2 * 910
         Text142.Top = Text141.Top + ProSinMdl01.ScrRate * 277 '上下位置
         Text142.Width = ProSinMdl01.ScrRate2 * 3890 '寬度
         If Trim(Text142.Text) = "TextBox1" Then Text142.Text = ""
@@ -380,13 +380,13 @@ Partial Public Class ExpPiQtStm2
 
         Label143.Visible = True
         Label143.Height = ProSinMdl01.ScrRate * 277 '高度
-        Label143.Left = Left + ProSinMdl01.ScrRate2 * 4850   '距離左邊
+        Label143.Left = ProSinMdl01.ScrRate2 * 4850   '距離左邊
         Label143.Top = Label140.Top + ProSinMdl01.ScrRate * 277 '上下位置
         Label143.Width = ProSinMdl01.ScrRate2 * 850 '寬度
         Label143.Text = "客戶特註"
         Text143.Visible = True
         Text143.Height = ProSinMdl01.ScrRate * 277 '高度
-        Text143.Left = Left + ProSinMdl01.ScrRate2 * 5710
+        Text143.Left = ProSinMdl01.ScrRate2 * 5710
         Text143.Top = Label143.Top '上下位置
         Text143.Width = ProSinMdl01.ScrRate2 * 3890 '寬度
         If Trim(Text143.Text) = "TextBox1" Then Text143.Text = ""
@@ -412,7 +412,7 @@ Partial Public Class ExpPiQtStm2
         End If
 
         ChkToDbs.Visible = True
-        ChkToDbs.Left = Left + ProSinMdl01.ScrRate2 * 3600 '距離左邊
+        ChkToDbs.Left = ProSinMdl01.ScrRate2 * 3600 '距離左邊
         ChkToDbs.Top = Text142.Top + ProSinMdl01.ScrRate * 300 '上下位置
         ChkToDbs.Width = ProSinMdl01.ScrRate2 * 1800            '寬度
         ChkToDbs.Height = ProSinMdl01.ScrRate * 400           '高度
@@ -431,7 +431,7 @@ Partial Public Class ExpPiQtStm2
             ChkToDbs.Checked = True
         End If
         ChkToDes.Visible = True
-        ChkToDes.Left = Left + ProSinMdl01.ScrRate2 * 5400 '距離左邊
+        ChkToDes.Left = ProSinMdl01.ScrRate2 * 5400 '距離左邊
         ChkToDes.Top = Text142.Top + ProSinMdl01.ScrRate * 300 '上下位置
         ChkToDes.Width = ProSinMdl01.ScrRate2 * 1800            '寬度
         ChkToDes.Height = ProSinMdl01.ScrRate * 400           '高度
@@ -454,14 +454,14 @@ Partial Public Class ExpPiQtStm2
         End If
 
         CmdPict.Visible = True
-        CmdPict.Left = Left + ProSinMdl01.ScrRate2 * 7200 '距離左邊
+        CmdPict.Left = ProSinMdl01.ScrRate2 * 7200 '距離左邊
         CmdPict.Top = Text142.Top + ProSinMdl01.ScrRate * 300 '上下位置
         CmdPict.Width = ProSinMdl01.ScrRate2 * 900           '寬度
         CmdPict.Height = ProSinMdl01.ScrRate * 400           '高度
         CmdPict.Text = "圖片"
         If ProSinMdl01.CaseType = "HKS" Then
             Cmd08.Visible = True
-            Cmd08.Left = Left + ProSinMdl01.ScrRate2 * 8100
+            Cmd08.Left = ProSinMdl01.ScrRate2 * 8100
             Cmd08.Top = Text142.Top + ProSinMdl01.ScrRate * 300
             Cmd08.Width = ProSinMdl01.ScrRate2 * 1500 '寬度
             Cmd08.Height = ProSinMdl01.ScrRate * 400 '高度
@@ -474,7 +474,7 @@ Partial Public Class ExpPiQtStm2
         For i = 0 To 1
             Controls("CmdOdQtSt" & i).Visible = True
             Controls("CmdOdQtSt" & i).Top = Text142.Top + ProSinMdl01.ScrRate * 300 '上下位置
-            Controls("CmdOdQtSt" & i).Left = Left + ProSinMdl01.ScrRate2 * (i * 1800)  '距離左邊
+            Controls("CmdOdQtSt" & i).Left = ProSinMdl01.ScrRate2 * (i * 1800)  '距離左邊
             Controls("CmdOdQtSt" & i).Height = ProSinMdl01.ScrRate * 400 '高度
             Controls("CmdOdQtSt" & i).Width = ProSinMdl01.ScrRate2 * 1800 '寬度  建成長方形
         Next i

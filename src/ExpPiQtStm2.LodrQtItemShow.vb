@@ -26,7 +26,7 @@ Partial Public Class ExpPiQtStm2
 
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 5700
-        CmdReturn0.Left = Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "結束"
@@ -46,7 +46,7 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("LblExp" & CStr(Idx)).Visible = True
             ' The four hint labels sit 250 apart from 5700 down, so the last one starts at 6450.
             Me.Controls("LblExp" & CStr(Idx)).Top = ScrRate * 5700 + ScrRate * 250 * Idx
-            Me.Controls("LblExp" & CStr(Idx)).Left = Left + ScrRate2 * 500
+            Me.Controls("LblExp" & CStr(Idx)).Left = ScrRate2 * 500
             Me.Controls("LblExp" & CStr(Idx)).Height = ScrRate * 250
             Me.Controls("LblExp" & CStr(Idx)).Width = ScrRate2 * 8500
         Next
@@ -60,7 +60,7 @@ Partial Public Class ExpPiQtStm2
             If MAUT = "4" Or MAUT = "3" Then
                 Cmd07.Visible = True
                 Cmd07.Top = ScrRate * 50
-                Cmd07.Left = Left + ScrRate2 * 0
+                Cmd07.Left = ScrRate2 * 0
                 Cmd07.Height = ScrRate * 500
                 Cmd07.Width = ScrRate2 * 1200
                 Cmd07.Text = "從某一筆珊到某一筆"
@@ -86,7 +86,7 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("Cmd1" & CStr(Idx)).Top = ScrRate * 700
             ' Four buttons 2400 wide side by side fill 9600, the same span as the mode buttons
             ' further down.
-            Me.Controls("Cmd1" & CStr(Idx)).Left = Left + ScrRate2 * 0 + ScrRate2 * Idx * 2400
+            Me.Controls("Cmd1" & CStr(Idx)).Left = ScrRate2 * 0 + ScrRate2 * Idx * 2400
             Me.Controls("Cmd1" & CStr(Idx)).Height = ScrRate * 500
             Me.Controls("Cmd1" & CStr(Idx)).Width = ScrRate2 * 2400
         Next Idx
@@ -119,7 +119,7 @@ Partial Public Class ExpPiQtStm2
         ' The grid is placed from Cmd10's position, so the paging buttons must be laid out before
         ' this line.
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Left + 20
+        DGd1.Left = 20
         ' Seventeen columns match the seventeen text boxes copied into each row. The last three
         ' have no header.
         DGd1.ColumnCount = 17
@@ -169,7 +169,7 @@ Partial Public Class ExpPiQtStm2
         End If
 
         For YY = 0 To Rs1.Fields.Count - 1
-            If IsDBNull(Rs1.Fields(YY)) Then
+            If IsDBNull(Rs1.Fields(YY).Value) Then
                 If Rs1.Fields(YY).Type = DataTypeEnum.adVarWChar Then
                     Rs1.Fields(YY).Value = ""
                 Else
@@ -418,9 +418,9 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("Cmd0" & CStr(Idx)).Top = ScrRate * 5400
             ' Both branches give the same Left, so Cmd06 simply follows the other six buttons.
             If Idx = 6 Then
-                Me.Controls("Cmd0" & CStr(Idx)).Left = Left + ScrRate2 * Idx * 9600 / 9
+                Me.Controls("Cmd0" & CStr(Idx)).Left = ScrRate2 * Idx * 9600 / 9
             Else
-                Me.Controls("Cmd0" & CStr(Idx)).Left = Left + ScrRate2 * Idx * 9600 / 9
+                Me.Controls("Cmd0" & CStr(Idx)).Left = ScrRate2 * Idx * 9600 / 9
             End If
             Me.Controls("Cmd0" & CStr(Idx)).Height = ScrRate * 300
             If Idx = 6 Then

@@ -134,14 +134,14 @@ Partial Public Class ExpPiQtStm2
                         If T2 < 20 Then
                             Me.Controls("Label1" + CStr(T2)).Visible = True
                             Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 50
+                            Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 50
                             ' Rows are 290 apart starting at 100. For example, T2 = 3 gives
                             ' ScrRate × 970.
                             Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                             Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                             Me.Controls("Text1" + CStr(T2)).Visible = True
                             Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 910
+                            Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 910
                             Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                             ' Each character allows 120 scaled units, plus 30 unscaled. MaxLen 22
                             ' with ScrRate2 = 1 gives 2670.
@@ -164,14 +164,14 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Me.Controls("Label1" + CStr(T2)).Visible = True
                             Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 4850
+                            Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 4850
                             ' Subtracting 5800, which is 20 × 290, puts index 20 on the same line
                             ' as index 0. For example, T2 = 25 gives 1550, the same row as T2 = 5.
                             Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                             Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                             Me.Controls("Text1" + CStr(T2)).Visible = True
                             Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 5710
+                            Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 5710
                             Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                             Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 130
                             Me.Controls("Text1" + CStr(T2)).Text = ""
@@ -249,12 +249,12 @@ Partial Public Class ExpPiQtStm2
                         If T2 < 20 Then
                             Me.Controls("Label1" + CStr(T2)).Visible = True
                             Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 50
+                            Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 50
                             Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                             Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                             Me.Controls("Text1" + CStr(T2)).Visible = True
                             Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 910
+                            Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 910
                             Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                             Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 30
                             Me.Controls("Text1" + CStr(T2)).Text = Me.Controls("Text1" + CStr(T2)).Text
@@ -269,12 +269,12 @@ Partial Public Class ExpPiQtStm2
                         Else
                             Me.Controls("Label1" + CStr(T2)).Visible = True
                             Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 4850
+                            Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 4850
                             Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                             Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                             Me.Controls("Text1" + CStr(T2)).Visible = True
                             Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                            Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 5710
+                            Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 5710
                             Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                             Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 130
                             Me.Controls("Text1" + CStr(T2)).Text = Me.Controls("Text1" + CStr(T2)).Text
@@ -304,12 +304,12 @@ Partial Public Class ExpPiQtStm2
                     If T2 < 20 Then
                         Me.Controls("Label1" + CStr(T2)).Visible = True
                         Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 50
+                        Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 50
                         Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                         Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                         Me.Controls("Text1" + CStr(T2)).Visible = True
                         Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 910
+                        Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 910
                         Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                         Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 30
 
@@ -360,12 +360,12 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Me.Controls("Label1" + CStr(T2)).Visible = True
                         Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 4850
+                        Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 4850
                         Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                         Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                         Me.Controls("Text1" + CStr(T2)).Visible = True
                         Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 5710
+                        Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 5710
                         Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                         Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 130
                         Me.Controls("Text1" + CStr(T2)).Text = ""
@@ -387,12 +387,12 @@ Partial Public Class ExpPiQtStm2
                     If T2 < 20 Then
                         Me.Controls("Label1" + CStr(T2)).Visible = True
                         Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 50
+                        Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 50
                         Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                         Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                         Me.Controls("Text1" + CStr(T2)).Visible = True
                         Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 910
+                        Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 910
                         Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290))
                         Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 30
                         If T2 = 0 Then
@@ -433,12 +433,12 @@ Partial Public Class ExpPiQtStm2
                     Else
                         Me.Controls("Label1" + CStr(T2)).Visible = True
                         Me.Controls("Label1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Label1" + CStr(T2)).Left = Me.Left + ScrRate2 * 4850
+                        Me.Controls("Label1" + CStr(T2)).Left = ScrRate2 * 4850
                         Me.Controls("Label1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290) - 5800)
                         Me.Controls("Label1" + CStr(T2)).Width = ScrRate2 * 850
                         Me.Controls("Text1" + CStr(T2)).Visible = True
                         Me.Controls("Text1" + CStr(T2)).Height = ScrRate * 290
-                        Me.Controls("Text1" + CStr(T2)).Left = Me.Left + ScrRate2 * 5710
+                        Me.Controls("Text1" + CStr(T2)).Left = ScrRate2 * 5710
                         Me.Controls("Text1" + CStr(T2)).Top = ScrRate * (100 + (T2 * 290 - 5800))
                         Me.Controls("Text1" + CStr(T2)).Width = ScrRate2 * MaxLen * 120 + 130
                         Me.Controls("Text1" + CStr(T2)).Text = Me.Controls("Text1" + CStr(T2)).Text
@@ -464,7 +464,7 @@ Partial Public Class ExpPiQtStm2
             ' from Label139 and Text139, so those must be positioned first.
             Label140.Visible = True
             Label140.Height = ScrRate * 290
-            Label140.Left = Me.Left + ScrRate2 * 4850
+            Label140.Left = ScrRate2 * 4850
             Label140.Top = Label139.Top + ScrRate * 290
             Label140.Width = ScrRate2 * 850
             Label140.Text = "客單序號"
@@ -473,7 +473,7 @@ Partial Public Class ExpPiQtStm2
             ' width is 960 × ScrRate2 + 30.
             Text140.MaxLength = 8
             Text140.Height = ScrRate * 290
-            Text140.Left = Me.Left + ScrRate2 * 5710
+            Text140.Left = ScrRate2 * 5710
             Text140.Top = Text139.Top + ScrRate * 290
             Text140.Width = ScrRate2 * Text140.MaxLength * 120 + 30
             Text140.Text = ""
@@ -492,14 +492,14 @@ Partial Public Class ExpPiQtStm2
 
             Label141.Visible = True
             Label141.Height = ScrRate * 290
-            Label141.Left = Me.Left + ScrRate2 * 50
+            Label141.Left = ScrRate2 * 50
             ' This row sits one row below index 19 in the left column.
             Label141.Top = Label119.Top + ScrRate * 290
             Label141.Width = ScrRate2 * 850
             Label141.Text = "工廠廠牌"
             Text141.Visible = True
             Text141.Height = ScrRate * 290
-            Text141.Left = Me.Left + ScrRate2 * 910
+            Text141.Left = ScrRate2 * 910
             Text141.Top = Text119.Top + ScrRate * 290
             ' Text141 has a fixed width of 3890 that is not derived from its MaxLength of 10.
             Text141.Width = ScrRate2 * 3890

@@ -150,13 +150,13 @@ Partial Public Class ExpPiQtStm2
             If I < 20 Then
                 Me.Controls("Label2" & I).Visible = True
                 Me.Controls("Label2" & I).Height = ScrRate * 290
-                Me.Controls("Label2" & I).Left = Me.Left + ScrRate2 * 50
+                Me.Controls("Label2" & I).Left = ScrRate2 * 50
                 Me.Controls("Label2" & I).Top = ScrRate * 100 + ScrRate * I * 290
                 Me.Controls("Label2" & I).Width = ScrRate2 * 850
 
                 Me.Controls("Text2" & I).Visible = True
                 Me.Controls("Text2" & I).Height = ScrRate * 290
-                Me.Controls("Text2" & I).Left = Me.Left + ScrRate2 * 910
+                Me.Controls("Text2" & I).Left = ScrRate2 * 910
                 Me.Controls("Text2" & I).Top = ScrRate * 100 + ScrRate * I * 290
                 ' Width grows with the character limit; with MaxLen 30 and ScrRate 1 this is 30 *
                 ' 120 + 30 = 3630. The right column adds 130 instead of 30, so an ST index 25 box
@@ -166,7 +166,7 @@ Partial Public Class ExpPiQtStm2
             Else
                 Me.Controls("Label2" & I).Visible = True
                 Me.Controls("Label2" & I).Height = ScrRate * 290
-                Me.Controls("Label2" & I).Left = Me.Left + ScrRate2 * 4850
+                Me.Controls("Label2" & I).Left = ScrRate2 * 4850
                 ' Right-column rows subtract 20 row heights so index 20 lines up with index 0; for
                 ' example I = 23 gives a top of ScrRate * (100 + 3 * 290) = ScrRate * 970, the
                 ' same row as Text23.
@@ -175,7 +175,7 @@ Partial Public Class ExpPiQtStm2
 
                 Me.Controls("Text2" & I).Visible = True
                 Me.Controls("Text2" & I).Height = ScrRate * 290
-                Me.Controls("Text2" & I).Left = Me.Left + ScrRate2 * 5710
+                Me.Controls("Text2" & I).Left = ScrRate2 * 5710
                 Me.Controls("Text2" & I).Top = ScrRate * 100 + ScrRate * I * 290 - 20 * ScrRate * 290
                 Me.Controls("Text2" & I).Width = MaxLen * 120 * ScrRate + ScrRate * 130
 
@@ -235,124 +235,124 @@ Partial Public Class ExpPiQtStm2
             End If
             Text2(24).Text = ""
         Else
-            If Not IsDBNull(Rs1.Fields("DESC1")) Then
+            If Not IsDBNull(Rs1.Fields("DESC1").Value) Then
                 Text20.Text = Trim(Rs1.Fields("DESC1").Value)
             Else
                 Text20.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC2")) Then
+            If Not IsDBNull(Rs1.Fields("DESC2").Value) Then
                 Text21.Text = Trim(Rs1.Fields("DESC2").Value)
             Else
                 Text21.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC3")) Then
+            If Not IsDBNull(Rs1.Fields("DESC3").Value) Then
                 Text22.Text = Trim(Rs1.Fields("DESC3").Value)
             Else
                 Text22.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC4")) Then
+            If Not IsDBNull(Rs1.Fields("DESC4").Value) Then
                 Text23.Text = Trim(Rs1.Fields("DESC4").Value)
             Else
                 Text23.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC5")) Then
+            If Not IsDBNull(Rs1.Fields("DESC5").Value) Then
                 Text24.Text = Trim(Rs1.Fields("DESC5").Value)
             Else
                 Text24.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC6")) Then
+            If Not IsDBNull(Rs1.Fields("DESC6").Value) Then
                 Text25.Text = Trim(Rs1.Fields("DESC6").Value)
             Else
                 Text25.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC7")) Then
+            If Not IsDBNull(Rs1.Fields("DESC7").Value) Then
                 Text26.Text = Trim(Rs1.Fields("DESC7").Value)
             Else
                 Text26.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC8")) Then
+            If Not IsDBNull(Rs1.Fields("DESC8").Value) Then
                 Text27.Text = Trim(Rs1.Fields("DESC8").Value)
             Else
                 Text27.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC9")) Then
+            If Not IsDBNull(Rs1.Fields("DESC9").Value) Then
                 Text28.Text = Trim(Rs1.Fields("DESC9").Value)
             Else
                 Text28.Text = ""
             End If
-            If Not IsDBNull(Rs1.Fields("DESC10")) Then
+            If Not IsDBNull(Rs1.Fields("DESC10").Value) Then
                 Text29.Text = Trim(Rs1.Fields("DESC10").Value)
             Else
                 Text29.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE1")) Then
+            If Not IsDBNull(Rs1.Fields("DESE1").Value) Then
                 Text210.Text = Trim(Rs1.Fields("DESE1").Value)
             Else
                 Text210.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE2")) Then
+            If Not IsDBNull(Rs1.Fields("DESE2").Value) Then
                 Text211.Text = Trim(Rs1.Fields("DESE2").Value)
             Else
                 Text211.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE3")) Then
+            If Not IsDBNull(Rs1.Fields("DESE3").Value) Then
                 Text212.Text = Trim(Rs1.Fields("DESE3").Value)
             Else
                 Text212.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE4")) Then
+            If Not IsDBNull(Rs1.Fields("DESE4").Value) Then
                 Text213.Text = Trim(Rs1.Fields("DESE4").Value)
             Else
                 Text213.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE5")) Then
+            If Not IsDBNull(Rs1.Fields("DESE5").Value) Then
                 Text214.Text = Trim(Rs1.Fields("DESE5").Value)
             Else
                 Text214.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE6")) Then
+            If Not IsDBNull(Rs1.Fields("DESE6").Value) Then
                 Text215.Text = Trim(Rs1.Fields("DESE6").Value)
             Else
                 Text215.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE7")) Then
+            If Not IsDBNull(Rs1.Fields("DESE7").Value) Then
                 Text216.Text = Trim(Rs1.Fields("DESE7").Value)
             Else
                 Text216.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE8")) Then
+            If Not IsDBNull(Rs1.Fields("DESE8").Value) Then
                 Text217.Text = Trim(Rs1.Fields("DESE8").Value)
             Else
                 Text217.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE9")) Then
+            If Not IsDBNull(Rs1.Fields("DESE9").Value) Then
                 Text218.Text = Trim(Rs1.Fields("DESE9").Value)
             Else
                 Text218.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("DESE10")) Then
+            If Not IsDBNull(Rs1.Fields("DESE10").Value) Then
                 Text219.Text = Trim(Rs1.Fields("DESE10").Value)
             Else
                 Text219.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("CBCNBR")) Then
+            If Not IsDBNull(Rs1.Fields("CBCNBR").Value) Then
                 Text220.Text = Trim(Rs1.Fields("CBCNBR").Value)
             Else
                 Text220.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("CODENBR")) Then
+            If Not IsDBNull(Rs1.Fields("CODENBR").Value) Then
                 Text221.Text = Trim(Rs1.Fields("CODENBR").Value)
             Else
                 Text221.Text = ""
@@ -372,20 +372,20 @@ Partial Public Class ExpPiQtStm2
             End If
 
             ' A null or zero UNDER price shows as an empty box.
-            If Not IsDBNull(Rs1.Fields("UPUDR")) AndAlso Rs1.Fields("UPUDR").Value <> 0 Then
+            If Not IsDBNull(Rs1.Fields("UPUDR").Value) AndAlso Rs1.Fields("UPUDR").Value <> 0 Then
                 Text224.Text = Rs1.Fields("UPUDR").Value
             Else
                 Text224.Text = ""
             End If
             ' RT shows the NCM number as stored. Other types show BRCN, with zero shown as blank.
             If CaseType = "RT" Then
-                If Not IsDBNull(Rs1.Fields("NCMNBR")) Then
+                If Not IsDBNull(Rs1.Fields("NCMNBR").Value) Then
                     Text225.Text = Rs1.Fields("NCMNBR").Value
                 Else
                     Text225.Text = ""
                 End If
             Else
-                If Not IsDBNull(Rs1.Fields("BRCN")) AndAlso Rs1.Fields("BRCN").Value <> 0 Then
+                If Not IsDBNull(Rs1.Fields("BRCN").Value) AndAlso Rs1.Fields("BRCN").Value <> 0 Then
                     Text225.Text = Rs1.Fields("BRCN").Value
                 Else
                     Text225.Text = ""
@@ -395,38 +395,38 @@ Partial Public Class ExpPiQtStm2
             ' BTL1 is shown as three 30-character slices: characters 1 to 30, 31 to 60 and 61 to
             ' 90. A 45-character value puts characters 31 to 45 in Text227 and leaves Text228
             ' empty, because Mid past the end returns "". Characters after 90 are not shown.
-            If Not IsDBNull(Rs1.Fields("BTL1")) Then
+            If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
                 Text226.Text = Trim(Mid(Rs1.Fields("BTL1").Value, 1, 30))
             Else
                 Text226.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("BTL1")) Then
+            If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
                 Text227.Text = Trim(Mid(Rs1.Fields("BTL1").Value, 31, 30))
             Else
                 Text227.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("BTL1")) Then
+            If Not IsDBNull(Rs1.Fields("BTL1").Value) Then
                 Text228.Text = Trim(Mid(Rs1.Fields("BTL1").Value, 61, 30))
             Else
                 Text228.Text = ""
             End If
 
             ' BTL2 is split into Text229 to Text231 the same way BTL1 is split.
-            If Not IsDBNull(Rs1.Fields("BTL2")) Then
+            If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
                 Text229.Text = Trim(Mid(Rs1.Fields("BTL2").Value, 1, 30))
             Else
                 Text229.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("BTL2")) Then
+            If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
                 Text230.Text = Trim(Mid(Rs1.Fields("BTL2").Value, 31, 30))
             Else
                 Text230.Text = ""
             End If
 
-            If Not IsDBNull(Rs1.Fields("BTL2")) Then
+            If Not IsDBNull(Rs1.Fields("BTL2").Value) Then
                 Text231.Text = Trim(Mid(Rs1.Fields("BTL2").Value, 61, 30))
             Else
                 Text231.Text = ""

@@ -21,7 +21,7 @@ Partial Public Class ExpPiQtStm2
 			LblExp10.Visible = True
 			LblExp10.Font = New System.Drawing.Font("細明體", 11.0F)
 			LblExp10.Top = ScrRate * 500
-			LblExp10.Left = Left + ScrRate2 * 0
+			LblExp10.Left = ScrRate2 * 0
 			LblExp10.Height = ScrRate * 300
 			LblExp10.Width = ScrRate2 * 5000
 			If Para = "QTPRC" Then
@@ -43,14 +43,14 @@ Partial Public Class ExpPiQtStm2
 
 			FramKind.Visible = True
 			FramKind.Top = ScrRate * 1000
-			FramKind.Left = Left + ScrRate2 * 300
+			FramKind.Left = ScrRate2 * 300
 			FramKind.Width = ScrRate2 * 6000
 			FramKind.Height = ScrRate * 600
 			FramKind.Text = "價錢之算法根據:"
 			For I = 0 To 3
 				FramKind.Controls("OptKind" & I).Visible = True
 				FramKind.Controls("OptKind" & I).Top = ScrRate * 200
-				FramKind.Controls("OptKind" & I).Left = Left + ScrRate2 * 500 + ScrRate2 * I * 1250
+				FramKind.Controls("OptKind" & I).Left = ScrRate2 * 500 + ScrRate2 * I * 1250
 				FramKind.Controls("OptKind" & I).Width = ScrRate2 * 1250
 				FramKind.Controls("OptKind" & I).Height = ScrRate * 250
 				FramKind.Controls("OptKind" & I).Text = "公式 " & CStr(I + 1)
@@ -70,7 +70,7 @@ Partial Public Class ExpPiQtStm2
 			FramIndex.Visible = True
 			' Each group sits 600 scaled units below the one above it.
 			FramIndex.Top = FramKind.Top + ScrRate * 600
-			FramIndex.Left = Left + ScrRate2 * 300
+			FramIndex.Left = ScrRate2 * 300
 			FramIndex.Width = ScrRate2 * 6000
 			FramIndex.Height = ScrRate * 500
 			FramIndex.Text = "計算之成本根據:"
@@ -78,7 +78,7 @@ Partial Public Class ExpPiQtStm2
 				FramIndex.Controls("OptIndex" & I).Visible = True
 				FramIndex.Controls("OptIndex" & I).Top = ScrRate * 200
 				' Spaced 1800 apart but only 1500 wide, leaving a 300-unit gap between options.
-				FramIndex.Controls("OptIndex" & I).Left = Left + ScrRate2 * 500 + ScrRate2 * I * 1800
+				FramIndex.Controls("OptIndex" & I).Left = ScrRate2 * 500 + ScrRate2 * I * 1800
 				FramIndex.Controls("OptIndex" & I).Width = ScrRate2 * 1500
 				FramIndex.Controls("OptIndex" & I).Height = ScrRate * 250
 			Next
@@ -89,14 +89,14 @@ Partial Public Class ExpPiQtStm2
 			'-----------------
 			FramDes.Visible = True
 			FramDes.Top = FramIndex.Top + ScrRate * 600
-			FramDes.Left = Left + ScrRate2 * 300
+			FramDes.Left = ScrRate2 * 300
 			FramDes.Width = ScrRate2 * 6000
 			FramDes.Height = ScrRate * 500
 			FramDes.Text = "重算之範圍:"
 			For I = 0 To 1
 				FramDes.Controls("OptDes" & I).Visible = True
 				FramDes.Controls("OptDes" & I).Top = ScrRate * 200
-				FramDes.Controls("OptDes" & I).Left = Left + ScrRate2 * 500 + ScrRate2 * I * 2500
+				FramDes.Controls("OptDes" & I).Left = ScrRate2 * 500 + ScrRate2 * I * 2500
 				FramDes.Controls("OptDes" & I).Width = ScrRate2 * 2000
 				FramDes.Controls("OptDes" & I).Height = ScrRate * 250
 			Next
@@ -106,7 +106,7 @@ Partial Public Class ExpPiQtStm2
 			'--------------
 			LblExp9.Visible = True
 			LblExp9.Top = FramDes.Top + ScrRate * 800
-			LblExp9.Left = Left + ScrRate2 * 0
+			LblExp9.Left = ScrRate2 * 0
 			LblExp9.Height = ScrRate * 300
 			LblExp9.Width = ScrRate2 * 7000
 			' The same number means a quote percentage for the quote basis and a profit percentage
@@ -127,7 +127,7 @@ Partial Public Class ExpPiQtStm2
 			CmdPrt.Text = "選好後請點此一下繼續做"
 			CmdEnd.Visible = True
 			CmdEnd.Top = LblExp9.Top + ScrRate * 800
-			CmdEnd.Left = Left + ScrRate2 * 4800
+			CmdEnd.Left = ScrRate2 * 4800
 			CmdEnd.Height = ScrRate * 400
 			CmdEnd.Width = ScrRate2 * 4800
 			CmdEnd.Text = "結         束"

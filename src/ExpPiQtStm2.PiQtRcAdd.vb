@@ -305,9 +305,9 @@ Partial Public Class ExpPiQtStm2
                 Rs2.Fields("TERM2").Value = Text333.Text
             End If
             If Trim(Text334.Text) = "" Then
-                Rs2.Fields("TERM2").Value = ""
+                Rs2.Fields("TERM3").Value = ""
             Else
-                Rs2.Fields("TERM2").Value = Text333.Text
+                Rs2.Fields("TERM3").Value = Text334.Text
             End If
             ' PUMRK is written only for S or X in any case. Any other entry leaves the pre-filled
             ' value.

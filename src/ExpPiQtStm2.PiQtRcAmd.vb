@@ -48,7 +48,7 @@ Partial Public Class ExpPiQtStm2
             ' Type 202 is ADO adVarWChar. Null text fields become "" and other null fields become
             ' 0, so later reads see values rather than DBNull.
             For i As Integer = 0 To Rs2.Fields.Count - 1
-                If IsDBNull(Rs2.Fields(i)) = True Then
+                If IsDBNull(Rs2.Fields(i).Value) = True Then
                     If Rs2.Fields(i).Type = 202 Then
                         Rs2.Fields(i).value = ""
                     Else

@@ -77,7 +77,7 @@ Partial Public Class ExpPiQtStm2
         Label320.Width = ScrRate2 * 4000 - Text320.Width
         Label331.Visible = True
         Label331.Top = Label320.Top
-        Label331.Left = Me.Left + ScrRate2 * 4800
+        Label331.Left = ScrRate2 * 4800
         Label331.Height = ScrRate * 300
         Label331.Width = Me.Left + ScrRate2 * 6800
         ' When MPUMK is "P", the box is hidden and the label reports the P/I as already ordered,
@@ -87,7 +87,7 @@ Partial Public Class ExpPiQtStm2
         Else
             Text331.Visible = True
             Text331.Top = Label331.Top
-            Text331.Left = Me.Left + ScrRate2 * 6900
+            Text331.Left = ScrRate2 * 6900
             Text331.Height = ScrRate * 300
             Text331.Width = ScrRate2 * 200
             Text331.MaxLength = 1

@@ -44,7 +44,7 @@ Partial Public Class ExpPiQtStm2
         Me.Width = ScrRate2 * 9500
         CmdReturn0.Visible = True
         CmdReturn0.Top = ScrRate * 6000
-        CmdReturn0.Left = Me.Left + ScrRate2 * 8500
+        CmdReturn0.Left = ScrRate2 * 8500
         CmdReturn0.Height = ScrRate * 500
         CmdReturn0.Width = ScrRate2 * 1100
         CmdReturn0.Text = "結束"
@@ -57,7 +57,7 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("LblExp" & CStr(I)).Visible = True
             ' Lines are 300 apart: tops at ScrRate * 6000, 6300 and 6600.
             Me.Controls("LblExp" & CStr(I)).Top = ScrRate * 6000 + ScrRate * 300 * I
-            Me.Controls("LblExp" & CStr(I)).Left = Me.Left + ScrRate2 * 500
+            Me.Controls("LblExp" & CStr(I)).Left = ScrRate2 * 500
             Me.Controls("LblExp" & CStr(I)).Height = ScrRate * 300
             Me.Controls("LblExp" & CStr(I)).Width = ScrRate2 * 8500
         Next I
@@ -88,7 +88,7 @@ Partial Public Class ExpPiQtStm2
             Me.Controls("Cmd1" & CStr(I)).Top = ScrRate * 700
             ' The buttons sit side by side at offsets 0, 3200 and 6400 times ScrRate2, each 3200
             ' wide.
-            Me.Controls("Cmd1" & CStr(I)).Left = Me.Left + ScrRate2 * 0 + ScrRate2 * I * 3200
+            Me.Controls("Cmd1" & CStr(I)).Left = ScrRate2 * 0 + ScrRate2 * I * 3200
             Me.Controls("Cmd1" & CStr(I)).Height = ScrRate * 500
             Me.Controls("Cmd1" & CStr(I)).Width = ScrRate2 * 3200
         Next I
@@ -100,7 +100,7 @@ Partial Public Class ExpPiQtStm2
         DGd1.Width = Me.Width - 20
         ' The grid starts directly under the button row.
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         ' There are 17 columns to match the 17-element row arrays. Only columns 0 to 13 get header
         ' names.
         DGd1.ColumnCount = 17

@@ -414,7 +414,7 @@ Partial Public Class ExpPiQtStm2
         Label53.Text = "工廠編號:" & ExpTableStru.FNBR
         Label54.Visible = True
         Label54.Top = ProSinMdl01.ScrRate * (8010 - 1390)
-        Label54.Left = Me.Left + ProSinMdl01.ScrRate2 * 100
+        Label54.Left = ProSinMdl01.ScrRate2 * 100
         Label54.Height = ProSinMdl01.ScrRate * 280
         Label54.Width = ProSinMdl01.ScrRate2 * 3800
         Label54.Text = "品名:" & Text120.Text

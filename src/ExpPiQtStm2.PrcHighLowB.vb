@@ -284,7 +284,7 @@ Partial Public Class ExpPiQtStm2
                             If CaseType = "HKS" Then
                                 If IsDBNull(Rs8.Fields("PACK").Value) = False And
                                     Rs8.Fields("PACK").Value <> 0 And
-                                    IsDBNull(Rs8.Fields("QNTY")) = False And
+                                    IsDBNull(Rs8.Fields("QNTY").Value) = False And
                                     Rs8.Fields("QNTY").Value <> 0 Then
                                     Text445.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text446.Text = " =" & Format((Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value), "##0.000")
@@ -451,7 +451,7 @@ Partial Public Class ExpPiQtStm2
                             If CaseType = "HKS" Then
                                 If IsDBNull(Rs8.Fields("PACK").Value) = False And
                                     Rs8.Fields("PACK").Value <> 0 And
-                                    IsDBNull(Rs8.Fields("QNTY")) = False And
+                                    IsDBNull(Rs8.Fields("QNTY").Value) = False And
                                     Rs8.Fields("QNTY").Value <> 0 Then
                                     Text454.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text455.Text = " =" & Format((Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value), "##0.000")
@@ -602,7 +602,7 @@ Partial Public Class ExpPiQtStm2
                             If CaseType = "HKS" Then
                                 If IsDBNull(Rs8.Fields("PACK").Value) = False And
                                     Rs8.Fields("PACK").Value <> 0 And
-                                    IsDBNull(Rs8.Fields("QNTY")) = False And
+                                    IsDBNull(Rs8.Fields("QNTY").Value) = False And
                                     Rs8.Fields("QNTY").Value <> 0 Then
                                     Text463.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text464.Text = " =" & Format((Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value), "##0.000")
@@ -751,7 +751,7 @@ Partial Public Class ExpPiQtStm2
                             If CaseType = "HKS" Then
                                 If IsDBNull(Rs8.Fields("PACK").Value) = False And
                                     Rs8.Fields("PACK").Value <> 0 And
-                                    IsDBNull(Rs8.Fields("QNTY")) = False And
+                                    IsDBNull(Rs8.Fields("QNTY").Value) = False And
                                     Rs8.Fields("QNTY").Value <> 0 Then
                                     Text472.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text473.Text = " =" & Format((Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value), "##0.000")
@@ -903,7 +903,7 @@ Partial Public Class ExpPiQtStm2
                             If CaseType = "HKS" Then
                                 If IsDBNull(Rs8.Fields("PACK").Value) = False And
                                     Rs8.Fields("PACK").Value <> 0 And
-                                    IsDBNull(Rs8.Fields("QNTY")) = False And
+                                    IsDBNull(Rs8.Fields("QNTY").Value) = False And
                                     Rs8.Fields("QNTY").Value <> 0 Then
                                     Text481.Text = Format(Rs8.Fields("PACK").Value, "#0.00") & "/" & Format(Rs8.Fields("QNTY").Value, "###0")
                                     Text482.Text = " =" & Format((Rs8.Fields("PACK").Value / Rs8.Fields("QNTY").Value), "##0.000")

@@ -35,7 +35,7 @@ Partial Public Class ExpPiQtStm2
             ' Label126. For example, row 3 sits 900 x ScrRate down. Each text box starts right
             ' where its label ends, because both use the same 25 x 100 width step.
             Me.Controls("Label2" & X).Top = Label126.Top + ScrRate * X * 300
-            Me.Controls("Label2" & X).Left = Left + ScrRate2 * (50 * 100)
+            Me.Controls("Label2" & X).Left = ScrRate2 * (50 * 100)
             Me.Controls("Label2" & X).Width = ScrRate2 * (25 * 100)
             Me.Controls("Label2" & X).Height = ScrRate * (3 * 100)
             Me.Controls("Text7" & X).Visible = True
@@ -262,7 +262,7 @@ Partial Public Class ExpPiQtStm2
         Next X
         Label20.Visible = True
         Label20.Top = ScrRate * (20 * 100)
-        Label20.Left = Left + ScrRate2 * (52 * 100)
+        Label20.Left = ScrRate2 * (52 * 100)
         Label20.Height = ScrRate * (3 * 100)
         Label20.Width = ScrRate2 * (15 * 100)
         Label20.Text = "要改成那一種幣別 !!!"
@@ -394,7 +394,7 @@ Partial Public Class ExpPiQtStm2
         Next X
         Label20.Visible = True
         Label20.Top = ScrRate * (20 * 100)
-        Label20.Left = Left + ScrRate2 * (52 * 100)
+        Label20.Left = ScrRate2 * (52 * 100)
         Label20.Height = ScrRate * (3 * 100)
         Label20.Width = ScrRate2 * (15 * 100)
         Label20.Text = "要改成那一種 1.CFT 2.CBM"

@@ -88,9 +88,9 @@ Partial Public Class ExpPiQtStm2
                         Text81.Text = Rs1.RecordCount
                     End If
                     If CDbl(Text80.Text) > 0 And CDbl(Text81.Text) > 0 Then
-                        ' The end must be strictly greater than the start, so a single-line range
-                        ' such as 4 to 4 deletes nothing.
-                        If CDbl(Text81.Text) > CDbl(Text80.Text) Then
+                        ' The end must not be below the start, so a single-line range such as
+                        ' 4 to 4 deletes line 4.
+                        If CDbl(Text81.Text) >= CDbl(Text80.Text) Then
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
                             Rs1.Seek(Text80.Text, SeekEnum.adSeekFirstEQ)

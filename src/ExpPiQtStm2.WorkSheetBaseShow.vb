@@ -32,7 +32,7 @@ Partial Public Class ExpPiQtStm2
         DGd1.Height = ScrRate * 2400
         DGd1.Width = Me.Width - 20
         DGd1.Top = Cmd10.Top + Cmd10.Height
-        DGd1.Left = Me.Left + 20
+        DGd1.Left = 20
         DGd1.ColumnCount = 17
         DGd1.ColumnHeadersVisible = True
         DGd1.AllowUserToAddRows = False
@@ -378,7 +378,7 @@ Partial Public Class ExpPiQtStm2
         DGd1.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders)
         LblExp3.Visible = True
         LblExp3.Top = ScrRate * 3700
-        LblExp3.Left = Me.Left + ScrRate2 * 0
+        LblExp3.Left = ScrRate2 * 0
         LblExp3.Height = ScrRate * 300
         LblExp3.Width = ScrRate2 * 9600
         ' Lays out 14 label/box pairs in two columns of seven: I = 0..6 on the left, 7..13 offset
@@ -388,10 +388,10 @@ Partial Public Class ExpPiQtStm2
             Controls.Item("Label3" + CStr(I)).Visible = True
             If I <= 6 Then
                 Controls.Item("Label3" + CStr(I)).Top = ScrRate * 4000 + I * ScrRate * 300
-                Controls.Item("Label3" + CStr(I)).Left = Me.Left + ScrRate2 * 0
+                Controls.Item("Label3" + CStr(I)).Left = ScrRate2 * 0
             Else
                 Controls.Item("Label3" + CStr(I)).Top = ScrRate * 4000 + (I - 7) * ScrRate * 300
-                Controls.Item("Label3" + CStr(I)).Left = Me.Left + ScrRate2 * 4800
+                Controls.Item("Label3" + CStr(I)).Left = ScrRate2 * 4800
             End If
             Controls.Item("Label3" + CStr(I)).Height = ScrRate * 300
             Controls.Item("Label3" + CStr(I)).Width = ScrRate2 * 1000
@@ -521,7 +521,7 @@ Partial Public Class ExpPiQtStm2
         Cmd09.Visible = True
         ' Cmd09 is placed under Label36, the last row of the left column.
         Cmd09.Top = Label36.Top + Label36.Height + ScrRate * 100
-        Cmd09.Left = Me.Left + ScrRate2 * 0
+        Cmd09.Left = ScrRate2 * 0
         Cmd09.Height = ScrRate * 400
         Cmd09.Width = ScrRate2 * 9600
         Cmd09.Text = "如果要將工作底稿的相同工廠的成本以此筆資採購價取代 !請點此一下"

@@ -37,7 +37,7 @@ Partial Public Class ExpPkInvPSpecial
 		If Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "POUND" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "PNDS" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "LBR" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "LBRS" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "LBS" Then WrongUnitMrk = "N"
 		If Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "BOT" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "BOT." Then WrongUnitMrk = "N"
 		If Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "NOS" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "NOS." Then WrongUnitMrk = "N"
-		If Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRU" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRUMS" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRUS" Then WrongUnitMrk = "N"
+		If Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRUM" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRU" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRUMS" Or Trim(ProSinMdl01.Rs3.Fields("UNIT").Value) = "DRUS" Then WrongUnitMrk = "N"
 		' Only an unmatched unit reaches the message. It shows the P/I number and PiRec so the
 		' user can find and correct the line, and states that quantities are not calculated until
 		' the unit is fixed. MsgBox is modal, so processing waits until the user dismisses it.

@@ -137,6 +137,15 @@ Partial Public Class ExpPkReport
         Rs1.Requery()
         Rs1.Index = "ITMREC"
 
+        ' A list with no items yet has no page to show, so it goes to add mode, as
+        ' CallPiRcPkfileForCmd0Trn2 does.
+        If Rs1.RecordCount = 0 Then
+            MsgBox("此批裝箱單目前沒有任何一筆資料 !! 系統將直接進入添加模式 !!")
+            Para = "PKAD"
+            PiNbrChs()
+            Exit Sub
+        End If
+
         ' On the first showing the page starts at the first record and the flag is cleared. On
         ' later showings it reopens at the remembered first item of the page.
         If BeginShow = "Y" Then

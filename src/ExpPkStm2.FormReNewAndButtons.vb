@@ -203,13 +203,13 @@ Partial Public Class ExpPkStm2
                 Rs1.Index = "FCTY"
                 ' Under the FCTY index, Cmd42 gets the caption that matches that index, and Cmd43
                 ' offers the sort that is not active.
-                Cmd42.Text = "輸某一P/I編號搜尋 F2"
-                Cmd43.Text = "改成工廠代碼排序"
+                Cmd42.Text = "輸某一工廠代碼搜尋 F2"
+                Cmd43.Text = "改成P/I編號排序"
             Else
                 Rs1.Requery()
                 Rs1.Index = "PINUMBER"
-                Cmd42.Text = "輸某一工廠代碼搜尋 F2"
-                Cmd43.Text = "改成P/I編號排序"
+                Cmd42.Text = "輸某一P/I編號搜尋 F2"
+                Cmd43.Text = "改成工廠代碼排序"
             End If
             ' BeginShow is set to "Y" before the list is redrawn under the new order.
             BeginShow = "Y"

@@ -342,12 +342,12 @@ Partial Public Class ExpPkStm2
             If Para2 = "CMBRCAD" Then
                 Rs7.Requery()
                 Rs7.Index = "PINOBTH"
-                ' The lookup key is the first row's invoice number and batch on the "PINOBTH"
+                ' The lookup key is the first row's trimmed invoice number and batch on the "PINOBTH"
                 ' index. Index has to be set before Seek, and Requery runs first so rows saved by
                 ' other users of the shared database are included. If a match is found it stays
                 ' current, and the assignments below overwrite it, so the same first invoice and
                 ' batch never produce a second record.
-                Rs7.Seek(New Object() {Text10.Text, Text11.Text}, SeekEnum.adSeekFirstEQ)
+                Rs7.Seek(New Object() {Trim(Text10.Text), Trim(Text11.Text)}, SeekEnum.adSeekFirstEQ)
                 If Rs7.EOF Then
                     Rs7.AddNew()
                     ' A new record starts with every field filled: fields of type 202 (adVarWChar)

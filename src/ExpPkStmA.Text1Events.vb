@@ -496,7 +496,7 @@ Partial Public Class ExpPkStmA
                     T1 = T1 + 1
                 Else
                     If T1 = 119 Then
-                        Text119.Focus()
+                        Text1119.Focus()
                         T1 = 119
                     End If
                 End If

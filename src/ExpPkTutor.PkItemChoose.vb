@@ -129,11 +129,17 @@ Partial Public Class ExpPkTutor
         ' assigned after every Requery.
         Rs1.Requery(ADODB.ExecuteOptionEnum.adOptionUnspecified)
         Rs1.Index = "ITMREC"
+        ' A list with no items yet has no page to show, so it goes to add mode, as
+        ' CallPiRcPkfileForCmd0Trn2 does.
+        If Rs1.RecordCount = 0 Then
+            MsgBox("此批裝箱單目前沒有任何一筆資料 !! 系統將直接進入添加模式 !!", MsgBoxStyle.OkOnly)
+            Para = "PKAD"
+            PiNbrChs()
+            Exit Sub
+        End If
         ' On the first display the page starts at the first record. BeginShow is then set to "N",
         ' so later calls reopen the page at PageBeginItem.
         If BeginShow = "Y" Then
-            ' This assumes the recordset has at least one record. With none, there is no current
-            ' record, and reading ITMREC raises an ADO error.
             Rs1.MoveFirst()
             PageBeginItem = Rs1.Fields("ITMREC").Value
             BeginShow = "N"

@@ -64,7 +64,7 @@ Partial Public Class ExpPkinvPB
         If Trim(Rs3!UNIT) = "NOS" Or Trim(Rs3!UNIT) = "NOS." Then
             WrongUnitMrk = "N"
         End If
-        If Trim(Rs3!UNIT) = "DRU" Or Trim(Rs3!UNIT) = "DRUMS" Or Trim(Rs3!UNIT) = "DRUS" Then
+        If Trim(Rs3!UNIT) = "DRUM" Or Trim(Rs3!UNIT) = "DRU" Or Trim(Rs3!UNIT) = "DRUMS" Or Trim(Rs3!UNIT) = "DRUS" Then
             WrongUnitMrk = "N"
         End If
         ' The message names the invoice (PINO) and the record number (PiRec) so the user can find

@@ -289,12 +289,10 @@ LineBREAK1:
                     ' fraction use the two-decimal pattern. 12.5 prints as 12.5, and 12 takes the
                     ' whole-number branch.
                     If InStr(1, Str(Rs8.Fields("UNITQ").Value), ".") <> 0 Then
-                        ' With OptKind1 checked, the formatted text uses CUNIT and replaces the
-                        ' quantity in Text4<REC> itself, leaving Text4<REC+30> unchanged.
-                        ' Otherwise the UNIT text goes into Text4<REC+30>, which is the box the
-                        ' TOTAL line reads.
+                        ' The formatted text goes into Text4<REC+30>, which is the box the TOTAL
+                        ' line reads. With OptKind1 checked it uses CUNIT, otherwise UNIT.
                         If OptKind1.Checked = True Then
-                            Me.Controls("Text4" & REC).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
+                            Me.Controls("Text4" & REC + 30).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "######.##") & Rs8.Fields("CUNIT").Value & ","
                         Else
                             Me.Controls("Text4" & REC + 30).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "######.##") & Rs8.Fields("UNIT").Value & ","
                         End If
@@ -315,7 +313,7 @@ LineBREAK1:
                         End If
                     Else
                         If OptKind1.Checked = True Then
-                            Me.Controls("Text4" & REC).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "########") & Rs8.Fields("CUNIT").Value & ","
+                            Me.Controls("Text4" & REC + 30).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "########") & Rs8.Fields("CUNIT").Value & ","
                         Else
                             Me.Controls("Text4" & REC + 30).Text = Format(CDbl(Me.Controls("Text4" & REC).Text), "########") & Rs8.Fields("UNIT").Value & ","
                         End If

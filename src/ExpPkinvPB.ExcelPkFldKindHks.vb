@@ -8,12 +8,12 @@ Partial Public Class ExpPkinvPB
     ''' </summary>
     Public Sub ExcelPkFldKindHks()
         If MTIT = "1" Then
-            For ittl = 1 To TtlLin Step 1
+            For xxi = 1 To TtlLin Step 1
                 ExcelPkFldKindAHks()
                 ' Mixed-package rows are added once, after the last line, and only when OMK is
                 ' nonzero. Setting MTIT to "M1" also keeps the MTIT = "2" block below from filling
                 ' the lines a second time.
-                If TtlLin = ittl And OMK <> 0 Then
+                If TtlLin = xxi And OMK <> 0 Then
                     MTIT = "M1"
                     ExcelPkMixHks()
                 End If

@@ -123,8 +123,8 @@ Partial Public Class ExpPkinvPB
             TtlLin = TtlLin + BndLin 'InvDtl2裡頭ItmNo不需印， 所以不算入
 
             ' The first record only builds page 1: title, column headings, the optional notes and
-            ' its first line. Rect then rises above 1, so every later record goes through the line
-            ' loop below.
+            ' its lines. Rect then rises above 1, so every later record goes through the line loop
+            ' below.
             If Rect = 1 Then
                 If Pag = 1 Then
                     MTIT = "0"
@@ -183,7 +183,7 @@ Partial Public Class ExpPkinvPB
                 Rect = Rect + 1
                 Rs1.MoveNext()
             Else
-                For RowCt = 1 To TtlLin
+                For xxi = 1 To TtlLin
                     ' A line is written only while at least 1.5 line heights (37.5 at LINH 25)
                     ' remain. Otherwise the page is closed with a footer and a new title.
                     If PAGEREST >= (LINH * 1.5) Then
@@ -191,7 +191,7 @@ Partial Public Class ExpPkinvPB
                         ExcelPkFldKindHks()
                         ' The mixing rows follow the last line of a record, and only when PK2 is
                         ' not 0.
-                        If (TtlLin = RowCt) And (OMK <> 0) Then
+                        If (TtlLin = xxi) And (OMK <> 0) Then
                             MTIT = "M1"
                             ExcelPkMixHks()
                         End If
@@ -199,7 +199,7 @@ Partial Public Class ExpPkinvPB
                         ' Step the counter back so that the same description line is written again
                         ' at the top of the new page. Without this, the line that did not fit
                         ' would be skipped.
-                        RowCt = RowCt - 1
+                        xxi = xxi - 1
                         ' A negative remainder is clamped so the footer is never shorter than
                         ' LINH.
                         If PAGEREST < 0 Then

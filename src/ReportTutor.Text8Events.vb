@@ -111,9 +111,9 @@ Partial Public Class ReportTutor
                         Text81.Text = Rs1.RecordCount
                     End If
                     If Text80.Text > 0 And Text81.Text > 0 Then
-                        ' The end number must be strictly greater than the start number, so equal
-                        ' values delete nothing.
-                        If CDbl(Text81.Text) > CDbl(Text80.Text) Then
+                        ' The end number must not be below the start number, so equal values
+                        ' delete that one item.
+                        If CDbl(Text81.Text) >= CDbl(Text80.Text) Then
                             Rs1.Requery()
                             Rs1.Index = "ITMREC"
                             Rs1.Seek(Text80.Text, SeekEnum.adSeekFirstEQ)

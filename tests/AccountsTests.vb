@@ -846,4 +846,36 @@ Public Class AccountsTests
             Assert.Contains("總貨款: 270.00 應稅: 14.00 總應付: 284.00", a.Text)
         End Using
     End Sub
+
+
+    ' The combined-shipment list of ExpAcntToExcelRt (PRTFORM CAC, Para CMB): 下一頁 shows one page of fifteen rows,
+    ' not the old page with fifteen more under it.
+    <Fact>
+    Public Sub F77_CombinedListNextPage_ShowsFifteenRows()
+        Using t = Shipments()
+            Login(t)
+            PRTFORM = "CAC" : Para = "CMB"
+            Dim f = t.Forms.ExpAcntToExcelRt
+            f.Show()
+            Application.DoEvents()
+            Dim grid = DirectCast(f.Controls.Find("DGd1", True)(0), DataGridView)
+            Assert.Equal(15, grid.Rows.Count)
+            Raise(ExpModule1.Cmd1(1), "OnClick", LeftClick)
+            Assert.Equal(15, grid.Rows.Count)
+        End Using
+    End Sub
+
+    ' The list redrawn by 下一頁 after the form was moved right keeps its grid at the form's own left edge.
+    <Fact>
+    Public Sub F90_ListRedrawnAfterTheFormMoved_KeepsTheGridAtTheFormsEdge()
+        Using t = Shipments()
+            Dim exp = Login(t)
+            t.Click(exp.CmdPayA5)
+            Dim f = t.Forms.ExpAcntToExcelRt
+            f.Left = 300
+            Raise(ExpModule1.Cmd1(1), "OnClick", LeftClick)
+            Assert.Equal(20, DirectCast(f.Controls.Find("DGd1", True)(0), DataGridView).Left)
+        End Using
+    End Sub
+
 End Class

@@ -519,4 +519,38 @@ Public Class OrdersTests
             Assert.Equal("原先到貨數量 0 !! 要改成 :", b.Label20.Text)
         End Using
     End Sub
+
+
+    ' O06 after the form was moved right: the P/I list (下一頁) and the clicked P/I's lines keep the grid at the
+    ' form's own left edge.
+    <Fact>
+    Public Sub F90_ShipmentStatusAfterTheFormMoved_KeepsTheGridAtTheFormsEdge()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "P001")
+            t.Click(exp.CmdOdrA5)
+            Dim b = t.Forms.ExpBackOdr
+            b.Left = 300
+            t.Click(b.Cmd11)
+            Assert.Equal(20, b.DGd1.Left)
+            t.Answers.Enqueue("N")
+            RowClick(b.DGd1, 0)
+            Assert.Equal(20, b.DGd1.Left)
+        End Using
+    End Sub
+
+    ' O09 after the form was moved right: the sample P/I's lines keep the grid at the form's own left edge.
+    <Fact>
+    Public Sub F90_ArrivalsAfterTheFormMoved_KeepsTheGridAtTheFormsEdge()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, exp, "S001", "S")
+            t.Click(exp.CmdOdrA8)
+            Dim b = t.Forms.ExpBackOdr
+            b.Left = 300
+            RowClick(b.DGd1, 0)
+            Assert.Equal(20, b.DGd1.Left)
+        End Using
+    End Sub
+
 End Class

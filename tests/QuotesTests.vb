@@ -1172,4 +1172,64 @@ Public Class QuotesTests
             Assert.True(IsDBNull(row("QPRC")))
         End Using
     End Sub
+
+    ' F80: a quotation line whose second description is Null still converts to a P/I (QTTOPI); the Null reads as blank.
+    <Fact>
+    Public Sub F80_QuotationLineWithNullDescription_ConvertsToPi()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            Dim rs = t.OpenTable(t.FilePath("C:\TOPEXP\OPERATE\QT-FILE\Q001.MDB"), "TABLE1")
+            rs.MoveFirst()
+            rs.Fields("DES2").Value = DBNull.Value
+            rs.Update()
+            rs.Close()
+            t.Click(exp.CmdQtA10)
+            Dim m = t.Forms.ExpMix
+            m.TextQtNo.Text = "Q001" : m.TextPiNo.Text = "P100"
+            t.Click(m.CmdPiOdr)
+            t.Click(m.CmdEnd)
+            Assert.Equal({"1/A-100/RED WIDGET/", "2/B-200/BLUE GADGET/"}, Rows(t, "C:\TOPEXP\OPERATE\PI-FILE\P100.MDB", "SELECT ITMREC, NBR, DESC1, DESC2 FROM TABLE1 ORDER BY ITMREC"))
+        End Using
+    End Sub
+
+
+    ' P02 on the HKS build: a P/I line amendment is logged in LOGRECORD.MDB under a stamp that carries the seconds
+    ' (yyyyMMddHHmmss, 14 digits), so two amendments within one minute get different stamps.
+    <Fact>
+    Public Sub F86_HksPiAmendment_LogStampCarriesTheSeconds()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            MakePi(t, "P001", "ACME", TwoLines)
+            ProSinMdl01.CaseType = "HKS"
+            Dim f = OpenModify(t, exp.CmdPiA1, 0)
+            GridClick(f.DGd1, 0)
+            f.Text18.Text = "150"
+            f.ChkToDbs.Checked = True                             ' the HKS modify screen leaves it unticked
+            t.Click(f.Cmd120)
+            Dim stamps = Rows(t, "C:\TOPEXP\OPERATE\LOGRECORD.MDB", "SELECT INDATE FROM TABLE1")
+            Assert.Single(stamps)
+            Assert.Matches("^\d{14}$", stamps(0))
+        End Using
+    End Sub
+
+    ' Q17 with the window moved off the screen's left edge: the recalculation screen's boxes and buttons keep their
+    ' places inside the form (the title above the go-on button, the end button right after it).
+    <Fact>
+    Public Sub F90_RecalculationScreen_ControlsNotShiftedByTheFormsPosition()
+        Using t As New TestSupport()
+            Dim exp = t.LoginExp()
+            ProSinMdl01.MAUT = "3"
+            MakeQuotation(t, "Q001", "ACME", TwoLines)
+            t.Click(exp.CmdQtA8)
+            Dim f = t.Forms.ExpPiQtStm
+            f.WindowState = FormWindowState.Normal
+            f.Left = 300
+            GridClick(f.DGd1, 0)
+            Assert.Equal(300, f.Left)
+            Assert.Equal(f.CmdPrt.Left, f.LblExp10.Left)
+            Assert.Equal(f.CmdPrt.Right, f.CmdEnd.Left)
+        End Using
+    End Sub
 End Class

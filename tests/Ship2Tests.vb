@@ -912,4 +912,42 @@ Public Class Ship2Tests
             AssertHasAll(Printed(t), "USD 0.00")
         End Using
     End Sub
+
+
+    ' Find 94: 新增合併單 with the lead P/I and batch typed with spaces around them is the combination already on file
+    ' (stored trimmed), so saving it updates that record instead of adding a duplicate.
+    <Fact>
+    Public Sub F94_NewCombinationTypedWithSpacesUpdatesTheOneOnFile()
+        Using t = Start(Combined())
+            Dim f = OpenCombination(t, t.LoginExp())
+            t.Click(f.Cmd010)
+            f.Text10.Text = " P001" : f.Text11.Text = "1 " : f.Text12.Text = "0"
+            f.Text13.Text = "P002" : f.Text14.Text = "1" : f.Text15.Text = "0"
+            f.Text16.Text = "P009" : f.Text17.Text = "2" : f.Text18.Text = "0"
+            t.Key(f.Text10, Keys.PageDown)
+            Dim rc = Rows(t, "C:\TOPEXP\SHIPPING\CMBRCRD.MDB", "CMBRCRD").Single()
+            Assert.Equal({"P001", "1", "P009"}, {rc("PI01"), rc("BTH01"), rc("PI03")})
+        End Using
+    End Sub
+
+
+
+    ' Find 96: in 有裝箱明細的出貨通知 (ExpPkStmA PKBTHMEA), Down in the last box (position 119, Text1119) keeps the focus
+    ' there, as Down in the last box of the other modes does, instead of sending it to the box at position 19 (Text119).
+    <Fact>
+    Public Sub F96_DownInTheLastAdviceBoxStaysInIt()
+        Using t = Start(Base())
+            t.Click(t.LoginExp().CmdPkg2A10)
+            Dim f = t.Forms.ExpPkStmA
+            t.Click(f.Cmd00)
+            t.Click(f.Text189)
+            For n = 1 To 30
+                t.Key(f.Text189, Keys.Down)
+            Next
+            Assert.Same(f.Text1119, f.ActiveControl)
+            t.Key(f.Text1119, Keys.Down)
+            Assert.Same(f.Text1119, f.ActiveControl)
+        End Using
+    End Sub
+
 End Class
